@@ -1,0 +1,4 @@
+Partial Public Class ClsITOPEP022
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,60 @@
+Partial Class FrmV7PriceTagDataOutput
+    Inherits PrivoLia.FrmV7OutputBase
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso Not components Is Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmV7PriceTagDataOutput))
+        Me.Panel1.SuspendLayout()
+        Me.grp.SuspendLayout()
+        Me.grpWhere.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.Images.SetKeyName(0, "")
+        Me.ImageList1.Images.SetKeyName(1, "")
+        Me.ImageList1.Images.SetKeyName(2, "")
+        Me.ImageList1.Images.SetKeyName(3, "")
+        '
+        'ToolBar1
+        '
+        Me.ToolBar1.Size = New System.Drawing.Size(60, 55)
+        '
+        'txtOutPath
+        '
+        Me.txtOutPath.MaxLength = 256
+        '
+        'oemImageList
+        '
+        Me.oemImageList.ImageStream = CType(resources.GetObject("oemImageList.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.oemImageList.Images.SetKeyName(0, "")
+        '
+        'FrmV7PriceTagDataOutput
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
+        Me.ClientSize = New System.Drawing.Size(422, 500)
+        Me.Name = "FrmV7PriceTagDataOutput"
+        Me.Text = "値札データファイル出力"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.grp.ResumeLayout(False)
+        Me.grpWhere.ResumeLayout(False)
+        Me.grpWhere.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class

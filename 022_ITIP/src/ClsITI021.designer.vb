@@ -1,0 +1,65 @@
+Partial Class ClsITI021
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtNounyusakiCD1 As ITYP.ClsITY011
+    Friend WithEvents txtNounyuNM1 As ITYP.ClsITY011
+    Friend WithEvents txtMSimeDT1 As ITYP.ClsITY011
+    Friend WithEvents btnMeisai1 As System.Windows.Forms.Button
+    Friend WithEvents ChkPrint1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtRenDenNO1 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot1 As ITYP.ClsITY011
+    Friend WithEvents btnMeisai2 As System.Windows.Forms.Button
+    Friend WithEvents txtMSimeDT2 As ITYP.ClsITY011
+    Friend WithEvents btnMeisai3 As System.Windows.Forms.Button
+    Friend WithEvents txtMSimeDT3 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot2 As ITYP.ClsITY011
+    Friend WithEvents ChkPrint2 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPrint3 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnMeisai4 As System.Windows.Forms.Button
+    Friend WithEvents btnMeisai5 As System.Windows.Forms.Button
+    Friend WithEvents btnMeisai6 As System.Windows.Forms.Button
+    Friend WithEvents btnMeisai7 As System.Windows.Forms.Button
+    Friend WithEvents btnMeisai8 As System.Windows.Forms.Button
+    Friend WithEvents btnMeisai9 As System.Windows.Forms.Button
+    Friend WithEvents btnMeisai10 As System.Windows.Forms.Button
+    Friend WithEvents ChkPrint5 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPrint4 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPrint6 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPrint7 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPrint8 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPrint9 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPrint10 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtMSimeDT4 As ITYP.ClsITY011
+    Friend WithEvents txtMSimeDT5 As ITYP.ClsITY011
+    Friend WithEvents txtMSimeDT6 As ITYP.ClsITY011
+    Friend WithEvents txtMSimeDT7 As ITYP.ClsITY011
+    Friend WithEvents txtMSimeDT8 As ITYP.ClsITY011
+    Friend WithEvents txtMSimeDT9 As ITYP.ClsITY011
+    Friend WithEvents txtMSimeDT10 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot3 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot4 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot5 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot6 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot7 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot8 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot9 As ITYP.ClsITY011
+    Friend WithEvents txtMRoot10 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO2 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO3 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO4 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO5 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO6 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO7 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO8 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO9 As ITYP.ClsITY011
+    Friend WithEvents txtDenNO10 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM2 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM3 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM4 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM5 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM6 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM7 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM8 As ITYP.ClsITY011
+    Friend WithEvents txtKaiinNM10 As ITYP.ClsITY011
+
+End Class

@@ -1,0 +1,102 @@
+Partial Class ClsITA000
+
+#Region "Windows フォーム デザイナで生成されたコード"
+
+    ''' <summary>
+    ''' 後処理
+    ''' </summary>
+    ''' <remarks></remarks>
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    ' Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    ''' <summary>
+    ''' Windows フォーム デザイナで必要な処理です。
+    ''' コード エディタで変更しないでください。
+    ''' </summary>
+    ''' <remarks></remarks>
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ClsITA000))
+        Me.ctlPanel.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'lblMenu
+        '
+        Me.lblMenu.Visible = True
+        '
+        'ctlToolBar
+        '
+        Me.ctlToolBar.Location = New System.Drawing.Point(336, 0)
+        Me.ctlToolBar.Visible = True
+        '
+        'ctlImageList
+        '
+        Me.ctlImageList.ImageStream = CType(resources.GetObject("ctlImageList.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        '
+        'ctlPanel
+        '
+        Me.ctlPanel.Location = New System.Drawing.Point(0, 85)
+        Me.ctlPanel.Visible = True
+        '
+        'Button1
+        '
+        Me.Button1.Visible = True
+        '
+        'Button10
+        '
+        Me.Button10.Visible = True
+        '
+        'Button9
+        '
+        Me.Button9.Visible = True
+        '
+        'Button8
+        '
+        Me.Button8.Visible = True
+        '
+        'Button7
+        '
+        Me.Button7.Visible = True
+        '
+        'Button6
+        '
+        Me.Button6.Visible = True
+        '
+        'Button5
+        '
+        Me.Button5.Visible = True
+        '
+        'Button4
+        '
+        Me.Button4.Visible = True
+        '
+        'Button3
+        '
+        Me.Button3.Visible = True
+        '
+        'Button2
+        '
+        Me.Button2.Visible = True
+        '
+        'ClsITA000
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
+        Me.ClientSize = New System.Drawing.Size(394, 375)
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblMenu, Me.ctlPanel, Me.ctlToolBar})
+        Me.Name = "ClsITA000"
+        Me.ctlPanel.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+#End Region
+
+End Class

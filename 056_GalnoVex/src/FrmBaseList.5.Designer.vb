@@ -1,0 +1,1296 @@
+Partial Class FrmBaseList
+    Inherits System.Windows.Forms.Form
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart4()
+        Me.txtColI6.FractionType = 1
+        Me.txtColI6.HankakuOnly = False
+        Me.txtColI6.HighlightText = True
+        Me.txtColI6.Location = New System.Drawing.Point(736, 132)
+        Me.txtColI6.MaxLength = 20
+        Me.txtColI6.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColI6.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColI6.MustBe = False
+        Me.txtColI6.Name = "txtColI6"
+        Me.txtColI6.ObjectJpName = ""
+        Me.txtColI6.Size = New System.Drawing.Size(46, 19)
+        Me.txtColI6.TabIndex = 75
+        Me.txtColI6.Tag = "txtColI"
+        Me.txtColI6.Text = ""
+        Me.txtColI6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColI6.TextMode = 0
+        Me.txtColI6.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColI6.ZenkakuOnly = False
+        '
+        'txtColK6
+        '
+        Me.txtColK6.AllowLower = False
+        Me.txtColK6.AllowNumber = False
+        Me.txtColK6.AllowUpper = False
+        Me.txtColK6.DecimalPlace = 0
+        Me.txtColK6.FormatText = "###,###,###.##"
+        Me.txtColK6.FractionMode = False
+        Me.txtColK6.FractionType = 1
+        Me.txtColK6.HankakuOnly = False
+        Me.txtColK6.HighlightText = True
+        Me.txtColK6.Location = New System.Drawing.Point(838, 132)
+        Me.txtColK6.MaxLength = 20
+        Me.txtColK6.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColK6.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColK6.MustBe = False
+        Me.txtColK6.Name = "txtColK6"
+        Me.txtColK6.ObjectJpName = ""
+        Me.txtColK6.Size = New System.Drawing.Size(68, 19)
+        Me.txtColK6.TabIndex = 77
+        Me.txtColK6.Tag = "txtColK"
+        Me.txtColK6.Text = ""
+        Me.txtColK6.TextMode = 0
+        Me.txtColK6.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColK6.ZenkakuOnly = False
+        '
+        'txtColC5
+        '
+        Me.txtColC5.AllowLower = False
+        Me.txtColC5.AllowNumber = False
+        Me.txtColC5.AllowUpper = False
+        Me.txtColC5.DecimalPlace = 0
+        Me.txtColC5.FormatText = "###,###,###.##"
+        Me.txtColC5.FractionMode = False
+        Me.txtColC5.FractionType = 1
+        Me.txtColC5.HankakuOnly = False
+        Me.txtColC5.HighlightText = True
+        Me.txtColC5.Location = New System.Drawing.Point(132, 113)
+        Me.txtColC5.MaxLength = 20
+        Me.txtColC5.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColC5.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColC5.MustBe = False
+        Me.txtColC5.Name = "txtColC5"
+        Me.txtColC5.ObjectJpName = ""
+        Me.txtColC5.Size = New System.Drawing.Size(84, 19)
+        Me.txtColC5.TabIndex = 57
+        Me.txtColC5.Tag = "txtColC"
+        Me.txtColC5.Text = ""
+        Me.txtColC5.TextMode = 0
+        Me.txtColC5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColC5.ZenkakuOnly = False
+        '
+        'txtColD5
+        '
+        Me.txtColD5.AllowLower = False
+        Me.txtColD5.AllowNumber = False
+        Me.txtColD5.AllowUpper = False
+        Me.txtColD5.DecimalPlace = 0
+        Me.txtColD5.FormatText = "###,###,###.##"
+        Me.txtColD5.FractionMode = False
+        Me.txtColD5.FractionType = 1
+        Me.txtColD5.HankakuOnly = False
+        Me.txtColD5.HighlightText = True
+        Me.txtColD5.Location = New System.Drawing.Point(216, 113)
+        Me.txtColD5.MaxLength = 20
+        Me.txtColD5.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColD5.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColD5.MustBe = False
+        Me.txtColD5.Name = "txtColD5"
+        Me.txtColD5.ObjectJpName = ""
+        Me.txtColD5.Size = New System.Drawing.Size(110, 19)
+        Me.txtColD5.TabIndex = 58
+        Me.txtColD5.Tag = "txtColD"
+        Me.txtColD5.Text = ""
+        Me.txtColD5.TextMode = 0
+        Me.txtColD5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColD5.ZenkakuOnly = False
+        '
+        'txtColE5
+        '
+        Me.txtColE5.AllowLower = False
+        Me.txtColE5.AllowNumber = False
+        Me.txtColE5.AllowUpper = False
+        Me.txtColE5.DecimalPlace = 0
+        Me.txtColE5.FormatText = "###,###,##0.##"
+        Me.txtColE5.FractionMode = False
+        Me.txtColE5.FractionType = 1
+        Me.txtColE5.HankakuOnly = False
+        Me.txtColE5.HighlightText = True
+        Me.txtColE5.Location = New System.Drawing.Point(326, 113)
+        Me.txtColE5.MaxLength = 20
+        Me.txtColE5.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColE5.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColE5.MustBe = False
+        Me.txtColE5.Name = "txtColE5"
+        Me.txtColE5.ObjectJpName = ""
+        Me.txtColE5.Size = New System.Drawing.Size(124, 19)
+        Me.txtColE5.TabIndex = 59
+        Me.txtColE5.Tag = "txtColE"
+        Me.txtColE5.Text = ""
+        Me.txtColE5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColE5.TextMode = 0
+        Me.txtColE5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColE5.ZenkakuOnly = False
+        '
+        'txtColF5
+        '
+        Me.txtColF5.AllowLower = False
+        Me.txtColF5.AllowNumber = False
+        Me.txtColF5.AllowUpper = False
+        Me.txtColF5.DecimalPlace = 0
+        Me.txtColF5.FormatText = "###,###,##0.##"
+        Me.txtColF5.FractionMode = False
+        Me.txtColF5.FractionType = 1
+        Me.txtColF5.HankakuOnly = False
+        Me.txtColF5.HighlightText = True
+        Me.txtColF5.Location = New System.Drawing.Point(450, 113)
+        Me.txtColF5.MaxLength = 20
+        Me.txtColF5.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColF5.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColF5.MustBe = False
+        Me.txtColF5.Name = "txtColF5"
+        Me.txtColF5.ObjectJpName = ""
+        Me.txtColF5.Size = New System.Drawing.Size(78, 19)
+        Me.txtColF5.TabIndex = 60
+        Me.txtColF5.Tag = "txtColF"
+        Me.txtColF5.Text = ""
+        Me.txtColF5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColF5.TextMode = 0
+        Me.txtColF5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColF5.ZenkakuOnly = False
+        '
+        'txtColH5
+        '
+        Me.txtColH5.AllowLower = False
+        Me.txtColH5.AllowNumber = False
+        Me.txtColH5.AllowUpper = False
+        Me.txtColH5.DecimalPlace = 0
+        Me.txtColH5.FormatText = "###,###,##0.##"
+        Me.txtColH5.FractionMode = False
+        Me.txtColH5.FractionType = 1
+        Me.txtColH5.HankakuOnly = False
+        Me.txtColH5.HighlightText = True
+        Me.txtColH5.Location = New System.Drawing.Point(632, 113)
+        Me.txtColH5.MaxLength = 20
+        Me.txtColH5.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColH5.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColH5.MustBe = False
+        Me.txtColH5.Name = "txtColH5"
+        Me.txtColH5.ObjectJpName = ""
+        Me.txtColH5.Size = New System.Drawing.Size(104, 19)
+        Me.txtColH5.TabIndex = 62
+        Me.txtColH5.Tag = "txtColH"
+        Me.txtColH5.Text = ""
+        Me.txtColH5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColH5.TextMode = 0
+        Me.txtColH5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColH5.ZenkakuOnly = False
+        '
+        'txtColI5
+        '
+        Me.txtColI5.AllowLower = False
+        Me.txtColI5.AllowNumber = False
+        Me.txtColI5.AllowUpper = False
+        Me.txtColI5.DecimalPlace = 0
+        Me.txtColI5.FormatText = "###,###,##0.##"
+        Me.txtColI5.FractionMode = False
+        Me.txtColI5.FractionType = 1
+        Me.txtColI5.HankakuOnly = False
+        Me.txtColI5.HighlightText = True
+        Me.txtColI5.Location = New System.Drawing.Point(736, 113)
+        Me.txtColI5.MaxLength = 20
+        Me.txtColI5.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColI5.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColI5.MustBe = False
+        Me.txtColI5.Name = "txtColI5"
+        Me.txtColI5.ObjectJpName = ""
+        Me.txtColI5.Size = New System.Drawing.Size(46, 19)
+        Me.txtColI5.TabIndex = 63
+        Me.txtColI5.Tag = "txtColI"
+        Me.txtColI5.Text = ""
+        Me.txtColI5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColI5.TextMode = 0
+        Me.txtColI5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColI5.ZenkakuOnly = False
+        '
+        'txtColK5
+        '
+        Me.txtColK5.AllowLower = False
+        Me.txtColK5.AllowNumber = False
+        Me.txtColK5.AllowUpper = False
+        Me.txtColK5.DecimalPlace = 0
+        Me.txtColK5.FormatText = "###,###,###.##"
+        Me.txtColK5.FractionMode = False
+        Me.txtColK5.FractionType = 1
+        Me.txtColK5.HankakuOnly = False
+        Me.txtColK5.HighlightText = True
+        Me.txtColK5.Location = New System.Drawing.Point(838, 113)
+        Me.txtColK5.MaxLength = 20
+        Me.txtColK5.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColK5.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColK5.MustBe = False
+        Me.txtColK5.Name = "txtColK5"
+        Me.txtColK5.ObjectJpName = ""
+        Me.txtColK5.Size = New System.Drawing.Size(68, 19)
+        Me.txtColK5.TabIndex = 65
+        Me.txtColK5.Tag = "txtColK"
+        Me.txtColK5.Text = ""
+        Me.txtColK5.TextMode = 0
+        Me.txtColK5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColK5.ZenkakuOnly = False
+        '
+        'txtColC4
+        '
+        Me.txtColC4.AllowLower = False
+        Me.txtColC4.AllowNumber = False
+        Me.txtColC4.AllowUpper = False
+        Me.txtColC4.DecimalPlace = 0
+        Me.txtColC4.FormatText = "###,###,###.##"
+        Me.txtColC4.FractionMode = False
+        Me.txtColC4.FractionType = 1
+        Me.txtColC4.HankakuOnly = False
+        Me.txtColC4.HighlightText = True
+        Me.txtColC4.Location = New System.Drawing.Point(132, 94)
+        Me.txtColC4.MaxLength = 20
+        Me.txtColC4.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColC4.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColC4.MustBe = False
+        Me.txtColC4.Name = "txtColC4"
+        Me.txtColC4.ObjectJpName = ""
+        Me.txtColC4.Size = New System.Drawing.Size(84, 19)
+        Me.txtColC4.TabIndex = 45
+        Me.txtColC4.Tag = "txtColC"
+        Me.txtColC4.Text = ""
+        Me.txtColC4.TextMode = 0
+        Me.txtColC4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColC4.ZenkakuOnly = False
+        '
+        'txtColD4
+        '
+        Me.txtColD4.AllowLower = False
+        Me.txtColD4.AllowNumber = False
+        Me.txtColD4.AllowUpper = False
+        Me.txtColD4.DecimalPlace = 0
+        Me.txtColD4.FormatText = "###,###,###.##"
+        Me.txtColD4.FractionMode = False
+        Me.txtColD4.FractionType = 1
+        Me.txtColD4.HankakuOnly = False
+        Me.txtColD4.HighlightText = True
+        Me.txtColD4.Location = New System.Drawing.Point(216, 94)
+        Me.txtColD4.MaxLength = 20
+        Me.txtColD4.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColD4.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColD4.MustBe = False
+        Me.txtColD4.Name = "txtColD4"
+        Me.txtColD4.ObjectJpName = ""
+        Me.txtColD4.Size = New System.Drawing.Size(110, 19)
+        Me.txtColD4.TabIndex = 46
+        Me.txtColD4.Tag = "txtColD"
+        Me.txtColD4.Text = ""
+        Me.txtColD4.TextMode = 0
+        Me.txtColD4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColD4.ZenkakuOnly = False
+        '
+        'txtColE4
+        '
+        Me.txtColE4.AllowLower = False
+        Me.txtColE4.AllowNumber = False
+        Me.txtColE4.AllowUpper = False
+        Me.txtColE4.DecimalPlace = 0
+        Me.txtColE4.FormatText = "###,###,##0.##"
+        Me.txtColE4.FractionMode = False
+        Me.txtColE4.FractionType = 1
+        Me.txtColE4.HankakuOnly = False
+        Me.txtColE4.HighlightText = True
+        Me.txtColE4.Location = New System.Drawing.Point(326, 94)
+        Me.txtColE4.MaxLength = 20
+        Me.txtColE4.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColE4.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColE4.MustBe = False
+        Me.txtColE4.Name = "txtColE4"
+        Me.txtColE4.ObjectJpName = ""
+        Me.txtColE4.Size = New System.Drawing.Size(124, 19)
+        Me.txtColE4.TabIndex = 47
+        Me.txtColE4.Tag = "txtColE"
+        Me.txtColE4.Text = ""
+        Me.txtColE4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColE4.TextMode = 0
+        Me.txtColE4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColE4.ZenkakuOnly = False
+        '
+        'txtColF4
+        '
+        Me.txtColF4.AllowLower = False
+        Me.txtColF4.AllowNumber = False
+        Me.txtColF4.AllowUpper = False
+        Me.txtColF4.DecimalPlace = 0
+        Me.txtColF4.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.txtColF4.FormatText = "###,###,##0.##"
+        Me.txtColF4.FractionMode = False
+        Me.txtColF4.FractionType = 1
+        Me.txtColF4.HankakuOnly = False
+        Me.txtColF4.HighlightText = True
+        Me.txtColF4.Location = New System.Drawing.Point(450, 94)
+        Me.txtColF4.MaxLength = 20
+        Me.txtColF4.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColF4.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColF4.MustBe = False
+        Me.txtColF4.Name = "txtColF4"
+        Me.txtColF4.ObjectJpName = ""
+        Me.txtColF4.Size = New System.Drawing.Size(78, 19)
+        Me.txtColF4.TabIndex = 48
+        Me.txtColF4.Tag = "txtColF"
+        Me.txtColF4.Text = ""
+        Me.txtColF4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColF4.TextMode = 0
+        Me.txtColF4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColF4.ZenkakuOnly = False
+        '
+        'txtColH4
+        '
+        Me.txtColH4.AllowLower = False
+        Me.txtColH4.AllowNumber = False
+        Me.txtColH4.AllowUpper = False
+        Me.txtColH4.DecimalPlace = 0
+        Me.txtColH4.FormatText = "###,###,##0.##"
+        Me.txtColH4.FractionMode = False
+        Me.txtColH4.FractionType = 1
+        Me.txtColH4.HankakuOnly = False
+        Me.txtColH4.HighlightText = True
+        Me.txtColH4.Location = New System.Drawing.Point(632, 94)
+        Me.txtColH4.MaxLength = 20
+        Me.txtColH4.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColH4.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColH4.MustBe = False
+        Me.txtColH4.Name = "txtColH4"
+        Me.txtColH4.ObjectJpName = ""
+        Me.txtColH4.Size = New System.Drawing.Size(104, 19)
+        Me.txtColH4.TabIndex = 50
+        Me.txtColH4.Tag = "txtColH"
+        Me.txtColH4.Text = ""
+        Me.txtColH4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColH4.TextMode = 0
+        Me.txtColH4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColH4.ZenkakuOnly = False
+        '
+        'txtColI4
+        '
+        Me.txtColI4.AllowLower = False
+        Me.txtColI4.AllowNumber = False
+        Me.txtColI4.AllowUpper = False
+        Me.txtColI4.DecimalPlace = 0
+        Me.txtColI4.FormatText = "###,###,##0.##"
+        Me.txtColI4.FractionMode = False
+        Me.txtColI4.FractionType = 1
+        Me.txtColI4.HankakuOnly = False
+        Me.txtColI4.HighlightText = True
+        Me.txtColI4.Location = New System.Drawing.Point(736, 94)
+        Me.txtColI4.MaxLength = 20
+        Me.txtColI4.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColI4.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColI4.MustBe = False
+        Me.txtColI4.Name = "txtColI4"
+        Me.txtColI4.ObjectJpName = ""
+        Me.txtColI4.Size = New System.Drawing.Size(46, 19)
+        Me.txtColI4.TabIndex = 51
+        Me.txtColI4.Tag = "txtColI"
+        Me.txtColI4.Text = ""
+        Me.txtColI4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColI4.TextMode = 0
+        Me.txtColI4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColI4.ZenkakuOnly = False
+        '
+        'txtColK4
+        '
+        Me.txtColK4.AllowLower = False
+        Me.txtColK4.AllowNumber = False
+        Me.txtColK4.AllowUpper = False
+        Me.txtColK4.DecimalPlace = 0
+        Me.txtColK4.FormatText = "###,###,###.##"
+        Me.txtColK4.FractionMode = False
+        Me.txtColK4.FractionType = 1
+        Me.txtColK4.HankakuOnly = False
+        Me.txtColK4.HighlightText = True
+        Me.txtColK4.Location = New System.Drawing.Point(838, 94)
+        Me.txtColK4.MaxLength = 20
+        Me.txtColK4.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColK4.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColK4.MustBe = False
+        Me.txtColK4.Name = "txtColK4"
+        Me.txtColK4.ObjectJpName = ""
+        Me.txtColK4.Size = New System.Drawing.Size(68, 19)
+        Me.txtColK4.TabIndex = 53
+        Me.txtColK4.Tag = "txtColK"
+        Me.txtColK4.Text = ""
+        Me.txtColK4.TextMode = 0
+        Me.txtColK4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColK4.ZenkakuOnly = False
+        '
+        'txtColC3
+        '
+        Me.txtColC3.AllowLower = False
+        Me.txtColC3.AllowNumber = False
+        Me.txtColC3.AllowUpper = False
+        Me.txtColC3.DecimalPlace = 0
+        Me.txtColC3.FormatText = "###,###,###.##"
+        Me.txtColC3.FractionMode = False
+        Me.txtColC3.FractionType = 1
+        Me.txtColC3.HankakuOnly = False
+        Me.txtColC3.HighlightText = True
+        Me.txtColC3.Location = New System.Drawing.Point(132, 75)
+        Me.txtColC3.MaxLength = 20
+        Me.txtColC3.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColC3.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColC3.MustBe = False
+        Me.txtColC3.Name = "txtColC3"
+        Me.txtColC3.ObjectJpName = ""
+        Me.txtColC3.Size = New System.Drawing.Size(84, 19)
+        Me.txtColC3.TabIndex = 33
+        Me.txtColC3.Tag = "txtColC"
+        Me.txtColC3.Text = ""
+        Me.txtColC3.TextMode = 0
+        Me.txtColC3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColC3.ZenkakuOnly = False
+        '
+        'txtColD3
+        '
+        Me.txtColD3.AllowLower = False
+        Me.txtColD3.AllowNumber = False
+        Me.txtColD3.AllowUpper = False
+        Me.txtColD3.DecimalPlace = 0
+        Me.txtColD3.FormatText = "###,###,###.##"
+        Me.txtColD3.FractionMode = False
+        Me.txtColD3.FractionType = 1
+        Me.txtColD3.HankakuOnly = False
+        Me.txtColD3.HighlightText = True
+        Me.txtColD3.Location = New System.Drawing.Point(216, 75)
+        Me.txtColD3.MaxLength = 20
+        Me.txtColD3.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColD3.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColD3.MustBe = False
+        Me.txtColD3.Name = "txtColD3"
+        Me.txtColD3.ObjectJpName = ""
+        Me.txtColD3.Size = New System.Drawing.Size(110, 19)
+        Me.txtColD3.TabIndex = 34
+        Me.txtColD3.Tag = "txtColD"
+        Me.txtColD3.Text = ""
+        Me.txtColD3.TextMode = 0
+        Me.txtColD3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColD3.ZenkakuOnly = False
+        '
+        'txtColE3
+        '
+        Me.txtColE3.AllowLower = False
+        Me.txtColE3.AllowNumber = False
+        Me.txtColE3.AllowUpper = False
+        Me.txtColE3.DecimalPlace = 0
+        Me.txtColE3.FormatText = "###,###,##0.##"
+        Me.txtColE3.FractionMode = False
+        Me.txtColE3.FractionType = 1
+        Me.txtColE3.HankakuOnly = False
+        Me.txtColE3.HighlightText = True
+        Me.txtColE3.Location = New System.Drawing.Point(326, 75)
+        Me.txtColE3.MaxLength = 20
+        Me.txtColE3.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColE3.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColE3.MustBe = False
+        Me.txtColE3.Name = "txtColE3"
+        Me.txtColE3.ObjectJpName = ""
+        Me.txtColE3.Size = New System.Drawing.Size(124, 19)
+        Me.txtColE3.TabIndex = 35
+        Me.txtColE3.Tag = "txtColE"
+        Me.txtColE3.Text = ""
+        Me.txtColE3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColE3.TextMode = 0
+        Me.txtColE3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColE3.ZenkakuOnly = False
+        '
+        'txtColF3
+        '
+        Me.txtColF3.AllowLower = False
+        Me.txtColF3.AllowNumber = False
+        Me.txtColF3.AllowUpper = False
+        Me.txtColF3.DecimalPlace = 0
+        Me.txtColF3.FormatText = "###,###,##0.##"
+        Me.txtColF3.FractionMode = False
+        Me.txtColF3.FractionType = 1
+        Me.txtColF3.HankakuOnly = False
+        Me.txtColF3.HighlightText = True
+        Me.txtColF3.Location = New System.Drawing.Point(450, 75)
+        Me.txtColF3.MaxLength = 20
+        Me.txtColF3.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColF3.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColF3.MustBe = False
+        Me.txtColF3.Name = "txtColF3"
+        Me.txtColF3.ObjectJpName = ""
+        Me.txtColF3.Size = New System.Drawing.Size(78, 19)
+        Me.txtColF3.TabIndex = 36
+        Me.txtColF3.Tag = "txtColF"
+        Me.txtColF3.Text = ""
+        Me.txtColF3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColF3.TextMode = 0
+        Me.txtColF3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColF3.ZenkakuOnly = False
+        '
+        'txtColH3
+        '
+        Me.txtColH3.AllowLower = False
+        Me.txtColH3.AllowNumber = False
+        Me.txtColH3.AllowUpper = False
+        Me.txtColH3.DecimalPlace = 0
+        Me.txtColH3.FormatText = "###,###,##0.##"
+        Me.txtColH3.FractionMode = False
+        Me.txtColH3.FractionType = 1
+        Me.txtColH3.HankakuOnly = False
+        Me.txtColH3.HighlightText = True
+        Me.txtColH3.Location = New System.Drawing.Point(632, 75)
+        Me.txtColH3.MaxLength = 20
+        Me.txtColH3.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColH3.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColH3.MustBe = False
+        Me.txtColH3.Name = "txtColH3"
+        Me.txtColH3.ObjectJpName = ""
+        Me.txtColH3.Size = New System.Drawing.Size(104, 19)
+        Me.txtColH3.TabIndex = 38
+        Me.txtColH3.Tag = "txtColH"
+        Me.txtColH3.Text = ""
+        Me.txtColH3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColH3.TextMode = 0
+        Me.txtColH3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColH3.ZenkakuOnly = False
+        '
+        'txtColI3
+        '
+        Me.txtColI3.AllowLower = False
+        Me.txtColI3.AllowNumber = False
+        Me.txtColI3.AllowUpper = False
+        Me.txtColI3.DecimalPlace = 0
+        Me.txtColI3.FormatText = "###,###,##0.##"
+        Me.txtColI3.FractionMode = False
+        Me.txtColI3.FractionType = 1
+        Me.txtColI3.HankakuOnly = False
+        Me.txtColI3.HighlightText = True
+        Me.txtColI3.Location = New System.Drawing.Point(736, 75)
+        Me.txtColI3.MaxLength = 20
+        Me.txtColI3.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColI3.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColI3.MustBe = False
+        Me.txtColI3.Name = "txtColI3"
+        Me.txtColI3.ObjectJpName = ""
+        Me.txtColI3.Size = New System.Drawing.Size(46, 19)
+        Me.txtColI3.TabIndex = 39
+        Me.txtColI3.Tag = "txtColI"
+        Me.txtColI3.Text = ""
+        Me.txtColI3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColI3.TextMode = 0
+        Me.txtColI3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColI3.ZenkakuOnly = False
+        '
+        'txtColK3
+        '
+        Me.txtColK3.AllowLower = False
+        Me.txtColK3.AllowNumber = False
+        Me.txtColK3.AllowUpper = False
+        Me.txtColK3.DecimalPlace = 0
+        Me.txtColK3.FormatText = "###,###,###.##"
+        Me.txtColK3.FractionMode = False
+        Me.txtColK3.FractionType = 1
+        Me.txtColK3.HankakuOnly = False
+        Me.txtColK3.HighlightText = True
+        Me.txtColK3.Location = New System.Drawing.Point(838, 75)
+        Me.txtColK3.MaxLength = 20
+        Me.txtColK3.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColK3.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColK3.MustBe = False
+        Me.txtColK3.Name = "txtColK3"
+        Me.txtColK3.ObjectJpName = ""
+        Me.txtColK3.Size = New System.Drawing.Size(68, 19)
+        Me.txtColK3.TabIndex = 41
+        Me.txtColK3.Tag = "txtColK"
+        Me.txtColK3.Text = ""
+        Me.txtColK3.TextMode = 0
+        Me.txtColK3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColK3.ZenkakuOnly = False
+        '
+        'txtColC2
+        '
+        Me.txtColC2.AllowLower = False
+        Me.txtColC2.AllowNumber = False
+        Me.txtColC2.AllowUpper = False
+        Me.txtColC2.DecimalPlace = 0
+        Me.txtColC2.FormatText = "###,###,###.##"
+        Me.txtColC2.FractionMode = False
+        Me.txtColC2.FractionType = 1
+        Me.txtColC2.HankakuOnly = False
+        Me.txtColC2.HighlightText = True
+        Me.txtColC2.Location = New System.Drawing.Point(132, 56)
+        Me.txtColC2.MaxLength = 20
+        Me.txtColC2.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColC2.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColC2.MustBe = False
+        Me.txtColC2.Name = "txtColC2"
+        Me.txtColC2.ObjectJpName = ""
+        Me.txtColC2.Size = New System.Drawing.Size(84, 19)
+        Me.txtColC2.TabIndex = 21
+        Me.txtColC2.Tag = "txtColC"
+        Me.txtColC2.Text = ""
+        Me.txtColC2.TextMode = 0
+        Me.txtColC2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColC2.ZenkakuOnly = False
+        '
+        'txtColD2
+        '
+        Me.txtColD2.AllowLower = False
+        Me.txtColD2.AllowNumber = False
+        Me.txtColD2.AllowUpper = False
+        Me.txtColD2.DecimalPlace = 0
+        Me.txtColD2.FormatText = "###,###,###.##"
+        Me.txtColD2.FractionMode = False
+        Me.txtColD2.FractionType = 1
+        Me.txtColD2.HankakuOnly = False
+        Me.txtColD2.HighlightText = True
+        Me.txtColD2.Location = New System.Drawing.Point(216, 56)
+        Me.txtColD2.MaxLength = 20
+        Me.txtColD2.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColD2.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColD2.MustBe = False
+        Me.txtColD2.Name = "txtColD2"
+        Me.txtColD2.ObjectJpName = ""
+        Me.txtColD2.Size = New System.Drawing.Size(110, 19)
+        Me.txtColD2.TabIndex = 22
+        Me.txtColD2.Tag = "txtColD"
+        Me.txtColD2.Text = ""
+        Me.txtColD2.TextMode = 0
+        Me.txtColD2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColD2.ZenkakuOnly = False
+        '
+        'txtColE2
+        '
+        Me.txtColE2.AllowLower = False
+        Me.txtColE2.AllowNumber = False
+        Me.txtColE2.AllowUpper = False
+        Me.txtColE2.DecimalPlace = 0
+        Me.txtColE2.FormatText = "###,###,##0.##"
+        Me.txtColE2.FractionMode = False
+        Me.txtColE2.FractionType = 1
+        Me.txtColE2.HankakuOnly = False
+        Me.txtColE2.HighlightText = True
+        Me.txtColE2.Location = New System.Drawing.Point(326, 56)
+        Me.txtColE2.MaxLength = 20
+        Me.txtColE2.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColE2.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColE2.MustBe = False
+        Me.txtColE2.Name = "txtColE2"
+        Me.txtColE2.ObjectJpName = ""
+        Me.txtColE2.Size = New System.Drawing.Size(124, 19)
+        Me.txtColE2.TabIndex = 23
+        Me.txtColE2.Tag = "txtColE"
+        Me.txtColE2.Text = ""
+        Me.txtColE2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColE2.TextMode = 0
+        Me.txtColE2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColE2.ZenkakuOnly = False
+        '
+        'txtColF2
+        '
+        Me.txtColF2.AllowLower = False
+        Me.txtColF2.AllowNumber = False
+        Me.txtColF2.AllowUpper = False
+        Me.txtColF2.DecimalPlace = 0
+        Me.txtColF2.FormatText = "###,###,##0.##"
+        Me.txtColF2.FractionMode = False
+        Me.txtColF2.FractionType = 1
+        Me.txtColF2.HankakuOnly = False
+        Me.txtColF2.HighlightText = True
+        Me.txtColF2.Location = New System.Drawing.Point(450, 56)
+        Me.txtColF2.MaxLength = 20
+        Me.txtColF2.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColF2.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColF2.MustBe = False
+        Me.txtColF2.Name = "txtColF2"
+        Me.txtColF2.ObjectJpName = ""
+        Me.txtColF2.Size = New System.Drawing.Size(78, 19)
+        Me.txtColF2.TabIndex = 24
+        Me.txtColF2.Tag = "txtColF"
+        Me.txtColF2.Text = ""
+        Me.txtColF2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColF2.TextMode = 0
+        Me.txtColF2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColF2.ZenkakuOnly = False
+        '
+        'txtColH2
+        '
+        Me.txtColH2.AllowLower = False
+        Me.txtColH2.AllowNumber = False
+        Me.txtColH2.AllowUpper = False
+        Me.txtColH2.DecimalPlace = 0
+        Me.txtColH2.FormatText = "###,###,##0.##"
+        Me.txtColH2.FractionMode = False
+        Me.txtColH2.FractionType = 1
+        Me.txtColH2.HankakuOnly = False
+        Me.txtColH2.HighlightText = True
+        Me.txtColH2.Location = New System.Drawing.Point(632, 56)
+        Me.txtColH2.MaxLength = 20
+        Me.txtColH2.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColH2.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColH2.MustBe = False
+        Me.txtColH2.Name = "txtColH2"
+        Me.txtColH2.ObjectJpName = ""
+        Me.txtColH2.Size = New System.Drawing.Size(104, 19)
+        Me.txtColH2.TabIndex = 26
+        Me.txtColH2.Tag = "txtColH"
+        Me.txtColH2.Text = ""
+        Me.txtColH2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColH2.TextMode = 0
+        Me.txtColH2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColH2.ZenkakuOnly = False
+        '
+        'txtColI2
+        '
+        Me.txtColI2.AllowLower = False
+        Me.txtColI2.AllowNumber = False
+        Me.txtColI2.AllowUpper = False
+        Me.txtColI2.DecimalPlace = 0
+        Me.txtColI2.FormatText = "###,###,##0.##"
+        Me.txtColI2.FractionMode = False
+        Me.txtColI2.FractionType = 1
+        Me.txtColI2.HankakuOnly = False
+        Me.txtColI2.HighlightText = True
+        Me.txtColI2.Location = New System.Drawing.Point(736, 56)
+        Me.txtColI2.MaxLength = 20
+        Me.txtColI2.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColI2.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColI2.MustBe = False
+        Me.txtColI2.Name = "txtColI2"
+        Me.txtColI2.ObjectJpName = ""
+        Me.txtColI2.Size = New System.Drawing.Size(46, 19)
+        Me.txtColI2.TabIndex = 27
+        Me.txtColI2.Tag = "txtColI"
+        Me.txtColI2.Text = ""
+        Me.txtColI2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColI2.TextMode = 0
+        Me.txtColI2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColI2.ZenkakuOnly = False
+        '
+        'txtColK2
+        '
+        Me.txtColK2.AllowLower = False
+        Me.txtColK2.AllowNumber = False
+        Me.txtColK2.AllowUpper = False
+        Me.txtColK2.DecimalPlace = 0
+        Me.txtColK2.FormatText = "###,###,###.##"
+        Me.txtColK2.FractionMode = False
+        Me.txtColK2.FractionType = 1
+        Me.txtColK2.HankakuOnly = False
+        Me.txtColK2.HighlightText = True
+        Me.txtColK2.Location = New System.Drawing.Point(838, 56)
+        Me.txtColK2.MaxLength = 20
+        Me.txtColK2.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColK2.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColK2.MustBe = False
+        Me.txtColK2.Name = "txtColK2"
+        Me.txtColK2.ObjectJpName = ""
+        Me.txtColK2.Size = New System.Drawing.Size(68, 19)
+        Me.txtColK2.TabIndex = 29
+        Me.txtColK2.Tag = "txtColK"
+        Me.txtColK2.Text = ""
+        Me.txtColK2.TextMode = 0
+        Me.txtColK2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColK2.ZenkakuOnly = False
+        '
+        'txtColK1
+        '
+        Me.txtColK1.AllowLower = False
+        Me.txtColK1.AllowNumber = False
+        Me.txtColK1.AllowUpper = False
+        Me.txtColK1.DecimalPlace = 0
+        Me.txtColK1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.txtColK1.FormatText = "###,###,###.##"
+        Me.txtColK1.FractionMode = False
+        Me.txtColK1.FractionType = 1
+        Me.txtColK1.HankakuOnly = False
+        Me.txtColK1.HighlightText = True
+        Me.txtColK1.Location = New System.Drawing.Point(838, 37)
+        Me.txtColK1.MaxLength = 20
+        Me.txtColK1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColK1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColK1.MustBe = False
+        Me.txtColK1.Name = "txtColK1"
+        Me.txtColK1.ObjectJpName = ""
+        Me.txtColK1.Size = New System.Drawing.Size(68, 19)
+        Me.txtColK1.TabIndex = 17
+        Me.txtColK1.Tag = "txtColK"
+        Me.txtColK1.Text = ""
+        Me.txtColK1.TextMode = 0
+        Me.txtColK1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColK1.ZenkakuOnly = False
+        '
+        'txtColI1
+        '
+        Me.txtColI1.AllowLower = False
+        Me.txtColI1.AllowNumber = False
+        Me.txtColI1.AllowUpper = False
+        Me.txtColI1.DecimalPlace = 0
+        Me.txtColI1.FormatText = "###,###,##0.##"
+        Me.txtColI1.FractionMode = False
+        Me.txtColI1.FractionType = 1
+        Me.txtColI1.HankakuOnly = False
+        Me.txtColI1.HighlightText = True
+        Me.txtColI1.Location = New System.Drawing.Point(736, 37)
+        Me.txtColI1.MaxLength = 20
+        Me.txtColI1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColI1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColI1.MustBe = False
+        Me.txtColI1.Name = "txtColI1"
+        Me.txtColI1.ObjectJpName = ""
+        Me.txtColI1.Size = New System.Drawing.Size(46, 19)
+        Me.txtColI1.TabIndex = 15
+        Me.txtColI1.Tag = "txtColI"
+        Me.txtColI1.Text = ""
+        Me.txtColI1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColI1.TextMode = 0
+        Me.txtColI1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColI1.ZenkakuOnly = False
+        '
+        'txtColH1
+        '
+        Me.txtColH1.AllowLower = False
+        Me.txtColH1.AllowNumber = False
+        Me.txtColH1.AllowUpper = False
+        Me.txtColH1.DecimalPlace = 0
+        Me.txtColH1.FormatText = "###,###,##0.##"
+        Me.txtColH1.FractionMode = False
+        Me.txtColH1.FractionType = 1
+        Me.txtColH1.HankakuOnly = False
+        Me.txtColH1.HighlightText = True
+        Me.txtColH1.Location = New System.Drawing.Point(632, 37)
+        Me.txtColH1.MaxLength = 20
+        Me.txtColH1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColH1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColH1.MustBe = False
+        Me.txtColH1.Name = "txtColH1"
+        Me.txtColH1.ObjectJpName = ""
+        Me.txtColH1.Size = New System.Drawing.Size(104, 19)
+        Me.txtColH1.TabIndex = 14
+        Me.txtColH1.Tag = "txtColH"
+        Me.txtColH1.Text = ""
+        Me.txtColH1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColH1.TextMode = 0
+        Me.txtColH1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColH1.ZenkakuOnly = False
+        '
+        'txtColF1
+        '
+        Me.txtColF1.AllowLower = False
+        Me.txtColF1.AllowNumber = False
+        Me.txtColF1.AllowUpper = False
+        Me.txtColF1.DecimalPlace = 0
+        Me.txtColF1.FormatText = "###,###,##0.##"
+        Me.txtColF1.FractionMode = False
+        Me.txtColF1.FractionType = 1
+        Me.txtColF1.HankakuOnly = False
+        Me.txtColF1.HighlightText = True
+        Me.txtColF1.Location = New System.Drawing.Point(450, 37)
+        Me.txtColF1.MaxLength = 20
+        Me.txtColF1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColF1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColF1.MustBe = False
+        Me.txtColF1.Name = "txtColF1"
+        Me.txtColF1.ObjectJpName = ""
+        Me.txtColF1.Size = New System.Drawing.Size(78, 19)
+        Me.txtColF1.TabIndex = 12
+        Me.txtColF1.Tag = "txtColF"
+        Me.txtColF1.Text = ""
+        Me.txtColF1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColF1.TextMode = 0
+        Me.txtColF1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColF1.ZenkakuOnly = False
+        '
+        'txtColE1
+        '
+        Me.txtColE1.AllowLower = False
+        Me.txtColE1.AllowNumber = False
+        Me.txtColE1.AllowUpper = False
+        Me.txtColE1.DecimalPlace = 0
+        Me.txtColE1.FormatText = "###,###,##0.##"
+        Me.txtColE1.FractionMode = False
+        Me.txtColE1.FractionType = 1
+        Me.txtColE1.HankakuOnly = False
+        Me.txtColE1.HighlightText = True
+        Me.txtColE1.Location = New System.Drawing.Point(326, 37)
+        Me.txtColE1.MaxLength = 20
+        Me.txtColE1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColE1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColE1.MustBe = False
+        Me.txtColE1.Name = "txtColE1"
+        Me.txtColE1.ObjectJpName = ""
+        Me.txtColE1.Size = New System.Drawing.Size(124, 19)
+        Me.txtColE1.TabIndex = 11
+        Me.txtColE1.Tag = "txtColE"
+        Me.txtColE1.Text = ""
+        Me.txtColE1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtColE1.TextMode = 0
+        Me.txtColE1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColE1.ZenkakuOnly = False
+        '
+        'txtColD1
+        '
+        Me.txtColD1.AllowLower = False
+        Me.txtColD1.AllowNumber = False
+        Me.txtColD1.AllowUpper = False
+        Me.txtColD1.DecimalPlace = 0
+        Me.txtColD1.FormatText = "###,###,###.##"
+        Me.txtColD1.FractionMode = False
+        Me.txtColD1.FractionType = 1
+        Me.txtColD1.HankakuOnly = False
+        Me.txtColD1.HighlightText = True
+        Me.txtColD1.Location = New System.Drawing.Point(216, 37)
+        Me.txtColD1.MaxLength = 20
+        Me.txtColD1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColD1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColD1.MustBe = False
+        Me.txtColD1.Name = "txtColD1"
+        Me.txtColD1.ObjectJpName = ""
+        Me.txtColD1.Size = New System.Drawing.Size(110, 19)
+        Me.txtColD1.TabIndex = 10
+        Me.txtColD1.Tag = "txtColD"
+        Me.txtColD1.Text = ""
+        Me.txtColD1.TextMode = 0
+        Me.txtColD1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColD1.ZenkakuOnly = False
+        '
+        'txtColC1
+        '
+        Me.txtColC1.AllowLower = False
+        Me.txtColC1.AllowNumber = False
+        Me.txtColC1.AllowUpper = False
+        Me.txtColC1.DecimalPlace = 0
+        Me.txtColC1.FormatText = "###,###,###.##"
+        Me.txtColC1.FractionMode = False
+        Me.txtColC1.FractionType = 1
+        Me.txtColC1.HankakuOnly = False
+        Me.txtColC1.HighlightText = True
+        Me.txtColC1.Location = New System.Drawing.Point(132, 37)
+        Me.txtColC1.MaxLength = 20
+        Me.txtColC1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColC1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColC1.MustBe = False
+        Me.txtColC1.Name = "txtColC1"
+        Me.txtColC1.ObjectJpName = ""
+        Me.txtColC1.Size = New System.Drawing.Size(84, 19)
+        Me.txtColC1.TabIndex = 9
+        Me.txtColC1.Tag = "txtColC"
+        Me.txtColC1.Text = ""
+        Me.txtColC1.TextMode = 0
+        Me.txtColC1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColC1.ZenkakuOnly = False
+        '
+        'lblColH
+        '
+        Me.lblColH.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColH.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColH.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColH.Location = New System.Drawing.Point(632, 16)
+        Me.lblColH.Name = "lblColH"
+        Me.lblColH.Size = New System.Drawing.Size(104, 21)
+        Me.lblColH.TabIndex = 366
+        Me.lblColH.Text = "伝票番号"
+        Me.lblColH.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColF
+        '
+        Me.lblColF.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColF.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColF.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColF.Location = New System.Drawing.Point(450, 16)
+        Me.lblColF.Name = "lblColF"
+        Me.lblColF.Size = New System.Drawing.Size(78, 21)
+        Me.lblColF.TabIndex = 365
+        Me.lblColF.Text = "事業所"
+        Me.lblColF.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColK
+        '
+        Me.lblColK.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColK.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColK.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColK.Location = New System.Drawing.Point(838, 16)
+        Me.lblColK.Name = "lblColK"
+        Me.lblColK.Size = New System.Drawing.Size(68, 21)
+        Me.lblColK.TabIndex = 258
+        Me.lblColK.Text = "欠品数"
+        Me.lblColK.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColI
+        '
+        Me.lblColI.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColI.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColI.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColI.Location = New System.Drawing.Point(736, 16)
+        Me.lblColI.Name = "lblColI"
+        Me.lblColI.Size = New System.Drawing.Size(46, 21)
+        Me.lblColI.TabIndex = 257
+        Me.lblColI.Text = "荷姿"
+        Me.lblColI.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColE
+        '
+        Me.lblColE.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColE.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColE.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColE.Location = New System.Drawing.Point(326, 16)
+        Me.lblColE.Name = "lblColE"
+        Me.lblColE.Size = New System.Drawing.Size(124, 21)
+        Me.lblColE.TabIndex = 256
+        Me.lblColE.Text = "出荷元"
+        Me.lblColE.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColD
+        '
+        Me.lblColD.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColD.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColD.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColD.Location = New System.Drawing.Point(216, 16)
+        Me.lblColD.Name = "lblColD"
+        Me.lblColD.Size = New System.Drawing.Size(110, 21)
+        Me.lblColD.TabIndex = 255
+        Me.lblColD.Text = "受信日時"
+        Me.lblColD.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColC
+        '
+        Me.lblColC.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColC.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColC.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColC.Location = New System.Drawing.Point(132, 16)
+        Me.lblColC.Name = "lblColC"
+        Me.lblColC.Size = New System.Drawing.Size(84, 21)
+        Me.lblColC.TabIndex = 254
+        Me.lblColC.Text = "ｾﾝﾀｰ納品日"
+        Me.lblColC.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColB
+        '
+        Me.lblColB.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColB.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColB.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColB.Location = New System.Drawing.Point(48, 16)
+        Me.lblColB.Name = "lblColB"
+        Me.lblColB.Size = New System.Drawing.Size(84, 21)
+        Me.lblColB.TabIndex = 253
+        Me.lblColB.Text = "納品日"
+        Me.lblColB.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblColA
+        '
+        Me.lblColA.BackColor = System.Drawing.Color.PowderBlue
+        Me.lblColA.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblColA.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblColA.Location = New System.Drawing.Point(8, 16)
+        Me.lblColA.Name = "lblColA"
+        Me.lblColA.Size = New System.Drawing.Size(40, 21)
+        Me.lblColA.TabIndex = 252
+        Me.lblColA.Text = "入力"
+        Me.lblColA.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'txtColB1
+        '
+        Me.txtColB1.AllowLower = False
+        Me.txtColB1.AllowNumber = False
+        Me.txtColB1.AllowUpper = False
+        Me.txtColB1.DecimalPlace = 0
+        Me.txtColB1.FormatText = "###,###,###.##"
+        Me.txtColB1.FractionMode = False
+        Me.txtColB1.FractionType = 1
+        Me.txtColB1.HankakuOnly = False
+        Me.txtColB1.HighlightText = True
+        Me.txtColB1.Location = New System.Drawing.Point(48, 37)
+        Me.txtColB1.MaxLength = 20
+        Me.txtColB1.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB1.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB1.MustBe = False
+        Me.txtColB1.Name = "txtColB1"
+        Me.txtColB1.ObjectJpName = ""
+        Me.txtColB1.Size = New System.Drawing.Size(84, 19)
+        Me.txtColB1.TabIndex = 8
+        Me.txtColB1.Tag = "txtColB"
+        Me.txtColB1.Text = ""
+        Me.txtColB1.TextMode = 0
+        Me.txtColB1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColB1.ZenkakuOnly = False
+        '
+        'txtColB15
+        '
+        Me.txtColB15.AllowLower = False
+        Me.txtColB15.AllowNumber = False
+        Me.txtColB15.AllowUpper = False
+        Me.txtColB15.DecimalPlace = 0
+        Me.txtColB15.FormatText = "###,###,###.##"
+        Me.txtColB15.FractionMode = False
+        Me.txtColB15.FractionType = 1
+        Me.txtColB15.HankakuOnly = False
+        Me.txtColB15.HighlightText = True
+        Me.txtColB15.Location = New System.Drawing.Point(48, 302)
+        Me.txtColB15.MaxLength = 20
+        Me.txtColB15.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB15.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB15.MustBe = False
+        Me.txtColB15.Name = "txtColB15"
+        Me.txtColB15.ObjectJpName = ""
+        Me.txtColB15.Size = New System.Drawing.Size(84, 19)
+        Me.txtColB15.TabIndex = 176
+        Me.txtColB15.Tag = "txtColB"
+        Me.txtColB15.Text = ""
+        Me.txtColB15.TextMode = 0
+        Me.txtColB15.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColB15.ZenkakuOnly = False
+        '
+        'txtColB14
+        '
+        Me.txtColB14.AllowLower = False
+        Me.txtColB14.AllowNumber = False
+        Me.txtColB14.AllowUpper = False
+        Me.txtColB14.DecimalPlace = 0
+        Me.txtColB14.FormatText = "###,###,###.##"
+        Me.txtColB14.FractionMode = False
+        Me.txtColB14.FractionType = 1
+        Me.txtColB14.HankakuOnly = False
+        Me.txtColB14.HighlightText = True
+        Me.txtColB14.Location = New System.Drawing.Point(48, 284)
+        Me.txtColB14.MaxLength = 20
+        Me.txtColB14.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB14.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB14.MustBe = False
+        Me.txtColB14.Name = "txtColB14"
+        Me.txtColB14.ObjectJpName = ""
+        Me.txtColB14.Size = New System.Drawing.Size(84, 19)
+        Me.txtColB14.TabIndex = 164
+        Me.txtColB14.Tag = "txtColB"
+        Me.txtColB14.Text = ""
+        Me.txtColB14.TextMode = 0
+        Me.txtColB14.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColB14.ZenkakuOnly = False
+        '
+        'txtColB13
+        '
+        Me.txtColB13.AllowLower = False
+        Me.txtColB13.AllowNumber = False
+        Me.txtColB13.AllowUpper = False
+        Me.txtColB13.DecimalPlace = 0
+        Me.txtColB13.FormatText = "###,###,###.##"
+        Me.txtColB13.FractionMode = False
+        Me.txtColB13.FractionType = 1
+        Me.txtColB13.HankakuOnly = False
+        Me.txtColB13.HighlightText = True
+        Me.txtColB13.Location = New System.Drawing.Point(48, 265)
+        Me.txtColB13.MaxLength = 20
+        Me.txtColB13.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB13.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB13.MustBe = False
+        Me.txtColB13.Name = "txtColB13"
+        Me.txtColB13.ObjectJpName = ""
+        Me.txtColB13.Size = New System.Drawing.Size(84, 19)
+        Me.txtColB13.TabIndex = 152
+        Me.txtColB13.Tag = "txtColB"
+        Me.txtColB13.Text = ""
+        Me.txtColB13.TextMode = 0
+        Me.txtColB13.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColB13.ZenkakuOnly = False
+        '
+        'txtColB12
+        '
+        Me.txtColB12.AllowLower = False
+        Me.txtColB12.AllowNumber = False
+        Me.txtColB12.AllowUpper = False
+        Me.txtColB12.DecimalPlace = 0
+        Me.txtColB12.FormatText = "###,###,###.##"
+        Me.txtColB12.FractionMode = False
+        Me.txtColB12.FractionType = 1
+        Me.txtColB12.HankakuOnly = False
+        Me.txtColB12.HighlightText = True
+        Me.txtColB12.Location = New System.Drawing.Point(48, 246)
+        Me.txtColB12.MaxLength = 20
+        Me.txtColB12.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB12.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB12.MustBe = False
+        Me.txtColB12.Name = "txtColB12"
+        Me.txtColB12.ObjectJpName = ""
+        Me.txtColB12.Size = New System.Drawing.Size(84, 19)
+        Me.txtColB12.TabIndex = 140
+        Me.txtColB12.Tag = "txtColB"
+        Me.txtColB12.Text = ""
+        Me.txtColB12.TextMode = 0
+        Me.txtColB12.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColB12.ZenkakuOnly = False
+        '
+        'txtColB11
+        '
+        Me.txtColB11.AllowLower = False
+        Me.txtColB11.AllowNumber = False
+        Me.txtColB11.AllowUpper = False
+        Me.txtColB11.DecimalPlace = 0
+        Me.txtColB11.FormatText = "###,###,###.##"
+        Me.txtColB11.FractionMode = False
+        Me.txtColB11.FractionType = 1
+        Me.txtColB11.HankakuOnly = False
+        Me.txtColB11.HighlightText = True
+        Me.txtColB11.Location = New System.Drawing.Point(48, 227)
+        Me.txtColB11.MaxLength = 20
+        Me.txtColB11.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB11.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB11.MustBe = False
+        Me.txtColB11.Name = "txtColB11"
+        Me.txtColB11.ObjectJpName = ""
+        Me.txtColB11.Size = New System.Drawing.Size(84, 19)
+        Me.txtColB11.TabIndex = 128
+        Me.txtColB11.Tag = "txtColB"
+        Me.txtColB11.Text = ""
+        Me.txtColB11.TextMode = 0
+        Me.txtColB11.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColB11.ZenkakuOnly = False
+        '
+        'txtColB10
+        '
+        Me.txtColB10.AllowLower = False
+        Me.txtColB10.AllowNumber = False
+        Me.txtColB10.AllowUpper = False
+        Me.txtColB10.DecimalPlace = 0
+        Me.txtColB10.FormatText = "###,###,###.##"
+        Me.txtColB10.FractionMode = False
+        Me.txtColB10.FractionType = 1
+        Me.txtColB10.HankakuOnly = False
+        Me.txtColB10.HighlightText = True
+        Me.txtColB10.Location = New System.Drawing.Point(48, 208)
+        Me.txtColB10.MaxLength = 20
+        Me.txtColB10.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB10.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB10.MustBe = False
+        Me.txtColB10.Name = "txtColB10"
+        Me.txtColB10.ObjectJpName = ""
+        Me.txtColB10.Size = New System.Drawing.Size(84, 19)
+        Me.txtColB10.TabIndex = 116
+        Me.txtColB10.Tag = "txtColB"
+        Me.txtColB10.Text = ""
+        Me.txtColB10.TextMode = 0
+        Me.txtColB10.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtColB10.ZenkakuOnly = False
+        '
+        'txtColB9
+        '
+        Me.txtColB9.AllowLower = False
+        Me.txtColB9.AllowNumber = False
+        Me.txtColB9.AllowUpper = False
+        Me.txtColB9.DecimalPlace = 0
+        Me.txtColB9.FormatText = "###,###,###.##"
+        Me.txtColB9.FractionMode = False
+        Me.txtColB9.FractionType = 1
+        Me.txtColB9.HankakuOnly = False
+        Me.txtColB9.HighlightText = True
+        Me.txtColB9.Location = New System.Drawing.Point(48, 189)
+        Me.txtColB9.MaxLength = 20
+        Me.txtColB9.MaxValue = New Decimal(New Integer() {1410065407, 2, 0, 0})
+        Me.txtColB9.MinValue = New Decimal(New Integer() {1410065407, 2, 0, -2147483648})
+        Me.txtColB9.MustBe = False
+        Me.txtColB9.Name = "txtColB9"
+        Me.txtColB9.ObjectJpName = ""
+    End Sub
+
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Cells sit on three 21-pixel lines; 849 + 84 gives width 933.
+''' </summary>
+Public Class mrTmpl_PickDetail
+
+End Class

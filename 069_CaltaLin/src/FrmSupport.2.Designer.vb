@@ -1,0 +1,62 @@
+Partial Class FrmSupport
+#Region "Windows フォーム デザイナで生成されたコード "
+	Inherits System.Windows.Forms.Form
+	
+	Friend WithEvents btnStopLog As System.Windows.Forms.Button
+	Friend WithEvents lblLogStatus As System.Windows.Forms.Label
+	Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+	Friend WithEvents Label28 As System.Windows.Forms.Label
+	Friend WithEvents Label32 As System.Windows.Forms.Label
+	Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+	Friend WithEvents Label38 As System.Windows.Forms.Label
+	Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+	Friend WithEvents Label48 As System.Windows.Forms.Label
+	Friend WithEvents Label51 As System.Windows.Forms.Label
+	Friend WithEvents Label52 As System.Windows.Forms.Label
+	Friend WithEvents Label24 As System.Windows.Forms.Label
+	Friend WithEvents Label33 As System.Windows.Forms.Label
+	Friend WithEvents Label34 As System.Windows.Forms.Label
+	Friend WithEvents Label35 As System.Windows.Forms.Label
+	Friend WithEvents Label19 As System.Windows.Forms.Label
+	Friend WithEvents Label47 As System.Windows.Forms.Label
+	Friend WithEvents Label36 As System.Windows.Forms.Label
+	Friend WithEvents Label37 As System.Windows.Forms.Label
+	Friend WithEvents Label40 As System.Windows.Forms.Label
+	Friend WithEvents btnCheck As System.Windows.Forms.Button
+	Friend WithEvents txtCheckFileOutPath As System.Windows.Forms.TextBox
+	Friend WithEvents lblCheckResult As System.Windows.Forms.Label
+	Friend WithEvents txtImpFileOutPath As System.Windows.Forms.TextBox
+	Friend WithEvents lblCheckDetail As System.Windows.Forms.Label
+	Friend WithEvents btnImport As System.Windows.Forms.Button
+	Friend WithEvents txtExpFileOutPath As System.Windows.Forms.TextBox
+	Friend WithEvents btnExport As System.Windows.Forms.Button
+	Friend WithEvents lblErrNowInfo As System.Windows.Forms.Label
+	Friend WithEvents lblNowVer As System.Windows.Forms.Label
+	Friend WithEvents lblImpVer As System.Windows.Forms.Label
+	Friend WithEvents lblImpDate As System.Windows.Forms.Label
+	Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+	Friend WithEvents lblMsg8 As System.Windows.Forms.Label
+	Friend WithEvents lblMsg1 As System.Windows.Forms.Label
+	Friend WithEvents lblMsg7 As System.Windows.Forms.Label
+	Friend WithEvents lblMsg6 As System.Windows.Forms.Label
+	Friend WithEvents lblMsg3 As System.Windows.Forms.Label
+	Friend WithEvents lblMsg5 As System.Windows.Forms.Label
+	Friend WithEvents lblMsg4 As System.Windows.Forms.Label
+	Friend WithEvents lblMsg2 As System.Windows.Forms.Label
+	Friend WithEvents chkDivi As System.Windows.Forms.CheckBox
+	Friend WithEvents lblSupportTop As System.Windows.Forms.Label
+	Friend WithEvents cboInstallChain As System.Windows.Forms.ComboBox
+	Friend WithEvents cboImpChain As System.Windows.Forms.ComboBox
+	Friend WithEvents lblErrPathInfo As System.Windows.Forms.Label
+	Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+	Friend WithEvents Label12 As System.Windows.Forms.Label
+	Friend WithEvents lblOEM1 As System.Windows.Forms.Label
+	Friend WithEvents lblOEM2 As System.Windows.Forms.Label
+	Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+	Friend WithEvents lblOEM3 As System.Windows.Forms.Label
+	Friend WithEvents lblOEM4 As System.Windows.Forms.Label
+	Public WithEvents oemImageList As ImageList
+#End Region 
+End Class

@@ -1,0 +1,77 @@
+Partial Class ClsPRISATRO071
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents numGenkinBF7 As ITYP.ClsITY012
+    Friend WithEvents numGentan7 As ITYP.ClsITY012
+    Friend WithEvents numGenkinAF4 As ITYP.ClsITY012
+    Friend WithEvents numGenkinBF4 As ITYP.ClsITY012
+    Friend WithEvents numGentan4 As ITYP.ClsITY012
+    Friend WithEvents numGenkinAF6 As ITYP.ClsITY012
+    Friend WithEvents numGenkinBF6 As ITYP.ClsITY012
+    Friend WithEvents numGentan6 As ITYP.ClsITY012
+    Friend WithEvents numGenkinAF3 As ITYP.ClsITY012
+    Friend WithEvents numGenkinBF3 As ITYP.ClsITY012
+    Friend WithEvents numGentan3 As ITYP.ClsITY012
+    Friend WithEvents numGenkinAF2 As ITYP.ClsITY012
+    Friend WithEvents numGenkinBF2 As ITYP.ClsITY012
+    Friend WithEvents numGentan2 As ITYP.ClsITY012
+    Friend WithEvents numGenkinAF1 As ITYP.ClsITY012
+    Friend WithEvents numGenkinBF1 As ITYP.ClsITY012
+    Friend WithEvents numGentan1 As ITYP.ClsITY012
+    Friend WithEvents numGenkinAF5 As ITYP.ClsITY012
+    Friend WithEvents numGenkinBF5 As ITYP.ClsITY012
+    Friend WithEvents numGentan5 As ITYP.ClsITY012
+    Friend WithEvents lblGenkinAF As System.Windows.Forms.Label
+    Friend WithEvents cboKSeikyo As System.Windows.Forms.ComboBox
+    Friend WithEvents cboNounyu As System.Windows.Forms.ComboBox
+    Friend WithEvents btnSeizoubi7 As System.Windows.Forms.Button
+    Friend WithEvents btnSeizoubi3 As System.Windows.Forms.Button
+    Friend WithEvents btnSeizoubi5 As System.Windows.Forms.Button
+    Friend WithEvents btnSeizoubi4 As System.Windows.Forms.Button
+    Friend WithEvents btnSeizoubi6 As System.Windows.Forms.Button
+    Friend WithEvents btnSeizoubi2 As System.Windows.Forms.Button
+    Friend WithEvents numTanisuBF7 As ITYP.ClsITY012
+    Friend WithEvents numTanisuBF4 As ITYP.ClsITY012
+    Friend WithEvents numTanisuBF6 As ITYP.ClsITY012
+    Friend WithEvents numTanisuBF3 As ITYP.ClsITY012
+    Friend WithEvents numTanisuBF2 As ITYP.ClsITY012
+    Friend WithEvents numTanisuBF1 As ITYP.ClsITY012
+    Friend WithEvents numTanisuBF5 As ITYP.ClsITY012
+    Friend WithEvents numSuryoBF7 As ITYP.ClsITY012
+    Friend WithEvents numSuryoBF4 As ITYP.ClsITY012
+    Friend WithEvents numSuryoBF6 As ITYP.ClsITY012
+    Friend WithEvents numSuryoBF3 As ITYP.ClsITY012
+    Friend WithEvents numSuryoBF2 As ITYP.ClsITY012
+    Friend WithEvents numSuryoBF1 As ITYP.ClsITY012
+    Friend WithEvents numSuryoBF5 As ITYP.ClsITY012
+    Friend WithEvents txtNaibuCD3 As ITYP.ClsITY011
+    Friend WithEvents cboJanCDJ As System.Windows.Forms.ComboBox
+    Friend WithEvents lblJanCDJ As System.Windows.Forms.Label
+    Friend WithEvents txtSeizoubi1 As ITYP.ClsITY011
+    Friend WithEvents txtSeizoubi2 As ITYP.ClsITY011
+    Friend WithEvents txtSeizoubi3 As ITYP.ClsITY011
+    Friend WithEvents txtSeizoubi4 As ITYP.ClsITY011
+    Friend WithEvents txtSeizoubi5 As ITYP.ClsITY011
+    Friend WithEvents txtSeizoubi6 As ITYP.ClsITY011
+    Friend WithEvents txtSeizoubi7 As ITYP.ClsITY011
+    Friend WithEvents lblJanCD1 As System.Windows.Forms.Label
+    Friend WithEvents lblJanCD2 As System.Windows.Forms.Label
+    Friend WithEvents lblJanCD3 As System.Windows.Forms.Label
+    Friend WithEvents lblJanCD4 As System.Windows.Forms.Label
+    Friend WithEvents lblJanCD5 As System.Windows.Forms.Label
+    Friend WithEvents lblJanCD6 As System.Windows.Forms.Label
+    Friend WithEvents lblJanCD7 As System.Windows.Forms.Label
+    Friend WithEvents numBaitan1 As ITYP.ClsITY012
+    Friend WithEvents numBaitan2 As ITYP.ClsITY012
+    Friend WithEvents numBaitan3 As ITYP.ClsITY012
+    Friend WithEvents numBaitan4 As ITYP.ClsITY012
+    Friend WithEvents numBaitan5 As ITYP.ClsITY012
+    Friend WithEvents numBaitan6 As ITYP.ClsITY012
+    Friend WithEvents numBaitan7 As ITYP.ClsITY012
+    Friend WithEvents numBaikin1 As ITYP.ClsITY012
+    Friend WithEvents numBaikin2 As ITYP.ClsITY012
+    Friend WithEvents numBaikin3 As ITYP.ClsITY012
+    Friend WithEvents numBaikin4 As ITYP.ClsITY012
+
+
+End Class

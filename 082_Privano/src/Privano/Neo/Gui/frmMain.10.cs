@@ -1,0 +1,56 @@
+#region using
+using Microsoft.Win32;
+using System.ServiceModel;
+using System.Windows.Forms;
+#endregion
+
+namespace Privano.Neo.Gui
+{
+    public partial class frmMain : Form
+    {
+        /// <summary>
+        /// Kinds of menu resource; the intro says the set used is chosen by licence edition. The
+        /// shown code gives no numeric values, so members take their declaration order.
+        /// </summary>
+        private enum ResourceType
+        {
+            MenuProduct
+            ,
+            MenuTrial
+            ,
+            MenuBasic
+            ,
+            MenuJX
+            ,
+            MenuZengin
+            ,
+            MenuAny
+            ,
+            MenuInvalidity
+            ,
+            MenuNode
+        }
+
+        /// <summary>
+        /// Kinds of item a user can select in the tree.
+        /// </summary>
+        private enum SelectedType
+        {
+            User
+            ,
+            ReceiveBox
+            ,
+            ReceiveFile
+            ,
+            SendFile
+            ,
+            Flow
+            ,
+            FlowBox
+            ,
+            Schedule
+            ,
+            FileMonitor
+        }
+    }
+}
