@@ -8,6 +8,18 @@ namespace IT2ShareInfo
 {
 	public class clsShareInfo
 	{
+		// CHAIN_MODE の値(22001: CYDEVIK)
+		public enum DB_CHAIN_MODE
+		{
+			TYPE_RUN = 22001
+		}
+
+		// setProcHistory のレベル(9: 処理エラー)
+		public enum HistoryStatus
+		{
+			ProcessError = 9
+		}
+
 		/// <summary>
 		/// Sets starting values only. Fields not set here keep the type's default (null, 0 or
 		/// false) until the caller fills them.

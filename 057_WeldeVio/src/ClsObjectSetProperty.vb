@@ -640,7 +640,7 @@ Public Class ClsObjectSetProperty
 
                 Case "FRACTIONMODE"
                     If EX_objCombo.TextMode = 1 Then
-                        EX_objCombo.FractionMode = CBool(SETTING)
+                        EX_objCombo.Fraction_Mode = CBool(SETTING)
                     End If
 
                 Case "FRACTIONTYPE"
