@@ -1,4 +1,4 @@
-Partial Class PrintPreviewForm
+Partial Class clsPrint
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -10,7 +10,7 @@ Partial Class PrintPreviewForm
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents clsPrint As PrintPreviewForm
+    Friend WithEvents clsPrint As clsPrint
 
     'Windows フォーム デザイナーで必要です。
     Private components As System.ComponentModel.IContainer
@@ -41,7 +41,7 @@ Partial Class PrintPreviewForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(PrintPreviewForm))
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(clsPrint))
         Me.ctlToolBar = New System.Windows.Forms.ToolBar
         Me.tbbFirst = New System.Windows.Forms.ToolBarButton
         Me.tbbPrevious = New System.Windows.Forms.ToolBarButton

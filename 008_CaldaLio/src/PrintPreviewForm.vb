@@ -3,7 +3,7 @@ Option Explicit On
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports System.Drawing.Printing
-Public Class PrintPreviewForm
+Public Class clsPrint
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
@@ -48,7 +48,7 @@ Public Class PrintPreviewForm
 
     '**********************************************************************
     ' 処 理 名 : コンストラクタ
-    ' 関 数 名 : PrintPreviewForm
+    ' 関 数 名 : clsPrint
     ' 引    数 : 
     ' 機能概要 :クラスを初期化します
     ' 備    考 :

@@ -1,4 +1,4 @@
-Partial Class PrintPreviewForm2
+Partial Class clsV7Print
     Inherits System.Windows.Forms.Form
 
     'Form は dispose をオーバーライドしてコンポーネント一覧をクリーンアップします。
@@ -14,7 +14,7 @@ Partial Class PrintPreviewForm2
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents clsV7Print As PrintPreviewForm2
+    Friend WithEvents clsV7Print As clsV7Print
     Protected WithEvents ctlImageList As System.Windows.Forms.ImageList
     Protected WithEvents crv As CrystalDecisions.Windows.Forms.CrystalReportViewer
     Protected WithEvents ctlToolBar As System.Windows.Forms.ToolBar
@@ -40,7 +40,7 @@ Partial Class PrintPreviewForm2
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PrintPreviewForm2))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(clsV7Print))
         Me.ctlToolBar = New System.Windows.Forms.ToolBar
         Me.tbbFirst = New System.Windows.Forms.ToolBarButton
         Me.tbbPrevious = New System.Windows.Forms.ToolBarButton

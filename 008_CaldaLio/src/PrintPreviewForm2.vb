@@ -6,7 +6,7 @@ Imports CrystalDecisions.Shared
 Imports WeldeVio.clsGeneralXml
 Imports System.Reflection
 
-Public Class PrintPreviewForm2
+Public Class clsV7Print
     Inherits System.Windows.Forms.Form
 
     Private rptTemp As ReportDocument = New ReportDocument
