@@ -1,7 +1,7 @@
 Option Explicit On
 
 Imports WeldeVio
-Imports clsPrintXml = ZenmeRa.clsPrintXml
+Imports clsPrintXml = SelsaRex.clsPrintXml
 
 Public Class clsMEGA_TA2makeXsd
     Private Pxml As clsPrintXml

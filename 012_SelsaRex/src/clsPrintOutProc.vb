@@ -189,10 +189,10 @@ Public Class clsPrintOutProc
                 ' True, because the optional overload defaults it to Nothing. The caller's
                 ' table is changed in place: the user and chain code entries stay in it after
                 ' return.
-                whereHash.Insert(DBE.getUserCodeDBColumn(SqlXml.getTableName(dr)), info.USER_CODE)
+                whereHash.Insert(DBE.getUserCodeDBColumn(SqlXml.getTableName(dr)), info.USER_CODE, 0)
             End If
             If ChainCodeUsed Then
-                whereHash.Insert(DBE.getChainCodeDBColumn(SqlXml.getTableName(dr)), info.CHAIN_CODE)
+                whereHash.Insert(DBE.getChainCodeDBColumn(SqlXml.getTableName(dr)), info.CHAIN_CODE, 0)
             End If
 
 
@@ -261,10 +261,10 @@ Public Class clsPrintOutProc
 
             '必要な条件をここに
             If UserCodeUsed Then
-                whereHash.Insert(DBE.getUserCodeDBColumn(SqlXml.getTableName(dr)), info.USER_CODE)
+                whereHash.Insert(DBE.getUserCodeDBColumn(SqlXml.getTableName(dr)), info.USER_CODE, 0)
             End If
             If ChainCodeUsed Then
-                whereHash.Insert(DBE.getChainCodeDBColumn(SqlXml.getTableName(dr)), info.CHAIN_CODE)
+                whereHash.Insert(DBE.getChainCodeDBColumn(SqlXml.getTableName(dr)), info.CHAIN_CODE, 0)
             End If
 
             strSQL = SqlEdit.makeSQLSelect(dr, whereHash, insertHASH)
