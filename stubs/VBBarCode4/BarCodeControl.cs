@@ -50,10 +50,11 @@ namespace AdvanceSoftware.VBBarCode4
                 {
                     Width = (int)(ToPixels(BarWidth, DpiX) * zoom),
                     Height = (int)(ToPixels(BarHeight, DpiY) * zoom),
-                    Margin = (int)Quiet,
                     PureBarcode = !ShowMessage
                 }
             };
+            // Quiet 0 = 既定の余白 (ZXing の既定値)
+            if (Quiet > 0) writer.Options.Margin = (int)ToPixels(Quiet, DpiX);
             Bitmap bmp = writer.Write(Value ?? "");
             switch (Rotate)
             {
