@@ -97,15 +97,14 @@ Public Class ClsFuncStringEdit
                 If strTarget = String.Empty Then
                     strLeftB = strTarget
                 Else
-                    ' Bytes are decoded with Encoding.Default, which matches the Shift_JIS bytes
-                    ' only where the system code page is Shift_JIS. A cut through a 2-byte
-                    ' character leaves a lone lead byte.
+                    ' Bytes are decoded as Shift_JIS again. A cut through a 2-byte character leaves a
+                    ' lone lead byte.
                     byteString = System.Text.Encoding.GetEncoding("Shift_JIS").GetBytes(strTarget)
                     ' A request longer than the byte count returns the whole string.
                     If UBound(byteString) < intLen Then
                         intLen = UBound(byteString) + 1
                     End If
-                    strLeftB = System.Text.Encoding.Default.GetString(byteString, 0, intLen)
+                    strLeftB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(byteString, 0, intLen)
                 End If
             End If
             Return strLeftB
@@ -141,7 +140,7 @@ Public Class ClsFuncStringEdit
                             intLen = UBound(byteString) - intStart + 1
                         End If
 
-                        strMidB = System.Text.Encoding.Default.GetString(byteString, intStart, intLen)
+                        strMidB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(byteString, intStart, intLen)
                     End If
                 End If
             End If
@@ -167,7 +166,7 @@ Public Class ClsFuncStringEdit
                         intLen = UBound(byteString) + 1
                     End If
                     ' Takes the last intLen bytes, clamped to the byte count as in LeftB.
-                    strRightB = System.Text.Encoding.Default.GetString(byteString, UBound(byteString) + 1 - intLen, intLen)
+                    strRightB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(byteString, UBound(byteString) + 1 - intLen, intLen)
                 End If
             End If
             Return strRightB

@@ -4,16 +4,106 @@ Imports Xunit
 
 Public Class WeldeVioTests
 
+    Private Shared Function TempFile(ByVal ext As String) As String
+        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString & ext)
+    End Function
+
     <Fact>
     Public Sub GeneralXmlWritesAndReadsBack()
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString & ".xml")
-        Dim xml As New clsGeneralXml(path)
-        xml.initWriteXml()
+        Dim file As String = TempFile(".xml")
+        Dim xml As New clsGeneralXml(file)
+        Assert.True(xml.initWriteXml())
         xml.setNewData("K1", "K2", "K3", "V")
-        xml.xmlFileMake()
-        Dim back As New clsGeneralXml(path)
-        back.initReadXml()
+        xml.setNewData("S1", "ONE")
+        xml.setEditValue("S1", "TWO")
+        Assert.True(xml.xmlFileMake())
+        Dim back As New clsGeneralXml(file)
+        Assert.True(back.initReadXml())
         Assert.Equal("V", back.getValue("K1", "K2", "K3"))
+        Assert.Equal("TWO", back.getValue("S1"))
+        back.delValue("K1", "K2", "K3")
+        Assert.Equal("", back.getValue("K1", "K2", "K3"))
+    End Sub
+
+    <Fact>
+    Public Sub CodeListLooksUpCodesAndOrdersByListNo()
+        Dim file As String = TempFile(".xml")
+        IO.File.WriteAllText(file,
+            "<CODE><CODE_LIST><LIST_KEY>TAX</LIST_KEY><ITEM_KEY>02</ITEM_KEY><ITEM_VALUE1>外税</ITEM_VALUE1><ITEM_VALUE2>B</ITEM_VALUE2><LIST_NO>2</LIST_NO></CODE_LIST>" &
+            "<CODE_LIST><LIST_KEY>TAX</LIST_KEY><ITEM_KEY>01</ITEM_KEY><ITEM_VALUE1>内税</ITEM_VALUE1><ITEM_VALUE2>A</ITEM_VALUE2><LIST_NO>1</LIST_NO></CODE_LIST></CODE>")
+        Dim cl As New clsCodeListXml(file)
+        Assert.True(cl.initCodeList())
+        Assert.Equal("内税", cl.getFindCode("TAX", "01", 1))
+        Assert.Equal("02:外税", cl.getFindCode("TAX", "02", 11))
+        Assert.Equal("99", cl.getFindCodeToNoCode("TAX", "99", 1))
+        Assert.Equal(New Object() {"", "01", "02"}, cl.getCodeList("TAX", True))
+        Assert.Equal(New Object() {"01:内税", "02:外税"}, cl.getCodeList_2item("TAX"))
+        Dim missing As New clsCodeListXml(TempFile(".xml"))
+        Assert.False(missing.initCodeList())
+        Assert.Equal(100, missing.ERR_NO)
+    End Sub
+
+    <Fact>
+    Public Sub HashTableKeepsInsertionOrderAndRenamesDuplicates()
+        Dim h As New IT2EXHashTable
+        h.Add("B", 1)
+        h.Add("A", 2, ">=")
+        h.Insert("C", 3, 0)
+        Assert.Equal(New Object() {"C", "B", "A"}, {h.getKey(0), h.getKey(1), h.getKey(2)})
+        Assert.Equal(">=", h.getAddInfo(2))
+        h.Add("B", 9, False, "<>")
+        Assert.Equal("@B", h.getKey(3))
+        Assert.Equal("<>", h.getAddInfo(3))
+        h.RemoveAt(1)
+        Assert.Equal(New Object() {"C", "A", "@B"}, {h.getKey(0), h.getKey(1), h.getKey(2)})
+        h.Sort()
+        Assert.Equal("@B", h.getKey(0))
+        Assert.Equal(9, h.getItem(0))
+    End Sub
+
+    <Fact>
+    Public Sub CalculationRoundsByTypeAndCaps()
+        Dim calc As New ClsFuncCalculation
+        Assert.Equal(38D, calc.GetMoneyOfCost(3, 12.5D, 0, 999999))
+        Assert.Equal(37D, calc.GetMoneyOfCost(3, 12.5D, 1, 999999))
+        Assert.Equal(38D, calc.GetMoneyOfCost(3, 12.4D, 2, 999999))
+        Assert.Equal(-38D, calc.GetMoneyOfCost(-3, 12.5D, 0, 999999))
+        Assert.Equal(100D, calc.GetMoneyOfSalePrice(30, 12.5D, 0, 100))
+        Dim m As New ClsFuncMathematics
+        Assert.Equal(2.35D, m.Round(2.345D, 2))
+        Assert.Equal(1300D, m.Round(1250D, -2))
+        Assert.Equal(1.24D, m.RoundUp(1.231D, 2))
+        Assert.Equal(-1.24D, m.RoundDown(-1.234D, 2))
+        Assert.Equal(-1.23D, m.RoundDownFix(-1.234D, 2))
+    End Sub
+
+    <Fact>
+    Public Sub StringEditCountsShiftJisBytes()
+        Dim s As New ClsFuncStringEdit
+        Assert.Equal(4, s.LenB("ABあ"))
+        Assert.Equal("ABあ", s.LeftB("ABあい", 4))
+        Assert.Equal("あ", s.RightB("ABあ", 2))
+        Assert.Equal("Bあ", s.MidB("ABあ", 2, 3))
+        Assert.Equal("あ  ", s.RPadB("あ", 4))
+        Assert.Equal("abXYef", s.ByteInsert("abcdef", "XY", 2))
+    End Sub
+
+    <Fact>
+    Public Sub TextBoxNumericModeFiltersKeysAndRoundsFraction()
+        Dim tb As New IT2EXCtextBox
+        tb.TextMode = 1
+        tb.DecimalPlace = 0
+        Dim e As New KeyPressEventArgs("."c)
+        GetType(IT2EXCtextBox).GetMethod("MyKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tb, New Object() {tb, e})
+        Assert.True(e.Handled)
+        Dim d As New KeyPressEventArgs("7"c)
+        GetType(IT2EXCtextBox).GetMethod("MyKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tb, New Object() {tb, d})
+        Assert.False(d.Handled)
+        tb.MaxValue = 100
+        tb.FractionMode = True
+        tb.FractionType = 3
+        tb.RoundOffFraction(1.231D, 2)
+        Assert.Equal(1.24D, tb.ValueText)
     End Sub
 
 End Class
