@@ -78,6 +78,56 @@ Public Class SelsaRexTests
         Assert.False(proc.initPrint("NONE"))
     End Sub
 
+    ' エラー時に MsgBox を出す処理は別スレッドで動かし、待ち続けないようにする
+    Private Shared Function within(Of T)(f As Func(Of T)) As T
+        Dim result As T
+        Dim th As New Threading.Thread(Sub() result = f())
+        th.IsBackground = True
+        th.Start()
+        Assert.True(th.Join(60000), "no answer (a message box?)")
+        Return result
+    End Function
+
+    ' TA2型伝票: 伝票キーごと、9明細ごとに1レコード。ヘッダ項目は帳票定義の対応で移す
+    <Fact>
+    Public Sub Ta2SlipSplitsASlipEveryNineLines()
+        Dim def As String = write("TA2_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>TA2.xsd</XSD_FILE></REPORT>" &
+              "<DATA_MAP><DB_COLUMN>OL_TRADE_NUMBER</DB_COLUMN><XSD_COLUMN>DENPYO_NO</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
+        Dim cols As New List(Of String) From {"DENPYO_NO"}
+        For Each c As String In {"SHO_NM_A_", "KIKAKU_A_", "COLOR_", "SIZE_", "GTIN_", "SHO_CD_A_", "IRISU_", "CASE_", "SU_", "TEI_SU_",
+                                 "GEN_TAN_", "GEN_TAN_TEI_", "GEN_GAK_", "BAI_TAN_", "BAI_GAK_"}
+            For n As Integer = 1 To 9
+                cols.Add(c & n)
+            Next
+        Next
+        Dim schema As String = xsd("TA2", cols.ToArray)
+        Dim src As New DataSet
+        Dim t As DataTable = src.Tables.Add("ORDER")
+        For Each c As String In {"OL_PAYER_CD", "OL_FINL_DELV_CD", "OL_MAJOR_CATEG", "OL_TRADETYPE_CD", "OL_SELLER_CD", "OL_TRADE_NUMBER",
+                                 "OL_ORDER_DATE", "OL_FINL_DELV_DATE", "OL_DELV_SERVICE_CD", "OD_LINE_NO", "OD_ITEM_KANA", "OD_ITEM_SPEC_KANA",
+                                 "OD_COLOR_KANA", "OD_SIZE_KANA", "OD_GTIN", "OD_ORDER_ITEM_CD", "OD_ORDER_UNIT", "OD_ORDER_UNIT_QUANT",
+                                 "OD_ORDER_QUANT", "OD_SHIP_QUANT", "OD_ORIGNL_PRICE", "OD_SHIP_ORIGNL_PRICE", "OD_AMOUNT_ORIGNL_PRICE",
+                                 "OD_SELL_PRICE", "OD_AMOUNT_SELL_PRICE"}
+            t.Columns.Add(c)
+        Next
+        For line As Integer = 1 To 10
+            t.Rows.Add("P", "F", "M", "T", "S", "000001", "20240101", "20240102", "1", line.ToString("00"), "ITEM" & line)
+        Next
+        t.Rows.Add("P", "F", "M", "T", "S", "000002", "20240101", "20240102", "1", "01", "OTHER")
+
+        Dim slip As New clsFENTATOR_TA2makeXsd(def)
+        Dim printDs As DataSet = Nothing
+        Assert.True(within(Function() slip.setXsd(src, schema, printDs)))
+        Dim rows As DataRowCollection = printDs.Tables(0).Rows
+        Assert.Equal(3, rows.Count)
+        Assert.Equal("000001", rows(0)("DENPYO_NO"))
+        Assert.Equal("ITEM9", rows(0)("SHO_NM_A_9"))
+        Assert.Equal("000001", rows(1)("DENPYO_NO"))
+        Assert.Equal("ITEM10", rows(1)("SHO_NM_A_1"))
+        Assert.Equal("000002", rows(2)("DENPYO_NO"))
+        Assert.Equal("OTHER", rows(2)("SHO_NM_A_1"))
+    End Sub
+
     ' バーコード読取票: 商品コードごとに1行、その商品コードの Code39 画像を BARCODE_IMAGE に入れる
     <Fact>
     Public Sub BarCodeListDrawsTheItemCodeOfEachRow()
@@ -97,7 +147,7 @@ Public Class SelsaRexTests
         Dim list As New clsBarCodeList(Path.Combine(dir, "none.xml"))
         list.workDir = dir
         Dim printDs As DataSet = Nothing
-        Assert.True(list.setXsd(src, schema, printDs))
+        Assert.True(within(Function() list.setXsd(src, schema, printDs)))
         Dim rows As DataRowCollection = printDs.Tables(0).Rows
         Assert.Equal(2, rows.Count)
         Dim reader As New ZXing.BarcodeReader
