@@ -1,0 +1,208 @@
+// Part of the Jet OLE DB stand-in: turns the Jet SQL that the project sends into SQLite SQL.
+// Only what the project's SQL uses and SQLite lacks: "&" and string "+" (JETCAT / JETADD),
+// IsNull(), DELETE t.* FROM ..., #date# and "text" literals, True/False (-1/0), and the ? / @name
+// parameter markers (bound by position). The Jet functions themselves are in JetFunctions.
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.Text;
+
+internal static class JetSql
+{
+    private class Node
+    {
+        public char Kind;          // w space, s string, n number, i identifier, b [name], p parameter, o operator, g (group)
+        public string Text;
+        public List<Node> Children; // group contents, without the parentheses
+    }
+
+    private static readonly HashSet<string> Keywords = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
+    {
+        "SELECT", "FROM", "WHERE", "AND", "OR", "NOT", "AS", "ON", "SET", "VALUES", "IN", "IS", "LIKE", "BETWEEN",
+        "ORDER", "GROUP", "BY", "HAVING", "WHEN", "THEN", "ELSE", "END", "CASE", "DISTINCT", "ASC", "DESC", "UNION",
+        "ALL", "INTO", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "INSERT", "UPDATE", "DELETE", "EXISTS", "ESCAPE",
+    };
+
+    internal static string Translate(string sql, out int markers)
+    {
+        int pos = 0, count = 0;
+        var nodes = Parse(Tokenize(sql.TrimEnd(' ', '\t', '\r', '\n', ';'), ref count), ref pos);
+        markers = count;
+        Rewrite(nodes);
+        return DeleteJoin(Flatten(nodes));
+    }
+
+    private static List<Node> Tokenize(string sql, ref int markers)
+    {
+        var list = new List<Node>();
+        int i = 0, n = sql.Length;
+        while (i < n)
+        {
+            char c = sql[i];
+            int start = i;
+            if (char.IsWhiteSpace(c))
+            {
+                while (i < n && char.IsWhiteSpace(sql[i])) i++;
+                list.Add(new Node { Kind = 'w', Text = sql.Substring(start, i - start) });
+            }
+            else if (c == '\'' || c == '"')
+            {
+                var sb = new StringBuilder();
+                i++;
+                while (i < n)
+                {
+                    if (sql[i] == c) { if (i + 1 < n && sql[i + 1] == c) { sb.Append(c); i += 2; continue; } i++; break; }
+                    sb.Append(sql[i++]);
+                }
+                list.Add(new Node { Kind = 's', Text = "'" + sb.ToString().Replace("'", "''") + "'" });
+            }
+            else if (c == '[')
+            {
+                while (i < n && sql[i] != ']') i++;
+                i = Math.Min(i + 1, n);
+                list.Add(new Node { Kind = 'b', Text = sql.Substring(start, i - start) });
+            }
+            else if (c == '#' && sql.IndexOf('#', i + 1) > i)
+            {
+                int end = sql.IndexOf('#', i + 1);
+                string lit = sql.Substring(i + 1, end - i - 1);
+                var d = JetTypes.ToDate(lit);
+                string text = d == null ? lit : d.Value.TimeOfDay == TimeSpan.Zero && lit.IndexOf(':') < 0
+                    ? d.Value.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture) : d.Value.ToString(JetTypes.DateFormat, CultureInfo.InvariantCulture);
+                list.Add(new Node { Kind = 's', Text = "'" + text + "'" });
+                i = end + 1;
+            }
+            else if (char.IsDigit(c) || (c == '.' && i + 1 < n && char.IsDigit(sql[i + 1])))
+            {
+                while (i < n && (char.IsLetterOrDigit(sql[i]) || sql[i] == '.')) i++;
+                list.Add(new Node { Kind = 'n', Text = sql.Substring(start, i - start) });
+            }
+            else if (c == '?' || (c == '@' && i + 1 < n && (char.IsLetter(sql[i + 1]) || sql[i + 1] == '_')))
+            {
+                i++;
+                if (c == '@') while (i < n && (char.IsLetterOrDigit(sql[i]) || sql[i] == '_')) i++;
+                list.Add(new Node { Kind = 'p', Text = "@p" + markers++ });
+            }
+            else if (char.IsLetter(c) || c == '_')
+            {
+                while (i < n && (char.IsLetterOrDigit(sql[i]) || sql[i] == '_' || sql[i] == '$')) i++;
+                string word = sql.Substring(start, i - start);
+                if (word.Equals("TRUE", StringComparison.OrdinalIgnoreCase)) list.Add(new Node { Kind = 'n', Text = "-1" });
+                else if (word.Equals("FALSE", StringComparison.OrdinalIgnoreCase)) list.Add(new Node { Kind = 'n', Text = "0" });
+                else list.Add(new Node { Kind = 'i', Text = word });
+            }
+            else
+            {
+                string two = i + 1 < n ? sql.Substring(i, 2) : "";
+                i += two == "<=" || two == ">=" || two == "<>" || two == "!=" || two == "||" ? 2 : 1;
+                list.Add(new Node { Kind = 'o', Text = sql.Substring(start, i - start) });
+            }
+        }
+        return list;
+    }
+
+    private static List<Node> Parse(List<Node> tokens, ref int pos)
+    {
+        var list = new List<Node>();
+        while (pos < tokens.Count)
+        {
+            var t = tokens[pos++];
+            if (t.Kind == 'o' && t.Text == "(") list.Add(new Node { Kind = 'g', Children = Parse(tokens, ref pos) });
+            else if (t.Kind == 'o' && t.Text == ")") return list;
+            else list.Add(t);
+        }
+        return list;
+    }
+
+    private static string Flatten(List<Node> nodes)
+    {
+        var sb = new StringBuilder();
+        foreach (var x in nodes) sb.Append(x.Kind == 'g' ? "(" + Flatten(x.Children) + ")" : x.Text);
+        return sb.ToString();
+    }
+
+    private static Node NextSolid(List<Node> nodes, int i)
+    {
+        for (int j = i + 1; j < nodes.Count; j++) if (nodes[j].Kind != 'w') return nodes[j];
+        return null;
+    }
+
+    private static bool IsBoundary(List<Node> nodes, int i)
+    {
+        var x = nodes[i];
+        switch (x.Kind)
+        {
+            case 'w': case 's': case 'n': case 'b': case 'p': case 'g': return false;
+            case 'i':
+                if (!Keywords.Contains(x.Text)) return false;
+                var next = NextSolid(nodes, i);
+                return !((x.Text.Equals("RIGHT", StringComparison.OrdinalIgnoreCase) || x.Text.Equals("LEFT", StringComparison.OrdinalIgnoreCase)) && next != null && next.Kind == 'g');
+            default:
+                return !(x.Text == "." || x.Text == "*" || x.Text == "/" || x.Text == "+" || x.Text == "-" || x.Text == "&");
+        }
+    }
+
+    private static void Rewrite(List<Node> nodes)
+    {
+        for (int i = 0; i < nodes.Count; i++)
+        {
+            if (nodes[i].Kind == 'g') Rewrite(nodes[i].Children);
+            if (nodes[i].Kind == 'i' && nodes[i].Text.Equals("IsNull", StringComparison.OrdinalIgnoreCase) && NextSolid(nodes, i)?.Kind == 'g')
+                nodes[i].Text = "JET_ISNULL";
+        }
+        int at = 0, runStart = 0;
+        while (at <= nodes.Count)
+        {
+            if (at < nodes.Count && !IsBoundary(nodes, at)) { at++; continue; }
+            if (at > runStart) at = runStart + RewriteRun(nodes, runStart, at);
+            runStart = ++at;
+        }
+    }
+
+    // Rewrites one run of operands and + - & operators; returns the new node count of the run.
+    private static int RewriteRun(List<Node> nodes, int start, int end)
+    {
+        var terms = new List<StringBuilder> { new StringBuilder() };
+        var ops = new List<string>();
+        bool afterOperand = false, concat = false;
+        for (int i = start; i < end; i++)
+        {
+            var x = nodes[i];
+            if (x.Kind == 'o' && (x.Text == "+" || x.Text == "-" || x.Text == "&") && afterOperand)
+            {
+                ops.Add(x.Text);
+                concat |= x.Text != "-";
+                terms.Add(new StringBuilder());
+                afterOperand = false;
+                continue;
+            }
+            terms[terms.Count - 1].Append(x.Kind == 'g' ? "(" + Flatten(x.Children) + ")" : x.Text);
+            if (x.Kind != 'w') afterOperand = x.Kind != 'o' || x.Text == ")";
+        }
+        if (!concat) return end - start;
+        string first = terms[0].ToString();
+        string lead = first.Substring(0, first.Length - first.TrimStart().Length);
+        string last = terms[terms.Count - 1].ToString();
+        string trail = last.Substring(last.TrimEnd().Length);
+        string acc = first.Trim();
+        for (int k = 0; k < ops.Count; k++)
+        {
+            string term = terms[k + 1].ToString().Trim();
+            acc = ops[k] == "+" ? "JETADD(" + acc + ", " + term + ")" : ops[k] == "&" ? "JETCAT(" + acc + ", " + term + ")" : "(" + acc + " - " + term + ")";
+        }
+        nodes.RemoveRange(start, end - start);
+        nodes.Insert(start, new Node { Kind = 'n', Text = lead + acc + trail });
+        return 1;
+    }
+
+    // Jet "DELETE * FROM t ..." and "DELETE t.* FROM t [JOIN ...] WHERE ..."
+    private static string DeleteJoin(string sql)
+    {
+        var m = System.Text.RegularExpressions.Regex.Match(sql, @"^\s*DELETE\s+(?:(\*)|(\[[^\]]+\]|\w+)\s*\.\s*\*)\s+FROM\s+(.*)$",
+            System.Text.RegularExpressions.RegexOptions.IgnoreCase | System.Text.RegularExpressions.RegexOptions.Singleline);
+        if (!m.Success) return sql;
+        if (m.Groups[1].Success) return "DELETE FROM " + m.Groups[3].Value;
+        string t = m.Groups[2].Value;
+        return "DELETE FROM " + t + " WHERE rowid IN (SELECT " + t + ".rowid FROM " + m.Groups[3].Value + ")";
+    }
+}

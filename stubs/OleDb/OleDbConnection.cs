@@ -1,0 +1,248 @@
+// Stand-in for System.Data.OleDb.OleDbConnection (the Jet / SQL Server OLE DB providers are not
+// here). Declared in the global namespace so that files with "Imports System.Data.OleDb" bind to it.
+// Each .mdb path is one SQLite database file; a database without tables gets the schema file
+// <name>.sql that lies beside it. "Provider=SQLOLEDB..." opens the file named by the
+// OLEDB_SQLSERVER_FILE environment variable.
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Data.Common;
+using System.IO;
+using System.Linq;
+using Mono.Data.Sqlite;
+
+public class OleDbConnection : DbConnection
+{
+    public const string SqlServerSetting = "OLEDB_SQLSERVER_FILE";
+
+    private string _connectionString = "";
+    internal SqliteConnection Inner;
+    internal OleDbTransaction CurrentTransaction;
+    private string _file = "";
+
+    static OleDbConnection() { JetFunctions.Register(); }
+
+    public OleDbConnection() { }
+    public OleDbConnection(string connectionString) { _connectionString = connectionString ?? ""; }
+
+    public override string ConnectionString
+    {
+        get { return _connectionString; }
+        set { _connectionString = value ?? ""; }
+    }
+
+    public override string Database { get { return Path.GetFileNameWithoutExtension(_file); } }
+    public override string DataSource { get { return GetKey("Data Source") ?? ""; } }
+    public override string ServerVersion { get { return "04.00.0000"; } }
+    public override ConnectionState State
+    {
+        get { return Inner != null && Inner.State == ConnectionState.Open ? ConnectionState.Open : ConnectionState.Closed; }
+    }
+
+    public override void ChangeDatabase(string databaseName) { throw new NotSupportedException(); }
+
+    private string GetKey(string key)
+    {
+        foreach (var part in _connectionString.Split(';'))
+        {
+            int eq = part.IndexOf('=');
+            if (eq > 0 && string.Equals(part.Substring(0, eq).Trim(), key, StringComparison.OrdinalIgnoreCase))
+                return part.Substring(eq + 1).Trim().Trim('"');
+        }
+        return null;
+    }
+
+    public override void Open()
+    {
+        if (State == ConnectionState.Open) throw new InvalidOperationException("The connection is already open.");
+        string provider = GetKey("Provider") ?? "";
+        string path;
+        if (provider.StartsWith("SQLOLEDB", StringComparison.OrdinalIgnoreCase))
+        {
+            path = Environment.GetEnvironmentVariable(SqlServerSetting);
+            if (string.IsNullOrEmpty(path))
+                throw new OleDb.OleDbException("SQL Server does not exist on this machine: set " + SqlServerSetting + " to a database file.", null);
+        }
+        else
+        {
+            path = GetKey("Data Source");
+            // Jet also takes a bare path as the connection string.
+            if (path == null && _connectionString.IndexOf('=') < 0) path = _connectionString.Trim();
+            if (string.IsNullOrEmpty(path)) throw new OleDb.OleDbException("No database file is given in the connection string.", null);
+        }
+        _file = ResolvePath(path);
+        string schema = ResolvePath(Path.Combine(Path.GetDirectoryName(_file), Path.GetFileNameWithoutExtension(_file) + ".sql"));
+        bool hasSchema = File.Exists(schema);
+        if (!File.Exists(_file) && !hasSchema)
+            throw new OleDb.OleDbException("Could not find file '" + _file + "'.", null);
+        try
+        {
+            var con = new SqliteConnection("Data Source=" + _file + ";Version=3;Default Timeout=5");
+            con.Open();
+            Inner = con;
+            using (var cmd = con.CreateCommand())
+            {
+                cmd.CommandText = "PRAGMA journal_mode=WAL";
+                cmd.ExecuteNonQuery();
+                cmd.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE type = 'table'";
+                if (Convert.ToInt64(cmd.ExecuteScalar()) == 0 && hasSchema)
+                {
+                    cmd.CommandText = File.ReadAllText(schema);
+                    cmd.ExecuteNonQuery();
+                }
+            }
+        }
+        catch (SqliteException ex)
+        {
+            if (Inner != null) Inner.Dispose();
+            Inner = null;
+            throw OleDb.OleDbException.From(ex);
+        }
+        OnStateChange(new StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open));
+    }
+
+    // Backslashes become slashes, a relative path is taken from the current folder, and each
+    // part of the path is matched without regard to case (quateRen.mdb / quateren.mdb).
+    internal static string ResolvePath(string path)
+    {
+        path = path.Replace('\\', Path.DirectorySeparatorChar);
+        path = Path.GetFullPath(path);
+        string root = Path.GetPathRoot(path);
+        string cur = root;
+        foreach (var part in path.Substring(root.Length).Split(new[] { Path.DirectorySeparatorChar }, StringSplitOptions.RemoveEmptyEntries))
+        {
+            string next = Path.Combine(cur, part);
+            if (!File.Exists(next) && !Directory.Exists(next) && Directory.Exists(cur))
+            {
+                string found = Directory.EnumerateFileSystemEntries(cur)
+                    .FirstOrDefault(e => string.Equals(Path.GetFileName(e), part, StringComparison.OrdinalIgnoreCase));
+                if (found != null) next = found;
+            }
+            cur = next;
+        }
+        return cur;
+    }
+
+    public override void Close()
+    {
+        if (Inner == null) return;
+        Inner.Dispose();
+        Inner = null;
+        CurrentTransaction = null;
+        OnStateChange(new StateChangeEventArgs(ConnectionState.Open, ConnectionState.Closed));
+    }
+
+    protected override void Dispose(bool disposing)
+    {
+        if (disposing) Close();
+        base.Dispose(disposing);
+    }
+
+    public new OleDbTransaction BeginTransaction() { return (OleDbTransaction)BeginDbTransaction(IsolationLevel.Unspecified); }
+    public new OleDbTransaction BeginTransaction(IsolationLevel isolationLevel) { return (OleDbTransaction)BeginDbTransaction(isolationLevel); }
+
+    protected override DbTransaction BeginDbTransaction(IsolationLevel isolationLevel)
+    {
+        if (Inner == null) throw new InvalidOperationException("The connection is closed.");
+        if (CurrentTransaction != null) throw new InvalidOperationException("OleDbConnection does not support parallel transactions.");
+        CurrentTransaction = new OleDb.OleDbTransaction(this, Inner.BeginTransaction());
+        return CurrentTransaction;
+    }
+
+    public new OleDbCommand CreateCommand() { return new OleDb.OleDbCommand("", this); }
+    protected override DbCommand CreateDbCommand() { return CreateCommand(); }
+
+    internal SqliteConnection OpenInner()
+    {
+        if (Inner == null) throw new InvalidOperationException("The connection is not open.");
+        return Inner;
+    }
+
+    // Tables: TABLE_NAME, TABLE_TYPE (restriction 4 = type). Columns: TABLE_NAME, COLUMN_NAME,
+    // ORDINAL_POSITION, DATA_TYPE (OleDbType code), CHARACTER_MAXIMUM_LENGTH, DESCRIPTION (the
+    // "--" comment on the column's line in the schema) (restriction 3 = table name).
+    public DataTable GetOleDbSchemaTable(Guid schema, object[] restrictions)
+    {
+        var con = OpenInner();
+        var tables = new List<string[]>();
+        using (var cmd = con.CreateCommand())
+        {
+            cmd.CommandText = "SELECT name, type, sql FROM sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite_%' ORDER BY name";
+            using (var r = cmd.ExecuteReader())
+                while (r.Read()) tables.Add(new[] { r.GetString(0), r.GetString(1), r.IsDBNull(2) ? "" : r.GetString(2) });
+        }
+        string Restriction(int i) => restrictions != null && restrictions.Length > i && restrictions[i] != null && !(restrictions[i] is DBNull) ? restrictions[i].ToString() : null;
+        var dt = new DataTable(schema == OleDbSchemaGuid.Columns ? "Columns" : "Tables");
+        dt.Locale = System.Globalization.CultureInfo.InvariantCulture;
+        if (schema == OleDbSchemaGuid.Tables)
+        {
+            foreach (var c in new[] { "TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "TABLE_TYPE", "DESCRIPTION" }) dt.Columns.Add(c, typeof(string));
+            foreach (var t in tables)
+            {
+                string type = t[1] == "view" ? "VIEW" : "TABLE";
+                if (Restriction(2) != null && !string.Equals(Restriction(2), t[0], StringComparison.OrdinalIgnoreCase)) continue;
+                if (Restriction(3) != null && Restriction(3) != type) continue;
+                dt.Rows.Add(null, null, t[0], type, null);
+            }
+        }
+        else if (schema == OleDbSchemaGuid.Columns)
+        {
+            dt.Columns.Add("TABLE_CATALOG", typeof(string));
+            dt.Columns.Add("TABLE_SCHEMA", typeof(string));
+            dt.Columns.Add("TABLE_NAME", typeof(string));
+            dt.Columns.Add("COLUMN_NAME", typeof(string));
+            dt.Columns.Add("ORDINAL_POSITION", typeof(long));
+            dt.Columns.Add("DATA_TYPE", typeof(int));
+            dt.Columns.Add("CHARACTER_MAXIMUM_LENGTH", typeof(long));
+            dt.Columns.Add("DESCRIPTION", typeof(string));
+            foreach (var t in tables)
+            {
+                if (Restriction(2) != null && !string.Equals(Restriction(2), t[0], StringComparison.OrdinalIgnoreCase)) continue;
+                var descriptions = ColumnDescriptions(t[2]);
+                using (var cmd = con.CreateCommand())
+                {
+                    cmd.CommandText = "PRAGMA table_info(\"" + t[0].Replace("\"", "\"\"") + "\")";
+                    using (var r = cmd.ExecuteReader())
+                        while (r.Read())
+                        {
+                            string name = r.GetString(1);
+                            string decl = r.IsDBNull(2) ? "" : r.GetString(2);
+                            if (Restriction(3) != null && !string.Equals(Restriction(3), name, StringComparison.OrdinalIgnoreCase)) continue;
+                            string desc;
+                            descriptions.TryGetValue(name, out desc);
+                            long? len = DeclaredLength(decl);
+                            dt.Rows.Add(null, null, t[0], name, Convert.ToInt64(r.GetValue(0)) + 1, (int)JetTypes.OleDbTypeOf(decl),
+                                len.HasValue ? (object)len.Value : DBNull.Value, (object)desc ?? DBNull.Value);
+                        }
+                }
+            }
+        }
+        else throw new NotSupportedException("Schema " + schema + " is not served by the stand-in.");
+        return dt;
+    }
+
+    private static long? DeclaredLength(string decl)
+    {
+        int p = decl.IndexOf('(');
+        long n;
+        if (JetTypes.OleDbTypeOf(decl) == OleDbType.WChar)
+            return p > 0 && long.TryParse(decl.Substring(p + 1).TrimEnd(')', ' '), out n) ? n : 255;
+        return null;
+    }
+
+    // "NAME TYPE, -- description" lines of the CREATE TABLE text kept by SQLite.
+    private static Dictionary<string, string> ColumnDescriptions(string createSql)
+    {
+        var d = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+        foreach (var line in createSql.Split('\n'))
+        {
+            int c = line.IndexOf("--", StringComparison.Ordinal);
+            if (c < 0) continue;
+            string def = line.Substring(0, c).Trim().TrimStart('(', ',').Trim();
+            if (def.StartsWith("CREATE", StringComparison.OrdinalIgnoreCase) || def.Length == 0) continue;
+            string name = def.Split(new[] { ' ', '\t' }, StringSplitOptions.RemoveEmptyEntries)[0].Trim('[', ']', '"');
+            d[name] = line.Substring(c + 2).Trim();
+        }
+        return d;
+    }
+}

@@ -1,0 +1,128 @@
+using System;
+using System.Data;
+using System.IO;
+using TelteVik;
+using Xunit;
+
+namespace CsTests
+{
+    // clsdbctl over the Jet OLE DB stand-in (stubs/OleDb): each test gets its own .mdb in a temp
+    // folder, created from the schema file beside it.
+    public class TelteVikTests : IDisposable
+    {
+        private readonly string dir;
+        private readonly string mdb;
+
+        public TelteVikTests()
+        {
+            dir = Path.Combine(Path.GetTempPath(), "TelteVikTests_" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(dir);
+            mdb = Path.Combine(dir, "Test.mdb");
+            File.WriteAllText(Path.Combine(dir, "Test.sql"),
+                "CREATE TABLE ITMTRI (\n" +
+                "  TRI_CD TEXT(10) PRIMARY KEY, -- 取引先コード\n" +
+                "  TRI_NM TEXT(50), -- 取引先名\n" +
+                "  TRI_SU INTEGER, -- 数量\n" +
+                "  TRI_DT DATETIME -- 登録日\n" +
+                ");\n");
+        }
+
+        public void Dispose()
+        {
+            try { Directory.Delete(dir, true); } catch { }
+        }
+
+        private clsdbctl Open()
+        {
+            var db = new clsdbctl(mdb);
+            Assert.True(db.DBOpen(), db.ERR_MSG);
+            return db;
+        }
+
+        [Fact]
+        public void Execute_InsertsAndReportsDuplicateKeyAsOne()
+        {
+            var db = Open();
+            Assert.Equal(0, db.Execute("INSERT INTO ITMTRI (TRI_CD, TRI_NM, TRI_SU) VALUES ('001', 'A', 1)"));
+            Assert.Equal(1, db.Execute("INSERT INTO ITMTRI (TRI_CD, TRI_NM, TRI_SU) VALUES ('001', 'B', 2)"));
+            Assert.Contains("SQL=", db.ERR_MSG);
+            Assert.Equal(2, db.Execute("INSERT INTO NO_SUCH_TABLE VALUES (1)"));
+            Assert.True(db.DBClose());
+        }
+
+        [Fact]
+        public void OpenReader_ReadsBackWithTheNullRules()
+        {
+            var db = Open();
+            db.Execute("INSERT INTO ITMTRI (TRI_CD, TRI_NM, TRI_SU, TRI_DT) VALUES ('001', ' A  ', 3, '2026/12/14 9:05:00')");
+            db.Execute("INSERT INTO ITMTRI (TRI_CD) VALUES ('002')");
+            OleDbDataReader rdr = null;
+            Assert.True(db.OpenReader(ref rdr, "SELECT TRI_CD, TRI_NM, TRI_SU, TRI_DT FROM ITMTRI ORDER BY TRI_CD"));
+            Assert.True(rdr.Read());
+            Assert.Equal(" A", db.GetString(rdr, "TRI_NM"));
+            Assert.Equal(3, db.GetInt(rdr, "TRI_SU"));
+            Assert.Equal(new DateTime(2026, 12, 14, 9, 5, 0), db.GetDate(rdr, "TRI_DT"));
+            Assert.True(rdr.Read());
+            Assert.Equal("", db.GetString(rdr, 1));
+            Assert.Equal(0, db.GetLng(rdr, 2));
+            Assert.Equal(DateTime.MinValue, db.GetDate(rdr, 3));
+            Assert.False(rdr.Read());
+            // The next query closes the reader still held by the caller.
+            var held = rdr;
+            Assert.False(db.OpenReader(ref rdr, "SELECT * FROM NO_SUCH_TABLE"));
+            Assert.True(held.IsClosed);
+            Assert.Null(rdr);
+
+            DataSet ds = null;
+            Assert.True(db.OpenDataSet(ref ds, "ITMTRI", "SELECT * FROM ITMTRI ORDER BY TRI_CD"));
+            Assert.Equal(2, ds.Tables["ITMTRI"].Rows.Count);
+            Assert.Equal(new DateTime(2026, 12, 14, 9, 5, 0), ds.Tables["ITMTRI"].Rows[0]["TRI_DT"]);
+            db.DBClose();
+        }
+
+        [Fact]
+        public void RollbackTrans_UndoesTheInsertAndCommitKeepsIt()
+        {
+            var db = Open();
+            Assert.True(db.BeginTrans());
+            db.Execute("INSERT INTO ITMTRI (TRI_CD) VALUES ('001')");
+            Assert.True(db.RollbackTrans());
+            Assert.True(db.BeginTrans());
+            db.Execute("INSERT INTO ITMTRI (TRI_CD) VALUES ('002')");
+            Assert.True(db.CommitTrans());
+            db.DBClose();
+
+            var again = Open();
+            DataSet ds = null;
+            again.OpenDataSet(ref ds, "T", "SELECT TRI_CD FROM ITMTRI");
+            Assert.Equal(new[] { "002" }, new[] { (string)ds.Tables["T"].Rows[0][0] });
+            Assert.Single(ds.Tables["T"].Rows);
+            again.DBClose();
+        }
+
+        [Fact]
+        public void DBOpen_FailsWithTheMessageWhenTheFileIsMissing()
+        {
+            var db = new clsdbctl(Path.Combine(dir, "None.mdb"));
+            Assert.False(db.DBOpen());
+            Assert.StartsWith("MDB接続に失敗しました。", db.ERR_MSG);
+            Assert.False(db.getDBConSts());
+        }
+
+        [Fact]
+        public void GetMDBTableInfo_ListsTheColumnsInOrder()
+        {
+            var db = Open();
+            DataRow[] cols = null;
+            Assert.True(db.GetMDBTableInfo("ITMTRI", ref cols));
+            Assert.Equal(new[] { "TRI_CD", "TRI_NM", "TRI_SU", "TRI_DT" }, Array.ConvertAll(cols, c => (string)c["COLUMN_NAME"]));
+            Assert.Equal("取引先名", cols[1]["DESCRIPTION"]);
+            Assert.Equal(130, Convert.ToInt32(cols[0]["DATA_TYPE"]));
+            Assert.Equal(7, Convert.ToInt32(cols[3]["DATA_TYPE"]));
+            DataRow[] tables = null;
+            Assert.True(db.getMDBTableInfo2(ref tables));
+            Assert.Equal("ITMTRI", Assert.Single(tables)["TABLE_NAME"]);
+            db.DBClose();
+        }
+    }
+}
