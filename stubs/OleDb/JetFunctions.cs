@@ -1,6 +1,6 @@
 // Part of the Jet OLE DB stand-in: the Jet / VBA functions that the project's SQL calls and SQLite
 // lacks, registered as SQLite functions (Format, Mid, Right, CStr, CDate, Fix, Int, Switch, Now,
-// IsNull, and the "+" / "&" of Jet as JETADD / JETCAT).
+// IsNull, JETDATE for the date columns, and the "+" / "&" of Jet as JETADD / JETCAT).
 using System;
 using System.Globalization;
 using System.Text;
@@ -114,6 +114,16 @@ internal static class JetFunctions
             var d = IsNull(a[0]) ? null : JetTypes.ToDate(Text(a[0]));
             if (d == null) throw new FormatException("Data type mismatch in criteria expression.");
             return d.Value.ToString(JetTypes.DateFormat, CultureInfo.InvariantCulture);
+        }
+    }
+
+    [SqliteFunction(Name = "JETDATE", Arguments = 1, FuncType = FunctionType.Scalar)]
+    private class JetDate : SqliteFunction
+    {
+        public override object Invoke(object[] a)
+        {
+            var d = a[0] is string ? JetTypes.ToDate((string)a[0]) : null;
+            return d == null ? a[0] : d.Value.ToString(JetTypes.DateFormat, CultureInfo.InvariantCulture);
         }
     }
 

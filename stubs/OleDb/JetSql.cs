@@ -67,8 +67,7 @@ internal static class JetSql
                 int end = sql.IndexOf('#', i + 1);
                 string lit = sql.Substring(i + 1, end - i - 1);
                 var d = JetTypes.ToDate(lit);
-                string text = d == null ? lit : d.Value.TimeOfDay == TimeSpan.Zero && lit.IndexOf(':') < 0
-                    ? d.Value.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture) : d.Value.ToString(JetTypes.DateFormat, CultureInfo.InvariantCulture);
+                string text = d == null ? lit : d.Value.ToString(JetTypes.DateFormat, CultureInfo.InvariantCulture);
                 list.Add(new Node { Kind = 's', Text = "'" + text + "'" });
                 i = end + 1;
             }

@@ -91,6 +91,7 @@ public class OleDbConnection : DbConnection
                     cmd.ExecuteNonQuery();
                 }
             }
+            AddDateTriggers(con);
         }
         catch (SqliteException ex)
         {
@@ -100,6 +101,36 @@ public class OleDbConnection : DbConnection
         }
         OnStateChange(new StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open));
     }
+
+    // Jet turns the text written into a date column into a date; here the text is rewritten as
+    // "yyyy/MM/dd HH:mm:ss" after each insert / update (connection-local triggers), so dates
+    // compare and sort as dates whatever culture wrote them.
+    private static void AddDateTriggers(SqliteConnection con)
+    {
+        var tables = new List<string>();
+        using (var cmd = con.CreateCommand())
+        {
+            cmd.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite_%'";
+            using (var r = cmd.ExecuteReader()) while (r.Read()) tables.Add(r.GetString(0));
+            foreach (var t in tables)
+            {
+                var cols = new List<string>();
+                cmd.CommandText = "PRAGMA table_info(" + Quote(t) + ")";
+                using (var r = cmd.ExecuteReader())
+                    while (r.Read())
+                        if (!r.IsDBNull(2) && JetTypes.OleDbTypeOf(r.GetString(2)) == OleDbType.Date) cols.Add(Quote(r.GetString(1)));
+                if (cols.Count == 0) continue;
+                string body = " BEGIN UPDATE " + Quote(t) + " SET " + string.Join(", ", cols.Select(c => c + " = JETDATE(" + c + ")")) +
+                              " WHERE rowid = NEW.rowid; END";
+                cmd.CommandText = "CREATE TEMP TRIGGER IF NOT EXISTS " + Quote("jetdate_i_" + t) + " AFTER INSERT ON main." + Quote(t) + body + ";" +
+                                  "CREATE TEMP TRIGGER IF NOT EXISTS " + Quote("jetdate_u_" + t) + " AFTER UPDATE OF " + string.Join(", ", cols) +
+                                  " ON main." + Quote(t) + body;
+                cmd.ExecuteNonQuery();
+            }
+        }
+    }
+
+    private static string Quote(string name) { return "\"" + name.Replace("\"", "\"\"") + "\""; }
 
     // Backslashes become slashes, a relative path is taken from the current folder, and each
     // part of the path is matched without regard to case (quateRen.mdb / quateren.mdb).
@@ -201,7 +232,7 @@ public class OleDbConnection : DbConnection
                 var descriptions = ColumnDescriptions(t[2]);
                 using (var cmd = con.CreateCommand())
                 {
-                    cmd.CommandText = "PRAGMA table_info(\"" + t[0].Replace("\"", "\"\"") + "\")";
+                    cmd.CommandText = "PRAGMA table_info(" + Quote(t[0]) + ")";
                     using (var r = cmd.ExecuteReader())
                         while (r.Read())
                         {
