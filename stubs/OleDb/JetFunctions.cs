@@ -1,5 +1,5 @@
 // Part of the Jet OLE DB stand-in: the Jet / VBA functions that the project's SQL calls and SQLite
-// lacks, registered as SQLite functions (Format, Mid, Right, CStr, CDate, Fix, Int, Switch, Now,
+// lacks, registered as SQLite functions (Format, Mid, Right, CStr, CDate, Fix, Int, Round, Sgn, Switch, Now,
 // IsNull, JETDATE for the date columns, and the "+" / "&" of Jet as JETADD / JETCAT).
 using System;
 using System.Globalization;
@@ -88,7 +88,7 @@ internal static class JetFunctions
         }
     }
 
-    [SqliteFunction(Name = "RIGHT", Arguments = 2, FuncType = FunctionType.Scalar)]
+    [SqliteFunction(Name = "JET_RIGHT", Arguments = 2, FuncType = FunctionType.Scalar)]
     private class Right : SqliteFunction
     {
         public override object Invoke(object[] a)
@@ -143,6 +143,25 @@ internal static class JetFunctions
     private class Int : SqliteFunction
     {
         public override object Invoke(object[] a) { double d; return IsNull(a[0]) || !TryNumber(a[0], out d) ? null : Number(Math.Floor(d)); }
+    }
+
+    // VBA Round rounds halves to even.
+    [SqliteFunction(Name = "ROUND", Arguments = -1, FuncType = FunctionType.Scalar)]
+    private class Round : SqliteFunction
+    {
+        public override object Invoke(object[] a)
+        {
+            double d;
+            if (IsNull(a[0]) || !TryNumber(a[0], out d)) return null;
+            double r = Math.Round(d, a.Length > 1 ? Convert.ToInt32(a[1]) : 0, MidpointRounding.ToEven);
+            return a.Length > 1 ? (object)r : Number(r);
+        }
+    }
+
+    [SqliteFunction(Name = "SGN", Arguments = 1, FuncType = FunctionType.Scalar)]
+    private class Sgn : SqliteFunction
+    {
+        public override object Invoke(object[] a) { double d; return IsNull(a[0]) || !TryNumber(a[0], out d) ? null : (object)(long)Math.Sign(d); }
     }
 
     [SqliteFunction(Name = "SWITCH", Arguments = -1, FuncType = FunctionType.Scalar)]

@@ -1,6 +1,7 @@
 // Part of the Jet OLE DB stand-in: turns the Jet SQL that the project sends into SQLite SQL.
 // Only what the project's SQL uses and SQLite lacks: "&" and string "+" (JETCAT / JETADD),
-// IsNull(), DELETE t.* FROM ..., #date# and "text" literals, True/False (-1/0), and the ? / @name
+// IsNull() / Right() (keywords of SQLite), DELETE t.* FROM ..., UPDATE over inner joins, [T.COL], #date# and "text" literals,
+// True/False (-1/0), and the ? / @name
 // parameter markers (bound by position). The Jet functions themselves are in JetFunctions.
 using System;
 using System.Collections.Generic;
@@ -29,6 +30,7 @@ internal static class JetSql
         var nodes = Parse(Tokenize(sql.TrimEnd(' ', '\t', '\r', '\n', ';'), ref count), ref pos);
         markers = count;
         Rewrite(nodes);
+        UpdateJoin(nodes);
         return DeleteJoin(Flatten(nodes));
     }
 
@@ -60,7 +62,10 @@ internal static class JetSql
             {
                 while (i < n && sql[i] != ']') i++;
                 i = Math.Min(i + 1, n);
-                list.Add(new Node { Kind = 'b', Text = sql.Substring(start, i - start) });
+                // Jet reads [T.COL] as column COL of table T.
+                string name = sql.Substring(start, i - start);
+                if (name.IndexOf('.') > 0 && name.IndexOf(' ') < 0) name = name.Replace(".", "].[");
+                list.Add(new Node { Kind = 'b', Text = name });
             }
             else if (c == '#' && sql.IndexOf('#', i + 1) > i)
             {
@@ -146,8 +151,9 @@ internal static class JetSql
         for (int i = 0; i < nodes.Count; i++)
         {
             if (nodes[i].Kind == 'g') Rewrite(nodes[i].Children);
-            if (nodes[i].Kind == 'i' && nodes[i].Text.Equals("IsNull", StringComparison.OrdinalIgnoreCase) && NextSolid(nodes, i)?.Kind == 'g')
-                nodes[i].Text = "JET_ISNULL";
+            // Function names that are keywords of SQLite.
+            if ((Is(nodes[i], "IsNull") || Is(nodes[i], "Right")) && NextSolid(nodes, i)?.Kind == 'g')
+                nodes[i].Text = "JET_" + nodes[i].Text.ToUpperInvariant();
         }
         int at = 0, runStart = 0;
         while (at <= nodes.Count)
@@ -192,6 +198,66 @@ internal static class JetSql
         nodes.RemoveRange(start, end - start);
         nodes.Insert(start, new Node { Kind = 'n', Text = lead + acc + trail });
         return 1;
+    }
+
+    private static bool Is(Node x, string word)
+    {
+        return x != null && x.Kind == 'i' && x.Text.Equals(word, StringComparison.OrdinalIgnoreCase);
+    }
+
+    // Jet "UPDATE (t INNER JOIN u ON c1) INNER JOIN v ON c2 SET t.a = u.b ... WHERE w" becomes
+    // "UPDATE t SET a = u.b ... FROM u, v WHERE (c1) AND (c2) AND (w)" (inner joins only).
+    private static void UpdateJoin(List<Node> nodes)
+    {
+        int first = nodes.FindIndex(x => x.Kind != 'w');
+        if (first < 0 || !Is(nodes[first], "UPDATE")) return;
+        int set = nodes.FindIndex(first, x => Is(x, "SET"));
+        if (set < 0) return;
+        var tables = new List<string>();
+        var conds = new List<string>();
+        if (!JoinParts(nodes.GetRange(first + 1, set - first - 1), tables, conds) || tables.Count < 2) return;
+        int where = nodes.FindIndex(set, x => Is(x, "WHERE"));
+        var setPart = nodes.GetRange(set + 1, (where < 0 ? nodes.Count : where) - set - 1);
+        string target = tables[0];
+        bool lhs = true;
+        for (int i = 0; i < setPart.Count; i++)
+        {
+            var x = setPart[i];
+            if (x.Kind == 'w') continue;
+            if (lhs && x.Kind == 'i' && x.Text.Equals(target, StringComparison.OrdinalIgnoreCase) && NextSolid(setPart, i)?.Text == ".")
+            {
+                int dot = setPart.IndexOf(NextSolid(setPart, i), i);
+                setPart.RemoveRange(i, dot - i + 1);
+                i--;
+                continue;
+            }
+            lhs = x.Kind == 'o' && x.Text == ",";
+        }
+        var sb = new StringBuilder("UPDATE " + target + " SET" + Flatten(setPart) + " FROM " + string.Join(", ", tables.GetRange(1, tables.Count - 1)) + " WHERE ");
+        sb.Append("(" + string.Join(") AND (", conds) + ")");
+        if (where >= 0) sb.Append(" AND (" + Flatten(nodes.GetRange(where + 1, nodes.Count - where - 1)) + ")");
+        nodes.Clear();
+        nodes.Add(new Node { Kind = 'n', Text = sb.ToString() });
+    }
+
+    private static bool JoinParts(List<Node> part, List<string> tables, List<string> conds)
+    {
+        List<Node> cond = null;
+        foreach (var x in part)
+        {
+            if (x.Kind == 'g' && cond == null) { if (!JoinParts(x.Children, tables, conds)) return false; continue; }
+            if (Is(x, "LEFT") || Is(x, "RIGHT") || Is(x, "OUTER")) return false;
+            if (Is(x, "INNER") || Is(x, "JOIN"))
+            {
+                if (cond != null) { conds.Add(Flatten(cond).Trim()); cond = null; }
+                continue;
+            }
+            if (Is(x, "ON")) { cond = new List<Node>(); continue; }
+            if (cond != null) cond.Add(x);
+            else if (x.Kind == 'i' || x.Kind == 'b') tables.Add(x.Text);
+        }
+        if (cond != null) conds.Add(Flatten(cond).Trim());
+        return true;
     }
 
     // Jet "DELETE * FROM t ..." and "DELETE t.* FROM t [JOIN ...] WHERE ..."

@@ -30,7 +30,6 @@ internal static class JetTypes
             case "CURRENCY": case "MONEY": return OleDbType.Currency;
             case "BIT": case "YESNO": case "BOOLEAN": case "LOGICAL": return OleDbType.Boolean;
             case "DECIMAL": case "NUMERIC": return OleDbType.Numeric;
-            case "BYTE": return OleDbType.UnsignedTinyInt;
         }
         return OleDbType.WChar;
     }

@@ -11,13 +11,7 @@ public class OleDbCommand : DbCommand
     private OleDbTransaction _transaction;
     private readonly OleDbParameterCollection _parameters = new OleDbParameterCollection();
 
-    public OleDbCommand() { }
-    public OleDbCommand(string cmdText) { CommandText = cmdText; }
-    public OleDbCommand(string cmdText, OleDbConnection connection) { CommandText = cmdText; _connection = connection; }
-    public OleDbCommand(string cmdText, OleDbConnection connection, OleDbTransaction transaction)
-    {
-        CommandText = cmdText; _connection = connection; _transaction = transaction;
-    }
+    internal OleDbCommand(string cmdText, OleDbConnection connection) { CommandText = cmdText; _connection = connection; }
 
     public override string CommandText { get; set; }
     public override int CommandTimeout { get; set; } = 30;
@@ -47,7 +41,7 @@ public class OleDbCommand : DbCommand
         for (int i = 0; i < markers; i++)
         {
             if (i >= _parameters.Count) throw new OleDb.OleDbException("No value given for one or more required parameters.", null);
-            cmd.Parameters.Add(new SqliteParameter("@p" + i, JetTypes.ToSqlite(_parameters[i].Value)));
+            cmd.Parameters.Add(new SqliteParameter("@p" + i, JetTypes.ToSqlite(_parameters.Item(i).Value)));
         }
         return cmd;
     }
@@ -67,8 +61,7 @@ public class OleDbCommand : DbCommand
             return r.Read() && r.FieldCount > 0 ? r.GetValue(0) : null;
     }
 
-    public new OleDbDataReader ExecuteReader() { return ExecuteReader(CommandBehavior.Default); }
-    public new OleDbDataReader ExecuteReader(CommandBehavior behavior) { return (OleDbDataReader)ExecuteDbDataReader(behavior); }
+    public new OleDbDataReader ExecuteReader() { return (OleDbDataReader)ExecuteDbDataReader(CommandBehavior.Default); }
 
     protected override DbDataReader ExecuteDbDataReader(CommandBehavior behavior)
     {

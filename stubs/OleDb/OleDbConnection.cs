@@ -170,7 +170,6 @@ public class OleDbConnection : DbConnection
     }
 
     public new OleDbTransaction BeginTransaction() { return (OleDbTransaction)BeginDbTransaction(IsolationLevel.Unspecified); }
-    public new OleDbTransaction BeginTransaction(IsolationLevel isolationLevel) { return (OleDbTransaction)BeginDbTransaction(isolationLevel); }
 
     protected override DbTransaction BeginDbTransaction(IsolationLevel isolationLevel)
     {

@@ -14,10 +14,7 @@ namespace OleDb
 
     public class OleDbCommand : global::OleDbCommand
     {
-        public OleDbCommand() { }
-        public OleDbCommand(string cmdText) : base(cmdText) { }
-        public OleDbCommand(string cmdText, global::OleDbConnection connection) : base(cmdText, connection) { }
-        public OleDbCommand(string cmdText, global::OleDbConnection connection, global::OleDbTransaction transaction) : base(cmdText, connection, transaction) { }
+        internal OleDbCommand(string cmdText, global::OleDbConnection connection) : base(cmdText, connection) { }
     }
 
     public class OleDbDataReader : global::OleDbDataReader
@@ -33,15 +30,12 @@ namespace OleDb
 
     public class OleDbDataAdapter : global::OleDbDataAdapter
     {
-        public OleDbDataAdapter() { }
-        public OleDbDataAdapter(global::OleDbCommand selectCommand) : base(selectCommand) { }
         public OleDbDataAdapter(string selectCommandText, global::OleDbConnection selectConnection) : base(selectCommandText, selectConnection) { }
         public OleDbDataAdapter(string selectCommandText, string selectConnectionString) : base(selectCommandText, selectConnectionString) { }
     }
 
     public class OleDbCommandBuilder : global::OleDbCommandBuilder
     {
-        public OleDbCommandBuilder() { }
         public OleDbCommandBuilder(global::OleDbDataAdapter adapter) : base(adapter) { }
     }
 

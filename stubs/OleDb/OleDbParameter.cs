@@ -6,11 +6,10 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.Common;
 
+// The codes are also the DATA_TYPE of GetOleDbSchemaTable(Columns).
 public enum OleDbType
 {
-    Empty = 0, SmallInt = 2, Integer = 3, Single = 4, Double = 5, Currency = 6, Date = 7, Boolean = 11,
-    Variant = 12, Decimal = 14, TinyInt = 16, UnsignedTinyInt = 17, BigInt = 20, Numeric = 131,
-    Binary = 128, Char = 129, WChar = 130, VarChar = 200, LongVarChar = 201, VarWChar = 202, LongVarWChar = 203,
+    SmallInt = 2, Integer = 3, Single = 4, Double = 5, Currency = 6, Date = 7, Boolean = 11, WChar = 130, Numeric = 131, VarWChar = 202,
 }
 
 public class OleDbParameter : DbParameter
@@ -19,7 +18,7 @@ public class OleDbParameter : DbParameter
     public OleDbParameter(string name, object value) { ParameterName = name; Value = value; }
     public OleDbParameter(string name, OleDbType dataType) { ParameterName = name; OleDbType = dataType; }
 
-    public OleDbType OleDbType { get; set; } = OleDbType.VarWChar;
+    public OleDbType OleDbType { get; set; }
     public override DbType DbType { get; set; } = DbType.String;
     public override ParameterDirection Direction { get; set; } = ParameterDirection.Input;
     public override bool IsNullable { get; set; }
@@ -40,11 +39,9 @@ public class OleDbParameterCollection : DbParameterCollection
     {
         return Add(new OleDbParameter(parameterName, oleDbType));
     }
-    public OleDbParameter Add(OleDbParameter value) { _items.Add(value); return value; }
+    private OleDbParameter Add(OleDbParameter value) { _items.Add(value); return value; }
     public OleDbParameter AddWithValue(string parameterName, object value) { return Add(new OleDbParameter(parameterName, value)); }
-
-    public new OleDbParameter this[int index] { get { return _items[index]; } set { _items[index] = value; } }
-    public new OleDbParameter this[string parameterName] { get { return _items[IndexOf(parameterName)]; } set { _items[IndexOf(parameterName)] = value; } }
+    internal OleDbParameter Item(int index) { return _items[index]; }
 
     public override int Count { get { return _items.Count; } }
     public override object SyncRoot { get { return _items; } }

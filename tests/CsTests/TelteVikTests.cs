@@ -100,6 +100,47 @@ namespace CsTests
             again.DBClose();
         }
 
+        // Forms of Jet SQL that the jobs send (071, 075, 015, 037, 046): IIf(IsNull()), [T.COL],
+        // Switch / Fix / Round (halves to even), & and string +, Mid, CStr, Format and CDate, and
+        // UPDATE / DELETE over an inner join.
+        [Fact]
+        public void JetSqlOfTheJobsRuns()
+        {
+            var db = Open();
+            db.Execute("INSERT INTO ITMTRI (TRI_CD, TRI_NM, TRI_SU, TRI_DT) VALUES ('20261214', NULL, 5, '12/14/2026 09:05:00')");
+            db.Execute("INSERT INTO ITMTRI (TRI_CD, TRI_NM, TRI_SU, TRI_DT) VALUES ('20261201', 'B', NULL, '2026/12/01')");
+            OleDbDataReader rdr = null;
+            Assert.True(db.OpenReader(ref rdr,
+                "SELECT Mid(TRI_CD,1,4) & '/' & Mid(TRI_CD,5,2) AS YM, TRI_CD + TRI_NM AS K, TRI_NM & 'x' AS N, CStr(TRI_SU) + '0' AS S, " +
+                "IIf(IsNull([ITMTRI.TRI_SU]), -1, Switch(TRI_SU > 9, 0, TRUE, Round(TRI_SU * 0.5))) AS R, Fix(TRI_SU * -0.5) AS F, " +
+                "Format(TRI_DT,'yyyy/mm/dd hh:mm:ss') AS D FROM ITMTRI " +
+                "WHERE Format(TRI_DT,'yyyy/MM/dd hh:mm:ss') = Format(CDATE('2026/12/14 9:05:00'),'yyyy/MM/dd hh:mm:ss') OR TRI_DT < #2026/12/02#" +
+                " ORDER BY TRI_CD DESC"), db.ERR_MSG);
+            Assert.True(rdr.Read());
+            Assert.Equal(new object[] { "2026/12", DBNull.Value, "x", "50", 2L, -2L, "2026/12/14 09:05:00" }, Values(rdr));
+            Assert.True(rdr.Read());
+            Assert.Equal(new object[] { "2026/12", "20261201B", "Bx", DBNull.Value, -1L, DBNull.Value, "2026/12/01 00:00:00" }, Values(rdr));
+            rdr.Close();
+
+            db.Execute("CREATE TABLE ITMBST (BST_CD TEXT, BST_NM TEXT)");
+            db.Execute("INSERT INTO ITMBST VALUES ('20261214', 'NEW')");
+            Assert.Equal(0, db.Execute("UPDATE (ITMTRI INNER JOIN ITMBST ON (ITMBST.BST_CD = ITMTRI.TRI_CD)) SET ITMTRI.TRI_NM = ITMBST.BST_NM WHERE ITMTRI.TRI_SU = 5"));
+            Assert.Equal(0, db.Execute("DELETE ITMTRI.* FROM ITMTRI INNER JOIN ITMBST ON ITMBST.BST_CD = ITMTRI.TRI_CD WHERE ITMBST.BST_NM <> 'NEW'"));
+            Assert.Equal(0, db.Execute("DELETE ITMTRI.* FROM ITMTRI INNER JOIN ITMBST ON ITMBST.BST_CD <> ITMTRI.TRI_CD"));
+            Assert.True(db.OpenReader(ref rdr, "SELECT TRI_CD, TRI_NM FROM ITMTRI"));
+            Assert.True(rdr.Read());
+            Assert.Equal(new object[] { "20261214", "NEW" }, Values(rdr));
+            Assert.False(rdr.Read());
+            db.DBClose();
+        }
+
+        private static object[] Values(OleDbDataReader rdr)
+        {
+            var v = new object[rdr.FieldCount];
+            rdr.GetValues(v);
+            return v;
+        }
+
         [Fact]
         public void DBOpen_FailsWithTheMessageWhenTheFileIsMissing()
         {
