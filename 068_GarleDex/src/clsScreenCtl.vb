@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 
 Imports ZenmeRa
 Imports WeldeVio
-Imports IT2EXECMultiRow
+Imports GarleDex.IT2EXECMultiRow
 
 Imports GrapeCity.Win.MultiRow
 
@@ -2966,7 +2966,7 @@ Public Class clsScreenCtl
                 ' Otherwise MAX_VALUE and MIN_VALUE are gathered for the range, MUSTBE is
                 ' skipped, and the required flag goes with the first other validator only.
                 If ReqProp.Count = 1 AndAlso mustbeflg <> False Then
-                    setValidate.c(cel, ReqProp.getKey(i).ToString, ReqProp.getItem(i).ToString, mustbeflg, "0")
+                    setValidate.SetValidate(cel, ReqProp.getKey(i).ToString, ReqProp.getItem(i).ToString, mustbeflg, "0")
                 ElseIf ReqProp.Count >= 1 Then
                     Select Case ReqProp.getKey(i).ToString
                         Case "MAX_VALUE", "MIN_VALUE"
@@ -2977,7 +2977,7 @@ Public Class clsScreenCtl
                         Case "MUSTBE"
                             Continue For
                         Case Else
-                            setValidate.c(cel, ReqProp.getKey(i).ToString, ReqProp.getItem(i).ToString, mustbeflg, "0")
+                            setValidate.SetValidate(cel, ReqProp.getKey(i).ToString, ReqProp.getItem(i).ToString, mustbeflg, "0")
                             If mustbeflg <> False Then
                                 mustbeflg = False
                             End If
@@ -2990,9 +2990,9 @@ Public Class clsScreenCtl
                 ' One bound is applied alone. Both become one "RANGE" call, with the maximum
                 ' first and the minimum last.
                 If Range.Count = 1 Then
-                    setValidate.c(cel, Range.getKey(0).ToString, Range.getItem(0).ToString, mustbeflg, "0")
+                    setValidate.SetValidate(cel, Range.getKey(0).ToString, Range.getItem(0).ToString, mustbeflg, "0")
                 ElseIf Range.Count = 2 Then
-                    setValidate.c(cel, "RANGE", CStr(Range.Item("MAX_VALUE")), mustbeflg, CStr(Range.Item("MIN_VALUE")))
+                    setValidate.SetValidate(cel, "RANGE", CStr(Range.Item("MAX_VALUE")), mustbeflg, CStr(Range.Item("MIN_VALUE")))
                 End If
             End If
 

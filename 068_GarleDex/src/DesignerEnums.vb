@@ -1,0 +1,89 @@
+' デザイナが WeldeVio の Integer プロパティ（TextMode / FractionType / SplitMode / PressSearchMode）に
+' 代入する区分名。値は WeldeVio の区分：TextMode 0:テキスト 1:数値 2:日付、FractionType 1:切捨て
+' 2:四捨五入 3:切上げ 4:ゼロ方向、SplitMode 0:分割なし 1:分割、PressSearchMode 0:なし 1:コード検索
+
+'日付マスク（frmBaseDetailsMR）
+Public Enum MaskMode
+    TextType = 0
+    NumericType = 1
+    DateType = 2
+End Enum
+
+Namespace CCLR004_02.CCEnums
+    Public Enum TextMode
+        Normal = 0
+        Numeric = 1
+    End Enum
+    Public Enum FractionMode
+        round = 2
+    End Enum
+    Public Enum SplitMode
+        None = 0
+    End Enum
+    Public Enum PressSearchMode
+        ReturnTextData = 0
+    End Enum
+End Namespace
+
+Namespace WPCtl
+    Public Enum TextMode
+        Normal = 0
+        MultiLine = 0
+    End Enum
+    Public Enum SplitModeConstants
+        Invisible = 0
+    End Enum
+    Public Enum PressSearchModeConstants
+        Invisible = 0
+    End Enum
+End Namespace
+
+Namespace UCTextBox
+    Public Enum MODE
+        SpaceMode = 0
+        ByteDecimal = 1
+    End Enum
+    Public Enum FRACTIONTYPES
+        [DEFAULT] = 1
+    End Enum
+    Public Enum SEARCHMODE
+        Disabled = 0
+    End Enum
+End Namespace
+
+Namespace MasterDB.ExText
+    Public Enum TextMode
+        Normal = 0
+        Currency = 1
+    End Enum
+    Public Enum SplitMode
+        SplitNone = 0
+    End Enum
+    Public Enum SearchMode
+        Key_None = 0
+    End Enum
+End Namespace
+
+Namespace CommonConst
+    Public Enum TextKBN
+        ANY = 0
+        ONLY_NUMERIC = 1
+    End Enum
+End Namespace
+
+Namespace NumericTextBox
+    Public Enum enumMode
+        [INTEGER] = 1
+    End Enum
+End Namespace
+
+Namespace NumericComboBox
+    Public Enum enumMode
+        KANJI = 0
+        [INTEGER] = 1
+        RANGE_SEARCH = 1
+    End Enum
+    Public Enum enumSplit
+        ID_ONLY = 1
+    End Enum
+End Namespace
