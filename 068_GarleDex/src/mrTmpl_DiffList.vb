@@ -9,4 +9,8 @@ Imports GrapeCity.Win.MultiRow
 ''' </remarks>
 Public Class mrTmpl_DiffList
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
 End Class

@@ -3,4 +3,8 @@
 ''' </summary>
 Public Class mrTmpl_PickDetail
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
 End Class

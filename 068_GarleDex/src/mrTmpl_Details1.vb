@@ -1,0 +1,7 @@
+Partial Public Class mrTmpl_Details1
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+End Class
