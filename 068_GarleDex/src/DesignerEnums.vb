@@ -1,5 +1,5 @@
 ' デザイナが WeldeVio の Integer プロパティ（TextMode / FractionType / SplitMode / PressSearchMode）に
-' 代入する区分名。値は WeldeVio の区分：TextMode 0:テキスト 1:数値 2:日付、FractionType 1:切捨て
+' 代入する区分名。値は WeldeVio の区分：TextMode 0:テキスト 1:数値 2:日付、FractionType 1（兄弟コピーが四捨五入に書く値）
 ' 2:四捨五入 3:切上げ 4:ゼロ方向、SplitMode 0:分割なし 1:分割、PressSearchMode 0:なし 1:コード検索
 
 '日付マスク（frmBaseDetailsMR）
@@ -15,7 +15,7 @@ Namespace CCLR004_02.CCEnums
         Numeric = 1
     End Enum
     Public Enum FractionMode
-        round = 2
+        round = 1
     End Enum
     Public Enum SplitMode
         None = 0
@@ -85,5 +85,37 @@ Namespace NumericComboBox
     End Enum
     Public Enum enumSplit
         ID_ONLY = 1
+    End Enum
+End Namespace
+
+' 002 / 056 のデザイナが使う名前
+Public Enum CtlInputMode
+    TEXT = 0
+End Enum
+
+Public Enum TPKTextBoxMode
+    NONE = 0
+    PERIOD = 2
+End Enum
+
+Public Enum TPKFraction
+    F5 = 1
+End Enum
+
+Namespace CtlTextBox
+    Public Enum enumTextMode
+        YearMonth = 2
+    End Enum
+End Namespace
+
+Namespace NumTBCtl
+    Public Enum FractionTypeENUM
+        ROUNDING = 1
+    End Enum
+End Namespace
+
+Namespace TBCtl
+    Public Enum TextModeEnum
+        Text = 0
     End Enum
 End Namespace
