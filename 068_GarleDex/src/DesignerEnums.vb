@@ -1,6 +1,6 @@
 ' デザイナが WeldeVio の Integer プロパティ（TextMode / FractionType / SplitMode / PressSearchMode）に
-' 代入する区分名。値は WeldeVio の区分：TextMode 0:テキスト 1:数値 2:日付、FractionType 1（兄弟コピーが四捨五入に書く値）
-' 2:四捨五入 3:切上げ 4:ゼロ方向、SplitMode 0:分割なし 1:分割、PressSearchMode 0:なし 1:コード検索
+' 代入する区分名。値は WeldeVio の区分：TextMode 0:テキスト 1:数値 2:日付、FractionType 兄弟コピーが書く値（四捨五入 1）、
+' SplitMode 0:分割なし 1:分割、PressSearchMode 0:なし 1:コード検索
 
 '日付マスク（frmBaseDetailsMR）
 Public Enum MaskMode

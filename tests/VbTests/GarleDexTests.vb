@@ -96,4 +96,29 @@ Public Class GarleDexTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ScreenControllerSetsGroupControlsFromScreenXml()
+        Dim xml As String = WriteScreenXml( _
+            "<OBJ_PROPERTY><OBJ_NAME>txtCode</OBJ_NAME><PROPERTY_NAME>MAXLENGTH</PROPERTY_NAME><PROPERTY_VALUE>5</PROPERTY_VALUE></OBJ_PROPERTY>" & _
+            "<OBJ_PROPERTY><OBJ_NAME>txtCode</OBJ_NAME><PROPERTY_NAME>MUSTBE</PROPERTY_NAME><PROPERTY_VALUE>True</PROPERTY_VALUE></OBJ_PROPERTY>" & _
+            "<OBJ_PROPERTY><OBJ_NAME>txtQty</OBJ_NAME><PROPERTY_NAME>TEXTMODE</PROPERTY_NAME><PROPERTY_VALUE>1</PROPERTY_VALUE></OBJ_PROPERTY>")
+        Dim scr As New clsScreenCtl()
+        scr.initScreen(xml)
+        Assert.Equal("テスト画面", scr.getMyTitle)
+        Using grp As New GroupBox
+            grp.Name = "grpHead"
+            Dim txtCode As New WeldeVio.IT2EXCtextBox
+            txtCode.Name = "txtCode"
+            Dim txtQty As New WeldeVio.IT2EXCtextBox
+            txtQty.Name = "txtQty"
+            grp.Controls.Add(txtCode)
+            grp.Controls.Add(txtQty)
+            scr.setGroupBoxAllObjectProperty(grp, False)
+            Assert.Equal(5, txtCode.MaxLength)
+            Assert.True(txtCode.MustBe)
+            Assert.Equal(1, txtQty.TextMode)
+            Assert.False(txtQty.MustBe)
+        End Using
+    End Sub
+
 End Class
