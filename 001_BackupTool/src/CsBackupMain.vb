@@ -86,7 +86,7 @@ Public Class CsBackupMain
             Else
                 If CmdValue = 1 Then
                     ' バックアップツール ４画面版
-                    Dim BackupApp As New frmBackupMain
+                    Dim BackupApp As New FrmV7BackupMain
                     If BackupApp.ShowDialog = DialogResult.OK Then
                         BackupApp.Dispose()
                         BackupApp = Nothing

@@ -28,7 +28,7 @@ Public Class Form1
     Private strChainCode As String = "4902220000005"
     Dim DBconFlg As Boolean = False
 
-    Private MyDBCtl As TelteVik
+    Private MyDBCtl As IT2EXcom.TelteVik
     Private myFunc As IT2CmnFunc = New IT2CmnFunc()
 
     Private cSqlConnection As System.Data.SqlClient.SqlConnection
@@ -171,7 +171,7 @@ Public Class Form1
 
         ' MyDBCtl must exist before TextBox2.Text is set, because the setter raises
         ' TextChanged, which opens the database.
-        MyDBCtl = New TelteVik(False)
+        MyDBCtl = New IT2EXcom.TelteVik(False)
 
         Me.TextBox2.Text = strMDBPath
 

@@ -31,6 +31,7 @@ Module Common
     Public HISTORY_PATH As String
     Public RPT_DIR_PATH As String
     Public XSD_DIR_PATH As String
+    Public CERT_DIR_PATH As String
 
 #End Region
 

@@ -1352,7 +1352,7 @@ Public Class FrmMain
             '---------------------------------------------------------------------------
             '　バックアップを取得するフォルダがない場合は、生成する
             '---------------------------------------------------------------------------
-            Dim i As Integer = dirMDB.LastIndexOf("\")
+            Dim i As Integer = dirMDB.LastIndexOf(System.IO.Path.DirectorySeparatorChar)
 
             'dirMDBの親フォルダ配下にバックアップフォルダを作成する
             strBackupParentPath = System.IO.Path.Combine(System.IO.Path.Combine(dirMDB.Substring(0, i + 1), "wk"), "backup")
@@ -1742,7 +1742,7 @@ Public Class FrmMain
         Try
 
             '設定ファイルパス取得
-            Dim i As Integer = dirMDB.LastIndexOf("\")
+            Dim i As Integer = dirMDB.LastIndexOf(System.IO.Path.DirectorySeparatorChar)
 
             'dirMDBの親フォルダ配下の設定フォルダ
             strSetUpFile = System.IO.Path.Combine(System.IO.Path.Combine(dirMDB.Substring(0, i + 1), DIR_CONF), "IT2System.xml")
