@@ -248,10 +248,10 @@ Public Class ClsITZ09C
         Return Result
     End Function
 
-    Public Function ShowMsgBox(ByVal intMode As Integer, ByVal strMessage As String, ByVal strName As String) As MsgBoxResult
-        If strName.IndexOf("(") > -1 Then strName = strName.Split(New Char() {"("c})(0)
+    Public Function ShowMsgBox(ByVal MSG_CODE As Integer, ByVal strErrMessage As String, ByVal strFormText As String) As MsgBoxResult
+        If strFormText.IndexOf("(") > -1 Then strFormText = strFormText.Split(New Char() {"("c})(0)
         Dim Result As MsgBoxResult
-        Dim strBuf As String = strMessage
+        Dim strBuf As String = strErrMessage
 
         ' The wait display is ended before any message box, and the flag is cleared even when
         ' objITZ99Z is Nothing.
@@ -262,94 +262,94 @@ Public Class ClsITZ09C
         End If
         ProcWaitMode = False
 
-        Select Case intMode
-            ' Modes 1 to 12 ignore strMessage and show fixed text.
+        Select Case MSG_CODE
+            ' Modes 1 to 12 ignore strErrMessage and show fixed text.
             Case 1
                 strBuf = "設定ファイルの読込に失敗しました。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 2
                 strBuf = "設定ファイルの内容に不備があります。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 3
                 strBuf = "帳票定義ファイルの読込に失敗しました。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 4
                 strBuf = "帳票項目定義ファイルの読込に失敗しました。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 5
                 strBuf = "データ読込エラーが発生しました。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 6
                 strBuf = "データ追加エラーが発生しました。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 7
                 strBuf = "データ更新エラーが発生しました。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 8
                 strBuf = "データ削除エラーが発生しました。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 9
                 strBuf = "必要なデータを読み込むことができません。"
                 strBuf += vbCrLf
                 strBuf += "処理を終了します。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 10
                 strBuf = "該当するデータがありません。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Exclamation, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Exclamation, strFormText)
 
             Case 11
                 strBuf = "該当するデータが既にあります。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Exclamation, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Exclamation, strFormText)
 
             Case 12
                 strBuf = "確定しました。"
-                Result = MsgBox(strBuf, MsgBoxStyle.Information, strName)
+                Result = MsgBox(strBuf, MsgBoxStyle.Information, strFormText)
 
             Case 91 'エラーメッセージ
-                strBuf = strMessage
-                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strName)
+                strBuf = strErrMessage
+                Result = MsgBox(strBuf, MsgBoxStyle.Critical, strFormText)
 
             Case 92 '警告メッセージ
-                strBuf = strMessage
-                Result = MsgBox(strBuf, MsgBoxStyle.Exclamation, strName)
+                strBuf = strErrMessage
+                Result = MsgBox(strBuf, MsgBoxStyle.Exclamation, strFormText)
 
             Case 93 '確認メッセージ
-                strBuf = strMessage
+                strBuf = strErrMessage
                 ' While blnITTMR is True no box appears. Result keeps its default 0, which matches
                 ' no button, so a caller never sees Ok or Yes.
                 If Not objITZ09E.ITZ99Z.blnITTMR Then
-                    Result = MsgBox(strBuf, MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, strName)
+                    Result = MsgBox(strBuf, MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, strFormText)
                 End If
 
             Case 94 '問合せメッセージ
-                strBuf = strMessage
+                strBuf = strErrMessage
                 If Not objITZ09E.ITZ99Z.blnITTMR Then
-                    Result = MsgBox(strBuf, MsgBoxStyle.Question + MsgBoxStyle.YesNo, strName)
+                    Result = MsgBox(strBuf, MsgBoxStyle.Question + MsgBoxStyle.YesNo, strFormText)
                 End If
 
             Case Else
@@ -357,7 +357,7 @@ Public Class ClsITZ09C
                 If IsNothing(strBuf) Then Return Result
                 If strBuf = String.Empty Then Return Result
                 If Not objITZ09E.ITZ99Z.blnITTMR Then
-                    Result = MsgBox(strBuf, MsgBoxStyle.Information, strName)
+                    Result = MsgBox(strBuf, MsgBoxStyle.Information, strFormText)
                 End If
 
         End Select

@@ -16,6 +16,9 @@ Public Class ClsITZ09D
     Sub New(ByVal strMDBPath As String, ByRef blnStatus As Boolean)
         blnStatus = DBOpen(strMDBPath)
     End Sub
+    ' 接続を開かずに作る(ITOP.ClsITO09D がログ先を決めてから DBOpen する)
+    Protected Sub New()
+    End Sub
     '建立MDB数据库连接方法
     Public Function DBOpen(ByVal strMDBPath As String) As Boolean
         Dim _strConnect As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMDBPath

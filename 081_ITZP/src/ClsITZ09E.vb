@@ -42,7 +42,7 @@ Public Class ClsITZ09E
     Public Sub New(ByRef blnStatus As Boolean, Optional ByVal blnDebug As Boolean = True)
 
         Dim strTemp As String
-        Dim strPath As String = System.Reflection.Assembly.GetExecutingAssembly.Location
+        Dim strPath As String = System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\")
         strTemp = ""
         Dim strXML As String
 
@@ -57,8 +57,8 @@ Public Class ClsITZ09E
         ' Each pass drops the last "\"-separated segment of strPath, so the first pass removes the
         ' file name and each later pass removes one folder. Example: "C:\a\b\c\x.dll" gives
         ' "C:\a\b\c", then "C:\a\b", and then "C:\a" on the third pass, which runs only when
-        ' blnDebug is True (the default). A path with no "\" leaves strTemp empty, and the
-        ' settings path becomes "\conf\".
+        ' blnDebug is True (the default). A "/" path (Mono on Linux) is split the same way and
+        ' the result is given back with "/" from the root.
         For i = 1 To inicount
             strTemp = ""
             While InStr(strPath, "\") <> 0
@@ -73,6 +73,7 @@ Public Class ClsITZ09E
         Next
         '設定ファイルパス取得
         p_strXMLPath = strTemp & "\conf\"
+        If IO.Path.DirectorySeparatorChar = "/"c Then p_strXMLPath = "/" & p_strXMLPath.Replace("\", "/")
 
         '矛盾チェック定義パスをセット
         strXML = p_strXMLPath & "quateren.xml"
@@ -97,6 +98,13 @@ Public Class ClsITZ09E
         ' blnStatus is True only when both base files were read.
         blnStatus = True
     End Sub
+
+    ' サーバーカウント: CH環境設定(sysconf)の SERVERCNT の値、無ければ 0
+    Public Function GetServerCnt() As Integer
+        Dim drRow As DataRow() = Nothing
+        If GetConfInfo("SERVERCNT", p_dsSysConf.Tables(0), drRow) = False Then Return 0
+        Return CInt(Val(drRow(0)("VALUE")))
+    End Function
 
     '''<summary>CH共通環境定義読込メソッド</summary>
     '''<remarks>(create:)</remarks>
@@ -364,12 +372,12 @@ Public Class ClsITZ09E
     End Function
 
     ''' <summary>コントロール環境情報メソッド（単体コントロール用）</summary>
-    ''' <param name="clsPara">ClsIDインスタンス</param>
-    ''' <param name="ctlPara">コントロールパラメータ</param>
-    ''' <param name="dtPara">設定ファイルデータテーブル</param>
+    ''' <param name="strScreenId">ClsIDインスタンス</param>
+    ''' <param name="ctlId">コントロールパラメータ</param>
+    ''' <param name="dtConf">設定ファイルデータテーブル</param>
     ''' <remarks>(create:)</remarks>
-    Public Function SetCtlProp(ByVal clsPara As String, ByVal ctlPara As System.Windows.Forms.Control, _
-                               ByVal dtPara As DataTable) As Boolean
+    Public Function SetCtlProp(ByVal strScreenId As String, ByVal ctlId As System.Windows.Forms.Control, _
+                               ByVal dtConf As DataTable) As Boolean
         ' The class and control names go inside quoted filter literals, so they must not contain a
         ' single quote, or Select rejects the expression.
         Dim strWhere As String
@@ -379,12 +387,12 @@ Public Class ClsITZ09E
 
         'センテンス生成
         '区分
-        strWhere = "Key1 = '" & clsPara & "' and "
+        strWhere = "Key1 = '" & strScreenId & "' and "
         'ID
-        strWhere = strWhere & "Key2 = '" & ctlPara.Name & "'"
+        strWhere = strWhere & "Key2 = '" & ctlId.Name & "'"
 
         'レコード取得
-        drPara = dtPara.Select(strWhere)
+        drPara = dtConf.Select(strWhere)
         ' objPara is late-bound under Option Strict Off, so members such as CHECKED or MAXLENGTH
         ' are looked up at run time on whatever control is passed.
         Dim objPara As Object
@@ -402,42 +410,42 @@ Public Class ClsITZ09E
 
                     '使用可否
                     Case "ENABLED"
-                        ctlPara.Enabled = drPara(i)("Value")
+                        ctlId.Enabled = drPara(i)("Value")
 
                         'テキスト
                     Case "TEXT"
                         If IsDBNull(drPara(i)("Value")) = True Then
-                            ctlPara.Text = ""
+                            ctlId.Text = ""
                         Else
-                            ctlPara.Text = drPara(i)("Value")
+                            ctlId.Text = drPara(i)("Value")
                         End If
 
                         '表示可否
                     Case "VISIBLE"
-                        ctlPara.Visible = drPara(i)("Value")
+                        ctlId.Visible = drPara(i)("Value")
 
                         'チェックボックス
                     Case "CHECKED"
-                        objPara = ctlPara
+                        objPara = ctlId
                         objPara.CHECKED = CBool(drPara(i)("VALUE"))
 
                         '数値内小数点以下有効桁
                     Case "DECIMALPLACE"
-                        objPara = ctlPara
+                        objPara = ctlId
                         objPara.decimalplace = CInt(drPara(i)("VALUE"))
 
                         'ﾌｫｰﾏｯﾄ
                     Case "FORMATTEXT"
-                        objPara = ctlPara
+                        objPara = ctlId
                         objPara.FORMATTEXT = drPara(i)("VALUE")
 
                         'IMEMODE
                     Case "IMEMODE"
-                        ctlPara.ImeMode = CInt(drPara(i)("VALUE"))
+                        ctlId.ImeMode = CInt(drPara(i)("VALUE"))
 
                         '入力可能長
                     Case "MAXLENGTH"
-                        objPara = ctlPara
+                        objPara = ctlId
                         objPara.MAXLENGTH = drPara(i)("VALUE")
 
                 End Select
@@ -538,12 +546,12 @@ Public Class ClsITZ09E
     End Function
 
     ''' <summary>フォーム環境情報セットメソッド（フォーム用）</summary>
-    ''' <param name="clsPara">ClsIDインスタンス</param>
-    ''' <param name="frmPara">フォームパラメータ</param>
-    ''' <param name="dtPara">設定ファイルデータテーブル</param>
+    ''' <param name="strScreenId">ClsIDインスタンス</param>
+    ''' <param name="frmId">フォームパラメータ</param>
+    ''' <param name="dtConf">設定ファイルデータテーブル</param>
     ''' <remarks>(create:)</remarks>
-    Public Function SetFrmProp(ByVal clsPara As String, ByVal frmPara As Object, _
-                               ByVal dtPara As DataTable) As Boolean
+    Public Function SetFrmProp(ByVal strScreenId As String, ByVal frmId As Object, _
+                               ByVal dtConf As DataTable) As Boolean
         ' Rows are picked by KUBUN = 'FORM', and Key2, not Key3, names the property. There is no
         ' Try around the loop, so a bad ENABLED value throws out of this method.
         Dim strWhere As String
@@ -555,7 +563,7 @@ Public Class ClsITZ09E
         strWhere = "KUBUN = 'FORM'"
 
         'レコード取得
-        drPara = dtPara.Select(strWhere)
+        drPara = dtConf.Select(strWhere)
         For i = drPara.GetLowerBound(0) To drPara.GetUpperBound(0)
 
             'プロパティ解析
@@ -564,7 +572,7 @@ Public Class ClsITZ09E
             'プロパティ別にセット
             Select Case strType
                 Case "ENABLED"
-                    CType(frmPara, System.Windows.Forms.Form).Enabled = drPara(i)("Value")
+                    CType(frmId, System.Windows.Forms.Form).Enabled = drPara(i)("Value")
                 Case "TEXT"
                     ' strWhere is reused as the title buffer. The title is Value & "(" & chain
                     ' name & ") " & vendor name; for example, "Menu", "C1" and "V1" give "Menu(C1)
@@ -583,7 +591,7 @@ Public Class ClsITZ09E
                     Catch ex As Exception    '2012/06/08 障害報告No.0515 追加（番号②）
                     End Try
 
-                    CType(frmPara, System.Windows.Forms.Form).Text = strWhere
+                    CType(frmId, System.Windows.Forms.Form).Text = strWhere
             End Select
         Next
         SetFrmProp = True
@@ -641,30 +649,30 @@ Public Class ClsITZ09E
     End Function
 
     ''' <summary>環境情報選択構文生成メソッド(種類, Key1, Key2による選択)</summary>
-    ''' <param name="strKubun">設定種類</param>
-    ''' <param name="strKey1">キー１</param>
-    ''' <param name="strKey2">キー２</param>
-    ''' <param name="dtPara">設定ファイルデータテーブル</param>
-    ''' <param name="drPara">環境設定データ行</param>
+    ''' <param name="strConfigKind">設定種類</param>
+    ''' <param name="strScreen">キー１</param>
+    ''' <param name="strEntryID">キー２</param>
+    ''' <param name="dtConf">設定ファイルデータテーブル</param>
+    ''' <param name="drAry">環境設定データ行</param>
     ''' <remarks>(create:)</remarks>
-    Public Function GetConfInfo(ByVal strKubun As String, ByVal strKey1 As String, _
-                                ByVal strKey2 As String, ByVal dtPara As DataTable, _
-                                ByRef drPara As DataRow()) As Boolean
+    Public Function GetConfInfo(ByVal strConfigKind As String, ByVal strScreen As String, _
+                                ByVal strEntryID As String, ByVal dtConf As DataTable, _
+                                ByRef drAry As DataRow()) As Boolean
         Dim strWhere As String
 
         '検索文字列生成
         '区分
         strWhere = ""
-        strWhere = strWhere & "Kubun = '" & strKubun & "' and "
+        strWhere = strWhere & "Kubun = '" & strConfigKind & "' and "
         'Key1
-        strWhere = strWhere & "Key1 = '" & strKey1 & "' and "
+        strWhere = strWhere & "Key1 = '" & strScreen & "' and "
 
         'Key2
-        strWhere = strWhere & "Key2 = '" & strKey2 & "'"
+        strWhere = strWhere & "Key2 = '" & strEntryID & "'"
 
         'レコード取得
-        drPara = dtPara.Select(strWhere)
-        If drPara.Length = 0 Then
+        drAry = dtConf.Select(strWhere)
+        If drAry.Length = 0 Then
             Return False
         Else
             Return True

@@ -4,6 +4,15 @@
 ''' </summary>
 Public Class ClsITZ09F
 
+  ' 操作履歴のレベル(WriteOPHistory の第1引数)。開始・終了は他の画面と同じ 2
+  Public Enum OpeKbn
+    StartProcess = 2
+    EndProcess = 2
+  End Enum
+  Public Enum strOPE_PRG_KBN
+    STR_OPE_PRG_KBN_START = 2
+  End Enum
+
   Private objITZ09D As ClsITZ09D
   Private objITZ09E As ClsITZ09E
   Private objITZ09B As ClsITZ09B
@@ -13,13 +22,13 @@ Public Class ClsITZ09F
     objITZ09B = objDate
   End Sub
 
-  Public Function WriteOPHistory(ByVal intLevel As Integer, _
-                                 ByVal strSyaCD As String, _
-                                 ByVal strSyaNM As String, _
-                                 ByVal strToriCD As String, _
-                                 ByVal strToriNM As String, _
-                                 ByVal strOPName As String, _
-                                 ByVal strOPMessage As String) As Boolean
+  Public Function WriteOPHistory(ByVal nFinalStatusKBN As Integer, _
+                                 ByVal Cd1 As String, _
+                                 ByVal Cd2 As String, _
+                                 ByVal Cd3 As String, _
+                                 ByVal Cd4 As String, _
+                                 ByVal strDispName As String, _
+                                 ByVal strOPDetails As String) As Boolean
     Dim strSQL As String
     Dim dsiRow As DataRow()
     Dim intLev As Integer
@@ -40,12 +49,12 @@ Public Class ClsITZ09F
     Select Case intLev
 
       Case 1
-        If intLevel <> 1 Then
+        If nFinalStatusKBN <> 1 Then
           Return True
         End If
 
       Case 2
-        If intLevel <> 1 And intLevel <> 2 Then
+        If nFinalStatusKBN <> 1 And nFinalStatusKBN <> 2 Then
           Return True
         End If
 
@@ -68,12 +77,12 @@ Public Class ClsITZ09F
     strSQL &= "VALUES(" & vbCrLf
     strSQL &= "'" & strDateTime & "'," & vbCrLf
     ' Doubling single quotes keeps each value inside its quoted SQL literal.
-    strSQL &= "'" & Replace(strSyaCD, "'", "''") & "'," & vbCrLf
-    strSQL &= "'" & Replace(strSyaNM, "'", "''") & "'," & vbCrLf
-    strSQL &= "'" & Replace(strToriCD, "'", "''") & "'," & vbCrLf
-    strSQL &= "'" & Replace(strToriNM, "'", "''") & "'," & vbCrLf
-    strSQL &= "'" & Replace(strOPName, "'", "''") & "'," & vbCrLf
-    strSQL &= "'" & Replace(strOPMessage, "'", "''") & "')"
+    strSQL &= "'" & Replace(Cd1, "'", "''") & "'," & vbCrLf
+    strSQL &= "'" & Replace(Cd2, "'", "''") & "'," & vbCrLf
+    strSQL &= "'" & Replace(Cd3, "'", "''") & "'," & vbCrLf
+    strSQL &= "'" & Replace(Cd4, "'", "''") & "'," & vbCrLf
+    strSQL &= "'" & Replace(strDispName, "'", "''") & "'," & vbCrLf
+    strSQL &= "'" & Replace(strOPDetails, "'", "''") & "')"
 
 
     blnRet = objITZ09D.BeginTrans

@@ -42,7 +42,7 @@ Partial Public Class ClsITZ09H
         ' then rebuilt through GetSeireki so strTime keeps a slash-separated date for CDate below.
         If Format(DateTime.Now, "yyyy").Length < 4 Then
             ' 和暦の場合
-            strTime = EditDateSrash(GetSeireki(Format(DateTime.Now, "yyMMdd"), p_dsiTeranConf.Tables(0))) & " " & Format(DateTime.Now, "HH:mm:ss")
+            strTime = ITZ09B.EditDateSrash(ITZ09B.GetSeireki(Format(DateTime.Now, "yyMMdd"), ITZ09E.p_dsiTeranConf.Tables(0))) & " " & Format(DateTime.Now, "HH:mm:ss")
         Else
             ' 西暦の場合
             strTime = Format(DateTime.Now, "yyyy/MM/dd HH:mm:ss")
@@ -83,15 +83,15 @@ Partial Public Class ClsITZ09H
                 intPos = p.intPos   '開始文字位置
 
                 '開始位置と現在の文字列長を比較
-                If intPos > intIDTPOS And LenB(sStr) + 1 <= intIDTPOS Then
+                If intPos > intIDTPOS And ITZ09A.LenB(sStr) + 1 <= intIDTPOS Then
                     'データレコード識別
-                    RPadB(sStr, intPos - 1)
+                    ITZ09A.RPadB(sStr, intPos - 1)
                     'データレコード識別
-                    sStr = sStr & RPadB(strIDENT, intIDTLEN)
+                    sStr = sStr & ITZ09A.RPadB(strIDENT, intIDTLEN)
                 End If
 
                 ' intPos is 1-based. Padding to intPos - 1 makes this field begin at byte intPos.
-                sStr = RPadB(sStr, intPos - 1) ' 文字列長をスペースでパディング
+                sStr = ITZ09A.RPadB(sStr, intPos - 1) ' 文字列長をスペースでパディング
 
                 '金額合計以外
                 If p.strBindCol = "KINKADOU" Then
@@ -304,7 +304,7 @@ Partial Public Class ClsITZ09H
                                     sStr = sStr & strIntVal
                                 Else
                                     strIntVal = CStr(inRow.Item("DNM_TANI"))
-                                    sStr = sStr & LeftB(RPadB(strIntVal, intLen), intLen)
+                                    sStr = sStr & ITZ09A.LeftB(ITZ09A.RPadB(strIntVal, intLen), intLen)
                                 End If
                             End If
                     End Select
@@ -462,11 +462,11 @@ Partial Public Class ClsITZ09H
                                         ' A blank N field is filled with full-width spaces and
                                         ' then cut to intLen bytes.
                                         strIntVal = strIntVal.PadRight(100, "　"c)
-                                        strIntVal = LeftB(strIntVal, p.intLen)
+                                        strIntVal = ITZ09A.LeftB(strIntVal, p.intLen)
                                     Else
                                         If Trim(strIntVal) = String.Empty Then
                                             strIntVal = strIntVal.PadRight(100, "　"c)
-                                            strIntVal = LeftB(strIntVal, p.intLen)
+                                            strIntVal = ITZ09A.LeftB(strIntVal, p.intLen)
                                         End If
                                     End If
                                 Case Is = "9"                  ' 符号無数値
@@ -507,7 +507,7 @@ Partial Public Class ClsITZ09H
 
                             ' Padding and then cutting makes this field occupy exactly intLen
                             ' bytes.
-                            sStr = sStr & LeftB(RPadB(strIntVal, intLen), intLen)
+                            sStr = sStr & ITZ09A.LeftB(ITZ09A.RPadB(strIntVal, intLen), intLen)
 
                         Case Is = "System.DateTime"                  ' 日付型
                             ' A null date is replaced by the run timestamp. LTIME and STIME read
@@ -542,13 +542,13 @@ Partial Public Class ClsITZ09H
                             End If
                             Select Case p.strType
                                 Case "X", "N"                  ' 英数字
-                                    strIntVal = RPadB(strIntVal, intLen)
+                                    strIntVal = ITZ09A.RPadB(strIntVal, intLen)
                                 Case Else
                                     ' Numeric date fields are zero-filled on the left to intLen
                                     ' bytes. Example: an 8-digit value in a 10-byte field gets two
                                     ' leading zeros.
                                     strIntVal = "00000000000000" & strIntVal
-                                    strIntVal = RightB(strIntVal, intLen)
+                                    strIntVal = ITZ09A.RightB(strIntVal, intLen)
                             End Select
                             sStr = sStr & strIntVal
                         Case Is = "System.Double"
@@ -707,13 +707,13 @@ Partial Public Class ClsITZ09H
                             ' two digits.
                             Select Case p.strFormat
                                 Case Is = "LYMD"               ' 西暦年月日
-                                    strIntVal = LeftB(strIntVal, 8)
+                                    strIntVal = ITZ09A.LeftB(strIntVal, 8)
                                 Case Is = "SYMD"               ' 和暦年月日
-                                    strIntVal = MidB(strIntVal, 3, 6)
+                                    strIntVal = ITZ09A.MidB(strIntVal, 3, 6)
                                 Case Is = "LTIME"
-                                    strIntVal = LeftB(strIntVal, 6)   ' 時分秒
+                                    strIntVal = ITZ09A.LeftB(strIntVal, 6)   ' 時分秒
                                 Case Is = "STIME"
-                                    strIntVal = LeftB(strIntVal, 4)     ' 時分
+                                    strIntVal = ITZ09A.LeftB(strIntVal, 4)     ' 時分
                             End Select
 
                             '符号付数値はここで符号追加
@@ -753,33 +753,33 @@ Partial Public Class ClsITZ09H
                                     strIntVal = p.strStatic
                                 End If
                                 strIntVal = strIntVal.PadRight(100)
-                                strIntVal = LeftB(strIntVal, p.intLen)
+                                strIntVal = ITZ09A.LeftB(strIntVal, p.intLen)
                             Case Is = "N"                   ' 英数字項目(半角)
                                 If p.strStatic <> String.Empty Then
                                     strIntVal = p.strStatic
                                 End If
                                 strIntVal = strIntVal.PadRight(100, "　"c)
-                                strIntVal = LeftB(strIntVal, p.intLen)
+                                strIntVal = ITZ09A.LeftB(strIntVal, p.intLen)
                             Case Is = "9"                   ' 符号無数値
                                 If p.strStatic <> String.Empty Then
                                     strIntVal = p.strStatic
                                 End If
                                 strIntVal = strIntVal.PadLeft(100, "0"c)
-                                strIntVal = RightB(strIntVal, p.intLen)
+                                strIntVal = ITZ09A.RightB(strIntVal, p.intLen)
                             Case Is = "S9"                  ' 符号付数値（項目前）
                                 If p.strStatic <> String.Empty Then
-                                    strIntVal = MidB(p.strStatic, 2, 0)
-                                    strSttntVal = LeftB(p.strStatic, 1)
+                                    strIntVal = ITZ09A.MidB(p.strStatic, 2, 0)
+                                    strSttntVal = ITZ09A.LeftB(p.strStatic, 1)
                                 End If
                                 strIntVal = strIntVal.PadLeft(100, "0"c)
-                                strIntVal = strSttntVal & RightB(strIntVal, p.intLen - 1)
+                                strIntVal = strSttntVal & ITZ09A.RightB(strIntVal, p.intLen - 1)
                             Case Is = "9S"                  ' 符号付数値（項目後）
                                 If p.strStatic <> String.Empty Then
-                                    strIntVal = MidB(p.strStatic, 1, LenB(p.strStatic) - 1)
-                                    strSttntVal = RightB(p.strStatic, 1)
+                                    strIntVal = ITZ09A.MidB(p.strStatic, 1, ITZ09A.LenB(p.strStatic) - 1)
+                                    strSttntVal = ITZ09A.RightB(p.strStatic, 1)
                                 End If
                                 strIntVal = strIntVal.PadLeft(100, "0"c) & strSttntVal
-                                strIntVal = RightB(strIntVal, p.intLen)
+                                strIntVal = ITZ09A.RightB(strIntVal, p.intLen)
                         End Select
                     ' Date-formatted fields that fail fall back to the run timestamp held in
                     ' strTime.
@@ -798,10 +798,10 @@ Partial Public Class ClsITZ09H
                 ' the left to intLen bytes.
                 Select Case p.strType
                     Case "X", "N"                  ' 英数字
-                        strIntVal = RPadB(strIntVal, intLen)
+                        strIntVal = ITZ09A.RPadB(strIntVal, intLen)
                     Case Else
                         strIntVal = "00000000000000" & strIntVal
-                        strIntVal = RightB(strIntVal, intLen)
+                        strIntVal = ITZ09A.RightB(strIntVal, intLen)
                 End Select
 
                 sStr = sStr & strIntVal
@@ -810,7 +810,7 @@ Partial Public Class ClsITZ09H
         Next
 
         ' Short records are padded with spaces to the fixed record length intRecLen.
-        sStr = RPadB(sStr, intRecLen)   ' レコード長までスペースで埋める
+        sStr = ITZ09A.RPadB(sStr, intRecLen)   ' レコード長までスペースで埋める
         otStr = sStr
         Return True
     End Function

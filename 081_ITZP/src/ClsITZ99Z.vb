@@ -25,6 +25,14 @@ Public Class ClsITZ99Z
     Public Const strVALDANIX As String = "VALDANIX"       'NSK起動
     Public Const strSTD As String = "STD"       '汎用起動
 
+    ' チェーンモード(p_intChainMod)の値。041 ClsITA061 の数値の分岐と同じ値
+    Public Enum ITZCompanyChainCode
+        c_ITZ99Z_HSK = 1
+        c_ITZ99Z_I_CHAIN_BAITO = 3
+        c_ITZ99Z_SOLVOFEN_HNP = 7
+        c_ITZ99Z_SSN = 9
+    End Enum
+
 #End Region
 
 #Region " 変数定義 "
@@ -426,7 +434,7 @@ Public Class ClsITZ99Z
     ' 　 : 　
     ' 戻値 : なし 
     ' ********************* 
-    Public Sub New(ByVal blnStatus As Boolean)
+    Public Sub New(Optional ByVal IsMDI As Boolean = False)
         Dim blnDBStatus As Boolean
         Dim strFilter As String
         Dim dtRowsData() As DataRow
@@ -480,7 +488,7 @@ Public Class ClsITZ99Z
         Dim dtConfRows() As DataRow         'DTDPATH取得用
 
         If blnDBStatus = False Then
-            blnStatus = blnDBStatus
+            IsMDI = blnDBStatus
             Exit Sub
         End If
 
@@ -516,7 +524,7 @@ Public Class ClsITZ99Z
         Me.p_ITZ09D = New ClsITZ09D(Me.p_strDBPath, blnDBStatus)
 
         If blnDBStatus = False Then
-            blnStatus = blnDBStatus
+            IsMDI = blnDBStatus
             Exit Sub
         End If
         Me.p_ITZ09D.ITZ99Z = Me

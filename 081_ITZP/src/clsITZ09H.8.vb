@@ -85,14 +85,14 @@ Partial Public Class ClsITZ09H
                 intPos = strColSet.intPos
 
                 '　（ターミナル：IDT項目）本項目に到達する手前かつ現在のファイル文字列長がIDT項目より小さい場合
-                If intPos > intIDTPOS And LenB(wkStr) + 1 <= intIDTPOS Then
-                    RPadB(wkStr, intPos - 1)    'ターミナル番号の前まで空白で桁合わせ
-                    wkStr += RPadB(strIDENT, intIDTLEN) 'ターミナル名称セット
+                If intPos > intIDTPOS And ITZ09A.LenB(wkStr) + 1 <= intIDTPOS Then
+                    ITZ09A.RPadB(wkStr, intPos - 1)    'ターミナル番号の前まで空白で桁合わせ
+                    wkStr += ITZ09A.RPadB(strIDENT, intIDTLEN) 'ターミナル名称セット
                 End If
 
                 ' Every field starts at position intPos, so the line is padded up to intPos - 1
                 ' before appending. Gaps in the layout become spaces.
-                wkStr = RPadB(wkStr, intPos - 1)    '桁合わせ
+                wkStr = ITZ09A.RPadB(wkStr, intPos - 1)    '桁合わせ
 
 
                 ' The branch is chosen by the column's data type, not by strType. strType then
@@ -237,10 +237,10 @@ Partial Public Class ClsITZ09H
                                 If IsDBNull(Trim(wkIntStr)) Then
                                     wkIntStr = wkIntStr.PadRight(100, "　")
 
-                                    wkIntStr = LeftB(wkIntStr, strColSet.intLen)
+                                    wkIntStr = ITZ09A.LeftB(wkIntStr, strColSet.intLen)
                                 Else
                                     wkIntStr = wkIntStr.PadRight(100, "　")
-                                    wkIntStr = LeftB(wkIntStr, strColSet.intLen)
+                                    wkIntStr = ITZ09A.LeftB(wkIntStr, strColSet.intLen)
                                 End If
 
                             Case "9"
@@ -294,7 +294,7 @@ Partial Public Class ClsITZ09H
 
                         ' Every string field is padded and then cut to exactly intLen, whatever
                         ' the steps above produced.
-                        wkStr += LeftB(RPadB(wkIntStr, intLen), intLen) 'ここで必ず編集長さに切る
+                        wkStr += ITZ09A.LeftB(ITZ09A.RPadB(wkIntStr, intLen), intLen) 'ここで必ず編集長さに切る
 
                     Case "System.DateTime" '日付
                         ' A null date is filled from the run timestamp. WYMD is only converted to
@@ -337,10 +337,10 @@ Partial Public Class ClsITZ09H
 
                         'データ部編集
                         If strColSet.strType = "X" Or strColSet.strType = "N" Then
-                            wkIntStr = RPadB(wkIntStr, intLen)
+                            wkIntStr = ITZ09A.RPadB(wkIntStr, intLen)
                         Else
                             wkIntStr = "00000000000000" & wkIntStr
-                            wkIntStr = RightB(wkIntStr, intLen)
+                            wkIntStr = ITZ09A.RightB(wkIntStr, intLen)
                         End If
                         wkStr += wkIntStr
 
@@ -550,15 +550,15 @@ Partial Public Class ClsITZ09H
                         ' an 8-digit value yields its last six digits.
                         Select Case strColSet.strFormat 'フォーマット
                             Case "LYMD"
-                                wkIntStr = LeftB(wkIntStr, 8)
+                                wkIntStr = ITZ09A.LeftB(wkIntStr, 8)
                             Case "SYMD"
-                                wkIntStr = MidB(wkIntStr, 3, 6)
+                                wkIntStr = ITZ09A.MidB(wkIntStr, 3, 6)
                             Case "LTIME"
-                                wkIntStr = LeftB(wkIntStr, 6)
+                                wkIntStr = ITZ09A.LeftB(wkIntStr, 6)
                             Case "STIME"
-                                wkIntStr = LeftB(wkIntStr, 4)
+                                wkIntStr = ITZ09A.LeftB(wkIntStr, 4)
                             Case "WYMD"
-                                wkIntStr = ITZ09B.GetWareki(LeftB(wkIntStr, 8), ITZ09E.p_dsiTeranConf.Tables(0))
+                                wkIntStr = ITZ09B.GetWareki(ITZ09A.LeftB(wkIntStr, 8), ITZ09E.p_dsiTeranConf.Tables(0))
                         End Select
 
                         Select Case strColSet.strType
@@ -867,7 +867,7 @@ Partial Public Class ClsITZ09H
                                 ' "X" fields are filled with half-width spaces, while "N" fields
                                 ' below use full-width spaces.
                                 wkIntStr = wkIntStr.PadRight(100)
-                                wkIntStr = LeftB(wkIntStr, strColSet.intLen)
+                                wkIntStr = ITZ09A.LeftB(wkIntStr, strColSet.intLen)
                             Case "N"
 
                                 If strColSet.strStatic <> String.Empty Then
@@ -895,7 +895,7 @@ Partial Public Class ClsITZ09H
                                         End Select
                                 End Select
                                 wkIntStr = wkIntStr.PadRight(100, "　")
-                                wkIntStr = LeftB(wkIntStr, strColSet.intLen)
+                                wkIntStr = ITZ09A.LeftB(wkIntStr, strColSet.intLen)
                             Case "9"
 
 
@@ -949,19 +949,19 @@ Partial Public Class ClsITZ09H
 
                                 ' Left-fill with zeros and keep the rightmost intLen characters.
                                 wkIntStr = wkIntStr.PadLeft(100, "0")
-                                wkIntStr = RightB(wkIntStr, strColSet.intLen)
+                                wkIntStr = ITZ09A.RightB(wkIntStr, strColSet.intLen)
 
                             Case "S9"
                                 '退避している項目の場合
                                 If strColSet.strStatic <> String.Empty Then
                                     ' The first character of strStatic is treated as the sign and
                                     ' placed before the last intLen - 1 characters.
-                                    wkIntStr = MidB(strColSet.strStatic, 2, 0) '2文字目から最後まで
-                                    wkKeiStr = LeftB(strColSet.strStatic, 1) '最初の一文字 
+                                    wkIntStr = ITZ09A.MidB(strColSet.strStatic, 2, 0) '2文字目から最後まで
+                                    wkKeiStr = ITZ09A.LeftB(strColSet.strStatic, 1) '最初の一文字 
                                 End If
 
                                 wkIntStr = wkIntStr.PadLeft(100, "0")
-                                wkIntStr = wkKeiStr & RightB(wkIntStr, strColSet.intLen - 1) 'KEIを左の最初において最後から引いた文字列を付加
+                                wkIntStr = wkKeiStr & ITZ09A.RightB(wkIntStr, strColSet.intLen - 1) 'KEIを左の最初において最後から引いた文字列を付加
 
                             Case "9S"
 
@@ -969,12 +969,12 @@ Partial Public Class ClsITZ09H
                                 If strColSet.strStatic <> String.Empty Then
                                     ' The last character of strStatic is treated as the sign and
                                     ' kept at the end of the field.
-                                    wkIntStr = MidB(strColSet.strStatic, 1, LenB(strColSet.strStatic) - 1) '最初からデータの最後から2文字目まで
-                                    wkKeiStr = RightB(strColSet.strStatic, 1) 'データの最後の文字
+                                    wkIntStr = ITZ09A.MidB(strColSet.strStatic, 1, ITZ09A.LenB(strColSet.strStatic) - 1) '最初からデータの最後から2文字目まで
+                                    wkKeiStr = ITZ09A.RightB(strColSet.strStatic, 1) 'データの最後の文字
                                 End If
 
                                 wkIntStr = wkIntStr.PadLeft(100, "0") & wkKeiStr '最初から引いた文字列の右側に最後の文字を追加
-                                wkIntStr = RightB(wkIntStr, strColSet.intLen)
+                                wkIntStr = ITZ09A.RightB(wkIntStr, strColSet.intLen)
                         End Select
 
                     Case "LYMD" 'フォーマット
@@ -993,10 +993,10 @@ Partial Public Class ClsITZ09H
                 ' An empty value becomes intLen spaces for "X" and "N", and zeros for other types.
                 ' Example: an empty 4-wide "9" field gives "0000".
                 If strColSet.strType = "X" Or strColSet.strType = "N" Then
-                    wkIntStr = RPadB(wkIntStr, intLen)
+                    wkIntStr = ITZ09A.RPadB(wkIntStr, intLen)
                 Else
                     wkIntStr = "00000000000000" & wkIntStr
-                    wkIntStr = RightB(wkIntStr, intLen)
+                    wkIntStr = ITZ09A.RightB(wkIntStr, intLen)
                 End If
                 wkStr += wkIntStr
 
@@ -1004,7 +1004,7 @@ Partial Public Class ClsITZ09H
         Next
 
         ' The finished line is padded to the fixed record length intRecLen.
-        wkStr = RPadB(wkStr, intRecLen)
+        wkStr = ITZ09A.RPadB(wkStr, intRecLen)
         otStr = wkStr
         Return True
     End Function

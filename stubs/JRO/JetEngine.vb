@@ -1,0 +1,37 @@
+' Stand-in for the COM library JRO (Jet Replication Objects): JetEngine.CompactDatabase, the member that
+' 081_ITZP ClsITZ09D.CompactMDB calls (also 039). The .mdb here is the SQLite file of the OleDb
+' stand-in (stubs/), so compacting copies the source to the destination and runs VACUUM on the copy.
+Imports System.IO
+Imports System.Text.RegularExpressions
+
+Public Interface JetEngine
+    Sub CompactDatabase(ByVal SourceConnection As String, ByVal Destconnection As String)
+End Interface
+
+<System.Runtime.InteropServices.ProgId("JRO.JetEngine")>
+Public Class JetEngineClass
+    Implements JetEngine
+
+    ' 接続文字列の Data Source を取り出す
+    Private Shared Function DataSource(ByVal strConn As String) As String
+        Dim m As Match = Regex.Match(strConn, "Data Source\s*=\s*(""[^""]*""|[^;]*)", RegexOptions.IgnoreCase)
+        If Not m.Success Then Throw New ArgumentException("Data Source がありません: " & strConn)
+        Return m.Groups(1).Value.Trim().Trim(""""c)
+    End Function
+
+    Public Sub CompactDatabase(ByVal SourceConnection As String, ByVal Destconnection As String) Implements JetEngine.CompactDatabase
+        Dim strSrc As String = DataSource(SourceConnection)
+        Dim strDst As String = DataSource(Destconnection)
+        If Not File.Exists(strSrc) Then Throw New FileNotFoundException("データベースがありません", strSrc)
+        ' Jet と同じく、出力先が既にあれば失敗する
+        If File.Exists(strDst) Then Throw New IOException("出力先のデータベースが既にあります: " & strDst)
+        File.Copy(strSrc, strDst)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strDst)
+            con.Open()
+            Using cmd = con.CreateCommand()
+                cmd.CommandText = "VACUUM"
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+End Class
