@@ -892,6 +892,11 @@ namespace IT2ProcessCtl
                 {
                     return;
                 }
+                // USER32 は Windows のみ（Mono の Linux では前面化しない）
+                if (Environment.OSVersion.Platform != PlatformID.Win32NT)
+                {
+                    return;
+                }
 
                 // 指定したプロセスのウィンドウを通常の表示に復元（最小化されている場合）
                 ShowWindow(process[0].MainWindowHandle, SW_NORMAL);

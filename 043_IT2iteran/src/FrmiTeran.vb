@@ -309,7 +309,7 @@ Partial Public Class FrmiTeran
         Try
             Me.LPsubMenueHide()
 
-            Dim objProcessCtl As New clsProcessCtl
+            Dim objProcessCtl As New IT2ProcessCtl.clsProcessCtl
 
             '表示画面を閉じる
             Me.Hide()
@@ -340,7 +340,7 @@ Partial Public Class FrmiTeran
         Try
             Me.LPsubMenueHide()
 
-            Dim objProcessCtl As New clsProcessCtl
+            Dim objProcessCtl As New IT2ProcessCtl.clsProcessCtl
 
             '表示画面を閉じる
             Me.Hide()
@@ -889,7 +889,7 @@ Partial Public Class FrmiTeran
             Dim blnFirstChk As Boolean = True
             Dim objClsGeneralXml As clsGeneralXml
             Dim objClsShareInfo As IT2ShareInfo.clsShareInfo
-            Dim objFrmDBMaintenance As NorlaTix.frmDBMaintenance
+            Dim objFrmDBMaintenance As Object     'NorlaTix.frmDBMaintenance（bin2 の NorlaTix.dll）
 
             Dim objClsCheckPointXml As New ClsCheckPointXml(confPath)
 
@@ -923,7 +923,7 @@ Partial Public Class FrmiTeran
                             Me.NewSystem.setChainCode(chainCode)
                             objClsShareInfo = Me.NewSystem.info
 
-                            objFrmDBMaintenance = New NorlaTix.frmDBMaintenance(objClsShareInfo)
+                            objFrmDBMaintenance = Activator.CreateInstance(Type.GetType("NorlaTix.frmDBMaintenance, NorlaTix", True), objClsShareInfo)
 
                             '自動データ削除実行確認
                             'データ保有期間の項目値取得

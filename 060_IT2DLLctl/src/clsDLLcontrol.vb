@@ -1,0 +1,83 @@
+Imports System.IO
+
+''' <summary>
+''' メニュー番号（sysconf MENU_BUTTON の BUTTON_CLASSID、extraMenuStart の番号）の画面を開く。
+''' 画面は New(info)（無ければ New()）で作り、CHAIN_BMS_SYSTEM = 7 なら V7 画面を使う。
+''' モーダルで開き、閉じるまで戻らない。
+''' </summary>
+Public Class clsDLLcontrol
+
+    Private info As IT2ShareInfo.clsShareInfo
+
+    ''' <summary>
+    ''' 番号, 画面, V7 画面（"名前空間.クラス, アセンブリ"。アセンブリは bin2 の dll、空欄は画面を使う）。
+    ''' 画面の部品がビルドに入ったら、ここに一行足す。見つからない番号は「提供されていません」。
+    ''' </summary>
+    Public Shared ReadOnly MenuTable As String(,) = {
+        {"1", "PrivoLia.frmInputBase, PrivoLia", "PrivoLia.FrmV7InputBase, PrivoLia"},
+        {"2", "PrivoLia.frmOutputBase, PrivoLia", "PrivoLia.FrmV7OutputBase, PrivoLia"},
+        {"3", "LorveTo.FrmV7SubMenuREC, LorveTo", ""},
+        {"4", "LorveTo.FrmV7SubMenuSHR, LorveTo", ""},
+        {"5", "GalnoVex.FrmReceiveList, GalnoVex", ""},
+        {"11", "NorlaTix.frmEnvironment, NorlaTix", ""},
+        {"12", "NorlaTix.frmDBMaintenance, NorlaTix", ""},
+        {"52", "IT2MasterManage.FrmV7SellerMaster, IT2MasterManage", ""},
+        {"53", "", ""},
+        {"55", "IT2SetupWizard.frmMainWizard, IT2SetupWizard", ""},
+        {"93", "CaltaLin.FrmSupport, CaltaLin", "CaltaLin.FrmV7Support, CaltaLin"}}
+
+    Public Const MENU_ALL_HISTORY As Integer = 92
+
+    Public Sub New(ByVal paraInfo As IT2ShareInfo.clsShareInfo)
+        info = paraInfo
+    End Sub
+
+    ''' <summary>番号の画面をモーダルで開く。閉じたら戻る。</summary>
+    Public Sub MainMenuStartDll(ByVal id As Object)
+        Dim frm As Form = getMenuForm(CInt(id))
+        If frm Is Nothing Then
+            MsgBox("この機能は提供されていません", MsgBoxStyle.Information, "quateRen/AE")
+            Exit Sub
+        End If
+        Try
+            frm.ShowDialog()
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>番号の画面を作る。部品が無い番号は Nothing。</summary>
+    Public Function getMenuForm(ByVal menuNo As Integer) As Form
+        '全履歴照会（全チェーン）
+        If menuNo = MENU_ALL_HISTORY Then
+            If info.CHAIN_BMS_SYSTEM = 7 Then
+                Return New IT2History.FrmV7History(info.DBECTL, info.HISTORY_DBCTL_OBJECT, info.CHAIN_CODE, info.DIR_XML)
+            End If
+            Return New IT2History.frmHistory(info.DBECTL, info.HISTORY_DBCTL_OBJECT, info.CHAIN_CODE, info.DIR_XML)
+        End If
+        Dim t As Type = getMenuType(menuNo)
+        If t Is Nothing Then Return Nothing
+        If t.GetConstructor(New Type() {GetType(IT2ShareInfo.clsShareInfo).MakeByRefType()}) Is Nothing Then
+            Return CType(Activator.CreateInstance(t), Form)
+        End If
+        Return CType(Activator.CreateInstance(t, New Object() {info}), Form)
+    End Function
+
+    ''' <summary>番号の画面クラス（V7 の選択込み）。表に無い、または部品が無い番号は Nothing。</summary>
+    Public Function getMenuType(ByVal menuNo As Integer) As Type
+        For i As Integer = 0 To MenuTable.GetUpperBound(0)
+            If MenuTable(i, 0) = CStr(menuNo) Then
+                Dim name As String = MenuTable(i, 1)
+                If info.CHAIN_BMS_SYSTEM = 7 AndAlso MenuTable(i, 2) <> "" Then name = MenuTable(i, 2)
+                If name = "" Then Return Nothing
+                Try
+                    Return Type.GetType(name, False)
+                Catch ex As FileNotFoundException
+                    Return Nothing
+                End Try
+            End If
+        Next
+        Return Nothing
+    End Function
+
+End Class
