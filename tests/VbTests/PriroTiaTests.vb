@@ -5,7 +5,7 @@ Imports Xunit
 Public Class PriroTiaTests
     Implements IDisposable
 
-    Private ReadOnly root As String = "SOFTWARE\T1TEST\" & Guid.NewGuid.ToString("N")
+    Private ReadOnly root As String = "SOFTWARE\T1TEST_" & Guid.NewGuid.ToString("N")
     Private ReadOnly lic As New PriroTia.clsLicenseCheck(root)
 
     Public Sub Dispose() Implements IDisposable.Dispose
