@@ -25,7 +25,10 @@ namespace Privano.Neo
 			JXC             = 0x02,                 // 受払作成機能
 			EMS             = 0x03,                 // 機器管理機能
 			ZGN             = 0x04,                 // ゼネコンメニュー表示機能
-            ANY             = 0x08                  // 職種に関係なく機能させる
+            ANY             = 0x08,                 // 職種に関係なく機能させる
+            // 他の部が使う名前（同じ機能を指す）
+            JxClient = JXC, AfpCommInfo = JXC, Advanced = Base, Flow = Base, AFP = Base, Setting = Base,
+            TemplateCreate = Base, Zengin = ZGN, ZenginClient = ZGN
 		}
 		public enum FunctionControl
 		{
@@ -605,7 +608,7 @@ namespace Privano.Neo
 				}
                 
                 //OSチェック
-				string myos = Utility.GetPlatform().ToUpper();//"WINDOWS XP"
+				string myos = LicenseUtility.Utility.GetPlatform().ToUpper();//"WINDOWS XP"
 				bool IsServer = false;
 				if (myos.Contains("SERVER"))
 				{
@@ -698,7 +701,7 @@ namespace Privano.Neo
 				// serial is the delivery form, and "C" is refused on a server OS.
 				if (SerialNo.Length>0)
 				{
-					string myos = Utility.GetPlatform().ToUpper();//"WINDOWS XP", "SERVER2008" etc.
+					string myos = LicenseUtility.Utility.GetPlatform().ToUpper();//"WINDOWS XP", "SERVER2008" etc.
 					bool IsServer = false;
 					if (myos.Contains("SERVER"))
 					{

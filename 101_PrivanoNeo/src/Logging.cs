@@ -388,7 +388,13 @@ namespace Privano.Neo
             Info,
             Warn,
             Error,
-            Fatal
+            Fatal,
+            // 他の部が使う名前（同じ状態を指す）
+            INFO = Info, Information = Info, LogStatusInfo = Info, OK = Info, Normal = Info, START = Info, 情報 = Info,
+            WARN = Warn, Warning = Warn, LogStatusWarn = Warn, Abort = Warn, 警告 = Warn,
+            ERROR = Error, Failed = Error, Failure = Error, FAIL = Error, NG = Error, Exception = Error,
+            OperationFail = Error, OperationFailed = Error, NotPermitted = Error, LogStatusError = Error, 失敗 = Error, エラー = Error,
+            FATAL = Fatal, LogStatusFatal = Fatal
         }
 
         /// <summary>

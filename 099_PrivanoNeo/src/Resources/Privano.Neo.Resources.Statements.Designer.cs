@@ -8,7 +8,7 @@ namespace Privano.Neo.Resources {
     // ResGen を実行し直すか、または VS プロジェクトをビルドし直します。
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0")]
     [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
-    internal class Statements {
+    internal partial class Statements {
         
         private static global::System.Resources.ResourceManager resourceMan;
         

@@ -1,0 +1,396 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Text;
+using System.Windows.Forms;
+using System.Xml.Linq;
+
+namespace Privano.Neo
+{
+    /// <summary>
+    /// NEO 共通クラス（初版に無かったため呼び出し側から書き起こし）。
+    /// システム設定 System.settings（&lt;settings&gt;&lt;setting name="キー"&gt;値&lt;/setting&gt;...）、
+    /// メッセージ表、フォルダ/ファイル確認、値変換、各部が使う列挙を持ちます。
+    /// </summary>
+    public class Common
+    {
+        #region 列挙
+        public enum SendOrReceive { Send, Receive, BoxReceive, Document, Unknow, Box, SEND, RECEIVE, RECV, send, receive }
+        public enum ResultCode { Success, Skip, Warn, Error, Failure, Fatal, BackupError, DecompressError }
+        public enum ErrorLevel { None, Warn, Failure, Critical, Error, Fatal, SystemError }
+        public enum ReturnCode
+        {
+            Success = 0, NormalTermination = 0, Warning = 1, Warn = 1, NormalTerminationWithUntreated = 2,
+            Cancelled = 3, Canceled = 3, Duplicated = 4, Skip = 5, Terminated = 6, Failure = 7,
+            ReadOutRetryOverFileNotFound = 8, ErrorWithDetailOfPCCommunication = 9, UserProgramTimeout = 10,
+            NeoError = 11, UnhandledError = 99
+        }
+        public enum ProxyMode { None, ProxySetting, DefaultProxy, JLIPS }
+        public enum BackupFileNameType { Normal, OldStyle, NewStyle, TypeA, TypeB, TypeC }
+        public enum MakeReceiveFileMode { Normal, Console, GUI, SaveOverWrite, SequentialNumberGiving }
+        public enum IsDecompress { Off = 0, No = 0, On = 1 }
+        public enum IsDuplicateExitCode { Off = 0, zero = 0, On = 1 }
+        public enum ExclusiveControl { Wait, NotWait }
+        public enum Protocol
+        {
+            JX, JXC, ZGN, FTP, AFP, Afp, Jx, Jxc, J, Zgn, Z, ZG, Zt, ZENGIN, Zenginbasic, NEOZGN,
+            ASNX, Aws, EDI, FC, Generic, IL, JCA, Jediam, KTF, SC, SFTP, SOAPCOM, TML, Webdav, cFAX
+        }
+        /// <summary>受信情報ファイル(CSV)の列。並びが列の順になります。</summary>
+        public enum ReceiveInformationDatColumns
+        {
+            BackupFile, Partner, File, SendOrReceive, Format, DocumentType, SelfSpecification, SelfUri,
+            PartnerSpecification, PartnerUri, LastTransmissionDate, JxMessageID, IsMessageIDDoubly, Suffix
+        }
+        /// <summary>FormatDateTime の書式の種類。</summary>
+        public enum StatementsType
+        {
+            DateTime, Date, date, DateTimes, YMDHMS, YMDHmsSSSDIGIT, HyphenYMD, YyyyMM, CSV, Execution,
+            Fileset, Operation, ResultFormat, ResultWriting, Sql, Start
+        }
+        public enum BoxType { INPUT, BoxName, Flow, All }
+        /// <summary>ライセンス種別（0 = 製品版、1 = 試用版）。</summary>
+        public enum LicenseType { ProductMode = 0, FreeMode = 1, DemoMode = 2 }
+        public enum FlowType
+        {
+            Empty, Normal, Send, Receive, SendAndReceive, Any, CommFlow, ContinuousReceive, Flow, Mod,
+            ReceiveFlow, SendFlow, SendReceiveFlow, _DummyFlowType
+        }
+        public enum IconType
+        {
+            None, Root, RootJX, RootZGN, JXTreeRoot, ZgnTreeRoot, User, Flow, Schedule, FileMonitor, SendFile,
+            ReceiveFile, RevFile, EmptyFile, NoFile, Receive, Send, System, Afp, DependenceF, FileReceiveRequest,
+            FileSendRequest, FlowBox, FlowF, FlowReceiveFile, FlowSendFile, JXUser, NeoUser, NeoZengin, NoUser,
+            ScheduleC, ScheduleSetting, TreeFEChi, TreeFFol, TreeFR, TreeFRC, TreeFRFol, TreeFRFolChi, TreeFS,
+            TreeFSFol, TreeSChi, TreeUChi, UserJXClientRoot, UserReceiveBox, UserReceiveFile, UserSendFile,
+            UserUnit, UserZgn, ZGNUser
+        }
+        /// <summary>設定画面をコマンドで開いたときの終了コード。</summary>
+        public enum GuiExitCodes
+        {
+            Success = 0, None = 0, Closed = 1, Warning = 2, Invalid = 3, Argument = 4, Duplicate = 5,
+            Unlicensed = 6, Expired = 7, Tampering = 8, Unknown = 9
+        }
+        public enum KeywordUser
+        {
+            User, Protcol, Comment, JXC_HostURL, JXC_SelfURI, JXC_UserURI, JXC_SelfSpecification,
+            JXC_UserSpecification, JXC_IsHttpBasicCertification, JXC_HttpUser, JXC_HttpPassword, JXC_ProxyMode,
+            JXC_ProxyServer, JXC_ProxyUser, JXC_ProxyPassword, JXC_IsSSLCertification, JXC_ClientCertificateType,
+            JXC_SSLCertificationFileName, JXC_SSLCertificationPassword, JXC_ErrorRetryCount,
+            JXC_ErrorRetryInterval, JXC_NoFileRetryCount, JXC_NoFileRetryInterval
+        }
+        public enum TransactionType { Normal, Flow, Protocol, User, USendFile, LSendFileOfFlow }
+        public enum WcfServices { Gui, Info, Service, NEOZGN_SERVER }
+        public enum OSVersion { Xp, Vista }
+        #endregion
+
+        /// <summary>クライアント証明書の種類（設定値）。</summary>
+        public static readonly List<string> ClientCertificateType = new List<string> { "PKCS12File", "HardwareToken" };
+        public const int ClientCertificateTypePKCS12File = 0;
+        public const int ClientCertificateTypePKCS = 0;
+
+        private const string SYSTEM_SETTINGS_FILE = "System.settings";
+        private const string MESSAGE_RESOURCE = "Privano.Neo.Resources.Message.xml";
+        private static Common _instance;
+        private static readonly object _lock = new object();
+        private static Dictionary<string, XElement> _messages;
+
+        private XDocument _systemSettings;
+        private DataTable _dataTableSystemSettings;
+
+        private Common()
+        {
+            MessageID = string.Empty;
+        }
+
+        /// <summary>唯一のインスタンスを返します。</summary>
+        public static Common GetInstance()
+        {
+            lock (_lock)
+            {
+                if (_instance == null) _instance = new Common();
+                return _instance;
+            }
+        }
+
+        #region パス
+        /// <summary>NEO の設置フォルダ（この DLL のあるフォルダ）。</summary>
+        public static string GetNeoRoot()
+        {
+            return Path.GetDirectoryName(typeof(Common).Assembly.Location);
+        }
+
+        /// <summary>設置フォルダ、または設置フォルダ内のファイル名のフルパスを返します。</summary>
+        public static string GetAssembly(string name)
+        {
+            return string.IsNullOrEmpty(name) ? GetNeoRoot() : Path.Combine(GetNeoRoot(), name);
+        }
+
+        public string ApplicationPath { get { return GetNeoRoot(); } }
+        public string MachineName { get { return Environment.MachineName; } }
+        public string SystemSettingPath { get { return Path.Combine(GetNeoRoot(), SYSTEM_SETTINGS_FILE); } }
+        #endregion
+
+        #region システム設定
+        /// <summary>System.settings を読み込みます。読めなければ false。</summary>
+        public bool GetSystemSettingsDocument()
+        {
+            try
+            {
+                _systemSettings = XDocument.Load(SystemSettingPath);
+                _dataTableSystemSettings = null;
+                return true;
+            }
+            catch (Exception)
+            {
+                _systemSettings = null;
+                return false;
+            }
+        }
+
+        private XDocument settingsDocument()
+        {
+            if (_systemSettings == null) GetSystemSettingsDocument();
+            return _systemSettings;
+        }
+
+        private IEnumerable<XElement> settingElements()
+        {
+            XDocument doc = settingsDocument();
+            return doc == null || doc.Root == null ? Enumerable.Empty<XElement>() : doc.Root.Elements("setting");
+        }
+
+        /// <summary>System.settings の値を返します。無いときは空文字。</summary>
+        public static string GetSystemSettings(string key)
+        {
+            XElement e = GetInstance().settingElements().FirstOrDefault(x => (string)x.Attribute("name") == key);
+            return e == null ? string.Empty : e.Value;
+        }
+
+        /// <summary>名前が prefix で始まる設定要素を返します（JXReceiveFileListItem1.. など）。</summary>
+        public static IEnumerable<XElement> GetSystemSettingsElements(string prefix)
+        {
+            return GetInstance().settingElements()
+                .Where(x => ((string)x.Attribute("name") ?? string.Empty).StartsWith(prefix, StringComparison.Ordinal)).ToList();
+        }
+
+        /// <summary>System.settings を SettingName / SettingValue の表に読み込みます。</summary>
+        public bool GetSetting()
+        {
+            if (!GetSystemSettingsDocument()) return false;
+            DataTable dt = new DataTable("SystemSettings");
+            dt.Columns.Add("SettingName", typeof(string));
+            dt.Columns.Add("SettingValue", typeof(string));
+            foreach (XElement e in settingElements()) dt.Rows.Add((string)e.Attribute("name"), e.Value);
+            _dataTableSystemSettings = dt;
+            return true;
+        }
+
+        public DataTable DataTableSystemSettings
+        {
+            get
+            {
+                if (_dataTableSystemSettings == null) GetSetting();
+                return _dataTableSystemSettings;
+            }
+        }
+
+        /// <summary>設定を書き込みます（無い名前は追加）。</summary>
+        public bool SetSetting(Dictionary<string, string> settings)
+        {
+            try
+            {
+                XDocument doc = File.Exists(SystemSettingPath) ? XDocument.Load(SystemSettingPath) : new XDocument(new XElement("settings"));
+                foreach (KeyValuePair<string, string> pair in settings)
+                {
+                    XElement e = doc.Root.Elements("setting").FirstOrDefault(x => (string)x.Attribute("name") == pair.Key);
+                    if (e == null) doc.Root.Add(new XElement("setting", new XAttribute("name", pair.Key), pair.Value ?? string.Empty));
+                    else e.Value = pair.Value ?? string.Empty;
+                }
+                doc.Save(SystemSettingPath);
+                _systemSettings = doc;
+                _dataTableSystemSettings = null;
+                return true;
+            }
+            catch (Exception ex)
+            {
+                Logging.DebugException(ex);
+                return false;
+            }
+        }
+
+        public static string GetNeoName() { return GetSystemSettings("NeoName"); }
+        public static string GetOperationDate()
+        {
+            string value = GetSystemSettings("OperationDate");
+            return string.IsNullOrEmpty(value) ? DateTime.Now.ToString("d") : value;
+        }
+        public static string GetLogVersion() { return "1.0"; }
+        public static string GetAfpResultHistoryVersion() { return "1.0"; }
+        public static string GetJXSettingsVersion() { return "1.0"; }
+        #endregion
+
+        #region メッセージ
+        /// <summary>メッセージ表のキー（8桁のメッセージID）。</summary>
+        public string MessageID { get; set; }
+
+        private static XElement message(string id)
+        {
+            lock (_lock)
+            {
+                if (_messages == null)
+                {
+                    _messages = new Dictionary<string, XElement>();
+                    using (Stream s = typeof(Common).Assembly.GetManifestResourceStream(MESSAGE_RESOURCE))
+                    {
+                        if (s != null)
+                            foreach (XElement e in XDocument.Load(s).Root.Elements("Message"))
+                                _messages[(string)e.Attribute("ID")] = e;
+                    }
+                }
+            }
+            XElement found;
+            return id != null && _messages.TryGetValue(id, out found) ? found : null;
+        }
+
+        /// <summary>MessageID の固定文。表に無い ID はその ID を示します。</summary>
+        public string GetFixedMessage()
+        {
+            XElement e = message(MessageID);
+            return e == null ? string.Format("[{0}]", MessageID) : (string)e.Element("Fixed");
+        }
+
+        /// <summary>MessageID の可変文に値を埋めます。書式が無いときは値を並べます。</summary>
+        public string GetVariableMessage(params string[] values)
+        {
+            values = values ?? new string[0];
+            XElement e = message(MessageID);
+            string format = e == null ? null : (string)e.Element("Variable");
+            if (string.IsNullOrEmpty(format))
+                return values.Length == 0 ? string.Empty : "(" + string.Join(", ", values) + ")";
+            for (int i = 0; i < values.Length; i++) format = format.Replace("%" + (i + 1), values[i]);
+            return format;
+        }
+
+        /// <summary>MessageID の対処方法。</summary>
+        public string GetGuidance()
+        {
+            XElement e = message(MessageID);
+            return e == null ? string.Empty : (string)e.Element("Guidance") ?? string.Empty;
+        }
+
+        public static void ShowMessageError(string message, string caption) { MessageBox.Show(message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error); }
+        public static void ShowMessageWarn(string message, string caption) { MessageBox.Show(message, caption, MessageBoxButtons.OK, MessageBoxIcon.Warning); }
+        public static void ShowMessageInfo(string message, string caption) { MessageBox.Show(message, caption, MessageBoxButtons.OK, MessageBoxIcon.Information); }
+        public static void ShowMessageStop(string message, string caption) { MessageBox.Show(message, caption, MessageBoxButtons.OK, MessageBoxIcon.Stop); }
+        #endregion
+
+        #region 確認
+        /// <summary>フォルダが無ければ作成します。作れなければ message に理由を入れて false。</summary>
+        public bool CheckFolder(string path, string name, ref string message)
+        {
+            try
+            {
+                if (!Directory.Exists(path)) Directory.CreateDirectory(path);
+                return true;
+            }
+            catch (Exception ex)
+            {
+                message = ex.Message;
+                return false;
+            }
+        }
+
+        /// <summary>ファイルの有無。</summary>
+        public bool CheckFile(string path, string name)
+        {
+            return File.Exists(path);
+        }
+
+        /// <summary>設置ドライブの空きが無いとき true。</summary>
+        public bool CheckDiskFull()
+        {
+            try
+            {
+                return new DriveInfo(Path.GetPathRoot(GetNeoRoot())).AvailableFreeSpace <= 0;
+            }
+            catch (Exception)
+            {
+                return false;
+            }
+        }
+
+        /// <summary>例外がディスク容量不足（ERROR_HANDLE_DISK_FULL / ERROR_DISK_FULL）によるとき true。</summary>
+        public bool CheckDiskFull(Exception ex)
+        {
+            int code = System.Runtime.InteropServices.Marshal.GetHRForException(ex) & 0xFFFF;
+            return code == 0x27 || code == 0x70 || CheckDiskFull();
+        }
+
+        /// <summary>箱名（利用者名・ファイル名）に使えない文字が無いとき true。</summary>
+        public static bool CheckBoxName(string name, BoxType type)
+        {
+            if (string.IsNullOrEmpty(name)) return false;
+            return name.IndexOfAny("\\/:*?\"<>|".ToCharArray()) < 0 && name.Trim().Length == name.Length;
+        }
+        #endregion
+
+        #region 値変換
+        public static string TryParseString(object value)
+        {
+            return value == null || value is DBNull ? string.Empty : value.ToString();
+        }
+        public static int TryParseInt(object value)
+        {
+            int result;
+            return int.TryParse(TryParseString(value), out result) ? result : 0;
+        }
+        public static long TryParseInt64(object value)
+        {
+            long result;
+            return long.TryParse(TryParseString(value), out result) ? result : 0L;
+        }
+        public static bool TryParseBool(object value)
+        {
+            bool result;
+            return bool.TryParse(TryParseString(value), out result) && result;
+        }
+        public static DateTime TryParseDateTime(object value)
+        {
+            DateTime result;
+            return DateTime.TryParse(TryParseString(value), out result) ? result : DateTime.MinValue;
+        }
+        public static bool IsNumeric(string value)
+        {
+            return !string.IsNullOrEmpty(value) && value.All(char.IsDigit);
+        }
+
+        /// <summary>書式の種類に応じて日時を文字列にします。</summary>
+        public static string FormatDateTime(StatementsType type, DateTime value)
+        {
+            switch (type)
+            {
+                case StatementsType.Date:
+                case StatementsType.date: return value.ToString("yyyy/MM/dd");
+                case StatementsType.HyphenYMD: return value.ToString("yyyy-MM-dd");
+                case StatementsType.YyyyMM: return value.ToString("yyyyMM");
+                case StatementsType.YMDHMS: return value.ToString("yyyyMMddHHmmss");
+                case StatementsType.YMDHmsSSSDIGIT: return value.ToString("yyyyMMddHHmmssfff");
+                default: return value.ToString("yyyy/MM/dd HH:mm:ss");
+            }
+        }
+
+        /// <summary>フォルダとその中の読み取り専用属性を外します。</summary>
+        public static void RemoveReadonlyAttribute(DirectoryInfo directory)
+        {
+            directory.Attributes &= ~FileAttributes.ReadOnly;
+            foreach (FileInfo f in directory.GetFiles()) f.Attributes &= ~FileAttributes.ReadOnly;
+            foreach (DirectoryInfo d in directory.GetDirectories()) RemoveReadonlyAttribute(d);
+        }
+        #endregion
+    }
+}
