@@ -363,7 +363,7 @@ Partial Public Class clsV7InputProc
 
                                         SearchRow(0).Delete()
 
-                                        Dim delrow() As DataRow = GarleDex.Tables(0).Select(Me.ixml.getChildSEQcol & " = '" & strDelKey & "'")
+                                        Dim delrow() As DataRow = ChildDBDs.Tables(0).Select(Me.ixml.getChildSEQcol & " = '" & strDelKey & "'")
 
                                         For Each delr As DataRow In delrow
                                             delr.Delete()

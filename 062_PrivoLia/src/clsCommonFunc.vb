@@ -363,7 +363,7 @@ Public Class clsCommonFunc
 
             Select Case intColType
                 ' Text columns are always quoted, and null becomes "".
-                Case WeldeVio.ClsFuncDataSet.clsConstKbn.c_TYPESTR
+                Case WeldeVio.ClsCst.TYP_STRING
                     If IsNothing(Dr.Item(strDBColName)) = True _
                        OrElse IsDBNull(Dr.Item(strDBColName)) = True Then
                         strRtc = ""
@@ -372,7 +372,7 @@ Public Class clsCommonFunc
                     End If
                     Return DBLQUOT & strRtc & DBLQUOT
 
-                Case WeldeVio.ClsFuncDataSet.clsConstKbn.c_TYPENUM
+                Case WeldeVio.ClsCst.TYP_INTEGER
                     If IsNothing(Dr.Item(strDBColName)) = True _
                        OrElse IsDBNull(Dr.Item(strDBColName)) = True Then
                         ' A null numeric column becomes 0, unquoted.
