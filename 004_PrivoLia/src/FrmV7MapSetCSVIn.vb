@@ -88,7 +88,7 @@ Public Class FrmV7MapSetCSVIn
             End If
 
             '入出力定義DataRow　データ設定
-            IOxml.getInOutDefineDr(IoDr, DataKey)
+            IOxml.getInOutDefineDr(IoDr, DataKey, 1, 1)
             dataName = IOxml.getDataName(IoDr)
             DataTypeName = "入力"
             Me.Text = scr.getMyTitle & "【" & dataName & "】【" & DataTypeName & "】"

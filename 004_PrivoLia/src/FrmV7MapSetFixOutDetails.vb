@@ -99,7 +99,7 @@ Public Class FrmV7MapSetFixOutDetails
         Try
             scr = New clsScreenCtl(info.DBECTL, info.CHAIN_CODE, info.USER_CODE)
 
-            scr.initScreen(IO.Path.Combine(info.DIR_CHAIN_XML(), DISPLAY_ID & ".xml"))
+            scr.initScreen(IO.Path.Combine(info.DIR_CHAIN_XML, DISPLAY_ID & ".xml"))
 
             '> 20070705 落とし込み 追加 -- START
             If info.SYSTEM_OEM_FLG = 1 Then

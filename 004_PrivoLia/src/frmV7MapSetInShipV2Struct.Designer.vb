@@ -137,7 +137,7 @@
         Me.txtIdentStart.TabIndex = 3
         Me.txtIdentStart.Text = "1"
         Me.txtIdentStart.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtIdentStart.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtIdentStart.TextMode = 1
         Me.txtIdentStart.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtIdentStart.ZenkakuOnly = False
         '
@@ -178,7 +178,7 @@
         Me.txtBasicLength.TabIndex = 1
         Me.txtBasicLength.Text = "1"
         Me.txtBasicLength.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtBasicLength.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtBasicLength.TextMode = 1
         Me.txtBasicLength.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtBasicLength.ZenkakuOnly = False
         '
@@ -209,7 +209,7 @@
         Me.txtKind.TabStop = False
         Me.txtKind.Text = "1"
         Me.txtKind.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtKind.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtKind.TextMode = 0
         Me.txtKind.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtKind.ZenkakuOnly = False
         '
@@ -452,7 +452,7 @@
         Me.txtIdentLength.TabIndex = 4
         Me.txtIdentLength.Text = "1"
         Me.txtIdentLength.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtIdentLength.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtIdentLength.TextMode = 1
         Me.txtIdentLength.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtIdentLength.ZenkakuOnly = False
         '
@@ -741,7 +741,7 @@
         Me.txtlength1.TabIndex = 6
         Me.txtlength1.Text = "1"
         Me.txtlength1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtlength1.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtlength1.TextMode = 1
         Me.txtlength1.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtlength1.ZenkakuOnly = False
         '
@@ -787,7 +787,7 @@
         Me.txtCtg.TabStop = False
         Me.txtCtg.Text = "1"
         Me.txtCtg.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtCtg.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtCtg.TextMode = 0
         Me.txtCtg.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtCtg.ZenkakuOnly = False
         '
@@ -899,7 +899,7 @@
         Me.txtlength2.TabIndex = 10
         Me.txtlength2.Text = "1"
         Me.txtlength2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtlength2.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtlength2.TextMode = 1
         Me.txtlength2.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtlength2.ZenkakuOnly = False
         '
@@ -928,7 +928,7 @@
         Me.txtlength3.TabIndex = 14
         Me.txtlength3.Text = "1"
         Me.txtlength3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtlength3.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtlength3.TextMode = 1
         Me.txtlength3.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtlength3.ZenkakuOnly = False
         '
@@ -957,7 +957,7 @@
         Me.txtlength4.TabIndex = 18
         Me.txtlength4.Text = "1"
         Me.txtlength4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtlength4.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtlength4.TextMode = 1
         Me.txtlength4.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtlength4.ZenkakuOnly = False
         '
@@ -986,7 +986,7 @@
         Me.txtlength5.TabIndex = 22
         Me.txtlength5.Text = "1"
         Me.txtlength5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtlength5.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtlength5.TextMode = 1
         Me.txtlength5.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtlength5.ZenkakuOnly = False
         '
@@ -1015,7 +1015,7 @@
         Me.txtlength6.TabIndex = 26
         Me.txtlength6.Text = "1"
         Me.txtlength6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtlength6.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtlength6.TextMode = 1
         Me.txtlength6.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtlength6.ZenkakuOnly = False
         '
@@ -1044,7 +1044,7 @@
         Me.txtlength7.TabIndex = 30
         Me.txtlength7.Text = "1"
         Me.txtlength7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.txtlength7.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NUMBER
+        Me.txtlength7.TextMode = 1
         Me.txtlength7.ValueText = New Decimal(New Integer() {1, 0, 0, 0})
         Me.txtlength7.ZenkakuOnly = False
         '
@@ -1072,7 +1072,7 @@
         Me.txtIdent1.Size = New System.Drawing.Size(72, 22)
         Me.txtIdent1.TabIndex = 5
         Me.txtIdent1.Text = "XX"
-        Me.txtIdent1.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtIdent1.TextMode = 0
         Me.txtIdent1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtIdent1.ZenkakuOnly = False
         '
@@ -1100,7 +1100,7 @@
         Me.txtIdent2.Size = New System.Drawing.Size(72, 22)
         Me.txtIdent2.TabIndex = 9
         Me.txtIdent2.Text = "XX"
-        Me.txtIdent2.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtIdent2.TextMode = 0
         Me.txtIdent2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtIdent2.ZenkakuOnly = False
         '
@@ -1128,7 +1128,7 @@
         Me.txtIdent3.Size = New System.Drawing.Size(72, 22)
         Me.txtIdent3.TabIndex = 13
         Me.txtIdent3.Text = "XX"
-        Me.txtIdent3.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtIdent3.TextMode = 0
         Me.txtIdent3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtIdent3.ZenkakuOnly = False
         '
@@ -1156,7 +1156,7 @@
         Me.txtIdent4.Size = New System.Drawing.Size(72, 22)
         Me.txtIdent4.TabIndex = 17
         Me.txtIdent4.Text = "XX"
-        Me.txtIdent4.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtIdent4.TextMode = 0
         Me.txtIdent4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtIdent4.ZenkakuOnly = False
         '
@@ -1184,7 +1184,7 @@
         Me.txtIdent5.Size = New System.Drawing.Size(72, 22)
         Me.txtIdent5.TabIndex = 21
         Me.txtIdent5.Text = "XX"
-        Me.txtIdent5.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtIdent5.TextMode = 0
         Me.txtIdent5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtIdent5.ZenkakuOnly = False
         '
@@ -1212,7 +1212,7 @@
         Me.txtIdent6.Size = New System.Drawing.Size(72, 22)
         Me.txtIdent6.TabIndex = 25
         Me.txtIdent6.Text = "XX"
-        Me.txtIdent6.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtIdent6.TextMode = 0
         Me.txtIdent6.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtIdent6.ZenkakuOnly = False
         '
@@ -1240,7 +1240,7 @@
         Me.txtIdent7.Size = New System.Drawing.Size(72, 22)
         Me.txtIdent7.TabIndex = 29
         Me.txtIdent7.Text = "XX"
-        Me.txtIdent7.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtIdent7.TextMode = 0
         Me.txtIdent7.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtIdent7.ZenkakuOnly = False
         '
@@ -1269,7 +1269,7 @@
         Me.txtRecordName7.TabIndex = 6
         Me.txtRecordName7.TabStop = False
         Me.txtRecordName7.Text = "ファイルトレーラ"
-        Me.txtRecordName7.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtRecordName7.TextMode = 0
         Me.txtRecordName7.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtRecordName7.ZenkakuOnly = False
         '
@@ -1298,7 +1298,7 @@
         Me.txtRecordName6.TabIndex = 5
         Me.txtRecordName6.TabStop = False
         Me.txtRecordName6.Text = "伝票トレーラ"
-        Me.txtRecordName6.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtRecordName6.TextMode = 0
         Me.txtRecordName6.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtRecordName6.ZenkakuOnly = False
         '
@@ -1327,7 +1327,7 @@
         Me.txtRecordName5.TabIndex = 4
         Me.txtRecordName5.TabStop = False
         Me.txtRecordName5.Text = "伝票明細オプション"
-        Me.txtRecordName5.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtRecordName5.TextMode = 0
         Me.txtRecordName5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtRecordName5.ZenkakuOnly = False
         '
@@ -1356,7 +1356,7 @@
         Me.txtRecordName4.TabIndex = 3
         Me.txtRecordName4.TabStop = False
         Me.txtRecordName4.Text = "伝票明細"
-        Me.txtRecordName4.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtRecordName4.TextMode = 0
         Me.txtRecordName4.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtRecordName4.ZenkakuOnly = False
         '
@@ -1385,7 +1385,7 @@
         Me.txtRecordName3.TabIndex = 2
         Me.txtRecordName3.TabStop = False
         Me.txtRecordName3.Text = "伝票ヘッダオプション"
-        Me.txtRecordName3.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtRecordName3.TextMode = 0
         Me.txtRecordName3.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtRecordName3.ZenkakuOnly = False
         '
@@ -1414,7 +1414,7 @@
         Me.txtRecordName2.TabIndex = 1
         Me.txtRecordName2.TabStop = False
         Me.txtRecordName2.Text = "伝票ヘッダ"
-        Me.txtRecordName2.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtRecordName2.TextMode = 0
         Me.txtRecordName2.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtRecordName2.ZenkakuOnly = False
         '
@@ -1443,7 +1443,7 @@
         Me.txtRecordName1.TabIndex = 0
         Me.txtRecordName1.TabStop = False
         Me.txtRecordName1.Text = "ファイルヘッダ"
-        Me.txtRecordName1.TextMode = WeldeVio.IT2EXCtextBox.TEXTMODE.NONE
+        Me.txtRecordName1.TextMode = 0
         Me.txtRecordName1.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtRecordName1.ZenkakuOnly = False
         '

@@ -405,6 +405,17 @@ Public Class clsOutputXml
             Throw New IT2InOutException("入力定義ファイル処理[setCsvNo]" & ex.Source, ex.Message)
         End Try
     End Sub
+    ''' <summary>出力項目をすべて未使用にする (FrmV7MapSetCSVOut の保存で、使う項目を付け直す前に呼ぶ)</summary>
+    Public Sub userAllDelete()
+        Try
+            For Each dr As DataRow In Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0'")
+                dr.Item(c_USER_USED) = 0
+            Next
+            Xmlds.AcceptChanges()
+        Catch ex As Exception
+            Throw New IT2InOutException("入力定義ファイル処理[userAllDelete]" & ex.Source, ex.Message)
+        End Try
+    End Sub
     Public Sub setUserNoSet(ByRef tmpdr As DataRow, ByVal UsedFlg As Integer)
         Try
             tmpdr.Item(c_USER_NO_SET) = UsedFlg

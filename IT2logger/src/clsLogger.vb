@@ -32,6 +32,15 @@ Public Class clsLogger
         OutLog(3, "ERR", msg)
     End Sub
 
+    '画面から共有で呼ぶ形 (clsLogger.NET_INFO / NET_ERROR)
+    Public Shared Sub NET_INFO(ByVal msg As String)
+        Call New clsLogger().INFO(msg)
+    End Sub
+
+    Public Shared Sub NET_ERROR(ByVal msg As String)
+        Call New clsLogger().ERR(msg)
+    End Sub
+
     '出力レベル(1:debug 2:info 3:err)と出力先を設定ファイルから読む。設定ファイルが無ければ出力しない
     Private Shared Function ReadSetting(ByRef outFile As String) As Integer
         Dim xmlPath As String = Path.Combine(Path.GetDirectoryName(GetType(clsLogger).Assembly.Location), LOG_XML)
