@@ -133,7 +133,7 @@ Public Class clsInputPriceTag
                 Try
                     ' Encoding.Default is the system ANSI code page, so input files must be in
                     ' that encoding.
-                    hReader = New StreamReader(InFilePath, System.Text.Encoding.Default)
+                    hReader = New StreamReader(InFilePath, System.Text.Encoding.GetEncoding("Shift_JIS"))
                 Catch excp As Exception
                     Me.ErrAryLst.Add("入力ファイルの読み込みに失敗しました。" & ControlChars.CrLf & excp.Message & "ファイル読込エラー")
                     Return False        '戻り値　ファイル開く時に失敗

@@ -192,7 +192,7 @@ Public Class clsCommonFunc
             ' The bytes are decoded with the system ANSI code page. The result matches the
             ' Shift_JIS bytes only where that code page is Shift_JIS. A cut inside a two-byte
             ' character leaves half a character.
-            Return System.Text.Encoding.Default.GetString(values, 0, intLen)
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetString(values, 0, intLen)
         Catch ex As Exception
             Throw ex
         End Try
@@ -236,7 +236,7 @@ Public Class clsCommonFunc
                 intLen = UBound(values) - intStart + 1
             End If
 
-            Return System.Text.Encoding.Default.GetString(values, intStart, intLen)
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetString(values, intStart, intLen)
         Catch ex As Exception
             Throw ex
         End Try
@@ -268,7 +268,7 @@ Public Class clsCommonFunc
 
             ' The start offset is the byte count minus intLen. Example: ("ABCDE", 2) starts at 3
             ' and gives DE.
-            Return System.Text.Encoding.Default.GetString(values, UBound(values) + 1 - intLen, intLen)
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetString(values, UBound(values) + 1 - intLen, intLen)
         Catch ex As Exception
             Throw ex
         End Try
