@@ -126,7 +126,8 @@ Public Class clsV7AutoNumber
     ' エンジンの接続で (実行中のトランザクションがあればその中で) 実行するコマンド
     Private Function newCommand(ByVal sql As String) As OleDbCommand
         Dim db As TelteVik.clsdbctl = engine.getDBctl()
-        Dim cmd As New OleDbCommand(sql, db.p_oleCon)
+        Dim cmd As OleDbCommand = db.p_oleCon.CreateCommand()
+        cmd.CommandText = sql
         If db.p_oleTrn IsNot Nothing AndAlso db.p_oleTrn.Connection IsNot Nothing Then cmd.Transaction = db.p_oleTrn
         Return cmd
     End Function
