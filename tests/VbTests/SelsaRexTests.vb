@@ -63,6 +63,60 @@ Public Class SelsaRexTests
         Assert.Equal("", rows(1)("BIN"))
     End Sub
 
+    ' 帳票定義の取得SQLで自社・自チェーンの行だけを読み、印刷後は同じ条件の行に印刷日を入れる
+    <Fact>
+    Public Sub PrintOutProcFetchesItsRowsAndStampsThePrintDate()
+        write("SYSCONF.xml", "<SYSCONF><REPORT><REPORT_ID>R3</REPORT_ID><REPORT_SET_FILE>R3_DEF.xml</REPORT_SET_FILE></REPORT>" &
+              "<DB_CONTROL><DB_KEY>O</DB_KEY><MDB_FILE>ORDERSHIP.mdb</MDB_FILE></DB_CONTROL>" &
+              "<DB_DEFAULT_WHERE><TABLE_KEY>ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>OL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>OL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
+              "<DB_ENGINE><ENGINE_NAME>ORDERSHIP</ENGINE_NAME><DB_KEY>O</DB_KEY><SQL_FILE_NAME>SQL_ORDERSHIP.xml</SQL_FILE_NAME></DB_ENGINE></SYSCONF>")
+        write("SQL_ORDERSHIP.xml", "<SQL_DEFINE><SQL><SQL_ID>ORDER_PRINT</SQL_ID><TABLE_NAME>ORDER_LIST</TABLE_NAME>" &
+              "<SELECT>OL_TRADE_NUMBER</SELECT><ORDER_BY>OL_TRADE_NUMBER</ORDER_BY></SQL>" &
+              "<SQL><SQL_ID>ORDER_PRINTED</SQL_ID><TABLE_NAME>ORDER_LIST</TABLE_NAME></SQL></SQL_DEFINE>")
+        write("ORDERSHIP.sql", "CREATE TABLE ORDER_LIST (OL_CHAIN_CD TEXT(13), OL_USER_CD TEXT(13), OL_TRADE_NUMBER TEXT(10), OL_PRINT_DATE DATETIME);")
+        write("R3_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>R3.xsd</XSD_FILE><RPT_FILE>R3.rpt</RPT_FILE>" &
+              "<SELECT_DB_ENGINE>ORDERSHIP</SELECT_DB_ENGINE><SELECT_SQL_ID>ORDER_PRINT</SELECT_SQL_ID>" &
+              "<UPDATE_DB_ENGINE>ORDERSHIP</UPDATE_DB_ENGINE><UPDATE_SQL_ID>ORDER_PRINTED</UPDATE_SQL_ID><UPDATE_DATA_COLUMN>OL_PRINT_DATE</UPDATE_DATA_COLUMN></REPORT>" &
+              "<DATA_MAP><DB_COLUMN>OL_TRADE_NUMBER</DB_COLUMN><XSD_COLUMN>DENPYO_NO</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
+        xsd("R3", "DENPYO_NO")
+        write("R3.rpt", "R3")
+        Dim mdb As String = Path.Combine(dir, "ORDERSHIP.mdb")
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb)
+            cn.Open()
+            For Each v As String() In {New String() {"C1", "U1", "0002"}, New String() {"C1", "U1", "0001"}, New String() {"C1", "U2", "0003"}}
+                Dim cmd As OleDbCommand = cn.CreateCommand()
+                cmd.CommandText = "INSERT INTO ORDER_LIST (OL_CHAIN_CD, OL_USER_CD, OL_TRADE_NUMBER) VALUES (?, ?, ?)"
+                For Each p As String In v
+                    cmd.Parameters.AddWithValue("@p", p)
+                Next
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+
+        Dim info As New clsShareInfo
+        info.DIR_CHAIN_XML = dir
+        info.DIR_CHAIN_XSD = dir
+        info.DIR_CHAIN_RPT = dir
+        info.CHAIN_CODE = "C1"
+        info.USER_CODE = "U1"
+        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(dir, "SYSCONF.xml"))
+        info.DBECTL.setMDBPath(dir)
+        info.DBECTL.setSQLPath(dir)
+        Assert.True(info.DBECTL.setEngine())
+        Dim proc As New clsPrintOutProc(info)
+        Assert.True(proc.initPrint("R3"), proc.ERR_MSG)
+        Dim db As DataSet = Nothing
+        Assert.True(proc.getDBdata(db, True, True, New WeldeVio.IT2EXHashTable), proc.ERR_MSG)
+        Assert.True(proc.setXsdDsFromSimgleDs(db), proc.ERR_MSG)
+        Assert.Equal({"0001", "0002"}, proc.printDs.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("DENPYO_NO"))).ToArray)
+
+        Assert.True(proc.PrintUpDate(), proc.ERR_MSG)
+        Dim after As New DataSet
+        Assert.True(info.DBECTL.getEngine("ORDERSHIP").getDataDataSet(after, "ORDER_LIST",
+            "SELECT OL_TRADE_NUMBER FROM ORDER_LIST WHERE OL_PRINT_DATE IS NOT NULL ORDER BY OL_TRADE_NUMBER"))
+        Assert.Equal({"0001", "0002"}, after.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+    End Sub
+
     <Fact>
     Public Sub InitPrintRefusesAReportWhoseLayoutFileIsMissing()
         write("SYSCONF.xml", "<SYSCONF><REPORT><REPORT_ID>R2</REPORT_ID><REPORT_SET_FILE>R2_DEF.xml</REPORT_SET_FILE></REPORT></SYSCONF>")
