@@ -63,9 +63,8 @@ Public Class SelsaRexTests
         Assert.Equal("", rows(1)("BIN"))
     End Sub
 
-    ' 帳票定義の取得SQLで自社・自チェーンの行だけを読み、印刷後は同じ条件の行に印刷日を入れる
-    <Fact>
-    Public Sub PrintOutProcFetchesItsRowsAndStampsThePrintDate()
+    ' 受注DB(ORDERSHIP)と帳票 R3 の定義を作り、それを使う共有情報を返す
+    Private Function orderInfo() As clsShareInfo
         write("SYSCONF.xml", "<SYSCONF><REPORT><REPORT_ID>R3</REPORT_ID><REPORT_SET_FILE>R3_DEF.xml</REPORT_SET_FILE></REPORT>" &
               "<DB_CONTROL><DB_KEY>O</DB_KEY><MDB_FILE>ORDERSHIP.mdb</MDB_FILE></DB_CONTROL>" &
               "<DB_DEFAULT_WHERE><TABLE_KEY>ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>OL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>OL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
@@ -74,7 +73,7 @@ Public Class SelsaRexTests
               "<SELECT>OL_TRADE_NUMBER</SELECT><ORDER_BY>OL_TRADE_NUMBER</ORDER_BY></SQL>" &
               "<SQL><SQL_ID>ORDER_PRINTED</SQL_ID><TABLE_NAME>ORDER_LIST</TABLE_NAME></SQL></SQL_DEFINE>")
         write("ORDERSHIP.sql", "CREATE TABLE ORDER_LIST (OL_CHAIN_CD TEXT(13), OL_USER_CD TEXT(13), OL_TRADE_NUMBER TEXT(10), OL_PRINT_DATE DATETIME);")
-        write("R3_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>R3.xsd</XSD_FILE><RPT_FILE>R3.rpt</RPT_FILE>" &
+        write("R3_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>R3.xsd</XSD_FILE><RPT_FILE>R3.rpt</RPT_FILE><GN_SET_FILE>GN.xml</GN_SET_FILE>" &
               "<SELECT_DB_ENGINE>ORDERSHIP</SELECT_DB_ENGINE><SELECT_SQL_ID>ORDER_PRINT</SELECT_SQL_ID>" &
               "<UPDATE_DB_ENGINE>ORDERSHIP</UPDATE_DB_ENGINE><UPDATE_SQL_ID>ORDER_PRINTED</UPDATE_SQL_ID><UPDATE_DATA_COLUMN>OL_PRINT_DATE</UPDATE_DATA_COLUMN></REPORT>" &
               "<DATA_MAP><DB_COLUMN>OL_TRADE_NUMBER</DB_COLUMN><XSD_COLUMN>DENPYO_NO</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
@@ -93,7 +92,14 @@ Public Class SelsaRexTests
             Next
         End Using
 
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(root, "app", "mdb", "IT2history.sql"))
+            root = Path.GetDirectoryName(root.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        File.Copy(Path.Combine(root, "app", "mdb", "IT2history.sql"), Path.Combine(dir, "IT2history.sql"))
         Dim info As New clsShareInfo
+        info.DIR_MDB = dir
+        info.setHistoryDBOpen()
         info.DIR_CHAIN_XML = dir
         info.DIR_CHAIN_XSD = dir
         info.DIR_CHAIN_RPT = dir
@@ -103,6 +109,13 @@ Public Class SelsaRexTests
         info.DBECTL.setMDBPath(dir)
         info.DBECTL.setSQLPath(dir)
         Assert.True(info.DBECTL.setEngine())
+        Return info
+    End Function
+
+    ' 帳票定義の取得SQLで自社・自チェーンの行だけを読み、印刷後は同じ条件の行に印刷日を入れる
+    <Fact>
+    Public Sub PrintOutProcFetchesItsRowsAndStampsThePrintDate()
+        Dim info As clsShareInfo = orderInfo()
         Dim proc As New clsPrintOutProc(info)
         Assert.True(proc.initPrint("R3"), proc.ERR_MSG)
         Dim db As DataSet = Nothing
@@ -115,6 +128,50 @@ Public Class SelsaRexTests
         Assert.True(info.DBECTL.getEngine("ORDERSHIP").getDataDataSet(after, "ORDER_LIST",
             "SELECT OL_TRADE_NUMBER FROM ORDER_LIST WHERE OL_PRINT_DATE IS NOT NULL ORDER BY OL_TRADE_NUMBER"))
         Assert.Equal({"0001", "0002"}, after.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+    End Sub
+
+    ' V7印刷画面: 画面定義の帳票ラジオで帳票IDと条件を選び、条件の行だけをプレビューする(F6)
+    <Fact>
+    Public Sub V7PrintScreenPreviewsTheRowsOfItsCondition()
+        Dim info As clsShareInfo = orderInfo()
+        info.CHAIN_BMS_SYSTEM = 7
+        Dim hide As New Text.StringBuilder
+        For Each c As String In {"txtWhere2", "txtWhere3", "txtWhere4", "txtWhere5", "txtWhere6", "txtWhere7", "txtWhere8", "txtWhere9", "txtWhere10",
+                                 "cboWhere1", "cboWhere2", "cboWhere3", "cboWhere4", "cboWhere5", "cboWhere6", "cboWhere7", "cboWhere8", "cboWhere9", "cboWhere10"}
+            hide.Append("<OBJ_PROPERTY><OBJ_NAME>" & c & "</OBJ_NAME><OBJ_KEY>T1</OBJ_KEY><PROPERTY_NAME>Visible</PROPERTY_NAME><PROPERTY_VALUE>False</PROPERTY_VALUE></OBJ_PROPERTY>")
+        Next
+        hide.Append("<OBJ_PROPERTY><OBJ_NAME>txtWhere1</OBJ_NAME><OBJ_KEY>T1</OBJ_KEY><PROPERTY_NAME>MaxLength</PROPERTY_NAME><PROPERTY_VALUE>10</PROPERTY_VALUE></OBJ_PROPERTY>")
+        write("DISP_PRT_T.xml", "<DISP><TITLE><TITLE_NAME>受注一覧表</TITLE_NAME></TITLE>" & hide.ToString &
+              "<SINGLE_DATA_BIND><OBJ_NAME>txtWhere1</OBJ_NAME><OBJ_KEY>T1</OBJ_KEY><DB_COLUMN_NAME>OL_TRADE_NUMBER</DB_COLUMN_NAME><DB_COLUMN_TYPE>0</DB_COLUMN_TYPE></SINGLE_DATA_BIND>" &
+              "<EXTRA><EXTRANAME>rdoRpt1_ID</EXTRANAME><EXTRAVALUE>r3</EXTRAVALUE></EXTRA><EXTRA><EXTRANAME>rdoRpt1_TYPE</EXTRANAME><EXTRAVALUE>T1</EXTRAVALUE></EXTRA>" &
+              "<EXTRA><EXTRANAME>rdoRpt1_STATUS</EXTRANAME><EXTRAVALUE>OL_PRINT_DATE</EXTRAVALUE></EXTRA></DISP>")
+        Dim shown As String = Nothing
+        Dim parentRows As Integer = -1
+        Dim closed As Boolean = within(
+            Function()
+                Using frm As New FrmV7BasePrintOut(info, "DISP_PRT_T")
+                    frm.Show()
+                    frm.InitDisplay()
+                    frm.Controls.Find("txtWhere1", True)(0).Text = "0002"
+                    Dim closer As New Timer With {.Interval = 200}
+                    AddHandler closer.Tick, Sub()
+                                                For Each f As Form In Application.OpenForms
+                                                    If TypeOf f Is CaldaLio.clsV7Print Then
+                                                        shown = f.Text
+                                                        f.Close()
+                                                        Exit For
+                                                    End If
+                                                Next
+                                            End Sub
+                    closer.Start()
+                    frm.outPint(1)
+                    closer.Stop()
+                    parentRows = frm.ParentDs.Tables(0).Rows.Count
+                End Using
+                Return True
+            End Function)
+        Assert.Equal("印刷プレビュー", shown)
+        Assert.Equal(1, parentRows)
     End Sub
 
     <Fact>
@@ -135,10 +192,26 @@ Public Class SelsaRexTests
     ' エラー時に MsgBox を出す処理は別スレッドで動かし、待ち続けないようにする
     Private Shared Function within(Of T)(f As Func(Of T)) As T
         Dim result As T
-        Dim th As New Threading.Thread(Sub() result = f())
+        Dim err As Exception = Nothing
+        Dim th As New Threading.Thread(Sub()
+                                           Try
+                                               result = f()
+                                           Catch ex As Exception
+                                               err = ex
+                                           End Try
+                                       End Sub)
         th.IsBackground = True
         th.Start()
-        Assert.True(th.Join(60000), "no answer (a message box?)")
+        If Not th.Join(20000) Then
+            ' 出たままのメッセージ(Mono の MessageBoxForm は本文を msgbox_text に持つ)を失敗理由にする
+            Dim sb As New Text.StringBuilder("no answer:")
+            For Each g As Form In Application.OpenForms
+                Dim fi As Reflection.FieldInfo = g.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                sb.Append(" [" & g.Text & "] " & If(fi Is Nothing, "", CStr(fi.GetValue(g))))
+            Next
+            Assert.True(False, sb.ToString)
+        End If
+        If err IsNot Nothing Then Throw New Exception(err.Message, err)
         Return result
     End Function
 
