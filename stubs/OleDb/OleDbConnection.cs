@@ -77,13 +77,11 @@ public class OleDbConnection : DbConnection
             throw new OleDb.OleDbException("Could not find file '" + _file + "'.", null);
         try
         {
-            var con = new SqliteConnection("Data Source=" + _file + ";Version=3;Default Timeout=5");
+            var con = new SqliteConnection("Data Source=" + _file + ";Version=3;Default Timeout=5;Journal Mode=WAL");
             con.Open();
             Inner = con;
             using (var cmd = con.CreateCommand())
             {
-                cmd.CommandText = "PRAGMA journal_mode=WAL";
-                cmd.ExecuteNonQuery();
                 cmd.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE type = 'table'";
                 if (Convert.ToInt64(cmd.ExecuteScalar()) == 0 && hasSchema)
                 {
