@@ -34,15 +34,16 @@ public class OleDbCommand : DbCommand
     {
         if (_connection == null) throw new InvalidOperationException("ExecuteReader: Connection property has not been initialized.");
         var con = _connection.OpenInner();
-        string sql = CommandType == CommandType.TableDirect ? "SELECT * FROM [" + CommandText + "]" : CommandText;
+        // As in OLE DB, a command must carry the connection's pending transaction.
+        if (_connection.CurrentTransaction != null && _transaction != _connection.CurrentTransaction)
+            throw new InvalidOperationException("Execute requires the command to have a transaction object when the connection assigned to the command is in a pending local transaction.");
         int markers;
-        var cmd = new SqliteCommand(JetSql.Translate(sql, out markers), con);
+        string sql = JetSql.Translate(CommandText, out markers);
+        if (markers > _parameters.Count) throw new OleDb.OleDbException("No value given for one or more required parameters.", null);
+        var cmd = new SqliteCommand(sql, con);
         if (_connection.CurrentTransaction != null) cmd.Transaction = _connection.CurrentTransaction.Inner;
         for (int i = 0; i < markers; i++)
-        {
-            if (i >= _parameters.Count) throw new OleDb.OleDbException("No value given for one or more required parameters.", null);
             cmd.Parameters.Add(new SqliteParameter("@p" + i, JetTypes.ToSqlite(_parameters.Item(i).Value)));
-        }
         return cmd;
     }
 

@@ -86,6 +86,9 @@ namespace CsTests
             var db = Open();
             Assert.True(db.BeginTrans());
             db.Execute("INSERT INTO ITMTRI (TRI_CD) VALUES ('001')");
+            // OpenDataSet's adapter is not bound to the pending transaction, so it fails.
+            DataSet during = null;
+            Assert.False(db.OpenDataSet(ref during, "T", "SELECT TRI_CD FROM ITMTRI"));
             Assert.True(db.RollbackTrans());
             Assert.True(db.BeginTrans());
             db.Execute("INSERT INTO ITMTRI (TRI_CD) VALUES ('002')");
