@@ -1,11 +1,13 @@
 // Part of the Jet OLE DB stand-in: turns the Jet SQL that the project sends into SQLite SQL.
 // Only what the project's SQL uses and SQLite lacks: "&" and string "+" (JETCAT / JETADD),
-// IsNull() / Right() (keywords of SQLite), DELETE t.* FROM ..., UPDATE over inner joins, [T.COL], #date# and "text" literals,
+// IsNull() / Right() (keywords of SQLite), Now, DELETE t.* FROM ..., UPDATE t SET t.col / over inner
+// joins, [T.COL], [SELECT ...]. AS x, #date# and "text" literals,
 // True/False (-1/0), and the ? / @name
 // parameter markers (bound by position). The Jet functions themselves are in JetFunctions.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
+using System.Linq;
 using System.Text;
 
 internal static class JetSql
@@ -58,6 +60,14 @@ internal static class JetSql
                 }
                 list.Add(new Node { Kind = 's', Text = "'" + sb.ToString().Replace("'", "''") + "'" });
             }
+            else if (c == '[' && DerivedTable(sql, i, out int close))
+            {
+                // Jet's "[SELECT ...]. AS x" is the subquery "(SELECT ...) AS x".
+                list.Add(new Node { Kind = 'o', Text = "(" });
+                list.AddRange(Tokenize(sql.Substring(i + 1, close - i - 1), ref markers));
+                list.Add(new Node { Kind = 'o', Text = ")" });
+                i = close + 2;
+            }
             else if (c == '[')
             {
                 while (i < n && sql[i] != ']') i++;
@@ -103,6 +113,23 @@ internal static class JetSql
             }
         }
         return list;
+    }
+
+    private static bool DerivedTable(string sql, int open, out int close)
+    {
+        close = -1;
+        if (string.Compare(sql, open + 1, "SELECT ", 0, 7, StringComparison.OrdinalIgnoreCase) != 0) return false;
+        int depth = 0;
+        char quote = '\0';
+        for (int i = open; i < sql.Length; i++)
+        {
+            char c = sql[i];
+            if (quote != '\0') { if (c == quote) quote = '\0'; continue; }
+            if (c == '\'' || c == '"') quote = c;
+            else if (c == '[') depth++;
+            else if (c == ']' && --depth == 0) { close = i; break; }
+        }
+        return close > 0 && close + 1 < sql.Length && sql[close + 1] == '.';
     }
 
     private static List<Node> Parse(List<Node> tokens, ref int pos)
@@ -154,6 +181,9 @@ internal static class JetSql
             // Function names that are keywords of SQLite.
             if ((Is(nodes[i], "IsNull") || Is(nodes[i], "Right")) && NextSolid(nodes, i)?.Kind == 'g')
                 nodes[i].Text = "JET_" + nodes[i].Text.ToUpperInvariant();
+            // Now without parentheses, as VBA allows.
+            if (Is(nodes[i], "Now") && NextSolid(nodes, i)?.Kind != 'g' && (i == 0 || nodes[i - 1].Text != "."))
+                nodes[i].Text = "NOW()";
         }
         int at = 0, runStart = 0;
         while (at <= nodes.Count)
@@ -205,8 +235,11 @@ internal static class JetSql
         return x != null && x.Kind == 'i' && x.Text.Equals(word, StringComparison.OrdinalIgnoreCase);
     }
 
-    // Jet "UPDATE (t INNER JOIN u ON c1) INNER JOIN v ON c2 SET t.a = u.b ... WHERE w" becomes
-    // "UPDATE t SET a = u.b ... FROM u, v WHERE (c1) AND (c2) AND (w)" (inner joins only).
+    // Jet "UPDATE t SET t.a = 1" becomes "UPDATE t SET a = 1". Over joins:
+    // "UPDATE (t INNER JOIN u ON c1) LEFT JOIN v ON c2 SET t.a = 1 WHERE w" becomes
+    // "UPDATE t SET a = 1 WHERE rowid IN (SELECT t.rowid FROM (t INNER JOIN u ON c1) LEFT JOIN v ON c2 WHERE w)",
+    // and when the new values come from the other tables (inner joins only)
+    // "UPDATE t SET a = u.b WHERE ..." becomes "UPDATE t SET a = u.b FROM u, v WHERE (c1) AND (c2) AND (w)".
     private static void UpdateJoin(List<Node> nodes)
     {
         int first = nodes.FindIndex(x => x.Kind != 'w');
@@ -215,7 +248,9 @@ internal static class JetSql
         if (set < 0) return;
         var tables = new List<string>();
         var conds = new List<string>();
-        if (!JoinParts(nodes.GetRange(first + 1, set - first - 1), tables, conds) || tables.Count < 2) return;
+        var join = nodes.GetRange(first + 1, set - first - 1);
+        bool outer = !JoinParts(join, tables, conds);
+        if (tables.Count < 1) return;
         int where = nodes.FindIndex(set, x => Is(x, "WHERE"));
         var setPart = nodes.GetRange(set + 1, (where < 0 ? nodes.Count : where) - set - 1);
         string target = tables[0];
@@ -233,21 +268,47 @@ internal static class JetSql
             }
             lhs = x.Kind == 'o' && x.Text == ",";
         }
-        var sb = new StringBuilder("UPDATE " + target + " SET" + Flatten(setPart) + " FROM " + string.Join(", ", tables.GetRange(1, tables.Count - 1)) + " WHERE ");
-        sb.Append("(" + string.Join(") AND (", conds) + ")");
-        if (where >= 0) sb.Append(" AND (" + Flatten(nodes.GetRange(where + 1, nodes.Count - where - 1)) + ")");
+        if (tables.Count == 1)
+        {
+            nodes.RemoveRange(set + 1, setPart.Count);
+            nodes.InsertRange(set + 1, setPart);
+            return;
+        }
+        string setText = Flatten(setPart);
+        string whereText = where < 0 ? "" : Flatten(nodes.GetRange(where + 1, nodes.Count - where - 1));
+        bool others = tables.Skip(1).Any(t => Refers(setPart, t));
+        string sql;
+        if (!others)
+            sql = "UPDATE " + target + " SET" + setText + " WHERE rowid IN (SELECT " + target + ".rowid FROM " + Flatten(join) +
+                  (where < 0 ? "" : " WHERE " + whereText) + ")";
+        else if (!outer)
+            sql = "UPDATE " + target + " SET" + setText + " FROM " + string.Join(", ", tables.GetRange(1, tables.Count - 1)) +
+                  " WHERE (" + string.Join(") AND (", conds) + ")" + (where < 0 ? "" : " AND (" + whereText + ")");
+        else return;
         nodes.Clear();
-        nodes.Add(new Node { Kind = 'n', Text = sb.ToString() });
+        nodes.Add(new Node { Kind = 'n', Text = sql });
     }
 
+    private static bool Refers(List<Node> part, string table)
+    {
+        for (int i = 0; i < part.Count; i++)
+        {
+            if (part[i].Kind == 'g' && Refers(part[i].Children, table)) return true;
+            if (Is(part[i], table) && NextSolid(part, i)?.Text == ".") return true;
+        }
+        return false;
+    }
+
+    // Tables and ON conditions of a join; false when it holds an outer join.
     private static bool JoinParts(List<Node> part, List<string> tables, List<string> conds)
     {
         List<Node> cond = null;
+        bool inner = true;
         foreach (var x in part)
         {
-            if (x.Kind == 'g' && cond == null) { if (!JoinParts(x.Children, tables, conds)) return false; continue; }
-            if (Is(x, "LEFT") || Is(x, "RIGHT") || Is(x, "OUTER")) return false;
-            if (Is(x, "INNER") || Is(x, "JOIN"))
+            if (x.Kind == 'g' && cond == null) { inner &= JoinParts(x.Children, tables, conds); continue; }
+            if (Is(x, "LEFT") || Is(x, "RIGHT") || Is(x, "OUTER")) inner = false;
+            if (Is(x, "INNER") || Is(x, "JOIN") || Is(x, "LEFT") || Is(x, "RIGHT") || Is(x, "OUTER"))
             {
                 if (cond != null) { conds.Add(Flatten(cond).Trim()); cond = null; }
                 continue;
@@ -257,7 +318,7 @@ internal static class JetSql
             else if (x.Kind == 'i' || x.Kind == 'b') tables.Add(x.Text);
         }
         if (cond != null) conds.Add(Flatten(cond).Trim());
-        return true;
+        return inner;
     }
 
     // Jet "DELETE * FROM t ..." and "DELETE t.* FROM t [JOIN ...] WHERE ..."

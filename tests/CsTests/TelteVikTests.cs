@@ -103,9 +103,9 @@ namespace CsTests
             again.DBClose();
         }
 
-        // Forms of Jet SQL that the jobs send (071, 075, 015, 037, 046): IIf(IsNull()), [T.COL],
-        // Switch / Fix / Round (halves to even), & and string +, Mid, CStr, Format and CDate, and
-        // UPDATE / DELETE over an inner join.
+        // Forms of Jet SQL that the jobs send (071, 075, 015, 037, 046, 041, 002): IIf(IsNull()),
+        // [T.COL], Switch / Fix / Round (halves to even), & and string +, Mid, CStr, Format and
+        // CDate, UPDATE / DELETE over joins and the [SELECT ...]. AS x subquery.
         [Fact]
         public void JetSqlOfTheJobsRuns()
         {
@@ -128,6 +128,11 @@ namespace CsTests
             db.Execute("CREATE TABLE ITMBST (BST_CD TEXT, BST_NM TEXT)");
             db.Execute("INSERT INTO ITMBST VALUES ('20261214', 'NEW')");
             Assert.Equal(0, db.Execute("UPDATE (ITMTRI INNER JOIN ITMBST ON (ITMBST.BST_CD = ITMTRI.TRI_CD)) SET ITMTRI.TRI_NM = ITMBST.BST_NM WHERE ITMTRI.TRI_SU = 5"));
+            Assert.Equal(0, db.Execute("UPDATE ITMTRI LEFT JOIN ITMBST ON (ITMTRI.TRI_CD = ITMBST.BST_CD) SET ITMTRI.TRI_SU = 7 WHERE ITMBST.BST_CD Is Null"));
+            Assert.True(db.OpenReader(ref rdr, "SELECT T.TRI_CD FROM (ITMTRI AS T LEFT JOIN [SELECT B.BST_CD FROM ITMBST AS B WHERE [B].[BST_NM] = 'NEW']. AS Q ON T.TRI_CD = Q.BST_CD) WHERE Q.BST_CD Is Null AND T.TRI_SU = 7"), db.ERR_MSG);
+            Assert.True(rdr.Read());
+            Assert.Equal("20261201", rdr.GetString(0));
+            rdr.Close();
             Assert.Equal(0, db.Execute("DELETE ITMTRI.* FROM ITMTRI INNER JOIN ITMBST ON ITMBST.BST_CD = ITMTRI.TRI_CD WHERE ITMBST.BST_NM <> 'NEW'"));
             Assert.Equal(0, db.Execute("DELETE ITMTRI.* FROM ITMTRI INNER JOIN ITMBST ON ITMBST.BST_CD <> ITMTRI.TRI_CD"));
             Assert.True(db.OpenReader(ref rdr, "SELECT TRI_CD, TRI_NM FROM ITMTRI"));
