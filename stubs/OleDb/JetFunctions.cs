@@ -3,6 +3,7 @@
 // IsNull, JETDATE for the date columns, and the "+" / "&" of Jet as JETADD / JETCAT).
 using System;
 using System.Globalization;
+using System.Linq;
 using System.Text;
 using Mono.Data.Sqlite;
 
@@ -22,7 +23,7 @@ internal static class JetFunctions
 
     internal static string Text(object v)
     {
-        if (v is double) return ((double)v).ToString("R", CultureInfo.InvariantCulture);
+        if (v is double) return ((double)v).ToString("G15", CultureInfo.InvariantCulture);
         if (v is byte[]) return Encoding.UTF8.GetString((byte[])v);
         return Convert.ToString(v, CultureInfo.InvariantCulture);
     }
@@ -31,6 +32,13 @@ internal static class JetFunctions
     {
         if (v is long || v is int || v is double) { d = Convert.ToDouble(v, CultureInfo.InvariantCulture); return true; }
         return double.TryParse(Text(v), NumberStyles.Float, CultureInfo.InvariantCulture, out d);
+    }
+
+    private static bool IsInteger(object v)
+    {
+        if (v is long || v is int) return true;
+        var s = v as string;
+        return s != null && s.Length > 0 && s.Length < 29 && s.TrimStart('-').Length > 0 && s.TrimStart('-').All(char.IsDigit);
     }
 
     private static object Number(double d)
@@ -51,7 +59,15 @@ internal static class JetFunctions
         public override object Invoke(object[] a)
         {
             if (IsNull(a[0]) || IsNull(a[1])) return null;
-            if (a[0] is string && a[1] is string) return (string)a[0] + (string)a[1];
+            if (a[0] is string && a[1] is string && !(IsInteger(a[0]) && IsInteger(a[1]) && (((string)a[0]).Length > 18 || ((string)a[1]).Length > 18)))
+                return (string)a[0] + (string)a[1];
+            decimal p, q;
+            if (IsInteger(a[0]) && IsInteger(a[1]) && decimal.TryParse(Text(a[0]), NumberStyles.Integer, CultureInfo.InvariantCulture, out p)
+                && decimal.TryParse(Text(a[1]), NumberStyles.Integer, CultureInfo.InvariantCulture, out q))
+            {
+                decimal r = p + q;
+                return r >= long.MinValue && r <= long.MaxValue ? (object)(long)r : r.ToString(CultureInfo.InvariantCulture);
+            }
             double x, y;
             if (TryNumber(a[0], out x) && TryNumber(a[1], out y)) return Number(x + y);
             return Text(a[0]) + Text(a[1]);

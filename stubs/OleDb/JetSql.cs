@@ -2,7 +2,7 @@
 // Only what the project's SQL uses and SQLite lacks: "&" and string "+" (JETCAT / JETADD),
 // IsNull() / Right() (keywords of SQLite), Now, DELETE t.* FROM ..., UPDATE t SET t.col / over inner
 // joins, [T.COL], [SELECT ...]. AS x, #date# and "text" literals,
-// True/False (-1/0), and the ? / @name
+// True/False (-1/0), integers past 64 bits (Jet Decimal), and the ? / @name
 // parameter markers (bound by position). The Jet functions themselves are in JetFunctions.
 using System;
 using System.Collections.Generic;
@@ -89,7 +89,10 @@ internal static class JetSql
             else if (char.IsDigit(c) || (c == '.' && i + 1 < n && char.IsDigit(sql[i + 1])))
             {
                 while (i < n && (char.IsLetterOrDigit(sql[i]) || sql[i] == '.')) i++;
-                list.Add(new Node { Kind = 'n', Text = sql.Substring(start, i - start) });
+                string num = sql.Substring(start, i - start);
+                // An integer too long for SQLite's 64 bits is a Jet Decimal: kept as its digits (JETADD adds them).
+                if (num.Length > 18 && num.All(char.IsDigit)) num = "'" + num + "'";
+                list.Add(new Node { Kind = 'n', Text = num });
             }
             else if (c == '?' || (c == '@' && i + 1 < n && (char.IsLetter(sql[i + 1]) || sql[i + 1] == '_')))
             {

@@ -14,9 +14,9 @@ public enum OleDbType
 
 public class OleDbParameter : DbParameter
 {
-    public OleDbParameter() { }
-    public OleDbParameter(string name, object value) { ParameterName = name; Value = value; }
-    public OleDbParameter(string name, OleDbType dataType) { ParameterName = name; OleDbType = dataType; }
+    internal OleDbParameter() { }
+    internal OleDbParameter(string name, object value) { ParameterName = name; Value = value; }
+    internal OleDbParameter(string name, OleDbType dataType) { ParameterName = name; OleDbType = dataType; }
 
     public OleDbType OleDbType { get; set; }
     public override DbType DbType { get; set; } = DbType.String;
