@@ -222,11 +222,18 @@ internal static class JetSql
         string lead = first.Substring(0, first.Length - first.TrimStart().Length);
         string last = terms[terms.Count - 1].ToString();
         string trail = last.Substring(last.TrimEnd().Length);
-        string acc = first.Trim();
-        for (int k = 0; k < ops.Count; k++)
+        // "&" binds more loosely than "+" and "-" in Jet: a & b + c is a & (b + c).
+        string acc = null, sum = first.Trim();
+        for (int k = 0; k <= ops.Count; k++)
         {
+            if (k == ops.Count || ops[k] == "&")
+            {
+                acc = acc == null ? sum : "JETCAT(" + acc + ", " + sum + ")";
+                if (k < ops.Count) sum = terms[k + 1].ToString().Trim();
+                continue;
+            }
             string term = terms[k + 1].ToString().Trim();
-            acc = ops[k] == "+" ? "JETADD(" + acc + ", " + term + ")" : ops[k] == "&" ? "JETCAT(" + acc + ", " + term + ")" : "(" + acc + " - " + term + ")";
+            sum = ops[k] == "+" ? "JETADD(" + sum + ", " + term + ")" : "(" + sum + " - " + term + ")";
         }
         nodes.RemoveRange(start, end - start);
         nodes.Insert(start, new Node { Kind = 'n', Text = lead + acc + trail });
