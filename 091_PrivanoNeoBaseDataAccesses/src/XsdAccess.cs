@@ -9,7 +9,6 @@ using System.Resources;
 using System.Runtime.CompilerServices;
 using System.ComponentModel;
 
-using NeoLogger;
 
 namespace Privano.Neo.Base.DataAccesses
 {
@@ -21,7 +20,13 @@ namespace Privano.Neo.Base.DataAccesses
         Logic,
         Schema,
         Structure,
-        Unknown
+        Unknown,
+        // 他の部が使う名前（同じ種別を指す）
+        None = OK, valid = OK, ValidationSucceed = OK,
+        NoLicense = License, ForcedInvalidRegardlessFile = License,
+        NoActivation = Expiration, FirstlyInvalidToUseWithoutErrMg = Expiration,
+        Reading = Logic, SecondaryInvalidToUseWithErrMsg = Logic, MalInformation = Logic,
+        Xml = Structure, ThirdlyInvalidBeforeCorrect = Structure
     };
 
     //定義ファイル用コールバック関数の定義

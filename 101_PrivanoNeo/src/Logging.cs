@@ -792,6 +792,20 @@ namespace Privano.Neo
         }
 
         /// <summary>
+        /// 動作状態の名前（Info / Warn / Error / Fatal）。別名（INFO, Failed ...）は同じ値のため ToString では名前が定まりません。
+        /// </summary>
+        private static string statusName(OperationStatusType status)
+        {
+            switch (status)
+            {
+                case OperationStatusType.Warn: return "Warn";
+                case OperationStatusType.Error: return "Error";
+                case OperationStatusType.Fatal: return "Fatal";
+                default: return "Info";
+            }
+        }
+
+        /// <summary>
         /// デストラクタです。
         /// </summary>
         ~Logging()
@@ -1021,7 +1035,7 @@ namespace Privano.Neo
 
             DebugOperation(new string[] {
                 this._OperationID
-                ,this._OperationStatus.ToString()
+                ,statusName(this._OperationStatus)
                 ,starter.ToString()
                 ,scheduleDatetimeString
                 ,fixedMessage
@@ -2338,7 +2352,7 @@ namespace Privano.Neo
                                     strMessage.Append("\t<Log>").Append(Environment.NewLine);
                                     strMessage.Append("\t\t<").Append("LogDateTime").Append(">").Append(this._LogDateTime).Append("</").Append("LogDateTime").Append(">").Append(Environment.NewLine);
                                     strMessage.Append("\t\t<").Append("LogID").Append(">").Append(this._OperationID).Append("</").Append("LogID").Append(">").Append(Environment.NewLine);
-                                    strMessage.Append("\t\t<").Append("Status").Append(">").Append(this._OperationStatus.ToString()).Append("</").Append("Status").Append(">").Append(Environment.NewLine);
+                                    strMessage.Append("\t\t<").Append("Status").Append(">").Append(statusName(this._OperationStatus)).Append("</").Append("Status").Append(">").Append(Environment.NewLine);
                                     // Only Message, Guidance and, for execute records, Extend1 and
                                     // Extend2 are wrapped in CDATA. Every other value, including
                                     // IDs, user, file and flow names, goes into the XML without
