@@ -1,6 +1,6 @@
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 
 namespace Privano.Neo.Afp
 {

@@ -6,7 +6,7 @@ using System.Xml.Linq;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Afp.Resources;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 using static Privano.Neo.Logging;
 
 namespace Privano.Neo.Afp

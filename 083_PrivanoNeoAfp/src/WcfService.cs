@@ -1,6 +1,6 @@
 using System;
 using System.Collections.Generic;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 using static Privano.Neo.Logging;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;

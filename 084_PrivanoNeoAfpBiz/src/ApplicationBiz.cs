@@ -2,7 +2,6 @@ using System;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.BusinessLogics.Entities;
 using Privano.Neo.Base.Da;
-using Privano.Neo.Common.Utilities;
 using Privano.Neo.Afp.DataAccess.Classes;
 
 namespace Privano.Neo.Afp.Biz

@@ -1,5 +1,4 @@
 using Privano.Neo.Afp.DataAccess.Resources;
-using NeoLogger;
 using System;
 using System.Collections.Generic;
 using System.IO;

@@ -3,7 +3,6 @@ using System.Reflection;
 using System.Text;
 using System.Diagnostics;
 using Privano.Neo.ChkSettings.Resources;
-using Privano.Neo.Logger;
 
 namespace Privano.Neo.ChkSettings
 {

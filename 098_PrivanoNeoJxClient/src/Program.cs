@@ -1,7 +1,7 @@
 using System;
 using System.Diagnostics;
 using System.Reflection;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 using Privano.Neo.Components.UI;
 using Privano.Neo.JxClient.Resources;
 

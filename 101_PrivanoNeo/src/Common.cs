@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Collections;
 using System.Data;
 using System.Globalization;
 using System.IO;
@@ -19,7 +20,7 @@ namespace Privano.Neo
     public class Common
     {
         #region 列挙
-        public enum SendOrReceive { Send, Receive, BoxReceive, Document, Unknow, Box, SEND, RECEIVE, RECV, send, receive }
+        public enum SendOrReceive { Send, Receive, BoxReceive, Document, Unknow, Box, SEND, RECEIVE, RECV, send, receive, NewContinuousReceive, OldContinuousComparisionReceive }
         public enum ResultCode { Success, Skip, Warn, Error, Failure, Fatal, BackupError, DecompressError }
         public enum ErrorLevel { None, Warn, Failure, Critical, Error, Fatal, SystemError }
         public enum ReturnCode
@@ -392,5 +393,158 @@ namespace Privano.Neo
             foreach (DirectoryInfo d in directory.GetDirectories()) RemoveReadonlyAttribute(d);
         }
         #endregion
+        #region 画面・結果の受け渡し
+        /// <summary>ツリーで選んでいるもの（082 の画面と 107 のツリーが共有します）。</summary>
+        public string NeoSelectedUser { get; set; }
+        public string NeoSelectedFile { get; set; }
+        public string NeoSelectedFlow { get; set; }
+        public string NeoSelectedProtocol { get; set; }
+        public string NeoSelectedSchedule { get; set; }
+        public string NeoSelectedFileMonitor { get; set; }
+        public IconType NeoSelectedIconType { get; set; }
+        public FlowType NeoParentFlowType { get; set; }
+        public bool IsProcessing { get; set; }
+        public bool IsSettingUpdate { get; set; }
+
+        /// <summary>コマンドで開いた設定画面の結果（終了コードとメッセージ）。</summary>
+        public int ExitCode { get; set; }
+        public string FixedMessage { get; set; }
+        public string VariableMessage { get; set; }
+        public string Guidance { get; set; }
+        #endregion
+
+        #region 名前・書式
+        public static string GetAfpSettingsVersion() { return "1.0"; }
+        public static string GetAfpResultVersion() { return "1.0"; }
+        public static string GetAfpRecentResultVersion() { return "1.0"; }
+        public static string GetScheduleSettingsVersion() { return "1.0"; }
+        public static string GetFileMoniterSettingsVersion() { return "1.0"; }
+        public static string GetZGNSettingsVersion() { return "1.0"; }
+        /// <summary>System.settings の Version（製品の版）。</summary>
+        public static string GetSystemSettingsVersion() { return GetSystemSettings("Version"); }
+
+        /// <summary>手順の表示名（JX 系は JX、全銀系は ZGN）。</summary>
+        public static string GetProtocolName(Protocol protocol) { return GetProtocolName(protocol.ToString()); }
+        public static string GetProtocolName(string protocol)
+        {
+            string p = (protocol ?? string.Empty).ToUpperInvariant();
+            if (p == "J" || p.StartsWith("JX")) return "JX";
+            if (p == "Z" || p.StartsWith("ZG") || p.StartsWith("ZENGIN") || p == "NEOZGN" || p == "ZT") return "ZGN";
+            return protocol ?? string.Empty;
+        }
+
+        /// <summary>送受信区分の表示名。</summary>
+        public static string GetSendOrReceive(SendOrReceive sendOrReceive)
+        {
+            switch (sendOrReceive)
+            {
+                case SendOrReceive.Send: case SendOrReceive.SEND: case SendOrReceive.send: return "送信";
+                case SendOrReceive.BoxReceive: case SendOrReceive.Box: return "BOX受信";
+                case SendOrReceive.Receive: case SendOrReceive.RECEIVE: case SendOrReceive.RECV: case SendOrReceive.receive: return "受信";
+                default: return sendOrReceive.ToString();
+            }
+        }
+
+        /// <summary>値が無い（null / DBNull）ときは代わりの値。</summary>
+        public static string Nz(object value, string replacement)
+        {
+            return value == null || value is DBNull ? replacement : value.ToString();
+        }
+
+        /// <summary>値が空でなければ区切りを付けて返します。</summary>
+        public static string GetValueWithSeparater(string value, string separator)
+        {
+            return string.IsNullOrEmpty(value) ? string.Empty : value + separator;
+        }
+
+        /// <summary>引数の文字列から指示子（"-File " など）を取り除きます。</summary>
+        public static string ReplaceString(string value, string keyword)
+        {
+            return (value ?? string.Empty).Replace(keyword, string.Empty);
+        }
+
+        /// <summary>WCF の名前付きパイプのアドレス（関連IDがあれば末尾に付けます）。</summary>
+        public static string GetWcfEndPointAddress(WcfServices service, string relationId = null)
+        {
+            string address = string.Format("net.pipe://localhost/{0}/{1}", typeof(Common).Namespace, service);
+            return string.IsNullOrEmpty(relationId) ? address : address + "/" + relationId;
+        }
+
+        /// <summary>動作ログの非表示ID（System.settings HiddenLogIDs、カンマ区切り）。</summary>
+        public static ArrayList GetHiddenLogIDs()
+        {
+            return new ArrayList(GetSystemSettings("HiddenLogIDs").Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries).Select(x => x.Trim()).ToArray());
+        }
+
+        public static OSVersion GetOSVersion()
+        {
+            return Environment.OSVersion.Version.Major >= 6 ? OSVersion.Vista : OSVersion.Xp;
+        }
+        #endregion
+
+        #region 名前・ファイルの確認
+        public static bool CheckDateTime(string value)
+        {
+            DateTime result;
+            return DateTime.TryParse(value, out result);
+        }
+
+        public static DateTime GetFileLastWriteTime(string path)
+        {
+            return File.Exists(path) ? File.GetLastWriteTime(path) : DateTime.MinValue;
+        }
+
+        /// <summary>JX 利用者の設定ファイル Settings\JX\&lt;利用者&gt;.xml があるとき true。</summary>
+        public static bool IsExistJXUser(string user)
+        {
+            return !string.IsNullOrEmpty(user) && File.Exists(Path.Combine(Path.Combine(Path.Combine(GetNeoRoot(), "Settings"), "JX"), user + ".xml"));
+        }
+
+        /// <summary>ファイル名に使えない文字が無いとき true。</summary>
+        public static bool IsFileNameCorrect(string name)
+        {
+            return !string.IsNullOrEmpty(name) && name.IndexOfAny(Path.GetInvalidFileNameChars().Concat("\\/:*?\"<>|".ToCharArray()).ToArray()) < 0;
+        }
+
+        /// <summary>名前（フロー名・箱名）に使えない文字が無いとき true。</summary>
+        public static bool IsNameCorrectPattern(string name) { return IsNameCorrectPattern(name, BoxType.INPUT); }
+        public static bool IsNameCorrectPattern(string name, BoxType type) { return CheckBoxName(name, type); }
+        #endregion
+
+        #region 常駐・トレース
+        /// <summary>自動起動の登録（IsStartUp = false）または削除（true）の指示。</summary>
+        public bool IsStartUp { get; set; }
+
+        /// <summary>NeoAutoOperation.exe をログオン時の自動起動（HKCU Run）に登録または削除します。</summary>
+        public bool StartUp()
+        {
+            using (Microsoft.Win32.RegistryKey run = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(@"Software\Microsoft\Windows\CurrentVersion\Run"))
+            {
+                string name = string.IsNullOrEmpty(GetNeoName()) ? "Neo" : GetNeoName();
+                if (IsStartUp) run.DeleteValue(name, false);
+                else run.SetValue(name, "\"" + GetAssembly("NeoAutoOperation.exe") + "\"");
+            }
+            return true;
+        }
+
+        /// <summary>ネットワークトレース（System.Net）を構成ファイルに書く／外します。</summary>
+        public void SetConfig(bool traceSwitch, string traceFilePath, string configFileName)
+        {
+            XDocument config = File.Exists(configFileName) ? XDocument.Load(configFileName) : new XDocument(new XElement("configuration"));
+            config.Root.Elements("system.diagnostics").Remove();
+            if (traceSwitch)
+            {
+                config.Root.Add(new XElement("system.diagnostics",
+                    new XElement("sources", new XElement("source", new XAttribute("name", "System.Net"), new XAttribute("tracemode", "includehex"),
+                        new XElement("listeners", new XElement("add", new XAttribute("name", "System.Net"))))),
+                    new XElement("switches", new XElement("add", new XAttribute("name", "System.Net"), new XAttribute("value", "Verbose"))),
+                    new XElement("sharedListeners", new XElement("add", new XAttribute("name", "System.Net"),
+                        new XAttribute("type", "System.Diagnostics.TextWriterTraceListener"), new XAttribute("initializeData", traceFilePath ?? string.Empty))),
+                    new XElement("trace", new XAttribute("autoflush", "true"))));
+            }
+            config.Save(configFileName);
+        }
+        #endregion
     }
 }
+

@@ -11,7 +11,6 @@ using System.Windows.Forms;
 using Privano.Neo.Base.Presentation;
 using Privano.Neo.Schedule.Biz;
 using Privano.Neo.UI;
-using NeoLogger;
 
 namespace Privano.Neo.Schedule.UI
 {

@@ -2,7 +2,6 @@ using System;
 using System.Collections;
 using System.Windows.Forms;
 
-using Privano.Neo.Logger;
 
 namespace Privano.Neo.UI
 {

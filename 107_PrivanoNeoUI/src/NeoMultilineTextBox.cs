@@ -1,7 +1,6 @@
 using System.Windows.Forms;
 
 using Privano.Neo;
-using Privano.Neo.Logger;
 
 namespace Privano.Neo.UI
 {

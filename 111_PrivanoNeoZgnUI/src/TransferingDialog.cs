@@ -2,7 +2,6 @@ using System.ComponentModel;
 using System.Windows.Forms;
 
 using Privano.Neo.Base.Presentation;
-using Privano.Neo.Logger;
 
 namespace Privano.Neo.Zgn.UI {
 

@@ -3,7 +3,7 @@ using System.Data;
 using Privano.Neo.Afp.DataAccess.Classes;
 using Privano.Neo.Base.BusinessLogics.Entities;
 using Privano.Neo.Base.DataAccesses;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 
 namespace Privano.Neo.Afp.Biz.Entities
 {

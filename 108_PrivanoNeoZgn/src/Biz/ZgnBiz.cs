@@ -1,15 +1,10 @@
 using System;
 using Privano.Neo.Base.Biz;
 using Privano.Neo.Base.Da;
-using Privano.Neo.Common.Utility;
-using Privano.Neo.Common.Utility.MsgResource;
-using Privano.Neo.Common.Utility.PrivateProfile;
-using Privano.Neo.Common.Utility.PrivateProfile.Tool;
 using Privano.Neo.Zgn.Da;
 using System.IO;
 using System.Reflection;
 using System.Diagnostics;
-using Privano.Neo.Common.Utility.FileHandler.Text;
 
 namespace Privano.Neo.Zgn.Biz
 {

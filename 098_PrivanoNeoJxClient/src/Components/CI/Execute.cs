@@ -1,5 +1,5 @@
 using System.Xml.Linq;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 
 namespace Privano.Neo.JxClient.Components.CI
 {

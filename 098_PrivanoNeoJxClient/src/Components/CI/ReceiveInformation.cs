@@ -1,7 +1,7 @@
 using System;
 using System.IO;
 using System.Xml.Linq;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 
 namespace Privano.Neo.JxClient.Components.CI
 {

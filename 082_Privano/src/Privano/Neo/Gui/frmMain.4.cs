@@ -13,7 +13,6 @@ using System.Xml.Linq;
 using System.ServiceModel;
 
 using NeoUI;
-using NeoCommon;
 using NeoSettings;
 using NeoLicense;
 using Privano.Neo.Afp.Common;

@@ -9,7 +9,7 @@ using System.ServiceModel;
 using System.ServiceModel.Description;
 using System.Diagnostics;
 using Privano.Neo.Logging;
-using Privano.Neo.Common;
+using static Privano.Neo.Common;
 using Privano.Neo.Support;
 using Privano.Neo.UI;
 using Privano.Neo.Gui.Resources;

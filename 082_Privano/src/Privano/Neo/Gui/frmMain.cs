@@ -5,7 +5,6 @@ using System.IO;
 using System.ServiceModel;
 using System.Windows.Forms;
 using System.Data;
-using atCommon;
 using atLogger;
 using atLicense;
 using atSettings;

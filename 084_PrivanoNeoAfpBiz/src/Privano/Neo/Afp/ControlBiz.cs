@@ -10,9 +10,6 @@ using Privano.Neo.Afp.Common;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Base.DataAccesses;
-using Privano.Neo.Common.Exceptions;
-using Privano.Neo.Common.Exceptions.Helpers;
-using Privano.Neo.Common.Properties;
 using Privano.Neo.Zgn.DataAccess;
 
 namespace Privano.Neo.Afp
