@@ -1,0 +1,23 @@
+using System;
+
+namespace Privano.Neo
+{
+    /// <summary>
+    /// コマンド（引数）で開いた設定画面の処理を終わらせる例外：終了コード、メッセージID、メッセージ。
+    /// 初版に無かったため 082 Program / Parameters の使い方から書き起こし。
+    /// </summary>
+    [Serializable]
+    public class CommandException : Exception
+    {
+        public Common.GuiExitCodes ResultCode { get; private set; }
+        public string MessageID { get; private set; }
+
+        public CommandException(Common.GuiExitCodes resultCode) : this(string.Empty, resultCode, string.Empty) { }
+
+        public CommandException(string messageId, Common.GuiExitCodes resultCode, string message) : base(message)
+        {
+            MessageID = messageId;
+            ResultCode = resultCode;
+        }
+    }
+}
