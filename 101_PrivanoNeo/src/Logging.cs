@@ -2640,8 +2640,9 @@ namespace Privano.Neo
             // off.
             hasDebugLogState = true;
 
-            // The folder of the running executable, which can differ from this assembly's folder.
-            string parent = Path.GetDirectoryName(Process.GetCurrentProcess().MainModule.FileName);
+            // The folder of the running program, which can differ from this assembly's folder. Under Mono the
+            // process module is mono itself, so the entry assembly names the program (this assembly when there is none).
+            string parent = Path.GetDirectoryName((Assembly.GetEntryAssembly() ?? typeof(Logging).Assembly).Location);
             SetDebugLogActionState(parent);
             if (!isOutputDebug)
             {

@@ -18,7 +18,7 @@ namespace CsTests
         private readonly AppDomain _domain;
         public readonly NeoJobs Jobs;
 
-        public NeoSandbox()
+        public NeoSandbox(bool debugLog = false)
         {
             Root = Path.Combine(Path.GetTempPath(), "neo-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(Root);
@@ -33,8 +33,7 @@ namespace CsTests
                 "  <setting name=\"OutputOperationLogLevel\">Warn</setting>\n" +
                 "  <setting name=\"IsOutputOperationLogToEventLog\">false</setting>\n" +
                 "  <setting name=\"IsOutputExecuteLogToEventLog\">false</setting>\n" +
-                "  <setting name=\"IsOutPutDebugLog\">false</setting>\n" +
-                "  <setting name=\"ForcedDebugFolder\">" + Path.Combine(Root, "Debug") + "</setting>\n" +
+                "  <setting name=\"IsOutPutDebugLog\">" + (debugLog ? "true" : "false") + "</setting>\n" +
                 "  <setting name=\"SerialNo\"></setting>\n  <setting name=\"LicenseKey\"></setting>\n" +
                 "  <setting name=\"InstallDate\">2020/01/01</setting>\n</settings>\n");
             _domain = AppDomain.CreateDomain("neo", null, new AppDomainSetup { ApplicationBase = Root });
@@ -74,9 +73,12 @@ namespace CsTests
             log.ExecuteStatus = Logging.ExecuteStatusType.Success;
             log.ExecuteAppend("host");
             string name = DateTime.Now.ToString("yyyyMMdd") + ".xml";
+            Logging.Debug("debug-line");
+            string[] debug = Directory.GetFiles(Path.Combine(Common.GetNeoRoot(), "Log", "Debug"));
             return new[] {
                 File.ReadAllText(Path.Combine(Common.GetNeoRoot(), "Log", "Operation", name)),
-                File.ReadAllText(Path.Combine(Common.GetNeoRoot(), "Log", "Execute", name)) };
+                File.ReadAllText(Path.Combine(Common.GetNeoRoot(), "Log", "Execute", name)),
+                debug.Length == 1 ? File.ReadAllText(debug[0]) : debug.Length + " debug files" };
         }
 
         public string LicenceAnswer(string key, string serial)
@@ -174,7 +176,7 @@ namespace CsTests
         [Fact]
         public void OperationAndExecuteLogsAreWrittenToTheDailyFiles()
         {
-            using (var box = new NeoSandbox())
+            using (var box = new NeoSandbox(debugLog: true))
             {
                 string[] logs = box.Jobs.AppendOperationLogs();
                 XDocument operation = XDocument.Parse(logs[0]);
@@ -186,6 +188,7 @@ namespace CsTests
                 Assert.Contains("ライセンスによりこの設定ファイルは使用できません。", logs[0]);
                 XDocument execute = XDocument.Parse(logs[1]);
                 Assert.Equal("Success", (string)execute.Root.Element("Log").Element("Status"));
+                Assert.Contains("debug-line", logs[2]);     // IsOutPutDebugLog=true: Log\Debug beside the programs
             }
         }
 
