@@ -23,12 +23,14 @@ namespace Privano.Neo
         public enum SendOrReceive { Send, Receive, BoxReceive, Document, Unknow, Box, SEND, RECEIVE, RECV, send, receive, NewContinuousReceive, OldContinuousComparisionReceive }
         public enum ResultCode { Success, Skip, Warn, Error, Failure, Fatal, BackupError, DecompressError }
         public enum ErrorLevel { None, Warn, Failure, Critical, Error, Fatal, SystemError }
+        /// <summary>通信プログラムの終了コード。意味が同じものは全銀クライアント（109 ReturnCodeValues）と同じ値：
+        /// 0 正常、2 通信エラー、6 中止、7 受信なし。</summary>
         public enum ReturnCode
         {
-            Success = 0, NormalTermination = 0, Warning = 1, Warn = 1, NormalTerminationWithUntreated = 2,
-            Cancelled = 3, Canceled = 3, Duplicated = 4, Skip = 5, Terminated = 6, Failure = 7,
-            ReadOutRetryOverFileNotFound = 8, ErrorWithDetailOfPCCommunication = 9, UserProgramTimeout = 10,
-            NeoError = 11, UnhandledError = 99
+            Success = 0, NormalTermination = 0, Warning = 1, Warn = 1, ErrorWithDetailOfPCCommunication = 2,
+            Cancelled = 6, Canceled = 6, ReadOutRetryOverFileNotFound = 7, NormalTerminationWithUntreated = 9,
+            Duplicated = 10, Skip = 11, Terminated = 12, Failure = 13, NeoError = 14, UserProgramTimeout = 15,
+            UnhandledError = 99
         }
         public enum ProxyMode { None, ProxySetting, DefaultProxy, JLIPS }
         public enum BackupFileNameType { Normal, OldStyle, NewStyle, TypeA, TypeB, TypeC }
