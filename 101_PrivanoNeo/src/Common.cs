@@ -508,6 +508,16 @@ namespace Privano.Neo
             return !string.IsNullOrEmpty(name) && name.IndexOfAny(Path.GetInvalidFileNameChars().Concat("\\/:*?\"<>|".ToCharArray()).ToArray()) < 0;
         }
 
+        /// <summary>プログラムやデータのファイルを絶対パスで指定しているかを確かめます。</summary>
+        public static FileCheckedResults CheckAbsoluteFileName(string path)
+        {
+            if (string.IsNullOrEmpty(path) || path.Trim().Length == 0) return FileCheckedResults.Empty;
+            if (path.IndexOfAny(Path.GetInvalidPathChars().Concat("*?\"<>|".ToCharArray()).ToArray()) >= 0) return FileCheckedResults.InvalidCharExist;
+            if (!Path.IsPathRooted(path)) return FileCheckedResults.NotAbsolutePath;
+            if (!Directory.Exists(Path.GetPathRoot(path))) return FileCheckedResults.DriveNotExist;
+            return File.Exists(path) ? FileCheckedResults.OK : FileCheckedResults.NotFound;
+        }
+
         /// <summary>名前（フロー名・箱名）に使えない文字が無いとき true。</summary>
         public static bool IsNameCorrectPattern(string name) { return IsNameCorrectPattern(name, BoxType.INPUT); }
         public static bool IsNameCorrectPattern(string name, BoxType type) { return CheckBoxName(name, type); }
