@@ -35,8 +35,10 @@ namespace Privano.Neo
         public enum ProxyMode { None, ProxySetting, DefaultProxy, JLIPS }
         public enum BackupFileNameType { Normal, OldStyle, NewStyle, TypeA, TypeB, TypeC }
         public enum MakeReceiveFileMode { Normal, Console, GUI, SaveOverWrite, SequentialNumberGiving }
-        public enum IsDecompress { Off = 0, No = 0, On = 1 }
-        public enum IsDuplicateExitCode { Off = 0, zero = 0, On = 1 }
+        // 別名（No, zero）は先に置く：同じ値の名前が並ぶと ToString は二分探索で当たった名前を返すため、
+        // この並びで Off / On が返ります（098 Parameters は Off.ToString() を引数の文字と比べます）。
+        public enum IsDecompress { No = 0, Off = 0, On = 1 }
+        public enum IsDuplicateExitCode { zero = 0, Off = 0, On = 1 }
         public enum ExclusiveControl { Wait, NotWait }
         public enum Protocol
         {

@@ -220,6 +220,16 @@ namespace CsTests
         }
 
         [Fact]
+        public void SwitchNamesThatCallersCompareAsTextKeepTheirOwnSpelling()
+        {
+            // 098 Parameters compares the command-line word with Off.ToString() / On.ToString().
+            Assert.Equal("Off", Common.IsDecompress.Off.ToString());
+            Assert.Equal(Common.IsDecompress.Off, Common.IsDecompress.No);
+            Assert.Equal("Off", Common.IsDuplicateExitCode.Off.ToString());
+            Assert.Equal("On", Common.IsDuplicateExitCode.On.ToString());
+        }
+
+        [Fact]
         public void XsdAccessValidatesASettingsFile()
         {
             using (var box = new NeoSandbox())
