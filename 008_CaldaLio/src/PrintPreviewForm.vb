@@ -432,7 +432,8 @@ Public Class clsPrint
                 dirPath = Mid(dirPath, oCharLen + 1)
             End While
 
-            dirPath = wkStr
+            ' 区切りが \ でない環境(Mono)でも実行フォルダにする
+            dirPath = IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
 
             Me.rptTemp = Me.crv.ReportSource
             ' Prints one copy, not collated, and the 0, 0 page range asks for all pages.

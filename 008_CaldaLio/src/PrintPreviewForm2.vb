@@ -350,7 +350,8 @@ Public Class clsV7Print
                 strExeDir += Mid(strDir, 1, intNew - 1)
                 strDir = Mid(strDir, intNew + 1)
             End While
-            strDir = strExeDir
+            ' 区切りが \ でない環境(Mono)でも実行フォルダにする
+            strDir = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
 
             rptTemp = crv.ReportSource
 
