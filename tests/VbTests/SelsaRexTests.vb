@@ -130,11 +130,13 @@ Public Class SelsaRexTests
         Assert.Equal({"0001", "0002"}, after.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
     End Sub
 
-    ' V7印刷画面: 画面定義の帳票ラジオで帳票IDと条件を選び、条件の行だけをプレビューする(F6)
-    <Fact>
-    Public Sub V7PrintScreenPreviewsTheRowsOfItsCondition()
+    ' 印刷画面(V7 / 従来): 画面定義の帳票ラジオで帳票IDと条件を選び、条件の行だけをプレビューする(F6)
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub PrintScreenPreviewsTheRowsOfItsCondition(v7 As Boolean)
         Dim info As clsShareInfo = orderInfo()
-        info.CHAIN_BMS_SYSTEM = 7
+        info.CHAIN_BMS_SYSTEM = If(v7, 7, 5)
         Dim hide As New Text.StringBuilder
         For Each c As String In {"txtWhere2", "txtWhere3", "txtWhere4", "txtWhere5", "txtWhere6", "txtWhere7", "txtWhere8", "txtWhere9", "txtWhere10",
                                  "cboWhere1", "cboWhere2", "cboWhere3", "cboWhere4", "cboWhere5", "cboWhere6", "cboWhere7", "cboWhere8", "cboWhere9", "cboWhere10"}
@@ -146,17 +148,20 @@ Public Class SelsaRexTests
               "<EXTRA><EXTRANAME>rdoRpt1_ID</EXTRANAME><EXTRAVALUE>r3</EXTRAVALUE></EXTRA><EXTRA><EXTRANAME>rdoRpt1_TYPE</EXTRANAME><EXTRAVALUE>T1</EXTRAVALUE></EXTRA>" &
               "<EXTRA><EXTRANAME>rdoRpt1_STATUS</EXTRANAME><EXTRAVALUE>OL_PRINT_DATE</EXTRAVALUE></EXTRA></DISP>")
         Dim shown As String = Nothing
+        Dim shownType As Type = Nothing
         Dim parentRows As Integer = -1
         Dim closed As Boolean = within(
             Function()
-                Using frm As New FrmV7BasePrintOut(info, "DISP_PRT_T")
+                Using frm As Form = If(v7, CType(New FrmV7BasePrintOut(info, "DISP_PRT_T"), Form), New FrmBasePrintOut(info, "DISP_PRT_T"))
+                    Dim screen As Object = frm
                     frm.Show()
-                    frm.InitDisplay()
+                    screen.InitDisplay()
                     frm.Controls.Find("txtWhere1", True)(0).Text = "0002"
                     Dim closer As New Timer With {.Interval = 200}
                     AddHandler closer.Tick, Sub()
                                                 For Each f As Form In Application.OpenForms
-                                                    If TypeOf f Is CaldaLio.clsV7Print Then
+                                                    If TypeOf f Is CaldaLio.clsV7Print OrElse TypeOf f Is CaldaLio.clsPrint Then
+                                                        shownType = f.GetType
                                                         shown = f.Text
                                                         f.Close()
                                                         Exit For
@@ -164,13 +169,14 @@ Public Class SelsaRexTests
                                                 Next
                                             End Sub
                     closer.Start()
-                    frm.outPint(1)
+                    screen.outPint(1)
                     closer.Stop()
-                    parentRows = frm.ParentDs.Tables(0).Rows.Count
+                    parentRows = screen.ParentDs.Tables(0).Rows.Count
                 End Using
                 Return True
             End Function)
         Assert.Equal("印刷プレビュー", shown)
+        Assert.Equal(If(v7, GetType(CaldaLio.clsV7Print), GetType(CaldaLio.clsPrint)), shownType)
         Assert.Equal(1, parentRows)
     End Sub
 
