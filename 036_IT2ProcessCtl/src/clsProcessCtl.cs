@@ -809,7 +809,28 @@ namespace IT2ProcessCtl
                 // -------------------------------
                 // プロセス名のがカウント取得
                 // -------------------------------
-                return System.Diagnostics.Process.GetProcessesByName(strProcessName).Length;
+                int count = System.Diagnostics.Process.GetProcessesByName(strProcessName).Length;
+                // Mono では管理プログラムのプロセス名が mono-sgen になるため、コマンドラインの exe 名でも数える
+                if (Environment.OSVersion.Platform == PlatformID.Unix)
+                {
+                    int byName = count;
+                    count = 0;
+                    foreach (string dir in Directory.GetDirectories("/proc"))
+                    {
+                        try
+                        {
+                            string[] args = File.ReadAllText(Path.Combine(dir, "cmdline")).Split('\0');
+                            if (int.TryParse(Path.GetFileName(dir), out int pid) && args.Length > 1 && Path.GetFileName(args[0]).StartsWith("mono") && Array.Exists(args, a => a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) && string.Equals(Path.GetFileNameWithoutExtension(a.Replace('\\', '/')), strProcessName, StringComparison.OrdinalIgnoreCase)))
+                            {
+                                count++;
+                            }
+                        }
+                        catch (IOException) { }
+                        catch (UnauthorizedAccessException) { }
+                    }
+                    count = Math.Max(count, byName);
+                }
+                return count;
             }
             catch (InvalidOperationException e)
             {
@@ -860,7 +881,7 @@ namespace IT2ProcessCtl
                 //---------------------------------
                 //ファイル名から拡張子を除いて返す
                 //---------------------------------
-                return (System.IO.Path.GetFileName(processName).Replace(".exe", ""));
+                return (System.IO.Path.GetFileName(processName.Replace('\\', System.IO.Path.DirectorySeparatorChar)).Replace(".exe", ""));
 
             }
             catch (Exception ex)

@@ -50,4 +50,13 @@ Public Class IT2ProcessCtlTests
         Assert.Equal(0, ctl.quateRenStartProc(2, False))
     End Sub
 
+    <Fact>
+    Public Sub RunningCheckCountsTheExeNames()
+        '二重起動（5）の判定はこの名前のプロセスを数える
+        Dim ctl As New IT2ProcessCtl.clsProcessCtl
+        Assert.Equal("IT2iteran", ctl.getProcessNo2Name(2))
+        Assert.Equal("Zallalix", ctl.getProcessNo2Name(9))
+        Assert.Equal(0, ctl.processCheck("IT2iteran"))
+    End Sub
+
 End Class
