@@ -192,7 +192,7 @@ Public Class clsCommonFunc
             ' The bytes are decoded with the system ANSI code page. The result matches the
             ' Shift_JIS bytes only where that code page is Shift_JIS. A cut inside a two-byte
             ' character leaves half a character.
-            Return System.Text.Encoding.Default.GetString(values, 0, intLen)
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetString(values, 0, intLen)
         Catch ex As Exception
             Throw ex
         End Try
@@ -236,7 +236,7 @@ Public Class clsCommonFunc
                 intLen = UBound(values) - intStart + 1
             End If
 
-            Return System.Text.Encoding.Default.GetString(values, intStart, intLen)
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetString(values, intStart, intLen)
         Catch ex As Exception
             Throw ex
         End Try
@@ -268,7 +268,7 @@ Public Class clsCommonFunc
 
             ' The start offset is the byte count minus intLen. Example: ("ABCDE", 2) starts at 3
             ' and gives DE.
-            Return System.Text.Encoding.Default.GetString(values, UBound(values) + 1 - intLen, intLen)
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetString(values, UBound(values) + 1 - intLen, intLen)
         Catch ex As Exception
             Throw ex
         End Try
@@ -363,7 +363,7 @@ Public Class clsCommonFunc
 
             Select Case intColType
                 ' Text columns are always quoted, and null becomes "".
-                Case WeldeVio.ClsFuncDataSet.clsConstKbn.c_TYPESTR
+                Case WeldeVio.ClsCst.TYP_STRING
                     If IsNothing(Dr.Item(strDBColName)) = True _
                        OrElse IsDBNull(Dr.Item(strDBColName)) = True Then
                         strRtc = ""
@@ -372,7 +372,7 @@ Public Class clsCommonFunc
                     End If
                     Return DBLQUOT & strRtc & DBLQUOT
 
-                Case WeldeVio.ClsFuncDataSet.clsConstKbn.c_TYPENUM
+                Case WeldeVio.ClsCst.TYP_INTEGER
                     If IsNothing(Dr.Item(strDBColName)) = True _
                        OrElse IsDBNull(Dr.Item(strDBColName)) = True Then
                         ' A null numeric column becomes 0, unquoted.
