@@ -77,7 +77,8 @@ public class OleDbConnection : DbConnection
             throw new OleDb.OleDbException("Could not find file '" + _file + "'.", null);
         try
         {
-            var con = new SqliteConnection("Data Source=" + _file + ";Version=3;Default Timeout=5");
+            // Journal Mode=Wal: Mono.Data.Sqlite otherwise resets journal_mode=DELETE on Open, which fails ("locked") while another connection to the file is open.
+            var con = new SqliteConnection("Data Source=" + _file + ";Version=3;Default Timeout=5;Journal Mode=Wal");
             con.Open();
             Inner = con;
             using (var cmd = con.CreateCommand())
