@@ -273,7 +273,7 @@ Partial Public Class FrmiTeran
                     Try
                         Me.NewSystem.info.setProcHistory("自動バックアップ", "自動バックアップ開始", 0)
                         Dim objStartPro As System.Diagnostics.Process
-                        objStartPro = System.Diagnostics.Process.Start(Path.Combine(myPath, "..\bin2\Backuptool.exe"))
+                        objStartPro = System.Diagnostics.Process.Start(Path.Combine(myPath, "..\bin2\BackupTool.exe"))
                         objStartPro.WaitForExit()
 
                         Me.NewSystem.info.setProcHistory("自動バックアップ", "自動バックアップ完了", 0)
