@@ -57,10 +57,12 @@ Public Class clsDLLcontrol
         End If
         Dim t As Type = getMenuType(menuNo)
         If t Is Nothing Then Return Nothing
-        If t.GetConstructor(New Type() {GetType(IT2ShareInfo.clsShareInfo).MakeByRefType()}) Is Nothing Then
+        Try
+            Return CType(Activator.CreateInstance(t, New Object() {info}), Form)
+        Catch ex As MissingMethodException
+            'New(info) の無い画面
             Return CType(Activator.CreateInstance(t), Form)
-        End If
-        Return CType(Activator.CreateInstance(t, New Object() {info}), Form)
+        End Try
     End Function
 
     ''' <summary>番号の画面クラス（V7 の選択込み）。表に無い、または部品が無い番号は Nothing。</summary>
