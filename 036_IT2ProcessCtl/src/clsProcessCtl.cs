@@ -819,8 +819,9 @@ namespace IT2ProcessCtl
                     {
                         try
                         {
+                            if (!int.TryParse(Path.GetFileName(dir), out int pid)) continue;
                             string[] args = File.ReadAllText(Path.Combine(dir, "cmdline")).Split('\0');
-                            if (int.TryParse(Path.GetFileName(dir), out int pid) && args.Length > 1 && Path.GetFileName(args[0]).StartsWith("mono") && Array.Exists(args, a => a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) && string.Equals(Path.GetFileNameWithoutExtension(a.Replace('\\', '/')), strProcessName, StringComparison.OrdinalIgnoreCase)))
+                            if (args.Length > 1 && Path.GetFileName(args[0]).StartsWith("mono") && Array.Exists(args, a => a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) && string.Equals(Path.GetFileNameWithoutExtension(a.Replace('\\', '/')), strProcessName, StringComparison.OrdinalIgnoreCase)))
                             {
                                 count++;
                             }
