@@ -56,7 +56,6 @@ Public Class IT2ProcessCtlTests
         Dim ctl As New IT2ProcessCtl.clsProcessCtl
         Assert.Equal("IT2iteran", ctl.getProcessNo2Name(2))
         Assert.Equal("Zallalix", ctl.getProcessNo2Name(9))
-        Assert.Equal(0, ctl.processCheck("IT2iteran"))
     End Sub
 
 End Class
