@@ -261,6 +261,44 @@ Public Class SelsaRexTests
         Assert.Equal("OTHER", rows(2)("SHO_NM_A_1"))
     End Sub
 
+    ' 納品明細書(ITF): 便ごとに納品数を合計し、各行に区分(00 / 45)+便番号+チェックデジットの ITF を描く
+    <Fact>
+    Public Sub DeliveryDetailsTotalEachShipmentAndDrawItsItf()
+        Dim def As String = write("DD_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>DD.xsd</XSD_FILE></REPORT>" &
+              "<DATA_MAP><DB_COLUMN>OL_DELV_SHIP_NUMBER</DB_COLUMN><XSD_COLUMN>OL_DELV_SHIP_NUMBER</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
+        Dim schema As String = xsd("DD", "OL_DELV_SHIP_NUMBER", "OL_DIRCT_DELV_CD", "OD_SHIP_QUANT", "TOTAL_SHIP_SUM", "GROUP_RECORD_CNT")
+        Dim ds As New DataSet
+        ds.ReadXmlSchema(schema)
+        ds.Tables(0).Columns.Add("BARCODE_IMAGE", GetType(Byte()))
+        ds.WriteXmlSchema(schema)
+        Dim src As New DataSet
+        Dim t As DataTable = src.Tables.Add("ORDER")
+        For Each c As String In {"OL_FINL_DELV_DATE", "OL_DELV_SERVICE_CD", "OL_BUYER_CD", "OL_SELLER_CD", "OL_DIRCT_DELV_CD", "OL_FINL_DELV_CD",
+                                 "OL_DELV_SHIP_NUMBER", "OD_ITEM_NAME", "OL_SUB_MAJOR_CATEG", "OD_DETAIL_CATEG", "OL_TRADE_NUMBER", "OD_LINE_NO", "OD_SHIP_QUANT"}
+            t.Columns.Add(c)
+        Next
+        t.Rows.Add("20240102", "1", "B", "S", "2222", "3333", "123456788", "X", "", "", "T9", "01", "5")
+        t.Rows.Add("20240102", "1", "B", "S", "111100", "111199", "123456789", "X", "", "", "T1", "02", "4")
+        t.Rows.Add("20240102", "1", "B", "S", "111100", "111199", "123456789", "X", "", "", "T1", "01", "3")
+
+        Dim slip As New clsTORLERENDeliveryDetailsListXSD(def)
+        Dim printDs As DataSet = Nothing
+        Assert.True(within(Function() slip.setXsd(src, schema, printDs)))
+        Dim rows As DataRowCollection = printDs.Tables(0).Rows
+        Assert.Equal(3, rows.Count)
+        Dim reader As New ZXing.BarcodeReader
+        reader.Options.PossibleFormats = New List(Of ZXing.BarcodeFormat) From {ZXing.BarcodeFormat.ITF}
+        Dim expect = {New String() {"1111", "7", "2", "001234567895"}, New String() {"1111", "7", "2", "001234567895"}, New String() {"2222", "5", "1", "451234567887"}}
+        For i As Integer = 0 To 2
+            Assert.Equal(expect(i)(0), rows(i)("OL_DIRCT_DELV_CD"))
+            Assert.Equal(expect(i)(1), rows(i)("TOTAL_SHIP_SUM"))
+            Assert.Equal(expect(i)(2), rows(i)("GROUP_RECORD_CNT"))
+            Using bmp As New Bitmap(New MemoryStream(CType(rows(i)("BARCODE_IMAGE"), Byte())))
+                Assert.Equal(expect(i)(3), reader.Decode(bmp).Text)
+            End Using
+        Next
+    End Sub
+
     ' バーコード読取票: 商品コードごとに1行、その商品コードの Code39 画像を BARCODE_IMAGE に入れる
     <Fact>
     Public Sub BarCodeListDrawsTheItemCodeOfEachRow()
