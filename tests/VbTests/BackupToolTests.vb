@@ -1,0 +1,135 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' テスト用: 表示されたメッセージボックス (とモーダル画面) に答えて閉じ、その文を記録する。
+''' </summary>
+Friend Class DialogAnswerer
+    Implements IDisposable
+
+    Private ReadOnly tm As New Timer With {.Interval = 100}
+    Public ReadOnly Texts As New List(Of String)
+    Public Answer As DialogResult = DialogResult.Yes
+    ''' <summary>メッセージボックス以外の画面 (True を返せば処理済み)</summary>
+    Public OnForm As Func(Of Form, Boolean)
+    Private ReadOnly handled As New HashSet(Of Form)
+
+    Public Sub New()
+        AddHandler tm.Tick, AddressOf Tick
+        tm.Start()
+    End Sub
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim forms = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
+        Dim boxes = forms.Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList()
+        If boxes.Count > 0 Then
+            Dim f As Form = boxes.Last()
+            If handled.Contains(f) Then Return
+            handled.Add(f)
+            Texts.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            Dim buttons = AllButtons(f)
+            Dim b = buttons.FirstOrDefault(Function(x) x.DialogResult = Answer)
+            If b Is Nothing Then b = buttons.First()
+            f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+            Return
+        End If
+        If OnForm Is Nothing Then Return
+        For Each f As Form In forms
+            If f.Modal AndAlso Not handled.Contains(f) Then
+                handled.Add(f)
+                f.BeginInvoke(New MethodInvoker(Sub() If Not OnForm(f) Then handled.Remove(f)))
+                Return
+            End If
+        Next
+    End Sub
+
+    Friend Shared Function AllButtons(ByVal c As Control) As List(Of Button)
+        Dim l As New List(Of Button)
+        For Each x As Control In c.Controls
+            If TypeOf x Is Button Then l.Add(DirectCast(x, Button))
+            l.AddRange(AllButtons(x))
+        Next
+        Return l
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        tm.Stop()
+        tm.Dispose()
+    End Sub
+End Class
+
+''' <summary>テスト用: 一時フォルダと画面部品の取り出し</summary>
+Friend Module ToolTestUtil
+    Function NewTempDir(ByVal name As String) As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "t11_" & name & "_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
+        Return DirectCast(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    Sub WriteFile(ByVal path As String, ByVal text As String)
+        Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
+        File.WriteAllText(path, text)
+    End Sub
+End Module
+
+Public Class BackupToolTests
+
+    Private Shared Sub SetCommon(ByVal name As String, ByVal value As Object)
+        GetType(BackupTool.CsAutoBackup).Assembly.GetType("BackupTool.Common").GetField(name).SetValue(Nothing, value)
+    End Sub
+
+    Private Shared Function CallCommon(ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(BackupTool.CsAutoBackup).Assembly.GetType("BackupTool.Common").GetMethod(name).Invoke(Nothing, args)
+    End Function
+
+    ''' <summary>退避: データフォルダ (Cert も) を .ibk に固め、展開すると元の内容が戻る (TAR32 の代替を通る)</summary>
+    <Fact>
+    Public Sub BackupPacksTheDataFoldersAndExpandsThemBack()
+        Dim root As String = NewTempDir("bk")
+        Dim app As String = Path.Combine(root, "app")
+        WriteFile(Path.Combine(app, "mdb", "IT2history.mdb"), "history")
+        WriteFile(Path.Combine(app, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
+        WriteFile(Path.Combine(app, "PRIVANOLiteNeo", "Cert", "ca.cer"), "cert")
+        WriteFile(Path.Combine(app, "rpt", "sub", "r.rpt"), "report")
+        SetCommon("AppPath", app)
+        SetCommon("DirSep", Path.DirectorySeparatorChar.ToString)
+        SetCommon("MDB_DIR_PATH", Path.Combine(app, "mdb"))
+        SetCommon("CONF_DIR_PATH", Path.Combine(app, "conf"))
+        SetCommon("SETTINGS_DIR_PATH", Path.Combine(app, "PRIVANOLiteNeo", "Settings"))
+        SetCommon("RPT_DIR_PATH", Path.Combine(app, "rpt"))
+        SetCommon("XSD_DIR_PATH", Path.Combine(app, "xsd"))
+        SetCommon("CERT_DIR_PATH", Path.Combine(app, "PRIVANOLiteNeo", "Cert"))
+        Dim outDir As String = Path.Combine(root, "out")
+        Directory.CreateDirectory(outDir)
+
+        Dim bk As New BackupTool.CsAutoBackup
+        Assert.Equal(1, bk.Backup(outDir, False))
+        Dim ibk As String = Path.Combine(outDir, bk.MakeFileName & ".ibk")
+        Assert.True(File.Exists(ibk))
+        Assert.EndsWith("_310", bk.MakeFileName)
+
+        Dim work As String = Path.Combine(root, "work")
+        Directory.CreateDirectory(work)
+        Assert.True(CBool(CallCommon("DeCompressionFile", work, ibk)))
+        Dim back As String = CStr(CallCommon("GetDirPath", work, "Cert"))
+        Assert.Equal("cert", File.ReadAllText(Path.Combine(back, "ca.cer")))
+        Assert.Equal("report", File.ReadAllText(Path.Combine(CStr(CallCommon("GetDirPath", work, "rpt")), "sub", "r.rpt")))
+        Directory.Delete(root, True)
+    End Sub
+
+    ''' <summary>展開できないファイルは False (復元は「解凍できませんでした」で止まる)</summary>
+    <Fact>
+    Public Sub ExpandingAFileThatIsNoArchiveFails()
+        Dim root As String = NewTempDir("bkbad")
+        Dim bad As String = Path.Combine(root, "x.ibk")
+        File.WriteAllText(bad, "not a tar")
+        Assert.False(CBool(CallCommon("DeCompressionFile", root, bad)))
+        Directory.Delete(root, True)
+    End Sub
+
+End Class
