@@ -71,6 +71,43 @@ Friend Module ToolTestUtil
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>ビルドした app/bin2 のファイルを一時インストールの bin2 に置く</summary>
+    Function InstallBin2(ByVal root As String, ByVal ParamArray files() As String) As String
+        Dim bin2 As String = Path.Combine(root, "bin2")
+        Directory.CreateDirectory(bin2)
+        For Each f As String In files
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, f), Path.Combine(bin2, f), True)
+        Next
+        Return bin2
+    End Function
+
+    ''' <summary>プログラムを mono で起動し、終わるまで待つ (xvfb-run の DISPLAY をそのまま使う)</summary>
+    Function RunTool(ByVal exe As String, ByVal args As String, Optional ByVal env As Dictionary(Of String, String) = Nothing) As Integer
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & args) With {.UseShellExecute = False, .WorkingDirectory = Path.GetDirectoryName(exe)}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        If env IsNot Nothing Then
+            For Each kv In env
+                psi.EnvironmentVariables(kv.Key) = kv.Value
+            Next
+        End If
+        Using p As Process = Process.Start(psi)
+            If Not p.WaitForExit(60000) Then
+                p.Kill()
+                Throw New TimeoutException(exe & " did not end (a message box?)")
+            End If
+            Return p.ExitCode
+        End Using
+    End Function
+
+    ''' <summary>リポジトリの app フォルダ (出荷するスキーマと設定)</summary>
+    Function RepoApp() As String
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not Directory.Exists(Path.Combine(d.FullName, "app", "mdb"))
+            d = d.Parent
+        End While
+        Return Path.Combine(d.FullName, "app")
+    End Function
+
     Sub WriteFile(ByVal path As String, ByVal text As String)
         Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         File.WriteAllText(path, text)
@@ -119,6 +156,37 @@ Public Class BackupToolTests
         Dim back As String = CStr(CallCommon("GetDirPath", work, "Cert"))
         Assert.Equal("cert", File.ReadAllText(Path.Combine(back, "ca.cer")))
         Assert.Equal("report", File.ReadAllText(Path.Combine(CStr(CallCommon("GetDirPath", work, "rpt")), "sub", "r.rpt")))
+        Directory.Delete(root, True)
+    End Sub
+
+    ''' <summary>自動バックアップ: 引数なしの起動で Backuptool.xml の WkDir に .ibk を作り、履歴を書き、チェックポイントを消す</summary>
+    <Fact>
+    Public Sub AutomaticBackupFromTheStartCommand()
+        Dim root As String = NewTempDir("bkauto")
+        Dim bin2 As String = InstallBin2(root, "BackupTool.exe", "TelteVik.dll", "IT2logger.dll", "WeldeVio.dll", "IT2Compress.dll", "IT2Compress.dll.config", "libTAR32.so", "OleDbStandIn.dll")
+        WriteFile(Path.Combine(root, "mdb", "IT2history.sql"), File.ReadAllText(Path.Combine(RepoApp, "mdb", "IT2history.sql")))
+        File.WriteAllText(Path.Combine(root, "mdb", "IT2history.mdb"), "")
+        WriteFile(Path.Combine(root, "conf", "Backuptool.xml"), "<BackupToolXML><Setting><Used>1</Used><WkDir>wk/backupAt</WkDir></Setting></BackupToolXML>")
+        WriteFile(Path.Combine(root, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
+        WriteFile(Path.Combine(root, "xsd", "a.xsd"), "<xs/>")
+
+        Assert.Equal(0, RunTool(Path.Combine(bin2, "BackupTool.exe"), ""))
+
+        Dim made As String() = Directory.GetFiles(Path.Combine(root, "wk", "backupAt"), "*_310.ibk")
+        Assert.Single(made)
+        Dim texts As New List(Of String)
+        Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(root, "mdb", "IT2history.mdb"))
+            con.Open()
+            Dim cmd As OleDbCommand = con.CreateCommand()
+            cmd.CommandText = "SELECT PH_PROC_CONTENTS FROM PROC_HISTORY ORDER BY PH_NO"
+            Using r As OleDbDataReader = cmd.ExecuteReader()
+                While r.Read()
+                    texts.Add(r.GetString(0))
+                End While
+            End Using
+        End Using
+        Assert.Equal({"自動ﾊﾞｯｸｱｯﾌﾟ処理開始 : ﾊﾞｰｼﾞｮﾝ 3.1.0", "自動ﾊﾞｯｸｱｯﾌﾟ処理終了 : ﾊﾞｰｼﾞｮﾝ 3.1.0"}, texts)
+        Assert.DoesNotContain("CheckPoint", File.ReadAllText(Path.Combine(root, "conf", "ProcessManage.xml")))
         Directory.Delete(root, True)
     End Sub
 
