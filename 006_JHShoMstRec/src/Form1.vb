@@ -592,7 +592,7 @@ Public Class Form1
                         Wsqlu = Wsql & "'10000','" & UsyaCode & "',' ',' ',"
                         Wsqlu &= tmpArray(l)
                         Wsqlu &= "now(),0 ) "
-                        If MyDBCtl.Execute(Wsqlu) = False Then
+                        If MyDBCtl.Execute(Wsqlu) <> 0 Then
                             ErrFlg = True
                             MsgBox("商品マスタ登録に失敗しました", MsgBoxStyle.Exclamation, Me.Text)
                             Exit For
@@ -627,7 +627,7 @@ Public Class Form1
                             Wsqlu &= tmpArray(l)
                             Wsqlu &= "now(),0 ) "
 
-                            If MyDBCtl.Execute(Wsqlu) = False Then
+                            If MyDBCtl.Execute(Wsqlu) <> 0 Then
                                 ErrFlg = True
                                 MsgBox("商品マスタ登録に失敗しました", MsgBoxStyle.Exclamation, Me.Text)
                                 Exit For
@@ -636,7 +636,7 @@ Public Class Form1
                         Else
                             'アップデート
                             Wsqlu = "UPDATE ITMSHO SET " & tmpShoUdtSql(l)
-                            If MyDBCtl.Execute(Wsqlu) = False Then
+                            If MyDBCtl.Execute(Wsqlu) <> 0 Then
                                 ErrFlg = True
                                 MsgBox("商品マスタ登録に失敗しました", MsgBoxStyle.Exclamation, Me.Text)
                                 Exit For

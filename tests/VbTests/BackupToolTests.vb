@@ -108,6 +108,41 @@ Friend Module ToolTestUtil
         Return Path.Combine(d.FullName, "app")
     End Function
 
+    ''' <summary>出荷するスキーマ (app/mdb/&lt;name&gt;.sql) で一時データベースを作り、SQL を流す</summary>
+    Function NewDb(ByVal dir As String, ByVal mdb As String, ByVal schema As String, ByVal ParamArray sqls() As String) As String
+        Dim path As String = IO.Path.Combine(dir, mdb)
+        WriteFile(IO.Path.ChangeExtension(path, ".sql"), File.ReadAllText(IO.Path.Combine(RepoApp, "mdb", schema)))
+        Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path)
+            con.Open()
+            For Each sql As String In sqls
+                Dim cmd As OleDbCommand = con.CreateCommand()
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Return path
+    End Function
+
+    ''' <summary>一時データベースの問い合わせ結果 (各行を "|" でつないだ文字列)</summary>
+    Function Query(ByVal path As String, ByVal sql As String) As List(Of String)
+        Dim rows As New List(Of String)
+        Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path)
+            con.Open()
+            Dim cmd As OleDbCommand = con.CreateCommand()
+            cmd.CommandText = sql
+            Using r As OleDbDataReader = cmd.ExecuteReader()
+                While r.Read()
+                    Dim v As New List(Of String)
+                    For i As Integer = 0 To r.FieldCount - 1
+                        v.Add(Convert.ToString(r.GetValue(i)))
+                    Next
+                    rows.Add(String.Join("|", v))
+                End While
+            End Using
+        End Using
+        Return rows
+    End Function
+
     Sub WriteFile(ByVal path As String, ByVal text As String)
         Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         File.WriteAllText(path, text)
