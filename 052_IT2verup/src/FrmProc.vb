@@ -623,10 +623,10 @@ Public Class FrmProc
             End If
 
             'コピー元フォルダ群(サブフォルダのフルパス)取得※サブフォルダーの特定の拡張子のファイル全部は .GetAllFiles
-            GetSubfolders(System.IO.Path.Combine(cInfo.RootPath, "verup\"), tempasirySrcDir)
+            GetSubfolders(System.IO.Path.Combine(cInfo.RootPath, "verup" & System.IO.Path.DirectorySeparatorChar), tempasirySrcDir)
 
             '各フォルダ内のファイル総数を取得
-            GetAllFiles(System.IO.Path.Combine(cInfo.RootPath, "verup\"), "*.*", tempasiryDir)
+            GetAllFiles(System.IO.Path.Combine(cInfo.RootPath, "verup" & System.IO.Path.DirectorySeparatorChar), "*.*", tempasiryDir)
 
             If tempasiryDir.Count > 0 Then
                 cInfo.WriteLog("バックアップディレクトリ作成開始", False)
@@ -641,7 +641,7 @@ Public Class FrmProc
 
                 ' This strips the "RootPath\verup\" prefix, leaving the path relative to the
                 ' install directory.
-                strInsDir = Strings.Right(chkDir, Len(chkDir) - Len(System.IO.Path.Combine(cInfo.RootPath, "verup\")))
+                strInsDir = Strings.Right(chkDir, Len(chkDir) - Len(System.IO.Path.Combine(cInfo.RootPath, "verup" & System.IO.Path.DirectorySeparatorChar)))
                 strTranFile = strInsDir
                 chainCodeFlg = False
                 For j As Integer = 0 To cInfo.SetXml.getChainDir.Length - 1

@@ -1,0 +1,71 @@
+Imports System.IO
+Imports Xunit
+
+Public Class IT2verupTests
+
+    Private Const SetXml As String =
+        "<IT2verup><SET_DISP><TITLE>T</TITLE><MSG1>m1</MSG1><MSG2>m2</MSG2><VERSION>3.2.0</VERSION></SET_DISP>" &
+        "<VERUP><INSTALL_PATH>C:\quateRen</INSTALL_PATH><CHECK_FILE>bin2\IT2iteran.exe</CHECK_FILE><PROCESS_NAME>IT2iteran</PROCESS_NAME></VERUP>" &
+        "<CHAIN_DIR><directory>9945000000001</directory></CHAIN_DIR><MSG><END_MSG>end</END_MSG><ERR_MSG_01>bad path</ERR_MSG_01></MSG></IT2verup>"
+
+    Private Shared Sub SetVersion(ByVal inst As String, ByVal ver As String)
+        WriteFile(Path.Combine(inst, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>" & ver & "</VERSION></BASIC_INFO></IT2System>")
+    End Sub
+
+    ''' <summary>バージョン判定: インストール済みより新しい版は 0、同じ版は 1、古い版は 9、判定できなければ開始画面へ</summary>
+    <Fact>
+    Public Sub JudgeVersionComparesTheInstalledVersionWithTheTools()
+        Dim dir As String = NewTempDir("verjudge")
+        WriteFile(Path.Combine(dir, "IT2verup.xml"), SetXml)
+        Dim info As New IT2verup.clsCommonInfo
+        Assert.True(info.SetXml.initReadXml(Path.Combine(dir, "IT2verup.xml")))
+        info.InstallDirectory = Path.Combine(dir, "inst")
+        Dim judge As New IT2verup.clsVersionJudge(info)
+        Assert.Equal(-1, judge.JudgeVersion())
+        SetVersion(info.InstallDirectory, "3.1.0")
+        Assert.Equal(0, judge.JudgeVersion())
+        Assert.Equal("3.1.0", judge.InstVersion)
+        SetVersion(info.InstallDirectory, "3.2.0")
+        Assert.Equal(1, judge.JudgeVersion())
+        SetVersion(info.InstallDirectory, "3.3.0")
+        Assert.Equal(9, judge.JudgeVersion())
+        info.SetXml.errMsgDs = info.SetXml.getErrMsg
+        Assert.Equal("bad path", info.DispErrMsg("ERR_MSG_01"))
+        Assert.Equal("", info.DispErrMsg("ERR_MSG_02"))
+    End Sub
+
+    ''' <summary>
+    ''' 無人バージョンアップ (IT2verup.exe 1): レジストリのインストールフォルダへ verup\ を写し、上書きしたファイルは wk\backup に残す
+    ''' </summary>
+    <Fact>
+    Public Sub SilentVersionUpCopiesTheVerupFolderOverTheInstall()
+        Dim root As String = NewTempDir("verup")
+        Dim media As String = Path.Combine(root, "media")
+        Dim inst As String = Path.Combine(root, "inst")
+        For Each f As String In {"IT2verup.exe", "TelteVik.dll", "IT2logger.dll", "OleDbStandIn.dll"}
+            WriteFile(Path.Combine(media, f), "")
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, f), Path.Combine(media, f), True)
+        Next
+        WriteFile(Path.Combine(media, "IT2verup.xml"), SetXml)
+        WriteFile(Path.Combine(media, "verup", "bin2", "tool.dll"), "new")
+        WriteFile(Path.Combine(media, "verup", "conf", "added.xml"), "<a/>")
+        WriteFile(Path.Combine(inst, "bin2", "tool.dll"), "old")
+        SetVersion(inst, "3.1.0")
+        ' HKLM (Mono の LocalMachine ストアを一時フォルダに)
+        Dim reg As String = Path.Combine(root, "reg")
+        WriteFile(Path.Combine(reg, "LocalMachine", "software", "evrifen", "quateren", "values.xml"),
+                  "<values><value name=""INSTALL_DIR"" type=""string"">" & inst & "</value></values>")
+        WriteFile(Path.Combine(reg, "LocalMachine", "software", "microsoft", "net framework setup", "ndp", "v4", "full", "values.xml"),
+                  "<values><value name=""Release"" type=""int"">528040</value></values>")
+
+        Assert.Equal(0, RunTool(Path.Combine(media, "IT2verup.exe"), "1", New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", reg}}))
+
+        Assert.Equal("new", File.ReadAllText(Path.Combine(inst, "bin2", "tool.dll")))
+        Assert.True(File.Exists(Path.Combine(inst, "conf", "added.xml")))
+        Dim backups As String() = Directory.GetFiles(Path.Combine(inst, "wk", "backup"), "tool.dll", SearchOption.AllDirectories)
+        Assert.Single(backups)
+        Assert.Equal("old", File.ReadAllText(backups(0)))
+        Directory.Delete(root, True)
+    End Sub
+
+End Class
