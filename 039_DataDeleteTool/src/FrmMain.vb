@@ -442,9 +442,9 @@ Public Class FrmMain
         '戻り値： 正常終了・・・常にTrue
         '  （例外エラーは発生元に投げる）
         '-------------------------------------------------------------------------------
-        Dim cnnSearchConnection As System.Data.OleDb.OleDbConnection
-        Dim cmdSearchCommand As System.Data.OleDb.OleDbCommand
-        Dim drdSearchResult As System.Data.OleDb.OleDbDataReader
+        Dim cnnSearchConnection As OleDbConnection
+        Dim cmdSearchCommand As OleDbCommand
+        Dim drdSearchResult As OleDbDataReader
 
         Try
             Dim strConnectStr As String = String.Empty          'データベース接続文字列格納用
@@ -465,7 +465,7 @@ Public Class FrmMain
             strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + strMasterMDBPath
 
             'DBコネクション生成
-            cnnSearchConnection = New System.Data.OleDb.OleDbConnection(strConnectStr)
+            cnnSearchConnection = New OleDbConnection(strConnectStr)
 
             'マスター接続
             cnnSearchConnection.Open()
@@ -539,9 +539,9 @@ Public Class FrmMain
         '戻り値： 正常終了・・・常にTrue
         '  （例外エラーは発生元に投げる）
         '-------------------------------------------------------------------------------
-        Dim cnnSearchConnection As System.Data.OleDb.OleDbConnection
-        Dim cmdSearchCommand As System.Data.OleDb.OleDbCommand
-        Dim drdSearchResult As System.Data.OleDb.OleDbDataReader
+        Dim cnnSearchConnection As OleDbConnection
+        Dim cmdSearchCommand As OleDbCommand
+        Dim drdSearchResult As OleDbDataReader
 
         Try
             Dim strConnectStr As String = String.Empty          'データベース接続文字列格納用
@@ -560,7 +560,7 @@ Public Class FrmMain
             strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + System.IO.Path.Combine(dirMDB, clsSetXML.MasterFile)
 
             'DBコネクション生成
-            cnnSearchConnection = New System.Data.OleDb.OleDbConnection(strConnectStr)
+            cnnSearchConnection = New OleDbConnection(strConnectStr)
 
             'マスター接続
             cnnSearchConnection.Open()
@@ -664,9 +664,9 @@ Public Class FrmMain
         '  （例外エラーは発生元に投げる）
         '-------------------------------------------------------------------------------
 
-        Dim cnnSearchConnection As System.Data.OleDb.OleDbConnection
-        Dim cmdSearchCommand As System.Data.OleDb.OleDbCommand
-        Dim drdSearchResult As System.Data.OleDb.OleDbDataReader
+        Dim cnnSearchConnection As OleDbConnection
+        Dim cmdSearchCommand As OleDbCommand
+        Dim drdSearchResult As OleDbDataReader
 
         Try
             Dim strConnectStr As String = String.Empty          'データベース接続文字列格納用
@@ -680,7 +680,7 @@ Public Class FrmMain
             strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + System.IO.Path.Combine(dirMDB, clsSetXML.DBFile)
 
             'DBコネクション生成
-            cnnSearchConnection = New System.Data.OleDb.OleDbConnection(strConnectStr)
+            cnnSearchConnection = New OleDbConnection(strConnectStr)
 
             'データベース接続
             cnnSearchConnection.Open()
@@ -754,9 +754,9 @@ Public Class FrmMain
         '  （例外エラーは発生元に投げる）
         '-------------------------------------------------------------------------------
 
-        Dim cnnSearchConnection As System.Data.OleDb.OleDbConnection
-        Dim cmdSearchCommand As System.Data.OleDb.OleDbCommand
-        Dim drdSearchResult As System.Data.OleDb.OleDbDataReader
+        Dim cnnSearchConnection As OleDbConnection
+        Dim cmdSearchCommand As OleDbCommand
+        Dim drdSearchResult As OleDbDataReader
 
         Try
             Dim strConnectStr As String = String.Empty          'データベース接続文字列格納用
@@ -770,7 +770,7 @@ Public Class FrmMain
             strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + System.IO.Path.Combine(dirMDB, clsSetXML.DBFile)
 
             'DBコネクション生成
-            cnnSearchConnection = New System.Data.OleDb.OleDbConnection(strConnectStr)
+            cnnSearchConnection = New OleDbConnection(strConnectStr)
 
             'データベース接続
             cnnSearchConnection.Open()
@@ -884,9 +884,9 @@ Public Class FrmMain
         '   異常終了-> False
         '  （例外エラーは発生元に投げる）
         '-------------------------------------------------------------------------------
-        Dim cnnSearchConnection As System.Data.OleDb.OleDbConnection
-        Dim cmdSearchCommand As System.Data.OleDb.OleDbCommand
-        Dim drdSearchResult As System.Data.OleDb.OleDbDataReader
+        Dim cnnSearchConnection As OleDbConnection
+        Dim cmdSearchCommand As OleDbCommand
+        Dim drdSearchResult As OleDbDataReader
 
         Try
             Dim strConnectStr As String = String.Empty          'データベース接続文字列格納用
@@ -1006,7 +1006,7 @@ Public Class FrmMain
             strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + System.IO.Path.Combine(dirMDB, clsSetXML.DBFile)
 
             'DBコネクション生成
-            cnnSearchConnection = New System.Data.OleDb.OleDbConnection(strConnectStr)
+            cnnSearchConnection = New OleDbConnection(strConnectStr)
 
             'データベース接続
             cnnSearchConnection.Open()
@@ -1056,7 +1056,7 @@ Public Class FrmMain
             '===============================================================================
             'トランザクション発行
             '===============================================================================
-            Dim TSQLTransaction As System.Data.OleDb.OleDbTransaction
+            Dim TSQLTransaction As OleDbTransaction
             ' The transaction starts only after the reader is closed. The same command object
             ' carries every delete and is bound to this transaction.
             TSQLTransaction = cnnSearchConnection.BeginTransaction()
@@ -1149,7 +1149,7 @@ Public Class FrmMain
                     strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + System.IO.Path.Combine(dirMDB, clsSetXML.INVDBName)
 
                     'DBコネクション生成
-                    cnnSearchConnection = New System.Data.OleDb.OleDbConnection(strConnectStr)
+                    cnnSearchConnection = New OleDbConnection(strConnectStr)
 
                     'データベース接続
                     cnnSearchConnection.Open()
@@ -1229,7 +1229,7 @@ Public Class FrmMain
     ''' failure this method shows the SQL, rolls the transaction back and returns False, so callers
     ''' must only return and must not roll back again.
     ''' </summary>
-    Private Function ExecuteSQL(ByVal strSQL As String, ByVal trans As System.Data.OleDb.OleDbTransaction, ByVal dbCmd As System.Data.OleDb.OleDbCommand) As Boolean
+    Private Function ExecuteSQL(ByVal strSQL As String, ByVal trans As OleDbTransaction, ByVal dbCmd As OleDbCommand) As Boolean
         Try
             dbCmd.CommandText = strSQL
             dbCmd.Transaction = trans
@@ -1245,7 +1245,7 @@ Public Class FrmMain
                     trans.Rollback()
                     Return False
                 End If
-            Catch ooe As System.Data.OleDb.OleDbException
+            Catch ooe As OleDbException
                 MsgBox("SQL実行に失敗しました" & vbCrLf & ooe.Message + vbCrLf + strSQL, MsgBoxStyle.Exclamation, "削除処理")
                 trans.Rollback()
                 Return False
@@ -1261,9 +1261,9 @@ Public Class FrmMain
     ''' </summary>
     Private Function getPackManageNoList(ByVal strChainCode As String, ByVal strUserCode As String, ByVal indexAry As ArrayList, ByRef packManageList As ArrayList) As Boolean
 
-        Dim cnnSearchConnection As System.Data.OleDb.OleDbConnection
-        Dim cmdSearchCommand As System.Data.OleDb.OleDbCommand
-        Dim drdSearchResult As System.Data.OleDb.OleDbDataReader
+        Dim cnnSearchConnection As OleDbConnection
+        Dim cmdSearchCommand As OleDbCommand
+        Dim drdSearchResult As OleDbDataReader
 
         Try
             Dim strConnectStr As String = String.Empty      'データベース接続文字列格納用
@@ -1274,7 +1274,7 @@ Public Class FrmMain
             strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + System.IO.Path.Combine(dirMDB, clsSetXML.DBFile)
 
             'DBコネクション生成
-            cnnSearchConnection = New System.Data.OleDb.OleDbConnection(strConnectStr)
+            cnnSearchConnection = New OleDbConnection(strConnectStr)
 
             'データベース接続
             cnnSearchConnection.Open()
@@ -1531,7 +1531,7 @@ Public Class FrmMain
                     ' original is touched.
                     Try
                         '最適化にて生成した一時ファイルが開けるか確認する
-                        Dim cnTMP As New System.Data.OleDb.OleDbConnection(destCon)
+                        Dim cnTMP As New OleDbConnection(destCon)
                         '接続開始
                         cnTMP.Open()
                         '接続終了
@@ -1639,8 +1639,8 @@ Public Class FrmMain
     ''' then returns False, so callers never fail because of logging.
     ''' </summary>
     Public Function registProcHistory(ByVal strTitle As String, ByVal strContents As String, Optional ByVal intLevel As Integer = 0) As Boolean
-        Dim dbCon As System.Data.OleDb.OleDbConnection = Nothing
-        Dim dbCmd As System.Data.OleDb.OleDbCommand = Nothing
+        Dim dbCon As OleDbConnection = Nothing
+        Dim dbCmd As OleDbCommand = Nothing
         Try
             Dim strCmd As String
             Dim strManageNo As String = String.Empty                    '管理番号
@@ -1669,7 +1669,7 @@ Public Class FrmMain
             strConnectStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + System.IO.Path.Combine(dirMDB, strIT2history_MDBPath)
 
             'DBコネクション生成
-            dbCon = New System.Data.OleDb.OleDbConnection(strConnectStr)
+            dbCon = New OleDbConnection(strConnectStr)
             dbCon.Open()
             'コマンド初期化
             dbCmd = dbCon.CreateCommand
@@ -1696,7 +1696,7 @@ Public Class FrmMain
             dbCmd.Parameters.AddWithValue("PH_ADD_DATE", CStr(Now()))
 
             'トランザクション発行
-            Dim TSQLTransaction As System.Data.OleDb.OleDbTransaction
+            Dim TSQLTransaction As OleDbTransaction
             TSQLTransaction = dbCon.BeginTransaction()
             dbCmd.Transaction = TSQLTransaction
 
@@ -1707,7 +1707,7 @@ Public Class FrmMain
                 If Cnt < 0 Then
                     Return False
                 End If
-            Catch ooe As System.Data.OleDb.OleDbException
+            Catch ooe As OleDbException
                 TSQLTransaction.Rollback()
                 Return False
             End Try

@@ -110,8 +110,13 @@ Friend Module ToolTestUtil
 
     ''' <summary>出荷するスキーマ (app/mdb/&lt;name&gt;.sql) で一時データベースを作り、SQL を流す</summary>
     Function NewDb(ByVal dir As String, ByVal mdb As String, ByVal schema As String, ByVal ParamArray sqls() As String) As String
+        Return NewDbSql(dir, mdb, File.ReadAllText(IO.Path.Combine(RepoApp, "mdb", schema)), sqls)
+    End Function
+
+    ''' <summary>テスト用のスキーマ (CREATE TABLE 文) で一時データベースを作り、SQL を流す</summary>
+    Function NewDbSql(ByVal dir As String, ByVal mdb As String, ByVal schemaSql As String, ByVal ParamArray sqls() As String) As String
         Dim path As String = IO.Path.Combine(dir, mdb)
-        WriteFile(IO.Path.ChangeExtension(path, ".sql"), File.ReadAllText(IO.Path.Combine(RepoApp, "mdb", schema)))
+        WriteFile(IO.Path.ChangeExtension(path, ".sql"), schemaSql)
         Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path)
             con.Open()
             For Each sql As String In sqls
