@@ -230,6 +230,51 @@ Public Class BackupToolTests
         Directory.Delete(root, True)
     End Sub
 
+    ''' <summary>
+    ''' 退避と復元の画面 (引数 7): 退避で .ibk を作り、データを変えてから復元すると退避時のデータに戻る (先に .fibk を作る)
+    ''' </summary>
+    <Fact>
+    Public Sub SaveAndRestoreThroughTheScreen()
+        Dim root As String = NewTempDir("bkscr")
+        Dim app As String = Path.Combine(root, "app")
+        Dim hist As String = NewDb(Path.Combine(app, "mdb"), "IT2history.mdb", "IT2history.sql")
+        WriteFile(Path.Combine(app, "mdb", "data.txt"), "v1")
+        WriteFile(Path.Combine(app, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
+        WriteFile(Path.Combine(app, "conf", "Backuptool.xml"), "<BackupToolXML><Setting><Used>0</Used><WkDir>" & Path.Combine(root, "auto") & "</WkDir></Setting></BackupToolXML>")
+        WriteFile(Path.Combine(app, "conf", "ProcessManage.xml"), "<define><processManage><ProcessNo>1</ProcessNo><Status>0</Status></processManage><processManage><ProcessNo>2</ProcessNo><Status>0</Status></processManage></define>")
+        For Each kv In {({"AppPath", app}), ({"MDB_DIR_PATH", Path.Combine(app, "mdb")}), ({"CONF_DIR_PATH", Path.Combine(app, "conf")}),
+                        ({"SETTINGS_DIR_PATH", Path.Combine(app, "PRIVANOLiteNeo", "Settings")}), ({"RPT_DIR_PATH", Path.Combine(app, "rpt")}),
+                        ({"XSD_DIR_PATH", Path.Combine(app, "xsd")}), ({"CERT_DIR_PATH", Path.Combine(app, "PRIVANOLiteNeo", "Cert")}),
+                        ({"HISTORY_PATH", hist}), ({"BackupPath", Path.Combine(root, "auto")}), ({"DirSep", Path.DirectorySeparatorChar.ToString})}
+            SetCommon(kv(0), kv(1))
+        Next
+        Dim save As String = Path.Combine(root, "save")
+        Using ans As New DialogAnswerer, frm As New BackupTool.FrmV7BackupMain
+            frm.Show()
+            Ctl(Of RadioButton)(frm, "rdbEscape").Checked = True
+            Ctl(Of TextBox)(frm, "txtEscapePath").Text = save
+            Ctl(Of Button)(frm, "btnEnter").PerformClick()
+            Assert.Equal(3, ans.Texts.Count)
+            Assert.StartsWith("指定したフォルダに退避しました", ans.Texts(2))
+            Dim ibk As String = Directory.GetFiles(save, "*.ibk").Single()
+
+            File.WriteAllText(Path.Combine(app, "mdb", "data.txt"), "v2")
+            ans.Texts.Clear()
+            Threading.Thread.Sleep(1100) ' 履歴の管理番号は秒と通番: 人の操作と同じく別の秒に
+
+            Ctl(Of RadioButton)(frm, "rdbRestore").Checked = True
+            Ctl(Of RadioButton)(frm, "rdbSelFile").Checked = True
+            Ctl(Of TextBox)(frm, "txtTargetFile").Text = ibk
+            Ctl(Of Button)(frm, "btnEnter").PerformClick()
+            Assert.True(ans.Texts.Count = 2, String.Join(" || ", ans.Texts))
+            Assert.StartsWith("復元の実行が完了しました", ans.Texts(1))
+        End Using
+        Assert.Equal("v1", File.ReadAllText(Path.Combine(app, "mdb", "data.txt")))
+        Assert.Single(Directory.GetFiles(Path.Combine(root, "auto"), "*.fibk"))
+        Assert.Contains("復元処理終了 : ﾊﾞｰｼﾞｮﾝ 3.1.0", String.Join(",", Query(hist, "SELECT PH_PROC_CONTENTS FROM PROC_HISTORY")))
+        Directory.Delete(root, True)
+    End Sub
+
     ''' <summary>展開できないファイルは False (復元は「解凍できませんでした」で止まる)</summary>
     <Fact>
     Public Sub ExpandingAFileThatIsNoArchiveFails()
