@@ -209,11 +209,19 @@ Public Class BackupToolTests
         WriteFile(Path.Combine(root, "conf", "Backuptool.xml"), "<BackupToolXML><Setting><Used>1</Used><WkDir>wk/backupAt</WkDir></Setting></BackupToolXML>")
         WriteFile(Path.Combine(root, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
         WriteFile(Path.Combine(root, "xsd", "a.xsd"), "<xs/>")
+        ' 既に 7 世代ある: 新しいものを作った後で一番古いものが消える
+        For d As Integer = 1 To 7
+            Dim old As String = Path.Combine(root, "wk", "backupAt", "2020010" & d & "000000_300.ibk")
+            WriteFile(old, "old")
+            File.SetLastWriteTime(old, New Date(2020, 1, d))
+        Next
 
         Assert.Equal(0, RunTool(Path.Combine(bin2, "BackupTool.exe"), ""))
 
         Dim made As String() = Directory.GetFiles(Path.Combine(root, "wk", "backupAt"), "*_310.ibk")
         Assert.Single(made)
+        Assert.Equal(7, Directory.GetFiles(Path.Combine(root, "wk", "backupAt"), "*.ibk").Length)
+        Assert.False(File.Exists(Path.Combine(root, "wk", "backupAt", "20200101000000_300.ibk")))
         Dim texts As New List(Of String)
         Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(root, "mdb", "IT2history.mdb"))
             con.Open()
