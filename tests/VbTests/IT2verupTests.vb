@@ -68,4 +68,35 @@ Public Class IT2verupTests
         Directory.Delete(root, True)
     End Sub
 
+    ''' <summary>
+    ''' ユーザ選択機能: インストール済みチェーン (quateren.mdb の ITMBST) と共通の機能だけが並び、チェックの切替が反映フラグになる
+    ''' </summary>
+    <Fact>
+    Public Sub UserFunctionsOfInstalledChainsAreOfferedAndSwitched()
+        Dim dir As String = NewTempDir("verfunc")
+        Dim inst As String = Path.Combine(dir, "inst")
+        NewDb(Path.Combine(inst, "mdb"), "quateren.mdb", "quateRen.sql",
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN) VALUES ('9999', 'Sample', '0')")
+        WriteFile(Path.Combine(dir, "IT2verup.xml"), SetXml.Replace("</IT2verup>",
+            "<USER_FUNC><FUNC_KEY>F1</FUNC_KEY><FUNC_CHAIN>9999</FUNC_CHAIN><FUNC_TITLE>T1</FUNC_TITLE></USER_FUNC>" &
+            "<USER_FUNC><FUNC_KEY>F2</FUNC_KEY><FUNC_CHAIN>8888</FUNC_CHAIN><FUNC_TITLE>T2</FUNC_TITLE></USER_FUNC>" &
+            "<USER_FUNC><FUNC_KEY>F3</FUNC_KEY><FUNC_CHAIN></FUNC_CHAIN><FUNC_TITLE>T3</FUNC_TITLE></USER_FUNC></IT2verup>"))
+        Dim info As New IT2verup.clsCommonInfo
+        Assert.True(info.SetXml.initReadXml(Path.Combine(dir, "IT2verup.xml")))
+        info.InstallDirectory = inst
+        info.getRegistChainInfo()
+        Using ans As New DialogAnswerer, sugg As New IT2verup.FrmSuggestions(info, "3.1.0")
+            Assert.True(sugg.UserFuncInfoExist())
+            sugg.Show()
+            Assert.Empty(ans.Texts)
+            Assert.Empty(sugg.Controls.Find("chk_3", True))
+            Dim chk1 As CheckBox = {Ctl(Of CheckBox)(sugg, "chk_1"), Ctl(Of CheckBox)(sugg, "chk_2")}.Single(Function(c) CStr(c.Tag) = "F1")
+            Assert.True(chk1.Checked)
+            chk1.Checked = False
+            Dim rows = info.dsUserFunc.Tables("FUNCTION").Rows.Cast(Of DataRow).Select(Function(r) r("KEY").ToString & "=" & r("REFLECTION_FLAG").ToString).ToArray()
+            Assert.Equal({"F1=False", "F3=True"}, rows.OrderBy(Function(x) x).ToArray())
+            sugg.Hide()
+        End Using
+    End Sub
+
 End Class
