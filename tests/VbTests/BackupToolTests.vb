@@ -60,19 +60,19 @@ Friend Class DialogAnswerer
 End Class
 
 ''' <summary>テスト用: 一時フォルダと画面部品の取り出し</summary>
-Friend Module ToolTestUtil
-    Function NewTempDir(ByVal name As String) As String
+Friend NotInheritable Class ToolTest
+    Shared Function NewTempDir(ByVal name As String) As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "t11_" & name & "_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Directory.CreateDirectory(d)
         Return d
     End Function
 
-    Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
+    Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
 
     ''' <summary>ビルドした app/bin2 のファイルを一時インストールの bin2 に置く</summary>
-    Function InstallBin2(ByVal root As String, ByVal ParamArray files() As String) As String
+    Shared Function InstallBin2(ByVal root As String, ByVal ParamArray files() As String) As String
         Dim bin2 As String = Path.Combine(root, "bin2")
         Directory.CreateDirectory(bin2)
         For Each f As String In files
@@ -82,7 +82,7 @@ Friend Module ToolTestUtil
     End Function
 
     ''' <summary>プログラムを mono で起動し、終わるまで待つ (xvfb-run の DISPLAY をそのまま使う)</summary>
-    Function RunTool(ByVal exe As String, ByVal args As String, Optional ByVal env As Dictionary(Of String, String) = Nothing) As Integer
+    Shared Function RunTool(ByVal exe As String, ByVal args As String, Optional ByVal env As Dictionary(Of String, String) = Nothing) As Integer
         Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & args) With {.UseShellExecute = False, .WorkingDirectory = Path.GetDirectoryName(exe)}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         If env IsNot Nothing Then
@@ -100,7 +100,7 @@ Friend Module ToolTestUtil
     End Function
 
     ''' <summary>リポジトリの app フォルダ (出荷するスキーマと設定)</summary>
-    Function RepoApp() As String
+    Shared Function RepoApp() As String
         Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         While Not Directory.Exists(Path.Combine(d.FullName, "app", "mdb"))
             d = d.Parent
@@ -109,12 +109,12 @@ Friend Module ToolTestUtil
     End Function
 
     ''' <summary>出荷するスキーマ (app/mdb/&lt;name&gt;.sql) で一時データベースを作り、SQL を流す</summary>
-    Function NewDb(ByVal dir As String, ByVal mdb As String, ByVal schema As String, ByVal ParamArray sqls() As String) As String
+    Shared Function NewDb(ByVal dir As String, ByVal mdb As String, ByVal schema As String, ByVal ParamArray sqls() As String) As String
         Return NewDbSql(dir, mdb, File.ReadAllText(IO.Path.Combine(RepoApp, "mdb", schema)), sqls)
     End Function
 
     ''' <summary>テスト用のスキーマ (CREATE TABLE 文) で一時データベースを作り、SQL を流す</summary>
-    Function NewDbSql(ByVal dir As String, ByVal mdb As String, ByVal schemaSql As String, ByVal ParamArray sqls() As String) As String
+    Shared Function NewDbSql(ByVal dir As String, ByVal mdb As String, ByVal schemaSql As String, ByVal ParamArray sqls() As String) As String
         Dim path As String = IO.Path.Combine(dir, mdb)
         WriteFile(IO.Path.ChangeExtension(path, ".sql"), schemaSql)
         Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path)
@@ -129,7 +129,7 @@ Friend Module ToolTestUtil
     End Function
 
     ''' <summary>一時データベースの問い合わせ結果 (各行を "|" でつないだ文字列)</summary>
-    Function Query(ByVal path As String, ByVal sql As String) As List(Of String)
+    Shared Function Query(ByVal path As String, ByVal sql As String) As List(Of String)
         Dim rows As New List(Of String)
         Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path)
             con.Open()
@@ -148,11 +148,11 @@ Friend Module ToolTestUtil
         Return rows
     End Function
 
-    Sub WriteFile(ByVal path As String, ByVal text As String)
+    Shared Sub WriteFile(ByVal path As String, ByVal text As String)
         Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         File.WriteAllText(path, text)
     End Sub
-End Module
+End Class
 
 Public Class BackupToolTests
 
@@ -167,12 +167,12 @@ Public Class BackupToolTests
     ''' <summary>退避: データフォルダ (Cert も) を .ibk に固め、展開すると元の内容が戻る (TAR32 の代替を通る)</summary>
     <Fact>
     Public Sub BackupPacksTheDataFoldersAndExpandsThemBack()
-        Dim root As String = NewTempDir("bk")
+        Dim root As String = ToolTest.NewTempDir("bk")
         Dim app As String = Path.Combine(root, "app")
-        WriteFile(Path.Combine(app, "mdb", "IT2history.mdb"), "history")
-        WriteFile(Path.Combine(app, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
-        WriteFile(Path.Combine(app, "PRIVANOLiteNeo", "Cert", "ca.cer"), "cert")
-        WriteFile(Path.Combine(app, "rpt", "sub", "r.rpt"), "report")
+        ToolTest.WriteFile(Path.Combine(app, "mdb", "IT2history.mdb"), "history")
+        ToolTest.WriteFile(Path.Combine(app, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
+        ToolTest.WriteFile(Path.Combine(app, "PRIVANOLiteNeo", "Cert", "ca.cer"), "cert")
+        ToolTest.WriteFile(Path.Combine(app, "rpt", "sub", "r.rpt"), "report")
         SetCommon("AppPath", app)
         SetCommon("DirSep", Path.DirectorySeparatorChar.ToString)
         SetCommon("MDB_DIR_PATH", Path.Combine(app, "mdb"))
@@ -202,21 +202,21 @@ Public Class BackupToolTests
     ''' <summary>自動バックアップ: 引数なしの起動で Backuptool.xml の WkDir に .ibk を作り、履歴を書き、チェックポイントを消す</summary>
     <Fact>
     Public Sub AutomaticBackupFromTheStartCommand()
-        Dim root As String = NewTempDir("bkauto")
-        Dim bin2 As String = InstallBin2(root, "BackupTool.exe", "TelteVik.dll", "IT2logger.dll", "WeldeVio.dll", "IT2Compress.dll", "IT2Compress.dll.config", "libTAR32.so", "OleDbStandIn.dll")
-        WriteFile(Path.Combine(root, "mdb", "IT2history.sql"), File.ReadAllText(Path.Combine(RepoApp, "mdb", "IT2history.sql")))
+        Dim root As String = ToolTest.NewTempDir("bkauto")
+        Dim bin2 As String = ToolTest.InstallBin2(root, "BackupTool.exe", "TelteVik.dll", "IT2logger.dll", "WeldeVio.dll", "IT2Compress.dll", "IT2Compress.dll.config", "libTAR32.so", "OleDbStandIn.dll")
+        ToolTest.WriteFile(Path.Combine(root, "mdb", "IT2history.sql"), File.ReadAllText(Path.Combine(ToolTest.RepoApp, "mdb", "IT2history.sql")))
         File.WriteAllText(Path.Combine(root, "mdb", "IT2history.mdb"), "")
-        WriteFile(Path.Combine(root, "conf", "Backuptool.xml"), "<BackupToolXML><Setting><Used>1</Used><WkDir>wk/backupAt</WkDir></Setting></BackupToolXML>")
-        WriteFile(Path.Combine(root, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
-        WriteFile(Path.Combine(root, "xsd", "a.xsd"), "<xs/>")
+        ToolTest.WriteFile(Path.Combine(root, "conf", "Backuptool.xml"), "<BackupToolXML><Setting><Used>1</Used><WkDir>wk/backupAt</WkDir></Setting></BackupToolXML>")
+        ToolTest.WriteFile(Path.Combine(root, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
+        ToolTest.WriteFile(Path.Combine(root, "xsd", "a.xsd"), "<xs/>")
         ' 既に 7 世代ある: 新しいものを作った後で一番古いものが消える
         For d As Integer = 1 To 7
             Dim old As String = Path.Combine(root, "wk", "backupAt", "2020010" & d & "000000_300.ibk")
-            WriteFile(old, "old")
+            ToolTest.WriteFile(old, "old")
             File.SetLastWriteTime(old, New Date(2020, 1, d))
         Next
 
-        Assert.Equal(0, RunTool(Path.Combine(bin2, "BackupTool.exe"), ""))
+        Assert.Equal(0, ToolTest.RunTool(Path.Combine(bin2, "BackupTool.exe"), ""))
 
         Dim made As String() = Directory.GetFiles(Path.Combine(root, "wk", "backupAt"), "*_310.ibk")
         Assert.Single(made)
@@ -243,13 +243,13 @@ Public Class BackupToolTests
     ''' </summary>
     <Fact>
     Public Sub SaveAndRestoreThroughTheScreen()
-        Dim root As String = NewTempDir("bkscr")
+        Dim root As String = ToolTest.NewTempDir("bkscr")
         Dim app As String = Path.Combine(root, "app")
-        Dim hist As String = NewDb(Path.Combine(app, "mdb"), "IT2history.mdb", "IT2history.sql")
-        WriteFile(Path.Combine(app, "mdb", "data.txt"), "v1")
-        WriteFile(Path.Combine(app, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
-        WriteFile(Path.Combine(app, "conf", "Backuptool.xml"), "<BackupToolXML><Setting><Used>0</Used><WkDir>" & Path.Combine(root, "auto") & "</WkDir></Setting></BackupToolXML>")
-        WriteFile(Path.Combine(app, "conf", "ProcessManage.xml"), "<define><processManage><ProcessNo>1</ProcessNo><Status>0</Status></processManage><processManage><ProcessNo>2</ProcessNo><Status>0</Status></processManage></define>")
+        Dim hist As String = ToolTest.NewDb(Path.Combine(app, "mdb"), "IT2history.mdb", "IT2history.sql")
+        ToolTest.WriteFile(Path.Combine(app, "mdb", "data.txt"), "v1")
+        ToolTest.WriteFile(Path.Combine(app, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>3.1.0</VERSION></BASIC_INFO></IT2System>")
+        ToolTest.WriteFile(Path.Combine(app, "conf", "Backuptool.xml"), "<BackupToolXML><Setting><Used>0</Used><WkDir>" & Path.Combine(root, "auto") & "</WkDir></Setting></BackupToolXML>")
+        ToolTest.WriteFile(Path.Combine(app, "conf", "ProcessManage.xml"), "<define><processManage><ProcessNo>1</ProcessNo><Status>0</Status></processManage><processManage><ProcessNo>2</ProcessNo><Status>0</Status></processManage></define>")
         For Each kv In {({"AppPath", app}), ({"MDB_DIR_PATH", Path.Combine(app, "mdb")}), ({"CONF_DIR_PATH", Path.Combine(app, "conf")}),
                         ({"SETTINGS_DIR_PATH", Path.Combine(app, "PRIVANOLiteNeo", "Settings")}), ({"RPT_DIR_PATH", Path.Combine(app, "rpt")}),
                         ({"XSD_DIR_PATH", Path.Combine(app, "xsd")}), ({"CERT_DIR_PATH", Path.Combine(app, "PRIVANOLiteNeo", "Cert")}),
@@ -259,9 +259,9 @@ Public Class BackupToolTests
         Dim save As String = Path.Combine(root, "save")
         Using ans As New DialogAnswerer, frm As New BackupTool.FrmV7BackupMain
             frm.Show()
-            Ctl(Of RadioButton)(frm, "rdbEscape").Checked = True
-            Ctl(Of TextBox)(frm, "txtEscapePath").Text = save
-            Ctl(Of Button)(frm, "btnEnter").PerformClick()
+            ToolTest.Ctl(Of RadioButton)(frm, "rdbEscape").Checked = True
+            ToolTest.Ctl(Of TextBox)(frm, "txtEscapePath").Text = save
+            ToolTest.Ctl(Of Button)(frm, "btnEnter").PerformClick()
             Assert.Equal(3, ans.Texts.Count)
             Assert.StartsWith("指定したフォルダに退避しました", ans.Texts(2))
             Dim ibk As String = Directory.GetFiles(save, "*.ibk").Single()
@@ -270,23 +270,23 @@ Public Class BackupToolTests
             ans.Texts.Clear()
             Threading.Thread.Sleep(1100) ' 履歴の管理番号は秒と通番: 人の操作と同じく別の秒に
 
-            Ctl(Of RadioButton)(frm, "rdbRestore").Checked = True
-            Ctl(Of RadioButton)(frm, "rdbSelFile").Checked = True
-            Ctl(Of TextBox)(frm, "txtTargetFile").Text = ibk
-            Ctl(Of Button)(frm, "btnEnter").PerformClick()
+            ToolTest.Ctl(Of RadioButton)(frm, "rdbRestore").Checked = True
+            ToolTest.Ctl(Of RadioButton)(frm, "rdbSelFile").Checked = True
+            ToolTest.Ctl(Of TextBox)(frm, "txtTargetFile").Text = ibk
+            ToolTest.Ctl(Of Button)(frm, "btnEnter").PerformClick()
             Assert.True(ans.Texts.Count = 2, String.Join(" || ", ans.Texts))
             Assert.StartsWith("復元の実行が完了しました", ans.Texts(1))
         End Using
         Assert.Equal("v1", File.ReadAllText(Path.Combine(app, "mdb", "data.txt")))
         Assert.Single(Directory.GetFiles(Path.Combine(root, "auto"), "*.fibk"))
-        Assert.Contains("復元処理終了 : ﾊﾞｰｼﾞｮﾝ 3.1.0", String.Join(",", Query(hist, "SELECT PH_PROC_CONTENTS FROM PROC_HISTORY")))
+        Assert.Contains("復元処理終了 : ﾊﾞｰｼﾞｮﾝ 3.1.0", String.Join(",", ToolTest.Query(hist, "SELECT PH_PROC_CONTENTS FROM PROC_HISTORY")))
         Directory.Delete(root, True)
     End Sub
 
     ''' <summary>展開できないファイルは False (復元は「解凍できませんでした」で止まる)</summary>
     <Fact>
     Public Sub ExpandingAFileThatIsNoArchiveFails()
-        Dim root As String = NewTempDir("bkbad")
+        Dim root As String = ToolTest.NewTempDir("bkbad")
         Dim bad As String = Path.Combine(root, "x.ibk")
         File.WriteAllText(bad, "not a tar")
         Assert.False(CBool(CallCommon("DeCompressionFile", root, bad)))

@@ -18,9 +18,9 @@ Public Class DataDeleteToolTests
     ''' </summary>
     <Fact>
     Public Sub DeletingPaymentDataOfOneRegistrationTime()
-        Dim inst As String = NewTempDir("datadel")
+        Dim inst As String = ToolTest.NewTempDir("datadel")
         Dim mdb As String = Path.Combine(inst, "mdb")
-        WriteFile(Path.Combine(inst, "conf", "DataDeleteTool.xml"),
+        ToolTest.WriteFile(Path.Combine(inst, "conf", "DataDeleteTool.xml"),
             "<DataDeleteTool><ChainInfo><CHAIN_CODE>" & Chain & "</CHAIN_CODE><MASTER_FILE>BMS13master.mdb</MASTER_FILE>" &
             "<USER_TABLE>USER_MASTER</USER_TABLE><CHAIN_COL>UM_CHAIN_CD</CHAIN_COL><USER_CODE_COL>UM_USER_CD</USER_CODE_COL><USER_NAME_COL>UM_USER_NM</USER_NAME_COL>" &
             "<BMS_VER>1.3</BMS_VER>" & Flags("PAY") & "</ChainInfo>" &
@@ -28,36 +28,36 @@ Public Class DataDeleteToolTests
             "<TABLE1_CHAINCODE_COL>PH_CHAIN</TABLE1_CHAINCODE_COL><TABLE1_USERCODE_COL>PH_USER</TABLE1_USERCODE_COL>" &
             "<TABLE2_CHAINCODE_COL>PL_CHAIN</TABLE2_CHAINCODE_COL><TABLE2_USERCODE_COL>PL_USER</TABLE2_USERCODE_COL>" &
             "<ADD_DATE_COL>PH_ADD_DATE</ADD_DATE_COL><CREATE_DATE_COL></CREATE_DATE_COL><DB_TABLE1_INDEX>PH_INDEX</DB_TABLE1_INDEX><DB_TABLE2_INDEX>PL_INDEX</DB_TABLE2_INDEX></DBInfo></DataDeleteTool>")
-        NewDb(mdb, "quateren.mdb", "quateRen.sql",
+        ToolTest.NewDb(mdb, "quateren.mdb", "quateRen.sql",
             "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_KANA_NM, BST_DATA_KBN, BST_FIL_NUM2) VALUES ('" & Chain & "', 'Chain', 'ﾁｪｰﾝ', '0', 2)")
-        NewDbSql(mdb, "BMS13master.mdb", "CREATE TABLE USER_MASTER (UM_CHAIN_CD TEXT, UM_USER_CD TEXT, UM_USER_NM TEXT);",
+        ToolTest.NewDbSql(mdb, "BMS13master.mdb", "CREATE TABLE USER_MASTER (UM_CHAIN_CD TEXT, UM_USER_CD TEXT, UM_USER_NM TEXT);",
             "INSERT INTO USER_MASTER VALUES ('" & Chain & "', 'U01', 'User1')")
-        Dim data As String = NewDbSql(mdb, "BMS13data01.mdb",
+        Dim data As String = ToolTest.NewDbSql(mdb, "BMS13data01.mdb",
             "CREATE TABLE PAY_HEAD (PH_CHAIN TEXT, PH_USER TEXT, PH_INDEX TEXT, PH_ADD_DATE DATETIME);" & vbLf &
             "CREATE TABLE PAY_LINE (PL_CHAIN TEXT, PL_USER TEXT, PL_INDEX TEXT);",
             "INSERT INTO PAY_HEAD VALUES ('" & Chain & "', 'U01', 'I1', '2026/12/01 10:00:00')",
             "INSERT INTO PAY_HEAD VALUES ('" & Chain & "', 'U01', 'I2', '2026/11/01 10:00:00')",
             "INSERT INTO PAY_LINE VALUES ('" & Chain & "', 'U01', 'I1')",
             "INSERT INTO PAY_LINE VALUES ('" & Chain & "', 'U01', 'I2')")
-        NewDbSql(mdb, "BMS13data02.mdb", "CREATE TABLE T (A TEXT);")
-        NewDbSql(mdb, "BMS13data03.mdb", "CREATE TABLE T (A TEXT);")
-        Dim hist As String = NewDb(mdb, "IT2history.mdb", "IT2history.sql")
+        ToolTest.NewDbSql(mdb, "BMS13data02.mdb", "CREATE TABLE T (A TEXT);")
+        ToolTest.NewDbSql(mdb, "BMS13data03.mdb", "CREATE TABLE T (A TEXT);")
+        Dim hist As String = ToolTest.NewDb(mdb, "IT2history.mdb", "IT2history.sql")
 
         Using ans As New DialogAnswerer, frm As New DataDeleteTool.FrmMain(inst)
             frm.Show()
-            Ctl(Of ComboBox)(frm, "cmbChain").SelectedIndex = Ctl(Of ComboBox)(frm, "cmbChain").FindString(Chain)
-            Ctl(Of ComboBox)(frm, "cmbUser").SelectedIndex = Ctl(Of ComboBox)(frm, "cmbUser").FindString("U01")
-            Ctl(Of ComboBox)(frm, "cmbDataType").SelectedIndex = Ctl(Of ComboBox)(frm, "cmbDataType").FindString("支払")
-            Dim dates As ComboBox = Ctl(Of ComboBox)(frm, "cmbDataAddDate")
+            ToolTest.Ctl(Of ComboBox)(frm, "cmbChain").SelectedIndex = ToolTest.Ctl(Of ComboBox)(frm, "cmbChain").FindString(Chain)
+            ToolTest.Ctl(Of ComboBox)(frm, "cmbUser").SelectedIndex = ToolTest.Ctl(Of ComboBox)(frm, "cmbUser").FindString("U01")
+            ToolTest.Ctl(Of ComboBox)(frm, "cmbDataType").SelectedIndex = ToolTest.Ctl(Of ComboBox)(frm, "cmbDataType").FindString("支払")
+            Dim dates As ComboBox = ToolTest.Ctl(Of ComboBox)(frm, "cmbDataAddDate")
             dates.SelectedIndex = dates.FindString("2026/12/01 10:00:00")
-            Assert.True(Ctl(Of Button)(frm, "btnDelete").Enabled, String.Join(" / ", ans.Texts))
-            Ctl(Of Button)(frm, "btnDelete").PerformClick()
+            Assert.True(ToolTest.Ctl(Of Button)(frm, "btnDelete").Enabled, String.Join(" / ", ans.Texts))
+            ToolTest.Ctl(Of Button)(frm, "btnDelete").PerformClick()
             Assert.Equal(2, ans.Texts.Count)
             Assert.StartsWith("以下のデータ削除が完了しました。", ans.Texts(1))
         End Using
-        Assert.Equal({"I2"}, Query(data, "SELECT PH_INDEX FROM PAY_HEAD"))
-        Assert.Equal({"I2"}, Query(data, "SELECT PL_INDEX FROM PAY_LINE"))
-        Assert.NotEmpty(Query(hist, "SELECT PH_NO FROM PROC_HISTORY"))
+        Assert.Equal({"I2"}, ToolTest.Query(data, "SELECT PH_INDEX FROM PAY_HEAD"))
+        Assert.Equal({"I2"}, ToolTest.Query(data, "SELECT PL_INDEX FROM PAY_LINE"))
+        Assert.NotEmpty(ToolTest.Query(hist, "SELECT PH_NO FROM PROC_HISTORY"))
         Assert.False(File.Exists(Path.Combine(mdb, "BMS13data01.tmp")))
         Assert.NotEmpty(Directory.GetDirectories(Path.Combine(inst, "wk", "backup", "mdb_backup")))
     End Sub

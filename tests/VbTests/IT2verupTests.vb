@@ -9,14 +9,14 @@ Public Class IT2verupTests
         "<CHAIN_DIR><directory>9945000000001</directory></CHAIN_DIR><MSG><END_MSG>end</END_MSG><ERR_MSG_01>bad path</ERR_MSG_01></MSG></IT2verup>"
 
     Private Shared Sub SetVersion(ByVal inst As String, ByVal ver As String)
-        WriteFile(Path.Combine(inst, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>" & ver & "</VERSION></BASIC_INFO></IT2System>")
+        ToolTest.WriteFile(Path.Combine(inst, "conf", "IT2System.xml"), "<IT2System><BASIC_INFO><VERSION>" & ver & "</VERSION></BASIC_INFO></IT2System>")
     End Sub
 
     ''' <summary>バージョン判定: インストール済みより新しい版は 0、同じ版は 1、古い版は 9、判定できなければ開始画面へ</summary>
     <Fact>
     Public Sub JudgeVersionComparesTheInstalledVersionWithTheTools()
-        Dim dir As String = NewTempDir("verjudge")
-        WriteFile(Path.Combine(dir, "IT2verup.xml"), SetXml)
+        Dim dir As String = ToolTest.NewTempDir("verjudge")
+        ToolTest.WriteFile(Path.Combine(dir, "IT2verup.xml"), SetXml)
         Dim info As New IT2verup.clsCommonInfo
         Assert.True(info.SetXml.initReadXml(Path.Combine(dir, "IT2verup.xml")))
         info.InstallDirectory = Path.Combine(dir, "inst")
@@ -39,26 +39,26 @@ Public Class IT2verupTests
     ''' </summary>
     <Fact>
     Public Sub SilentVersionUpCopiesTheVerupFolderOverTheInstall()
-        Dim root As String = NewTempDir("verup")
+        Dim root As String = ToolTest.NewTempDir("verup")
         Dim media As String = Path.Combine(root, "media")
         Dim inst As String = Path.Combine(root, "inst")
         For Each f As String In {"IT2verup.exe", "TelteVik.dll", "IT2logger.dll", "OleDbStandIn.dll"}
-            WriteFile(Path.Combine(media, f), "")
+            ToolTest.WriteFile(Path.Combine(media, f), "")
             File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, f), Path.Combine(media, f), True)
         Next
-        WriteFile(Path.Combine(media, "IT2verup.xml"), SetXml)
-        WriteFile(Path.Combine(media, "verup", "bin2", "tool.dll"), "new")
-        WriteFile(Path.Combine(media, "verup", "conf", "added.xml"), "<a/>")
-        WriteFile(Path.Combine(inst, "bin2", "tool.dll"), "old")
+        ToolTest.WriteFile(Path.Combine(media, "IT2verup.xml"), SetXml)
+        ToolTest.WriteFile(Path.Combine(media, "verup", "bin2", "tool.dll"), "new")
+        ToolTest.WriteFile(Path.Combine(media, "verup", "conf", "added.xml"), "<a/>")
+        ToolTest.WriteFile(Path.Combine(inst, "bin2", "tool.dll"), "old")
         SetVersion(inst, "3.1.0")
         ' HKLM (Mono の LocalMachine ストアを一時フォルダに)
         Dim reg As String = Path.Combine(root, "reg")
-        WriteFile(Path.Combine(reg, "LocalMachine", "software", "evrifen", "quateren", "values.xml"),
+        ToolTest.WriteFile(Path.Combine(reg, "LocalMachine", "software", "evrifen", "quateren", "values.xml"),
                   "<values><value name=""INSTALL_DIR"" type=""string"">" & inst & "</value></values>")
-        WriteFile(Path.Combine(reg, "LocalMachine", "software", "microsoft", "net framework setup", "ndp", "v4", "full", "values.xml"),
+        ToolTest.WriteFile(Path.Combine(reg, "LocalMachine", "software", "microsoft", "net framework setup", "ndp", "v4", "full", "values.xml"),
                   "<values><value name=""Release"" type=""int"">528040</value></values>")
 
-        Assert.Equal(0, RunTool(Path.Combine(media, "IT2verup.exe"), "1", New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", reg}}))
+        Assert.Equal(0, ToolTest.RunTool(Path.Combine(media, "IT2verup.exe"), "1", New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", reg}}))
 
         Assert.Equal("new", File.ReadAllText(Path.Combine(inst, "bin2", "tool.dll")))
         Assert.True(File.Exists(Path.Combine(inst, "conf", "added.xml")))
@@ -73,11 +73,11 @@ Public Class IT2verupTests
     ''' </summary>
     <Fact>
     Public Sub UserFunctionsOfInstalledChainsAreOfferedAndSwitched()
-        Dim dir As String = NewTempDir("verfunc")
+        Dim dir As String = ToolTest.NewTempDir("verfunc")
         Dim inst As String = Path.Combine(dir, "inst")
-        NewDb(Path.Combine(inst, "mdb"), "quateren.mdb", "quateRen.sql",
+        ToolTest.NewDb(Path.Combine(inst, "mdb"), "quateren.mdb", "quateRen.sql",
             "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN) VALUES ('9999', 'Sample', '0')")
-        WriteFile(Path.Combine(dir, "IT2verup.xml"), SetXml.Replace("</IT2verup>",
+        ToolTest.WriteFile(Path.Combine(dir, "IT2verup.xml"), SetXml.Replace("</IT2verup>",
             "<USER_FUNC><FUNC_KEY>F1</FUNC_KEY><FUNC_CHAIN>9999</FUNC_CHAIN><FUNC_TITLE>T1</FUNC_TITLE></USER_FUNC>" &
             "<USER_FUNC><FUNC_KEY>F2</FUNC_KEY><FUNC_CHAIN>8888</FUNC_CHAIN><FUNC_TITLE>T2</FUNC_TITLE></USER_FUNC>" &
             "<USER_FUNC><FUNC_KEY>F3</FUNC_KEY><FUNC_CHAIN></FUNC_CHAIN><FUNC_TITLE>T3</FUNC_TITLE></USER_FUNC></IT2verup>"))
@@ -90,7 +90,7 @@ Public Class IT2verupTests
             sugg.Show()
             Assert.Empty(ans.Texts)
             Assert.Empty(sugg.Controls.Find("chk_3", True))
-            Dim chk1 As CheckBox = {Ctl(Of CheckBox)(sugg, "chk_1"), Ctl(Of CheckBox)(sugg, "chk_2")}.Single(Function(c) CStr(c.Tag) = "F1")
+            Dim chk1 As CheckBox = {ToolTest.Ctl(Of CheckBox)(sugg, "chk_1"), ToolTest.Ctl(Of CheckBox)(sugg, "chk_2")}.Single(Function(c) CStr(c.Tag) = "F1")
             Assert.True(chk1.Checked)
             chk1.Checked = False
             Dim rows = info.dsUserFunc.Tables("FUNCTION").Rows.Cast(Of DataRow).Select(Function(r) r("KEY").ToString & "=" & r("REFLECTION_FLAG").ToString).ToArray()

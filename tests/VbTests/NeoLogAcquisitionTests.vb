@@ -9,17 +9,17 @@ Public Class NeoLogAcquisitionTests
     ''' </summary>
     <Fact>
     Public Sub LogAcquisitionCollectsTheLogsOfThePeriodIntoATgz()
-        Dim root As String = NewTempDir("neolog")
+        Dim root As String = ToolTest.NewTempDir("neolog")
         Dim bin2 As String = Path.Combine(root, "bin2")
         Directory.CreateDirectory(bin2)
         Dim exe As String = Path.Combine(bin2, "NeoLogAcquisition.exe")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NeoLogAcquisition.exe"), exe)
         Dim today As String = Now.ToString("yyyyMMdd")
-        WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "System.settings"), "sys")
-        WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "Settings", "a", "s.xml"), "<s/>")
-        WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "Log", "Execute", today & ".xml"), "<e/>")
-        WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "Log", "Execute", "20000101.xml"), "<old/>")
-        WriteFile(Path.Combine(root, "logs", "SysLog." & today), "log")
+        ToolTest.WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "System.settings"), "sys")
+        ToolTest.WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "Settings", "a", "s.xml"), "<s/>")
+        ToolTest.WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "Log", "Execute", today & ".xml"), "<e/>")
+        ToolTest.WriteFile(Path.Combine(root, "PRIVANOLiteNeo", "Log", "Execute", "20000101.xml"), "<old/>")
+        ToolTest.WriteFile(Path.Combine(root, "logs", "SysLog." & today), "log")
         Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         Directory.CreateDirectory(desktop)
         Dim before As New HashSet(Of String)(Directory.GetFiles(desktop, "PRIVANOLiteNeoLog_*.tgz"))
@@ -27,8 +27,8 @@ Public Class NeoLogAcquisitionTests
         Dim frm As Form = DirectCast(Activator.CreateInstance(Assembly.LoadFrom(exe).GetType("NeoLogAcquisition.frmNeoLogAcquisition")), Form)
         Using ans As New DialogAnswerer
             frm.Show()
-            Ctl(Of TextBox)(frm, "txtLog").Text = "3"
-            Ctl(Of Button)(frm, "btnLogAcq").PerformClick()
+            ToolTest.Ctl(Of TextBox)(frm, "txtLog").Text = "3"
+            ToolTest.Ctl(Of Button)(frm, "btnLogAcq").PerformClick()
             frm.Close()
             Assert.Equal({"ログ出力が完了しました"}, ans.Texts)
         End Using

@@ -10,7 +10,7 @@ Public Class SetCACertTests
     ''' <summary>証明書登録: exe の横の *.cer を LocalMachine の中間証明機関ストアに入れる (終了コード 0)</summary>
     <Fact>
     Public Sub RegistersTheCertificatesBesideTheExe()
-        Dim dir As String = NewTempDir("cert")
+        Dim dir As String = ToolTest.NewTempDir("cert")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SetCACert.exe"), Path.Combine(dir, "SetCACert.exe"))
         Dim der As Byte() = Convert.FromBase64String(TestCer)
         File.WriteAllBytes(Path.Combine(dir, "t11ca.cer"), der)

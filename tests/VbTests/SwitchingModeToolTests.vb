@@ -4,9 +4,9 @@ Imports Xunit
 Public Class SwitchingModeToolTests
 
     Private Shared Function NewChain(ByRef modeFile As String) As String
-        Dim dir As String = Path.Combine(NewTempDir("mode"), "conf", "9945000000001")
-        WriteFile(Path.Combine(dir, "sysconf.xml"), "<sysconf><a>1</a></sysconf>")
-        WriteFile(Path.Combine(dir, "sysconf_FULL.xml"), "<sysconf><a>2</a></sysconf>")
+        Dim dir As String = Path.Combine(ToolTest.NewTempDir("mode"), "conf", "9945000000001")
+        ToolTest.WriteFile(Path.Combine(dir, "sysconf.xml"), "<sysconf><a>1</a></sysconf>")
+        ToolTest.WriteFile(Path.Combine(dir, "sysconf_FULL.xml"), "<sysconf><a>2</a></sysconf>")
         modeFile = Path.Combine(dir, "mode.config")
         Return Path.Combine(dir, "sysconf.xml")
     End Function
@@ -19,9 +19,9 @@ Public Class SwitchingModeToolTests
         File.WriteAllText(modeFile, "")
         Using ans As New DialogAnswerer, frm As New SwitchingModeTool.frmMain(sysconf)
             frm.Show()
-            Assert.True(Ctl(Of RadioButton)(frm, "rdbFull").Checked)
-            Ctl(Of RadioButton)(frm, "rdbLight").Checked = True
-            Ctl(Of Button)(frm, "btnEnter").PerformClick()
+            Assert.True(ToolTest.Ctl(Of RadioButton)(frm, "rdbFull").Checked)
+            ToolTest.Ctl(Of RadioButton)(frm, "rdbLight").Checked = True
+            ToolTest.Ctl(Of Button)(frm, "btnEnter").PerformClick()
             Assert.False(File.Exists(modeFile))
             Assert.Single(ans.Texts)
             Assert.StartsWith("モードを切り替えました。", ans.Texts(0))
@@ -39,17 +39,17 @@ Public Class SwitchingModeToolTests
                              If f.Name <> "frmLicenseCheck" Then Return False
                              tries += 1
                              If tries = 1 Then
-                                 Ctl(Of TextBox)(f, "txtLicense").Text = "12345"
-                                 Ctl(Of Button)(f, "btnEnter").PerformClick()
+                                 ToolTest.Ctl(Of TextBox)(f, "txtLicense").Text = "12345"
+                                 ToolTest.Ctl(Of Button)(f, "btnEnter").PerformClick()
                                  Return False
                              End If
-                             Ctl(Of Button)(f, "btnCancel").PerformClick()
+                             ToolTest.Ctl(Of Button)(f, "btnCancel").PerformClick()
                              Return True
                          End Function
             frm.Show()
-            Assert.True(Ctl(Of RadioButton)(frm, "rdbLight").Checked)
-            Ctl(Of RadioButton)(frm, "rdbFull").Checked = True
-            Ctl(Of Button)(frm, "btnEnter").PerformClick()
+            Assert.True(ToolTest.Ctl(Of RadioButton)(frm, "rdbLight").Checked)
+            ToolTest.Ctl(Of RadioButton)(frm, "rdbFull").Checked = True
+            ToolTest.Ctl(Of Button)(frm, "btnEnter").PerformClick()
             Assert.Equal({"ライセンスが異なります。"}, ans.Texts)
             Assert.False(File.Exists(modeFile))
         End Using
