@@ -1,7 +1,13 @@
-''' <summary>
+﻿''' <summary>
 ''' NEOのコントロールを行うクラス
 ''' </summary>
 Public Class clsNeoSetInfo
+    ''' <summary>プロキシの使い方（ProxyMode の値）: 0 IE の設定、1 プロキシサーバ指定、9 なし</summary>
+    Public Enum PROXY
+        DEFAULT_PROXY = 0
+        USE_PROXY = 1
+        NONE_PROXY = 9
+    End Enum
     ''' <summary>
     ''' These folders are relative and are joined to InstallFolder, so Settings\JX\Work lies inside
     ''' the active Settings\JX folder.

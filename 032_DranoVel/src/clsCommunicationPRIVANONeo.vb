@@ -75,14 +75,14 @@ Public Class clsCommunicationPRIVANONeo
             NeoCtlInfo.SystemName = "ITRN"
             NeoCtlInfo.DataFileFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\wk\data\NeoWork")).LocalPath
             If dataID = String.Empty Then
-                NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESSTYPE.RECV_ALL
+                NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESS_TYPE.RECV_ALL
             Else
                 If dataID.Substring(0, 1).ToUpper = "Z" Then
-                    NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESSTYPE.RECV_ALL
+                    NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESS_TYPE.RECV_ALL
                     ' Cleared so that no data ID is passed along with a receive-all request.
                     dataID = ""
                 Else
-                    NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESSTYPE.RECV_SELECT
+                    NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESS_TYPE.RECV_SELECT
                 End If
             End If
             NeoCtlInfo.PR_User = ComInfo.P_CHAIN_CODE + "_" + ComInfo.P_USER_CODE
@@ -159,7 +159,7 @@ Public Class clsCommunicationPRIVANONeo
             NeoCtlInfo.InstallFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\acmsliteNeo")).LocalPath
             NeoCtlInfo.SystemName = "ITRN"
             NeoCtlInfo.DataFileFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\wk\data\NeoWork")).LocalPath
-            NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESSTYPE.SENDONLY
+            NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESS_TYPE.SENDONLY
             NeoCtlInfo.PR_User = ComInfo.P_CHAIN_CODE + "_" + ComInfo.P_USER_CODE
             NeoCtlInfo.PR_SendDataID = DataID
             NeoCtlInfo.PR_SendDataFile = SendFile
