@@ -1,0 +1,130 @@
+Imports System.IO
+Imports Xunit
+
+' 通信の振分け（DranoVel）: FILE 手順の送信・受信と通信履歴、利用者毎の手順の保存
+Public Class DranoVelTests
+
+    Private Shared Function RepoApp() As String
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until Directory.Exists(Path.Combine(d.FullName, "app", "conf"))
+            d = d.Parent
+        Loop
+        Return Path.Combine(d.FullName, "app")
+    End Function
+
+    ' 一時フォルダに conf\9999（手順一覧）と mdb（履歴の表）を置く
+    Private Shared Function NewRoot() As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Directory.CreateDirectory(Path.Combine(root, "conf", "9999"))
+        Directory.CreateDirectory(Path.Combine(root, "mdb"))
+        File.WriteAllText(Path.Combine(root, "conf", "9999", "COMMUNICATION.xml"),
+            "<COMMUNICATION><PROTOCOL><KEY>JX_NEO</KEY><NAME>ACMSlite Neo</NAME></PROTOCOL>" &
+            "<PROTOCOL><KEY>FILE</KEY><NAME>ファイル</NAME></PROTOCOL></COMMUNICATION>")
+        File.Copy(Path.Combine(RepoApp(), "mdb", "IT2history.sql"), Path.Combine(root, "mdb", "IT2history.sql"))
+        Return root
+    End Function
+
+    Private Shared Function HistoryRows(ByVal db As TelteVik.clsdbctl) As DataRow()
+        Dim ds As New DataSet
+        db.OpenDataSet(ds, "H", "SELECT CH_SR_TYPE, CH_DATA_KIND, CH_RESULT_CODE, CH_LEVEL, CH_DATA_SIZE FROM COMMUNICATION_HISTORY ORDER BY CH_NO")
+        Return ds.Tables(0).Select()
+    End Function
+
+    <Fact>
+    Public Sub FileProtocolSendsAndReceivesWithHistory()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        ' 利用者 001 の手順を FILE にする（画面の保存と同じ）
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("FILE"))
+
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        db.DBOpen()
+        Dim dataDir As String = Path.Combine(Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location), "..", "wk", "data")
+        Try
+            ' 送信: 一件の結果 74100 と送信の履歴
+            Dim sendFile As String = Path.Combine(root, "ORD_send.txt")
+            File.WriteAllText(sendFile, "12345")
+            Dim proc As New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            Dim info As DranoVel.clsCommunicationInfo = proc.initComm("SND", "ORD")
+            Assert.True(info.R_PROC_ERR_FLG)
+            Assert.Equal("FILE", info.P_PROTOCOL)
+            info = proc.SendCommunication(sendFile, False)
+            Assert.Equal("74100", info.R_PROC_END_CODE)
+            Assert.Equal(1D, info.R_FILE_COUNT)
+            Assert.Equal(5D, info.RESULT(0).FILE_SIZE)
+
+            ' 受信: wk\data のファイル毎の結果（データ種は名前の頭 3 文字）と履歴
+            Directory.CreateDirectory(dataDir)
+            For Each f In Directory.GetFiles(dataDir) : File.Delete(f) : Next
+            File.WriteAllText(Path.Combine(dataDir, "INV0001"), "abc")
+            File.WriteAllText(Path.Combine(dataDir, "SHP0002"), "abcdef")
+            ' 履歴の管理番号は時刻（秒）と処理毎の連番: 別の処理は次の秒に
+            Threading.Thread.Sleep(1100)
+            proc = New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            proc.initComm("RCV", "")
+            info = proc.RecvCommunication(False)
+            Assert.Equal("72100", info.R_PROC_END_CODE)
+            Assert.Equal(2D, info.R_FILE_COUNT)
+            Dim kinds As New List(Of String)
+            For i As Integer = 0 To 1
+                kinds.Add(info.RESULT(i).FILE_DATA_KIND & ":" & info.RESULT(i).FILE_SIZE)
+            Next
+            kinds.Sort()
+            Assert.Equal(New String() {"INV:3", "SHP:6"}, kinds.ToArray)
+
+            ' 何も無い受信は 72000、履歴は一行
+            For Each f In Directory.GetFiles(dataDir) : File.Delete(f) : Next
+            ' 履歴の管理番号は時刻（秒）と処理毎の連番: 別の処理は次の秒に
+            Threading.Thread.Sleep(1100)
+            proc = New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            proc.initComm("RCV", "")
+            info = proc.RecvCommunication(False)
+            Assert.Equal("72000", info.R_PROC_END_CODE)
+            Assert.Equal(0D, info.R_FILE_COUNT)
+
+            Dim rows As DataRow() = HistoryRows(db)
+            Assert.Equal(4, rows.Length)
+            Assert.Equal("74100", CStr(rows(0)("CH_RESULT_CODE")))
+            Assert.Equal("ORD", CStr(rows(0)("CH_DATA_KIND")))
+            Assert.Equal(5L, CLng(rows(0)("CH_DATA_SIZE")))
+            Assert.Equal("72100", CStr(rows(1)("CH_RESULT_CODE")))
+            Assert.Equal("72000", CStr(rows(3)("CH_RESULT_CODE")))
+        Finally
+            db.DBClose()
+            If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NoSettingOfTheUserFailsInitWithHistory()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "002")
+        cx.initCiDs()
+        cx.initUcDs()
+        cx.setUserProtocol("JX_NEO")
+        ' 002 の行は保存され、001 には手順が無い
+        Dim cx2 As New DranoVel.clsCommXml(xmlDir, "002")
+        cx2.initUcDs()
+        Assert.Equal("JX_NEO", cx2.getUserUseProtocol())
+
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        db.DBOpen()
+        Try
+            Dim proc As New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            Dim info As DranoVel.clsCommunicationInfo = proc.initComm("RCV", "")
+            Assert.False(info.R_PROC_ERR_FLG)
+            Assert.Equal("通信設定が行われていません", info.R_PROC_ERR_MSG)
+            Dim rows As DataRow() = HistoryRows(db)
+            Assert.Single(rows)
+            Assert.Equal("99909", CStr(rows(0)("CH_RESULT_CODE")))
+            Assert.Equal(9L, CLng(rows(0)("CH_LEVEL")))
+        Finally
+            db.DBClose()
+        End Try
+    End Sub
+
+End Class
