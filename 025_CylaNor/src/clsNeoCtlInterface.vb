@@ -23,7 +23,7 @@ Public Class clsNeoCtlInterface
     ''' ログ出力オブジェクト
     '''</summary>
     Private LOG As clsLogger
-    Const CommunicationCommand As String = "NeoJXClient.exe"                '通信コマンド
+    Const CommunicationCommand As String = "NeoJxClient.exe"                '通信コマンド
     Const FlowCommand As String = "NeoAfp.exe"                                      '変換コマンド
     Const LogCommand As String = "NeoAfpInfo.exe"                                   'ログ取得コマンド
     Const ExecuteFile As String = "LOGexecute.log"                              '通信ログ
