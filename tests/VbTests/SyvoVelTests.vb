@@ -1,0 +1,47 @@
+Imports System.IO
+Imports Xunit
+
+' JX-Client の制御（SyvoVel.clsJXClientCtl）: parameter.dat を書き、JX_Module.exe（stubs/JXClient）を動かし、
+' data\sts\status と受信・送信フォルダから結果を読む
+Public Class SyvoVelTests
+
+    Private Shared Function NewInstall() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString, "JXClient")
+        For Each d In New String() {"data/param", "data/sts", "data/receive/ok", "data/receive/ng", "data/send/request", "data/send/ok", "data/send/ng", "remote/receive"}
+            Directory.CreateDirectory(Path.Combine(dir, d))
+        Next
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "JX_Module.exe"), Path.Combine(dir, "JX_Module.exe"))
+        Return dir
+    End Function
+
+    <Fact>
+    Public Sub ReceiveAndSendThroughTheClient()
+        Dim dir As String = NewInstall()
+        File.WriteAllText(Path.Combine(dir, "remote", "receive", "ORD0001"), "order")
+        Dim ctl As New SyvoVel.clsJXClientCtl(dir)
+        Assert.True(ctl.checkInstallDir(dir))
+
+        ctl.ResultFileDel(0)
+        Dim recv = ctl.runReceive("401", "401")
+        Assert.Contains("mode=10", File.ReadAllText(Path.Combine(dir, "data", "param", "parameter.dat")))
+        Assert.Equal("000", ctl.AllResultCode)
+        Assert.Equal(1, ctl.RecvFileCount)
+        Assert.Single(recv)
+        Assert.Equal("ORD", recv(0).DataID)
+        Assert.True(recv(0).ResultFlg)
+        Assert.Equal(5L, CLng(recv(0).FileSize))
+
+        ' 送信: 文書 01 は ASH として渡る
+        Dim sendFile As String = Path.Combine(dir, "..", "ship.txt")
+        File.WriteAllText(sendFile, "ship")
+        ctl.ResultFileDel(1)
+        ctl.SendDataCopySet(sendFile, "01")
+        Dim sent = ctl.runSend("401", "401", "01")
+        Assert.Equal("ASH", sent(0).DataID)
+        Assert.True(sent(0).ResultFlg)
+        Dim remote = Directory.GetFiles(Path.Combine(dir, "remote", "send"))
+        Assert.Single(remote)
+        Assert.Equal("ship", File.ReadAllText(remote(0)))
+    End Sub
+
+End Class
