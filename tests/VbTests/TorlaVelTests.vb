@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Microsoft.Win32
 Imports Xunit
 
 ' ACMSlite（TorlaVel）の利用者毎の設定画面: COMM_INFO_PRIVANO.xml の保存と読み直し
@@ -47,6 +48,62 @@ Public Class TorlaVelTests
             Assert.Equal("1.3", CStr(grid.Rows(0).Cells("BMS_VER").Value))
         Finally
             frm2.Dispose()
+        End Try
+    End Sub
+
+    ' ゲートウェイ（stubs/ACMSlite を load / java として置く）と転送後コマンド BrariTraComm.exe（bin2）の組
+    <Fact>
+    Public Sub ReceiveAndSendThroughTheGateway()
+        Dim root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Dim ins As String = Path.Combine(root, "ACMSlite")
+        Dim bin As String = Path.Combine(root, "bin2")
+        Dim wk As String = Path.Combine(root, "wk")
+        Directory.CreateDirectory(Path.Combine(ins, "java", "jdk1.5.0_11", "bin"))
+        Directory.CreateDirectory(Path.Combine(ins, "remote", "receive"))
+        Directory.CreateDirectory(bin)
+        Directory.CreateDirectory(Path.Combine(wk, "DATA"))
+        Dim standIn As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ACMSliteStandIn.exe")
+        File.Copy(standIn, Path.Combine(ins, "load"))
+        File.Copy(standIn, Path.Combine(ins, "java", "jdk1.5.0_11", "bin", "java"))
+        File.Copy(GetType(BrariTraComm.clsPrivanoComm).Assembly.Location, Path.Combine(bin, "BrariTraComm.exe"))
+        File.WriteAllText(Path.Combine(ins, "acmslite.properties"), "next.command=" & Path.Combine(bin, "BrariTraComm.exe") & vbLf)
+        File.WriteAllText(Path.Combine(ins, "remote", "receive", "ORD0001"), "order")
+
+        Const key As String = "SOFTWARE\DAL\PRIVANOLite"
+        Dim path0 As String = Environment.GetEnvironmentVariable("PATH")
+        Using k = Registry.LocalMachine.CreateSubKey(key)
+            k.SetValue("InstallDir", ins)
+        End Using
+        Environment.SetEnvironmentVariable("PATH", ins & Path.PathSeparator & path0)
+        Process.Start("chmod", "+x """ & Path.Combine(ins, "load") & """").WaitForExit()
+        Try
+            Dim ctl As New TorlaVel.clsPrivanoControl(bin, root, wk, False)
+            Dim recv = ctl.runReceive("U001_DMY")
+            Assert.Equal(1, ctl.RecvFileCount)
+            Assert.True(ctl.PrivanoResultFlg)
+            Assert.Equal("ORD", recv(0).DataID)
+            Assert.Equal("12100", recv(0).ResultCode)
+            Assert.Equal("order", File.ReadAllText(recv(0).FilePath))
+
+            ' 届いていないときは 0 件
+            Assert.Null(ctl.runReceive("U001_DMY"))
+            Assert.Equal(0, ctl.RecvFileCount)
+
+            Dim sendFile As String = Path.Combine(root, "ship.txt")
+            File.WriteAllText(sendFile, "ship")
+            Dim sent = ctl.runSend("U001_SHP", sendFile)
+            Assert.True(sent(0).ResultFlg)
+            Assert.Equal("14100", sent(0).ResultCode)
+            Assert.Equal("ship", File.ReadAllText(Path.Combine(ins, "remote", "send", "U001_SHP_ship.txt")))
+
+            ' 障害が残っていると通信せず 13010
+            File.WriteAllText(Path.Combine(ins, "down"), "2024-01-01 10:00:00.000,down")
+            recv = ctl.runReceive("U001_DMY")
+            Assert.Equal("13010", recv(0).ResultCode)
+            Assert.False(ctl.PrivanoResultFlg)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path0)
+            Registry.LocalMachine.DeleteSubKeyTree(key, False)
         End Try
     End Sub
 
