@@ -19,6 +19,7 @@ Public Class DranoVelTests
         Directory.CreateDirectory(Path.Combine(root, "mdb"))
         File.WriteAllText(Path.Combine(root, "conf", "9999", "COMMUNICATION.xml"),
             "<COMMUNICATION><PROTOCOL><KEY>JX_NEO</KEY><NAME>ACMSlite Neo</NAME></PROTOCOL>" &
+            "<PROTOCOL><KEY>JX_ARGO</KEY><NAME>JX-Client</NAME></PROTOCOL>" &
             "<PROTOCOL><KEY>FILE</KEY><NAME>ファイル</NAME></PROTOCOL></COMMUNICATION>")
         File.Copy(Path.Combine(RepoApp(), "mdb", "IT2history.sql"), Path.Combine(root, "mdb", "IT2history.sql"))
         Return root
@@ -124,6 +125,31 @@ Public Class DranoVelTests
             Assert.Equal(9L, CLng(rows(0)("CH_LEVEL")))
         Finally
             db.DBClose()
+        End Try
+    End Sub
+
+    ' メニュー 13（clsDLLcontrol の MenuTable）で開く手順選択画面: 利用者の保存した手順が選ばれ、JX_ARGO は出ない
+    <Fact>
+    Public Sub MenuOpensTheProtocolScreenWithTheUsersChoice()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        cx.setUserProtocol("FILE")
+        Dim info As New IT2ShareInfo.clsShareInfo
+        info.DIR_CHAIN_XML = xmlDir
+        info.CHAIN_CODE = "9999"
+        info.USER_CODE = "001"
+        Dim frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(13)
+        Assert.IsType(Of DranoVel.frmCommunicationBasicSet)(frm)
+        Try
+            frm.Show()
+            Dim cbo = CType(frm.Controls.Find("cboProtcol", True)(0), ComboBox)
+            Assert.Equal(New Object() {"ACMSlite Neo", "ファイル"}, cbo.Items.Cast(Of Object).ToArray)
+            Assert.Equal("ファイル", cbo.Text)
+        Finally
+            frm.Dispose()
         End Try
     End Sub
 
