@@ -81,4 +81,30 @@ Public Class BrariLioTests
         End Try
     End Sub
 
+    ' 受信したファイルを PrivoLia で取り込む: 取込定義の無いデータは取込エラー（101）、結果にその旨、再開印 INPUT_ERR
+    <Fact>
+    Public Sub ReceivedFileGoesToTheImport()
+        Dim info = NewInfo("FILE")
+        info.HISTORY_OBJECT = New IT2History.clsRegistHistory(CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl))
+        Dim dataDir As String = Path.Combine(Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location), "..", "wk", "data")
+        Directory.CreateDirectory(dataDir)
+        For Each f In Directory.GetFiles(dataDir) : File.Delete(f) : Next
+        File.WriteAllText(Path.Combine(dataDir, "ORD0001"), "x")
+        Dim frm As New BrariLio.FrmV7Receive(info)
+        Try
+            Dim ok As Boolean
+            frm.SetScheduler()
+            Dim ret As Integer = frm.ReceiveProc(False, "", ok)
+            Assert.True(ok)
+            Assert.Equal(1D, frm.commInfo.R_FILE_COUNT)
+            Assert.False(frm.commInfo.RESULT(0).ERR_FLG)
+            Assert.NotEqual("", frm.commInfo.RESULT(0).ERR_MESSAGE)
+            Assert.Equal(101, ret)
+        Finally
+            frm.Dispose()
+            CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl).DBClose()
+            Directory.Delete(dataDir, True)
+        End Try
+    End Sub
+
 End Class
