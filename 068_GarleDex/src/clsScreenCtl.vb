@@ -2791,7 +2791,7 @@ Public Class clsScreenCtl
         End Try
     End Sub
 
-    Public Sub setMultiRow(ByRef DGM As IT2EXECMultiRow.GcMultiRow, ByVal DefTemplate As Template, ByRef bindDBtable As DataTable, ByVal strGridName As String, ByVal strViewID As String)
+    Public Sub setMultiRow(ByRef DGM As IT2EXECMultiRow.GcMultiRow, ByVal DefTemplate As Template, ByRef bindDBtable As DataTable, ByVal strGridName As String, Optional ByVal strViewID As String = "")
         Dim dr() As DataRow
         Dim colNo As Integer
         Dim newTmp As Template

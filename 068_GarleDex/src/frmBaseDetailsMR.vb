@@ -106,9 +106,9 @@ Partial Public Class frmBaseDetailsMR
     Friend WithEvents DataColumn31 As System.Data.DataColumn
     Public blnNoMsg As Boolean
     ''' <summary>
-    ''' This template is private and Nothing until assigned, so only code in this class can set it.
+    ''' Nothing until assigned; derived screens (002 FrmV7AcceptReturnDetails) set it too.
     ''' </summary>
-    Private MyDefaultTemplate As GrapeCity.Win.MultiRow.Template
+    Protected MyDefaultTemplate As GrapeCity.Win.MultiRow.Template
 #Region " Windows フォーム デザイナで生成されたコード "
 
     'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
