@@ -1,5 +1,6 @@
 Imports System.IO
 Imports GarleDex
+Imports GrapeCity.Win.MultiRow
 Imports Xunit
 
 Public Class GarleDexTests
@@ -118,6 +119,121 @@ Public Class GarleDexTests
             Assert.True(txtCode.MustBe)
             Assert.Equal(1, txtQty.TextMode)
             Assert.False(txtQty.MustBe)
+        End Using
+    End Sub
+
+    ' 画面が出すメッセージボックスを閉じて記録する（テストが止まらないように）
+    Private Class MsgBoxGuard
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private WithEvents tmr As New Timer With {.Interval = 50}
+        Public Sub New()
+            tmr.Start()
+        End Sub
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.GetType.Name.Contains("MessageBox") Then
+                    Shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+        End Sub
+    End Class
+
+    ' 受注データベースと画面定義を一時フォルダに作り、画面の共有情報を返す
+    Private Shared Function MakeOrderSystem(ByVal screenXml As String) As IT2ShareInfo.clsShareInfo
+        Dim root As String = Path.Combine(Path.GetTempPath(), "garledex_" & Guid.NewGuid.ToString("N"))
+        Dim conf As String = Path.Combine(root, "conf", "C01")
+        Dim mdb As String = Path.Combine(root, "mdb")
+        Directory.CreateDirectory(conf)
+        Directory.CreateDirectory(mdb)
+        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "IT2history.sql"))
+            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        File.Copy(Path.Combine(repo, "app", "mdb", "IT2history.sql"), Path.Combine(mdb, "IT2history.sql"))
+        File.WriteAllText(Path.Combine(mdb, "ORDERS.sql"), "CREATE TABLE ORDERS (OD_NO TEXT(10) PRIMARY KEY, OD_CHAIN_CD TEXT(10), OD_USER_CD TEXT(10), OD_DATE TEXT(8), OD_QTY INTEGER, OD_NOTE TEXT(20));")
+        File.WriteAllText(Path.Combine(mdb, "sysconf.xml"), _
+            "<SYSCONF><DB_CONTROL><DB_KEY>ORD</DB_KEY><MDB_FILE>ORDERS.mdb</MDB_FILE></DB_CONTROL>" & _
+            "<DB_DEFAULT_WHERE><TABLE_KEY>ORDERS</TABLE_KEY><CHAIN_COLUMN>OD_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>OD_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" & _
+            "<DB_ENGINE><ENGINE_NAME>ORDERS</ENGINE_NAME><SQL_FILE_NAME>orders_sql.xml</SQL_FILE_NAME><DB_KEY>ORD</DB_KEY></DB_ENGINE></SYSCONF>")
+        File.WriteAllText(Path.Combine(mdb, "orders_sql.xml"), _
+            "<SQL_DEFINE><SQL><SQL_ID>ORDER_LIST</SQL_ID><TABLE_NAME>ORDERS</TABLE_NAME><SELECT>OD_NO, OD_DATE, OD_QTY, OD_NOTE</SELECT><ORDER_BY>OD_NO</ORDER_BY></SQL>" & _
+            "<SQL><SQL_ID>ORDER_ONE</SQL_ID><TABLE_NAME>ORDERS</TABLE_NAME><SELECT>OD_NO, OD_DATE, OD_QTY, OD_NOTE</SELECT></SQL>" & _
+            "<SQL><SQL_ID>ORDER_UPD</SQL_ID><TABLE_NAME>ORDERS</TABLE_NAME></SQL></SQL_DEFINE>")
+        File.WriteAllText(Path.Combine(conf, "DISP_TEST.xml"), "<?xml version=""1.0"" encoding=""utf-8""?><DISP><TITLE><TITLE_NAME>受注</TITLE_NAME></TITLE><DBCONTROL><USE_ENGINE>ORDERS</USE_ENGINE></DBCONTROL>" & screenXml & "</DISP>")
+
+        Dim info As New IT2ShareInfo.clsShareInfo()
+        info.CHAIN_CODE = "C01"
+        info.USER_CODE = "U01"
+        info.DIR_CHAIN_XML = conf
+        info.DIR_MDB = mdb
+        info.setHistoryDBOpen()
+        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(mdb, "sysconf.xml"))
+        info.DBECTL.setMDBPath(mdb)
+        info.DBECTL.setSQLPath(mdb)
+        Assert.True(info.DBECTL.setEngine())
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("ORDERS")
+        Assert.True(eng.engineStart())
+        For Each r As String In New String() {"'A001','C01','U01','20240105',3,'x'", "'A002','C01','U01','20240210',5,'y'", _
+                                             "'A003','C01','U01','20231231',7,'z'", "'B001','C02','U01','20240105',9,'w'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO ORDERS (OD_NO, OD_CHAIN_CD, OD_USER_CD, OD_DATE, OD_QTY, OD_NOTE) VALUES (" & r & ")"))
+        Next
+        Return info
+    End Function
+
+    ' 一覧画面（002/054 の一覧と同じく明細遷移を上書きする）
+    Private Class OrderList
+        Inherits frmBaseListMR
+        Public DetailKeys As New List(Of String)
+        Public Sub New(ByVal info As IT2ShareInfo.clsShareInfo)
+            MyBase.New(info)
+            DISPLAY_ID = "DISP_TEST"
+        End Sub
+        Public Overrides Sub gotoDetailsForm(ByVal strDetailKeyNo As String)
+            DetailKeys.Add(strDetailKeyNo)
+        End Sub
+    End Class
+
+    Private Shared Function ListGridCol(ByVal colNo As String, ByVal colType As String, ByVal bind As String) As String
+        Return "<GRID_DATA_BIND><GRID_NAME>MrTmpl_List1</GRID_NAME><COL_NO>" & colNo & "</COL_NO><COL_TYPE>" & colType & "</COL_TYPE>" & bind & "</GRID_DATA_BIND>"
+    End Function
+
+    <Fact>
+    Public Sub ListBaseFillsGridFromEngineByScreenConditionsAndOpensDetail()
+        Dim info As IT2ShareInfo.clsShareInfo = MakeOrderSystem( _
+            "<SINGLE_DATA_BIND><OBJ_NAME>txtDateFrom</OBJ_NAME><DB_COLUMN_NAME>OD_DATE</DB_COLUMN_NAME><DB_COLUMN_TYPE>0</DB_COLUMN_TYPE></SINGLE_DATA_BIND>" & _
+            "<SINGLE_DATA_BIND><OBJ_NAME>txtDateTo</OBJ_NAME><DB_COLUMN_NAME>OD_DATE</DB_COLUMN_NAME><DB_COLUMN_TYPE>0</DB_COLUMN_TYPE></SINGLE_DATA_BIND>" & _
+            "<GRID_SETTING><GRID_NAME>MrTmpl_List1</GRID_NAME><GRID_DATA_SQL_ID>ORDER_LIST</GRID_DATA_SQL_ID><GRID_DATA_DBENGINE>ORDERS</GRID_DATA_DBENGINE><GRID_DB_COL_UNIQ_KEY>OD_NO</GRID_DB_COL_UNIQ_KEY></GRID_SETTING>" & _
+            ListGridCol("01", "1", "<BIND_TYPE>2</BIND_TYPE><DEFAULT_VALUE>明細</DEFAULT_VALUE>") & _
+            ListGridCol("02", "0", "<BIND_TYPE>1</BIND_TYPE><DB_COLUMN_NAME>OD_NO</DB_COLUMN_NAME>" & Prop("READONLY", "TRUE")) & _
+            ListGridCol("03", "0", "<BIND_TYPE>1</BIND_TYPE><DB_COLUMN_NAME>OD_DATE</DB_COLUMN_NAME>") & _
+            ListGridCol("04", "0", "<BIND_TYPE>1</BIND_TYPE><DB_COLUMN_NAME>OD_QTY</DB_COLUMN_NAME><DB_COLUMN_TYPE>1</DB_COLUMN_TYPE>"))
+        Using guard As New MsgBoxGuard, frm As New OrderList(info)
+            frm.MakeInitDisplay()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            frm.Show()
+            frm.txtDateFrom.Text = "20240101"
+            frm.txtDateTo.Text = "20241231"
+            frm.SearchButtonClick()
+            Application.DoEvents()
+            Assert.Empty(guard.Shown)
+            Dim grid As IT2EXECMultiRow.GcMultiRow = frm.GcMultiRow1
+            Assert.Equal(2, grid.Rows.Count)                        '他チェーン・期間外は出ない
+            Assert.Equal("A002", grid.Rows(1).Cells("Txt_Cell2").Value)
+            Assert.Equal(5.0, grid.Rows(1).Cells("Txt_Cell4").Value)
+            Assert.Equal("明細", grid.Rows(1).Cells("Btn_Cell1").Value)
+
+            ' 明細ボタンをクリック
+            Dim dgv As DataGridView = CType(grid.Controls(0), DataGridView)
+            Dim click = GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(dgv, New Object() {New DataGridViewCellEventArgs(grid.Rows(1).Cells("Btn_Cell1").CellIndex, 1)})
+            Assert.Equal(New String() {"A002"}, frm.DetailKeys.ToArray)
+            Assert.Empty(guard.Shown)
         End Using
     End Sub
 
