@@ -237,4 +237,80 @@ Public Class GarleDexTests
         End Using
     End Sub
 
+    ' 明細画面（002/054 の明細と同じく OnLoad で初期表示する）
+    Private Class OrderDetails
+        Inherits frmBaseDetailsMR
+        Public Sub New(ByVal info As IT2ShareInfo.clsShareInfo, ByVal keyNo As String)
+            MyBase.New(info, keyNo)
+            DISPLAY_ID = "DISP_TEST"
+        End Sub
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            MakeInitDisplay()
+        End Sub
+    End Class
+
+    Private Shared Function Bind(ByVal obj As String, ByVal column As String, Optional ByVal dataId As String = "", Optional ByVal colType As String = "0") As String
+        Return "<SINGLE_DATA_BIND><OBJ_NAME>" & obj & "</OBJ_NAME><DATA_ID>" & dataId & "</DATA_ID><BIND_TYPE>2</BIND_TYPE><DB_COLUMN_NAME>" & column & "</DB_COLUMN_NAME><DB_COLUMN_TYPE>" & colType & "</DB_COLUMN_TYPE></SINGLE_DATA_BIND>"
+    End Function
+
+    Private Shared Function ObjProp(ByVal obj As String, ByVal name As String, ByVal value As String) As String
+        Return "<OBJ_PROPERTY><OBJ_NAME>" & obj & "</OBJ_NAME><PROPERTY_NAME>" & name & "</PROPERTY_NAME><PROPERTY_VALUE>" & value & "</PROPERTY_VALUE></OBJ_PROPERTY>"
+    End Function
+
+    <Fact>
+    Public Sub DetailBaseShowsValidatesAndSavesRow()
+        Dim info As IT2ShareInfo.clsShareInfo = MakeOrderSystem( _
+            "<GROUP_SETTING><GROUP_NAME>grpWhere</GROUP_NAME><GROUP_DATA_SQL_ID>ORDER_ONE</GROUP_DATA_SQL_ID><GROUP_DATA_DBENGINE>ORDERS</GROUP_DATA_DBENGINE></GROUP_SETTING>" & _
+            "<OBJ_COMBO_LIST><OBJ_NAME>cboKeyNo</OBJ_NAME><ITEM_MAKE_FROM_DATAROW_COLUMN>OD_NO</ITEM_MAKE_FROM_DATAROW_COLUMN><BIND_DB_COLUMN_NAME>OD_NO</BIND_DB_COLUMN_NAME><BIND_DB_COLUMN_TYPE>0</BIND_DB_COLUMN_TYPE><NULL_ITEM_ADD>1</NULL_ITEM_ADD></OBJ_COMBO_LIST>" & _
+            "<SINGLE_DB_DATA><DATA_ID>grpList</DATA_ID><SQL_ID>ORDER_ONE</SQL_ID><DB_ENGINE>ORDERS</DB_ENGINE></SINGLE_DB_DATA>" & _
+            Bind("grpWhere", "OD_NO") & Bind("grpDetails", "OD_NO") & Bind("txtDetailKey", "OD_NO", "grpList") & _
+            Bind("txtListColA", "OD_DATE", "grpList") & Bind("txtListColB", "OD_QTY", "grpList", "1") & Bind("txtListColC", "OD_NOTE", "grpList") & _
+            ObjProp("txtListColA", "TEXTMODE", "2") & ObjProp("txtListColB", "TEXTMODE", "1") & ObjProp("txtListColC", "MUSTBE", "True") & _
+            ObjProp("txtListColC", "OBJECTJPNAME", "備考") & _
+            "<GRID_SETTING><GRID_NAME>mrTmpl_Details1</GRID_NAME><GRID_DATA_SQL_ID>ORDER_ONE</GRID_DATA_SQL_ID><GRID_DATA_DBENGINE>ORDERS</GRID_DATA_DBENGINE><GRID_DB_COL_UNIQ_KEY>OD_NO</GRID_DB_COL_UNIQ_KEY></GRID_SETTING>" & _
+            "<GRID_DATA_BIND><GRID_NAME>mrTmpl_Details1</GRID_NAME><COL_NO>02</COL_NO><COL_TYPE>0</COL_TYPE><BIND_TYPE>1</BIND_TYPE><DB_COLUMN_NAME>OD_QTY</DB_COLUMN_NAME>" & Prop("MAX_VALUE", "100") & "</GRID_DATA_BIND>")
+        Using guard As New MsgBoxGuard, frm As New OrderDetails(info, "A002")
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            ' 一覧から渡されたキーの受注を表示する
+            Assert.Equal("A002", frm.cboKeyNo.Text)
+            Assert.Equal("20240210", frm.txtListColA.Text)
+            Assert.Equal("y", frm.txtListColC.Text)
+            Assert.Equal(1, frm.GcMultiRow1.Rows.Count)
+            Assert.Equal(5.0, frm.GcMultiRow1.Rows(0).Cells("Txt_Cell2").Value)
+
+            ' 必須未入力・日付の誤りを検出する
+            frm.txtListColC.Text = ""
+            Assert.Equal(1, frm.scr.checkInputMustBe(frm.grpList.Controls).Count)
+            frm.txtListColA.Text = "20240230"
+            Assert.False(frm.grpListTextBoxDateCheck())
+            Assert.Equal(1, guard.Shown.Count)
+            frm.txtListColA.Text = "240301"
+            Assert.True(frm.grpListTextBoxDateCheck())
+            Assert.Equal("20240301", frm.txtListColA.Text)     '8桁に直る
+
+            ' 登録：画面の値を SET に、キーを WHERE にして更新する
+            frm.txtListColC.Text = "changed"
+            Assert.Equal(0, frm.scr.checkInputMustBe(frm.grpList.Controls).Count)
+            Dim setHash As New WeldeVio.IT2EXHashTable
+            For Each t As WeldeVio.IT2EXCtextBox In New WeldeVio.IT2EXCtextBox() {frm.txtListColA, frm.txtListColB, frm.txtListColC}
+                frm.scr.setDBWhereHashWithTextBoxForUpdate(t, setHash)
+            Next
+            Dim whereHash As New WeldeVio.IT2EXHashTable
+            frm.scr.setSingleBindDBWhere(frm.txtDetailKey.Name, frm.txtDetailKey.Text, whereHash)
+            Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("ORDERS")
+            Dim dr As DataRow = Nothing
+            Assert.True(eng.makeDataRowUpdate(dr, "ORDER_UPD"))
+            Assert.Equal(0, eng.executeSQL(New ZenmeRa.clsSQLEdit().makeSQLUpdate(dr, setHash, whereHash, New WeldeVio.IT2EXHashTable)))
+            Dim ds As DataSet = Nothing
+            Dim w As New WeldeVio.IT2EXHashTable
+            w.Add("OD_NO", "A002")
+            Assert.True(eng.getDataDataSet(ds, "ORDER_ONE", Nothing, w), eng.ERR_MSG)
+            Assert.Equal("20240301", ds.Tables(0).Rows(0)("OD_DATE"))
+            Assert.Equal("changed", ds.Tables(0).Rows(0)("OD_NOTE"))
+            frm.blnDataChange = False
+        End Using
+    End Sub
+
 End Class
