@@ -26,7 +26,8 @@ Public Class GarleDexTests
     Private Shared Function MakeGrid(ByVal frm As Form, ByVal tbl As DataTable) As IT2EXECMultiRow.GcMultiRow
         Dim xml As String = WriteScreenXml( _
             GridCol("02", "コード", Prop("MUSTBE", "TRUE") & Prop("MAX_LENGTH", "3")) & _
-            GridCol("03", "数量", Prop("MAX_VALUE", "100") & Prop("MIN_VALUE", "1")) & _
+            GridCol("03", "数量", Prop("MAX_VALUE", "100") & Prop("MIN_VALUE", "1") & _
+                "<CONDITION_SETTING><CONDITON_VALUE>^7$</CONDITON_VALUE><CONDITON_BACKCOLOR>Yellow</CONDITON_BACKCOLOR></CONDITION_SETTING>") & _
             GridCol("04", "日付", Prop("DATE", "TRUE")))
         Dim scr As New clsScreenCtl()
         scr.initScreen(xml)
@@ -70,6 +71,15 @@ Public Class GarleDexTests
             Assert.Equal("コード", grid.Template.ColumnHeaders(0).Cells("HeaderCell2").Value)
             Assert.Equal("Column3", grid.Template.Row.Cells("Txt_Cell3").DataField)
             Assert.Equal(Color.Pink, grid.Template.Row.Cells("Txt_Cell2").Style.BackColor)
+            ' 条件付きスタイル：条件に合う行だけ色が変わる
+            Dim dgv As DataGridView = CType(grid.Controls(0), DataGridView)
+            Dim back As Color
+            AddHandler dgv.CellFormatting, Sub(sender As Object, e As DataGridViewCellFormattingEventArgs) back = e.CellStyle.BackColor
+            Dim col As Integer = grid.Rows(0).Cells("Txt_Cell3").CellIndex
+            Dim v As Object = dgv(col, 1).FormattedValue
+            Assert.Equal(Color.Yellow.ToArgb, back.ToArgb)
+            v = dgv(col, 0).FormattedValue
+            Assert.NotEqual(Color.Yellow.ToArgb, back.ToArgb)
         End Using
     End Sub
 
