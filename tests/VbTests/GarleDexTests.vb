@@ -278,7 +278,7 @@ Public Class GarleDexTests
             ObjProp("txtListColA", "TEXTMODE", "2") & ObjProp("txtListColB", "TEXTMODE", "1") & ObjProp("txtListColC", "MUSTBE", "True") & _
             ObjProp("txtListColC", "OBJECTJPNAME", "備考") & _
             "<GRID_SETTING><GRID_NAME>mrTmpl_Details1</GRID_NAME><GRID_DATA_SQL_ID>ORDER_ONE</GRID_DATA_SQL_ID><GRID_DATA_DBENGINE>ORDERS</GRID_DATA_DBENGINE><GRID_DB_COL_UNIQ_KEY>OD_NO</GRID_DB_COL_UNIQ_KEY></GRID_SETTING>" & _
-            "<GRID_DATA_BIND><GRID_NAME>mrTmpl_Details1</GRID_NAME><COL_NO>02</COL_NO><COL_TYPE>0</COL_TYPE><BIND_TYPE>1</BIND_TYPE><DB_COLUMN_NAME>OD_QTY</DB_COLUMN_NAME>" & Prop("MAX_VALUE", "100") & "</GRID_DATA_BIND>")
+            "<GRID_DATA_BIND><GRID_NAME>mrTmpl_Details1</GRID_NAME><COL_NO>02</COL_NO><COL_TYPE>0</COL_TYPE><BIND_TYPE>1</BIND_TYPE><DB_COLUMN_NAME>OD_QTY</DB_COLUMN_NAME><DB_COLUMN_TYPE>1</DB_COLUMN_TYPE>" & Prop("MAX_VALUE", "100") & "</GRID_DATA_BIND>")
         Using guard As New MsgBoxGuard, frm As New OrderDetails(info, "A002")
             frm.Show()
             Application.DoEvents()
@@ -289,6 +289,9 @@ Public Class GarleDexTests
             Assert.Equal("y", frm.txtListColC.Text)
             Assert.Equal(1, frm.GcMultiRow1.Rows.Count)
             Assert.Equal(5.0, frm.GcMultiRow1.Rows(0).Cells("Txt_Cell2").Value)
+            ' 数値列に文字を入れると DataError で編集中のセルが空になる
+            TypeInto(frm.GcMultiRow1, 0, "Txt_Cell2", "abc")
+            Assert.Equal(DBNull.Value, frm.DataSet1.Tables(0).Rows(0)("Column2"))
 
             ' 必須未入力・日付の誤りを検出する
             frm.txtListColC.Text = ""
