@@ -61,6 +61,10 @@ Partial Public Class IT2EXCtextBox
     Public Enum modeSet
         _8AlphaNumber_HAN_Input = 0
     End Enum
+    Public Enum Text_Mode
+        Text_Mode_Standard = 0
+        Text_Mode_Number = 1
+    End Enum
 End Class
 
 Partial Public Class IT2EXCcmbBox
@@ -170,6 +174,12 @@ Partial Public Class IT2EXCcmbBox
     End Enum
     Public Enum press_Search_Mode
         always_not = 0
+    End Enum
+    Public Enum Text_Mode
+        Text_Mode_Standard = 0
+    End Enum
+    Public Enum SPLIT_MODE
+        NON_SPLIT = 0
     End Enum
 End Class
 

@@ -29,14 +29,14 @@ Partial Public Class IT2EXCcmbBox
 	Private intMaxLength As Integer					' 最大バイト数
 	Private intDecimalPlace As Integer				' 小数点位置
 	Private intTextMode As Integer = 0				' 動作モード 0=テキストモード  1=数値モード  2=日付モード
-	Private TEXT_MODE As Integer = 0				' テキストモード
+	Private TXT_MODE As Integer = 0				' テキストモード
 	Private NUM_MODE As Integer = 1					' 数値モード
 	Private DATE_MODE As Integer = 2				' 日付モード
 	Private intItemsCount As Integer				' 　一覧の件数
 	Private intPressSearchMode As Integer = 0
 	Private intItemsSplitMode As Integer = 0
 	Private intFractionType As Integer = 1  ' 表示不能な少数点以下がある時の処理  1:切捨て 2:四捨五入 3:切上げ 4:エラー
-	Private SPLIT_MODE As Integer = 1   '　分割モード
+	Private SPLIT_ON As Integer = 1   '　分割モード
 	Private SPLIT_CHAR As String = ":"	'　分割文字
 
 	''オブジェクト宣言
@@ -75,7 +75,7 @@ Partial Public Class IT2EXCcmbBox
 			' In text and date mode the set value also becomes the backup that RestoreText returns
 			' to.
 			Select Case intTextMode
-				Case TEXT_MODE, DATE_MODE
+				Case TXT_MODE, DATE_MODE
 					MyBase.Text = Value
 					strBGText = Value
 				Case NUM_MODE
@@ -390,7 +390,7 @@ Partial Public Class IT2EXCcmbBox
 		
 		intSelectionStart = Me.SelectionStart
 
-		If (Me.intItemsSplitMode = SPLIT_MODE) Then
+		If (Me.intItemsSplitMode = SPLIT_ON) Then
 			' In split mode only the code before SPLIT_CHAR is validated, e.g. "A01:Head office"
 			' checks "A01".
 			strCheckText = Me.Text.Split(CChar(SPLIT_CHAR))(0)
@@ -399,7 +399,7 @@ Partial Public Class IT2EXCcmbBox
 		End If
 
 		Select Case intTextMode
-			Case TEXT_MODE, DATE_MODE
+			Case TXT_MODE, DATE_MODE
 				' 指定された文字形式をチェック
 				For i As Integer = 0 To strCheckText.Length - 1 Step 1
 					strWord = strCheckText.Substring(i, 1)
@@ -535,7 +535,7 @@ Partial Public Class IT2EXCcmbBox
 RestoreText:
 		Select Case intTextMode
 
-			Case TEXT_MODE, DATE_MODE
+			Case TXT_MODE, DATE_MODE
 				If IsNothing(strBGText) Then
 					If (IsNothing(Me.OpenText) = False) Then
 						strBGText = Me.OpenText
@@ -705,7 +705,7 @@ RestoreText:
 
 					If strBGText.Trim <> String.Empty Then
 						Dim strChkText As String
-						If Me.intItemsSplitMode = SPLIT_MODE Then
+						If Me.intItemsSplitMode = SPLIT_ON Then
 							strChkText = Me.strBGText.Split(CChar(SPLIT_CHAR))(0)
 						Else
 							strChkText = Me.strBGText
@@ -741,13 +741,13 @@ RestoreText:
 		Dim i As Integer = 0
 
 		Select Case intTextMode
-			Case TEXT_MODE
+			Case TXT_MODE
 				' The Enter key (13) runs the same list match that MyLeave runs.
 				If intKeyCode = 13 Then
 					If Me.intPressSearchMode = 1 Then
 						If strBGText.Trim <> String.Empty Then
 							Dim strChkText As String
-							If Me.intItemsSplitMode = SPLIT_MODE Then
+							If Me.intItemsSplitMode = SPLIT_ON Then
 								strChkText = Me.strBGText.Split(CChar(SPLIT_CHAR))(0)
 							Else
 								strChkText = Me.strBGText
@@ -820,7 +820,7 @@ RestoreText:
 	Private Sub IT2EXCcmbBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SelectedIndexChanged
 		Dim strSelectVal As String
 
-		If Me.intItemsSplitMode = SPLIT_MODE Then
+		If Me.intItemsSplitMode = SPLIT_ON Then
 			strSelectVal = Me.Text.Split(CChar(SPLIT_CHAR))(0)
 		Else
 			strSelectVal = Me.Text
@@ -829,7 +829,7 @@ RestoreText:
 		' the chosen item, or 0 if it is not numeric.
 		Me.intActive = 1
 		Select Case intTextMode
-			Case TEXT_MODE
+			Case TXT_MODE
 			Case NUM_MODE
 				If IsNumeric(strSelectVal) Then
 					Me.decValue = CDec(strSelectVal)
@@ -881,7 +881,7 @@ RestoreText:
 
 		ReDim strtmpArr(Me.Items.Count)
 		For i As Integer = 0 To Me.Items.Count - 1
-			If (Me.intItemsSplitMode = SPLIT_MODE) Then
+			If (Me.intItemsSplitMode = SPLIT_ON) Then
 				strtmpArr(i) = CStr(Me.Items(i)).Split(CChar(SPLIT_CHAR))(0)
 			Else
 				strtmpArr(i) = CStr(Me.Items(i))

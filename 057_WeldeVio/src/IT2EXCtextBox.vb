@@ -50,7 +50,7 @@ Public Class IT2EXCtextBox
 	' 入力モード
 	Private intTextMode As Integer = 0
 	' 入力（ 0=文字列モード , 1=数値モード , 2=日付モード）
-	Private TEXT_MODE As Integer = 0
+	Private TXT_MODE As Integer = 0
 	Private NUM_MODE As Integer = 1
 	Private DATE_MODE As Integer = 2
 	' 四捨五入タイプ指定
@@ -115,7 +115,7 @@ Public Class IT2EXCtextBox
 				strSelText = Text
 
 				Select Case intTextMode
-					Case TEXT_MODE, DATE_MODE
+					Case TXT_MODE, DATE_MODE
 						' 「変更前」の文字列に対しフォーマットチェック
 						For i = 0 To strSelText.Length - 1
 
@@ -267,7 +267,7 @@ Public Class IT2EXCtextBox
 ' Reached only through GoTo after a failed check.
 not_change:
 				Select Case intTextMode
-					Case TEXT_MODE, DATE_MODE
+					Case TXT_MODE, DATE_MODE
 						Text = strBGText.ToString
 						If j >= 0 Then
 							' The cursor moves back by the number of characters the rejected
@@ -604,7 +604,7 @@ not_change:
 			' 100, "abc" gives 0 and then 1. The raw value is shown while focused and the
 			' strFormat form otherwise.
 			Select Case intTextMode
-				Case TEXT_MODE, DATE_MODE
+				Case TXT_MODE, DATE_MODE
 					MyBase.Text = Value
 					strBGText = Value
 				Case NUM_MODE
