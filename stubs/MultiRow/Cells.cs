@@ -116,8 +116,18 @@ namespace GrapeCity.Win.MultiRow
     public class CheckBoxCell : Cell
     {
         public ContentAlignment CheckAlign { get; set; } = ContentAlignment.MiddleCenter;
-        public object TrueValue { get; set; } = true;
-        public object FalseValue { get; set; } = false;
+        // values written for checked / unchecked (a Boolean when not set)
+        public object TrueValue { get; set; }
+        public object FalseValue { get; set; }
+
+        internal object Store(bool check) { return check ? (TrueValue ?? true) : (FalseValue ?? false); }
+
+        internal bool IsChecked(object v)
+        {
+            if (v == null) return false;
+            if (TrueValue != null) return Equals(Convert.ToString(v), Convert.ToString(TrueValue));
+            return true.Equals(v) || string.Equals(Convert.ToString(v), "True", StringComparison.OrdinalIgnoreCase);
+        }
     }
 
     public class ListCell : Cell

@@ -204,7 +204,7 @@ namespace GrapeCity.Win.MultiRow
         {
             var cell = ModelCell(e.RowIndex, e.ColumnIndex);
             if (cell == null) return;
-            if (cell is CheckBoxCell) { e.Value = Equals(cell.Value, ((CheckBoxCell)cell).TrueValue) || true.Equals(cell.Value); return; }
+            if (cell is CheckBoxCell) { e.Value = ((CheckBoxCell)cell).IsChecked(cell.Value); return; }
             var v = cell.FormattedValue;
             if (cell is ComboBoxCell && v != null)
             {
@@ -214,22 +214,24 @@ namespace GrapeCity.Win.MultiRow
             e.Value = v;
         }
 
-        private void View_CellValuePushed(object sender, DataGridViewCellValueEventArgs e)
+        private void View_CellValuePushed(object sender, DataGridViewCellValueEventArgs e) { Push(e.RowIndex, e.ColumnIndex, e.Value); }
+
+        // an edited value goes to the data source, then the validators check it for DataSourceUpdate
+        private void Push(int rowIndex, int cellIndex, object v)
         {
-            var cell = ModelCell(e.RowIndex, e.ColumnIndex);
+            var cell = ModelCell(rowIndex, cellIndex);
             if (cell == null) return;
-            object v = e.Value;
-            if (cell is CheckBoxCell) v = true.Equals(v) ? ((CheckBoxCell)cell).TrueValue : ((CheckBoxCell)cell).FalseValue;
+            if (cell is CheckBoxCell) v = ((CheckBoxCell)cell).Store(true.Equals(v) || CheckState.Checked.Equals(v));
             if (v is string && ((string)v).Length == 0) v = null;
             committing = true;
             try
             {
                 try { cell.Value = v; }
-                catch (Exception ex) { OnDataError(new DataErrorEventArgs(e.RowIndex, e.ColumnIndex, ex)); return; }
+                catch (Exception ex) { OnDataError(new DataErrorEventArgs(rowIndex, cellIndex, ex)); return; }
                 RunValidators(cell, v, ValidateReasons.DataSourceUpdate);
             }
             finally { committing = false; }
-            view.InvalidateRow(e.RowIndex);
+            view.InvalidateRow(rowIndex);
         }
 
         private void View_CellValidating(object sender, DataGridViewCellValidatingEventArgs e)
@@ -288,6 +290,14 @@ namespace GrapeCity.Win.MultiRow
         {
             var cell = ModelCell(e.RowIndex, e.ColumnIndex);
             if (cell == null || !cell.Enabled) return;
+            // a check box toggled by the click (Mono's grid marks no dirty state for it) is written back at once
+            var cb = view[e.ColumnIndex, e.RowIndex] as DataGridViewCheckBoxCell;
+            if (cell is CheckBoxCell && cb != null && cb.EditingCellValueChanged)
+            {
+                Push(e.RowIndex, e.ColumnIndex, cb.EditingCellFormattedValue);
+                view.CancelEdit();
+                CellEditedFormattedValueChanged?.Invoke(this, new CellEditedFormattedValueChangedEventArgs(e.RowIndex, e.ColumnIndex, cell.Name, CellScope.Row));
+            }
             CellContentClick?.Invoke(this, new CellEventArgs(e.RowIndex, e.ColumnIndex, cell.Name, CellScope.Row));
         }
 
