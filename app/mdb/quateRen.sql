@@ -1,6 +1,7 @@
 -- quateRen.mdb の表（連携先一覧とチェーンの利用会社）。中身は空: 連携先・利用会社は運用で登録する。
 CREATE TABLE ITMBST (
   BST_SYA_CD TEXT NOT NULL,
+  BST_DEL_F INTEGER DEFAULT 0, -- 削除フラグ (IT1: 035 quateRenGM のチェーン一覧が読む)
   BST_BST_NM TEXT,
   BST_KANA_NM TEXT,
   BST_DATA_KBN TEXT,

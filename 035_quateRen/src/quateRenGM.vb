@@ -1,0 +1,228 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Data.OleDb
+Imports System.Reflection
+
+''' <summary>
+''' quateRen 現場版メインメニュー（最初のコミットに無かったフォーム。quateRen.Main が SYSTEM = "G" で開く）。
+''' チェーン（ITMBST）と取引先（ITMTRI）を選び、各部品のメニュー画面または起動クラスを開く。
+''' </summary>
+Public Class quateRenGM
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' 表示名, "名前空間.クラス, アセンブリ"（app/bin の dll）, 起動クラスの画面番号（MyClsFormShow。空欄はフォーム）。
+    ''' 部品がビルドに入ったら、ここに一行足す。見つからない部品は「提供されていません」。
+    ''' </summary>
+    Public Shared ReadOnly MenuTable As String(,) = {
+        {"受発注", "ITAP.ClsITA001, ITAP", ""},
+        {"受発注（大臣在庫業者）", "ITAP.ClsITA000, ITAP", ""},
+        {"仕入計上受信", "ITIP.ClsITI011, ITIP", ""},
+        {"仕入計上承認", "ITIP.ClsITI021, ITIP", ""},
+        {"連携データ作成", "ITIP.ClsITI031, ITIP", ""},
+        {"マスタ保守", "ITEP.ClsITE000, ITEP", ""},
+        {"運用保守", "ITFP.ClsITF000, ITFP", ""},
+        {"処理履歴照会", "ITGP.ClsITG011, ITGP", ""},
+        {"データ出力", "ITHP.ClsITH000, ITHP", ""},
+        {"一括受信", "ITJP.ClsITJ012, ITJP", ""},
+        {"一括送信", "ITJP.ClsITJ016, ITJP", ""},
+        {"初期導入処理", "ITXP.ClsITX091, ITXP", ""},
+        {"ITOPBP", "ITOPBP.ClsITOPBP099, ITOPBP", "0"},
+        {"ITOPCP", "ITOPCP.ClsITOPCP011, ITOPCP", ""},
+        {"ITOPDP", "ITOPDP.ClsITOPD000, ITOPDP", ""},
+        {"ITOPEP", "ITOPEP.ClsITOPEP000, ITOPEP", ""},
+        {"ITOPFP", "ITOPFP.ClsITOPFP099, ITOPFP", "0"},
+        {"ITOPGP", "ITOPGP.ClsITOPGP021, ITOPGP", ""},
+        {"ITOPHP", "ITOPHP.ClsITOPH41, ITOPHP", ""},
+        {"ITOPIP", "ITOPIP.ClsITOPIP000, ITOPIP", ""},
+        {"ITOPJP", "ITOPJP.ClsITOPJP099, ITOPJP", "0"},
+        {"ITOPKP", "ITOPKP.ClsITOPKP000, ITOPKP", ""},
+        {"ITOPZP", "ITOPZP.ClsITOPZP099, ITOPZP", "999"}}
+
+    Private Const c_strSep As String = ":"
+
+    'プロセス取得エラーを無視して強制起動した（quateRen.Main が設定）
+    Public blnProcCheckErrMsg As Boolean = False
+    'システム切替で渡されたチェーンコード（起動時に選択しておく）
+    Public strStartChainCode As String = String.Empty
+
+    Protected WithEvents cboChain As ComboBox
+    Protected WithEvents cboVender As ComboBox
+    Protected WithEvents btnExit As Button
+    Protected pnlMenu As FlowLayoutPanel
+
+    Private ITO99Z As ITOP.ClsITO99Z
+
+    Public Sub New()
+        MyBase.New()
+        cboChain = New ComboBox With {.Name = "cboChain", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(12, 12), .Width = 300}
+        cboVender = New ComboBox With {.Name = "cboVender", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(12, 40), .Width = 300}
+        btnExit = New Button With {.Name = "btnExit", .Text = "終了", .Location = New Point(330, 12), .Size = New Size(90, 50)}
+        pnlMenu = New FlowLayoutPanel With {.Name = "pnlMenu", .Location = New Point(12, 72), .Size = New Size(420, 506), .AutoScroll = True}
+        For i As Integer = 0 To MenuTable.GetUpperBound(0)
+            Dim btn As New Button With {.Text = MenuTable(i, 0), .Tag = i, .Size = New Size(190, 36)}
+            AddHandler btn.Click, AddressOf MenuButton_Click
+            pnlMenu.Controls.Add(btn)
+        Next
+        Me.Controls.AddRange(New Control() {cboChain, cboVender, btnExit, pnlMenu})
+        Me.ClientSize = New Size(444, 590)
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.Text = "quateRen/AE 現場版"
+    End Sub
+
+    Public Sub New(ByVal processId As String)
+        Me.New()
+        strStartChainCode = processId
+    End Sub
+
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        MyBase.OnLoad(e)
+        cboChain.Items.AddRange(ReadList("SELECT DISTINCT BST_SYA_CD, BST_BST_NM FROM ITMBST WHERE BST_DATA_KBN = '0' AND BST_DEL_F = 0 ORDER BY BST_SYA_CD"))
+        For i As Integer = 0 To cboChain.Items.Count - 1
+            If CStr(cboChain.Items(i)).Split(CChar(c_strSep))(0) = strStartChainCode Then cboChain.SelectedIndex = i
+        Next
+        If cboChain.SelectedIndex < 0 AndAlso cboChain.Items.Count > 0 Then cboChain.SelectedIndex = 0
+    End Sub
+
+    'チェーンの取引先を取り直す
+    Private Sub cboChain_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboChain.SelectedIndexChanged
+        cboVender.Items.Clear()
+        cboVender.Items.AddRange(ReadList("SELECT DISTINCT TRI_TRI_CD, TRI_TRI_NM FROM ITMTRI WHERE TRI_SYA_CD = ? AND TRI_DEL_F = 0 ORDER BY TRI_TRI_CD", SelectedCode(cboChain)))
+        If cboVender.Items.Count > 0 Then cboVender.SelectedIndex = 0
+    End Sub
+
+    Private Sub btnExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub MenuButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim i As Integer = CInt(CType(sender, Button).Tag)
+        OpenPart(MenuTable(i, 1), MenuTable(i, 2))
+    End Sub
+
+    ''' <summary>部品のメニューを選択中のチェーン・取引先でモーダルに開く。部品が無ければ「提供されていません」。</summary>
+    Public Sub OpenPart(ByVal strClass As String, ByVal strFormNo As String)
+        Dim t As Type = Nothing
+        Try
+            t = Type.GetType(strClass, False)
+        Catch ex As IO.FileNotFoundException
+        End Try
+        If t Is Nothing Then
+            MsgBox("この機能は提供されていません", MsgBoxStyle.Information, Me.Text)
+            Exit Sub
+        End If
+        If Not SetChain() Then
+            ITZ99Z.p_ITZ09C.ShowMsgBox(91, "チェーンと取引先を選択して下さい", Me.Text)
+            Exit Sub
+        End If
+        Dim obj As Object = Activator.CreateInstance(t, PartArgs(t))
+        If strFormNo <> "" Then
+            '起動クラス（ClsITOP?P099 等）
+            obj.MyClsFormShow(CInt(strFormNo))
+        Else
+            Using frm As Form = CType(obj, Form)
+                frm.ShowDialog(Me)
+            End Using
+        End If
+    End Sub
+
+    ''' <summary>部品のコンストラクタ: (ITZ99Z, ITO99Z)、(ITZ99Z, 部品の099)、(ITZ99Z) の順に、無ければ ()</summary>
+    Private Function PartArgs(ByVal t As Type) As Object()
+        Dim args As Object() = New Object() {}
+        For Each c As ConstructorInfo In t.GetConstructors()
+            Dim ps As ParameterInfo() = c.GetParameters()
+            If ps.Length = 0 OrElse ps.Length > 2 OrElse ps.Length <= args.Length Then Continue For
+            If ParamType(ps(0)) IsNot GetType(ITZP.ClsITZ99Z) Then Continue For
+            If ps.Length = 1 Then
+                args = New Object() {ITZ99Z}
+            ElseIf ParamType(ps(1)) Is GetType(ITOP.ClsITO99Z) Then
+                args = New Object() {ITZ99Z, GetITO99Z()}
+            Else
+                args = New Object() {ITZ99Z, Activator.CreateInstance(ParamType(ps(1)))}
+            End If
+        Next
+        Return args
+    End Function
+
+    Private Shared Function ParamType(ByVal p As ParameterInfo) As Type
+        If p.ParameterType.IsByRef Then Return p.ParameterType.GetElementType()
+        Return p.ParameterType
+    End Function
+
+    ''' <summary>選択中のチェーン・取引先を ITZ99Z に設定する（チェーンの sysconf、帳票・スキーマパス、モード、VERSION）</summary>
+    Private Function SetChain() As Boolean
+        If cboChain.SelectedIndex < 0 OrElse cboVender.SelectedIndex < 0 Then Return False
+        Dim drRows As DataRow() = Nothing
+        With ITZ99Z
+            .p_strChainCD = SelectedCode(cboChain)
+            .p_strChainNM = CStr(cboChain.SelectedItem).Substring(.p_strChainCD.Length + 1)
+            .p_strVenderCD = SelectedCode(cboVender)
+            .p_strVenderNM = CStr(cboVender.SelectedItem).Substring(.p_strVenderCD.Length + 1)
+            .p_ITZ09E.p_strChainID = .p_strChainCD
+            If .p_ITZ09E.GetConfFile() = False Then Return False
+            .p_strReportPath = .Combine("..\" & .REPORTFLD, .p_strChainCD)
+            .p_strSchemaPath = String.Empty
+            If .p_ITZ09E.GetConfInfo("DTDPATH", .p_ITZ09E.p_dsSysConf.Tables(0), drRows) Then .p_strSchemaPath = "..\" & CStr(drRows(0)("VALUE"))
+            .p_intChainMod = 0
+            If .p_ITZ09E.GetConfInfo("CHAIN_MOD_FLG", .p_ITZ09E.p_dsSysConf.Tables(0), drRows) Then .p_intChainMod = CInt(drRows(0)("VALUE"))
+            .p_strVersion = "STD"
+            If .p_ITZ09E.GetConfInfo("VERSION", .p_ITZ09E.p_dsSysConf.Tables(0), drRows) Then .p_strVersion = CStr(drRows(0)("VALUE"))
+            .p_ITZ09G = New ITZP.ClsITZ09G(.p_ITZ09D, .p_strChainCD, .p_strVenderCD)
+        End With
+        Return True
+    End Function
+
+    ''' <summary>出力用のセッション: ITZ99Z の設定を写す（045 ReportLauncher と同じ項目）</summary>
+    Private Function GetITO99Z() As ITOP.ClsITO99Z
+        If ITO99Z Is Nothing Then ITO99Z = New ITOP.ClsITO99Z(False)
+        ITO99Z.p_ITZ09A = ITZ99Z.p_ITZ09A
+        ITO99Z.p_ITZ09B = ITZ99Z.p_ITZ09B
+        ITO99Z.p_ITZ09C = ITZ99Z.p_ITZ09C
+        ITO99Z.p_ITZ09E = ITZ99Z.p_ITZ09E
+        ITO99Z.blnDebug = ITZ99Z.blnDebug
+        ITO99Z.blnITTMR = ITZ99Z.blnITTMR
+        ITO99Z.BST_BST_CD_ENABLED = ITZ99Z.BST_BST_CD_ENABLED
+        ITO99Z.MSE_MSE_GRP_ENABLED = ITZ99Z.MSE_MSE_GRP_ENABLED
+        ITO99Z.p_HTTPLIB = ITZ99Z.p_HTTPLIB
+        ITO99Z.p_intChainMod = ITZ99Z.p_intChainMod
+        ITO99Z.p_ITZ014_IsPrinted = ITZ99Z.p_ITZ014_IsPrinted
+        ITO99Z.p_strChainCD = ITZ99Z.p_strChainCD
+        ITO99Z.p_strChainNM = ITZ99Z.p_strChainNM
+        ITO99Z.p_strReportPath = ITZ99Z.p_strReportPath
+        ITO99Z.p_strSchemaPath = ITZ99Z.p_strSchemaPath
+        ITO99Z.p_strSysEnv = ITZ99Z.p_strSysEnv
+        ITO99Z.p_strVenderCD = ITZ99Z.p_strVenderCD
+        ITO99Z.p_strVenderNM = ITZ99Z.p_strVenderNM
+        ITO99Z.p_strVerNo = ITZ99Z.p_strVerNo
+        ITO99Z.p_strVersion = ITZ99Z.p_strVersion
+        ITO99Z.REPORTFLD = ITZ99Z.REPORTFLD
+        ITO99Z.SHO_UNIQUE_KEY = ITZ99Z.SHO_UNIQUE_KEY
+        ITO99Z.p_ITZ09G = New ITZP.ClsITZ09G(ITO99Z.p_ITZ09D, ITO99Z.p_strChainCD, ITO99Z.p_strVenderCD)
+        Return ITO99Z
+    End Function
+
+    Private Shared Function SelectedCode(ByVal cbo As ComboBox) As String
+        Return CStr(cbo.SelectedItem).Split(CChar(c_strSep))(0)
+    End Function
+
+    ''' <summary>コードと名称の一覧を "コード:名称" で読む（値はパラメータ）</summary>
+    Private Function ReadList(ByVal strSQL As String, ByVal ParamArray values() As Object) As Object()
+        Dim items As New List(Of Object)
+        Using cmd As OleDbCommand = ITZ99Z.p_ITZ09D.p_oleCon.CreateCommand()
+            cmd.CommandText = strSQL
+            For Each v As Object In values
+                cmd.Parameters.AddWithValue("?", v)
+            Next
+            Using rdr As OleDbDataReader = cmd.ExecuteReader()
+                While rdr.Read()
+                    items.Add(CStr(rdr(0)) & c_strSep & If(IsDBNull(rdr(1)), "", CStr(rdr(1))))
+                End While
+            End Using
+        End Using
+        Return items.ToArray()
+    End Function
+
+End Class
