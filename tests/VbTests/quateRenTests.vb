@@ -1,0 +1,135 @@
+Imports System.IO
+Imports Xunit
+
+' IT1 の起動 (035 quateRen.Main = IT1iteran.exe) を、一時フォルダの bin\ conf\ mdb\ で別 AppDomain に起動する。
+' 開いた画面は監視スレッドが記録して閉じる（メニューの型名、選択中のチェーン・取引先、メッセージの題名）。
+Public Class quateRenTests
+
+    Private Shared Function MakeApp(ByVal sysEnv As String) As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), "it1_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "bin"))
+        Directory.CreateDirectory(Path.Combine(root, "conf"))
+        Directory.CreateDirectory(Path.Combine(root, "mdb"))
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
+            If f.EndsWith(".dll") OrElse Path.GetFileName(f) = "IT1iteran.exe" Then File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "quateren.xml"),
+            "<iTeranConfiguration>" & Row("SYSTEM", sysEnv) & Row("VERSION", "1.0") &
+            Row("DBPATH", Path.Combine(root, "mdb", "quateren.mdb")) & "</iTeranConfiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "1.0") & "</VERUPConfiguration>")
+        ' 出荷するスキーマ (app/mdb/quateRen.sql) に 2 チェーンと取引先を足す
+        Dim d As DirectoryInfo = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not File.Exists(Path.Combine(d.FullName, "app", "mdb", "quateRen.sql"))
+            d = d.Parent
+        End While
+        File.WriteAllText(Path.Combine(root, "mdb", "quateren.sql"),
+            File.ReadAllText(Path.Combine(d.FullName, "app", "mdb", "quateRen.sql")) & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('4900000000001', 'チェーン1', '0', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('4900000000002', 'チェーン2', '0', 0);" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('4900000000002', '222222', '取引先2', 0);" & vbLf)
+        Return root
+    End Function
+
+    Private Shared Function Row(ByVal kubun As String, ByVal value As String) As String
+        Return "<Conf><KUBUN>" & kubun & "</KUBUN><KEY1 /><KEY2 /><KEY3 /><VALUE>" & value & "</VALUE></Conf>"
+    End Function
+
+    ' 別 AppDomain (ApplicationBase = root\bin) で IT1iteran.exe を引数 args で起動し、開いた画面の記録を返す
+    Private Shared Function Start(ByVal root As String, ByVal ParamArray args() As String) As String
+        Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
+        Dim dom As AppDomain = AppDomain.CreateDomain("it1", Nothing, setup)
+        Try
+            dom.SetData("exe", Path.Combine(root, "bin", "IT1iteran.exe"))
+            dom.SetData("args", args)
+            Dim th As New Threading.Thread(Sub() dom.DoCallBack(AddressOf RunMain)) With {.IsBackground = True}
+            th.SetApartmentState(Threading.ApartmentState.STA)
+            th.Start()
+            Assert.True(th.Join(60000), "quateRen did not end")
+            Return CStr(dom.GetData("seen"))
+        Finally
+            AppDomain.Unload(dom)
+        End Try
+    End Function
+
+    Private Shared Sub RunMain()
+        Dim seen As New List(Of String)
+        Dim watcher As New Threading.Thread(
+            Sub()
+                Dim closed As New List(Of Form)
+                For i As Integer = 1 To 600
+                    Threading.Thread.Sleep(100)
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                        If closed.Contains(f) OrElse Not f.Visible Then Continue For
+                        closed.Add(f)
+                        ' 画面のスレッドで読む（Load がチェーンを読み込むのを待って）
+                        Dim text As String = Nothing
+                        For n As Integer = 1 To 100
+                            text = CStr(f.Invoke(New Func(Of String)(
+                                Function()
+                                    Dim chain As Control() = f.Controls.Find("cboChain", True)
+                                    If chain.Length = 0 Then Return f.Text
+                                    If CType(chain(0), ComboBox).Items.Count = 0 Then Return Nothing
+                                    Return f.GetType().Name & "|" & chain(0).Text & "|" & f.Controls.Find("cboVender", True)(0).Text
+                                End Function)))
+                            If text IsNot Nothing Then Exit For
+                            Threading.Thread.Sleep(100)
+                        Next
+                        SyncLock seen
+                            seen.Add(text)
+                        End SyncLock
+                        f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                    Next
+                Next
+            End Sub) With {.IsBackground = True}
+        watcher.Start()
+        AppDomain.CurrentDomain.ExecuteAssembly(CStr(AppDomain.CurrentDomain.GetData("exe")), CType(AppDomain.CurrentDomain.GetData("args"), String()))
+        SyncLock seen
+            AppDomain.CurrentDomain.SetData("seen", String.Join(";", seen))
+        End SyncLock
+    End Sub
+
+    Private Shared Function Process1Status(ByVal root As String) As String
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(root, "conf", "ProcessManage.xml"))
+        Return CStr(ds.Tables("processManage").Select("ProcessNo = '1'")(0)("Status"))
+    End Function
+
+    ' SYSTEM = G: 現場版メニュー。システム切替の引数 (チェーンコード) のチェーンとその取引先を選んで開き、閉じたら終了を記録する
+    <Fact>
+    Public Sub SiteEditionOpensGMOnTheChainPassedAtSystemSwitch()
+        Dim root As String = MakeApp("G")
+        Try
+            Assert.Equal("quateRenGM|4900000000002:チェーン2|222222:取引先2", Start(root, "4900000000002"))
+            Assert.Equal("0", Process1Status(root))
+        Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Sub
+
+    ' SYSTEM = T: 本社版メニュー。引数なしは最初のチェーン
+    <Fact>
+    Public Sub HeadOfficeEditionOpensTM()
+        Dim root As String = MakeApp("T")
+        Try
+            Assert.Equal("quateRenTM|4900000000001:チェーン1|", Start(root))
+        Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Sub
+
+    ' 前回が終了を記録していない (異常終了, コード 20): 警告してから起動を続ける
+    <Fact>
+    Public Sub AfterACrashWarnsThenStarts()
+        Dim root As String = MakeApp("G")
+        Try
+            File.WriteAllText(Path.Combine(root, "conf", "ProcessManage.xml"),
+                "<define><processManage><ProcessNo>1</ProcessNo><ProcessName>IT1iteran</ProcessName><Status>1</Status>" &
+                "<StartDate>2026/01/01 0:00:00</StartDate><EndDate /></processManage></define>")
+            Assert.Equal("quateRen/AE;quateRenGM|4900000000001:チェーン1|", Start(root))
+            Assert.Equal("0", Process1Status(root))
+        Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Sub
+
+End Class
