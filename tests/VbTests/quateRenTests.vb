@@ -61,8 +61,9 @@ Public Class quateRenTests
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                         If closed.Contains(f) OrElse Not f.Visible Then Continue For
                         closed.Add(f)
-                        ' 画面のスレッドで読む（Load がチェーンを読み込むのを待って）
+                        ' 画面のスレッドで読む（Load がチェーンを読み込み、続けて二度同じに読めるまで待って）
                         Dim text As String = Nothing
+                        Dim last As String = Nothing
                         For n As Integer = 1 To 100
                             text = CStr(f.Invoke(New Func(Of String)(
                                 Function()
@@ -71,8 +72,9 @@ Public Class quateRenTests
                                     If CType(chain(0), ComboBox).Items.Count = 0 Then Return Nothing
                                     Return f.GetType().Name & "|" & chain(0).Text & "|" & f.Controls.Find("cboVender", True)(0).Text
                                 End Function)))
-                            If text IsNot Nothing Then Exit For
-                            Threading.Thread.Sleep(100)
+                            If text IsNot Nothing AndAlso text = last Then Exit For
+                            last = text
+                            Threading.Thread.Sleep(200)
                         Next
                         SyncLock seen
                             seen.Add(text)
