@@ -276,12 +276,12 @@ Public Class ClsITZ09D
             jroEngine = Nothing
         End Try
 
-        Dim Connection As Data.OleDb.OleDbConnection
+        Dim Connection As OleDb.OleDbConnection
 
         ' The copy is opened once as a check, so the original is only deleted after the compacted
         ' file is shown to open.
         Try
-            Connection = New Data.OleDb.OleDbConnection(strNew)
+            Connection = New OleDb.OleDbConnection(strNew)
             Connection.Open()
             Connection.Close()
         Catch ex As Exception

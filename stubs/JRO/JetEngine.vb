@@ -1,6 +1,6 @@
 ' Stand-in for the COM library JRO (Jet Replication Objects): JetEngine.CompactDatabase, the member that
 ' 081_ITZP ClsITZ09D.CompactMDB calls (also 039). The .mdb here is the SQLite file of the OleDb
-' stand-in (stubs/), so compacting copies the source to the destination and runs VACUUM on the copy.
+' stand-in (stubs/OleDb), so compacting writes a compacted copy with SQLite's VACUUM INTO.
 Imports System.IO
 Imports System.Text.RegularExpressions
 
@@ -25,11 +25,12 @@ Public Class JetEngineClass
         If Not File.Exists(strSrc) Then Throw New FileNotFoundException("データベースがありません", strSrc)
         ' Jet と同じく、出力先が既にあれば失敗する
         If File.Exists(strDst) Then Throw New IOException("出力先のデータベースが既にあります: " & strDst)
-        File.Copy(strSrc, strDst)
-        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strDst)
+        ' 元の DB から詰めた写しを作る(WAL の内容も入る)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strSrc)
             con.Open()
             Using cmd = con.CreateCommand()
-                cmd.CommandText = "VACUUM"
+                cmd.CommandText = "VACUUM INTO @dst"
+                cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter("@dst", strDst))
                 cmd.ExecuteNonQuery()
             End Using
         End Using

@@ -1,0 +1,190 @@
+Imports System.IO
+Imports Xunit
+
+' IT1 の共通ライブラリ(ITZP / ITOP)の仕事を、一時フォルダの bin\ conf\ mdb\ の形で動かす。
+' ClsITZ09E は自分の DLL の場所から ..\conf\ を探すので、DLL の写しを置いた別 AppDomain で実行する。
+Public Class ITZPTests
+
+    Private Shared Function MakeApp() As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), "itzp_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "bin"))
+        Directory.CreateDirectory(Path.Combine(root, "conf", "C1"))
+        Directory.CreateDirectory(Path.Combine(root, "mdb"))
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
+            File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
+        Next
+        Dim db As String = Path.Combine(root, "mdb", "it1.mdb")
+        File.WriteAllText(Path.Combine(root, "conf", "quateren.xml"),
+            "<iTeranConfiguration>" &
+            Row("SYSTEM", "", "", "0") & Row("VERSION", "", "", "1.0") & Row("DBPATH", "", "", db) &
+            Row("OPTION", "HISTORY", "LEVEL", "1") & "</iTeranConfiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "sysconf.xml"),
+            "<SYSCONFiguration>" & Row("WKPATH", "", "", root) & "</SYSCONFiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "ITEP.xml"),
+            "<ITEPConfiguration>" &
+            Row("CTL", "FrmT", "txtCode", "HANKAKUONLY", "True") & Row("CTL", "FrmT", "txtCode", "ALLOWNUMBER", "True") &
+            Row("CTL", "FrmT", "txtCode", "MAXLENGTH", "5") & Row("CTL", "FrmT", "txtCode", "ENABLED", "False") &
+            Row("CTL", "FrmT", "numKin", "DECIMALPLACE", "1") & Row("CTL", "FrmT", "numKin", "FORMATTEXT", "#,##0.0") &
+            Row("CTL", "FrmT", "numKin", "MAXVALUE", "500") & Row("CTL", "FrmT", "numKin", "VALUETEXT", "1234.56") &
+            Row("CTL", "FrmT", "lblTitle", "TEXT", "得意先") & Row("CTL", "FrmT", "lblTitle", "VISIBLE", "False") &
+            "</ITEPConfiguration>")
+        File.WriteAllText(Path.Combine(root, "mdb", "it1.sql"),
+            "CREATE TABLE ITCOPH (OPH_ADD_DT TEXT, OPH_SYA_CD TEXT, OPH_SYA_NM TEXT, OPH_TRI_CD TEXT, OPH_TRI_NM TEXT, OPH_OP_NM TEXT, OPH_OP_MSG TEXT);" & vbLf &
+            "CREATE TABLE ITMTST (TST_CD TEXT, TST_NM TEXT, TST_KIN DOUBLE);")
+        Return root
+    End Function
+
+    Private Shared Function Row(ByVal kubun As String, ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, Optional ByVal value As String = Nothing) As String
+        If value Is Nothing Then value = k3 : k3 = ""
+        Return "<Conf><KUBUN>" & kubun & "</KUBUN><KEY1>" & k1 & "</KEY1><KEY2>" & k2 & "</KEY2><KEY3>" & k3 & "</KEY3><VALUE>" & value & "</VALUE></Conf>"
+    End Function
+
+    ' 別 AppDomain(ApplicationBase = root\bin)で job を動かし、その結果文字列を返す
+    Private Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
+        Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
+        Dim dom As AppDomain = AppDomain.CreateDomain("itzp", Nothing, setup)
+        Try
+            dom.SetData("root", root)
+            Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
+            th.Start()
+            Assert.True(th.Join(60000), "job did not finish (a message box?)")
+            Return CStr(dom.GetData("result"))
+        Finally
+            AppDomain.Unload(dom)
+        End Try
+    End Function
+
+    Private Shared Sub Answer(ByVal f As Func(Of String))
+        Try
+            AppDomain.CurrentDomain.SetData("result", f())
+        Catch ex As Exception
+            AppDomain.CurrentDomain.SetData("result", "ERR " & ex.ToString)
+        End Try
+    End Sub
+
+    Private Shared Function Session() As ITZP.ClsITZ99Z
+        Dim s As New ITZP.ClsITZ99Z()
+        s.p_strChainCD = "C1"
+        s.p_strVenderCD = "V1"
+        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_ITZ09E.GetConfFile()
+        Return s
+    End Function
+
+    ' --- ClsITZ99Z が conf を読み DB を開き、ClsITZ09E が画面の設定をコントロールに当てる ---
+    Private Shared Sub JobSessionAndScreenConf()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim txt As New ITYP.ClsITY011 With {.Name = "txtCode"}
+                   Dim num As New ITYP.ClsITY012 With {.Name = "numKin"}
+                   Dim lbl As New Label With {.Name = "lblTitle"}
+                   With s.p_ITZ09E
+                       If Not .GetConfFile("ITEP") Then Return "no ITEP"
+                       .SetCtlITY011txt("FrmT", txt, .p_dsSubConf.Tables(0))
+                       .SetCtlITY012txt("FrmT", num, .p_dsSubConf.Tables(0))
+                       .SetCtlProp("FrmT", lbl, .p_dsSubConf.Tables(0))
+                   End With
+                   Return String.Join("|", s.p_strSysEnv, s.p_strVerNo, Path.GetFileName(s.p_strDBPath),
+                                      (s.p_ITZ09D.p_oleCon.State = ConnectionState.Open).ToString(),
+                                      s.p_ITZ09E.p_strXMLPath = Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "conf") & "/",
+                                      txt.HankakuOnly, txt.AllowNumber, txt.AllowLower, txt.MaxLength, txt.ReadOnly, txt.TabStop,
+                                      num.DecimalPlace, num.MaxValue, num.Text, lbl.Text, lbl.Visible)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SessionLoadsConfOpensDbAndAppliesScreenConf()
+        Dim r As String = RunInApp(MakeApp(), AddressOf JobSessionAndScreenConf)
+        Assert.Equal("0|1.0|it1.mdb|True|True|True|True|False|5|True|False|1|500|1,234.6|得意先|False", r)
+    End Sub
+
+    ' --- ClsITZ09D: 書込み・取消・確定・読込み、CompactMDB (JRO) ---
+    Private Shared Sub JobDatabase()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim out As New List(Of String)
+                   With s.p_ITZ09D
+                       .BeginTrans()
+                       .Execute("INSERT INTO ITMTST VALUES('A1','取消',1)")
+                       .RollbackTrans()
+                       .BeginTrans()
+                       .Execute("INSERT INTO ITMTST VALUES('B2','確定',12.5)")
+                       .CommitTrans()
+                       .OpenReader(.p_oleRdr, "SELECT TST_CD, TST_NM, TST_KIN FROM ITMTST ORDER BY TST_CD")
+                       While .p_oleRdr.Read()
+                           out.Add(.GetString(.p_oleRdr, "TST_CD") & .GetString(.p_oleRdr, 1) & .GetDouble(.p_oleRdr, "TST_KIN"))
+                       End While
+                       .p_oleRdr.Close()
+                       Dim ds As New DataSet
+                       .OpenDataSet(ds, "ITMTST", "SELECT * FROM ITMTST")
+                       out.Add(ds.Tables("ITMTST").Rows.Count.ToString())
+                       ' 詰めた後は同じパスで開き直している
+                       out.Add(.CompactMDB().ToString())
+                       .OpenReader(.p_oleRdr, "SELECT TST_NM FROM ITMTST")
+                       .p_oleRdr.Read()
+                       out.Add(.GetString(.p_oleRdr, 0))
+                       .p_oleRdr.Close()
+                   End With
+                   out.Add(File.Exists(Path.ChangeExtension(s.p_strDBPath, ".tmp")).ToString())
+                   Return String.Join("|", out)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseWrapperRollsBackCommitsReadsAndCompacts()
+        Assert.Equal("B2確定12.5|1|True|確定|False", RunInApp(MakeApp(), AddressOf JobDatabase))
+    End Sub
+
+    ' --- ClsITZ09F: 操作履歴は設定の LEVEL までだけ書く。ClsITZ09C の入力チェック ---
+    Private Shared Sub JobHistoryAndInputCheck()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim r1 As Boolean = s.p_ITZ09F.WriteOPHistory(ITZP.ClsITZ09F.OpeKbn.StartProcess, "C1", "チェーン", "V1", "ベンダー", "画面", "画面開始")
+                   Dim r2 As Boolean = s.p_ITZ09F.WriteOPHistory(1, "C1", "チェーン", "V1", "O'Neil", "画面", "画面終了")
+                   Dim rows As New List(Of String)
+                   With s.p_ITZ09D
+                       .OpenReader(.p_oleRdr, "SELECT OPH_TRI_NM, OPH_OP_MSG FROM ITCOPH")
+                       While .p_oleRdr.Read()
+                           rows.Add(.GetString(.p_oleRdr, 0) & "/" & .GetString(.p_oleRdr, 1))
+                       End While
+                       .p_oleRdr.Close()
+                   End With
+                   Dim frm As New Form
+                   Dim txt As New TextBox
+                   frm.Controls.Add(txt)
+                   Dim emptyShown As Boolean = s.p_ITZ09C.TextInputCheck(txt)
+                   txt.Text = "x"
+                   Dim filled As Boolean = s.p_ITZ09C.TextInputCheck(txt)
+                   Return String.Join("|", r1, r2, String.Join(",", rows), filled)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub OperationHistoryKeepsOnlyTheConfiguredLevel()
+        Assert.Equal("True|True|O'Neil/画面終了|True", RunInApp(MakeApp(), AddressOf JobHistoryAndInputCheck))
+    End Sub
+
+    ' --- ITOP: 出力用セッションと出力用DB(ClsITZ99Z の派生として呼び出し側が組む形) ---
+    Private Shared Sub JobOutputDb()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                   File.Copy(Path.Combine(root, "mdb", "it1.sql"), Path.Combine(root, "mdb", "out.sql"))
+                   Dim ito As New ITOP.ClsITO99Z(IsMDI:=False)
+                   ito.p_ITZ09D.p_oleCon.Close()
+                   ito.p_ITZ09D = New ITOP.ClsITO09D(Path.Combine(root, "mdb", "out.mdb"), False)
+                   ito.p_ITZ09G = New ITOP.ClsITO09G(CType(ito.p_ITZ09D, ITOP.ClsITO09D), "C1", "V1")
+                   ito.p_ITZ09D.Execute("INSERT INTO ITMTST VALUES('O1','出力',3)")
+                   ' 失敗はログに書かれ(メッセージは出さない経路ではない)ので、ここでは成功だけを見る
+                   Dim base As ITZP.ClsITZ99Z = CType(ito, ITZP.ClsITZ99Z)
+                   Return String.Join("|", File.Exists(Path.Combine(root, "mdb", "out.mdb")),
+                                      base.p_ITZ09D.GetType().FullName)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub OutputSessionWorksOnItsOwnDatabase()
+        Assert.Equal("True|ITOP.ClsITO09D", RunInApp(MakeApp(), AddressOf JobOutputDb))
+    End Sub
+
+End Class
