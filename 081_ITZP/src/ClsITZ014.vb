@@ -112,15 +112,15 @@ Public Class ClsITZ014
             Case ctlToolBar.Name
 
                 Select Case ctlToolBar.Buttons.IndexOf(e.Button)
-                    Case tbbFirst.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbFirst)
                         crv.ShowFirstPage()
-                    Case tbbPrevious.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbPrevious)
                         crv.ShowPreviousPage()
-                    Case tbbNext.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbNext)
                         crv.ShowNextPage()
-                    Case tbbLast.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbLast)
                         crv.ShowLastPage()
-                    Case tbbZoom.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbZoom)
                         ' Each click steps the zoom through 1, 2, 0, 100 and back to 1. The field
                         ' starts at 1, so the first click passes 2.
                         Select Case intZoomStat
@@ -134,7 +134,7 @@ Public Class ClsITZ014
                                 intZoomStat = 2
                         End Select
                         crv.Zoom(intZoomStat)
-                    Case tbbPrint.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbPrint)
                         If blnMsg = True Then
                             If ITZ99Z.p_ITZ09C.ShowMsgBox(94, "出力条件を指定していません。" & vbCrLf & "全件印刷されますがよろしいでしょうか。" _
                                                     , Me.Text) = MsgBoxResult.No Then
@@ -204,13 +204,13 @@ Public Class ClsITZ014
 
                         End If
 
-                    Case tbbPreview.Index, tbbPreview2.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbPreview), ctlToolBar.Buttons.IndexOf(tbbPreview2)
 
                         '伝票印刷対応
                         blnRen = False
                         ' The slip-setup button forces slip mode for the dialog, so only the
                         ' printer and margins are taken from the report.
-                        If ctlToolBar.Buttons.IndexOf(e.Button) = tbbPreview2.Index Then
+                        If ctlToolBar.Buttons.IndexOf(e.Button) = ctlToolBar.Buttons.IndexOf(tbbPreview2) Then
                             blnRen = True
                         End If
 
@@ -231,7 +231,7 @@ Public Class ClsITZ014
                             ' paper size and report ID, so the slip-setup button sets it again
                             ' here. LP_SetPageConfig then writes the DUMMY/DEN values that make
                             ' the next load treat this report as a slip.
-                            If ctlToolBar.Buttons.IndexOf(e.Button) = tbbPreview2.Index Then
+                            If ctlToolBar.Buttons.IndexOf(e.Button) = ctlToolBar.Buttons.IndexOf(tbbPreview2) Then
                                 blnRen = True
                             End If
                             ' After PrepareReport only the margins are saved; after ConfigReport
@@ -252,7 +252,7 @@ Public Class ClsITZ014
                             End With
                         End If
 
-                    Case tbbPrinterSelect.Index
+                    Case ctlToolBar.Buttons.IndexOf(tbbPrinterSelect)
                         Dim objDialog As New ITZP.ClsITZ030
                         ' crvPrtOpt is set only by PrepareReport or ConfigReport, so one of them
                         ' must have run before this button is used.

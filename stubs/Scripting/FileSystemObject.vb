@@ -18,12 +18,10 @@ Public Class Drive
         m_info = info
     End Sub
 
-    ' "C:" の形(末尾の区切りなし)。ルートだけの "/" はそのまま
+    ' "C:" の形(末尾の区切りなし)。呼び出し側が & "\" でルートにするので、"/" のルートは空文字
     Public ReadOnly Property Path As String
         Get
-            Dim strName As String = m_info.Name
-            If strName.Length > 1 Then strName = strName.TrimEnd("\"c, "/"c)
-            Return strName
+            Return m_info.Name.TrimEnd("\"c, "/"c)
         End Get
     End Property
 

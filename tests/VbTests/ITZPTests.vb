@@ -187,4 +187,28 @@ Public Class ITZPTests
         Assert.Equal("True|ITOP.ClsITO09D", RunInApp(MakeApp(), AddressOf JobOutputDb))
     End Sub
 
+    ' --- ClsITZ015: ドライブの木(Scripting.FileSystemObject)を作り、開いたフォルダの下を並べる ---
+    <Fact>
+    Public Sub FolderPickerListsDrivesAndExpandsFolders()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "itzp_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "sub"))
+        Using frm As New ITZP.ClsITZ015
+            frm.Show()
+            Dim tree As TreeView = CType(frm.Controls.Find("trrExplr", True)(0), TreeView)
+            ' ルート "/" のドライブは "C:" と同じく区切りなしの名前(空)で並ぶ
+            Dim drive As TreeNode = tree.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = "")
+            Assert.NotNull(drive)
+            ' 展開で子フォルダが読まれる(まだの印は空の子 1 つ)
+            Assert.Equal(1, drive.Nodes.Count)
+            drive.Expand()
+            Dim node As TreeNode = drive
+            For Each part As String In root.Split(New Char() {"/"c, "\"c}, StringSplitOptions.RemoveEmptyEntries)
+                node = node.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = part)
+                node.Expand()
+            Next
+            Assert.Equal({"sub"}, node.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+            frm.Close()
+        End Using
+    End Sub
+
 End Class
