@@ -165,6 +165,30 @@ Public Class ITZPTests
         Assert.Equal("True|True|O'Neil/画面終了|True", RunInApp(MakeApp(), AddressOf JobHistoryAndInputCheck))
     End Sub
 
+    ' --- ClsITZ09C: 問合せは Yes/No で答えを返し、題名は "(" の前まで。iTTMR 動作中は出さずに 0 ---
+    Private Shared Sub JobMessageBox()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim seen As String = ""
+                   Dim tmr As New Timer With {.Interval = 200}
+                   AddHandler tmr.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                                If f.Modal Then seen = f.Text : f.DialogResult = DialogResult.Yes : tmr.Stop()
+                                            Next
+                                        End Sub
+                   tmr.Start()
+                   Dim asked As MsgBoxResult = s.p_ITZ09C.ShowMsgBox(94, "よろしいですか", "得意先登録(C1) V1")
+                   s.blnITTMR = True
+                   Dim silent As MsgBoxResult = s.p_ITZ09C.ShowMsgBox(94, "よろしいですか", "得意先登録")
+                   Return String.Join("|", seen, asked, CInt(silent))
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub QuestionBoxAnswersAndStaysSilentUnderTimerMode()
+        Assert.Equal("得意先登録|Yes|0", RunInApp(MakeApp(), AddressOf JobMessageBox))
+    End Sub
+
     ' --- ITOP: 出力用セッションと出力用DB(ClsITZ99Z の派生として呼び出し側が組む形) ---
     Private Shared Sub JobOutputDb()
         Answer(Function()
