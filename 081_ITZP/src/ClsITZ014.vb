@@ -143,10 +143,10 @@ Public Class ClsITZ014
                         End If
 
                         ' Drops the last path segment to leave the assembly's folder, so
-                        ' "C:\a\b\x.exe" becomes "C:\a\b". The current directory is reset to it
+                        ' "C:\a\b\x.exe" becomes "C:\a\b" ("/" paths on Mono likewise). The current directory is reset to it
                         ' after printing, so later relative report paths resolve against that
                         ' folder.
-                        nowPath = System.Reflection.Assembly.GetExecutingAssembly.Location()
+                        nowPath = System.Reflection.Assembly.GetExecutingAssembly.Location().Replace("/", "\")
                         strFolder = ""
                         Do While InStr(nowPath, "\") <> 0
                             r = InStr(nowPath, "\")
@@ -155,6 +155,7 @@ Public Class ClsITZ014
                             nowPath = Mid(nowPath, r + 1)
                         Loop
                         nowPath = strFolder
+                        If IO.Path.DirectorySeparatorChar = "/"c Then nowPath = "/" & nowPath.Replace("\", "/")
 
                         Try
                             ' Cleared before printing and set again only after PrintToPrinter
@@ -352,7 +353,7 @@ Public Class ClsITZ014
 
         Dim r As Integer
         Dim Path As String, strFolder As String
-        Path = System.Reflection.Assembly.GetExecutingAssembly.Location()
+        Path = System.Reflection.Assembly.GetExecutingAssembly.Location().Replace("/", "\")
         strFolder = ""
 
         Do While InStr(Path, "\") <> 0
@@ -363,6 +364,7 @@ Public Class ClsITZ014
         Loop
 
         Path = strFolder
+        If System.IO.Path.DirectorySeparatorChar = "/"c Then Path = "/" & Path.Replace("\", "/")
 
         ' Unlike the toolbar print, the flag is not cleared beforehand; it is set True on success
         ' and False on failure.

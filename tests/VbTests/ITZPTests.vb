@@ -20,7 +20,10 @@ Public Class ITZPTests
             Row("OPTION", "HISTORY", "LEVEL", "1") & "</iTeranConfiguration>")
         File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
         File.WriteAllText(Path.Combine(root, "conf", "C1", "sysconf.xml"),
-            "<SYSCONFiguration>" & Row("WKPATH", "", "", root) & "</SYSCONFiguration>")
+            "<SYSCONFiguration>" & Row("WKPATH", "", "", root) & Row("REPORT", "RPTITA10A", "NAME", "", "納品明細") & "</SYSCONFiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "RPTITA10A.xml"),
+            "<RPTITA10AConfiguration>" & Row("PRINTSETTING", "", "ORIENTATION", "", "LANDSCAPE") &
+            Row("PRINTSETTING", "", "PAPERSIZE", "", "A3") & "</RPTITA10AConfiguration>")
         File.WriteAllText(Path.Combine(root, "conf", "C1", "ITEP.xml"),
             "<ITEPConfiguration>" &
             Row("CTL", "FrmT", "txtCode", "HANKAKUONLY", "True") & Row("CTL", "FrmT", "txtCode", "ALLOWNUMBER", "True") &
@@ -187,6 +190,30 @@ Public Class ITZPTests
     <Fact>
     Public Sub QuestionBoxAnswersAndStaysSilentUnderTimerMode()
         Assert.Equal("得意先登録|Yes|0", RunInApp(MakeApp(), AddressOf JobMessageBox))
+    End Sub
+
+    ' --- ClsITZ014: 帳票を読み、帳票名と帳票ごとの用紙設定(conf\<chain>\<帳票ID>.xml)を当てる ---
+    Private Shared Sub JobPrintPreview()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim rpt As String = Path.Combine(root, "RptITA10A.rpt")
+                   File.WriteAllText(rpt, "納品明細")
+                   Dim ds As New DataSet
+                   ds.Tables.Add("DTL").Columns.Add("SHO_NM")
+                   ds.Tables("DTL").Rows.Add("りんご")
+                   Using frm As New ITZP.ClsITZ014(s)
+                       Dim ok As Boolean = frm.PrepareReport(rpt, "RPTITA10A", ds)
+                       Dim crv As Object = frm.Controls.Find("crv", True)(0)
+                       Dim opt As CrystalDecisions.CrystalReports.Engine.PrintOptions = CType(crv.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).PrintOptions
+                       Return String.Join("|", ok, frm.Text, opt.PaperOrientation, opt.PaperSize)
+                   End Using
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PrintPreviewTakesReportNameAndPaperSettings()
+        Assert.Equal("True|納品明細|Landscape|PaperA3", RunInApp(MakeApp(), AddressOf JobPrintPreview))
     End Sub
 
     ' --- ITOP: 出力用セッションと出力用DB(ClsITZ99Z の派生として呼び出し側が組む形) ---
