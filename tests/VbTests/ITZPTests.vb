@@ -55,6 +55,7 @@ Public Class ITZPTests
             Return CStr(dom.GetData("result"))
         Finally
             AppDomain.Unload(dom)
+            Try : Directory.Delete(root, True) : Catch : End Try
         End Try
     End Function
 
@@ -260,6 +261,7 @@ Public Class ITZPTests
             Assert.Equal({"sub"}, node.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
             frm.Close()
         End Using
+        Directory.Delete(root, True)
     End Sub
 
 End Class
