@@ -54,7 +54,7 @@ Public Class ITZPTests
             Assert.True(th.Join(60000), "job did not finish (a message box?)")
             Return CStr(dom.GetData("result"))
         Finally
-            AppDomain.Unload(dom)
+            ' フォームを作った AppDomain を Mono で Unload するとテストホストが落ちるので、残したままにする
             Try : Directory.Delete(root, True) : Catch : End Try
         End Try
     End Function
