@@ -21,6 +21,13 @@ Public Class ITZPTests
         File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
         File.WriteAllText(Path.Combine(root, "conf", "C1", "sysconf.xml"),
             "<SYSCONFiguration>" & Row("WKPATH", "", "", root) & Row("REPORT", "RPTITA10A", "NAME", "", "納品明細") & "</SYSCONFiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "F01.xml"),
+            "<F01Configuration>" & Row("LAYOUT", "RECORD", "NAME", "", "F01") & Row("LAYOUT", "RECORD", "LENGTH", "", "12") &
+            Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "1") & Row("LAYOUT", "RECORD", "IDTLEN", "", "1") &
+            Row("LAYOUT", "COL", "C01", "START", "2") & Row("LAYOUT", "COL", "C01", "LENGTH", "5") &
+            Row("LAYOUT", "COL", "C01", "DATATYPE", "X") & Row("LAYOUT", "COL", "C01", "BINDCOL", "CD") &
+            Row("LAYOUT", "COL", "C02", "START", "7") & Row("LAYOUT", "COL", "C02", "LENGTH", "6") &
+            Row("LAYOUT", "COL", "C02", "DATATYPE", "S9E") & Row("LAYOUT", "COL", "C02", "BINDCOL", "KIN") & "</F01Configuration>")
         File.WriteAllText(Path.Combine(root, "conf", "C1", "RPTITA10A.xml"),
             "<RPTITA10AConfiguration>" & Row("PRINTSETTING", "", "ORIENTATION", "", "LANDSCAPE") &
             Row("PRINTSETTING", "", "PAPERSIZE", "", "A3") & "</RPTITA10AConfiguration>")
@@ -215,6 +222,30 @@ Public Class ITZPTests
     <Fact>
     Public Sub PrintPreviewTakesReportNameAndPaperSettings()
         Assert.Equal("True|納品明細|Landscape|PaperA3", RunInApp(MakeApp(), AddressOf JobPrintPreview))
+    End Sub
+
+    ' --- ClsITZ09H: 固定長レコードの作成と読込み(S9E は最終桁に符号を重ねる) ---
+    Private Shared Sub JobFixedRecord()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim h As New ITZP.ClsITZ09H(s, "F01")
+                   If Not h.GetRecordInf() Then Return "no layout"
+                   Dim dt As New DataTable
+                   dt.Columns.Add("CD", GetType(String))
+                   dt.Columns.Add("KIN", GetType(Double))
+                   Dim rec As String = Nothing
+                   h.ConvData(dt.Rows.Add("AB", -123.0), rec)
+                   Dim back As DataRow = dt.NewRow()
+                   h.ConvData(rec, back)
+                   Dim rec2 As String = Nothing
+                   h.ConvData(dt.Rows.Add("Z", 40.0), rec2)
+                   Return String.Join("|", rec, back("CD"), back("KIN"), rec2)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub FixedRecordWritesAndReadsSignedZonedNumbers()
+        Assert.Equal("DAB   00012L|AB|-123|DZ    00004{", RunInApp(MakeApp(), AddressOf JobFixedRecord))
     End Sub
 
     ' --- ITOP: 出力用セッションと出力用DB(ClsITZ99Z の派生として呼び出し側が組む形) ---
