@@ -161,19 +161,23 @@ Public Class ITZPTests
                        End While
                        .p_oleRdr.Close()
                    End With
+                   ' 入力必須チェック: 表示中の空欄だけが False
                    Dim frm As New Form
                    Dim txt As New TextBox
                    frm.Controls.Add(txt)
+                   Dim hidden As Boolean = s.p_ITZ09C.TextInputCheck(txt)
+                   frm.Show()
                    Dim emptyShown As Boolean = s.p_ITZ09C.TextInputCheck(txt)
                    txt.Text = "x"
                    Dim filled As Boolean = s.p_ITZ09C.TextInputCheck(txt)
-                   Return String.Join("|", r1, r2, String.Join(",", rows), filled)
+                   frm.Close()
+                   Return String.Join("|", r1, r2, String.Join(",", rows), hidden, emptyShown, filled)
                End Function)
     End Sub
 
     <Fact>
-    Public Sub OperationHistoryKeepsOnlyTheConfiguredLevel()
-        Assert.Equal("True|True|O'Neil/画面終了|True", RunInApp(MakeApp(), AddressOf JobHistoryAndInputCheck))
+    Public Sub OperationHistoryKeepsOnlyTheConfiguredLevelAndInputCheck()
+        Assert.Equal("True|True|O'Neil/画面終了|True|False|True", RunInApp(MakeApp(), AddressOf JobHistoryAndInputCheck))
     End Sub
 
     ' --- ClsITZ09C: 問合せは Yes/No で答えを返し、題名は "(" の前まで。iTTMR 動作中は出さずに 0 ---
