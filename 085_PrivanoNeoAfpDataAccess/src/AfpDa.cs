@@ -8,7 +8,7 @@ using System.Xml.Serialization;
 using System.Xml.Linq;
 using Privano.Neo.Base;
 using Privano.Neo.Base.DataAccesses;
-using Privano.Neo.Afp.DataAccess.Classes;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Afp.DataAccess.Resources;
 
 namespace Privano.Neo.Afp.DataAccess {
@@ -740,15 +740,15 @@ namespace Privano.Neo.Afp.DataAccess {
         /// </summary>
         /// <param name="instance"></param>
         /// <returns></returns>
-        public Classes.ApplicationFlow Convert(ClassesV1.ApplicationFlow instance) {
+        public ClassesV1.ApplicationFlow Convert(ClassesV1.ApplicationFlow instance) {
             Logging.DebugBegan();
-            Classes.ApplicationFlow result = null;
+            ClassesV1.ApplicationFlow result = null;
             try {
                 XmlAttributeOverrides overrides = null;
-                // This compares the V1 flow object to Classes.Jxc, so it is never true and empty
+                // This compares the V1 flow object to ClassesV1.Jxc, so it is never true and empty
                 // overrides are always used. The two serializers must agree on element names for
                 // the stream round-trip to work.
-                if (instance.GetType() == typeof(Classes.Jxc)) {
+                if (instance.GetType() == typeof(ClassesV1.Jxc)) {
                     overrides = GetJxcAttribute();
                 }
                 else {
@@ -757,13 +757,13 @@ namespace Privano.Neo.Afp.DataAccess {
                 XmlSerializerNamespaces xns = GetNamespaces();
 
                 XmlSerializer ser1 = new XmlSerializer(typeof(ClassesV1.ApplicationFlow), overrides);
-                XmlSerializer ser2 = new XmlSerializer(typeof(Classes.ApplicationFlow));
+                XmlSerializer ser2 = new XmlSerializer(typeof(ClassesV1.ApplicationFlow));
                 using (MemoryStream ms = new MemoryStream()) {
                     ser1.Serialize(ms, instance, xns);
                     // Rewind so the second serializer reads the document that was just written
                     // from its start.
                     ms.Seek(0, SeekOrigin.Begin);
-                    result = (Classes.ApplicationFlow)ser2.Deserialize(ms);
+                    result = (ClassesV1.ApplicationFlow)ser2.Deserialize(ms);
                 }
                 // Name is not part of the serialized form, so it is copied over by hand, and
                 // parent links and positions are rebuilt as in Read.
@@ -781,6 +781,7 @@ namespace Privano.Neo.Afp.DataAccess {
             }
             return result;
         }
+#if CLASSES_V0 // 旧モデル（Classes\）は ClassesV1 と一つにしたため、この向きの変換は上の Convert と同じになります。
         /// <summary>
         /// Version1.Version2互換用
         /// </summary>
@@ -822,6 +823,7 @@ namespace Privano.Neo.Afp.DataAccess {
             }
             return result;
         }
+#endif
         #endregion
 
         #region Constructor

@@ -11,7 +11,7 @@ namespace Privano.Neo.Afp.DataAccess
     /// <summary>
     /// Lists the transfer data files stored under one protocol folder.
     /// </summary>
-    public class FileMaintenanceDa : DataAccess
+    public class FileMaintenanceDa : Base.DataAccesses.DataAccess
     {
         #region DataMember
         

@@ -5,7 +5,6 @@ using System.IO;
 using System.Text;
 using Privano.Neo;
 using Privano.Neo.Base.DataAccesses;
-using Privano.Neo.Base.FileHandlers;
 
 namespace Privano.Neo.Afp.DataAccess
 {

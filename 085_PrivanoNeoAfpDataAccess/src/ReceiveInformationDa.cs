@@ -10,7 +10,7 @@ namespace Privano.Neo.Afp.DataAccess
     /// <summary>
     /// 送受信情報を取り扱うアクセスクラスです。
     /// </summary>
-    public class ReceiveInformationDa : DataAccess
+    public class ReceiveInformationDa : Base.DataAccesses.DataAccess
     {
         #region テーブル列挙型
         /// <summary>

@@ -6,9 +6,6 @@ using System.Text;
 using System.Xml.Serialization;
 using System.Windows.Forms;
 
-using Privano.Neo.Zgn.DataAccess;
-using Privano.Neo.Any.Connector;
-using Privano.Neo.Any.Connector.Exceptions;
 using Privano.Neo.Afp.DataAccess.ClassesV1.Attributes;
 using Privano.Neo.Afp.DataAccess.Resources;
 

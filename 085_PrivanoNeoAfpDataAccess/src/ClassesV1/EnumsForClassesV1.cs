@@ -11,7 +11,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
     ReceivingAllToAll,
     NoTransmission
   }
-  public enum ApplicationTypes
+  public enum ApplicationTypeValues
   {
     Any,
     Jxc,

@@ -6,8 +6,6 @@ using System.Threading;
 using System.Xml.Serialization;
 using System.Collections.Generic;
 using Privano.Neo.Afp.DataAccess.Resources;
-using Privano.Neo.Afp.DataAccess.PortCgi;
-using Privano.Neo.Afp.DataAccess.FileClientManager;
 using Privano.Neo.JxClient;
 
 namespace Privano.Neo.Afp.DataAccess.ClassesV1
