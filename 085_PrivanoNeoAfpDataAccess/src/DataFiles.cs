@@ -143,7 +143,7 @@ namespace Privano.Neo.Afp.DataAccess
             {
                 sub = string.Format(@"{0}\{1}", "Data", "JX");
             }
-            else if (af.Sequence.Applications[index].GetType() == typeof(Zgn))
+            else if (af.Sequence.Applications[index].GetType() == typeof(ClassesV1.Zgn))
             {
                 sub = string.Format(@"{0}\{1}\{2}", "Data", "ZGN", "Client");
             }

@@ -1010,9 +1010,9 @@ namespace Privano.Neo.Afp.DataAccess
 
                                     createAnyApply(XE_AF, data.Name, Result.IndexType.BackwardAnyTran, j);
 
-                                    ResultUserProgram user = ResultExecution.GetUserProgram(data.Name, Result.IndexType.BackwardUserProgram, j);
-                                    ResultUserProgramFault userFault = ResultExecution.GetUserProgramFault(data.Name, Result.IndexType.BackwardUserProgram, j);
-                                    if (user != null) { XE_AF.Add(new XElement(createUserAppri(user, userFault))); }
+                                    ResultUserProgram userJ = ResultExecution.GetUserProgram(data.Name, Result.IndexType.BackwardUserProgram, j);
+                                    ResultUserProgramFault userFaultJ = ResultExecution.GetUserProgramFault(data.Name, Result.IndexType.BackwardUserProgram, j);
+                                    if (userJ != null) { XE_AF.Add(new XElement(createUserAppri(userJ, userFaultJ))); }
 
                                     if (comCount > 1)
                                     {

@@ -13,6 +13,12 @@ namespace Privano.Neo.Afp.DataAccess
     /// </summary>
     public class Utility
     {
+        // 絞り込み式の組み立ては Neo 共通の Privano.Neo.Utility に一つにしてあります。
+        public static string QualifyWhereCondition(string format, params string[] values) { return Privano.Neo.Utility.QualifyWhereCondition(format, values); }
+        public static string ConnectConditions(params string[] conditions) { return Privano.Neo.Utility.ConnectConditions(conditions); }
+        public static string CreateInCondition(string column, params string[] values) { return Privano.Neo.Utility.CreateInCondition(column, values); }
+        public static string CreateNotInCondition(string column, params string[] values) { return Privano.Neo.Utility.CreateNotInCondition(column, values); }
+
         /// <summary>
         /// Remove files.
         /// </summary>

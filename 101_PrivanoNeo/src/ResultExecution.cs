@@ -80,6 +80,8 @@ namespace Privano.Neo
         [DataMember] public string SendOrReceive { get; set; }
         [DataMember] public string File { get; set; }
         [DataMember] public string DataFileName { get; set; }
+        /// <summary>BOX 受信で指定したファイルの結果のとき true（NeoAfp が付けます）。</summary>
+        public bool IsTarget { get; set; }
 
         public ResultCom()
         {

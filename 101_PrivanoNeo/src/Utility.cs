@@ -33,6 +33,13 @@ namespace Privano.Neo
                 string.Join(", ", (values ?? new string[0]).Select(v => "'" + (v ?? string.Empty).Replace("'", "''") + "'")));
         }
 
+        /// <summary>column NOT IN ('a', 'b') の条件を作ります。</summary>
+        public static string CreateNotInCondition(string column, params string[] values)
+        {
+            return string.Format("{0} NOT IN ({1})", column,
+                string.Join(", ", (values ?? new string[0]).Select(v => "'" + (v ?? string.Empty).Replace("'", "''") + "'")));
+        }
+
         /// <summary>ファイルパスを file: の URI（エスケープ済み）にします。</summary>
         public static string EscapeFileUri(string path)
         {

@@ -308,7 +308,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                     // Only the end time is stamped on the recent-result entry for Any, UserProgram
                     // and Merge. Communication units get no end time here. The end time is the
                     // log's execute time, not the current time.
-                    using (new Privano.Neo.Afp.DataAccess.ClassesV1.RecentResult())
+                    using (new Privano.Neo.Afp.DataAccess.RecentResult())
                     {
                         if (app.GetType() == typeof(UserProgram))                   // 完了時刻のみを設定する
                         {

@@ -87,7 +87,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 
       // Index into Applications follows OrderOfApplications, so reordering that enum changes which
       // unit is read here.
-      Jxc jxc = (Jxc)this.Parent.Applications[(int)Classes.OrderOfApplications.Jxc];
+      Jxc jxc = (Jxc)this.Parent.Applications[(int)ApplicationSequence.OrderOfApplications.Jxc];
 
       DataView dvMergingFiles
         = new DataView(MergingFiles.Tables[0]);

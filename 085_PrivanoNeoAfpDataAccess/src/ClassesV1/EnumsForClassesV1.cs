@@ -82,7 +82,9 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
     Merging = 20201962,
     Merged = 20201963,
     ProgramExecuting = 20201964,
-    ProgramExecuted = 20201965
+    ProgramExecuted = 20201965,
+    SendingEnded = Sent,
+    ReceivingEnded = Received
   }
   #endregion
 

@@ -5,6 +5,7 @@ using System.Text;
 using System.Threading;
 using System.Xml.Serialization;
 using System.Collections.Generic;
+using JxcProtocols = Privano.Neo.Result.JxcItems;
 using Privano.Neo.Afp.DataAccess.Resources;
 using Privano.Neo.JxClient;
 
