@@ -19,6 +19,13 @@ namespace Privano.Neo.Afp.DataAccess
         /// <summary>
         /// 受信情報ファイル列
         /// </summary>
+        /// <summary>DataFiles が受信情報の行から読む列（受信したデータ名と、受信後の手順が書いたデータ名）。</summary>
+        public enum Index
+        {
+            DataFileName = Columns.ReceiveDataFileName,
+            OutputDataFileName = Columns.DecompressedDataFileName
+        }
+
         public enum Columns
         {
             /// <summary>

@@ -224,7 +224,7 @@ namespace Privano.Neo.Afp.DataAccess
                     if (files.Count() > 0)
                     {
                         // Received information.
-                        ReceiveInformation information = new ReceiveInformation();
+                        ReceiveInformation information = new ReceiveInformation("JX");
 
                         // Path.
                         string path = string.Empty;

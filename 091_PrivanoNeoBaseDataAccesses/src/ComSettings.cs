@@ -262,6 +262,17 @@ namespace Privano.Neo.Base.DataAccesses
         }
 
         /// <summary>
+        /// ファイル種別とファイル名に一致するファイル要素（送受信区分は問いません）のクエリを作成します。
+        /// </summary>
+        protected static IEnumerable<XElement> getFileQuery(XDocument user, string fileTypeName, string file)
+        {
+            Logging.DebugBegan();
+            return from c in user.Root.Element(ComSettings.XE_FILETYPE).Elements(fileTypeName)
+                   where c.Element(ComSettings.XE_FILE).Value.Equals(file)
+                   select c;
+        }
+
+        /// <summary>
         /// ユーザを取得するためのクエリを作成します。
         /// ファイル種別の名称が不明な場合に使用します。
         /// </summary>

@@ -1198,7 +1198,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                                 );
                             }
 
-                            fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+                            fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 
                             // Any, UserProgram実行直後に、その実行結果を保持する
                             ReceiveInformation.ClearItemsAfterReceiving(row);
@@ -1363,7 +1363,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                                 );
                             }
 
-                            fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+                            fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 
                             // Any, UserProgram 実行直後に、その実行結果を保持する
                             ReceiveInformation.ClearItemsAfterReceiving(row);
@@ -1511,7 +1511,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                                 );
                             }
 
-                            fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+                            fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 
                             // Any, UserProgram 実行直後に、その実行結果を保持する
                             ReceiveInformation.ClearItemsAfterReceiving(row);
@@ -1707,7 +1707,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 			}
 			else
 			{
-				string fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+				string fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 				
 				ri.ClearItemsAfterReceiving(row);
 				DataFiles.SetInputDataFileName(row);

@@ -314,7 +314,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 			else
 			{
 				// í èÌÉ‚Å[Éhà»äOÇÃèÍçáÇ…éÛêMëŒè€ÉtÉ@ÉCÉãÇ™ë∂ç›ÇµÇ»Ç©Ç¡ÇΩéûÇÃèàóùÇí«â¡
-				if (StaticData.ExecutionType != Running.Normal)
+				if (StaticData.ExecutionType != ApplicationFlowExecutionTypes.Normal)
 				{
 					this.ReceiveInformationAccessor.Reread(this.ReceiveInformation, this.User);
 					if (this.ReceiveInformationAccessor.CountProcessing(this.ReceiveInformation, StaticData.Files) <= 0)

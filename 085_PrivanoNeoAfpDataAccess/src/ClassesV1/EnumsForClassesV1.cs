@@ -9,7 +9,10 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
     ReceivingSpecifiedAndMergingToOne,
     ReceivingSpecifiedToOne,
     ReceivingAllToAll,
-    NoTransmission
+    NoTransmission,
+    // 083 Validation / 087 frmExecution が実行の種類として使う名前
+    ApplicationFlowSetting, ApplicationFlow, Download, OutputPagedLayout, Upload, OutputImage, ComposeLayout,
+    Directory, BoxSpecified, Send, ReceiveSpecified, Receive, ImportSpecified, Import, Batch, ResendingWithReceive, Normal
   }
   public enum ApplicationTypeValues
   {

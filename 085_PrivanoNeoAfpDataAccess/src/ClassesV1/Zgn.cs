@@ -203,7 +203,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                             this,
                             string.Concat(Common.GetNeoRoot(), "\\", Index.ZcAssembly)
                         );
-                        if (StaticData.ExecutionType == Common.StatementsType.Fileset)
+                        if (StaticData.ExecutionType == ApplicationFlowExecutionTypes.Send)
                         {
                             // プログレス文言を送信時に設定
                             StaticData.PutProgress(
@@ -261,7 +261,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                             ReturnCode = StaticData.GetProcess().ExitCode;
                         }
 
-                        if (StaticData.ExecutionType == Common.StatementsType.Fileset)
+                        if (StaticData.ExecutionType == ApplicationFlowExecutionTypes.Send)
                         {
                             // プログレス文言を送信完了に設定
                             StaticData.PutProgress(
@@ -510,7 +510,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                 );
                 hasError = true;
             }
-            else if (StaticData.ExecutionType != Common.StatementsType.Fileset)
+            else if (StaticData.ExecutionType != ApplicationFlowExecutionTypes.Send)
             {
                 // 読込直し状態の更新
                 ReceiveInformationAccessor.Reread(ReceiveInformation, User);
