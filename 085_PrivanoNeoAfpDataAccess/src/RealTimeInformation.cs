@@ -253,6 +253,8 @@ namespace Privano.Neo.Afp.DataAccess
 
         public void Write()
         {
+            // 086 NeoAfpInfo の状態出力が読むファイルに、ここまでの行を書きます。
+            if (_ds != null) _ds.WriteXml(_path);
         }
 
         /// <summary>

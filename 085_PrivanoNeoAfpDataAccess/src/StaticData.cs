@@ -206,7 +206,11 @@ namespace Privano.Neo.Afp.DataAccess
         /// <summary>実行中の状態ファイル（Data\Afp\RealTimeInformation）。</summary>
         public static RealTimeInformation GetRealTimeInformation()
         {
-            if (_realTimeInformation == null) _realTimeInformation = new RealTimeInformation();
+            if (_realTimeInformation == null)
+            {
+                _realTimeInformation = new RealTimeInformation();
+                _realTimeInformation.Create();
+            }
             return _realTimeInformation;
         }
         #endregion
@@ -300,6 +304,7 @@ namespace Privano.Neo.Afp.DataAccess
             _messages.Add(string.Format("[{0}] {1} {2}", messageId, common.GetFixedMessage(), common.GetVariableMessage(v)).TrimEnd());
             try
             {
+                Log.OperationDatetime = DateTime.Now;
                 Log.OperationID = messageId;
                 Log.OperationStatus = status;
                 Log.OperationAppend(starter(), v);
@@ -337,6 +342,7 @@ namespace Privano.Neo.Afp.DataAccess
         /// <summary>進捗のメッセージ（画面なしの実行ではコンソールに出します）。</summary>
         public static void PutProgress(ProgressMessageIds id, params object[] data)
         {
+            Log.OperationDatetime = DateTime.Now;
             Common common = Common.GetInstance();
             common.MessageID = ((int)id).ToString();
             string text = (common.GetFixedMessage() + " " + common.GetVariableMessage(values(data))).TrimEnd();
