@@ -1,0 +1,131 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Xml.Linq;
+using Privano.Neo;
+using Privano.Neo.Afp.DataAccess;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
+using Xunit;
+
+namespace CsTests
+{
+    // The flow engine (085) keeps its run state in statics and takes its root (System.settings, Data\, Log\) from the
+    // folder of Privano.Neo.dll, so each test runs in an AppDomain whose base is a fresh temp folder holding the dlls
+    // and the Any_Tran.exe stand-in. The flows are run by calling the flow classes directly, behind NeoAfp's licence gate.
+    public class PrivanoNeoAfpDataAccessTests
+    {
+        internal static T Run<T>(Func<AfpJobs, T> job)
+        {
+            string root = Path.Combine(Path.GetTempPath(), "afp-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(root);
+            string bin = AppDomain.CurrentDomain.BaseDirectory;
+            foreach (string f in Directory.GetFiles(bin, "*.dll")) File.Copy(f, Path.Combine(root, Path.GetFileName(f)));
+            File.Copy(Path.Combine(bin, "Any_Tran.exe"), Path.Combine(root, "Any_Tran.exe"));
+            File.WriteAllText(Path.Combine(root, "System.settings"),
+                "<settings><setting name=\"OutputOperationLogFolder\">Log\\Operation</setting>" +
+                "<setting name=\"OutputExecuteLogFolder\">Log\\Execute</setting>" +
+                "<setting name=\"OutputOperationLogLevel\">Info</setting>" +
+                "<setting name=\"LicenseKey\"></setting><setting name=\"SerialNo\"></setting></settings>");
+            AppDomain domain = AppDomain.CreateDomain("afp", null, new AppDomainSetup { ApplicationBase = root });
+            try
+            {
+                var jobs = (AfpJobs)domain.CreateInstanceAndUnwrap(typeof(AfpJobs).Assembly.FullName, typeof(AfpJobs).FullName);
+                return job(jobs);
+            }
+            finally
+            {
+                AppDomain.Unload(domain);
+                try { Directory.Delete(root, true); } catch (IOException) { }
+            }
+        }
+
+        [Fact]
+        public void Flow_RunsTheUserProgramThenTheConversion_AndWritesTheResults()
+        {
+            string[] r = Run(j => j.RunFlow("0"));
+            Assert.Equal("0|True", r[0]);
+            Assert.Equal("HEllo\r\n", r[1]);
+            XElement recent = XElement.Parse(r[2]);
+            XElement[] units = recent.Element("ApplicationFlow").Elements("ApplicationUnit").ToArray();
+            Assert.Equal("F1", (string)recent.Element("ApplicationFlow").Attribute("Name"));
+            Assert.Equal(new[] { "UserProgram", "AnyTran" }, units.Select(u => (string)u.Attribute("Type")).ToArray());
+            Assert.Equal((string)units[0].Attribute("OutputDataFileName"), (string)units[1].Attribute("InputDataFileName"));
+            // the live status file holds a start and an end row for each step
+            Assert.Equal(new[] { "Executing", "Ended", "Executing", "Ended" }, XElement.Parse(r[3]).Elements("Application").Select(a => (string)a.Element("State")).ToArray());
+        }
+
+        [Fact]
+        public void Flow_UserProgramExitCodeOutsideTheSuccessPattern_StopsTheFlow()
+        {
+            // the map line has no '=', so the user program (the stand-in) ends with 1; the success pattern is 0.
+            // A failed forward unit gives the flow UserProgramTimeout.
+            string[] r = Run(j => j.RunFlow("1"));
+            Assert.Equal((int)Common.ReturnCode.UserProgramTimeout + "|False", r[0]);
+            Assert.Equal(string.Empty, r[1]);
+            XElement[] units = XElement.Parse(r[2]).Element("ApplicationFlow").Elements("ApplicationUnit").ToArray();
+            Assert.Single(units);
+            Assert.Equal("1", (string)units[0].Attribute("ExitCode"));
+        }
+
+        [Fact]
+        public void AfpDa_Write_WithoutLicence_IsRefused()
+        {
+            Assert.Equal("LicenseViolationException|False", Run(j => j.WriteFlowWithoutLicence()));
+        }
+    }
+
+    // Runs inside the sandbox domain.
+    public class AfpJobs : MarshalByRefObject
+    {
+        /// <summary>フロー F1：前処理プログラム（Any_Tran.exe を利用者プログラムとして h→H）、前変換（e→E）。</summary>
+        public string[] RunFlow(string userProgramSuccess)
+        {
+            string root = Common.GetNeoRoot();
+            string input = Path.Combine(root, "in.txt");
+            File.WriteAllText(input, "hello\n");
+            string map1 = Path.Combine(root, "m1.txt"), map2 = Path.Combine(root, "m2.txt");
+            File.WriteAllText(map1, userProgramSuccess == "0" ? "h=H\n" : "broken\n");
+            File.WriteAllText(map2, "e=E\n");
+
+            ApplicationFlow af = new AfpDa().Create("F1");
+            af.Sequence.InputDataFileName = input;
+            StaticData.ApplicationFlowName = "F1";
+            StaticData.ExecutionType = ApplicationFlowExecutionTypes.NoTransmission;
+            foreach (ApplicationUnit unit in af.Sequence.Applications) unit.IsActive = false;
+            var up = (UserProgram)af.Sequence.Applications[0];
+            up.IsActive = true;
+            up.ProgramPath = Path.Combine(root, "Any_Tran.exe");
+            up.ProgramArguments = new[] { map1, string.Empty, string.Empty, Path.Combine(root, "up.log") };
+            up.IndexOfInput = 2;
+            up.IndexOfOutput = 3;
+            var any = (Any)af.Sequence.Applications[1];
+            any.IsActive = true;
+            any.SettingPath = map2;
+            af.Execute();
+            using (var recent = new RecentResult()) recent.Write();
+
+            string output = af.EndedNormally ? DataFiles.GetOutputDataFileName() : null;
+            string afp = Path.Combine(root, "Data", "Afp");
+            return new[] {
+                af.ReturnCode + "|" + af.EndedNormally,
+                output != null && File.Exists(output) ? File.ReadAllText(output, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty,
+                File.ReadAllText(Path.Combine(afp, "RecentResult.xml")),
+                File.ReadAllText(Path.Combine(afp, "RealTimeInformation.xml")) };
+        }
+
+        public string WriteFlowWithoutLicence()
+        {
+            var da = new AfpDa();
+            ApplicationFlow af = da.Create("F2");
+            try
+            {
+                da.Write(af);
+                return "written";
+            }
+            catch (LicenseViolationException ex)
+            {
+                return ex.GetType().Name + "|" + File.Exists(Path.Combine(Common.GetNeoRoot(), "Settings", "Afp", "F2.xml"));
+            }
+        }
+    }
+}
