@@ -82,6 +82,12 @@ namespace Privano.Neo.Afp.DataAccess
             /// 列挙型要素です。
             /// </summary>
             ProcessedDateTime, // 処理日時
+            // 初版の呼び出し側（084 / 086）が読む列
+            Id, // 番号
+            DateTime, // 登録日時
+            MessageId, // メッセージID
+            CycleNo, // サイクル番号
+            EndDate, // 終了日
         }
         #endregion
 
@@ -130,7 +136,8 @@ namespace Privano.Neo.Afp.DataAccess
             /// <summary>
             /// 列挙型要素です。
             /// </summary>
-            Untreated  // 未処理(未送信)
+            Untreated,  // 未処理(未送信)
+            Cancelling  // 取消中（086 の取消で、まだ通信に渡していないもの）
         }
         #endregion
 

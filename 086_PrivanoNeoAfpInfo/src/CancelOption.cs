@@ -5,6 +5,7 @@ using System.Text;
 
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.Info.Resources;
+using TransferState = Privano.Neo.Afp.DataAccess.ReceiveInformationDa.States;
 
 namespace Privano.Neo.Afp.Info
 {

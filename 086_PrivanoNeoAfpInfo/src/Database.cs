@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using Privano.Neo.Base.Common;
 
 namespace Privano.Neo.Afp.Info {
 	/// <summary>パラメータ情報機能でのデータベース操作を行うクラスの基礎になるもの</summary>

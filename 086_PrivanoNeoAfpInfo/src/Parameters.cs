@@ -123,7 +123,7 @@ namespace Privano.Neo.Afp.Info {
       // after any parameter error.
       Logging.DebugBegan();
 
-      using (System.IO.Stream stream = Neo.Afp.Info.Utility.GetStreamOfResources(Utility.GetIndexValue("HelpFilePath"))) {
+      using (System.IO.Stream stream = ChkSettings.Utility.GetStreamOfResources(ChkSettings.Utility.GetIndexValue("HelpFilePath"))) {
         using (System.IO.StreamReader sr = new System.IO.StreamReader(stream)) {
           Console.Write(sr.ReadToEnd());
         }

@@ -32,7 +32,7 @@ namespace Privano.Neo.Afp.Info {
           Console.WriteLine(string.Format("{0}\r\n\r\n", exp.Message));
         }
         Parameters.Help();
-        Environment.ExitCode = (int)Utility.ConvertResultToReturn(exp.ResultCode);
+        Environment.ExitCode = (int)ChkSettings.Utility.ConvertResultToReturn(exp.ResultCode);
         return;
       }
       catch (Exception exp) {
@@ -71,7 +71,7 @@ namespace Privano.Neo.Afp.Info {
       }
       catch (AfpInfoException exp) {
         Console.Write(exp.Message);
-        Environment.ExitCode = (int)Utility.ConvertResultToReturn(exp.ResultCode);
+        Environment.ExitCode = (int)ChkSettings.Utility.ConvertResultToReturn(exp.ResultCode);
       }
       catch (Exception exp) {
         Logging.DebugException(exp);
