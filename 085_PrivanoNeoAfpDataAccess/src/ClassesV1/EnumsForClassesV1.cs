@@ -9,9 +9,12 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
     ReceivingSpecifiedAndMergingToOne,
     ReceivingSpecifiedToOne,
     ReceivingAllToAll,
-    NoTransmission
+    NoTransmission,
+    // 083 Validation / 087 frmExecution が実行の種類として使う名前
+    ApplicationFlowSetting, ApplicationFlow, Download, OutputPagedLayout, Upload, OutputImage, ComposeLayout,
+    Directory, BoxSpecified, Send, ReceiveSpecified, Receive, ImportSpecified, Import, Batch, ResendingWithReceive, Normal
   }
-  public enum ApplicationTypes
+  public enum ApplicationTypeValues
   {
     Any,
     Jxc,
@@ -82,7 +85,9 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
     Merging = 20201962,
     Merged = 20201963,
     ProgramExecuting = 20201964,
-    ProgramExecuted = 20201965
+    ProgramExecuted = 20201965,
+    SendingEnded = Sent,
+    ReceivingEnded = Received
   }
   #endregion
 

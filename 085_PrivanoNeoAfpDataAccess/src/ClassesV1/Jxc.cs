@@ -5,9 +5,8 @@ using System.Text;
 using System.Threading;
 using System.Xml.Serialization;
 using System.Collections.Generic;
+using JxcProtocols = Privano.Neo.Result.JxcItems;
 using Privano.Neo.Afp.DataAccess.Resources;
-using Privano.Neo.Afp.DataAccess.PortCgi;
-using Privano.Neo.Afp.DataAccess.FileClientManager;
 using Privano.Neo.JxClient;
 
 namespace Privano.Neo.Afp.DataAccess.ClassesV1
