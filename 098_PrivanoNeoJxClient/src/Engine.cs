@@ -1076,7 +1076,7 @@ namespace Privano.Neo.JxClient {
 
             // Continuous receive has no single setting file, so displays and logs get an empty
             // string.
-            if (SendOrReceive.ContinuousReceive == this.JxMethodInstance.SendOrReceive) {
+            if (SendOrReceive.BoxReceive == this.JxMethodInstance.SendOrReceive) {
                 return string.Empty;
             }
 
@@ -1193,7 +1193,7 @@ namespace Privano.Neo.JxClient {
                     }
 
                     // Jx転送サービス 送受信モード
-                    if (SendOrReceive.ContinuousReceive == this.JxMethodInstance.SendOrReceive) {
+                    if (SendOrReceive.BoxReceive == this.JxMethodInstance.SendOrReceive) {
                         resourceName = JxClient.Engine.CONSOLE_MESSAGE_NAME_WAITINGRECEIVE_FILENAME;
                         sendOrReceive = JxClient.Engine.GetResourceValue(CONSOLE_MESSAGE_NAME_SENDORRECEIVE_CONTINUOUSRECEIVE);
                     }
@@ -1318,7 +1318,7 @@ namespace Privano.Neo.JxClient {
                     }
 
                     // Jx転送サービス 送受信モード
-                    if (SendOrReceive.ContinuousReceive == this.JxMethodInstance.SendOrReceive) {
+                    if (SendOrReceive.BoxReceive == this.JxMethodInstance.SendOrReceive) {
                         resourceName = JxClient.Engine.CONSOLE_MESSAGE_NAME_EXECUTIONRECEIVE_FILENAME;
                         sendOrReceive = JxClient.Engine.GetResourceValue(CONSOLE_MESSAGE_NAME_SENDORRECEIVE_CONTINUOUSRECEIVE);
                     }
@@ -1723,7 +1723,7 @@ namespace Privano.Neo.JxClient {
         protected void putFailure(string logId, params string[] messages) {
 
             // Marks the execute log entry as an error, then writes it with no message ID.
-            this.SucceedingLog.ExecuteStatus = Logging.ExecuteStatusType.Error;
+            this.SucceedingLog.ExecuteStatus = Logging.ExecuteStatusType.Failure;
 
             this.putExecution(logId, string.Empty, messages);
         }
@@ -1734,7 +1734,7 @@ namespace Privano.Neo.JxClient {
         protected void putCancel() {
 
             // A cancel is logged as a warning under the fixed ID 20101790.
-            this.SucceedingLog.ExecuteStatus = Logging.ExecuteStatusType.Warning;
+            this.SucceedingLog.ExecuteStatus = Logging.ExecuteStatusType.Cancel;
 
             this.putExecution("20101790", string.Empty);
         }
@@ -1747,7 +1747,7 @@ namespace Privano.Neo.JxClient {
         /// <param name="messages">出力文字配列</param>
         protected void putExecution(string logId, string messageId, params string[] messages) {
 
-            this.SucceedingLog.ExecuteAttribute = Logging.ExecuteAttributeType.New;
+            this.SucceedingLog.ExecuteAttribute = Logging.ExecuteAttributeType.Non;
 
             this.SucceedingLog.ExecuteDateTime = DateTime.Now;
 
@@ -1756,7 +1756,7 @@ namespace Privano.Neo.JxClient {
 
             this.SucceedingLog.ExecuteMessageID = logId;
 
-            this.SucceedingLog.ExecuteTransaction = Logging.ExecuteTransactionType.Execute;
+            this.SucceedingLog.ExecuteTransaction = Logging.ExecuteTransactionType.Connect;
 
             this.SucceedingLog.ExecuteReExecute = true;
 
@@ -1772,7 +1772,7 @@ namespace Privano.Neo.JxClient {
                 var headers = new string [] { 
                                             Utility.GetValueOfStatements("JxcName")
                                             , this.JxMethodInstance.User
-                                            , this.JxMethodInstance.SendOrReceive == SendOrReceive.ContinuousReceive
+                                            , this.JxMethodInstance.SendOrReceive == SendOrReceive.BoxReceive
                                                 ? JxClient.Engine.GetResourceValue(CONSOLE_MESSAGE_NAME_SENDORRECEIVE_CONTINUOUSRECEIVE)
                                                 : this.JxMethodInstance.File
                                             , this.JxMethodInstance.GetTransmissionFiles() 

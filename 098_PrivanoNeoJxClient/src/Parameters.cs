@@ -399,7 +399,7 @@ namespace Privano.Neo.JxClient
                     _CommandLineString += string.Format("{0} \"{1}\"", "-ReceiveDataFileName", receive.Parameters[0].ReceiveDataFileName);
                 }
                 // Box Receive
-                else if (JxMethodInstance.SendOrReceive == Common.SendOrReceive.Box)
+                else if (JxMethodInstance.SendOrReceive == Common.SendOrReceive.BoxReceive)
                 {
                     Receive receive = (Receive)JxMethodInstance;
                     StringBuilder ReceiveDataFileNameBuilder = new StringBuilder();
@@ -816,7 +816,7 @@ namespace Privano.Neo.JxClient
                     }
 
                     this._JxMethodInstance = new Receive(this.LogInstance);
-                    this._JxMethodInstance.SendOrReceive = Common.SendOrReceive.Box;
+                    this._JxMethodInstance.SendOrReceive = Common.SendOrReceive.BoxReceive;
                     break;
 
                 #endregion
@@ -1525,7 +1525,7 @@ namespace Privano.Neo.JxClient
             }
             else
             {
-                method.SendOrReceive = Common.SendOrReceive.Box;
+                method.SendOrReceive = Common.SendOrReceive.BoxReceive;
             }
 
             // JXC_HostURL

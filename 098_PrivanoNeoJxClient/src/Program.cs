@@ -222,12 +222,12 @@ namespace Privano.Neo.JxClient
 					catch (Exception exc) { Logging.DebugException(exc); }
 
 					//実行履歴ログパラメータを設定
-					_neoLog.ExecuteStatus = Logging.ExecuteStatusType.Done;
-					_neoLog.ExecuteAttribute = Logging.ExecuteAttributeType.Normal;
+					_neoLog.ExecuteStatus = Logging.ExecuteStatusType.Failure;
+					_neoLog.ExecuteAttribute = Logging.ExecuteAttributeType.Non;
 					_neoLog.ExecuteDateTime = DateTime.Now;
 					_neoLog.ExecuteMessageID = "20101889";
 					_neoLog.ExecuteID = 8.ToString();
-					_neoLog.ExecuteTransaction = Logging.ExecuteTransactionType.Client;
+					_neoLog.ExecuteTransaction = Logging.ExecuteTransactionType.Connect;
 					_neoLog.ExecuteReExecute = false;
 					_neoLog.ExecuteExtend1 = string.Format("{0},,", Protocol.JX.ToString());
 
@@ -267,12 +267,12 @@ namespace Privano.Neo.JxClient
 		private static void putParameterErrorExecutionInformation(string[] args)
 		{
 			//実行履歴ログパラメータを設定
-			_neoLog.ExecuteStatus = Logging.ExecuteStatusType.Done;
-			_neoLog.ExecuteAttribute = Logging.ExecuteAttributeType.Normal;
+			_neoLog.ExecuteStatus = Logging.ExecuteStatusType.Failure;
+			_neoLog.ExecuteAttribute = Logging.ExecuteAttributeType.Non;
 			_neoLog.ExecuteDateTime = DateTime.Now;
 			_neoLog.ExecuteMessageID = "20101890";//実行履歴ログ（起動パラメータ不正）20101890
 			_neoLog.ExecuteID = 3.ToString();
-			_neoLog.ExecuteTransaction = Logging.ExecuteTransactionType.Client;
+			_neoLog.ExecuteTransaction = Logging.ExecuteTransactionType.Connect;
 			_neoLog.ExecuteReExecute = false;
 			_neoLog.ExecuteExtend1 = string.Format("{0},,", Protocol.JX.ToString());
 

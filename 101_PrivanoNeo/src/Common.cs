@@ -21,8 +21,9 @@ namespace Privano.Neo
     {
         #region 列挙
         public enum SendOrReceive { Send, Receive, BoxReceive, Document, Unknow, Box, SEND, RECEIVE, RECV, send, receive, NewContinuousReceive, OldContinuousComparisionReceive }
-        public enum ResultCode { Success, Skip, Warn, Error, Failure, Fatal, BackupError, DecompressError }
-        public enum ErrorLevel { None, Warn, Failure, Critical, Error, Fatal, SystemError }
+        public enum ResultCode { Success, Skip, Warn, Error, Failure, Fatal, BackupError, DecompressError, SystemWarning = Warn }
+        // JX（099 Receive）は Failure / Critical / SystemError を再試行の対象、Error / Fatal を対象外として比べます。
+        public enum ErrorLevel { None, Warn, Failure, Critical, Error, Fatal, SystemError, Success = None, Warning = Warn }
         /// <summary>通信プログラムの終了コード。意味が同じものは全銀クライアント（109 ReturnCodeValues）と同じ値：
         /// 0 正常、2 通信エラー、6 中止、7 受信なし。</summary>
         public enum ReturnCode
@@ -30,16 +31,20 @@ namespace Privano.Neo
             Success = 0, NormalTermination = 0, Warning = 1, Warn = 1, ErrorWithDetailOfPCCommunication = 2,
             Cancelled = 6, Canceled = 6, ReadOutRetryOverFileNotFound = 7, NormalTerminationWithUntreated = 9,
             Duplicated = 10, Skip = 11, Terminated = 12, Failure = 13, NeoError = 14, UserProgramTimeout = 15,
-            UnhandledError = 99
+            UnhandledError = 99,
+            // JX クライアント（098 Engine）：排他ファイル・Mutex が使えない（保留）、不測の事態
+            SystemPending = 4, SystemError = 5
         }
         public enum ProxyMode { None, ProxySetting, DefaultProxy, JLIPS }
-        public enum BackupFileNameType { Normal, OldStyle, NewStyle, TypeA, TypeB, TypeC }
-        public enum MakeReceiveFileMode { Normal, Console, GUI, SaveOverWrite, SequentialNumberGiving }
+        // TypeA..C は設定の名前（098 Parameters）、Normal..NewStyle は 099 Helper.Backup の三つの形（同じ値）。
+        public enum BackupFileNameType { Normal, OldStyle, NewStyle, TypeA = Normal, TypeB = OldStyle, TypeC = NewStyle }
+        // 上書き（SaveOverWrite = Normal = GUI）と追番（SequentialNumberGiving = Console）。
+        public enum MakeReceiveFileMode { Normal = 0, Console = 1, GUI = 0, SaveOverWrite = 0, SequentialNumberGiving = 1 }
         // 別名（No, zero）は先に置く：同じ値の名前が並ぶと ToString は二分探索で当たった名前を返すため、
         // この並びで Off / On が返ります（098 Parameters は Off.ToString() を引数の文字と比べます）。
         public enum IsDecompress { No = 0, Off = 0, On = 1 }
-        public enum IsDuplicateExitCode { zero = 0, Off = 0, On = 1 }
-        public enum ExclusiveControl { Wait, NotWait }
+        public enum IsDuplicateExitCode { zero = 0, Off = 0, On = 1, False = 0 }
+        public enum ExclusiveControl { Wait, NotWait, NonControlled = NotWait }
         public enum Protocol
         {
             JX, JXC, ZGN, FTP, AFP, Afp, Jx, Jxc, J, Zgn, Z, ZG, Zt, ZENGIN, Zenginbasic, NEOZGN,
@@ -89,7 +94,7 @@ namespace Privano.Neo
             JXC_ErrorRetryInterval, JXC_NoFileRetryCount, JXC_NoFileRetryInterval
         }
         public enum TransactionType { Normal, Flow, Protocol, User, USendFile, LSendFileOfFlow }
-        public enum WcfServices { Gui, Info, Service, NEOZGN_SERVER }
+        public enum WcfServices { Gui, Info, Service, NEOZGN_SERVER, ResultService }
         public enum OSVersion { Xp, Vista }
         #endregion
 

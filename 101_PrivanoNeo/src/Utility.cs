@@ -70,5 +70,52 @@ namespace Privano.Neo
         {
             return Resources.Statements.ResourceManager.GetString(key);
         }
+
+        /// <summary>このアセンブリに埋め込んだ Privano.Neo.&lt;folder&gt;.&lt;name&gt; のリソース（099 の SOAP テンプレートなど）。</summary>
+        public static Stream GetSchemaStream(string folder, string name)
+        {
+            string resource = string.Format("{0}.{1}.{2}", typeof(Utility).Namespace, folder, name);
+            Stream stream = typeof(Utility).Assembly.GetManifestResourceStream(resource);
+            if (stream == null) throw new FileNotFoundException(resource);
+            return stream;
+        }
+
+        #region 子プロセス（099 Receive の解凍プログラム）
+        private static Process _process;
+
+        /// <summary>次に起動する子プロセスを用意します（画面なし、作業フォルダは NEO の設置フォルダ）。</summary>
+        public static ProcessStartInfo GetProcessStartInfo(string fileName, string arguments)
+        {
+            _process = new Process();
+            _process.StartInfo = new ProcessStartInfo(fileName, arguments)
+            {
+                UseShellExecute = false,
+                CreateNoWindow = true,
+                WorkingDirectory = Common.GetNeoRoot()
+            };
+            return _process.StartInfo;
+        }
+
+        public static Process ExecuteProcess()
+        {
+            _process.Start();
+            return _process;
+        }
+
+        public static Process GetProcess() { return _process; }
+
+        /// <summary>動いている子プロセスを止めます。</summary>
+        public static void RequestAbort()
+        {
+            try
+            {
+                if (_process != null && !_process.HasExited) _process.Kill();
+            }
+            catch (Exception ex)
+            {
+                Logging.DebugException(ex);
+            }
+        }
+        #endregion
     }
 }

@@ -327,10 +327,10 @@ namespace Privano.Neo.JxClient {
 				// writeReceiveInformation appends. Without this, lines from a previous run would
 				// remain.
 				if (!this.ReceiveInformationFileName.Equals(String.Empty)
-					&& File.Exists(this.ReceiveInformationFileName)) { File.Delete(this.ReceiveInformationFileName); }
+					&& System.IO.File.Exists(this.ReceiveInformationFileName)) { System.IO.File.Delete(this.ReceiveInformationFileName); }
 				foreach (ReceiveDocumentParameters dParameter in this.Parameters.Values) {
 					if (!dParameter.ReceiveInformationFileName.Equals(String.Empty)
-						&& File.Exists(dParameter.ReceiveInformationFileName)) { File.Delete(dParameter.ReceiveInformationFileName); }
+						&& System.IO.File.Exists(dParameter.ReceiveInformationFileName)) { System.IO.File.Delete(dParameter.ReceiveInformationFileName); }
 					// Only the last parameter's IsDeleteDuplicated value survives this loop, and
 					// that value drives the ReturnCode decision below.
 					isDeleteDuplicated = dParameter.IsDeleteDuplicated;
@@ -340,7 +340,7 @@ namespace Privano.Neo.JxClient {
 				this.lastResultCode = Common.ResultCode.Error;
 				this.ReturnCode = Common.ReturnCode.Failure;
 				this.putError("20101131", new string[]{ex.Message});
-				this.putFailure(Logging.ExecuteAttributeType.End, "20101866", new string[]{this.httpParameters.HostUrl});
+				this.putFailure(Logging.ExecuteAttributeType.ContinuousRecieveParent, "20101866", new string[]{this.httpParameters.HostUrl});
 				return;
 			}
 
@@ -495,14 +495,14 @@ namespace Privano.Neo.JxClient {
 					// resend it.
 					if (this.isDoublyReceived()) {
 						// 重複したメッセージIDの場合のパターン
-						this.ResultData.SetResultComReceived(this.user, this.SendOrReceive.ToString());
+						ResultData.SetResultComReceived(this.user, this.SendOrReceive.ToString());
 					} else if (lastResultCode == Common.ResultCode.Success && !isTerminatedSession()) {
 						eFileInfo.Protocol = this.PROTOCOL;
 						eFileInfo.User = this.user;
 						eFileInfo.File = this.file;
 						eFileInfo.DataFiles = this.TransmissionDataFiles;
 
-						this.ResultData.SetResultComReceived(eFileInfo.User, this.SendOrReceive.ToString());
+						ResultData.SetResultComReceived(eFileInfo.User, this.SendOrReceive.ToString());
 
 						eFileInfo.Initialize(this.currentParameter.ReceiveDataFileName, this.currentParameter.MakeReceiveFileMode);
 
@@ -577,22 +577,22 @@ namespace Privano.Neo.JxClient {
 					// told of the receipt and can deliver the document again.
 					if (lastResultCode != Common.ResultCode.Success)
 					{
-						this.putFailure(Logging.ExecuteAttributeType.ChildEnd, this.executeMessageIdOfChildren, this.executeMessagesOfChildren);
-						this.ResultData.SetResultComEndChild(eFileInfo.File, eFileInfo.AdoptedFileName,
+						this.putFailure(Logging.ExecuteAttributeType.ContinuousRecieveChild, this.executeMessageIdOfChildren, this.executeMessagesOfChildren);
+						ResultData.SetResultComEndChild(eFileInfo.File, eFileInfo.AdoptedFileName,
 							(int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
 						this.setProtocol(this.File, this.lastResultCode);
 						return;
 					}
 
 					if (isMessageIdDoubly) {
-						this.putSuccess(Logging.ExecuteAttributeType.ChildEnd, "20101762",
+						this.putSuccess(Logging.ExecuteAttributeType.ContinuousRecieveChild, "20101762",
 							new String[] { this.httpParameters.HostUrl, this.getMessageId, this.getFormatType, this.getDocumentType });
 					} else {
-						this.putSuccess(Logging.ExecuteAttributeType.ChildEnd, "20101761",
+						this.putSuccess(Logging.ExecuteAttributeType.ContinuousRecieveChild, "20101761",
 							new String[] { this.httpParameters.HostUrl, this.getMessageId, this.getFormatType, this.getDocumentType, eFileInfo.AdoptedFileName });
 					}
 
-					this.ResultData.SetResultComEndChild(eFileInfo.File, eFileInfo.AdoptedFileName,
+					ResultData.SetResultComEndChild(eFileInfo.File, eFileInfo.AdoptedFileName,
 						(int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
 					if (this.lastResultCode == Common.ResultCode.Fatal) {
 						this.setProtocol(this.File, this.lastResultCode);
@@ -1267,10 +1267,10 @@ namespace Privano.Neo.JxClient {
 
 					bool isUnzipped = false;
 					try {
-						if (File.Exists(copyZipFilePath)) {File.Delete(copyZipFilePath);}
-						File.Copy(inFilePath, copyZipFilePath);
+						if (System.IO.File.Exists(copyZipFilePath)) {System.IO.File.Delete(copyZipFilePath);}
+						System.IO.File.Copy(inFilePath, copyZipFilePath);
 						Logging.Debug(string.Format("Received file named '{0}' has been copied '{1}'.", inFilePath, copyZipFilePath));
-						Logging.Debug(string.Format("Is {0} exists? {1}.", copyZipFilePath, File.Exists(copyZipFilePath) ? "Yes" : "No"));
+						Logging.Debug(string.Format("Is {0} exists? {1}.", copyZipFilePath, System.IO.File.Exists(copyZipFilePath) ? "Yes" : "No"));
 
 						if (!isTerminatedSession()) {
 							string zipPath = string.Format(
@@ -1278,7 +1278,7 @@ namespace Privano.Neo.JxClient {
 								Common.GetNeoRoot(),
 								Index.ZipAssembly);
 
-							if (!File.Exists(zipPath))
+							if (!System.IO.File.Exists(zipPath))
 							{
 								this.putError("10000013", new string[] { zipPath, String.Empty});
 							}
@@ -1315,8 +1315,8 @@ namespace Privano.Neo.JxClient {
 									int exitCode = Utility.GetProcess().ExitCode;
 									if (exitCode == 0) {
 										try {
-											if (File.Exists(outFilePath)) {File.Delete(outFilePath);}
-											File.Move(unzipFilePath, outFilePath);
+											if (System.IO.File.Exists(outFilePath)) {System.IO.File.Delete(outFilePath);}
+											System.IO.File.Move(unzipFilePath, outFilePath);
 
 											Logging.Debug("unzip Finished!!");
 											isUnzipped = true;
@@ -1345,8 +1345,8 @@ namespace Privano.Neo.JxClient {
 					// name.
 					Logging.Debug("application/zip <no>");
 					try {
-						if (File.Exists(outFilePath)) {File.Delete(outFilePath);}
-						File.Copy(inFilePath, outFilePath);
+						if (System.IO.File.Exists(outFilePath)) {System.IO.File.Delete(outFilePath);}
+						System.IO.File.Copy(inFilePath, outFilePath);
 						ret = true;
 					} catch (Exception ex) {
 						this.putError("20101602", new string[]{inFilePath, ex.Message});
@@ -1357,9 +1357,9 @@ namespace Privano.Neo.JxClient {
 
 			// The zip copy and the extracted temp file are removed on every path, success or
 			// failure.
-			if (File.Exists(copyZipFilePath)){ File.Delete(copyZipFilePath); } //Zipファイルを削除する。
+			if (System.IO.File.Exists(copyZipFilePath)){ System.IO.File.Delete(copyZipFilePath); } //Zipファイルを削除する。
 
-			if (File.Exists(unzipFilePath)) { File.Delete(unzipFilePath); }
+			if (System.IO.File.Exists(unzipFilePath)) { System.IO.File.Delete(unzipFilePath); }
 
 			return ret;
 		}
@@ -1413,7 +1413,7 @@ namespace Privano.Neo.JxClient {
 					// On a backup failure, the received file itself at the BackupFile path is
 					// deleted, so a failed backup also removes the received output.
 					backupTempFileName = ((string)receiveInformationData.Rows[0][Common.ReceiveInformationDatColumns.BackupFile.ToString()]);
-					if (File.Exists(backupTempFileName)) { File.Delete(backupTempFileName); }
+					if (System.IO.File.Exists(backupTempFileName)) { System.IO.File.Delete(backupTempFileName); }
 				}
 				catch (Exception dx)
 				{
@@ -1690,10 +1690,10 @@ namespace Privano.Neo.JxClient {
 
 			if (Common.ResultCode.Skip == this.lastResultCode) {
 				this.putCancel();
-				this.ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
+				ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
 			} else if (this.lastErrorLevel > Common.ErrorLevel.Warn) {
-				this.putFailure(Logging.ExecuteAttributeType.End, this.executeMessageIdOfParent, this.executeMessagesOfParent);
-				this.ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
+				this.putFailure(Logging.ExecuteAttributeType.ContinuousRecieveParent, this.executeMessageIdOfParent, this.executeMessagesOfParent);
+				ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
 			} else {
 				if (0 < this.receiveCount) {
 					// A real receipt, IsNoReceiveFile or duplicate deletion gives a plain success
@@ -1701,8 +1701,8 @@ namespace Privano.Neo.JxClient {
 					// handles it.
 					if (this.isNotMessageIdDoubly || this.IsNoReceiveFile || isDeleteDuplicated) {
 						this.setResult(Common.ResultCode.Success, String.Format("{0}件受信しました。", this.receiveCount), Common.ErrorLevel.None);
-						this.putSuccess(Logging.ExecuteAttributeType.End, "20101760", new String[]{this.httpParameters.HostUrl, this.receiveCount.ToString()});
-						this.ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
+						this.putSuccess(Logging.ExecuteAttributeType.ContinuousRecieveParent, "20101760", new String[]{this.httpParameters.HostUrl, this.receiveCount.ToString()});
+						ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
 						if (this.lastResultCode == Common.ResultCode.Success) {isOntime = true;}
 						return isOntime;
 					}
@@ -1715,9 +1715,9 @@ namespace Privano.Neo.JxClient {
 				}
 				if (this.IsNoReceiveFile && !isDeleteDuplicated) {
 					this.setResult(Common.ResultCode.Success, "サーバーに文書はありませんでした。", Common.ErrorLevel.None);
-					this.putSuccess(Logging.ExecuteAttributeType.End, "20101730",
+					this.putSuccess(Logging.ExecuteAttributeType.ContinuousRecieveParent, "20101730",
 					                new String[]{this.httpParameters.HostUrl});
-					this.ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
+					ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.lastResultCode, this.SucceedingLog.ExecuteDateTime);
 					if (this.lastResultCode == Common.ResultCode.Success) {isOntime = true;}
 				} else {
 					// ReturnCode was set by executeSoapSession beforehand; Success here gives a
@@ -1725,14 +1725,14 @@ namespace Privano.Neo.JxClient {
 					// ReturnCode instead of lastResultCode.
 					if (ReturnCode == Common.ReturnCode.Success) {
 						this.setResult(Common.ResultCode.Success, "サーバーに文書はありませんでした。", Common.ErrorLevel.None);
-						this.putSuccess(Logging.ExecuteAttributeType.End, "20101730",
+						this.putSuccess(Logging.ExecuteAttributeType.ContinuousRecieveParent, "20101730",
 						                new String[]{this.httpParameters.HostUrl});
 					} else {
 						this.setResult(Common.ResultCode.Warn, "サーバーに文書はありませんでした。", Common.ErrorLevel.Warn);
-						this.putFailure(Logging.ExecuteAttributeType.End, "20101730",
+						this.putFailure(Logging.ExecuteAttributeType.ContinuousRecieveParent, "20101730",
 						                new String[]{this.httpParameters.HostUrl});
 					}
-					this.ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.ReturnCode, this.SucceedingLog.ExecuteDateTime);
+					ResultData.SetResultComEndParent(this.User, this.SendOrReceive.ToString(), this.File, (int)this.ReturnCode, this.SucceedingLog.ExecuteDateTime);
 				}
 			}
 			return isOntime;

@@ -1,0 +1,322 @@
+using System;
+using System.IO;
+using System.IO.Compression;
+using System.Linq;
+using System.Text;
+using System.Threading;
+using JxServerStandIn;
+using Privano.Neo;
+using Privano.Neo.JxClient;
+using Xunit;
+
+namespace CsTests
+{
+    // NeoJxClient (098) and 099's JX methods against the JX server stand-in (stubs/JxServer).
+    // The licence gate stays in force (SubMain answers 8), so the jobs call Send / Receive / Parameters directly,
+    // each in its own AppDomain whose base (the Neo root) is a fresh temp folder.
+    public sealed class JxSandbox : IDisposable
+    {
+        public readonly string Root;
+        private readonly AppDomain _domain;
+        public readonly JxJobs Jobs;
+
+        public JxSandbox()
+        {
+            Root = Path.Combine(Path.GetTempPath(), "neojx-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(Root);
+            foreach (string f in Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory).Where(f => f.EndsWith(".dll") || f.EndsWith(".exe")))
+                File.Copy(f, Path.Combine(Root, Path.GetFileName(f)));
+            // 097 の導入で作られるフォルダ（受信の一時ファイルと解凍）
+            Directory.CreateDirectory(Path.Combine(Root, "Data", "JX"));
+            Directory.CreateDirectory(Path.Combine(Root, "Temp", "Zip"));
+            File.WriteAllText(Path.Combine(Root, "System.settings"),
+                "<?xml version=\"1.0\" encoding=\"utf-8\"?>\n<settings>\n" +
+                "  <setting name=\"NeoName\">NEO</setting>\n  <setting name=\"LogStoragePeriod\">30</setting>\n" +
+                "  <setting name=\"OutputOperationLogFolder\">Log\\Operation</setting>\n" +
+                "  <setting name=\"OutputExecuteLogFolder\">Log\\Execute</setting>\n" +
+                "  <setting name=\"OutputOperationLogLevel\">Info</setting>\n" +
+                "  <setting name=\"IsOutputOperationLogToEventLog\">false</setting>\n" +
+                "  <setting name=\"IsOutputExecuteLogToEventLog\">false</setting>\n" +
+                "  <setting name=\"IsOutPutDebugLog\">false</setting>\n  <setting name=\"JXDelimiter\">,</setting>\n" +
+                "  <setting name=\"JXReceiveFileListItem4\">false</setting>\n" +
+                "  <setting name=\"SerialNo\"></setting>\n  <setting name=\"LicenseKey\"></setting>\n" +
+                "  <setting name=\"InstallDate\">2020/01/01</setting>\n</settings>\n");
+            _domain = AppDomain.CreateDomain("neojx", null, new AppDomainSetup { ApplicationBase = Root });
+            Jobs = (JxJobs)_domain.CreateInstanceAndUnwrap(typeof(JxJobs).Assembly.FullName, typeof(JxJobs).FullName);
+        }
+
+        public string PathOf(string name) { return Path.Combine(Root, name); }
+
+        public void Dispose()
+        {
+            AppDomain.Unload(_domain);
+            try { Directory.Delete(Root, true); } catch (IOException) { }
+        }
+    }
+
+    // Runs inside the sandbox domain.
+    public class JxJobs : MarshalByRefObject
+    {
+        private static HttpParameters http(string url, string self, string partner)
+        {
+            return new HttpParameters
+            {
+                HostUrl = url, SelfUri = "urn:" + self, SelfSpecification = self, UserUri = "urn:" + partner, UserSpecification = partner,
+                ProxyMode = Common.ProxyMode.None, Timeout = 10
+            };
+        }
+
+        /// <summary>self から partner へ送り、戻りコードを返します。</summary>
+        public int SendFile(string url, string self, string partner, string dataFile, string format, string compressType, bool backup, string backupName,
+            bool deleteSent, bool retry = false, int retryCount = 0, int retryInterval = 0)
+        {
+            Send send = new Send(new Logging())
+            {
+                User = partner, File = "S1", HttpParameters = http(url, self, partner), DataFileName = dataFile, FormatType = format,
+                DocumentType = "ORDERS", CompressType = compressType, IsDataBackup = backup, BackupFileNameType = Common.BackupFileNameType.TypeA,
+                BackupFileName = backupName, IsDeleteSendFile = deleteSent
+            };
+            send.HttpParameters.IsConnectionErrorRetry = retry;
+            send.HttpParameters.ErrorRetryCount = retryCount;
+            send.HttpParameters.ErrorRetryInterval = retryInterval;
+            send.Execute();
+            return (int)send.ReturnCode;
+        }
+
+        /// <summary>self として partner からの文書を受けます。files: File,FormatType,ReceiveDataFileName の組。</summary>
+        public int ReceiveFiles(string url, string self, string partner, Common.SendOrReceive mode, bool sequential, bool deleteDuplicated,
+            string informationFile, string boxInformationFile, string backupName, string zeroByteFile, params string[] files)
+        {
+            Receive receive = new Receive(new Logging())
+            {
+                User = partner, File = files[0], SendOrReceive = mode, HttpParameters = http(url, self, partner),
+                ReceiveInformationFileName = boxInformationFile ?? string.Empty, IsMakeZeroByteFile = zeroByteFile != null,
+                ZeroByteFileName = zeroByteFile ?? string.Empty, IsNoReceiveFile = zeroByteFile != null
+            };
+            for (int i = 0; i < files.Length; i += 3)
+            {
+                receive.Parameters.Add(i / 3, new ReceiveDocumentParameters
+                {
+                    File = files[i], FormatType = files[i + 1], DocumentType = "ORDERS", ReceiveDataFileName = files[i + 2],
+                    MakeReceiveFileMode = sequential ? Common.MakeReceiveFileMode.SequentialNumberGiving : Common.MakeReceiveFileMode.SaveOverWrite,
+                    IsDeleteDuplicated = deleteDuplicated, ReceiveInformationFileName = informationFile ?? string.Empty,
+                    IsReceiveDataBackup = backupName != null, BackupFileNameType = Common.BackupFileNameType.TypeA,
+                    BackupFileName = backupName ?? string.Empty, SaveFolderName = string.Empty, Extension = string.Empty
+                });
+            }
+            receive.Execute();
+            return (int)receive.ReturnCode;
+        }
+
+        /// <summary>起動パラメータの解析結果と、そのときの文。</summary>
+        public string ParseOptions(params string[] args)
+        {
+            Parameters parameters = new Parameters();
+            parameters.LogInstance = new Logging();
+            Parameters.ParseResult result = parameters.Get(args);
+            return result + "|" + parameters.Message;
+        }
+
+    }
+
+    public class NeoJxClientTests
+    {
+        private const string OK = "0";
+
+        [Fact]
+        public void SendPutsTheFileOnTheServerBacksItUpAndDeletesIt()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                string data = box.PathOf("order.txt");
+                File.WriteAllText(data, "ORDER 1\r\n");
+                int code = box.Jobs.SendFile(server.Url, "SHOP", "MAKER", data, "SJIS", "", true, box.PathOf("order.bak"), true);
+
+                Assert.Equal(0, code);
+                JxDocument put = Assert.Single(server.Box("MAKER"));
+                Assert.Equal("SHOP", put.SenderId);
+                Assert.Equal("SJIS", put.FormatType);
+                Assert.Equal("ORDER 1\r\n", Encoding.ASCII.GetString(Convert.FromBase64String(put.Data)));
+                Assert.Equal("ORDER 1\r\n", File.ReadAllText(box.PathOf("order.bak")));
+                Assert.False(File.Exists(data));
+            }
+        }
+
+        [Fact]
+        public void ReceiveSavesEachDocumentSequentiallyOrOverwritesAndConfirmsIt()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                foreach (string n in new[] { "A", "B", "C" })
+                {
+                    File.WriteAllText(box.PathOf("s.txt"), n);
+                    Assert.Equal(0, box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("s.txt"), "SJIS", "", false, null, false));
+                }
+                string target = Path.Combine(box.Root, "in", "recv.txt");
+                File.WriteAllText(box.PathOf("s.txt"), "D");
+                Assert.Equal(0, box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("s.txt"), "SJIS", "", false, null, false));
+
+                // 追番：1 通目は名前どおり、以後 .001 .002 ...
+                Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.Receive, true, false,
+                    box.PathOf("info.csv"), null, null, null, "R1", "SJIS", target));
+                Assert.Equal("A", File.ReadAllText(target));
+                Assert.Equal("B", File.ReadAllText(target + ".001"));
+                Assert.Equal("C", File.ReadAllText(target + ".002"));
+                Assert.Equal("D", File.ReadAllText(target + ".003"));
+                Assert.Empty(server.Box("SHOP"));
+
+                // 受信情報ファイル（CSV）：文書ごとに一行、4 列目（SendOrReceive）は設定で出さない
+                string[] lines = File.ReadAllLines(box.PathOf("info.csv"));
+                Assert.Equal(4, lines.Length);
+                string[] first = lines[0].Split(',');
+                Assert.Equal(13, first.Length);
+                Assert.Equal("\"" + target + "\"", first[0]);
+                Assert.Equal("\"MAKER\"", first[1]);
+                Assert.Equal("\"R1\"", first[2]);
+                Assert.Equal("\"SJIS\"", first[3]);
+
+                // 上書き：同じ名前に最後の文書
+                foreach (string n in new[] { "E", "F" })
+                {
+                    File.WriteAllText(box.PathOf("s.txt"), n);
+                    box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("s.txt"), "SJIS", "", false, null, false);
+                }
+                string over = Path.Combine(box.Root, "in", "over.txt");
+                Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.Receive, false, false,
+                    null, null, box.PathOf("recv.bak"), null, "R1", "SJIS", over));
+                Assert.Equal("F", File.ReadAllText(over));
+                Assert.False(File.Exists(over + ".001"));
+                // 受信データのバックアップ
+                Assert.Equal("F", File.ReadAllText(box.PathOf("recv.bak")));
+            }
+        }
+
+        [Fact]
+        public void ReceiveWithNothingOnTheServerMakesTheZeroByteFile()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                string zero = Path.Combine(box.Root, "in", "none.txt");
+                string target = Path.Combine(box.Root, "in", "recv.txt");
+                Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.Receive, false, false,
+                    null, null, null, zero, "R1", "SJIS", target));
+                Assert.True(File.Exists(zero));
+                Assert.Equal(0, new FileInfo(zero).Length);
+                Assert.False(File.Exists(target));
+            }
+        }
+
+        [Fact]
+        public void ReceivedZipDataIsUnzipped()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                string zip = box.PathOf("data.zip");
+                using (ZipArchive archive = ZipFile.Open(zip, ZipArchiveMode.Create))
+                using (StreamWriter writer = new StreamWriter(archive.CreateEntry("order.txt").Open()))
+                    writer.Write("ZIPPED ORDER");
+                Assert.Equal(0, box.Jobs.SendFile(server.Url, "MAKER", "SHOP", zip, "SJIS", "application/zip", false, null, false));
+
+                string target = Path.Combine(box.Root, "in", "recv.txt");
+                Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.Receive, false, false,
+                    null, null, null, null, "R1", "SJIS", target));
+                Assert.Equal("ZIPPED ORDER", File.ReadAllText(target));
+            }
+        }
+
+        [Fact]
+        public void ADocumentWhoseMessageIdWasReceivedIsSkippedButConfirmed()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                foreach (string n in new[] { "FIRST", "AGAIN" })
+                    server.Put(new JxDocument { MessageId = "20240101000000000@urn:MAKER", SenderId = "MAKER", ReceiverId = "SHOP",
+                        FormatType = "SJIS", DocumentType = "ORDERS", CompressType = "", Data = Convert.ToBase64String(Encoding.ASCII.GetBytes(n)) });
+                string target = Path.Combine(box.Root, "in", "recv.txt");
+                box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.Receive, true, true,
+                    null, null, null, null, "R1", "SJIS", target);
+
+                Assert.Equal("FIRST", File.ReadAllText(target));
+                Assert.False(File.Exists(target + ".001"));
+                Assert.Empty(server.Box("SHOP"));
+                Assert.Contains("20240101000000000@urn:MAKER", File.ReadAllText(box.PathOf("JxMessageIds"), Encoding.GetEncoding("Shift_JIS")));
+            }
+        }
+
+        [Fact]
+        public void BoxReceiveSortsDocumentsByTypeAndWritesTheBoxInformationFile()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                File.WriteAllText(box.PathOf("a.txt"), "AAA");
+                box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("a.txt"), "FMT-A", "", false, null, false);
+                File.WriteAllText(box.PathOf("b.txt"), "BBB");
+                box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("b.txt"), "FMT-B", "", false, null, false);
+
+                string a = Path.Combine(box.Root, "in", "a.dat"), b = Path.Combine(box.Root, "in", "b.dat");
+                Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.BoxReceive, false, false,
+                    null, box.PathOf("box.csv"), null, null, "RA", "FMT-A", a, "RB", "FMT-B", b));
+                Assert.Equal("AAA", File.ReadAllText(a));
+                Assert.Equal("BBB", File.ReadAllText(b));
+                string[] lines = File.ReadAllLines(box.PathOf("box.csv"));
+                Assert.Equal(new[] { "\"RA\"", "\"RB\"" }, lines.Select(l => l.Split(',')[2]).ToArray());
+            }
+        }
+
+        [Fact]
+        public void ARefusedConnectionIsRetriedOnlyWhenTheSettingSaysSo()
+        {
+            using (var box = new JxSandbox())
+            {
+                int port = JxServer.FreePort();
+                string url = string.Format("http://127.0.0.1:{0}/jx/", port);
+                File.WriteAllText(box.PathOf("s.txt"), "RETRIED");
+
+                Assert.NotEqual(0, box.Jobs.SendFile(url, "SHOP", "MAKER", box.PathOf("s.txt"), "SJIS", "", false, null, false));
+
+                JxServer late = null;
+                var starter = new Thread(() => { Thread.Sleep(1500); late = new JxServer(port); });
+                starter.Start();
+                try
+                {
+                    Assert.Equal(0, box.Jobs.SendFile(url, "SHOP", "MAKER", box.PathOf("s.txt"), "SJIS", "", false, null, false, true, 5, 1000));
+                    starter.Join();
+                    Assert.Equal("RETRIED", Encoding.ASCII.GetString(Convert.FromBase64String(Assert.Single(late.Box("MAKER")).Data)));
+                }
+                finally
+                {
+                    starter.Join();
+                    if (late != null) late.Dispose();
+                }
+            }
+        }
+
+        [Fact]
+        public void HelpAndABadOptionAreAnsweredBehindTheLicenceGate()
+        {
+            using (var box = new JxSandbox())
+            {
+                // 起動はライセンス検査の後ろ：鍵が無いので終了コード 8
+                var start = new System.Diagnostics.ProcessStartInfo("mono", "NeoJxClient.exe -Help")
+                { WorkingDirectory = box.Root, UseShellExecute = false, RedirectStandardOutput = true };
+                start.EnvironmentVariables["MONO_IOMAP"] = "all";
+                using (var run = System.Diagnostics.Process.Start(start))
+                {
+                    run.StandardOutput.ReadToEnd();
+                    run.WaitForExit();
+                    Assert.Equal(8, run.ExitCode);
+                }
+                string help = box.Jobs.ParseOptions("-Help");
+                Assert.StartsWith("Help|", help);
+                Assert.Contains("-SendOrReceive", help);
+                Assert.StartsWith("Fail|", box.Jobs.ParseOptions("-Nonsense", "x"));
+            }
+        }
+    }
+}
