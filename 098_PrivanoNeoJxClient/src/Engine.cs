@@ -870,7 +870,7 @@ namespace Privano.Neo.JxClient {
                     // GetProcessById throws when no process has that id; that counts as a dead
                     // entry.
                     Process process = Process.GetProcessById(id);
-                    if (!process.Responding) {
+                    if (!Common.IsResponding(process)) {
                         dictionary.Remove(no);
                         continue;
                     }
@@ -948,7 +948,7 @@ namespace Privano.Neo.JxClient {
                     try {
                         Process process = Process.GetProcessById(id);
                         // A matching line whose process cannot be reached is skipped, not removed.
-                        if (!process.Responding) {
+                        if (!Common.IsResponding(process)) {
                             continue;
                         }
                     }

@@ -510,6 +510,13 @@ namespace Privano.Neo
         }
 
         /// <summary>ファイル名に使えない文字が無いとき true。</summary>
+        /// <summary>プロセスが応答しているか。Mono は Process.Responding にいつも false を答えるため、Windows 以外では動いていれば応答とみなします。</summary>
+        public static bool IsResponding(System.Diagnostics.Process process)
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Win32NT) return process.Responding;
+            return !process.HasExited;
+        }
+
         public static bool IsFileNameCorrect(string name)
         {
             return !string.IsNullOrEmpty(name) && name.IndexOfAny(Path.GetInvalidFileNameChars().Concat("\\/:*?\"<>|".ToCharArray()).ToArray()) < 0;

@@ -108,6 +108,25 @@ namespace CsTests
             return (int)receive.ReturnCode;
         }
 
+        /// <summary>Program.SubMain が組むとおりに Engine で送ります（排他ファイル、通信スレッド、終了イベント）。</summary>
+        public int SendThroughEngine(string url, string dataFile)
+        {
+            Logging log = new Logging { ProtcolOrFunction = "JXC", User = "MAKER", RelationID = "2024/01/01 00:00:00.000-MAKER-JXC" };
+            Send send = new Send(log)
+            {
+                User = "MAKER", File = "S1", HttpParameters = http(url, "SHOP", "MAKER"), DataFileName = dataFile, FormatType = "SJIS", DocumentType = "ORDERS"
+            };
+            Engine engine = new Engine(log)
+            {
+                Starter = string.Empty, ExclusiveControl = Common.ExclusiveControl.NotWait, SucceedingLog = log,
+                Verbose = new Privano.Neo.JxClient.Components.CI.VerboseControl(Privano.Neo.JxClient.Components.CI.VerboseCandidates.InitialValue, log, send),
+                IsDuplicateExitCode = Common.IsDuplicateExitCode.Off, JxMethodInstance = send, MutexProcessName = "TEST"
+            };
+            send.SucceedingLog = log;
+            engine.Execute();
+            return (int)engine.ReturnCode + (File.Exists(Path.Combine(Common.GetNeoRoot(), "~JxProcessExclusion")) ? 100 : 0);
+        }
+
         /// <summary>起動パラメータの解析結果と、そのときの文。</summary>
         public string ParseOptions(params string[] args)
         {
@@ -190,6 +209,18 @@ namespace CsTests
                 Assert.False(File.Exists(over + ".001"));
                 // 受信データのバックアップ
                 Assert.Equal("F", File.ReadAllText(box.PathOf("recv.bak")));
+            }
+        }
+
+        [Fact]
+        public void TheEngineRunsTheSendOnItsThreadAndClearsTheExclusionFile()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                File.WriteAllText(box.PathOf("order.txt"), "BY ENGINE");
+                Assert.Equal(0, box.Jobs.SendThroughEngine(server.Url, box.PathOf("order.txt")));
+                Assert.Equal("BY ENGINE", Encoding.ASCII.GetString(Convert.FromBase64String(Assert.Single(server.Box("MAKER")).Data)));
             }
         }
 

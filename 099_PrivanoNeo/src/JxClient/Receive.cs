@@ -1304,7 +1304,7 @@ namespace Privano.Neo.JxClient {
 									}
 									Utility.GetProcess().WaitForExit(1000);
 									if (Utility.GetProcess().HasExited) {break;}
-									if (!Utility.GetProcess().Responding)
+									if (!Common.IsResponding(Utility.GetProcess()))
 									{
 										Utility.RequestAbort();
 									}
