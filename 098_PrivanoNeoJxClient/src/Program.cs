@@ -152,6 +152,8 @@ namespace Privano.Neo.JxClient
 					execute.Verbose = control;
 					//以降行われる、戻りコードの処理の指定
 					execute.IsDuplicateExitCode = allArgs.IsDuplicateExitCode;
+					//-IsDecompressオプション（受信のみ）
+					if (allArgs.JxMethodInstance is Receive) { ((Receive)allArgs.JxMethodInstance).IsDecompress = allArgs.IsDecompress; }
 					//JXメソッドのインスタンスを設定
 					execute.JxMethodInstance = allArgs.JxMethodInstance;
 					// The job and the engine write their success logs to the same Logging
