@@ -306,7 +306,7 @@ namespace Privano.Neo.Afp.Info
 			string dataDirectory = string.Empty;
 
 			if (this._protocol.Equals(string.Empty)
-				|| this._protocol.ToUpper().Equals(Common.Protocol.JX.ToString()))
+				|| this._protocol.ToUpper().Equals(Common.Protocol.JXC.ToString()))
 			{
 				// コンフィグ情報よりデータフォルダを取得する
 				dataDirectory = string.Format("{0}\\{1}\\{2}", Common.GetNeoRoot(), "Data", "JX");

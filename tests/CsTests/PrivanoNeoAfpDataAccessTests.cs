@@ -12,6 +12,7 @@ namespace CsTests
     // The flow engine (085) keeps its run state in statics and takes its root (System.settings, Data\, Log\) from the
     // folder of Privano.Neo.dll, so each test runs in an AppDomain whose base is a fresh temp folder holding the dlls
     // and the Any_Tran.exe stand-in. The flows are run by calling the flow classes directly, behind NeoAfp's licence gate.
+    [Collection("Afp processes")]
     public class PrivanoNeoAfpDataAccessTests
     {
         internal static T Run<T>(Func<AfpJobs, T> job)
@@ -20,7 +21,7 @@ namespace CsTests
             Directory.CreateDirectory(root);
             string bin = AppDomain.CurrentDomain.BaseDirectory;
             foreach (string f in Directory.GetFiles(bin, "*.dll")) File.Copy(f, Path.Combine(root, Path.GetFileName(f)));
-            File.Copy(Path.Combine(bin, "Any_Tran.exe"), Path.Combine(root, "Any_Tran.exe"));
+            foreach (string f in Directory.GetFiles(bin, "*.exe")) File.Copy(f, Path.Combine(root, Path.GetFileName(f)));
             File.WriteAllText(Path.Combine(root, "System.settings"),
                 "<settings><setting name=\"OutputOperationLogFolder\">Log\\Operation</setting>" +
                 "<setting name=\"OutputExecuteLogFolder\">Log\\Execute</setting>" +
@@ -75,7 +76,7 @@ namespace CsTests
     }
 
     // Runs inside the sandbox domain.
-    public class AfpJobs : MarshalByRefObject
+    public partial class AfpJobs : MarshalByRefObject
     {
         /// <summary>フロー F1：前処理プログラム（Any_Tran.exe を利用者プログラムとして h→H）、前変換（e→E）。</summary>
         public string[] RunFlow(string userProgramSuccess)
@@ -87,6 +88,7 @@ namespace CsTests
             File.WriteAllText(map1, userProgramSuccess == "0" ? "h=H\n" : "broken\n");
             File.WriteAllText(map2, "e=E\n");
 
+            StaticData.SetRelationId();   // as NeoAfp's Processor does first
             ApplicationFlow af = new AfpDa().Create("F1");
             af.Sequence.InputDataFileName = input;
             StaticData.ApplicationFlowName = "F1";

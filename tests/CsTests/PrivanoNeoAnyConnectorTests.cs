@@ -9,6 +9,7 @@ namespace CsTests
 {
     // 088 Launcher runs Any_Tran.exe (stand-in: stubs/AnyTran) beside its own dll and writes Data\any, Log\any_log there,
     // so each test runs it in an AppDomain whose base is a fresh temp folder holding the dlls and Any_Tran.exe.
+    [Collection("Afp processes")] // child processes, the current folder and the exit code are the process's: one test at a time
     public class PrivanoNeoAnyConnectorTests
     {
         private static string[] run(Func<AnyJobs, string[]> job)
