@@ -38,10 +38,12 @@ namespace Privano.Neo.Afp
                     switch (protocol)
                     {
                         case Protocol.JXC:
+                        case Protocol.Jx:       // 098 JX クライアントが渡す名前
                             StaticData.Jxcs.Add(resultFlows.Coms[i]);
                             StaticData.JxcProtocols.Add(resultFlows.Protocols[i]);
                             break;
                         case Protocol.ZGN:
+                        case Protocol.NEOZGN:   // 109 全銀クライアントが渡す名前
                             StaticData.Zgns.Add(resultFlows.Coms[i]);
                             StaticData.ZgnProtocols.Add(resultFlows.Protocols[i]);
                             break;

@@ -89,7 +89,9 @@ namespace Privano.Neo
             JXC_ErrorRetryInterval, JXC_NoFileRetryCount, JXC_NoFileRetryInterval
         }
         public enum TransactionType { Normal, Flow, Protocol, User, USendFile, LSendFileOfFlow }
-        public enum WcfServices { Gui, Info, Service, NEOZGN_SERVER }
+        /// <summary>WCF の名前付きパイプの宛先。082 が Info で受け 083 が Gui で呼ぶ画面の更新、083 が Service で受け
+        /// JX クライアント（098：ResultService）と全銀クライアント（109：NEOZGN_SERVER）が呼ぶ結果の受け渡しは、それぞれ同じ宛先です。</summary>
+        public enum WcfServices { Info, Service, Gui = Info, NEOZGN_SERVER = Service, ResultService = Service }
         public enum OSVersion { Xp, Vista }
         #endregion
 
