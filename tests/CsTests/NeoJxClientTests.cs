@@ -83,6 +83,9 @@ namespace CsTests
             return (int)send.ReturnCode;
         }
 
+        /// <summary>受信の -Starter（AFP のとき利用者ごとの受信情報ファイルも書きます）。</summary>
+        public string Starter { get; set; }
+
         /// <summary>self として partner からの文書を受けます。files: File,FormatType,ReceiveDataFileName の組。</summary>
         public int ReceiveFiles(string url, string self, string partner, Common.SendOrReceive mode, bool sequential, bool deleteDuplicated,
             string informationFile, string boxInformationFile, string backupName, string zeroByteFile, params string[] files)
@@ -91,7 +94,7 @@ namespace CsTests
             {
                 User = partner, File = files[0], SendOrReceive = mode, HttpParameters = http(url, self, partner),
                 ReceiveInformationFileName = boxInformationFile ?? string.Empty, IsMakeZeroByteFile = zeroByteFile != null,
-                ZeroByteFileName = zeroByteFile ?? string.Empty, IsNoReceiveFile = zeroByteFile != null
+                ZeroByteFileName = zeroByteFile ?? string.Empty, IsNoReceiveFile = zeroByteFile != null, Starter = Starter ?? string.Empty
             };
             for (int i = 0; i < files.Length; i += 3)
             {
@@ -291,12 +294,17 @@ namespace CsTests
                 box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("b.txt"), "FMT-B", "", false, null, false);
 
                 string a = Path.Combine(box.Root, "in", "a.dat"), b = Path.Combine(box.Root, "in", "b.dat");
+                box.Jobs.Starter = "afp";
                 Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.BoxReceive, false, false,
                     null, box.PathOf("box.csv"), null, null, "RA", "FMT-A", a, "RB", "FMT-B", b));
                 Assert.Equal("AAA", File.ReadAllText(a));
                 Assert.Equal("BBB", File.ReadAllText(b));
                 string[] lines = File.ReadAllLines(box.PathOf("box.csv"));
                 Assert.Equal(new[] { "\"RA\"", "\"RB\"" }, lines.Select(l => l.Split(',')[2]).ToArray());
+                // NeoAfp から起動されたとき：利用者ごとの受信情報ファイル（Data\JX\ReceiveInformation\<利用者>.xml）
+                string information = File.ReadAllText(Path.Combine(box.Root, "Data", "JX", "ReceiveInformation", "MAKER.xml"));
+                Assert.Contains("RA", information);
+                Assert.Contains("FMT-B", information);
             }
         }
 
