@@ -309,6 +309,22 @@ namespace CsTests
         }
 
         [Fact]
+        public void ADocumentOfAnUnrequestedTypeIsNeitherSavedNorConfirmed()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                File.WriteAllText(box.PathOf("x.txt"), "XXX");
+                box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("x.txt"), "FMT-X", "", false, null, false);
+                string target = Path.Combine(box.Root, "in", "recv.txt");
+                Assert.NotEqual(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.Receive, false, false,
+                    null, null, null, null, "R1", "FMT-A", target));
+                Assert.False(File.Exists(target));
+                Assert.Single(server.Box("SHOP"));
+            }
+        }
+
+        [Fact]
         public void ARefusedConnectionIsRetriedOnlyWhenTheSettingSaysSo()
         {
             using (var box = new JxSandbox())
