@@ -5,6 +5,7 @@ using System.Text;
 
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.Info.Resources;
+using TransferState = Privano.Neo.Afp.DataAccess.ReceiveInformationDa.States;
 
 namespace Privano.Neo.Afp.Info
 {
@@ -305,7 +306,7 @@ namespace Privano.Neo.Afp.Info
 			string dataDirectory = string.Empty;
 
 			if (this._protocol.Equals(string.Empty)
-				|| this._protocol.ToUpper().Equals(Common.Protocol.JX.ToString()))
+				|| this._protocol.ToUpper().Equals(Common.Protocol.JXC.ToString()))
 			{
 				// コンフィグ情報よりデータフォルダを取得する
 				dataDirectory = string.Format("{0}\\{1}\\{2}", Common.GetNeoRoot(), "Data", "JX");
