@@ -308,7 +308,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                     // Only the end time is stamped on the recent-result entry for Any, UserProgram
                     // and Merge. Communication units get no end time here. The end time is the
                     // log's execute time, not the current time.
-                    using (new Privano.Neo.Afp.DataAccess.ClassesV1.RecentResult())
+                    using (new Privano.Neo.Afp.DataAccess.RecentResult())
                     {
                         if (app.GetType() == typeof(UserProgram))                   // 完了時刻のみを設定する
                         {
@@ -1198,7 +1198,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                                 );
                             }
 
-                            fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+                            fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 
                             // Any, UserProgram実行直後に、その実行結果を保持する
                             ReceiveInformation.ClearItemsAfterReceiving(row);
@@ -1363,7 +1363,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                                 );
                             }
 
-                            fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+                            fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 
                             // Any, UserProgram 実行直後に、その実行結果を保持する
                             ReceiveInformation.ClearItemsAfterReceiving(row);
@@ -1511,7 +1511,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                                 );
                             }
 
-                            fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+                            fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 
                             // Any, UserProgram 実行直後に、その実行結果を保持する
                             ReceiveInformation.ClearItemsAfterReceiving(row);
@@ -1707,7 +1707,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 			}
 			else
 			{
-				string fileName = (string) row[(int)ReceiveInformationDa.Columns.FileName];
+				string fileName = (string) row[(int)ReceiveInformationDa.Columns.ReceiveDataFileName];
 				
 				ri.ClearItemsAfterReceiving(row);
 				DataFiles.SetInputDataFileName(row);
