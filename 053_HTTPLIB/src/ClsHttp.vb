@@ -1084,6 +1084,19 @@ Public Class ClsHTTP
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
     End Sub
+
+    ''' <summary>
+    ''' 次のコマンド番号(X-HTTP-CmdNo)。レジストリ(HKCU c_strRegPath の c_strRegName)の番号を 1 進めて返す(10 桁)
+    ''' </summary>
+    Public Function GetCmdNo() As String
+        Dim lngNo As Long
+        Using objKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(c_strRegPath)
+            lngNo = CLng(Val(objKey.GetValue(c_strRegName, "0"))) + 1
+            If lngNo > 9999999999L Then lngNo = 1
+            objKey.SetValue(c_strRegName, lngNo.ToString())
+        End Using
+        Return lngNo.ToString("0000000000")
+    End Function
 #End Region
 
 End Class

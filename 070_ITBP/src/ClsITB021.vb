@@ -379,16 +379,17 @@ JUMP_ZTCP2FT:
             System.IO.File.Delete(ITZ99Z.Combine(ITB099.strAppPath, "STATUS.TXT"))
         End If
 
-        ' strAppPath must start with a drive letter. For example, "D:\ZTCP" gives "D:". Shell
+        ' A strAppPath with a drive letter changes the drive first: "D:\ZTCP" gives "D:" (a path
+        ' without one, as on Mono, has no drive to change). Shell
         ' starts the program with the current directory, so Z_TCP runs in its own folder and reads
         ' ZKEYIN.DAT from there.
-        ChDrive(Left$(ITB099.strAppPath, 2)) 'ドライブ変更
+        If Mid(ITB099.strAppPath, 2, 1) = ":" Then ChDrive(Left$(ITB099.strAppPath, 2)) 'ドライブ変更
         ChDir(ITB099.strAppPath)                        'ディレクトリ変更
 
         ' Waits with no time limit. The result is taken from STATUS.TXT, not from lngReturn.
         lngReturn = Shell(strAppPath, AppWinStyle.Hide, True)   '終了まで待機
 
-        ChDrive(Left$(strTemp, 2))           'ドライブ変更
+        If Mid(strTemp, 2, 1) = ":" Then ChDrive(Left$(strTemp, 2))           'ドライブ変更
         ChDir(strTemp)                       'ディレクトリ変更
 
         '新過払,STATUS ADD 2016/03/22 E N D

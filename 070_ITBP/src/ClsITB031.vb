@@ -313,9 +313,9 @@ JCAControlProc_Err:
         End If
 
         'カレントディレクトリを変更してJCAを実行する
-        ChDrive(Left(ITB099.strAppPath, 2))
+        If Mid(ITB099.strAppPath, 2, 1) = ":" Then ChDrive(Left(ITB099.strAppPath, 2))
         ' ChDir alone does not switch drives, so ChDrive with the first two characters of the
-        ' path, e.g. "D:", goes first.
+        ' path, e.g. "D:", goes first when the path has a drive letter.
         ChDir(ITB099.strAppPath)
 
         ' 変数の型をIntegerからLongへ変更する   '10/171期
@@ -327,7 +327,7 @@ JCAControlProc_Err:
         ' ReturnStatus is not read.
         ReturnStatus = Shell(strJCA, vbHide, True)
 
-        ChDrive(Left(dirCur, 2))
+        If Mid(dirCur, 2, 1) = ":" Then ChDrive(Left(dirCur, 2))
         ChDir(dirCur)
 
         LP_CallJCA = True

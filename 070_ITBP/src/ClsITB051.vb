@@ -199,14 +199,14 @@ ErrorProc:
 
         ' The client runs with the application folder as its current directory. The caller's
         ' folder, taken before this change, is restored afterwards.
-        ChDrive(Left(ITB099.strAppPath, 2))
+        If Mid(ITB099.strAppPath, 2, 1) = ":" Then ChDrive(Left(ITB099.strAppPath, 2))
         ChDir(ITB099.strAppPath)
 
         ' This blocks until the client exits, so its log is complete before it is read. The
         ' parameter string already begins with a space.
         Call Shell(strHTTPAgent + strRos3Para, AppWinStyle.Hide, True)
 
-        ChDrive(Left(strTUPLDir, 2))
+        If Mid(strTUPLDir, 2, 1) = ":" Then ChDrive(Left(strTUPLDir, 2))
         ChDir(strTUPLDir)
 
         Return True
