@@ -21,3 +21,20 @@ CREATE TABLE SELLER_MASTER (
   SM_USER_SBDH_ID_PUBLISHER TEXT,
   PRIMARY KEY (SM_CHAIN_CD, SM_USER_CD)
 );
+-- IT1 通信履歴 (081 ClsITZ09F.WriteCMHistory が列の順に書く。070 ClsITB011 が通信管理番号を採番、033 が表示)
+CREATE TABLE ITCCMH (
+  CMH_ADD_DT DATETIME, -- 登録日時
+  CMH_STT_DT DATETIME, -- 処理開始日時
+  CMH_END_DT DATETIME, -- 処理終了日時
+  CMH_CMH_NO INTEGER, -- 通信管理番号
+  CMH_CON_ID TEXT, -- 接続ID
+  CMH_CEN_NM TEXT, -- センター名・接続先URL
+  CMH_SYA_CD TEXT, -- チェーンコード
+  CMH_SYA_NM TEXT, -- チェーン名
+  CMH_TRI_CD TEXT, -- 取引先コード
+  CMH_TRI_NM TEXT, -- 取引先名
+  CMH_SR_KBN TEXT, -- 送受信区分 1:受信 2:送信
+  CMH_CMP_CD TEXT, -- 完了コード
+  CMH_SR_CNT INTEGER, -- 件数
+  CMH_RER_FLG TEXT -- 再送受信 0:通常 1:再実行
+);

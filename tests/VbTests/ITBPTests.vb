@@ -1,0 +1,222 @@
+Imports System.IO
+Imports System.Net
+Imports System.Text
+Imports Xunit
+
+' 070_ITBP: ClsITB011.ControlProc がプロトコル(CFTRN.CF010_PRT_NO)ごとの処理クラスで送受信する。
+' 一時フォルダに bin\ conf\ mdb\ の形を作り、ClsITZ99Z が自分の DLL の場所から ..\conf を読むので別 AppDomain で動かす。
+' 相手先は stubs の Z_TCP.EXE / J_MODULE.EXE (送受信フォルダ) と、この中の 127.0.0.1 の HTTP リスナー。
+Public Class ITBPTests
+
+    Private Shared Function RepoRoot() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(d, "Enterprise.sln"))
+            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
+        End While
+        Return d
+    End Function
+
+    Private Shared Function Row(ByVal tag As String, ByVal ParamArray kv() As String) As String
+        Dim sb As New StringBuilder("<" & tag & ">")
+        For i As Integer = 0 To kv.Length - 1 Step 2
+            sb.Append("<" & kv(i) & ">" & System.Security.SecurityElement.Escape(kv(i + 1)) & "</" & kv(i) & ">")
+        Next
+        Return sb.Append("</" & tag & ">").ToString
+    End Function
+
+    Private Shared Sub Conf(ByVal fileName As String, ByVal ParamArray rows() As String)
+        File.WriteAllText(fileName, "<CONF>" & String.Join("", rows) & "</CONF>")
+    End Sub
+
+    ' 短いパス(送受信管理ファイルの DOS ファイル名は 50 バイト)に IT1 の配置を作る
+    Friend Shared Function MakeApp(ByVal prtNo As String) As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), "b" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        For Each d As String In {"bin", "conf/C1", "mdb", "wk"}
+            Directory.CreateDirectory(Path.Combine(root, d))
+        Next
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
+            File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
+        Next
+        File.Copy(Path.Combine(RepoRoot, "app/mdb/quateRen.sql"), Path.Combine(root, "mdb/quateRen.sql"))
+        Dim k As Func(Of String, String, String) = Function(kubun, value) Row("Conf", "KUBUN", kubun, "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", value)
+        Conf(Path.Combine(root, "conf/quateren.xml"), k("SYSTEM", "0"), k("VERSION", "1.0"), k("DBPATH", Path.Combine(root, "mdb/quateRen.mdb")))
+        Conf(Path.Combine(root, "conf/VERUP.xml"), k("VERSION", "1.0"))
+        Conf(Path.Combine(root, "conf/C1/sysconf.xml"), k("WKPATH", Path.Combine(root, "wk")))
+        Conf(Path.Combine(root, "conf/C1/CFTRN.xml"),
+             Row("CFTRN", "CF010_SYA_CD", "C1", "CF010_TRI_CD", "V1", "CF010_PRT_NO", prtNo,
+                 "CF010_SND_KANA", "ｿｳｼﾝ", "CF010_SND_TEL1", "0311112222", "CF010_RCV_KANA", "ｼﾞｭｼﾝ", "CF010_RCV_TEL1", "0311113333"))
+        Return root
+    End Function
+
+    Friend Shared Function SndRcv(ByVal prtNo As String, ByVal srKbn As String, ByVal fileID As String, ByVal pcFile As String) As String
+        Return Row("CFSNDRCV", "CF019_SYA_CD", "C1", "CF019_TRI_CD", "V1", "CF019_SR_KBN", srKbn, "CF019_PRT_NO", prtNo,
+                   "CF019_FILE_ID", fileID, "CF019_DATA_NM", "DATA", "CF019_DATA_TYPE", "01", "CF019_REC_SIZE", "00128", "CF019_DB_SIZE", "02048",
+                   "CF019_PC_FILE_NM", pcFile, "CF019_CT_FILE_NM", pcFile, "CF019_SJIS", "0", "CF019_ORG_TBL", "0", "CF019_ZFA_KEY", "KEY001",
+                   "CF019_LOCAL_NO", "1")
+    End Function
+
+    Private Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
+        Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
+        Dim dom As AppDomain = AppDomain.CreateDomain("itbp", Nothing, setup)
+        Try
+            Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
+            th.Start()
+            Assert.True(th.Join(60000), "job did not finish (a message box?)")
+            Return CStr(dom.GetData("result"))
+        Finally
+            AppDomain.Unload(dom)
+        End Try
+    End Function
+
+    ' 送受信を 1 回ずつ行い「戻り値|プロトコル|ファイル名|通信管理番号」と通信履歴(ITCCMH)を返す
+    Private Shared Sub Transfer(ByVal ParamArray modes() As String)
+        Dim out As New List(Of String)
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            For Each m As String In modes
+                Dim b As New ITBP.ClsITB011(s)
+                b.ITB099.strFileID = m.Split(":"c)(1)
+                b.ITB099.strProcMode = m.Split(":"c)(0)
+                b.ITB099.strReRunMode = ""
+                out.Add(b.ControlProc() & "|" & b.ITB099.strProtocol & "|" & Path.GetFileName(b.ITB099.strFilePath.Replace("\", "/")) & "|" & b.ITB099.lngCMHNO)
+            Next
+            With s.p_ITZ09D
+                .OpenReader(.p_oleRdr, "SELECT CMH_CMH_NO, CMH_CEN_NM, CMH_SR_KBN, CMH_CMP_CD, CMH_RER_FLG FROM ITCCMH ORDER BY CMH_CMH_NO")
+                While .p_oleRdr.Read()
+                    out.Add(.GetString(.p_oleRdr, 0) & "/" & .GetString(.p_oleRdr, 1) & "/" & .GetString(.p_oleRdr, 2) & "/" & .GetString(.p_oleRdr, 3) & "/" & .GetString(.p_oleRdr, 4))
+                End While
+                .p_oleRdr.Close()
+            End With
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    Private Shared Sub JobReceiveTSY()
+        Transfer("RCV:TSYFMT", "RCV:TSYFMT")
+    End Sub
+
+    Private Shared Sub JobSendTNY()
+        Transfer("SND:TNYFMT")
+    End Sub
+
+    Private Shared Sub JobReceiveTIY()
+        Transfer("RCV:TIYFMT")
+    End Sub
+
+    Private Shared Function PlaceHost(ByVal root As String, ByVal folder As String, ByVal exe As String) As String
+        Dim dir As String = Path.Combine(root, folder)
+        Directory.CreateDirectory(dir)
+        File.Copy(Path.Combine(RepoRoot, "app/bin/" & folder & "/" & exe), Path.Combine(dir, exe))
+        Return dir
+    End Function
+
+    <Fact>
+    Public Sub ZtcpReceivesThroughZTcpThenReportsNoData()
+        Dim root As String = MakeApp("3")
+        Dim host As String = PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        Conf(Path.Combine(root, "conf/C1/CFZTCP.xml"),
+             Row("CFZTCP", "CF013_SYA_CD", "C1", "CF013_TRI_CD", "V1", "CF013_APP_PATH", host, "CF013_LOCAL_NO", "1",
+                 "CF013_LINE_TYPE", "1", "CF013_YOUR_ID", "0102030405060A", "CF013_MY_ID", "0A0B0C0D0E0F10", "CF013_PASS_CODE", "E",
+                 "CF013_ZG_PASS", "PASS01", "CF013_CONNECT", "0", "CF013_TOUT_CNT", "3", "CF013_PPP_NAME", "PPP", "CF013_IP_ADRS", "127.0.0.1",
+                 "CF013_NINSHO", "ID", "CF013_NINSHO_PASS", "PW", "CF013_CHK_HOST_NAME", "0", "CF013_HOST_NAME", "localhost", "CF013_PULSEDIAL", "0"))
+        Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), "ZTCP DATA" & vbCrLf)
+
+        Dim r() As String = RunInApp(root, AddressOf JobReceiveTSY).Split(CChar(vbLf))
+        ' 1 回目は受信して WKPATH のファイルへ、2 回目は受信データなし(2011)で失敗し、どちらも通信履歴に残る
+        Assert.Equal({"True|ZTCP|TSYRCV.dt0|1", "False|ZTCP|TSYRCV.dt0|2", "1//1/0000/0", "2//1/2011/0"}, r)
+        Assert.Equal("ZTCP DATA" & vbCrLf, File.ReadAllText(Path.Combine(root, "wk/TSYRCV.dt0")))
+        ' 制御ファイルと送受信管理ファイルは ClsITB022 が書いた固定長(256 / 4096 バイト)
+        Assert.Equal(256L, New FileInfo(Path.Combine(host, "Cntrfl")).Length)
+        Assert.Equal(4096L, New FileInfo(Path.Combine(host, "JUSNFL")).Length)
+    End Sub
+
+    <Fact>
+    Public Sub JcaSendsThroughJModule()
+        Dim root As String = MakeApp("2")
+        Dim host As String = PlaceHost(root, "JCA", "J_MODULE.EXE")
+        Conf(Path.Combine(root, "conf/C1/CFJCA.xml"),
+             Row("CFJCA", "CF012_SYA_CD", "C1", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
+                 "CF012_LINE_TYPE", "1", "CF012_AUTO_DIAL", "0", "CF012_CENTERCODE_SND", "CEN001", "CF012_CUSTOMERCODE_SND", "CUST0001",
+                 "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
+                 "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
+        Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("2", "1", "TNYFMT", "TNYSND"))
+        File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "JCA DATA")
+
+        Dim r() As String = RunInApp(root, AddressOf JobSendTNY).Split(CChar(vbLf))
+        Assert.Equal({"True|JCA|TNYSND.dt0|1", "1//2/0000/0"}, r)
+        Assert.Equal("JCA DATA", File.ReadAllText(Path.Combine(host, "SEND/TNYSND.dt0")))
+    End Sub
+
+    ' HTTP EDI サーバーの代わり: 0106 で 1 ブロック(7 番目の項目がデータ長)を返し、0110 で終了を受ける
+    Private Shared Function Serve(ByVal listener As HttpListener, ByVal data As String, ByVal seen As List(Of String)) As Threading.Thread
+        Dim th As New Threading.Thread(
+            Sub()
+                Try
+                    While True
+                        Dim ctx As HttpListenerContext = listener.GetContext()
+                        Dim msg As String = ctx.Request.Headers("X-HTTP-MsgID")
+                        SyncLock seen
+                            seen.Add(msg & ":" & ctx.Request.Headers("X-HTTP-Item") & ":" & ctx.Request.Headers("X-HTTP-CmdNo").Length)
+                        End SyncLock
+                        Dim body() As Byte = Encoding.GetEncoding("Shift_JIS").GetBytes(
+                            If(msg = "0106", "0106,C1,V1,01,1,1," & Encoding.GetEncoding("Shift_JIS").GetByteCount(data) & "," & data & vbLf, "OK"))
+                        ctx.Response.AddHeader("X-HTTP-Status", "200")
+                        ctx.Response.AddHeader("X-HTTP-MsgSeq", "0000000001")
+                        ctx.Response.AddHeader("X-HTTP-Extn", "")
+                        ctx.Response.ContentLength64 = body.Length
+                        ctx.Response.OutputStream.Write(body, 0, body.Length)
+                        ctx.Response.Close()
+                    End While
+                Catch ex As Exception
+                End Try
+            End Sub) With {.IsBackground = True}
+        th.Start()
+        Return th
+    End Function
+
+    <Fact>
+    Public Sub HttpsReceivesFromTheServerAndKeepsTheCommandNo()
+        Dim port As Integer
+        Dim tcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        tcp.Start() : port = CType(tcp.LocalEndpoint, IPEndPoint).Port : tcp.Stop()
+        Dim url As String = "http://127.0.0.1:" & port & "/edi/"
+        Dim listener As New HttpListener
+        listener.Prefixes.Add(url)
+        listener.Start()
+        Dim seen As New List(Of String)
+        Serve(listener, "価格データ,1", seen)
+        Try
+            Dim root As String = MakeApp("1")
+            Conf(Path.Combine(root, "conf/C1/CFHTTPS.xml"),
+                 Row("CFHTTPS", "CF011_DAT_KBN", "0", "CF011_SYA_CD", "C1", "CF011_TRI_CD", "", "CF011_CON_IP", url, "CF011_PRX_FLG", "FALSE",
+                     "CF011_PRX_IP", "", "CF011_PRX_PRT", "", "CF011_LOG_LVL", "0", "CF011_LOG_FILE", ""),
+                 Row("CFHTTPS", "CF011_DAT_KBN", "2", "CF011_SYA_CD", "C1", "CF011_TRI_CD", "V1", "CF011_UID", "U1", "CF011_YID", "Y1",
+                     "CF011_MID", "M1", "CF011_PSWD", "P1", "CF011_ENCOD", "932", "CF011_DELIMIT", "CRLF", "CF011_CA_PATH", Path.Combine(root, "ca"),
+                     "CF011_BAS_FLG", "FALSE", "CF011_BAS_UID", "", "CF011_BAS_PWD", ""))
+            Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("1", "2", "TIYFMT", "TIYRCV"))
+            Conf(Path.Combine(root, "conf/C1/ClsITB041.xml"),
+                 Row("ClsITB041", "CB041_SYA_CD", "C1", "CB041_TRI_CD", "V1", "CB041_CMD_NO", "-1", "CB041_STATUS", "NG", "CB041_FILE_ID", "TJYFMT"))
+
+            Dim r() As String = RunInApp(root, AddressOf JobReceiveTIY).Split(CChar(vbLf))
+            ' 受信したファイルは .dt1 (コード変換後)、通信履歴は 200 + 0 と接続先 URL
+            Assert.Equal({"True|HTTPS|TIYRCV.dt1|1", "1/" & url & "/1/2000/0"}, r)
+            Assert.Equal("価格データ,1", File.ReadAllText(Path.Combine(root, "wk/TIYRCV.dt1"), Encoding.GetEncoding("Shift_JIS")))
+            Assert.Equal({"0106:TIYRCV:10", "0110:TIYRCV:10"}, seen.ToArray)
+            ' 受信した一括取得のコマンド番号が TIYFMT の OK として残る(再受信用)
+            Dim cmd As New DataSet
+            cmd.ReadXml(Path.Combine(root, "conf/C1/ClsITB041.xml"))
+            Dim ok() As DataRow = cmd.Tables(0).Select("CB041_FILE_ID = 'TIYFMT' AND CB041_STATUS = 'OK'")
+            Assert.Single(ok)
+            Assert.Equal(10, CStr(ok(0)("CB041_CMD_NO")).Length)
+        Finally
+            listener.Close()
+        End Try
+    End Sub
+End Class
