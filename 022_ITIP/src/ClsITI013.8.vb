@@ -196,7 +196,7 @@ Partial Public Class ClsITI013
     End Function
     '---------------------------------------------------------------------------------------------------
     Private Function LPstrEditSQL(ByRef objCol As Object, _
-                              ByVal blnString As Boolean, _
+                              Optional ByVal blnString As Boolean = False, _
                               Optional ByVal blnReplace As Boolean = False, _
                               Optional ByVal txtDefault As String = "") As String
 

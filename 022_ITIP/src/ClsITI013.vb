@@ -53,8 +53,7 @@ Partial Public Class ClsITI013
     Const c_STRMSG10 As String = "プルーフリストを確認してください。"
     Const c_STRMSG11 As String = "伝票件数 = "
 
-    Const c_STRMSG30 As String = "伝票トレーラ情報を構成できません"
-    Const c_STRMSG31 As String = "ファイルトレーラ情報を構成できません"
+    ' c_STRMSG30 / c_STRMSG31 (トレーラ情報を構成できません) は ClsITI013.10 に
     Const c_STRMSG32 As String = "トレーラーの取込で異常が発生しました"
 
     Const c_STRMSG33 As String = ""
@@ -287,7 +286,7 @@ Partial Public Class ClsITI013
 
             ' エラーチェック
             If strSchemaPath = String.Empty Then
-                ITZ99Z.p_ITZ09C.ShowMsgBox(ITZP.ClsITZ09CP.ECODE.ECS2_0080, , "")
+                ITZ99Z.p_ITZ09C.ShowMsgBox(ITZP.ClsITZ09CP.ECODE.ECS2_0080, "", "")
                 Return False
             End If
 
@@ -312,7 +311,7 @@ Partial Public Class ClsITI013
 
             ' エラーチェック
             If strReportPath = String.Empty Then
-                ITZ99Z.p_ITZ09C.ShowMsgBox(ITZP.ClsITZ09CP.ECODE.ECS2_0090, , "")
+                ITZ99Z.p_ITZ09C.ShowMsgBox(ITZP.ClsITZ09CP.ECODE.ECS2_0090, "", "")
                 Return False
             End If
 

@@ -20,8 +20,8 @@ Partial Public Class ClsITI021
 
     Private Sub LPsubSetDebugInfo()
         '発注作成連番のテストデータ作成
-        p_strChainCD = "4900000000001"      'テストユーザーID設定
-        p_strVenderCD = "777777"            'テストユーザーID設定
+        ITZ99Z.p_strChainCD = "4900000000001"      'テストユーザーID設定
+        ITZ99Z.p_strVenderCD = "777777"            'テストユーザーID設定
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
@@ -38,7 +38,7 @@ Partial Public Class ClsITI021
             clcDetail.Add(objCtl, objCtl.Name)
         Next
 
-        With p_ITZ09E
+        With ITZ99Z.p_ITZ09E
 
             '画面構成ファイル 存在チェック
             If .GetConfFile(c_STRITIP, c_STRMODCONF, c_STRMODCONF) = True Then
@@ -122,8 +122,8 @@ Partial Public Class ClsITI021
         Me.Refresh()
 
         ' The opening is recorded only after the lists have been filled.
-        p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, _
-            p_strVenderCD, p_strVenderNM, p_ITZ09C.GetFormName(Me), p_ITZ09C.GetFormName(Me) & "開始")
+        ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, _
+            ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "開始")
 
     End Sub
 
@@ -147,12 +147,12 @@ Partial Public Class ClsITI021
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         MyBase.OnClosed(e)
 
-        p_ITZ09E.DropConfData(c_STRITIP, c_STRITI02, c_STRMODCONF)
+        ITZ99Z.p_ITZ09E.DropConfData(c_STRITIP, c_STRITI02, c_STRMODCONF)
 
         ' The closing is written to the operation history with the same level, chain and vendor
         ' values used when the form opened.
-        Call p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, _
-                    p_strVenderCD, p_strVenderNM, p_ITZ09C.GetFormName(Me), p_ITZ09C.GetFormName(Me) & c_STRFINISH)
+        Call ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, _
+                    ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & c_STRFINISH)
 
     End Sub
 
@@ -225,8 +225,8 @@ Partial Public Class ClsITI021
                 strCboDataSelect = strCboDataSelect & " FROM  ITTSSH      " + vbNewLine
                 ' Single quotes in the chain and vendor codes are doubled so the value stays
                 ' inside the SQL string literal, e.g. AB'C becomes AB''C.
-                strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
-                strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
+                strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
+                strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
                 strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_DEL_F   = " & c_DEL_OFF & "" + vbNewLine                          '削除
                 ' No line break before the following UNION, so the leading space of " UNION " is
                 ' what separates the two clauses.
@@ -244,8 +244,8 @@ Partial Public Class ClsITI021
                 '修正start 2012/10/29
                 strCboDataSelect = strCboDataSelect & " Format(ITTSSH.SSH_TCY_DT, '00000000') AS SSH_NOU_DT " + vbNewLine
                 strCboDataSelect = strCboDataSelect & " FROM  ITTSSH      " + vbNewLine
-                strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
-                strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
+                strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
+                strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
                 strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_DEL_F   = " & c_DEL_OFF & "" + vbNewLine                          '削除
                 strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TCY_DT  <> 0 "                                                     'NO.319 2012/10/01 2011/12/07 Add End
                 '修正end 2012/10/29
@@ -305,8 +305,8 @@ Partial Public Class ClsITI021
             Case c_STRRENDENNO
                 strCboDataSelect = strCboDataSelect & " ITTSSH.SSH_REN_NO AS SSH_REN_NO" + vbNewLine
                 strCboDataSelect = strCboDataSelect & " FROM  ITTSSH      " + vbNewLine
-                strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
-                strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
+                strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
+                strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
                 strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_DEL_F   = " & c_DEL_OFF & "" + vbNewLine                          '削除
                 strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_REN_NO  <> ''" + vbNewLine                                        '連伝票NO
                 strCboDataSelect = strCboDataSelect & " UNION " + vbNewLine '2011/09/12 NO21 add
@@ -318,12 +318,12 @@ Partial Public Class ClsITI021
         End Select
 
         strCboDataSelect = strCboDataSelect & " FROM  ITTSSH      " + vbNewLine
-        strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
-        strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
+        strCboDataSelect = strCboDataSelect & " WHERE ITTSSH.SSH_SYA_CD  = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" + vbNewLine                    '社ＣＤ
+        strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_TRI_CD  = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" + vbNewLine                    '取引先ＣＤ
         strCboDataSelect = strCboDataSelect & " AND   ITTSSH.SSH_DEL_F   = " & c_DEL_OFF & "" + vbNewLine                          '削除
         strCboDataSelect = strCboDataSelect + strSelectJikou
         'コンボボックスの内容をデータベースから取得
-        p_ITZ09G.GetCboString(aryCboData, intCDNM, strCboDataSelect, strSortFlg)
+        ITZ99Z.p_ITZ09G.GetCboString(aryCboData, intCDNM, strCboDataSelect, strSortFlg)
 
         ' An empty result leaves the combo box as it was, because its items are cleared only in
         ' the block below.
@@ -374,7 +374,7 @@ APSET:
             Case c_STRJOKYO
                 '-- 2010.02.02 Change ----------------------->>>>>
                 '557:状況
-                aryDrJokyo = p_ITZ09E.p_dsSubConf.Tables(0).Select("Kubun = 'COMBSET' and Key1 = 'JOUKYO'", "key2 ASC")
+                aryDrJokyo = ITZ99Z.p_ITZ09E.p_dsSubConf.Tables(0).Select("Kubun = 'COMBSET' and Key1 = 'JOUKYO'", "key2 ASC")
                 With aryDrJokyo
                     For intIndex = .GetLowerBound(0) To .GetUpperBound(0)
                         strAryJokyo = aryDrJokyo(intIndex).Item("Value")
@@ -393,7 +393,7 @@ APSET:
             Case c_STRSHOUNIN
                 '-- 2010.02.02 Change ----------------------->>>>>
                 '558:承認
-                aryDrJokyo = p_ITZ09E.p_dsSubConf.Tables(0).Select("Kubun = 'COMBSET' and Key1 = 'SHOUNIN'", "key2 ASC")
+                aryDrJokyo = ITZ99Z.p_ITZ09E.p_dsSubConf.Tables(0).Select("Kubun = 'COMBSET' and Key1 = 'SHOUNIN'", "key2 ASC")
                 With aryDrJokyo
                     For intIndex = .GetLowerBound(0) To .GetUpperBound(0)
                         strAryJokyo = aryDrJokyo(intIndex).Item("Value")
@@ -413,7 +413,7 @@ APSET:
             Case c_STRROOT
                 '-- 2010.02.02 Change ----------------------->>>>>
                 '559:Root
-                aryDrJokyo = p_ITZ09E.p_dsSubConf.Tables(0).Select("Kubun = 'COMBSET' and Key1 = 'ROOT'", "key2 ASC")
+                aryDrJokyo = ITZ99Z.p_ITZ09E.p_dsSubConf.Tables(0).Select("Kubun = 'COMBSET' and Key1 = 'ROOT'", "key2 ASC")
                 With aryDrJokyo
                     For intIndex = .GetLowerBound(0) To .GetUpperBound(0)
                         strAryJokyo = aryDrJokyo(intIndex).Item("Value")

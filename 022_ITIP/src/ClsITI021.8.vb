@@ -394,7 +394,7 @@ Partial Public Class ClsITI021
                             End If
                             If strSchemaPath = String.Empty Then
                                 '帳票用スキーマ定義が見つかりません。
-                                ITZ99Z.p_ITZ09C.ShowMsgBox(4, , Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(4, "", Me.Text)
                                 Exit Sub
                             End If
                             '帳票データセット用スキーマのパスの取得                     'ADD END 2010.04.05
@@ -419,7 +419,7 @@ Partial Public Class ClsITI021
                                 ' again before leaving.
                                 If strReportPath = String.Empty Then
                                     '帳票実体用スキーマ定義が見つかりません。
-                                    ITZ99Z.p_ITZ09C.ShowMsgBox(5, , Me.Text)
+                                    ITZ99Z.p_ITZ09C.ShowMsgBox(5, "", Me.Text)
                                     Me.Enabled = True
                                     Exit Sub
                                 End If

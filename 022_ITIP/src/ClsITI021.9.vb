@@ -262,7 +262,7 @@ Partial Public Class ClsITI021
                 ' An empty result shows message 10 and returns False, leaving dsTemp with an empty
                 ' table.
                 If i = 0 Then
-                    ITZ99Z.p_ITZ09C.ShowMsgBox(10, , Me.Text)
+                    ITZ99Z.p_ITZ09C.ShowMsgBox(10, "", Me.Text)
                     Return False
                 End If
             Else

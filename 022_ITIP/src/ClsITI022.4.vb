@@ -554,7 +554,7 @@ Partial Public Class ClsITI022
                 CType(clcDetail("txtNouhinkekka" + intRowCnt.ToString()), ClsITY011).Text = drwTemp.Item("SSM_SNO_NM")
 
                 '２０１１／１月度改正対応　ＡＤＤ Start----------------------------------------------------------------
-                If p_strChainCD = "4902220000005" Then
+                If ITZ99Z.p_strChainCD = "4902220000005" Then
                     ' Only rows whose SSH_SJN_DT is set reach this check. blnKensyu is not cleared
                     ' between rows, so one row now on screen with SSM_FIL_CHR5 = "1" is enough to
                     ' show Label4. Only visible rows are checked, so scrolling can show or hide

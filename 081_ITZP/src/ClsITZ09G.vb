@@ -586,7 +586,7 @@ Public Class ClsITZ09G
     ''' column 1, which the query must then return. paraSpace decides whether index 0 is a blank
     ''' entry.
     ''' </summary>
-    Public Sub GetCboString(ByRef objBuf() As Object, ByVal paraMode As Integer, ByVal paraSQL As String, Optional ByVal paraSpace As Boolean = True)
+    Public Function GetCboString(ByRef objBuf() As Object, ByVal paraMode As Integer, ByVal paraSQL As String, Optional ByVal paraSpace As Boolean = True) As Boolean
         strSQL = paraSQL
 
         ReDim objBuf(0)
@@ -606,6 +606,7 @@ Public Class ClsITZ09G
 
         With ITZ09D
             If .OpenReader(.p_oleRdr, strSQL) = True Then
+                GetCboString = True     '読めたとき True (022 ClsITI031 が結果を見る)
                 Do While .p_oleRdr.Read
                     i = i + 1
                     ReDim Preserve objBuf(i)
@@ -630,7 +631,7 @@ Public Class ClsITZ09G
             ReDim objBuf(0)
         End If
 
-    End Sub
+    End Function
 #End Region
 
 #Region "ＳｏｒｔコンボボックスItem取得"
