@@ -8,7 +8,7 @@ Imports Xunit
 ' 相手先は stubs の Z_TCP.EXE / J_MODULE.EXE (送受信フォルダ) と、この中の 127.0.0.1 の HTTP リスナー。
 Public Class ITBPTests
 
-    Private Shared Function RepoRoot() As String
+    Friend Shared Function RepoRoot() As String
         Dim d As String = AppDomain.CurrentDomain.BaseDirectory
         While Not File.Exists(Path.Combine(d, "Enterprise.sln"))
             d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
@@ -16,7 +16,7 @@ Public Class ITBPTests
         Return d
     End Function
 
-    Private Shared Function Row(ByVal tag As String, ByVal ParamArray kv() As String) As String
+    Friend Shared Function Row(ByVal tag As String, ByVal ParamArray kv() As String) As String
         Dim sb As New StringBuilder("<" & tag & ">")
         For i As Integer = 0 To kv.Length - 1 Step 2
             sb.Append("<" & kv(i) & ">" & System.Security.SecurityElement.Escape(kv(i + 1)) & "</" & kv(i) & ">")
@@ -24,7 +24,7 @@ Public Class ITBPTests
         Return sb.Append("</" & tag & ">").ToString
     End Function
 
-    Private Shared Sub Conf(ByVal fileName As String, ByVal ParamArray rows() As String)
+    Friend Shared Sub Conf(ByVal fileName As String, ByVal ParamArray rows() As String)
         File.WriteAllText(fileName, "<CONF>" & String.Join("", rows) & "</CONF>")
     End Sub
 
@@ -55,7 +55,7 @@ Public Class ITBPTests
                    "CF019_LOCAL_NO", "1")
     End Function
 
-    Private Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
+    Friend Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
         Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
         Dim dom As AppDomain = AppDomain.CreateDomain("itbp", Nothing, setup)
         Try
@@ -108,22 +108,26 @@ Public Class ITBPTests
         Transfer("RCV:TIYFMT")
     End Sub
 
-    Private Shared Function PlaceHost(ByVal root As String, ByVal folder As String, ByVal exe As String) As String
+    Friend Shared Function PlaceHost(ByVal root As String, ByVal folder As String, ByVal exe As String) As String
         Dim dir As String = Path.Combine(root, folder)
         Directory.CreateDirectory(dir)
         File.Copy(Path.Combine(RepoRoot, "app/bin/" & folder & "/" & exe), Path.Combine(dir, exe))
         Return dir
     End Function
 
-    <Fact>
-    Public Sub ZtcpReceivesThroughZTcpThenReportsNoData()
-        Dim root As String = MakeApp("3")
-        Dim host As String = PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+    Friend Shared Sub ZtcpConf(ByVal root As String, ByVal host As String)
         Conf(Path.Combine(root, "conf/C1/CFZTCP.xml"),
              Row("CFZTCP", "CF013_SYA_CD", "C1", "CF013_TRI_CD", "V1", "CF013_APP_PATH", host, "CF013_LOCAL_NO", "1",
                  "CF013_LINE_TYPE", "1", "CF013_YOUR_ID", "0102030405060A", "CF013_MY_ID", "0A0B0C0D0E0F10", "CF013_PASS_CODE", "E",
                  "CF013_ZG_PASS", "PASS01", "CF013_CONNECT", "0", "CF013_TOUT_CNT", "3", "CF013_PPP_NAME", "PPP", "CF013_IP_ADRS", "127.0.0.1",
                  "CF013_NINSHO", "ID", "CF013_NINSHO_PASS", "PW", "CF013_CHK_HOST_NAME", "0", "CF013_HOST_NAME", "localhost", "CF013_PULSEDIAL", "0"))
+    End Sub
+
+    <Fact>
+    Public Sub ZtcpReceivesThroughZTcpThenReportsNoData()
+        Dim root As String = MakeApp("3")
+        Dim host As String = PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ZtcpConf(root, host)
         Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("3", "2", "TSYFMT", "TSYRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), "ZTCP DATA" & vbCrLf)
