@@ -195,8 +195,12 @@ Partial Public Class ClsITI013
         LPstrSQLSSMUpd = txtSQL
     End Function
     '---------------------------------------------------------------------------------------------------
+    ' 引数 1 つの形(.2 .3 .9 が使う): 値が文字列なら引用符で囲み、数値はそのまま
+    Private Function LPstrEditSQL(ByRef objCol As Object) As String
+        Return LPstrEditSQL(objCol, TypeOf objCol Is String)
+    End Function
     Private Function LPstrEditSQL(ByRef objCol As Object, _
-                              Optional ByVal blnString As Boolean = False, _
+                              ByVal blnString As Boolean, _
                               Optional ByVal blnReplace As Boolean = False, _
                               Optional ByVal txtDefault As String = "") As String
 
