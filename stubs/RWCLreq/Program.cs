@@ -3,8 +3,8 @@
 // グループ ID, ユーザー ID, パスワード, URL, "c") のうちファイル名を使い、クライアント定義ファイル RWCLreq.ini
 // (この exe の横、[ROS3WEB] ros3_Default.Folder = データフォルダ: 設定 CF014_ROS3_TEIGI もこれを指す) のデータフォルダと、
 // このマシンの送信フォルダ SEND・受信フォルダ RECV (この exe の横) の間でデータを動かす:
-//   データフォルダにファイルがあれば送信 (データフォルダ → SEND\<ファイル名>、データフォルダは空に)、
-//   無ければ受信 (RECV\<ファイル名> → データフォルダ\<ファイル名>)。
+//   データフォルダに送るファイルがあれば送信 (データフォルダ → SEND\<ファイル名>、送ったファイルは消す)、
+//   無ければ受信 (RECV\<ファイル名> → データフォルダ\<ファイル名>、更新日時を 2000/01/01 にして送信の対象から外す)。
 // 結果はログ RWCLreqLOG<日>.txt の最後の行 "... (コード)" (0 正常、-2011 受信データなし、-9001 引数・定義の誤り)。
 using System;
 using System.IO;
@@ -12,6 +12,8 @@ using System.Reflection;
 
 static class Program
 {
+    static readonly DateTime Received = new DateTime(2000, 1, 1);
+
     static int Main(string[] args)
     {
         string dir = Path.GetDirectoryName(Assembly.GetEntryAssembly().Location);
@@ -36,7 +38,8 @@ static class Program
             }
         }
         if (string.IsNullOrEmpty(data) || !Directory.Exists(data)) return -9001;
-        string[] outgoing = Directory.GetFiles(data);
+        // 受信して置いたファイルは更新日時を Received にしてあり、送信の対象にしない
+        string[] outgoing = Array.FindAll(Directory.GetFiles(data), f => File.GetLastWriteTime(f) != Received);
         if (outgoing.Length > 0)
         {
             Directory.CreateDirectory(Path.Combine(dir, "SEND"));
@@ -49,7 +52,9 @@ static class Program
         }
         string src = Path.Combine(dir, "RECV", file);
         if (!File.Exists(src)) return -2011;
-        File.Copy(src, Path.Combine(data, file), true);
+        string dst = Path.Combine(data, file);
+        File.Copy(src, dst, true);
+        File.SetLastWriteTime(dst, Received);
         File.Delete(src);
         return 0;
     }
