@@ -104,8 +104,8 @@ Public Class ITBPTests
         Transfer("SND:TNYFMT")
     End Sub
 
-    Private Shared Sub JobReceiveTIY()
-        Transfer("RCV:TIYFMT")
+    Private Shared Sub JobReceiveTIYSendTNY()
+        Transfer("RCV:TIYFMT", "SND:TNYFMT")
     End Sub
 
     Friend Shared Function PlaceHost(ByVal root As String, ByVal folder As String, ByVal exe As String) As String
@@ -166,8 +166,10 @@ Public Class ITBPTests
                     While True
                         Dim ctx As HttpListenerContext = listener.GetContext()
                         Dim msg As String = ctx.Request.Headers("X-HTTP-MsgID")
+                        Dim sent As String = New IO.StreamReader(ctx.Request.InputStream, Encoding.GetEncoding("Shift_JIS")).ReadToEnd()
                         SyncLock seen
-                            seen.Add(msg & ":" & ctx.Request.Headers("X-HTTP-Item") & ":" & ctx.Request.Headers("X-HTTP-CmdNo").Length)
+                            seen.Add(msg & ":" & ctx.Request.Headers("X-HTTP-Item") & ":" & ctx.Request.Headers("X-HTTP-CmdNo").Length &
+                                     If(msg = "0301", ":" & sent, ""))
                         End SyncLock
                         Dim body() As Byte = Encoding.GetEncoding("Shift_JIS").GetBytes(
                             If(msg = "0106", "0106,C1,V1,01,1,1," & Encoding.GetEncoding("Shift_JIS").GetByteCount(data) & "," & data & vbLf, "OK"))
@@ -186,7 +188,7 @@ Public Class ITBPTests
     End Function
 
     <Fact>
-    Public Sub HttpsReceivesFromTheServerAndKeepsTheCommandNo()
+    Public Sub HttpsReceivesAndSendsThroughTheServer()
         Dim port As Integer
         Dim tcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
         tcp.Start() : port = CType(tcp.LocalEndpoint, IPEndPoint).Port : tcp.Stop()
@@ -204,15 +206,16 @@ Public Class ITBPTests
                  Row("CFHTTPS", "CF011_DAT_KBN", "2", "CF011_SYA_CD", "C1", "CF011_TRI_CD", "V1", "CF011_UID", "U1", "CF011_YID", "Y1",
                      "CF011_MID", "M1", "CF011_PSWD", "P1", "CF011_ENCOD", "932", "CF011_DELIMIT", "CRLF", "CF011_CA_PATH", Path.Combine(root, "ca"),
                      "CF011_BAS_FLG", "FALSE", "CF011_BAS_UID", "", "CF011_BAS_PWD", ""))
-            Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("1", "2", "TIYFMT", "TIYRCV"))
+            Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("1", "2", "TIYFMT", "TIYRCV"), SndRcv("1", "1", "TNYFMT", "TNYSND"))
+            File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "納品データ", Encoding.GetEncoding("Shift_JIS"))
             Conf(Path.Combine(root, "conf/C1/ClsITB041.xml"),
                  Row("ClsITB041", "CB041_SYA_CD", "C1", "CB041_TRI_CD", "V1", "CB041_CMD_NO", "-1", "CB041_STATUS", "NG", "CB041_FILE_ID", "TJYFMT"))
 
-            Dim r() As String = RunInApp(root, AddressOf JobReceiveTIY).Split(CChar(vbLf))
-            ' 受信したファイルは .dt1 (コード変換後)、通信履歴は 200 + 0 と接続先 URL
-            Assert.Equal({"True|HTTPS|TIYRCV.dt1|1", "1/" & url & "/1/2000/0"}, r)
+            Dim r() As String = RunInApp(root, AddressOf JobReceiveTIYSendTNY).Split(CChar(vbLf))
+            ' 受信したファイルは .dt1 (コード変換後)、送信は .dt0 を変換した .dt1 を送る。通信履歴は 200 + 0 と接続先 URL
+            Assert.Equal({"True|HTTPS|TIYRCV.dt1|1", "True|HTTPS|TNYSND.dt1|2", "1/" & url & "/1/2000/0", "2/" & url & "/2/2000/0"}, r)
             Assert.Equal("価格データ,1", File.ReadAllText(Path.Combine(root, "wk/TIYRCV.dt1"), Encoding.GetEncoding("Shift_JIS")))
-            Assert.Equal({"0106:TIYRCV:10", "0110:TIYRCV:10"}, seen.ToArray)
+            Assert.Equal({"0106:TIYRCV:10", "0110:TIYRCV:10", "0311:TNYSND:10", "0301:TNYSND:10:納品データ"}, seen.ToArray)
             ' 受信した一括取得のコマンド番号が TIYFMT の OK として残る(再受信用)
             Dim cmd As New DataSet
             cmd.ReadXml(Path.Combine(root, "conf/C1/ClsITB041.xml"))
