@@ -55,10 +55,11 @@ Public Class ITBPTests
                    "CF019_LOCAL_NO", "1")
     End Function
 
-    Friend Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
+    Friend Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate, Optional ByVal file As String = Nothing) As String
         Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
         Dim dom As AppDomain = AppDomain.CreateDomain("itbp", Nothing, setup)
         Try
+            dom.SetData("file", file)
             Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
             th.Start()
             Assert.True(th.Join(60000), "job did not finish (a message box?)")

@@ -1,9 +1,26 @@
 Imports System.IO
 Imports Xunit
 
-' 022_ITIP: 仕入計上データの受信(スケジューラの TIYFMT の前半、ClsITI012.BiginDownload)。
-' ClsITB011 が全銀TCP(Z_TCP.EXE の代わり)で受け、基本レコード長ごとの行にして ClsITI013.ImportData に渡すファイルを作る。
+' 022_ITIP: 仕入計上データの受信と取込(スケジューラの TIYFMT: ClsITI012.BiginDownload の後 ClsITI013.ImportData)。
+' ClsITB011 が全銀TCP(Z_TCP.EXE の代わり)で受け、基本レコード長ごとの行にしたファイルを、レイアウトの設定で取り込む。
 Public Class ITIPTests
+
+    ' ジョブのスレッドで出るメッセージボックスを閉じて、その文を集める(WinForms のタイマーはモーダルの間も動く)
+    Private Shared Function DismissMessages(ByVal seen As List(Of String)) As Windows.Forms.Timer
+        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If f.GetType().Name = "MessageBoxForm" Then
+                                        Dim fld As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                        seen.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                        f.DialogResult = DialogResult.OK
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
 
     Private Shared Sub JobDownload()
         Dim out As String
@@ -20,6 +37,100 @@ Public Class ITIPTests
             out = "ERR " & ex.ToString
         End Try
         AppDomain.CurrentDomain.SetData("result", out)
+    End Sub
+
+    ' スケジューラの TIYFMT の後半(029 clsBatchProc と同じ呼び方): 行にしたファイルを ClsITI013.ImportData で取り込む
+    Private Shared Sub JobImport()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        ' 日付の検査(IsDate)は日本語 Windows の書式(yy/MM/dd)で
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            s.p_ITZ09E.GetConfFile("ITIP")
+            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T00001', '取引先', 0)")
+            Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099)
+            imp.p_strFileID = "TIYFMT"
+            imp.p_strFormat = "FIXED"
+            imp.p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))
+            imp.p_intCMHNO = 7
+            out.Add(imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError)
+            With s.p_ITZ09D
+                .OpenReader(.p_oleRdr, "SELECT KSH_SYA_CD, KSH_TRI_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_CMH_NO, KSH_DEL_F FROM ITTKSH")
+                While .p_oleRdr.Read()
+                    out.Add(String.Join("/", .GetString(.p_oleRdr, 0), .GetString(.p_oleRdr, 1), .GetString(.p_oleRdr, 2), .GetString(.p_oleRdr, 3), .GetString(.p_oleRdr, 4), .GetString(.p_oleRdr, 5)))
+                End While
+                .OpenReader(.p_oleRdr, "SELECT KSM_GYO_NO, KSM_SHO_CD, KSM_SU, KSM_NSK_GAK FROM ITTKSM ORDER BY KSM_GYO_NO")
+                While .p_oleRdr.Read()
+                    out.Add(String.Join("/", .GetString(.p_oleRdr, 0), .GetString(.p_oleRdr, 1), .GetDouble(.p_oleRdr, 2), .GetDouble(.p_oleRdr, 3)))
+                End While
+                .OpenReader(.p_oleRdr, "SELECT SSM_GYO_NO, SSM_SIR_SU, SSM_SNS_GAK FROM ITTSSM ORDER BY SSM_GYO_NO")
+                While .p_oleRdr.Read()
+                    out.Add("SSM " & String.Join("/", .GetString(.p_oleRdr, 0), .GetDouble(.p_oleRdr, 1), .GetDouble(.p_oleRdr, 2)))
+                End While
+                .OpenReader(.p_oleRdr, "SELECT SSH_DEN_NO, SSH_CMH_NO FROM ITTSSH")
+                While .p_oleRdr.Read()
+                    out.Add("SSH " & .GetString(.p_oleRdr, 0) & "/" & .GetString(.p_oleRdr, 1))
+                End While
+                .p_oleRdr.Close()
+            End With
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        out.AddRange(seen)
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub ImportWritesThePurchaseRecords()
+        Dim root As String = ITBPTests.MakeApp("3")
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"),
+            vbLf & "CREATE TABLE IF NOT EXISTS ITMTRI (TRI_SYA_CD TEXT, TRI_TRI_CD TEXT, TRI_TRI_NM TEXT, TRI_DEL_F INTEGER);" & vbLf)
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITIP.xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "MAXROWS", "KEY2", "", "KEY3", "", "VALUE", "100"))
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            Dim used As Boolean = (r = "DH" Or r = "DM")
+            recs.Add(k("RECORD", r, "USAGE", If(used, "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(used, r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYFMT.xml"), recs.ToArray)
+        ' 伝票ヘッダ / 明細のレイアウト(ClsITZ09H): 列ごとに名前・開始位置・長さ・型・取り込む列
+        Dim lay = Function(cols()() As String) As String()
+                      Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "R"), k("RECORD", "LENGTH", "", "60"),
+                                                            k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+                      For i As Integer = 0 To cols.Length - 1
+                          Dim n As String = (i + 1).ToString("00")
+                          rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(1)))
+                          rows.Add(k("COL", n, "LENGTH", cols(i)(2))) : rows.Add(k("COL", n, "DATATYPE", cols(i)(3)))
+                          rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+                      Next
+                      Return rows.ToArray
+                  End Function
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYRLDH.xml"), lay({
+            ({"KSH_BST_CD", "3", "4", "X"}), ({"KSH_TRI_CD", "7", "6", "X"}), ({"KSH_SEI_CD", "13", "4", "X"}), ({"KSH_NOU_DT", "17", "6", "9"}),
+            ({"KSH_DEN_NO", "23", "8", "X"}), ({"KSH_DAT_KBN", "31", "2", "X"}), ({"KSH_NNS_CD", "33", "4", "X"}), ({"KSH_NGK_GOU", "37", "4", "9"}),
+            ({"KSH_NOS_NM", "41", "10", "X"}), ({"KSH_TEI_KBN", "51", "1", "X"})}))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYRLDM.xml"), lay({
+            ({"KSM_GYO_NO", "3", "2", "X"}), ({"KSM_SHO_CD", "5", "13", "X"}), ({"KSM_SU", "18", "5", "9"}), ({"KSM_NSK_GAK", "23", "8", "9"}),
+            ({"KSM_JTN_SU", "31", "5", "9"}), ({"KSM_DAT_KBN", "36", "2", "X"})}))
+        Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
+        File.WriteAllText(data,
+            "DHB001T00001S001261201DEN0000171N0011200NOUNYU    0         " & vbCrLf &
+            "DM01490123456789000010000012000001071                       " & vbCrLf &
+            "DM02490123456789100002000000000000271                       " & vbCrLf)
+
+        ' 伝票 1 件(明細 2 行)が仕入計上(ITTKSH/KSM、通信管理番号 7)に入り、仕入(ITTSSH/SSM)にも無かったので入る
+        Assert.Equal({"True|True|False", "C1/T00001/261201/DEN00001/7/0", "1/4901234567890/10/1200", "2/4901234567891/2/0",
+                      "SSM 1/10/1200", "SSM 2/2/0", "SSH DEN00001/7", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITBPTests.RunInApp(root, AddressOf JobImport, data).Split(CChar(vbLf)))
     End Sub
 
     <Fact>
