@@ -39,7 +39,8 @@ Public Class ITBPTests
         Next
         File.Copy(Path.Combine(RepoRoot, "app/mdb/quateRen.sql"), Path.Combine(root, "mdb/quateRen.sql"))
         Dim k As Func(Of String, String, String) = Function(kubun, value) Row("Conf", "KUBUN", kubun, "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", value)
-        Conf(Path.Combine(root, "conf/quateren.xml"), k("SYSTEM", "0"), k("VERSION", "1.0"), k("DBPATH", Path.Combine(root, "mdb/quateRen.mdb")))
+        Conf(Path.Combine(root, "conf/quateren.xml"), k("SYSTEM", "0"), k("VERSION", "1.0"), k("DBPATH", Path.Combine(root, "mdb/quateRen.mdb")),
+             Row("Conf", "KUBUN", "OPTION", "KEY1", "HISTORY", "KEY2", "LEVEL", "KEY3", "", "VALUE", "1"))
         Conf(Path.Combine(root, "conf/VERUP.xml"), k("VERSION", "1.0"))
         Conf(Path.Combine(root, "conf/C1/sysconf.xml"), k("WKPATH", Path.Combine(root, "wk")))
         Conf(Path.Combine(root, "conf/C1/CFTRN.xml"),

@@ -133,6 +133,72 @@ Public Class ITIPTests
                      ITBPTests.RunInApp(root, AddressOf JobImport, data).Split(CChar(vbLf)))
     End Sub
 
+    ' 仕入計上明細画面(ClsITI022): 021 の一覧の 1 伝票の行を受け、仕入(ITTSSH/SSM)の明細を行ごとに出す
+    Private Shared Sub JobSlipDetail()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            Dim key As String = "'C1','B001','M1','S001','T00001',20261201,'DEN00001','0'"
+            With s.p_ITZ09D
+                .BeginTrans()
+                .Execute("INSERT INTO ITTSSH (SSH_SYA_CD,SSH_BST_CD,SSH_MSE_CD,SSH_SEI_CD,SSH_TRI_CD,SSH_NOU_DT,SSH_DEN_NO,SSH_REN_NO,SSH_DEL_F," &
+                         "SSH_SSI_NM,SSH_SNS_NM,SSH_SSE_NM,SSH_NOS_NM,SSH_SNS_CD,SSH_NOS_CD,SSH_HSI_CD,SSH_SSI_CD,SSH_SSI_DT,SSH_STO_KBN,SSH_SKI_CD," &
+                         "SSH_SND_KBN,SSH_NDN_KBN,SSH_SMSG,SSH_SNS_MSG,SSH_SHT_DT,SSH_HAT_DT,SSH_TCY_DT,SSH_SJU_DT,SSH_NGK_GOU,SSH_SNG_GOU," &
+                         "SSH_FIL_CHR1,SSH_SKD_NO,SSH_STE_KBN,SSH_SHO_KBN,SSH_JYO_KBN,SSH_SHU_DT) VALUES (" & key & ",0," &
+                         "'会員','納品先','請求先','納入先','SNS1','NOS1','HSI1','SSI1',20261205,'1','SKI1','1','0','','',20261130,20261128,20261202," &
+                         "20261203,1560,1560,'','SKD1','0','0','0',20261204)")
+                For Each ln As String() In {New String() {"01", "4901234567890", "ｼｮｳﾋﾝA", "10", "1200"}, New String() {"02", "4901234567891", "ｼｮｳﾋﾝB", "3", "360"}}
+                    .Execute("INSERT INTO ITTSSM (SSM_SYA_CD,SSM_BST_CD,SSM_MSE_CD,SSM_SEI_CD,SSM_TRI_CD,SSM_NOU_DT,SSM_DEN_NO,SSM_REN_NO,SSM_GYO_NO,SSM_DEL_F," &
+                             "SSM_SJA_CD,SSM_JAN_CD,SSM_SSH_CD,SSM_SHO_CD,SSM_SSH_KANA,SSM_SHO_KANA,SSM_SHT_IRI,SSM_IRISU,SSM_STN_KBN,SSM_HTN_KBN,SSM_HTN_SU," &
+                             "SSM_STN_SU,SSM_SU,SSM_SIR_SU,SSM_GEN_GAK,SSM_SNS_GAK,SSM_SZI_KBN,SSM_SZI_RIT,SSM_SNS_GEN,SSM_GEN_TAN,SSM_SSI_SIT,SSM_SSI_DT," &
+                             "SSM_SNO_CD,SSM_SNO_NM,SSM_HTK_KBN) VALUES (" & key & ",'" & ln(0) & "',0,'" & ln(1) & "','" & ln(1) & "','S" & ln(0) & "','S" & ln(0) &
+                             "','" & ln(2) & "','" & ln(2) & "',1,1,'1','1'," & ln(3) & "," & ln(3) & "," & ln(3) & "," & ln(3) & "," & ln(4) & "," & ln(4) &
+                             ",'1',10,120,120,30,20261205,'N1','納品済','0')")
+                    .Execute("INSERT INTO ITTDSM (DSM_SYA_CD,DSM_BST_CD,DSM_MSE_CD,DSM_SEI_CD,DSM_TRI_CD,DSM_NOU_DT,DSM_DEN_NO,DSM_REN_NO,DSM_GYO_NO,DSM_SHI_KBN) VALUES (" &
+                             key & ",'" & ln(0) & "','0')")
+                Next
+                .CommitTrans()
+            End With
+            Dim dt As New DataTable
+            For Each c As String In {"SSH_SYA_CD", "SSH_BST_CD", "SSH_MSE_CD", "SSH_SEI_CD", "SSH_TRI_CD", "SSH_NOU_DT", "SSH_DEN_NO", "SSH_REN_NO"}
+                dt.Columns.Add(c)
+            Next
+            Dim dr As DataRow = dt.Rows.Add("C1", "B001", "M1", "S001", "T00001", "20261201", "DEN00001", "0")
+            Using frm As New ITIP.ClsITI022(s, New ITIP.ClsITI099, dr)
+                frm.Show()
+                For Each n As String In {"txtDenpyoNO", "txtKaiinJigyoCD", "txtSiteiNouhinbi", "txtJANCD1", "txtShoNM1", "lblSSuryo1", "lblSGenka1",
+                                         "txtJANCD2", "lblSSuryo2", "txtJANCD3"}
+                    out.Add(n & "=" & frm.Controls.Find(n, True)(0).Text)
+                Next
+                frm.Close()
+            End Using
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        out.AddRange(seen)
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub SlipDetailShowsThePurchaseLines()
+        Dim root As String = ITBPTests.MakeApp("3")
+        ' 022 が結ぶ ITTDSM の行番号・支払区分(他の課題の ITTDSM に無ければ足す)
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "CREATE TABLE IF NOT EXISTS ITTDSM (DSM_SYA_CD TEXT NOT NULL, DSM_TRI_CD TEXT NOT NULL, DSM_BST_CD TEXT, DSM_SEI_CD TEXT, DSM_MSE_CD TEXT, DSM_NOU_DT INTEGER, DSM_DEN_NO TEXT, DSM_REN_NO INTEGER);" & vbLf &
+            "ALTER TABLE ITTDSM ADD COLUMN DSM_GYO_NO TEXT;" & vbLf & "ALTER TABLE ITTDSM ADD COLUMN DSM_SHI_KBN TEXT;" & vbLf)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ClsITI022.xml"),
+                       ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI022", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連絡"))
+        Assert.Equal({"txtDenpyoNO=DEN00001", "txtKaiinJigyoCD=S001", "txtSiteiNouhinbi=20261201", "txtJANCD1=4901234567890", "txtShoNM1=ｼｮｳﾋﾝA",
+                      "lblSSuryo1=10", "lblSGenka1=1,200", "txtJANCD2=4901234567891", "lblSSuryo2=3", "txtJANCD3="},
+                     ITBPTests.RunInApp(root, AddressOf JobSlipDetail).Split(CChar(vbLf)))
+    End Sub
+
     <Fact>
     Public Sub DownloadReceivesAndSplitsIntoRecords()
         Dim root As String = ITBPTests.MakeApp("3")
