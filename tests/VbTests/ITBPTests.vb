@@ -7,6 +7,7 @@ Imports Xunit
 ' 一時フォルダに bin\ conf\ mdb\ の形を作り、ClsITZ99Z が自分の DLL の場所から ..\conf を読むので別 AppDomain で動かす。
 ' 相手先は stubs の Z_TCP.EXE / J_MODULE.EXE (送受信フォルダ) と、この中の 127.0.0.1 の HTTP リスナー。
 Public Class ITBPTests
+    Inherits IT1AppTest
 
     Friend Shared Function RepoRoot() As String
         Dim d As String = AppDomain.CurrentDomain.BaseDirectory
@@ -29,7 +30,7 @@ Public Class ITBPTests
     End Sub
 
     ' 短いパス(送受信管理ファイルの DOS ファイル名は 50 バイト)に IT1 の配置を作る
-    Friend Shared Function MakeApp(ByVal prtNo As String) As String
+    Friend Shared Function NewApp(ByVal prtNo As String) As String
         Dim root As String = Path.Combine(Path.GetTempPath(), "b" & Guid.NewGuid.ToString("N").Substring(0, 8))
         For Each d As String In {"bin", "conf/C1", "mdb", "wk"}
             Directory.CreateDirectory(Path.Combine(root, d))
@@ -227,5 +228,26 @@ Public Class ITBPTests
         Finally
             listener.Close()
         End Try
+    End Sub
+End Class
+
+' IT1 の一時配置を作り、テストの後で消す
+Public MustInherit Class IT1AppTest
+    Implements IDisposable
+    Private ReadOnly roots As New List(Of String)
+
+    Protected Function MakeApp(ByVal prtNo As String) As String
+        Dim root As String = ITBPTests.NewApp(prtNo)
+        roots.Add(root)
+        Return root
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each root As String In roots
+            Try
+                Directory.Delete(root, True)
+            Catch ex As IOException
+            End Try
+        Next
     End Sub
 End Class

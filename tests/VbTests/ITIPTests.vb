@@ -4,6 +4,7 @@ Imports Xunit
 ' 022_ITIP: 仕入計上データの受信と取込(スケジューラの TIYFMT: ClsITI012.BiginDownload の後 ClsITI013.ImportData)。
 ' ClsITB011 が全銀TCP(Z_TCP.EXE の代わり)で受け、基本レコード長ごとの行にしたファイルを、レイアウトの設定で取り込む。
 Public Class ITIPTests
+    Inherits IT1AppTest
 
     ' ジョブのスレッドで出るメッセージボックスを閉じて、その文を集める(WinForms のタイマーはモーダルの間も動く)
     Private Shared Function DismissMessages(ByVal seen As List(Of String)) As Windows.Forms.Timer
@@ -88,7 +89,7 @@ Public Class ITIPTests
 
     <Fact>
     Public Sub ImportWritesThePurchaseRecords()
-        Dim root As String = ITBPTests.MakeApp("3")
+        Dim root As String = MakeApp("3")
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"),
             vbLf & "CREATE TABLE IF NOT EXISTS ITMTRI (TRI_SYA_CD TEXT, TRI_TRI_CD TEXT, TRI_TRI_NM TEXT, TRI_DEL_F INTEGER);" & vbLf)
         Dim k As Func(Of String, String, String, String, String) =
@@ -187,7 +188,7 @@ Public Class ITIPTests
 
     <Fact>
     Public Sub SlipDetailShowsThePurchaseLines()
-        Dim root As String = ITBPTests.MakeApp("3")
+        Dim root As String = MakeApp("3")
         ' 022 が結ぶ ITTDSM の行番号・支払区分(他の課題の ITTDSM に無ければ足す)
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
             "CREATE TABLE IF NOT EXISTS ITTDSM (DSM_SYA_CD TEXT NOT NULL, DSM_TRI_CD TEXT NOT NULL, DSM_BST_CD TEXT, DSM_SEI_CD TEXT, DSM_MSE_CD TEXT, DSM_NOU_DT INTEGER, DSM_DEN_NO TEXT, DSM_REN_NO INTEGER);" & vbLf &
@@ -199,9 +200,71 @@ Public Class ITIPTests
                      ITBPTests.RunInApp(root, AddressOf JobSlipDetail).Split(CChar(vbLf)))
     End Sub
 
+    ' 連携データ作成(ClsITI031): 書式 CSV と保存先を指定して実行すると、仕入計上の明細を設定のレイアウトで書く
+    Private Shared Sub JobExport()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            With s.p_ITZ09D
+                .BeginTrans()
+                .Execute("INSERT INTO ITTKSH (KSH_SYA_CD,KSH_BST_CD,KSH_MSE_CD,KSH_SEI_CD,KSH_TRI_CD,KSH_NOU_DT,KSH_DEN_NO,KSH_REN_NO,KSH_DAT_KBN,KSH_SIM_DT,KSH_DEL_F,KSH_ADD_DT)" &
+                         " VALUES ('C1','B001','M1','S001','V1',261201,'DEN00001','0','71',261231,0,'2026/12/10 09:00:00')")
+                For Each ln As String() In {New String() {"01", "4901234567890", "10", "1200"}, New String() {"02", "4901234567891", "3", "360"}}
+                    .Execute("INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DAT_KBN,KSM_JAN_CD,KSM_SU,KSM_NSK_GAK,KSM_DEL_F)" &
+                             " VALUES ('C1','B001','M1','S001','V1',261201,'DEN00001','0','" & ln(0) & "','71','" & ln(1) & "'," & ln(2) & "," & ln(3) & ",0)")
+                Next
+                .CommitTrans()
+            End With
+            Using frm As New ITIP.ClsITI031(s, New ITIP.ClsITI099)
+                frm.Show()
+                CType(frm.Controls.Find("rdoCSV", True)(0), RadioButton).Checked = True
+                frm.Controls.Find("txtpath", True)(0).Text = CStr(AppDomain.CurrentDomain.GetData("file"))
+                CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+                frm.Close()
+            End Using
+            out.AddRange(File.ReadAllLines(CStr(AppDomain.CurrentDomain.GetData("file")), Text.Encoding.GetEncoding("Shift_JIS")))
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheLinkDataAsCsv()
+        Dim root As String = MakeApp("3")
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ClsITI031.xml"), ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI031", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連携"))
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CIYFMT.xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        Dim cols()() As String = {({"KSH_DEN_NO", "X"}), ({"KSM_GYO_NO", "X"}), ({"KSM_JAN_CD", "X"}), ({"KSM_SU", "9"}), ({"KSM_NSK_GAK", "9"})}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CIYRLDM.xml"), rows.ToArray)
+        ' 明細 1 行が 1 行: レコード識別子、伝票番号、行番号、JAN、数量、金額
+        Assert.Equal({"""DM"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
+                     ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
+    End Sub
+
     <Fact>
     Public Sub DownloadReceivesAndSplitsIntoRecords()
-        Dim root As String = ITBPTests.MakeApp("3")
+        Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
         ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
