@@ -195,6 +195,10 @@ Partial Public Class ClsITI013
         LPstrSQLSSMUpd = txtSQL
     End Function
     '---------------------------------------------------------------------------------------------------
+    ' 引数 1 つの形(.2 .3 .9 が使う): 値が文字列なら引用符で囲み、数値はそのまま
+    Private Function LPstrEditSQL(ByRef objCol As Object) As String
+        Return LPstrEditSQL(objCol, TypeOf objCol Is String)
+    End Function
     Private Function LPstrEditSQL(ByRef objCol As Object, _
                               ByVal blnString As Boolean, _
                               Optional ByVal blnReplace As Boolean = False, _

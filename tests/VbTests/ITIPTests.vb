@@ -1,0 +1,278 @@
+Imports System.IO
+Imports Xunit
+
+' 022_ITIP: 仕入計上データの受信と取込(スケジューラの TIYFMT: ClsITI012.BiginDownload の後 ClsITI013.ImportData)。
+' ClsITB011 が全銀TCP(Z_TCP.EXE の代わり)で受け、基本レコード長ごとの行にしたファイルを、レイアウトの設定で取り込む。
+Public Class ITIPTests
+    Inherits IT1AppTest
+
+    ' ジョブのスレッドで出るメッセージボックスを閉じて、その文を集める(WinForms のタイマーはモーダルの間も動く)
+    Private Shared Function DismissMessages(ByVal seen As List(Of String)) As Windows.Forms.Timer
+        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If f.GetType().Name = "MessageBoxForm" Then
+                                        Dim fld As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                        seen.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                        f.DialogResult = DialogResult.OK
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    Private Shared Sub JobDownload()
+        Dim out As String
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            Dim d As New ITIP.ClsITI012(s, New ITIP.ClsITI099)
+            d.strFileID = "TIYFMT"
+            out = d.BiginDownload() & "|" & Path.GetFileName(d.strOutfileName.Replace("\", "/")) & "|" & d.lngCMHNO & "|" &
+                  File.ReadAllText(d.strOutfileName, Text.Encoding.GetEncoding("Shift_JIS")).Replace(vbCrLf, "/")
+        Catch ex As Exception
+            out = "ERR " & ex.ToString
+        End Try
+        AppDomain.CurrentDomain.SetData("result", out)
+    End Sub
+
+    ' スケジューラの TIYFMT の後半(029 clsBatchProc と同じ呼び方): 行にしたファイルを ClsITI013.ImportData で取り込む
+    Private Shared Sub JobImport()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        ' 日付の検査(IsDate)は日本語 Windows の書式(yy/MM/dd)で
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            s.p_ITZ09E.GetConfFile("ITIP")
+            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T00001', '取引先', 0)")
+            Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099)
+            imp.p_strFileID = "TIYFMT"
+            imp.p_strFormat = "FIXED"
+            imp.p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))
+            imp.p_intCMHNO = 7
+            out.Add(imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError)
+            With s.p_ITZ09D
+                .OpenReader(.p_oleRdr, "SELECT KSH_SYA_CD, KSH_TRI_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_CMH_NO, KSH_DEL_F FROM ITTKSH")
+                While .p_oleRdr.Read()
+                    out.Add(String.Join("/", .GetString(.p_oleRdr, 0), .GetString(.p_oleRdr, 1), .GetString(.p_oleRdr, 2), .GetString(.p_oleRdr, 3), .GetString(.p_oleRdr, 4), .GetString(.p_oleRdr, 5)))
+                End While
+                .OpenReader(.p_oleRdr, "SELECT KSM_GYO_NO, KSM_SHO_CD, KSM_SU, KSM_NSK_GAK FROM ITTKSM ORDER BY KSM_GYO_NO")
+                While .p_oleRdr.Read()
+                    out.Add(String.Join("/", .GetString(.p_oleRdr, 0), .GetString(.p_oleRdr, 1), .GetDouble(.p_oleRdr, 2), .GetDouble(.p_oleRdr, 3)))
+                End While
+                .OpenReader(.p_oleRdr, "SELECT SSM_GYO_NO, SSM_SIR_SU, SSM_SNS_GAK FROM ITTSSM ORDER BY SSM_GYO_NO")
+                While .p_oleRdr.Read()
+                    out.Add("SSM " & String.Join("/", .GetString(.p_oleRdr, 0), .GetDouble(.p_oleRdr, 1), .GetDouble(.p_oleRdr, 2)))
+                End While
+                .OpenReader(.p_oleRdr, "SELECT SSH_DEN_NO, SSH_CMH_NO FROM ITTSSH")
+                While .p_oleRdr.Read()
+                    out.Add("SSH " & .GetString(.p_oleRdr, 0) & "/" & .GetString(.p_oleRdr, 1))
+                End While
+                .p_oleRdr.Close()
+            End With
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        out.AddRange(seen)
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub ImportWritesThePurchaseRecords()
+        Dim root As String = MakeApp("3")
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"),
+            vbLf & "CREATE TABLE IF NOT EXISTS ITMTRI (TRI_SYA_CD TEXT, TRI_TRI_CD TEXT, TRI_TRI_NM TEXT, TRI_DEL_F INTEGER);" & vbLf)
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITIP.xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "MAXROWS", "KEY2", "", "KEY3", "", "VALUE", "100"))
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            Dim used As Boolean = (r = "DH" Or r = "DM")
+            recs.Add(k("RECORD", r, "USAGE", If(used, "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(used, r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYFMT.xml"), recs.ToArray)
+        ' 伝票ヘッダ / 明細のレイアウト(ClsITZ09H): 列ごとに名前・開始位置・長さ・型・取り込む列
+        Dim lay = Function(cols()() As String) As String()
+                      Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "R"), k("RECORD", "LENGTH", "", "60"),
+                                                            k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+                      For i As Integer = 0 To cols.Length - 1
+                          Dim n As String = (i + 1).ToString("00")
+                          rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(1)))
+                          rows.Add(k("COL", n, "LENGTH", cols(i)(2))) : rows.Add(k("COL", n, "DATATYPE", cols(i)(3)))
+                          rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+                      Next
+                      Return rows.ToArray
+                  End Function
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYRLDH.xml"), lay({
+            ({"KSH_BST_CD", "3", "4", "X"}), ({"KSH_TRI_CD", "7", "6", "X"}), ({"KSH_SEI_CD", "13", "4", "X"}), ({"KSH_NOU_DT", "17", "6", "9"}),
+            ({"KSH_DEN_NO", "23", "8", "X"}), ({"KSH_DAT_KBN", "31", "2", "X"}), ({"KSH_NNS_CD", "33", "4", "X"}), ({"KSH_NGK_GOU", "37", "4", "9"}),
+            ({"KSH_NOS_NM", "41", "10", "X"}), ({"KSH_TEI_KBN", "51", "1", "X"})}))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYRLDM.xml"), lay({
+            ({"KSM_GYO_NO", "3", "2", "X"}), ({"KSM_SHO_CD", "5", "13", "X"}), ({"KSM_SU", "18", "5", "9"}), ({"KSM_NSK_GAK", "23", "8", "9"}),
+            ({"KSM_JTN_SU", "31", "5", "9"}), ({"KSM_DAT_KBN", "36", "2", "X"})}))
+        Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
+        File.WriteAllText(data,
+            "DHB001T00001S001261201DEN0000171N0011200NOUNYU    0         " & vbCrLf &
+            "DM01490123456789000010000012000001071                       " & vbCrLf &
+            "DM02490123456789100002000000000000271                       " & vbCrLf)
+
+        ' 伝票 1 件(明細 2 行)が仕入計上(ITTKSH/KSM、通信管理番号 7)に入り、仕入(ITTSSH/SSM)にも無かったので入る
+        Assert.Equal({"True|True|False", "C1/T00001/261201/DEN00001/7/0", "1/4901234567890/10/1200", "2/4901234567891/2/0",
+                      "SSM 1/10/1200", "SSM 2/2/0", "SSH DEN00001/7", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITBPTests.RunInApp(root, AddressOf JobImport, data).Split(CChar(vbLf)))
+    End Sub
+
+    ' 仕入計上明細画面(ClsITI022): 021 の一覧の 1 伝票の行を受け、仕入(ITTSSH/SSM)の明細を行ごとに出す
+    Private Shared Sub JobSlipDetail()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            Dim key As String = "'C1','B001','M1','S001','T00001',20261201,'DEN00001','0'"
+            With s.p_ITZ09D
+                .BeginTrans()
+                .Execute("INSERT INTO ITTSSH (SSH_SYA_CD,SSH_BST_CD,SSH_MSE_CD,SSH_SEI_CD,SSH_TRI_CD,SSH_NOU_DT,SSH_DEN_NO,SSH_REN_NO,SSH_DEL_F," &
+                         "SSH_SSI_NM,SSH_SNS_NM,SSH_SSE_NM,SSH_NOS_NM,SSH_SNS_CD,SSH_NOS_CD,SSH_HSI_CD,SSH_SSI_CD,SSH_SSI_DT,SSH_STO_KBN,SSH_SKI_CD," &
+                         "SSH_SND_KBN,SSH_NDN_KBN,SSH_SMSG,SSH_SNS_MSG,SSH_SHT_DT,SSH_HAT_DT,SSH_TCY_DT,SSH_SJU_DT,SSH_NGK_GOU,SSH_SNG_GOU," &
+                         "SSH_FIL_CHR1,SSH_SKD_NO,SSH_STE_KBN,SSH_SHO_KBN,SSH_JYO_KBN,SSH_SHU_DT) VALUES (" & key & ",0," &
+                         "'会員','納品先','請求先','納入先','SNS1','NOS1','HSI1','SSI1',20261205,'1','SKI1','1','0','','',20261130,20261128,20261202," &
+                         "20261203,1560,1560,'','SKD1','0','0','0',20261204)")
+                For Each ln As String() In {New String() {"01", "4901234567890", "ｼｮｳﾋﾝA", "10", "1200"}, New String() {"02", "4901234567891", "ｼｮｳﾋﾝB", "3", "360"}}
+                    .Execute("INSERT INTO ITTSSM (SSM_SYA_CD,SSM_BST_CD,SSM_MSE_CD,SSM_SEI_CD,SSM_TRI_CD,SSM_NOU_DT,SSM_DEN_NO,SSM_REN_NO,SSM_GYO_NO,SSM_DEL_F," &
+                             "SSM_SJA_CD,SSM_JAN_CD,SSM_SSH_CD,SSM_SHO_CD,SSM_SSH_KANA,SSM_SHO_KANA,SSM_SHT_IRI,SSM_IRISU,SSM_STN_KBN,SSM_HTN_KBN,SSM_HTN_SU," &
+                             "SSM_STN_SU,SSM_SU,SSM_SIR_SU,SSM_GEN_GAK,SSM_SNS_GAK,SSM_SZI_KBN,SSM_SZI_RIT,SSM_SNS_GEN,SSM_GEN_TAN,SSM_SSI_SIT,SSM_SSI_DT," &
+                             "SSM_SNO_CD,SSM_SNO_NM,SSM_HTK_KBN) VALUES (" & key & ",'" & ln(0) & "',0,'" & ln(1) & "','" & ln(1) & "','S" & ln(0) & "','S" & ln(0) &
+                             "','" & ln(2) & "','" & ln(2) & "',1,1,'1','1'," & ln(3) & "," & ln(3) & "," & ln(3) & "," & ln(3) & "," & ln(4) & "," & ln(4) &
+                             ",'1',10,120,120,30,20261205,'N1','納品済','0')")
+                    .Execute("INSERT INTO ITTDSM (DSM_SYA_CD,DSM_BST_CD,DSM_MSE_CD,DSM_SEI_CD,DSM_TRI_CD,DSM_NOU_DT,DSM_DEN_NO,DSM_REN_NO,DSM_GYO_NO,DSM_SHI_KBN) VALUES (" &
+                             key & ",'" & ln(0) & "','0')")
+                Next
+                .CommitTrans()
+            End With
+            Dim dt As New DataTable
+            For Each c As String In {"SSH_SYA_CD", "SSH_BST_CD", "SSH_MSE_CD", "SSH_SEI_CD", "SSH_TRI_CD", "SSH_NOU_DT", "SSH_DEN_NO", "SSH_REN_NO"}
+                dt.Columns.Add(c)
+            Next
+            Dim dr As DataRow = dt.Rows.Add("C1", "B001", "M1", "S001", "T00001", "20261201", "DEN00001", "0")
+            Using frm As New ITIP.ClsITI022(s, New ITIP.ClsITI099, dr)
+                frm.Show()
+                For Each n As String In {"txtDenpyoNO", "txtKaiinJigyoCD", "txtSiteiNouhinbi", "txtJANCD1", "txtShoNM1", "lblSSuryo1", "lblSGenka1",
+                                         "txtJANCD2", "lblSSuryo2", "txtJANCD3"}
+                    out.Add(n & "=" & frm.Controls.Find(n, True)(0).Text)
+                Next
+                frm.Close()
+            End Using
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        out.AddRange(seen)
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub SlipDetailShowsThePurchaseLines()
+        Dim root As String = MakeApp("3")
+        ' 022 が結ぶ ITTDSM の行番号・支払区分(他の課題の ITTDSM に無ければ足す)
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "CREATE TABLE IF NOT EXISTS ITTDSM (DSM_SYA_CD TEXT NOT NULL, DSM_TRI_CD TEXT NOT NULL, DSM_BST_CD TEXT, DSM_SEI_CD TEXT, DSM_MSE_CD TEXT, DSM_NOU_DT INTEGER, DSM_DEN_NO TEXT, DSM_REN_NO INTEGER);" & vbLf &
+            "ALTER TABLE ITTDSM ADD COLUMN DSM_GYO_NO TEXT;" & vbLf & "ALTER TABLE ITTDSM ADD COLUMN DSM_SHI_KBN TEXT;" & vbLf)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ClsITI022.xml"),
+                       ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI022", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連絡"))
+        Assert.Equal({"txtDenpyoNO=DEN00001", "txtKaiinJigyoCD=S001", "txtSiteiNouhinbi=20261201", "txtJANCD1=4901234567890", "txtShoNM1=ｼｮｳﾋﾝA",
+                      "lblSSuryo1=10", "lblSGenka1=1,200", "txtJANCD2=4901234567891", "lblSSuryo2=3", "txtJANCD3="},
+                     ITBPTests.RunInApp(root, AddressOf JobSlipDetail).Split(CChar(vbLf)))
+    End Sub
+
+    ' 連携データ作成(ClsITI031): 書式 CSV と保存先を指定して実行すると、仕入計上の明細を設定のレイアウトで書く
+    Private Shared Sub JobExport()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            With s.p_ITZ09D
+                .BeginTrans()
+                .Execute("INSERT INTO ITTKSH (KSH_SYA_CD,KSH_BST_CD,KSH_MSE_CD,KSH_SEI_CD,KSH_TRI_CD,KSH_NOU_DT,KSH_DEN_NO,KSH_REN_NO,KSH_DAT_KBN,KSH_SIM_DT,KSH_DEL_F,KSH_ADD_DT)" &
+                         " VALUES ('C1','B001','M1','S001','V1',261201,'DEN00001','0','71',261231,0,'2026/12/10 09:00:00')")
+                For Each ln As String() In {New String() {"01", "4901234567890", "10", "1200"}, New String() {"02", "4901234567891", "3", "360"}}
+                    .Execute("INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DAT_KBN,KSM_JAN_CD,KSM_SU,KSM_NSK_GAK,KSM_DEL_F)" &
+                             " VALUES ('C1','B001','M1','S001','V1',261201,'DEN00001','0','" & ln(0) & "','71','" & ln(1) & "'," & ln(2) & "," & ln(3) & ",0)")
+                Next
+                .CommitTrans()
+            End With
+            Using frm As New ITIP.ClsITI031(s, New ITIP.ClsITI099)
+                frm.Show()
+                CType(frm.Controls.Find("rdoCSV", True)(0), RadioButton).Checked = True
+                frm.Controls.Find("txtpath", True)(0).Text = CStr(AppDomain.CurrentDomain.GetData("file"))
+                CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+                frm.Close()
+            End Using
+            out.AddRange(File.ReadAllLines(CStr(AppDomain.CurrentDomain.GetData("file")), Text.Encoding.GetEncoding("Shift_JIS")))
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheLinkDataAsCsv()
+        Dim root As String = MakeApp("3")
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ClsITI031.xml"), ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI031", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連携"))
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CIYFMT.xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        Dim cols()() As String = {({"KSH_DEN_NO", "X"}), ({"KSM_GYO_NO", "X"}), ({"KSM_JAN_CD", "X"}), ({"KSM_SU", "9"}), ({"KSM_NSK_GAK", "9"})}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CIYRLDM.xml"), rows.ToArray)
+        ' 明細 1 行が 1 行: レコード識別子、伝票番号、行番号、JAN、数量、金額
+        Assert.Equal({"""DM"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
+                     ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
+    End Sub
+
+    <Fact>
+    Public Sub DownloadReceivesAndSplitsIntoRecords()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYFMT.xml"),
+                       ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", "FILE", "KEY2", "BASELEN", "KEY3", "", "VALUE", "8"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), "D1仕入01D2仕入02T1", Text.Encoding.GetEncoding("Shift_JIS"))
+
+        Assert.Equal("True|TIYRCV.dt1|1|D1仕入01/D2仕入02/T1/", ITBPTests.RunInApp(root, AddressOf JobDownload))
+    End Sub
+End Class
