@@ -71,6 +71,11 @@ Public Class clsThreadDisplay
         End Try
     End Sub
 
+    Private Sub HideDisp()
+        DispFrm.Enabled = False
+        DispFrm.Hide()
+    End Sub
+
     ' --------------------------------------------------------------------------------
     ' 機能：表示を消す
     ' 機能：表示ダイアログは、別スレッドで表示されているため、
@@ -78,9 +83,9 @@ Public Class clsThreadDisplay
     ' --------------------------------------------------------------------------------
     Public Sub DisplayEndProc()
 
-        If IsNothing(DispFrm) = False Then
-            DispFrm.Enabled = False
-            DispFrm.Hide()
+        If IsNothing(DispFrm) = False AndAlso DispFrm.IsHandleCreated Then
+            ' フォームは表示スレッドのもの: 隠すのもそのスレッドで (別スレッドからの Hide は Mono で止まる)
+            DispFrm.Invoke(New MethodInvoker(AddressOf HideDisp))
         End If
 
         If (IsNothing(Disp_Thread) = True) Then

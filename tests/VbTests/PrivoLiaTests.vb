@@ -89,4 +89,13 @@ Public Class PrivoLiaTests
         Assert.False(File.Exists(outFile & ".tmp"))
     End Sub
 
+    <Fact>
+    Public Sub BusyDialogShowsOnItsThreadAndEnds()
+        Dim disp As New clsThreadDisplay
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        disp.DisplayStartProc()
+        disp.DisplayEndProc()
+        Assert.True(sw.Elapsed.TotalSeconds < 20)
+    End Sub
+
 End Class
