@@ -1249,7 +1249,7 @@ Partial Class frmMapSetInStruct
     Me.cboCR.PressSearchMode = WeldeVio.IT2EXCcmbBox.CAUGHT_STATE.MATCH_ON_FIRST
     Me.cboCR.Size = New System.Drawing.Size(72, 23)
     Me.cboCR.SplitChr = ":"
-    Me.cboCR.SplitMode = WeldeVio.IT2EXCcmbBox.SPLIT_MODE.NON_SPLIT
+    Me.cboCR.SplitMode = 0
     Me.cboCR.TabIndex = 2
     Me.cboCR.TextMode = WeldeVio.IT2EXCcmbBox.INPUT_MODE.TEXT
     Me.cboCR.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
