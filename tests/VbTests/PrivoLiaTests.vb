@@ -98,4 +98,57 @@ Public Class PrivoLiaTests
         Assert.True(sw.Elapsed.TotalSeconds < 20)
     End Sub
 
+    Private Shared Function InColumn(ByVal no As String, ByVal name As String, ByVal attr As Integer, ByVal maxLen As Integer, ByVal dbCol As String,
+                                     Optional ByVal textType As String = "", Optional ByVal must As Integer = 0) As String
+        Return "<INPUT_COLUMN><INPUT_TYPE>0</INPUT_TYPE><CSV_NO>" & no & "</CSV_NO><ITEM_NAME>" & name & "</ITEM_NAME><ITEM_ATTRIBUTE>" & attr &
+               "</ITEM_ATTRIBUTE><ITEM_MAX_LENGTH>" & maxLen & "</ITEM_MAX_LENGTH><ITEM_MUST>" & must & "</ITEM_MUST><USER_USED>1</USER_USED><USER_NO_SET>0</USER_NO_SET>" &
+               "<INPUT_DB_COLUMN>" & dbCol & "</INPUT_DB_COLUMN><INPUT_DB_RELATION>0</INPUT_DB_RELATION><UPDATE_FLG>1</UPDATE_FLG><TEXT_TYPE>" & textType & "</TEXT_TYPE></INPUT_COLUMN>"
+    End Function
+
+    ' 取込の属性チェック: 数値 (半角・桁数)、日付 (YYYYMMDD)、文字 (文字数、全角のみ / 半角のみ)
+    <Fact>
+    Public Sub ImportAttributeCheckRejectsBadNumbersDatesAndText()
+        Dim dir As String = NewDir()
+        Dim def As String = Path.Combine(dir, "IN_DEF.xml")
+        File.WriteAllText(def, "<INPUT_DEFINE><CSV_INFO><CSV_LENGTH>5</CSV_LENGTH></CSV_INFO>" &
+            InColumn("001", "数量", 1, 5, "QTY") & InColumn("002", "納品日", 9, 8, "DLV") & InColumn("003", "コード", 0, 4, "CD", "1") &
+            InColumn("004", "品名", 0, 5, "NM", "0") & InColumn("005", "備考", 0, 6, "RM") & "</INPUT_DEFINE>")
+        Dim ixml As New clsInputXml(def)
+        Assert.True(ixml.initInputXml())
+        Dim items() As DataRow = Nothing
+        Assert.True(ixml.getColumnDataRowArray(items, 99))
+        Dim proc As New clsV7InputProc(New IT2ShareInfo.clsShareInfo)
+
+        Dim check = Function(line As String) As String
+                        Dim errs As New ArrayList
+                        If proc.AttributeCheck(ixml, items, line.Split(","c), 3, errs, 1) Then Return ""
+                        Return CStr(errs(0))
+                    End Function
+
+        Assert.Equal("", check("12.5,20240229,AB12,商品,ｶﾅ備考"))
+        Assert.Equal("", check(",0,,,"))
+        Assert.Contains("数値以外", check("1O,20240101,A,品,"))
+        Assert.NotEqual("", check("１２,20240101,A,品,"))
+        Assert.Contains("最大入力桁数", check("1234.56,20240101,A,品,"))
+        Assert.Contains("3行目", check("1234.56,20240101,A,品,"))
+        Assert.Contains("[YYYYMMDD]形式ではありません", check("1,2024011,A,品,"))
+        Assert.Contains("[YYYYMMDD]形式ではありません", check("1,20240230,A,品,"))
+        Assert.Contains("全角文字（または全角スペース）", check("1,20240101,Ａ1,品,"))
+        Assert.Contains("半角文字（または半角スペース）", check("1,20240101,A,品A,"))
+        Assert.Contains("最大入力文字数", check("1,20240101,A,品,1234567"))
+    End Sub
+
+    ' Shift_JIS のバイト単位の切り出し・詰め (固定長の読み書きが使う)
+    <Fact>
+    Public Sub ByteHelpersCountShiftJisBytes()
+        Dim cmf As New clsCommonFunc
+        Assert.Equal(7, cmf.LenB("ｱ商品Ａ"))
+        Assert.Equal("商品", cmf.MidB("ｱ商品Ａ", 2, 4))
+        Assert.Equal("ｱ商", cmf.LeftB("ｱ商品Ａ", 3))
+        Assert.Equal("品Ａ", cmf.RightB("ｱ商品Ａ", 4))
+        Assert.Equal("商品  ", cmf.RPadB("商品", 6))
+        Assert.Equal("商品", cmf.RPadB("商品Ａ", 4))
+        Assert.Equal("D商品 X", cmf.ByteInsert("D     X", "商品", 1))
+    End Sub
+
 End Class
