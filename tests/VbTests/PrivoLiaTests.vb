@@ -102,7 +102,7 @@ Public Class PrivoLiaTests
                                      Optional ByVal textType As String = "", Optional ByVal must As Integer = 0) As String
         Return "<INPUT_COLUMN><INPUT_TYPE>0</INPUT_TYPE><CSV_NO>" & no & "</CSV_NO><ITEM_NAME>" & name & "</ITEM_NAME><ITEM_ATTRIBUTE>" & attr &
                "</ITEM_ATTRIBUTE><ITEM_MAX_LENGTH>" & maxLen & "</ITEM_MAX_LENGTH><ITEM_MUST>" & must & "</ITEM_MUST><USER_USED>1</USER_USED><USER_NO_SET>0</USER_NO_SET>" &
-               "<INPUT_DB_COLUMN>" & dbCol & "</INPUT_DB_COLUMN><INPUT_DB_RELATION>0</INPUT_DB_RELATION><UPDATE_FLG>1</UPDATE_FLG><TEXT_TYPE>" & textType & "</TEXT_TYPE></INPUT_COLUMN>"
+               "<INPUT_DB_COLUMN>" & dbCol & "</INPUT_DB_COLUMN><INPUT_DB_RELATION>0</INPUT_DB_RELATION><UPDATE_FLG>TRUE</UPDATE_FLG><TEXT_TYPE>" & textType & "</TEXT_TYPE><ITEM_LIMIT_KEY></ITEM_LIMIT_KEY><FIXED_VALUE></FIXED_VALUE></INPUT_COLUMN>"
     End Function
 
     ' 取込の属性チェック: 数値 (半角・桁数)、日付 (YYYYMMDD)、文字 (文字数、全角のみ / 半角のみ)
@@ -149,6 +149,153 @@ Public Class PrivoLiaTests
         Assert.Equal("商品  ", cmf.RPadB("商品", 6))
         Assert.Equal("商品", cmf.RPadB("商品Ａ", 4))
         Assert.Equal("D商品 X", cmf.ByteInsert("D     X", "商品", 1))
+    End Sub
+
+    ' リポジトリの app/mdb (履歴 DB のスキーマ)
+    Private Shared Function AppMdbDir() As String
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d.FullName, "app", "mdb", "IT2history.sql"))
+            d = d.Parent
+        End While
+        Return Path.Combine(d.FullName, "app", "mdb")
+    End Function
+
+    ' 取込の環境: チェーンの XML フォルダ (sysconf、入出力定義、取込定義) と DB (ITEM.mdb の ITEM_LIST、履歴)
+    Private Shared Function ImportEnv(ByVal dir As String) As IT2ShareInfo.clsShareInfo
+        Dim xmlDir As String = Path.Combine(dir, "xml")
+        Dim mdbDir As String = Path.Combine(dir, "mdb")
+        Directory.CreateDirectory(xmlDir)
+        Directory.CreateDirectory(mdbDir)
+        File.Copy(Path.Combine(AppMdbDir(), "IT2history.sql"), Path.Combine(mdbDir, "IT2history.sql"))
+        File.WriteAllText(Path.Combine(mdbDir, "ITEM.sql"),
+            "CREATE TABLE ITEM_LIST (" & vbLf & "IL_SEQ TEXT(16) PRIMARY KEY," & vbLf & "IL_CHAIN_CD TEXT(13)," & vbLf & "IL_USER_CD TEXT(10)," & vbLf &
+            "IL_ITEM_CD TEXT(8)," & vbLf & "IL_QTY INTEGER," & vbLf & "IL_DLV_DATE TEXT(8)," & vbLf & "IL_NAME TEXT(20)," & vbLf & "IL_ADD_DATE DATETIME" & vbLf & ");")
+        File.WriteAllText(Path.Combine(xmlDir, "sysconf.xml"),
+            "<SYSCONF><DB_CONTROL><DB_KEY>I</DB_KEY><MDB_FILE>ITEM.mdb</MDB_FILE></DB_CONTROL>" &
+            "<DB_DEFAULT_WHERE><TABLE_KEY>ITEM_LIST</TABLE_KEY><CHAIN_COLUMN>IL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>IL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
+            "<DB_ENGINE><ENGINE_NAME>ITEM</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE></SYSCONF>")
+        File.WriteAllText(Path.Combine(xmlDir, "SQL_ITEM.xml"),
+            "<SQL_DEFINE><SQL><SQL_ID>ITEM_LIST</SQL_ID><TABLE_NAME>ITEM_LIST</TABLE_NAME><SELECT>*</SELECT></SQL></SQL_DEFINE>")
+        File.WriteAllText(Path.Combine(xmlDir, "FILE_INOUT.xml"),
+            "<FILE_INOUT><IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>1</IN_OUT>" &
+            "<DATA_DEF_FILE>IN_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>1</PROC_NO></IN_OUT_DEFINE></FILE_INOUT>")
+        File.WriteAllText(Path.Combine(xmlDir, "IN_ITM_DEF.xml"),
+            "<INPUT_DEFINE><TABLE_INFO><TABLE_NAME>ITEM_LIST</TABLE_NAME><KEY_COLUMN>IL_SEQ</KEY_COLUMN><USE_DB_ENGINE>ITEM</USE_DB_ENGINE>" &
+            "<PARENT_SEQNO_COL>IL_SEQ</PARENT_SEQNO_COL><TABLE_TYPE>0</TABLE_TYPE></TABLE_INFO>" &
+            "<PROC_INFO><PROC_TYPE>0</PROC_TYPE><COMMIT_TYPE>0</COMMIT_TYPE></PROC_INFO>" &
+            "<CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>4</CSV_LENGTH></CSV_INFO>" &
+            InColumn("001", "商品コード", 0, 8, "IL_ITEM_CD", "1", 1) & InColumn("002", "数量", 1, 5, "IL_QTY") &
+            InColumn("003", "納品日", 9, 8, "IL_DLV_DATE") & InColumn("004", "品名", 0, 20, "IL_NAME") &
+            "<DB_SEARCH><SEARCH_DB_COLUMN>IL_ITEM_CD</SEARCH_DB_COLUMN></DB_SEARCH>" &
+            "<PARENT_TABLE_ADD_DATE><ADD_DATE_COL>IL_ADD_DATE</ADD_DATE_COL></PARENT_TABLE_ADD_DATE>" &
+            FIX_LAYOUT.Replace("<CSV_NO>003</CSV_NO><COLUMN_START>002</COLUMN_START>", "<CSV_NO>004</CSV_NO><COLUMN_START>002</COLUMN_START>") &
+            "</INPUT_DEFINE>")
+        Dim info As New IT2ShareInfo.clsShareInfo
+        info.CHAIN_CODE = CHAIN
+        info.CHAIN_NAME = "テストチェーン"
+        info.USER_CODE = "0001"
+        info.USER_NAME = "テスト"
+        info.DIR_CHAIN_XML = xmlDir
+        info.DIR_MDB = mdbDir
+        info.DIR_WK = dir
+        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(xmlDir, "sysconf.xml"))
+        info.DBECTL.setMDBPath(mdbDir)
+        info.DBECTL.setSQLPath(xmlDir)
+        Assert.True(info.DBECTL.setEngine())
+        Assert.True(info.setHistoryDBOpen())
+        Return info
+    End Function
+
+    Private Shared Function ItemRows(ByVal info As IT2ShareInfo.clsShareInfo) As DataTable
+        Dim ds As New DataSet
+        Assert.True(info.DBECTL.getEngine("ITEM").getDataDataSet(ds, "ITEM_LIST", "SELECT * FROM ITEM_LIST ORDER BY IL_ITEM_CD"))
+        Return ds.Tables(0)
+    End Function
+
+    <Fact>
+    Public Sub ImportCsvByMappingIntoTheTable()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim csv As String = Path.Combine(dir, "item.csv")
+        File.WriteAllText(csv, """A001"",12,20240105,""商品Ａ""" & vbCrLf & """B002"",3,0,""ﾊﾝｶｸ""" & vbCrLf, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.True(main.DataInputFile("ITM", 1, csv), main.ErrMsg)
+        Dim rows As DataTable = ItemRows(info)
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Equal("商品Ａ", rows.Rows(0)("IL_NAME"))
+        Assert.Equal(12, CInt(rows.Rows(0)("IL_QTY")))
+        Assert.Equal(CHAIN, rows.Rows(1)("IL_CHAIN_CD"))
+        Assert.False(IsDBNull(rows.Rows(0)("IL_ADD_DATE")))
+    End Sub
+
+    <Fact>
+    Public Sub ImportFixedLengthByMappingIntoTheTable()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim fix As String = Path.Combine(dir, "item.fix")
+        ' B: 商品コード、D: 品名 10 バイト + 数量 5 バイト (小数 1 桁)
+        File.WriteAllText(fix, "BA001               " & vbCrLf & "D商品Ａ    00120    " & vbCrLf &
+                               "BB002               " & vbCrLf & "Dﾊﾝｶｸ      00030    " & vbCrLf, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.True(main.DataInputFile("ITM", 2, fix), main.ErrMsg)
+        Dim rows As DataTable = ItemRows(info)
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Equal("A001", rows.Rows(0)("IL_ITEM_CD"))
+        Assert.Equal("商品Ａ", rows.Rows(0)("IL_NAME"))
+        Assert.Equal(12, CInt(rows.Rows(0)("IL_QTY")))
+        Assert.Equal("ﾊﾝｶｸ", rows.Rows(1)("IL_NAME"))
+        Assert.Equal(3, CInt(rows.Rows(1)("IL_QTY")))
+    End Sub
+
+    ' 不正な行があれば行番号付きのエラーを返し、一行も格納しない
+    <Fact>
+    Public Sub ImportReportsBadRowsAndStoresNothing()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim csv As String = Path.Combine(dir, "item.csv")
+        File.WriteAllText(csv, """A001"",12,20240105,""商品Ａ""" & vbCrLf & """B002"",X3,0,""ﾊﾝｶｸ""" & vbCrLf, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.False(main.DataInputFile("ITM", 1, csv))
+        Assert.Contains("2行目", main.ErrMsg)
+        Assert.Contains("数値以外", main.ErrMsg)
+        Assert.Equal(0, ItemRows(info).Rows.Count)
+
+        ' 必須項目の空欄、項目数の不足
+        File.WriteAllText(csv, """"",12,20240105,""商品Ａ""" & vbCrLf, SJIS)
+        main = New clsV7InputProcMain(info)
+        Assert.False(main.DataInputFile("ITM", 1, csv))
+        Assert.Equal(0, ItemRows(info).Rows.Count)
+        File.WriteAllText(csv, """A001"",12,20240105" & vbCrLf, SJIS)
+        main = New clsV7InputProcMain(info)
+        Assert.False(main.DataInputFile("ITM", 1, csv))
+        Assert.Contains("項目数が足りません", main.ErrMsg)
+    End Sub
+
+    ' 検索項目 (商品コード) が同じ行: 処理区分 0 は重複エラーで全体を戻す、2 は置き換える
+    <Fact>
+    Public Sub ImportDuplicatesFollowTheProcType()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim csv As String = Path.Combine(dir, "item.csv")
+        File.WriteAllText(csv, """A001"",12,20240105,""商品Ａ""" & vbCrLf, SJIS)
+        Assert.True(New clsV7InputProcMain(info).DataInputFile("ITM", 1, csv))
+
+        File.WriteAllText(csv, """A001"",7,20240106,""商品Ｂ""" & vbCrLf, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.False(main.DataInputFile("ITM", 1, csv))
+        Assert.Contains("1行目のデータは既に存在しています", main.ErrMsg)
+        Dim rows As DataTable = ItemRows(info)
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal(12, CInt(rows.Rows(0)("IL_QTY")))
+
+        Dim usr As String = Path.Combine(info.DIR_CHAIN_XML, "IN_ITM_USR.xml")
+        File.WriteAllText(usr, File.ReadAllText(usr).Replace("<PROC_TYPE>0</PROC_TYPE>", "<PROC_TYPE>2</PROC_TYPE>"))
+        main = New clsV7InputProcMain(info)
+        Assert.True(main.DataInputFile("ITM", 1, csv), main.ErrMsg)
+        rows = ItemRows(info)
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal(7, CInt(rows.Rows(0)("IL_QTY")))
+        Assert.Equal("商品Ｂ", rows.Rows(0)("IL_NAME"))
     End Sub
 
 End Class
