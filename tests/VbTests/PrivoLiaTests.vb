@@ -173,12 +173,18 @@ Public Class PrivoLiaTests
         File.WriteAllText(Path.Combine(xmlDir, "sysconf.xml"),
             "<SYSCONF><DB_CONTROL><DB_KEY>I</DB_KEY><MDB_FILE>ITEM.mdb</MDB_FILE></DB_CONTROL>" &
             "<DB_DEFAULT_WHERE><TABLE_KEY>ITEM_LIST</TABLE_KEY><CHAIN_COLUMN>IL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>IL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
-            "<DB_ENGINE><ENGINE_NAME>ITEM</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE></SYSCONF>")
+            "<DB_ENGINE><ENGINE_NAME>ITEM</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE>" &
+            "<DB_ENGINE><ENGINE_NAME>HISTORY</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE></SYSCONF>")
         File.WriteAllText(Path.Combine(xmlDir, "SQL_ITEM.xml"),
-            "<SQL_DEFINE><SQL><SQL_ID>ITEM_LIST</SQL_ID><TABLE_NAME>ITEM_LIST</TABLE_NAME><SELECT>*</SELECT></SQL></SQL_DEFINE>")
+            "<SQL_DEFINE><SQL><SQL_ID>ITEM_LIST</SQL_ID><TABLE_NAME>ITEM_LIST</TABLE_NAME><SELECT>*</SELECT><ORDER_BY>IL_ITEM_CD</ORDER_BY></SQL></SQL_DEFINE>")
         File.WriteAllText(Path.Combine(xmlDir, "FILE_INOUT.xml"),
             "<FILE_INOUT><IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>1</IN_OUT>" &
-            "<DATA_DEF_FILE>IN_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>1</PROC_NO></IN_OUT_DEFINE></FILE_INOUT>")
+            "<DATA_DEF_FILE>IN_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>1</PROC_NO></IN_OUT_DEFINE>" &
+            "<IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>2</IN_OUT>" &
+            "<DATA_DEF_FILE>OUT_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>OUT_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>OUT_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>2</PROC_NO></IN_OUT_DEFINE></FILE_INOUT>")
+        File.WriteAllText(Path.Combine(xmlDir, "OUT_ITM_DEF.xml"),
+            "<OUTPUT_DEFINE><CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>3</CSV_LENGTH></CSV_INFO>" &
+            OutColumn("001", "商品コード", 0, "IL_ITEM_CD") & OutColumn("002", "数量", 1, "IL_QTY") & OutColumn("003", "品名", 0, "IL_NAME") & "</OUTPUT_DEFINE>")
         File.WriteAllText(Path.Combine(xmlDir, "IN_ITM_DEF.xml"),
             "<INPUT_DEFINE><TABLE_INFO><TABLE_NAME>ITEM_LIST</TABLE_NAME><KEY_COLUMN>IL_SEQ</KEY_COLUMN><USE_DB_ENGINE>ITEM</USE_DB_ENGINE>" &
             "<PARENT_SEQNO_COL>IL_SEQ</PARENT_SEQNO_COL><TABLE_TYPE>0</TABLE_TYPE></TABLE_INFO>" &
@@ -198,6 +204,7 @@ Public Class PrivoLiaTests
         info.DIR_CHAIN_XML = xmlDir
         info.DIR_MDB = mdbDir
         info.DIR_WK = dir
+        info.DIR_XML = dir & Path.DirectorySeparatorChar
         info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(xmlDir, "sysconf.xml"))
         info.DBECTL.setMDBPath(mdbDir)
         info.DBECTL.setSQLPath(xmlDir)
@@ -296,6 +303,32 @@ Public Class PrivoLiaTests
         Assert.Equal(1, rows.Rows.Count)
         Assert.Equal(7, CInt(rows.Rows(0)("IL_QTY")))
         Assert.Equal("商品Ｂ", rows.Rows(0)("IL_NAME"))
+    End Sub
+
+    ' スケジューラ (048) の出力: 画面定義の出力エンジン・SQL で、受信日以降のデータを出力定義どおりに書く
+    <Fact>
+    Public Sub ScheduledExportWritesTheTableByOutputMapping()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim csv As String = Path.Combine(dir, "item.csv")
+        File.WriteAllText(csv, """B002"",3,0,""ﾊﾝｶｸ""" & vbCrLf & """A001"",12,20240105,""商品Ａ""" & vbCrLf, SJIS)
+        Assert.True(New clsV7InputProcMain(info).DataInputFile("ITM", 1, csv))
+        File.WriteAllText(Path.Combine(dir, "SCHEDULE_OUTPUT.xml"),
+            "<SCHEDULE_OUTPUT><SCHEDULE><DATA_ID>ITM</DATA_ID><DISP>DISP_ITM_OUT</DISP><RECVDATE>IL_ADD_DATE</RECVDATE></SCHEDULE></SCHEDULE_OUTPUT>")
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_ITM_OUT.xml"),
+            "<DISP><TITLE><TITLE_NAME>商品データ出力</TITLE_NAME></TITLE><DBCONTROL><USE_ENGINE>ITEM</USE_ENGINE></DBCONTROL>" &
+            "<EXTRA><EXTRANAME>ENGINE_NAME</EXTRANAME><EXTRAVALUE>ITEM</EXTRAVALUE></EXTRA>" &
+            "<EXTRA><EXTRANAME>DATA_OUT_SQL_ID</EXTRANAME><EXTRAVALUE>ITEM_LIST</EXTRAVALUE></EXTRA>" &
+            "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>ITEM_LIST</EXTRAVALUE></EXTRA></DISP>")
+        Dim outFile As String = Path.Combine(dir, "ITM.txt")
+        Using frm As New FrmV7OutputBase(info)
+            Assert.True(frm.SetScheduler("ITM", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
+            frm.rdoCsv.Checked = True
+            Dim ok As Boolean
+            frm.OutPutProc(ok)
+            Assert.True(ok)
+        End Using
+        Assert.Equal(New String() {"""A001"",12,""商品Ａ""", """B002"",3,""ﾊﾝｶｸ"""}, File.ReadAllLines(outFile, SJIS))
     End Sub
 
 End Class
