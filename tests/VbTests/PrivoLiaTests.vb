@@ -331,4 +331,62 @@ Public Class PrivoLiaTests
         Assert.Equal(New String() {"""A001"",12,""商品Ａ""", """B002"",3,""ﾊﾝｶｸ"""}, File.ReadAllLines(outFile, SJIS))
     End Sub
 
+    ' 画面のメッセージボックスに「はい」「OK」で答える (画面の道をテストで通すため)
+    Private NotInheritable Class MsgBoxAnswer
+        Implements IDisposable
+        Private WithEvents tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        Public ReadOnly Titles As New List(Of String)
+        Public Sub New()
+            tm.Start()
+        End Sub
+        Private Sub tm_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tm.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.GetType.Name <> "MessageBoxForm" Then Continue For
+                For Each b As Button In f.Controls.OfType(Of Button)()
+                    If b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK OrElse b.Text = "OK" OrElse b.Text = "Yes" OrElse b.Text.StartsWith("はい") Then
+                        Titles.Add(f.Text)
+                        b.PerformClick()
+                        Exit For
+                    End If
+                Next
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tm.Stop()
+            tm.Dispose()
+        End Sub
+    End Class
+
+    ' 038 の設定画面から開く CSV 取込レイアウト画面: 項目を外して保存すると利用者定義が書き換わる
+    <Fact>
+    Public Sub CsvImportMappingScreenSavesTheUserDefinition()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_mapV7SetCSV.xml"), "<DISP><TITLE><TITLE_NAME>CSVレイアウト設定</TITLE_NAME></TITLE></DISP>")
+        Using ans As New MsgBoxAnswer, frm As New FrmV7MapSetCSVIn(info, "ITM")
+            frm.Show()
+            Application.DoEvents()
+            Dim used As TreeView = CType(frm.Controls.Find("TreeView1", True)(0), TreeView)
+            Assert.Equal(New String() {"商品コード", "数量", "納品日", "品名"}, used.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+            used.SelectedNode = used.Nodes(2)
+            CType(frm.Controls.Find("btnToR", True)(0), Button).PerformClick()
+            Dim bar As ToolBar = CType(frm.Controls.Find("ToolBar2", True)(0), ToolBar)
+            Dim save As ToolBarButton = bar.Buttons.Cast(Of ToolBarButton).First(Function(b) CStr(b.Tag) = "REC")
+            GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(save)})
+            Application.DoEvents()
+            Assert.Equal(2, ans.Titles.Count)
+            frm.Close()
+        End Using
+        Dim usr As New clsInputXml(Path.Combine(dir, "xml", "IN_ITM_USR.xml"))
+        Assert.True(usr.initInputXml())
+        Assert.Equal(3, usr.getCsvInfoLength())
+        Dim dr As DataRow = Nothing
+        usr.getColumnDataRow(dr, 4)
+        Assert.Equal("納品日", usr.getItemName(dr))
+        Assert.Equal(0, usr.getUserUsed(dr))
+        usr.getColumnDataRow(dr, 3)
+        Assert.Equal("品名", usr.getItemName(dr))
+        Assert.Equal(1, usr.getUserUsed(dr))
+    End Sub
+
 End Class
