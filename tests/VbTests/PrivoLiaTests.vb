@@ -169,10 +169,15 @@ Public Class PrivoLiaTests
         File.Copy(Path.Combine(AppMdbDir(), "IT2history.sql"), Path.Combine(mdbDir, "IT2history.sql"))
         File.WriteAllText(Path.Combine(mdbDir, "ITEM.sql"),
             "CREATE TABLE ITEM_LIST (" & vbLf & "IL_SEQ TEXT(16) PRIMARY KEY," & vbLf & "IL_CHAIN_CD TEXT(13)," & vbLf & "IL_USER_CD TEXT(10)," & vbLf &
-            "IL_ITEM_CD TEXT(8)," & vbLf & "IL_QTY INTEGER," & vbLf & "IL_DLV_DATE TEXT(8)," & vbLf & "IL_NAME TEXT(20)," & vbLf & "IL_ADD_DATE DATETIME" & vbLf & ");")
+            "IL_ITEM_CD TEXT(8)," & vbLf & "IL_QTY INTEGER," & vbLf & "IL_DLV_DATE TEXT(8)," & vbLf & "IL_NAME TEXT(20)," & vbLf & "IL_ADD_DATE DATETIME" & vbLf & ");" & vbLf &
+            "CREATE TABLE PRICETAG_BASIS (" & vbLf & "PTB_INDEX TEXT(21) PRIMARY KEY," & vbLf & "PTB_CHAIN_CD TEXT(13)," & vbLf & "PTB_USER_CD TEXT(10)," & vbLf &
+            "PTB_ITEM_NAME TEXT(20)," & vbLf & "PTB_PRICE INTEGER," & vbLf & "PTB_RECV_DATE DATETIME" & vbLf & ");" & vbLf &
+            "CREATE TABLE PRICETAG_LOOP (" & vbLf & "PTL_INDEX TEXT(21)," & vbLf & "PTL_LOOP_NO INTEGER," & vbLf & "PTL_LOOP_TYPE TEXT(1)," & vbLf &
+            "PTL_BARCODE_NO TEXT(20)," & vbLf & "PTL_BARCODE_INFO TEXT(20)," & vbLf & "PTL_PRINT_NO TEXT(20)," & vbLf & "PTL_PRINT_INFO TEXT(20)" & vbLf & ");")
         File.WriteAllText(Path.Combine(xmlDir, "sysconf.xml"),
             "<SYSCONF><DB_CONTROL><DB_KEY>I</DB_KEY><MDB_FILE>ITEM.mdb</MDB_FILE></DB_CONTROL>" &
             "<DB_DEFAULT_WHERE><TABLE_KEY>ITEM_LIST</TABLE_KEY><CHAIN_COLUMN>IL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>IL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
+            "<DB_DEFAULT_WHERE><TABLE_KEY>PRICETAG_BASIS</TABLE_KEY><CHAIN_COLUMN>PTB_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>PTB_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
             "<DB_ENGINE><ENGINE_NAME>ITEM</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE>" &
             "<DB_ENGINE><ENGINE_NAME>HISTORY</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE></SYSCONF>")
         File.WriteAllText(Path.Combine(xmlDir, "SQL_ITEM.xml"),
@@ -181,7 +186,9 @@ Public Class PrivoLiaTests
             "<FILE_INOUT><IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>1</IN_OUT>" &
             "<DATA_DEF_FILE>IN_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>1</PROC_NO></IN_OUT_DEFINE>" &
             "<IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>2</IN_OUT>" &
-            "<DATA_DEF_FILE>OUT_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>OUT_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>OUT_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>2</PROC_NO></IN_OUT_DEFINE></FILE_INOUT>")
+            "<DATA_DEF_FILE>OUT_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>OUT_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>OUT_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>2</PROC_NO></IN_OUT_DEFINE>" &
+            "<IN_OUT_DEFINE><DATA_ID>PTB</DATA_ID><DATA_NAME>値札</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>2</IN_OUT>" &
+            "<DATA_DEF_FILE>OUT_PTB_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>OUT_PTB_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>OUT_PTB_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>3</PROC_NO></IN_OUT_DEFINE></FILE_INOUT>")
         File.WriteAllText(Path.Combine(xmlDir, "OUT_ITM_DEF.xml"),
             "<OUTPUT_DEFINE><CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>3</CSV_LENGTH></CSV_INFO>" &
             OutColumn("001", "商品コード", 0, "IL_ITEM_CD") & OutColumn("002", "数量", 1, "IL_QTY") & OutColumn("003", "品名", 0, "IL_NAME") & "</OUTPUT_DEFINE>")
@@ -321,12 +328,13 @@ Public Class PrivoLiaTests
             "<EXTRA><EXTRANAME>DATA_OUT_SQL_ID</EXTRANAME><EXTRAVALUE>ITEM_LIST</EXTRAVALUE></EXTRA>" &
             "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>ITEM_LIST</EXTRAVALUE></EXTRA></DISP>")
         Dim outFile As String = Path.Combine(dir, "ITM.txt")
-        Using frm As New FrmV7OutputBase(info)
+        Using ans As New MsgBoxAnswer, frm As New FrmV7OutputBase(info)
             Assert.True(frm.SetScheduler("ITM", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
             frm.rdoCsv.Checked = True
             Dim ok As Boolean
             frm.OutPutProc(ok)
             Assert.True(ok)
+            Assert.Empty(ans.Titles)
         End Using
         Assert.Equal(New String() {"""A001"",12,""商品Ａ""", """B002"",3,""ﾊﾝｶｸ"""}, File.ReadAllLines(outFile, SJIS))
     End Sub
@@ -387,6 +395,54 @@ Public Class PrivoLiaTests
         usr.getColumnDataRow(dr, 3)
         Assert.Equal("品名", usr.getItemName(dr))
         Assert.Equal(1, usr.getUserUsed(dr))
+    End Sub
+
+    ' 値札の出力: 基本と繰返し (バーコード・印字) を一行にまとめ、繰返し回数まで空欄で埋める
+    <Fact>
+    Public Sub PriceTagExportJoinsTheLoopRowsIntoOneLine()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("ITEM")
+        Assert.True(eng.engineStart(True))
+        Dim today As String = Now.ToString("yyyy/MM/dd HH:mm:ss")
+        For Each sql As String In {
+            "INSERT INTO PRICETAG_BASIS VALUES ('P1','" & CHAIN & "','0001','商品１',100,'" & today & "')",
+            "INSERT INTO PRICETAG_BASIS VALUES ('P2','" & CHAIN & "','0001','商品２',200,'" & today & "')",
+            "INSERT INTO PRICETAG_BASIS VALUES ('P3','" & CHAIN & "','0002','他の利用者',300,'" & today & "')",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P1',1,'0','4901','JAN1',NULL,NULL)",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P1',2,'0','4902','JAN2',NULL,NULL)",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P1',3,'0','4909','JAN9',NULL,NULL)",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P1',4,'1',NULL,NULL,'PR1','印字1')",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P2',1,'0','4903','JAN3',NULL,NULL)",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P3',1,'0','4904','JAN4',NULL,NULL)"}
+            Assert.Equal(0, eng.executeSQL(sql))
+        Next
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "OUT_PTB_DEF.xml"),
+            "<OUTPUT_DEFINE><CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>8</CSV_LENGTH></CSV_INFO>" &
+            OutColumn("001", "品名", 0, "PTB_ITEM_NAME") & OutColumn("002", "売価", 1, "PTB_PRICE") &
+            OutColumn("003", "バーコード1", 0, "BN01") & OutColumn("004", "バーコード情報1", 0, "BI01") &
+            OutColumn("005", "バーコード2", 0, "BN02") & OutColumn("006", "バーコード情報2", 0, "BI02") &
+            OutColumn("007", "印字1", 0, "PN01") & OutColumn("008", "印字情報1", 0, "PI01") &
+            "<LOOP_INFO><BARCODE_LOOP>2</BARCODE_LOOP><PRINT_LOOP>1</PRINT_LOOP></LOOP_INFO></OUTPUT_DEFINE>")
+        File.WriteAllText(Path.Combine(dir, "SCHEDULE_OUTPUT.xml"),
+            "<SCHEDULE_OUTPUT><SCHEDULE><DATA_ID>PTB</DATA_ID><DISP>DISP_PTB_OUT</DISP><RECVDATE>PTB_RECV_DATE</RECVDATE></SCHEDULE></SCHEDULE_OUTPUT>")
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_PTB_OUT.xml"),
+            "<DISP><TITLE><TITLE_NAME>値札データ出力</TITLE_NAME></TITLE><DBCONTROL><USE_ENGINE>ITEM</USE_ENGINE></DBCONTROL>" &
+            "<EXTRA><EXTRANAME>ENGINE_NAME</EXTRANAME><EXTRAVALUE>ITEM</EXTRAVALUE></EXTRA>" &
+            "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>PRICETAG_BASIS</EXTRAVALUE></EXTRA></DISP>")
+        Dim outFile As String = Path.Combine(dir, "PTB.txt")
+        Using ans As New MsgBoxAnswer, frm As New FrmV7OutputBase(info)
+            Assert.True(frm.SetScheduler("PTB", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
+            frm.rdoCsv.Checked = True
+            Dim ok As Boolean
+            frm.OutPutProc(ok)
+            Assert.True(ok)
+            ' P1 のバーコードは 3 件で繰返し 2 回を超える
+            Assert.Equal(New String() {"値札データ出力"}, ans.Titles.ToArray)
+        End Using
+        Assert.Equal(New String() {"""商品１"",100,""4901"",""JAN1"",""4902"",""JAN2"",""PR1"",""印字1""",
+                                   """商品２"",200,""4903"",""JAN3"","""","""","""","""""},
+                     File.ReadAllLines(outFile, SJIS))
     End Sub
 
 End Class
