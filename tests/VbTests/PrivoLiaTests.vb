@@ -4,6 +4,14 @@ Imports Xunit
 Imports PrivoLia
 
 Public Class PrivoLiaTests
+    Implements IDisposable
+
+    ' 失敗した道がメッセージボックスを出しても止まらないよう、どのテストでも答える
+    Private ReadOnly answer As New MsgBoxAnswer
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        answer.Dispose()
+    End Sub
 
     Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding("Shift_JIS")
     Private Const CHAIN As String = "4900000000001"
@@ -185,6 +193,8 @@ Public Class PrivoLiaTests
         File.WriteAllText(Path.Combine(xmlDir, "FILE_INOUT.xml"),
             "<FILE_INOUT><IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>1</IN_OUT>" &
             "<DATA_DEF_FILE>IN_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>1</PROC_NO></IN_OUT_DEFINE>" &
+            "<IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>0</PROC_TYPE><IN_OUT>1</IN_OUT>" &
+            "<DATA_DEF_FILE>IN_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>4</PROC_NO></IN_OUT_DEFINE>" &
             "<IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>2</IN_OUT>" &
             "<DATA_DEF_FILE>OUT_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>OUT_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>OUT_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>2</PROC_NO></IN_OUT_DEFINE>" &
             "<IN_OUT_DEFINE><DATA_ID>PTB</DATA_ID><DATA_NAME>値札</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>2</IN_OUT>" &
@@ -328,13 +338,13 @@ Public Class PrivoLiaTests
             "<EXTRA><EXTRANAME>DATA_OUT_SQL_ID</EXTRANAME><EXTRAVALUE>ITEM_LIST</EXTRAVALUE></EXTRA>" &
             "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>ITEM_LIST</EXTRAVALUE></EXTRA></DISP>")
         Dim outFile As String = Path.Combine(dir, "ITM.txt")
-        Using ans As New MsgBoxAnswer, frm As New FrmV7OutputBase(info)
+        Using frm As New FrmV7OutputBase(info)
             Assert.True(frm.SetScheduler("ITM", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
             frm.rdoCsv.Checked = True
             Dim ok As Boolean
             frm.OutPutProc(ok)
             Assert.True(ok)
-            Assert.Empty(ans.Titles)
+            Assert.Empty(answer.Titles)
         End Using
         Assert.Equal(New String() {"""A001"",12,""商品Ａ""", """B002"",3,""ﾊﾝｶｸ"""}, File.ReadAllLines(outFile, SJIS))
     End Sub
@@ -371,7 +381,7 @@ Public Class PrivoLiaTests
         Dim dir As String = NewDir()
         Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
         File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_mapV7SetCSV.xml"), "<DISP><TITLE><TITLE_NAME>CSVレイアウト設定</TITLE_NAME></TITLE></DISP>")
-        Using ans As New MsgBoxAnswer, frm As New FrmV7MapSetCSVIn(info, "ITM")
+        Using frm As New FrmV7MapSetCSVIn(info, "ITM")
             frm.Show()
             Application.DoEvents()
             Dim used As TreeView = CType(frm.Controls.Find("TreeView1", True)(0), TreeView)
@@ -382,7 +392,7 @@ Public Class PrivoLiaTests
             Dim save As ToolBarButton = bar.Buttons.Cast(Of ToolBarButton).First(Function(b) CStr(b.Tag) = "REC")
             GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(save)})
             Application.DoEvents()
-            Assert.Equal(2, ans.Titles.Count)
+            Assert.Equal(2, answer.Titles.Count)
             frm.Close()
         End Using
         Dim usr As New clsInputXml(Path.Combine(dir, "xml", "IN_ITM_USR.xml"))
@@ -431,18 +441,36 @@ Public Class PrivoLiaTests
             "<EXTRA><EXTRANAME>ENGINE_NAME</EXTRANAME><EXTRAVALUE>ITEM</EXTRAVALUE></EXTRA>" &
             "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>PRICETAG_BASIS</EXTRAVALUE></EXTRA></DISP>")
         Dim outFile As String = Path.Combine(dir, "PTB.txt")
-        Using ans As New MsgBoxAnswer, frm As New FrmV7OutputBase(info)
+        Using frm As New FrmV7OutputBase(info)
             Assert.True(frm.SetScheduler("PTB", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
             frm.rdoCsv.Checked = True
             Dim ok As Boolean
             frm.OutPutProc(ok)
             Assert.True(ok)
             ' P1 のバーコードは 3 件で繰返し 2 回を超える
-            Assert.Equal(New String() {"値札データ出力"}, ans.Titles.ToArray)
+            Assert.Equal(New String() {"値札データ出力"}, answer.Titles.ToArray)
         End Using
         Assert.Equal(New String() {"""商品１"",100,""4901"",""JAN1"",""4902"",""JAN2"",""PR1"",""印字1""",
                                    """商品２"",200,""4903"",""JAN3"","""","""","""","""""},
                      File.ReadAllLines(outFile, SJIS))
+    End Sub
+
+    ' 020 の受信: 受信ファイル名の先頭 3 文字がデータ ID、初期定義で取り込む
+    <Fact>
+    Public Sub ReceivedFileIsImportedByItsDataId()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim recv As String = Path.Combine(dir, "ITM20240105120000.txt")
+        File.WriteAllText(recv, """A001"",12,20240105,""商品Ａ""" & vbCrLf & """B002"",3,0,""ﾊﾝｶｸ""" & vbCrLf, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.True(main.DataInputOnline(recv), main.ErrMsg)
+        Assert.Equal(2, ItemRows(info).Rows.Count)
+
+        File.WriteAllText(recv, """C003"",1,2024010,""日付不正""" & vbCrLf, SJIS)
+        main = New clsV7InputProcMain(info)
+        Assert.False(main.DataInputOnline(recv))
+        Assert.Contains("受信データ", main.ErrMsg)
+        Assert.Equal(2, ItemRows(info).Rows.Count)
     End Sub
 
 End Class
