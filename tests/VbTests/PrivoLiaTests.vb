@@ -473,4 +473,38 @@ Public Class PrivoLiaTests
         Assert.Equal(2, ItemRows(info).Rows.Count)
     End Sub
 
+    ' 出力レイアウト画面で項目を外して保存すると、以後の CSV 出力はその項目を書かない
+    <Fact>
+    Public Sub CsvExportMappingScreenSavesAndTheExportFollows()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_mapV7SetCSV.xml"), "<DISP><TITLE><TITLE_NAME>CSVレイアウト設定</TITLE_NAME></TITLE></DISP>")
+        Using frm As New FrmV7MapSetCSVOut(info, "ITM")
+            frm.Show()
+            Application.DoEvents()
+            Dim used As TreeView = CType(frm.Controls.Find("TreeView1", True)(0), TreeView)
+            Assert.Equal(New String() {"商品コード", "数量", "品名"}, used.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+            used.SelectedNode = used.Nodes(1)
+            CType(frm.Controls.Find("btnToR", True)(0), Button).PerformClick()
+            Dim bar As ToolBar = CType(frm.Controls.Find("ToolBar2", True)(0), ToolBar)
+            Dim save As ToolBarButton = bar.Buttons.Cast(Of ToolBarButton).First(Function(b) CStr(b.Tag) = "REC")
+            GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(save)})
+            Application.DoEvents()
+            Assert.Equal(2, answer.Titles.Count)
+            frm.Close()
+        End Using
+        Dim dt As New DataTable("ITEM_LIST")
+        dt.Columns.Add("IL_ITEM_CD")
+        dt.Columns.Add("IL_QTY", GetType(Integer))
+        dt.Columns.Add("IL_NAME")
+        dt.Rows.Add("A001", 12, "商品Ａ")
+        Dim ds As New DataSet
+        ds.Tables.Add(dt)
+        Dim proc As New clsOutputProc(CHAIN, "0001", info.DIR_CHAIN_XML)
+        Assert.True(proc.initOutputProc("ITM", 1, 1))
+        Dim outFile As String = Path.Combine(dir, "ITM.csv")
+        Assert.True(proc.OutputDS2CSV(ds, outFile))
+        Assert.Equal(New String() {"""A001"",""商品Ａ"""}, File.ReadAllLines(outFile, SJIS))
+    End Sub
+
 End Class
