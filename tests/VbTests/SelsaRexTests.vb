@@ -63,6 +63,123 @@ Public Class SelsaRexTests
         Assert.Equal("", rows(1)("BIN"))
     End Sub
 
+    ' 受注DB(ORDERSHIP)と帳票 R3 の定義を作り、それを使う共有情報を返す
+    Private Function orderInfo() As clsShareInfo
+        write("SYSCONF.xml", "<SYSCONF><REPORT><REPORT_ID>R3</REPORT_ID><REPORT_SET_FILE>R3_DEF.xml</REPORT_SET_FILE></REPORT>" &
+              "<DB_CONTROL><DB_KEY>O</DB_KEY><MDB_FILE>ORDERSHIP.mdb</MDB_FILE></DB_CONTROL>" &
+              "<DB_DEFAULT_WHERE><TABLE_KEY>ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>OL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>OL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
+              "<DB_ENGINE><ENGINE_NAME>ORDERSHIP</ENGINE_NAME><DB_KEY>O</DB_KEY><SQL_FILE_NAME>SQL_ORDERSHIP.xml</SQL_FILE_NAME></DB_ENGINE></SYSCONF>")
+        write("SQL_ORDERSHIP.xml", "<SQL_DEFINE><SQL><SQL_ID>ORDER_PRINT</SQL_ID><TABLE_NAME>ORDER_LIST</TABLE_NAME>" &
+              "<SELECT>OL_TRADE_NUMBER</SELECT><ORDER_BY>OL_TRADE_NUMBER</ORDER_BY></SQL>" &
+              "<SQL><SQL_ID>ORDER_PRINTED</SQL_ID><TABLE_NAME>ORDER_LIST</TABLE_NAME></SQL></SQL_DEFINE>")
+        write("ORDERSHIP.sql", "CREATE TABLE ORDER_LIST (OL_CHAIN_CD TEXT(13), OL_USER_CD TEXT(13), OL_TRADE_NUMBER TEXT(10), OL_PRINT_DATE DATETIME);")
+        write("R3_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>R3.xsd</XSD_FILE><RPT_FILE>R3.rpt</RPT_FILE><GN_SET_FILE>GN.xml</GN_SET_FILE>" &
+              "<SELECT_DB_ENGINE>ORDERSHIP</SELECT_DB_ENGINE><SELECT_SQL_ID>ORDER_PRINT</SELECT_SQL_ID>" &
+              "<UPDATE_DB_ENGINE>ORDERSHIP</UPDATE_DB_ENGINE><UPDATE_SQL_ID>ORDER_PRINTED</UPDATE_SQL_ID><UPDATE_DATA_COLUMN>OL_PRINT_DATE</UPDATE_DATA_COLUMN></REPORT>" &
+              "<DATA_MAP><DB_COLUMN>OL_TRADE_NUMBER</DB_COLUMN><XSD_COLUMN>DENPYO_NO</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
+        xsd("R3", "DENPYO_NO")
+        write("R3.rpt", "R3")
+        Dim mdb As String = Path.Combine(dir, "ORDERSHIP.mdb")
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb)
+            cn.Open()
+            For Each v As String() In {New String() {"C1", "U1", "0002"}, New String() {"C1", "U1", "0001"}, New String() {"C1", "U2", "0003"}}
+                Dim cmd As OleDbCommand = cn.CreateCommand()
+                cmd.CommandText = "INSERT INTO ORDER_LIST (OL_CHAIN_CD, OL_USER_CD, OL_TRADE_NUMBER) VALUES (?, ?, ?)"
+                For Each p As String In v
+                    cmd.Parameters.AddWithValue("@p", p)
+                Next
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(root, "app", "mdb", "IT2history.sql"))
+            root = Path.GetDirectoryName(root.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        File.Copy(Path.Combine(root, "app", "mdb", "IT2history.sql"), Path.Combine(dir, "IT2history.sql"))
+        Dim info As New clsShareInfo
+        info.DIR_MDB = dir
+        info.setHistoryDBOpen()
+        info.DIR_CHAIN_XML = dir
+        info.DIR_CHAIN_XSD = dir
+        info.DIR_CHAIN_RPT = dir
+        info.CHAIN_CODE = "C1"
+        info.USER_CODE = "U1"
+        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(dir, "SYSCONF.xml"))
+        info.DBECTL.setMDBPath(dir)
+        info.DBECTL.setSQLPath(dir)
+        Assert.True(info.DBECTL.setEngine())
+        Return info
+    End Function
+
+    ' 帳票定義の取得SQLで自社・自チェーンの行だけを読み、印刷後は同じ条件の行に印刷日を入れる
+    <Fact>
+    Public Sub PrintOutProcFetchesItsRowsAndStampsThePrintDate()
+        Dim info As clsShareInfo = orderInfo()
+        Dim proc As New clsPrintOutProc(info)
+        Assert.True(proc.initPrint("R3"), proc.ERR_MSG)
+        Dim db As DataSet = Nothing
+        Assert.True(proc.getDBdata(db, True, True, New WeldeVio.IT2EXHashTable), proc.ERR_MSG)
+        Assert.True(proc.setXsdDsFromSimgleDs(db), proc.ERR_MSG)
+        Assert.Equal({"0001", "0002"}, proc.printDs.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("DENPYO_NO"))).ToArray)
+
+        Assert.True(proc.PrintUpDate(), proc.ERR_MSG)
+        Dim after As New DataSet
+        Assert.True(info.DBECTL.getEngine("ORDERSHIP").getDataDataSet(after, "ORDER_LIST",
+            "SELECT OL_TRADE_NUMBER FROM ORDER_LIST WHERE OL_PRINT_DATE IS NOT NULL ORDER BY OL_TRADE_NUMBER"))
+        Assert.Equal({"0001", "0002"}, after.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+    End Sub
+
+    ' 印刷画面(V7 / 従来): 画面定義の帳票ラジオで帳票IDと条件を選び、条件の行だけをプレビューする(F6)
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub PrintScreenPreviewsTheRowsOfItsCondition(v7 As Boolean)
+        Dim info As clsShareInfo = orderInfo()
+        info.CHAIN_BMS_SYSTEM = If(v7, 7, 5)
+        Dim hide As New Text.StringBuilder
+        For Each c As String In {"txtWhere2", "txtWhere3", "txtWhere4", "txtWhere5", "txtWhere6", "txtWhere7", "txtWhere8", "txtWhere9", "txtWhere10",
+                                 "cboWhere1", "cboWhere2", "cboWhere3", "cboWhere4", "cboWhere5", "cboWhere6", "cboWhere7", "cboWhere8", "cboWhere9", "cboWhere10"}
+            hide.Append("<OBJ_PROPERTY><OBJ_NAME>" & c & "</OBJ_NAME><OBJ_KEY>T1</OBJ_KEY><PROPERTY_NAME>Visible</PROPERTY_NAME><PROPERTY_VALUE>False</PROPERTY_VALUE></OBJ_PROPERTY>")
+        Next
+        hide.Append("<OBJ_PROPERTY><OBJ_NAME>txtWhere1</OBJ_NAME><OBJ_KEY>T1</OBJ_KEY><PROPERTY_NAME>MaxLength</PROPERTY_NAME><PROPERTY_VALUE>10</PROPERTY_VALUE></OBJ_PROPERTY>")
+        write("DISP_PRT_T.xml", "<DISP><TITLE><TITLE_NAME>受注一覧表</TITLE_NAME></TITLE>" & hide.ToString &
+              "<SINGLE_DATA_BIND><OBJ_NAME>txtWhere1</OBJ_NAME><OBJ_KEY>T1</OBJ_KEY><DB_COLUMN_NAME>OL_TRADE_NUMBER</DB_COLUMN_NAME><DB_COLUMN_TYPE>0</DB_COLUMN_TYPE></SINGLE_DATA_BIND>" &
+              "<EXTRA><EXTRANAME>rdoRpt1_ID</EXTRANAME><EXTRAVALUE>r3</EXTRAVALUE></EXTRA><EXTRA><EXTRANAME>rdoRpt1_TYPE</EXTRANAME><EXTRAVALUE>T1</EXTRAVALUE></EXTRA>" &
+              "<EXTRA><EXTRANAME>rdoRpt1_STATUS</EXTRANAME><EXTRAVALUE>OL_PRINT_DATE</EXTRAVALUE></EXTRA></DISP>")
+        Dim shown As String = Nothing
+        Dim shownType As Type = Nothing
+        Dim parentRows As Integer = -1
+        Dim closed As Boolean = within(
+            Function()
+                Using frm As Form = If(v7, CType(New FrmV7BasePrintOut(info, "DISP_PRT_T"), Form), New FrmBasePrintOut(info, "DISP_PRT_T"))
+                    Dim screen As Object = frm
+                    frm.Show()
+                    screen.InitDisplay()
+                    frm.Controls.Find("txtWhere1", True)(0).Text = "0002"
+                    Dim closer As New Timer With {.Interval = 200}
+                    AddHandler closer.Tick, Sub()
+                                                For Each f As Form In Application.OpenForms
+                                                    If TypeOf f Is CaldaLio.clsV7Print OrElse TypeOf f Is CaldaLio.clsPrint Then
+                                                        shownType = f.GetType
+                                                        shown = f.Text
+                                                        f.Close()
+                                                        Exit For
+                                                    End If
+                                                Next
+                                            End Sub
+                    closer.Start()
+                    screen.outPint(1)
+                    closer.Stop()
+                    parentRows = screen.ParentDs.Tables(0).Rows.Count
+                End Using
+                Return True
+            End Function)
+        Assert.Equal("印刷プレビュー", shown)
+        Assert.Equal(If(v7, GetType(CaldaLio.clsV7Print), GetType(CaldaLio.clsPrint)), shownType)
+        Assert.Equal(1, parentRows)
+    End Sub
+
     <Fact>
     Public Sub InitPrintRefusesAReportWhoseLayoutFileIsMissing()
         write("SYSCONF.xml", "<SYSCONF><REPORT><REPORT_ID>R2</REPORT_ID><REPORT_SET_FILE>R2_DEF.xml</REPORT_SET_FILE></REPORT></SYSCONF>")
@@ -76,6 +193,110 @@ Public Class SelsaRexTests
         Assert.False(proc.initPrint("R2"))
         Assert.Contains("R2.rpt", proc.ERR_MSG)
         Assert.False(proc.initPrint("NONE"))
+    End Sub
+
+    ' エラー時に MsgBox を出す処理は別スレッドで動かし、待ち続けないようにする
+    Private Shared Function within(Of T)(f As Func(Of T)) As T
+        Dim result As T
+        Dim err As Exception = Nothing
+        Dim th As New Threading.Thread(Sub()
+                                           Try
+                                               result = f()
+                                           Catch ex As Exception
+                                               err = ex
+                                           End Try
+                                       End Sub)
+        th.IsBackground = True
+        th.Start()
+        If Not th.Join(20000) Then
+            ' 出たままのメッセージ(Mono の MessageBoxForm は本文を msgbox_text に持つ)を失敗理由にする
+            Dim sb As New Text.StringBuilder("no answer:")
+            For Each g As Form In Application.OpenForms
+                Dim fi As Reflection.FieldInfo = g.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                sb.Append(" [" & g.Text & "] " & If(fi Is Nothing, "", CStr(fi.GetValue(g))))
+            Next
+            Assert.True(False, sb.ToString)
+        End If
+        If err IsNot Nothing Then Throw New Exception(err.Message, err)
+        Return result
+    End Function
+
+    ' TA2型伝票: 伝票キーごと、9明細ごとに1レコード。ヘッダ項目は帳票定義の対応で移す
+    <Fact>
+    Public Sub Ta2SlipSplitsASlipEveryNineLines()
+        Dim def As String = write("TA2_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>TA2.xsd</XSD_FILE></REPORT>" &
+              "<DATA_MAP><DB_COLUMN>OL_TRADE_NUMBER</DB_COLUMN><XSD_COLUMN>DENPYO_NO</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
+        Dim cols As New List(Of String) From {"DENPYO_NO"}
+        For Each c As String In {"SHO_NM_A_", "KIKAKU_A_", "COLOR_", "SIZE_", "GTIN_", "SHO_CD_A_", "IRISU_", "CASE_", "SU_", "TEI_SU_",
+                                 "GEN_TAN_", "GEN_TAN_TEI_", "GEN_GAK_", "BAI_TAN_", "BAI_GAK_"}
+            For n As Integer = 1 To 9
+                cols.Add(c & n)
+            Next
+        Next
+        Dim schema As String = xsd("TA2", cols.ToArray)
+        Dim src As New DataSet
+        Dim t As DataTable = src.Tables.Add("ORDER")
+        For Each c As String In {"OL_PAYER_CD", "OL_FINL_DELV_CD", "OL_MAJOR_CATEG", "OL_TRADETYPE_CD", "OL_SELLER_CD", "OL_TRADE_NUMBER",
+                                 "OL_ORDER_DATE", "OL_FINL_DELV_DATE", "OL_DELV_SERVICE_CD", "OD_LINE_NO", "OD_ITEM_KANA", "OD_ITEM_SPEC_KANA",
+                                 "OD_COLOR_KANA", "OD_SIZE_KANA", "OD_GTIN", "OD_ORDER_ITEM_CD", "OD_ORDER_UNIT", "OD_ORDER_UNIT_QUANT",
+                                 "OD_ORDER_QUANT", "OD_SHIP_QUANT", "OD_ORIGNL_PRICE", "OD_SHIP_ORIGNL_PRICE", "OD_AMOUNT_ORIGNL_PRICE",
+                                 "OD_SELL_PRICE", "OD_AMOUNT_SELL_PRICE"}
+            t.Columns.Add(c)
+        Next
+        For line As Integer = 1 To 10
+            t.Rows.Add("P", "F", "M", "T", "S", "000001", "20240101", "20240102", "1", line.ToString("00"), "ITEM" & line)
+        Next
+        t.Rows.Add("P", "F", "M", "T", "S", "000002", "20240101", "20240102", "1", "01", "OTHER")
+
+        Dim slip As New clsFENTATOR_TA2makeXsd(def)
+        Dim printDs As DataSet = Nothing
+        Assert.True(within(Function() slip.setXsd(src, schema, printDs)))
+        Dim rows As DataRowCollection = printDs.Tables(0).Rows
+        Assert.Equal(3, rows.Count)
+        Assert.Equal("000001", rows(0)("DENPYO_NO"))
+        Assert.Equal("ITEM9", rows(0)("SHO_NM_A_9"))
+        Assert.Equal("000001", rows(1)("DENPYO_NO"))
+        Assert.Equal("ITEM10", rows(1)("SHO_NM_A_1"))
+        Assert.Equal("000002", rows(2)("DENPYO_NO"))
+        Assert.Equal("OTHER", rows(2)("SHO_NM_A_1"))
+    End Sub
+
+    ' 納品明細書(ITF): 便ごとに納品数を合計し、各行に区分(00 / 45)+便番号+チェックデジットの ITF を描く
+    <Fact>
+    Public Sub DeliveryDetailsTotalEachShipmentAndDrawItsItf()
+        Dim def As String = write("DD_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>DD.xsd</XSD_FILE></REPORT>" &
+              "<DATA_MAP><DB_COLUMN>OL_DELV_SHIP_NUMBER</DB_COLUMN><XSD_COLUMN>OL_DELV_SHIP_NUMBER</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
+        Dim schema As String = xsd("DD", "OL_DELV_SHIP_NUMBER", "OL_DIRCT_DELV_CD", "OD_SHIP_QUANT", "TOTAL_SHIP_SUM", "GROUP_RECORD_CNT")
+        Dim ds As New DataSet
+        ds.ReadXmlSchema(schema)
+        ds.Tables(0).Columns.Add("BARCODE_IMAGE", GetType(Byte()))
+        ds.WriteXmlSchema(schema)
+        Dim src As New DataSet
+        Dim t As DataTable = src.Tables.Add("ORDER")
+        For Each c As String In {"OL_FINL_DELV_DATE", "OL_DELV_SERVICE_CD", "OL_BUYER_CD", "OL_SELLER_CD", "OL_DIRCT_DELV_CD", "OL_FINL_DELV_CD",
+                                 "OL_DELV_SHIP_NUMBER", "OD_ITEM_NAME", "OL_SUB_MAJOR_CATEG", "OD_DETAIL_CATEG", "OL_TRADE_NUMBER", "OD_LINE_NO", "OD_SHIP_QUANT"}
+            t.Columns.Add(c)
+        Next
+        t.Rows.Add("20240102", "1", "B", "S", "2222", "3333", "123456788", "X", "", "", "T9", "01", "5")
+        t.Rows.Add("20240102", "1", "B", "S", "111100", "111199", "123456789", "X", "", "", "T1", "02", "4")
+        t.Rows.Add("20240102", "1", "B", "S", "111100", "111199", "123456789", "X", "", "", "T1", "01", "3")
+
+        Dim slip As New clsTORLERENDeliveryDetailsListXSD(def)
+        Dim printDs As DataSet = Nothing
+        Assert.True(within(Function() slip.setXsd(src, schema, printDs)))
+        Dim rows As DataRowCollection = printDs.Tables(0).Rows
+        Assert.Equal(3, rows.Count)
+        Dim reader As New ZXing.BarcodeReader
+        reader.Options.PossibleFormats = New List(Of ZXing.BarcodeFormat) From {ZXing.BarcodeFormat.ITF}
+        Dim expect = {New String() {"1111", "7", "2", "001234567895"}, New String() {"1111", "7", "2", "001234567895"}, New String() {"2222", "5", "1", "451234567887"}}
+        For i As Integer = 0 To 2
+            Assert.Equal(expect(i)(0), rows(i)("OL_DIRCT_DELV_CD"))
+            Assert.Equal(expect(i)(1), rows(i)("TOTAL_SHIP_SUM"))
+            Assert.Equal(expect(i)(2), rows(i)("GROUP_RECORD_CNT"))
+            Using bmp As New Bitmap(New MemoryStream(CType(rows(i)("BARCODE_IMAGE"), Byte())))
+                Assert.Equal(expect(i)(3), reader.Decode(bmp).Text)
+            End Using
+        Next
     End Sub
 
     ' バーコード読取票: 商品コードごとに1行、その商品コードの Code39 画像を BARCODE_IMAGE に入れる
@@ -97,7 +318,7 @@ Public Class SelsaRexTests
         Dim list As New clsBarCodeList(Path.Combine(dir, "none.xml"))
         list.workDir = dir
         Dim printDs As DataSet = Nothing
-        Assert.True(list.setXsd(src, schema, printDs))
+        Assert.True(within(Function() list.setXsd(src, schema, printDs)))
         Dim rows As DataRowCollection = printDs.Tables(0).Rows
         Assert.Equal(2, rows.Count)
         Dim reader As New ZXing.BarcodeReader
