@@ -507,4 +507,18 @@ Public Class PrivoLiaTests
         Assert.Equal(New String() {"""A001"",""商品Ａ"""}, File.ReadAllLines(outFile, SJIS))
     End Sub
 
+    ' V7 でないチェーン (020 が clsInputProcMain を使う): 同じ定義で取り込む
+    <Fact>
+    Public Sub ClassicImportStoresTheFileByMapping()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim csv As String = Path.Combine(dir, "item.csv")
+        File.WriteAllText(csv, """A001"",12,20240105,""商品Ａ""" & vbCrLf & """B002"",3,0,""ﾊﾝｶｸ""" & vbCrLf, SJIS)
+        Dim main As New clsInputProcMain(info.DBECTL, CHAIN, "0001", info.DIR_CHAIN_XML, CType(info.HISTORY_OBJECT, IT2History.clsRegistHistory))
+        Assert.True(main.DataInputFile("ITM", 1, csv), main.ErrMsg)
+        Dim rows As DataTable = ItemRows(info)
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Equal("ﾊﾝｶｸ", rows.Rows(1)("IL_NAME"))
+    End Sub
+
 End Class
