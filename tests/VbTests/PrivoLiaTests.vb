@@ -181,11 +181,18 @@ Public Class PrivoLiaTests
             "CREATE TABLE PRICETAG_BASIS (" & vbLf & "PTB_INDEX TEXT(21) PRIMARY KEY," & vbLf & "PTB_CHAIN_CD TEXT(13)," & vbLf & "PTB_USER_CD TEXT(10)," & vbLf &
             "PTB_ITEM_NAME TEXT(20)," & vbLf & "PTB_PRICE INTEGER," & vbLf & "PTB_RECV_DATE DATETIME" & vbLf & ");" & vbLf &
             "CREATE TABLE PRICETAG_LOOP (" & vbLf & "PTL_INDEX TEXT(21)," & vbLf & "PTL_LOOP_NO INTEGER," & vbLf & "PTL_LOOP_TYPE TEXT(1)," & vbLf &
-            "PTL_BARCODE_NO TEXT(20)," & vbLf & "PTL_BARCODE_INFO TEXT(20)," & vbLf & "PTL_PRINT_NO TEXT(20)," & vbLf & "PTL_PRINT_INFO TEXT(20)" & vbLf & ");")
+            "PTL_BARCODE_NO TEXT(20)," & vbLf & "PTL_BARCODE_INFO TEXT(20)," & vbLf & "PTL_PRINT_NO TEXT(20)," & vbLf & "PTL_PRINT_INFO TEXT(20)" & vbLf & ");" & vbLf &
+            "CREATE TABLE ORDER_LIST (" & vbLf & "OL_SEQ TEXT(21) PRIMARY KEY," & vbLf & "OL_CHAIN_CD TEXT(13)," & vbLf & "OL_USER_CD TEXT(10)," & vbLf &
+            "OL_TRADE_NUMBER TEXT(10)," & vbLf & "OL_TRADE_NUMBER_CD TEXT(2)," & vbLf & "OL_SHOP_CD TEXT(10)," & vbLf & "OL_ADD_DATE DATETIME" & vbLf & ");" & vbLf &
+            "CREATE TABLE AUTONUMBER_MASTER (" & vbLf & "AN_CHAIN_CD TEXT(13)," & vbLf & "AN_USER_CD TEXT(10)," & vbLf &
+            "AN_NOW_NUMBER INTEGER," & vbLf & "AN_MIN_NUMBER INTEGER," & vbLf & "AN_MAX_NUMBER INTEGER" & vbLf & ");")
         File.WriteAllText(Path.Combine(xmlDir, "sysconf.xml"),
             "<SYSCONF><DB_CONTROL><DB_KEY>I</DB_KEY><MDB_FILE>ITEM.mdb</MDB_FILE></DB_CONTROL>" &
             "<DB_DEFAULT_WHERE><TABLE_KEY>ITEM_LIST</TABLE_KEY><CHAIN_COLUMN>IL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>IL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
             "<DB_DEFAULT_WHERE><TABLE_KEY>PRICETAG_BASIS</TABLE_KEY><CHAIN_COLUMN>PTB_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>PTB_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
+            "<DB_DEFAULT_WHERE><TABLE_KEY>ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>OL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>OL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
+            "<DB_DEFAULT_WHERE><TABLE_KEY>AUTONUMBER_MASTER</TABLE_KEY><CHAIN_COLUMN>AN_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>AN_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
+            "<DB_ENGINE><ENGINE_NAME>AUTONUMBER</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE>" &
             "<DB_ENGINE><ENGINE_NAME>ITEM</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE>" &
             "<DB_ENGINE><ENGINE_NAME>HISTORY</ENGINE_NAME><DB_KEY>I</DB_KEY><SQL_FILE_NAME>SQL_ITEM.xml</SQL_FILE_NAME></DB_ENGINE></SYSCONF>")
         File.WriteAllText(Path.Combine(xmlDir, "SQL_ITEM.xml"),
@@ -197,6 +204,8 @@ Public Class PrivoLiaTests
             "<DATA_DEF_FILE>IN_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>4</PROC_NO></IN_OUT_DEFINE>" &
             "<IN_OUT_DEFINE><DATA_ID>ITM</DATA_ID><DATA_NAME>商品</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>2</IN_OUT>" &
             "<DATA_DEF_FILE>OUT_ITM_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>OUT_ITM_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>OUT_ITM_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>2</PROC_NO></IN_OUT_DEFINE>" &
+            "<IN_OUT_DEFINE><DATA_ID>ORD</DATA_ID><DATA_NAME>発注</DATA_NAME><PROC_TYPE>0</PROC_TYPE><IN_OUT>1</IN_OUT>" &
+            "<DATA_DEF_FILE>IN_ORD_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>IN_ORD_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>IN_ORD_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>5</PROC_NO></IN_OUT_DEFINE>" &
             "<IN_OUT_DEFINE><DATA_ID>PTB</DATA_ID><DATA_NAME>値札</DATA_NAME><PROC_TYPE>1</PROC_TYPE><IN_OUT>2</IN_OUT>" &
             "<DATA_DEF_FILE>OUT_PTB_DEF.xml</DATA_DEF_FILE><DATA_USR_FILE>OUT_PTB_USR.xml</DATA_USR_FILE><DATA_USR_FIX_FILE>OUT_PTB_USR_FIX.xml</DATA_USR_FIX_FILE><PROC_NO>3</PROC_NO></IN_OUT_DEFINE></FILE_INOUT>")
         File.WriteAllText(Path.Combine(xmlDir, "OUT_ITM_DEF.xml"),
@@ -519,6 +528,38 @@ Public Class PrivoLiaTests
         Dim rows As DataTable = ItemRows(info)
         Assert.Equal(2, rows.Rows.Count)
         Assert.Equal("ﾊﾝｶｸ", rows.Rows(1)("IL_NAME"))
+    End Sub
+
+    ' 自動採番 (CHAIN_MODE 14003 の発注受信、伝票番号 "0"): 採番マスタの次の番号を振り、使用済みの番号は飛ばし、コミットでマスタを進める
+    <Fact>
+    Public Sub ReceivedOrdersWithTradeNumberZeroGetAutomaticNumbers()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        info.CHAIN_MODE = 14003
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "IN_ORD_DEF.xml"),
+            "<INPUT_DEFINE><TABLE_INFO><TABLE_NAME>ORDER_LIST</TABLE_NAME><KEY_COLUMN>OL_SEQ</KEY_COLUMN><USE_DB_ENGINE>ITEM</USE_DB_ENGINE>" &
+            "<PARENT_SEQNO_COL>OL_SEQ</PARENT_SEQNO_COL><TABLE_TYPE>0</TABLE_TYPE></TABLE_INFO>" &
+            "<PROC_INFO><PROC_TYPE>0</PROC_TYPE><COMMIT_TYPE>0</COMMIT_TYPE></PROC_INFO>" &
+            "<CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>2</CSV_LENGTH></CSV_INFO>" &
+            InColumn("001", "伝票番号", 0, 10, "OL_TRADE_NUMBER") & InColumn("002", "店舗", 0, 10, "OL_SHOP_CD") &
+            "<AUTO_TRADENUMBER><USED>1</USED><PARENT_COLUMN_NAME>OL_TRADE_NUMBER</PARENT_COLUMN_NAME><CHILD_COLUMN_NAME></CHILD_COLUMN_NAME><CHECK_COUNT>5</CHECK_COUNT></AUTO_TRADENUMBER>" &
+            "<AUTO_TRADENUMBER_SEARCH_COLUMN><SEARCH_COLUMN>OL_SHOP_CD</SEARCH_COLUMN></AUTO_TRADENUMBER_SEARCH_COLUMN>" &
+            "<PARENT_TABLE_ADD_DATE><ADD_DATE_COL>OL_ADD_DATE</ADD_DATE_COL></PARENT_TABLE_ADD_DATE></INPUT_DEFINE>")
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("ITEM")
+        Assert.True(eng.engineStart(True))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO AUTONUMBER_MASTER VALUES ('" & CHAIN & "','0001',100,1,999)"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO ORDER_LIST VALUES ('110000000000000000001','" & CHAIN & "','0001','102','11','S1',NULL)"))
+        Dim recv As String = Path.Combine(dir, "ORD20240105.txt")
+        File.WriteAllText(recv, """0"",""S1""" & vbCrLf & """0"",""S1""" & vbCrLf & """555"",""S2""" & vbCrLf, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.True(main.DataInputOnline(recv), main.ErrMsg)
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "ORDER_LIST", "SELECT OL_TRADE_NUMBER, OL_TRADE_NUMBER_CD FROM ORDER_LIST ORDER BY OL_TRADE_NUMBER"))
+        Assert.Equal(New String() {"101:11", "102:11", "103:11", "555:"},
+                     ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & ":" & r(1).ToString).ToArray)
+        Dim an As New DataSet
+        Assert.True(eng.getDataDataSet(an, "AUTONUMBER_MASTER", "SELECT AN_NOW_NUMBER FROM AUTONUMBER_MASTER"))
+        Assert.Equal(103, CInt(an.Tables(0).Rows(0)(0)))
     End Sub
 
 End Class
