@@ -363,15 +363,22 @@ Public Class PrivoLiaTests
         Implements IDisposable
         Private WithEvents tm As New System.Windows.Forms.Timer With {.Interval = 100}
         Public ReadOnly Titles As New List(Of String)
+        ' 閉じるだけの画面 (クラス名)
+        Public ReadOnly CloseForms As New List(Of String)
         Public Sub New()
             tm.Start()
         End Sub
         Private Sub tm_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tm.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If CloseForms.Contains(f.GetType.Name) AndAlso f.Visible Then
+                    Titles.Add(f.Text)
+                    f.Close()
+                End If
                 If f.GetType.Name <> "MessageBoxForm" Then Continue For
                 For Each b As Button In f.Controls.OfType(Of Button)()
                     If b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK OrElse b.Text = "OK" OrElse b.Text = "Yes" OrElse b.Text.StartsWith("はい") Then
-                        Titles.Add(f.Text)
+                        Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        Titles.Add(f.Text & If(fi Is Nothing, "", ":" & CStr(fi.GetValue(f))))
                         b.PerformClick()
                         Exit For
                     End If
@@ -416,6 +423,17 @@ Public Class PrivoLiaTests
         Assert.Equal(1, usr.getUserUsed(dr))
     End Sub
 
+    ' 値札の出力定義: 品名・売価とバーコード 2 回・印字 1 回の繰返し
+    Private Shared Sub WritePriceTagDefinition(ByVal xmlDir As String)
+        File.WriteAllText(Path.Combine(xmlDir, "OUT_PTB_DEF.xml"),
+            "<OUTPUT_DEFINE><CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>8</CSV_LENGTH></CSV_INFO>" &
+            OutColumn("001", "品名", 0, "PTB_ITEM_NAME") & OutColumn("002", "売価", 1, "PTB_PRICE") &
+            OutColumn("003", "バーコード1", 0, "BN01") & OutColumn("004", "バーコード情報1", 0, "BI01") &
+            OutColumn("005", "バーコード2", 0, "BN02") & OutColumn("006", "バーコード情報2", 0, "BI02") &
+            OutColumn("007", "印字1", 0, "PN01") & OutColumn("008", "印字情報1", 0, "PI01") &
+            "<LOOP_INFO><BARCODE_LOOP>2</BARCODE_LOOP><PRINT_LOOP>1</PRINT_LOOP></LOOP_INFO></OUTPUT_DEFINE>")
+    End Sub
+
     ' 値札の出力: 基本と繰返し (バーコード・印字) を一行にまとめ、繰返し回数まで空欄で埋める
     <Fact>
     Public Sub PriceTagExportJoinsTheLoopRowsIntoOneLine()
@@ -436,13 +454,7 @@ Public Class PrivoLiaTests
             "INSERT INTO PRICETAG_LOOP VALUES ('P3',1,'0','4904','JAN4',NULL,NULL)"}
             Assert.Equal(0, eng.executeSQL(sql))
         Next
-        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "OUT_PTB_DEF.xml"),
-            "<OUTPUT_DEFINE><CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>8</CSV_LENGTH></CSV_INFO>" &
-            OutColumn("001", "品名", 0, "PTB_ITEM_NAME") & OutColumn("002", "売価", 1, "PTB_PRICE") &
-            OutColumn("003", "バーコード1", 0, "BN01") & OutColumn("004", "バーコード情報1", 0, "BI01") &
-            OutColumn("005", "バーコード2", 0, "BN02") & OutColumn("006", "バーコード情報2", 0, "BI02") &
-            OutColumn("007", "印字1", 0, "PN01") & OutColumn("008", "印字情報1", 0, "PI01") &
-            "<LOOP_INFO><BARCODE_LOOP>2</BARCODE_LOOP><PRINT_LOOP>1</PRINT_LOOP></LOOP_INFO></OUTPUT_DEFINE>")
+        WritePriceTagDefinition(info.DIR_CHAIN_XML)
         File.WriteAllText(Path.Combine(dir, "SCHEDULE_OUTPUT.xml"),
             "<SCHEDULE_OUTPUT><SCHEDULE><DATA_ID>PTB</DATA_ID><DISP>DISP_PTB_OUT</DISP><RECVDATE>PTB_RECV_DATE</RECVDATE></SCHEDULE></SCHEDULE_OUTPUT>")
         File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_PTB_OUT.xml"),
@@ -457,7 +469,7 @@ Public Class PrivoLiaTests
             frm.OutPutProc(ok)
             Assert.True(ok)
             ' P1 のバーコードは 3 件で繰返し 2 回を超える
-            Assert.Equal(New String() {"値札データ出力"}, answer.Titles.ToArray)
+            Assert.Equal(New String() {"値札データ出力:繰返し回数を超えるデータが存在しました"}, answer.Titles.ToArray)
         End Using
         Assert.Equal(New String() {"""商品１"",100,""4901"",""JAN1"",""4902"",""JAN2"",""PR1"",""印字1""",
                                    """商品２"",200,""4903"",""JAN3"","""","""","""","""""},
@@ -560,6 +572,40 @@ Public Class PrivoLiaTests
         Dim an As New DataSet
         Assert.True(eng.getDataDataSet(an, "AUTONUMBER_MASTER", "SELECT AN_NOW_NUMBER FROM AUTONUMBER_MASTER"))
         Assert.Equal(103, CInt(an.Tables(0).Rows(0)(0)))
+    End Sub
+
+    ' 038 から開く値札の繰返し回数画面: 回数を変えて保存すると、利用者定義の繰返し項目が回数分だけ使用になる
+    <Fact>
+    Public Sub PriceTagRepeatScreenSavesTheLoopCounts()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        WritePriceTagDefinition(info.DIR_CHAIN_XML)
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_FrmV7PriceTagNum.xml"), "<DISP><TITLE><TITLE_NAME>値札レイアウト設定</TITLE_NAME></TITLE></DISP>")
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_mapV7SetCSV.xml"), "<DISP><TITLE><TITLE_NAME>CSVレイアウト設定</TITLE_NAME></TITLE></DISP>")
+        answer.CloseForms.Add("FrmV7MapSetCSVOut")
+        Using frm As New FrmV7PriceTagNum(info, 0)
+            frm.Show()
+            Application.DoEvents()
+            CType(frm.Controls.Find("TextBox1", True)(0), TextBox).Text = "1"
+            CType(frm.Controls.Find("TextBox2", True)(0), TextBox).Text = "1"
+            CType(frm.Controls.Find("Button1", True)(0), Button).PerformClick()
+            Application.DoEvents()
+            ' 確認、完了、続いて CSV 出力レイアウト画面 (値札の項目で開く)
+            Assert.Equal(3, answer.Titles.Count)
+            Assert.Equal("CSVレイアウト設定【値札】【出力】", answer.Titles(2))
+            frm.Close()
+        End Using
+        Dim usr As New clsOutputXml(Path.Combine(info.DIR_CHAIN_XML, "OUT_PTB_USR.xml"))
+        Assert.True(usr.initOutputXml())
+        Assert.Equal(1, usr.getBarcodeLoopNum())
+        Assert.Equal(1, usr.getPrintLoopNum())
+        Dim used As New List(Of String)
+        Dim rows() As DataRow = Nothing
+        usr.getColumnDataRowArray(rows)
+        For Each dr As DataRow In rows
+            If usr.getUserUsed(dr) = 1 Then used.Add(usr.getOutputDBColumn(dr))
+        Next
+        Assert.Equal(New String() {"PTB_ITEM_NAME", "PTB_PRICE", "BN01", "BI01", "PN01", "PI01"}, used.ToArray)
     End Sub
 
 End Class
