@@ -13,8 +13,8 @@ Public Class DataDeleteToolForLandeRoTests
             "INSERT INTO ITTDSH VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261201, 'D1', 1, '2026/12/01 10:00:00', NULL, NULL)",
             "INSERT INTO ITTDSH VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261201, 'D2', 1, '2026/12/01 10:00:00', '2026/12/01 11:00:00', NULL)",
             "INSERT INTO ITTDSH VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261130, 'D3', 1, '2026/11/30 10:00:00', NULL, NULL)",
-            "INSERT INTO ITTDSM VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261201, 'D1', 1)",
-            "INSERT INTO ITTDSM VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261201, 'D2', 1)",
+            "INSERT INTO ITTDSM VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261201, 'D1', 1, 1, '')",
+            "INSERT INTO ITTDSM VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261201, 'D2', 1, 1, '')",
             "INSERT INTO ITTDSS VALUES ('4560198300505', 'U01', 'B', 'S', 'M', 20261201, 'D1', 1)")
         ReSendArrivalPlanTests.SetInstallDir(GetType(DataDeleteToolForLandeRo.clsMain).Assembly, "DataDeleteToolForLandeRo", inst)
         Using ans As New DialogAnswerer, frm As New DataDeleteToolForLandeRo.frmMain

@@ -189,10 +189,6 @@ Public Class ITIPTests
     <Fact>
     Public Sub SlipDetailShowsThePurchaseLines()
         Dim root As String = MakeApp("3")
-        ' 022 が結ぶ ITTDSM の行番号・支払区分(他の課題の ITTDSM に無ければ足す)
-        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
-            "CREATE TABLE IF NOT EXISTS ITTDSM (DSM_SYA_CD TEXT NOT NULL, DSM_TRI_CD TEXT NOT NULL, DSM_BST_CD TEXT, DSM_SEI_CD TEXT, DSM_MSE_CD TEXT, DSM_NOU_DT INTEGER, DSM_DEN_NO TEXT, DSM_REN_NO INTEGER);" & vbLf &
-            "ALTER TABLE ITTDSM ADD COLUMN DSM_GYO_NO TEXT;" & vbLf & "ALTER TABLE ITTDSM ADD COLUMN DSM_SHI_KBN TEXT;" & vbLf)
         ITBPTests.Conf(Path.Combine(root, "conf/C1/ClsITI022.xml"),
                        ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI022", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連絡"))
         Assert.Equal({"txtDenpyoNO=DEN00001", "txtKaiinJigyoCD=S001", "txtSiteiNouhinbi=20261201", "txtJANCD1=4901234567890", "txtShoNM1=ｼｮｳﾋﾝA",
