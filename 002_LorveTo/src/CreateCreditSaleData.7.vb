@@ -37,6 +37,10 @@ Partial Public Class CreateCreditSaleData
     ''' </summary>
     Private Sub GetInvoiceDataByAccept(ByVal i As Integer, ByVal updateMode As Boolean)
         Try
+            ' 返品のない受領は返品計の結合が Null になる：返品 0 として引く
+            For Each c As String In New String() {"RL_AMOUNT_ORIGNL_PRICE_TOTAL", "RL_AMOUNT_SELL_PRICE_TOTAL", "RL_TAX_TOTAL", "RL_QUANT_TOTAL"}
+                If IsDBNull(alTbl.Rows(i)(c)) Then alTbl.Rows(i)(c) = 0
+            Next
             ' When updateMode is True only the received and returned columns are read. When it is
             ' False, clRow(0) must already hold the existing header, or the subtraction fails.
             If updateMode = True Then

@@ -151,7 +151,7 @@ Partial Public Class CreateCreditSaleData
                     Return False
                 End If
 
-                If CreateCreditSaleData() = False Then
+                If CreateCreditSale() = False Then
                     engine.engineTransRollBack()
                     ERRCODE = 9001
                     ERRMSG = ERRMSG & vbCrLf & dbCtl.ERR_MSG

@@ -13,6 +13,8 @@ Partial Public Class FrmAcceptCorrect
         MyBase.Dispose(disposing)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
 #Region "Windows フォーム デザイナで生成されたコード "
 
     'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。

@@ -10,6 +10,8 @@ Partial Class FrmAcceptList
         MyBase.Dispose(disposing)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(FrmAcceptList))
         Me.grpList.SuspendLayout()

@@ -1,6 +1,8 @@
 Public Class FrmAcceptList
     Inherits GarleDex.frmBaseList
 
+    Private bCorrectFlg As Boolean = True
+
     Public Sub New(ByRef paraInfo As IT2ShareInfo.clsShareInfo)
         MyBase.New(paraInfo)
         '呼び出し先 正引 CorrectFlg

@@ -9,6 +9,8 @@ Partial Class FrmReturnCorrect
         MyBase.Dispose(disposing)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
     ''' <summary>
     ''' ファンクション部品初期化
     ''' </summary>

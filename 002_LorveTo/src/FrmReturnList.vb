@@ -10,6 +10,8 @@ Imports IT2ShareInfo.clsShareInfo
 Public Class FrmReturnList
     Inherits frmBaseList
 
+    Private bCorrectFlg As Boolean = True
+
 #Region "コンストラクタ・初期処理"
     ''' <summary>
     ''' コンストラクタ

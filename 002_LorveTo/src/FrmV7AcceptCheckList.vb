@@ -8,6 +8,19 @@ Imports GrapeCity.Win.MultiRow
 Public Class FrmV7AcceptCheckList
     Inherits GarleDex.frmBaseListMR
 
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    Private Const MRDataGridName As String = "MrTmpl_List1"
+    Private Const DataTBName As String = "Table1"
+    Private Const c_CODE_LIST_ID As String = "ACCEPT_DIFF"
+    Public Const ex_KEY_COLS As String = "KEY_COLS"
+    Public Const ex_ORDER_COLS As String = "ORDER_COLS"
+    Public Const ex_SEARCH_CONDITION As String = "SEARCH_CONDITION"
+    Public Const ex_TRANS_OWNERSHIP_DATE As String = "TRANS_OWNERSHIP_DATE"
+    Public Const ex_TRADE_NUMBER_COL As String = "TRADE_NUMBER_COL"
+    Public Const ex_ACCEPT_TYPE_COL As String = "ACCEPT_TYPE_COL"
+    Public Const ex_FINL_DELV_COL As String = "FINL_DELV_COL"
+    Public Const ex_FINL_DELV_NM_COL As String = "FINL_DELV_NM_COL"
+
     ''' <summary>Where句保存用ハッシュテーブル</summary>
     Private AddWHash As WeldeVio.IT2EXHashTable = Nothing
 
@@ -21,7 +34,7 @@ Public Class FrmV7AcceptCheckList
     Private strDBEname As String = String.Empty
 
     ''' <summary>tmpDBEngine</summary>
-    Private tmpDBEngine As ZenmeRa.clsDBEngine = Nothing
+    Private tmpDBEngine As ZenmeRa.clsBaseEngine = Nothing
 
     ''' <summary>SQL文作成clsSQL</summary>
     Private SQLEdit As ZenmeRa.clsSQLEdit = New ZenmeRa.clsSQLEdit

@@ -5,6 +5,20 @@ Imports GrapeCity.Win.MultiRow
 Public Class FrmV7AcceptReturnList
     Inherits GarleDex.frmBaseListMR
 
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    Private Const c_MRDataGridName As String = "MrTmpl_List1"
+    Private AddWHash As WeldeVio.IT2EXHashTable = Nothing
+    Public Const ex_STR_SORT As String = "STR_SORT"
+    Public Const ex_TRANS_OWNERSHIP_DATE As String = "TRANS_OWNERSHIP_DATE"
+    Public Const ex_FINL_DELV_CD As String = "FINL_DELV_CD"
+    Public Const ex_AL_CORRECT_FINL_DELV_DATE As String = "AL_CORRECT_FINL_DELV_DATE"
+    Public Const ex_INDEX As String = "INDEX"
+    Public Const ex_TRADE_NUMBER As String = "TRADE_NUMBER"
+    Public Const ex_ADD_TRADE_NUMBER As String = "ADD_TRADE_NUMBER"
+    Public Const ex_ACCEPT_TYPE As String = "ACCEPT_TYPE"
+    Public Const ex_CHAIN_CD As String = "CHAIN_CD"
+    Public Const ex_USER_CD As String = "USER_CD"
+
 #Region " フィールド"
     ' データセット
     Private dataDs As New DataSet

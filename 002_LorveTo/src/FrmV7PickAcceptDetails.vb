@@ -18,6 +18,52 @@ Public Class FrmV7PickAcceptDetails
 
     Inherits GarleDex.frmBaseDetailsMR
 
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    Private Const DataTBName1 As String = "Table1"
+    Private Const DataTBName2 As String = "Table2"
+    Private Const CRR_CODE_LIST As String = "CORRECT_REASON"
+    Private Const BTN_SWITCH_TITLE1 As String = "明細切替 {0}/{1}"
+    Private Const BTN_SWITCH_TITLE2 As String = "単位切替 {0}/{1}"
+    Private page As Integer = 1
+    Private MaxPage As Integer = 0
+    Private Const COL_REC_SHIP_QUANT As String = "REC_SHIP_QUANT"
+    Private Const COL_REC_ACCPT_QUANT As String = "REC_ACCPT_QUANT"
+    Private Const COL_REC_SHIP_UNIT_QUANT As String = "REC_SHIP_UNIT_QUANT"
+    Private Const COL_REC_ACCPT_UNIT_QUANT As String = "REC_ACCPT_UNIT_QUANT"
+    Private Const COL_REC_SHIP_WEIGHT As String = "REC_SHIP_WEIGHT"
+    Private Const COL_REC_ACCPT_WEIGHT As String = "REC_ACCPT_WEIGHT"
+    Private Const COL_REC_CORRECT_REASON_CD As String = "REC_CORRECT_REASON_CD"
+    Public Const ex_ACCEPT_QUANT As String = "ACCEPT_QUANT"
+    Public Const ex_ACCEPT_WEIGHT As String = "ACCEPT_WEIGHT"
+    Public Const ex_AMOUNT_ORIGNL_PRICE As String = "AMOUNT_ORIGNL_PRICE"
+    Public Const ex_AMOUNT_ORIGNL_PRICE_TOTAL As String = "AMOUNT_ORIGNL_PRICE_TOTAL"
+    Public Const ex_AMOUNT_SELL_PRICE As String = "AMOUNT_SELL_PRICE"
+    Public Const ex_AMOUNT_SELL_PRICE_TOTAL As String = "AMOUNT_SELL_PRICE_TOTAL"
+    Public Const ex_CORRECT_REASON_CD As String = "CORRECT_REASON_CD"
+    Public Const ex_DBEname As String = "DBEname"
+    Public Const ex_DELV_ACCEPT_QUANT As String = "DELV_ACCEPT_QUANT"
+    Public Const ex_DELV_ACCEPT_UNIT_QUANT As String = "DELV_ACCEPT_UNIT_QUANT"
+    Public Const ex_DELV_ACCEPT_WEIGHT As String = "DELV_ACCEPT_WEIGHT"
+    Public Const ex_DELV_CD As String = "DELV_CD"
+    Public Const ex_DELV_NAME As String = "DELV_NAME"
+    Public Const ex_DELV_SHIP_QUANT As String = "DELV_SHIP_QUANT"
+    Public Const ex_DELV_SHIP_UNIT_QUANT As String = "DELV_SHIP_UNIT_QUANT"
+    Public Const ex_DELV_SHIP_WEIGHT As String = "DELV_SHIP_WEIGHT"
+    Public Const ex_FINL_DELV_CD As String = "FINL_DELV_CD"
+    Public Const ex_FINL_DELV_NAME As String = "FINL_DELV_NAME"
+    Public Const ex_KEY_COLS As String = "KEY_COLS"
+    Public Const ex_LINE_NO As String = "LINE_NO"
+    Public Const ex_ORDER_COLS As String = "ORDER_COLS"
+    Public Const ex_QUANT_TOTAL As String = "QUANT_TOTAL"
+    Public Const ex_SHIP_AMOUNT_ORIGNL_PRICE As String = "SHIP_AMOUNT_ORIGNL_PRICE"
+    Public Const ex_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL As String = "SHIP_AMOUNT_ORIGNL_PRICE_TOTAL"
+    Public Const ex_SHIP_AMOUNT_SELL_PRICE As String = "SHIP_AMOUNT_SELL_PRICE"
+    Public Const ex_SHIP_AMOUNT_SELL_PRICE_TOTAL As String = "SHIP_AMOUNT_SELL_PRICE_TOTAL"
+    Public Const ex_SHIP_QUANT As String = "SHIP_QUANT"
+    Public Const ex_SHIP_QUANT_TOTAL As String = "SHIP_QUANT_TOTAL"
+    Public Const ex_SHIP_WEIGHT As String = "SHIP_WEIGHT"
+    Public Const ex_SQLID As String = "SQLID"
+
 #Region "変数定義"
 
     Private MyDefaultTemplate As Template = Nothing
@@ -156,8 +202,8 @@ Public Class FrmV7PickAcceptDetails
             Me.Text = scr.getMyTitle
             '押下ボタン設定
             '検索区分入力項目の入力制御
-            scr.setGroupBoxAllObjectProperty(Me.grpWhere)
-            scr.setGroupBoxAllObjectProperty(Me.grpList)
+            scr.setGroupBoxAllObjectProperty(Me.grpWhere, False)
+            scr.setGroupBoxAllObjectProperty(Me.grpList, False)
             scr.setGroupBoxAllObjectProperty(Me.grpDetails, True)
             scr.setSimpleObjectProperty(Me.cboKeyNo)
             scr.setSimpleObjectProperty(Me.lblKeyNo)

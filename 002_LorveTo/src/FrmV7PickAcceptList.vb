@@ -6,11 +6,21 @@ Imports GrapeCity.Win.MultiRow
 
 Public Class FrmV7PickAcceptList
     Inherits GarleDex.frmBaseListMR
+
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    Private Const MRDataGridName As String = "MrTmpl_List1"
+    Private Const DataTBName As String = "Table1"
+    Private Const c_CODE_LIST_ID As String = "PICK_DIFF"
+    Public Const ex_KEY_COLS As String = "KEY_COLS"
+    Public Const ex_ORDER_COLS As String = "ORDER_COLS"
+    Public Const ex_SEARCH_CONDITION As String = "SEARCH_CONDITION"
+    Public Const ex_SELLER_COL As String = "SELLER_COL"
+    Public Const ex_SELLERNM_COL As String = "SELLERNM_COL"
     Private AddWHash As WeldeVio.IT2EXHashTable = Nothing
     Private dataDs As New DataSet
     Private strSQLID As String = String.Empty       ' SQLID
     Private strDBEname As String = String.Empty       ' DBENAME
-    Private tmpDBEngine As ZenmeRa.clsDBEngine = Nothing
+    Private tmpDBEngine As ZenmeRa.clsBaseEngine = Nothing
     Private SQLEdit As New ZenmeRa.clsSQLEdit
     Private MyDefaultTemplate As Template = Nothing
 

@@ -12,6 +12,13 @@ Imports WeldeVio
 Public Class FrmV7PickCheckList
     Inherits GarleDex.frmBaseListMR
 
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    Private Const MRDataGridName As String = "MrTmpl_List1"
+    Private Const DataTBName As String = "Table1"
+    Private Const c_CODE_LIST_ID As String = "PICK_DIFF"
+    Public Const ex_CHAIN_CD_COL As String = "CHAIN_CD_COL"
+    Public Const ex_USER_CD_COL As String = "USER_CD_COL"
+
     '絞込検索条件格納用ハッシュテーブル
     Private AddWHash As WeldeVio.IT2EXHashTable = Nothing
 
@@ -25,7 +32,7 @@ Public Class FrmV7PickCheckList
     Private strDBEname As String = String.Empty
 
     'ローカルDBエンジン宣言
-    Private tmpDBEngine As TelteVik.clsDBEngine = Nothing
+    Private tmpDBEngine As ZenmeRa.clsBaseEngine = Nothing
 
     'SQL実行用Clsaaの設定
     Private SQLEdit As ZenmeRa.clsSQLEdit = New ZenmeRa.clsSQLEdit()
@@ -129,7 +136,7 @@ Public Class FrmV7PickCheckList
             CboSort()
 
             ' The list must be shown before setDataGridDiffData, which paints grid rows by index.
-            Me.setListShow()                                  '一覧の設定
+            Me.setListShow(0)                                  '一覧の設定
 
             setDataGridDiffData()                             '差異を色で表現
 
@@ -218,7 +225,7 @@ Public Class FrmV7PickCheckList
             If WhereStr.IndexOf("WHERE") >= 0 Then WhereStr = WhereStr.Replace("WHERE", String.Empty)
             ListDataDataRowAry = dataDs.Tables(DataTBName).Select(WhereStr)
 
-            Call Me.setListShow()                                       '一覧の設定
+            Call Me.setListShow(0)                                       '一覧の設定
 
             '差異を色で表現
             setDataGridDiffData()
@@ -299,12 +306,12 @@ Public Class FrmV7PickCheckList
         Dim setDiffCD As Integer
 
         Try
-            strInitQuantCol = scr.getDBColInfoFromColNo(MRDataGridName, 9, 1)
-            strPlanQuantCol = scr.getDBColInfoFromColNo(MRDataGridName, 10, 1)
-            strCheckQuantCol = scr.getDBColInfoFromColNo(MRDataGridName, 11, 1)
-            strInitWeightCol = scr.getDBColInfoFromColNo(MRDataGridName, 12, 1)
-            strPlanWeightCol = scr.getDBColInfoFromColNo(MRDataGridName, 13, 1)
-            strCheckWeightCol = scr.getDBColInfoFromColNo(MRDataGridName, 14, 1)
+            strInitQuantCol = scr.getDBColInfoFromColNo(MRDataGridName, 9, 1, String.Empty)
+            strPlanQuantCol = scr.getDBColInfoFromColNo(MRDataGridName, 10, 1, String.Empty)
+            strCheckQuantCol = scr.getDBColInfoFromColNo(MRDataGridName, 11, 1, String.Empty)
+            strInitWeightCol = scr.getDBColInfoFromColNo(MRDataGridName, 12, 1, String.Empty)
+            strPlanWeightCol = scr.getDBColInfoFromColNo(MRDataGridName, 13, 1, String.Empty)
+            strCheckWeightCol = scr.getDBColInfoFromColNo(MRDataGridName, 14, 1, String.Empty)
 
             setValueInitQuant = Nothing
             setValuePlanQuant = Nothing

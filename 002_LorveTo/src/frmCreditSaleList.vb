@@ -1,5 +1,7 @@
 Partial Public Class FrmCreditSaleList
 
+    Private isDetailes As Boolean = True
+
     Public Sub New(ByRef paraInfo As IT2ShareInfo.clsShareInfo)
         MyBase.New(paraInfo)   'インフォクラスを渡す
         Me.isDetailes = True

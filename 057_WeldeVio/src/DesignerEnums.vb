@@ -71,7 +71,11 @@ Partial Public Class IT2EXCcmbBox
         MATCH_ON_FIRST = 1
     End Enum
     Public Enum Constructor
-        Hankaku_Num = 1
+        Hankaku_Num = 2
+    End Enum
+    Public Enum sortXY
+        sortX = 0
+        sortY = 1
     End Enum
     Public Enum EXCcmbBoxModeCst
         Normal = 0

@@ -6,8 +6,8 @@ Partial Public Class frmBaseDetails
     Inherits System.Windows.Forms.Form
 
 #Region "クラス内定数定義"
-    Private DISPLAY_ID As String = "DISP_frmBaseList"
-    Private DISPLAY_NAME As String = "frmBaseList"
+    Public DISPLAY_ID As String = "DISP_frmBaseList"
+    Public DISPLAY_NAME As String = "frmBaseList"
 
 #End Region
 
