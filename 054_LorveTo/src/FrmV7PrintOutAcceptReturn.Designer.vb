@@ -13,6 +13,8 @@ Partial Class FrmV7PrintOutAcceptReturn
         MyBase.Dispose(disposing)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
     '注意: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更してください。   
 	'コードエディタを使って変更しないでください。
