@@ -10,29 +10,36 @@ Public Class LorveToTests
     Private ReadOnly info As New IT2ShareInfo.clsShareInfo
 
     Public Sub New()
-        Directory.CreateDirectory(dir)
+        ' 出荷するサンプルチェーン 9999 の設定（app/conf/9999）と表の定義（app/mdb/*.sql）を一時フォルダへ
         Dim root As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until File.Exists(Path.Combine(root, "app", "mdb", "IT2data1.sql"))
             root = Path.GetDirectoryName(root.TrimEnd(Path.DirectorySeparatorChar))
         Loop
-        File.Copy(Path.Combine(root, "app", "mdb", "IT2data1.sql"), Path.Combine(dir, "IT2data1.sql"))
-        File.WriteAllText(Path.Combine(dir, "sysconf.xml"),
-            "<SYSCONF><DB_CONTROL><DB_KEY>IT2data1</DB_KEY><MDB_FILE>IT2data1.mdb</MDB_FILE></DB_CONTROL>" &
-            "<DB_DEFAULT_WHERE><TABLE_KEY>ACCEPT_LIST</TABLE_KEY><CHAIN_COLUMN>AL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>AL_CLAIM_CD</USER_COLUMN></DB_DEFAULT_WHERE>" &
-            "<DB_ENGINE><ENGINE_NAME>ACCEPTRETURN</ENGINE_NAME><SQL_FILE_NAME>SQL_ACCEPTRETURN.xml</SQL_FILE_NAME><DB_KEY>IT2data1</DB_KEY></DB_ENGINE></SYSCONF>")
-        File.WriteAllText(Path.Combine(dir, "SQL_ACCEPTRETURN.xml"), "<SQL_DEFINE><SQL><SQL_ID>ACCEPT_LIST</SQL_ID><TABLE_NAME>ACCEPT_LIST</TABLE_NAME></SQL></SQL_DEFINE>")
+        Dim conf As String = Path.Combine(dir, "conf"), mdb As String = Path.Combine(dir, "mdb")
+        Directory.CreateDirectory(conf)
+        Directory.CreateDirectory(mdb)
+        For Each f As String In Directory.GetFiles(Path.Combine(root, "app", "conf", "9999"))
+            File.Copy(f, Path.Combine(conf, Path.GetFileName(f)))
+        Next
+        For Each f As String In Directory.GetFiles(Path.Combine(root, "app", "mdb"), "*.sql")
+            File.Copy(f, Path.Combine(mdb, Path.GetFileName(f)))
+        Next
         ' 表示中ダイアログを出さない設定ファイル（DIR_XML & "NonDisplay.xml"）
         File.WriteAllText(Path.Combine(dir, "NonDisplay.xml"), "<x/>")
-        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(dir, "sysconf.xml"))
-        info.DBECTL.setMDBPath(dir)
-        info.DBECTL.setSQLPath(dir)
-        Assert.True(info.DBECTL.setEngine())
         info.DIR_XML = dir & Path.DirectorySeparatorChar
         info.DIR_WK = dir
+        info.DIR_CHAIN_XML = conf
+        info.DIR_MDB = mdb
         info.CHAIN_CODE = "9999"
+        info.USER_CODE = "U01"
         info.CREDITSALE_MODE = 0
         info.CREDITSALE_KEY1 = ""
         info.CREDITSALE_KEY2 = ""
+        info.setHistoryDBOpen()
+        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(conf, "sysconf.xml"))
+        info.DBECTL.setMDBPath(mdb)
+        info.DBECTL.setSQLPath(conf)
+        Assert.True(info.DBECTL.setEngine())
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -63,11 +70,11 @@ Public Class LorveToTests
     Private Sub SeedShipAndAccept(ByVal acceptQuant As Integer, ByVal acceptPrice As Integer)
         Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_PAYER_CD, OL_BUYER_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_CLAIM_CD, OL_SELLER_CD, OL_FINL_DELV_DATE, " &
              "OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIP_AMOUNT_SELL_PRICE_TOTAL, OL_SHIP_TAX_TOTAL, OL_SHIP_UNITQUANT_TOTAL, OL_TAX_RATE, OL_SHIPTRANS_DATE) " &
-             "VALUES ('O1','9999','P1','B1','T001','F1','C1','S1',20261201,10,1000,1500,100,10,10,'2026/12/01 10:00:00')")
+             "VALUES ('O1','9999','P1','B1','T001','F1','U01','S1',20261201,10,1000,1500,100,10,10,'2026/12/01 10:00:00')")
         Exec("INSERT INTO ORDERSHIP_DETAILS (OD_INDEX, OD_CHAIN_CD, OD_TRADE_NUMBER, OD_LINE_NO, OD_SHIP_QUANT, OD_SHIP_AMOUNT_ORIGNL_PRICE) VALUES ('O1','9999','T001',1,10,1000)")
         Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_PAYER_CD, AL_BUYER_CD, AL_TRADE_NUMBER, AL_FINL_DELV_CD, AL_CLAIM_CD, AL_SELLER_CD, AL_FINL_DELV_DATE, " &
-             "AL_TRANS_OWNERSHIP_DATE, AL_QUANT_TOTAL, AL_AMOUNT_ORIGNL_PRICE_TOTAL, AL_AMOUNT_SELL_PRICE_TOTAL, AL_TAX_TOTAL, AL_ORDERUNIT_QUANT_TOTAL, AL_TAX_RATE) " &
-             "VALUES ('A1','9999','P1','B1','T001','F1','C1','S1',20261201,20261201," & acceptQuant & "," & acceptPrice & ",1200,80,8,10)")
+             "AL_TRANS_OWNERSHIP_DATE, AL_QUANT_TOTAL, AL_AMOUNT_ORIGNL_PRICE_TOTAL, AL_AMOUNT_SELL_PRICE_TOTAL, AL_TAX_TOTAL, AL_ORDERUNIT_QUANT_TOTAL, AL_TAX_RATE, AL_ACCEPT_TYPE) " &
+             "VALUES ('A1','9999','P1','B1','T001','F1','U01','S1',20261201,20261201," & acceptQuant & "," & acceptPrice & ",1200,80,8,10,0)")
         Exec("INSERT INTO ACCEPT_DETAILS (AD_INDEX, AD_CHAIN_CD, AD_TRADE_NUMBER, AD_LINE_NO, AD_SHIP_QUANT, AD_ACCEPT_QUANT, AD_AMOUNT_ORIGNL_PRICE) VALUES ('A1','9999','T001',1,10," & acceptQuant & "," & acceptPrice & ")")
     End Sub
 
@@ -91,6 +98,55 @@ Public Class LorveToTests
         Assert.Equal(1, Query("SELECT CD_INDEX FROM CREDITSALE_DETAILS").Rows.Count)
         Assert.Equal(0, Query("SELECT AL_INDEX FROM ACCEPT_LIST WHERE AL_CREDITSALE_DATE IS NULL").Rows.Count)
         Assert.Equal(0, Query("SELECT OL_INDEX FROM ORDERSHIP_LIST WHERE OL_CREDITSALE_DATE IS NULL").Rows.Count)
+    End Sub
+
+    ' 画面が出すメッセージボックスを閉じて記録する（テストが止まらないように）
+    Private Class MsgBoxGuard
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private WithEvents tmr As New Timer With {.Interval = 50}
+        Public Sub New()
+            tmr.Start()
+        End Sub
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.GetType.Name.Contains("MessageBox") Then
+                    Shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+        End Sub
+    End Class
+
+    ' 受領の差異確認一覧：期間の出荷と受領を取引番号で突き合わせ、数量の違う伝票を差異 9、
+    ' 受領のない伝票を差異 1 とし、違う数量のセルを赤にする。
+    <Fact>
+    Public Sub AcceptCheckListPairsShipmentAndAcceptanceAndMarksDifferences()
+        SeedShipAndAccept(8, 800)
+        Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_FINL_DELV_DATE, OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIPTRANS_DATE) " &
+             "VALUES ('O2','9999','T002','F1',20261202,5,500,'2026/12/02 10:00:00')")
+        Using guard As New MsgBoxGuard, frm As New LorveTo.FrmV7AcceptCheckList(info)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            frm.txtDateFrom.Text = "20261201"
+            frm.txtDateTo.Text = "20261231"
+            frm.SearchButtonClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Dim grid As GarleDex.IT2EXECMultiRow.GcMultiRow = frm.GcMultiRow1
+            Assert.Equal(2, grid.Rows.Count)
+            Assert.Equal("T001", grid.Rows(0).Cells("Txt_Cell2").Value)
+            Assert.Equal("9:差異あり", grid.Rows(0).Cells("Txt_Cell11").Value)
+            Assert.Equal(Color.Red, grid.Rows(0).Cells("Txt_Cell6").Style.ForeColor)
+            Assert.Equal("T002", grid.Rows(1).Cells("Txt_Cell2").Value)
+            Assert.Equal("1:受領なし", grid.Rows(1).Cells("Txt_Cell11").Value)
+            frm.Close()
+        End Using
     End Sub
 
 End Class
