@@ -104,6 +104,8 @@ Public Class LorveToTests
     Private Class MsgBoxGuard
         Implements IDisposable
         Public ReadOnly Shown As New List(Of String)
+        ' 開いた画面（メッセージボックス以外）を調べて閉じる
+        Public Inspect As Action(Of Form)
         Private WithEvents tmr As New Timer With {.Interval = 50}
         Public Sub New()
             tmr.Start()
@@ -113,6 +115,11 @@ Public Class LorveToTests
                 If f.GetType.Name.Contains("MessageBox") Then
                     Shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
                         .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                    f.Close()
+                ElseIf Inspect IsNot Nothing AndAlso f.Modal AndAlso f.Visible Then
+                    Dim insp As Action(Of Form) = Inspect
+                    Inspect = Nothing
+                    insp(f)
                     f.Close()
                 End If
             Next
@@ -145,6 +152,49 @@ Public Class LorveToTests
             Assert.Equal(Color.Red, grid.Rows(0).Cells("Txt_Cell6").Style.ForeColor)
             Assert.Equal("T002", grid.Rows(1).Cells("Txt_Cell2").Value)
             Assert.Equal("1:受領なし", grid.Rows(1).Cells("Txt_Cell11").Value)
+            frm.Close()
+        End Using
+    End Sub
+
+    ' 受領・返品一覧：期間の受領（区分 0）と返品（区分 2）を一覧し、返品の行の明細ボタンで
+    ' 返品明細（DISP_FrmV7ReturnDetails）を開く。
+    <Fact>
+    Public Sub AcceptReturnListOpensReturnDetails()
+        SeedShipAndAccept(8, 800)
+        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_FINL_DELV_NAME, RL_CLAIM_CD, RL_TRANS_OWNERSHIP_DATE, RL_QUANT_TOTAL, RL_AMOUNT_ORIGNL_PRICE_TOTAL) " &
+             "VALUES ('R1','9999','T001','H001','F1','本店','U01',20261205,2,200)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_CHAIN_CD, RD_TRADE_NUMBER, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT, RD_AMOUNT_ORIGNL_PRICE) VALUES ('R1','9999','T001',1,'りんご',2,200)")
+        Using guard As New MsgBoxGuard, frm As New LorveTo.FrmV7AcceptReturnList(info)
+            frm.Show()
+            Application.DoEvents()
+            frm.txtDateFrom.Text = "20261201"
+            frm.txtDateTo.Text = "20261231"
+            frm.SearchButtonClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Dim grid As GarleDex.IT2EXECMultiRow.GcMultiRow = frm.GcMultiRow1
+            Assert.Equal(2, grid.Rows.Count)
+            Assert.Equal(2.0, grid.Rows(1).Cells("Txt_Cell2").Value)
+            ' 受領以外の行は追加取引番号（返品伝票の番号）を取引番号として見せる
+            Assert.Equal("T001", grid.Rows(0).Cells("Txt_Cell3").Value)
+            Assert.Equal("H001", grid.Rows(1).Cells("Txt_Cell3").Value)
+
+            Dim title As String = Nothing, lines As Integer = -1, item As Object = Nothing, trade As String = Nothing
+            guard.Inspect = Sub(f As Form)
+                                Dim d As LorveTo.FrmV7AcceptReturnDetails = CType(f, LorveTo.FrmV7AcceptReturnDetails)
+                                title = d.Text
+                                trade = d.txtListColA.Text
+                                lines = d.GcMultiRow1.Rows.Count
+                                If lines > 0 Then item = d.GcMultiRow1.Rows(0).Cells("Txt_Cell3").Value
+                            End Sub
+            Dim dgv As DataGridView = CType(grid.Controls(0), DataGridView)
+            Dim click = GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(dgv, New Object() {New DataGridViewCellEventArgs(grid.Rows(1).Cells("Btn_Cell1").CellIndex, 1)})
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("返品明細", title)
+            Assert.Equal("T001", trade)
+            Assert.Equal(1, lines)
+            Assert.Equal("りんご", item)
             frm.Close()
         End Using
     End Sub
