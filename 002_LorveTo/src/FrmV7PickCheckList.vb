@@ -15,7 +15,7 @@ Public Class FrmV7PickCheckList
     ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
     Private Const MRDataGridName As String = "MrTmpl_List1"
     Private Const DataTBName As String = "Table1"
-    Private Const c_CODE_LIST_ID As String = "PICK_DIFF"
+    Private Const c_CODE_LIST_ID As String = "PICK_CHECK_DIFF"
     Public Const ex_CHAIN_CD_COL As String = "CHAIN_CD_COL"
     Public Const ex_USER_CD_COL As String = "USER_CD_COL"
 

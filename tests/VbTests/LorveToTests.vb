@@ -199,4 +199,66 @@ Public Class LorveToTests
         End Using
     End Sub
 
+    ' ピッキング：指示（予定）と検品の伝票。P001 は数量・重量とも一致、P002 は検品の数量が少ない、P003 は検品なし
+    Private Sub SeedPicking()
+        For Each v As String In New String() {"'PO1','9999','U01','S1','取引先一','P001',20261201,10,5,1000", "'PO2','9999','U01','S1','取引先一','P002',20261201,6,3,600", "'PO3','9999','U01','S1','取引先一','P003',20261202,4,2,400"}
+            Exec("INSERT INTO PICKORDER_LIST (POL_INDEX, POL_CHAIN_CD, POL_CLAIM_CD, POL_SELLER_CD, POL_SELLER_NAME, POL_TRADE_NUMBER, POL_FINL_DELV_DATE, POL_QUANT_TOTAL, POL_WEIGHT_TOTAL, POL_AMOUNT_ORIGNL_PRICE_TOTAL) VALUES (" & v & ")")
+        Next
+        For Each v As String In New String() {"'PA1','9999','U01','S1','取引先一','P001',20261201,10,5,1000", "'PA2','9999','U01','S1','取引先一','P002',20261201,5,3,600"}
+            Exec("INSERT INTO PICKACCEPT_LIST (PAL_INDEX, PAL_CHAIN_CD, PAL_CLAIM_CD, PAL_SELLER_CD, PAL_SELLER_NAME, PAL_TRADE_NUMBER, PAL_FINL_DELV_DATE, PAL_QUANT_TOTAL, PAL_WEIGHT_TOTAL, PAL_AMOUNT_ORIGNL_PRICE_TOTAL) VALUES (" & v & ")")
+        Next
+    End Sub
+
+    ' ピッキング検品一覧：指示と検品を取引番号で突き合わせ、数量の違う伝票を差異 9（数量の列を赤）、
+    ' 検品のない伝票を差異 1 とする。明細キーは両方の伝票番号（POL:指示_PAL:検品）。
+    <Fact>
+    Public Sub PickAcceptListPairsOrderAndAcceptance()
+        SeedPicking()
+        Using guard As New MsgBoxGuard, frm As New LorveTo.FrmV7PickAcceptList(info)
+            frm.Show()
+            Application.DoEvents()
+            frm.txtDateFrom.Text = "20261201"
+            frm.txtDateTo.Text = "20261231"
+            frm.SearchButtonClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Dim grid As GarleDex.IT2EXECMultiRow.GcMultiRow = frm.GcMultiRow1
+            Assert.Equal(3, grid.Rows.Count)
+            Dim byTrade As New Dictionary(Of String, Integer)
+            For i As Integer = 0 To 2
+                byTrade(CStr(grid.Rows(i).Cells("Txt_Cell2").Value)) = i
+            Next
+            Assert.Equal("0:差異なし", grid.Rows(byTrade("P001")).Cells("Txt_Cell11").Value)
+            Assert.Equal("9:差異あり", grid.Rows(byTrade("P002")).Cells("Txt_Cell11").Value)
+            Assert.Equal(Color.Red, grid.Rows(byTrade("P002")).Cells("Txt_Cell6").Style.ForeColor)
+            Assert.NotEqual(Color.Red, grid.Rows(byTrade("P002")).Cells("Txt_Cell8").Style.ForeColor)
+            Assert.Equal("1:検品なし", grid.Rows(byTrade("P003")).Cells("Txt_Cell11").Value)
+            Assert.Equal("POL:PO2_PAL:PA2", frm.ListDataDataRowAry(byTrade("P002"))("INDEXES"))
+            frm.Close()
+        End Using
+    End Sub
+
+    ' ピッキング検品差異確認：指示（列 9-11）と検品（列 12-14）を組で比べる。
+    <Fact>
+    Public Sub PickCheckListComparesOrderAndAcceptancePairs()
+        SeedPicking()
+        Using guard As New MsgBoxGuard, frm As New LorveTo.FrmV7PickCheckList(info)
+            frm.Show()
+            Application.DoEvents()
+            frm.txtDateFrom.Text = "20261201"
+            frm.txtDateTo.Text = "20261231"
+            frm.SearchButtonClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Dim grid As GarleDex.IT2EXECMultiRow.GcMultiRow = frm.GcMultiRow1
+            Assert.Equal(3, grid.Rows.Count)
+            Assert.Equal("P002", grid.Rows(1).Cells("Txt_Cell4").Value)
+            Assert.Equal("9:差異あり", grid.Rows(1).Cells("Txt_Cell7").Value)
+            Assert.Equal(Color.Red, grid.Rows(1).Cells("Txt_Cell12").Style.ForeColor)
+            Assert.NotEqual(Color.Red, grid.Rows(1).Cells("Txt_Cell13").Style.ForeColor)
+            Assert.Equal("2:検品なし", grid.Rows(2).Cells("Txt_Cell7").Value)
+            frm.Close()
+        End Using
+    End Sub
+
 End Class
