@@ -261,4 +261,23 @@ Public Class LorveToTests
         End Using
     End Sub
 
+    ' 売掛の請求計は受領計から返品計を引いたもの（金額・消費税・数量）。受領に結び付いた返品は
+    ' 返品の作成で重ねて引かない。
+    <Fact>
+    Public Sub CreditSaleInvoiceIsAcceptanceLessReturn()
+        SeedShipAndAccept(8, 800)
+        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_PAYER_CD, RL_BUYER_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_CLAIM_CD, RL_SELLER_CD, RL_TRANS_OWNERSHIP_DATE, " &
+             "RL_QUANT_TOTAL, RL_AMOUNT_ORIGNL_PRICE_TOTAL, RL_AMOUNT_SELL_PRICE_TOTAL, RL_TAX_TOTAL) VALUES ('R1','9999','P1','B1','H001','T001','F1','U01','S1',20261201,2,200,300,20)")
+        Dim c As New LorveTo.CreateCreditSaleData(info)
+        Assert.True(c.CreateData(), c.ERRMSG)
+        Dim cl As DataTable = Query("SELECT CL_QUANT_TOTAL_INVOICE, CL_ORIGNLPRICE_TOTAL_INVOICE, CL_SELLPRICE_TOTAL_INVOICE, CL_TAX_TOTAL_INVOICE, CL_TAX_TOTAL_RETURN FROM CREDITSALE_LIST")
+        Assert.Equal(1, cl.Rows.Count)
+        Assert.Equal(6D, CDec(cl.Rows(0)("CL_QUANT_TOTAL_INVOICE")))
+        Assert.Equal(600D, CDec(cl.Rows(0)("CL_ORIGNLPRICE_TOTAL_INVOICE")))
+        Assert.Equal(900D, CDec(cl.Rows(0)("CL_SELLPRICE_TOTAL_INVOICE")))
+        Assert.Equal(60D, CDec(cl.Rows(0)("CL_TAX_TOTAL_INVOICE")))
+        Assert.Equal(20D, CDec(cl.Rows(0)("CL_TAX_TOTAL_RETURN")))
+        Assert.Equal(0, Query("SELECT RL_INDEX FROM RETURN_LIST WHERE RL_CREDITSALE_DATE IS NULL").Rows.Count)
+    End Sub
+
 End Class
