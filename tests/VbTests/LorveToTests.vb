@@ -280,4 +280,47 @@ Public Class LorveToTests
         Assert.Equal(0, Query("SELECT RL_INDEX FROM RETURN_LIST WHERE RL_CREDITSALE_DATE IS NULL").Rows.Count)
     End Sub
 
+    ' 返品の印刷（FrmPrintOutAcceptReturn）：返品一覧表の帳票ボタンで、計上日の期間の返品明細をプレビューする。
+    <Fact>
+    Public Sub ReturnPrintPreviewsTheReturnsOfThePeriod()
+        Dim root As String = Path.GetDirectoryName(info.DIR_CHAIN_XML)
+        For Each kind As String In New String() {"xsd", "rpt"}
+            Dim src As String = AppDomain.CurrentDomain.BaseDirectory
+            Do Until Directory.Exists(Path.Combine(src, "app", kind, "9999"))
+                src = Path.GetDirectoryName(src.TrimEnd(Path.DirectorySeparatorChar))
+            Loop
+            Directory.CreateDirectory(Path.Combine(dir, kind))
+            For Each f As String In Directory.GetFiles(Path.Combine(src, "app", kind, "9999"))
+                File.Copy(f, Path.Combine(dir, kind, Path.GetFileName(f)))
+            Next
+        Next
+        info.DIR_CHAIN_XSD = Path.Combine(dir, "xsd")
+        info.DIR_CHAIN_RPT = Path.Combine(dir, "rpt")
+        info.SYSCONF_FILE = "sysconf.xml"
+        info.CHAIN_BMS_SYSTEM = 5
+        For Each v As String In New String() {"'R1','9999','U01','H001',20261205", "'R2','9999','U01','H002',20261120"}
+            Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_ADD_TRADE_NUMBER, RL_TRANS_OWNERSHIP_DATE) VALUES (" & v & ")")
+        Next
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R1',1,'りんご',2)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R1',2,'みかん',1)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R2',1,'なし',3)")
+        Using guard As New MsgBoxGuard, frm As New LorveTo.FrmPrintOutAcceptReturn(info)
+            Dim screen As Object = frm
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            frm.Controls.Find("txtWhere1", True)(0).Text = "20261201"
+            frm.Controls.Find("txtWhere2", True)(0).Text = "20261231"
+            Dim preview As String = Nothing
+            guard.Inspect = Sub(f As Form) preview = f.Text
+            screen.outPint(1)
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("印刷プレビュー", preview)
+            Dim rows As DataTable = screen.ParentDs.Tables(0)
+            Assert.Equal(2, rows.Rows.Count)
+            Assert.Equal("りんご", rows.Rows(0)("RD_ITEM_NAME"))
+            frm.Close()
+        End Using
+    End Sub
+
 End Class
