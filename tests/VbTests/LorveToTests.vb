@@ -71,7 +71,7 @@ Public Class LorveToTests
         Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_PAYER_CD, OL_BUYER_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_CLAIM_CD, OL_SELLER_CD, OL_FINL_DELV_DATE, " &
              "OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIP_AMOUNT_SELL_PRICE_TOTAL, OL_SHIP_TAX_TOTAL, OL_SHIP_UNITQUANT_TOTAL, OL_TAX_RATE, OL_SHIPTRANS_DATE) " &
              "VALUES ('O1','9999','P1','B1','T001','F1','U01','S1',20261201,10,1000,1500,100,10,10,'2026/12/01 10:00:00')")
-        Exec("INSERT INTO ORDERSHIP_DETAILS (OD_INDEX, OD_CHAIN_CD, OD_TRADE_NUMBER, OD_LINE_NO, OD_SHIP_QUANT, OD_SHIP_AMOUNT_ORIGNL_PRICE) VALUES ('O1','9999','T001',1,10,1000)")
+        Exec("INSERT INTO ORDERSHIP_DETAILS (OD_INDEX, OD_CHAIN_CD, OD_CLAIM_CD, OD_TRADE_NUMBER, OD_LINE_NO, OD_ITEM_NAME, OD_SHIP_QUANT, OD_SHIP_AMOUNT_ORIGNL_PRICE) VALUES ('O1','9999','U01','T001',1,'りんご',10,1000)")
         Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_PAYER_CD, AL_BUYER_CD, AL_TRADE_NUMBER, AL_FINL_DELV_CD, AL_CLAIM_CD, AL_SELLER_CD, AL_FINL_DELV_DATE, " &
              "AL_TRANS_OWNERSHIP_DATE, AL_QUANT_TOTAL, AL_AMOUNT_ORIGNL_PRICE_TOTAL, AL_AMOUNT_SELL_PRICE_TOTAL, AL_TAX_TOTAL, AL_ORDERUNIT_QUANT_TOTAL, AL_TAX_RATE, AL_ACCEPT_TYPE) " &
              "VALUES ('A1','9999','P1','B1','T001','F1','U01','S1',20261201,20261201," & acceptQuant & "," & acceptPrice & ",1200,80,8,10,0)")
@@ -152,6 +152,29 @@ Public Class LorveToTests
             Assert.Equal(Color.Red, grid.Rows(0).Cells("Txt_Cell6").Style.ForeColor)
             Assert.Equal("T002", grid.Rows(1).Cells("Txt_Cell2").Value)
             Assert.Equal("1:受領なし", grid.Rows(1).Cells("Txt_Cell11").Value)
+
+            ' 差異のある伝票の明細ボタン：出荷・受領・返品の伝票と明細を開き、受領数量の違う行と合計を赤にする
+            Dim title As String = Nothing, lines As Integer = -1, acceptQuant As Object = Nothing
+            Dim lineColor As Color, totalColor As Color
+            guard.Inspect = Sub(f As Form)
+                                Dim d As LorveTo.FrmV7AcceptCheckDetails = CType(f, LorveTo.FrmV7AcceptCheckDetails)
+                                title = d.Text
+                                lines = d.GcMultiRow1.Rows.Count
+                                If lines > 0 Then
+                                    acceptQuant = d.GcMultiRow1.Rows(0).Cells("Txt_Cell16").Value
+                                    lineColor = d.GcMultiRow1.Rows(0).Cells("Txt_Cell16").Style.ForeColor
+                                End If
+                                totalColor = d.txtTotal2.ForeColor
+                            End Sub
+            Dim dgv As DataGridView = CType(grid.Controls(0), DataGridView)
+            Dim click = GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(dgv, New Object() {New DataGridViewCellEventArgs(grid.Rows(0).Cells("Btn_Cell1").CellIndex, 0)})
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("出荷受領差異明細", title)
+            Assert.Equal(1, lines)
+            Assert.Equal(8D, CDec(acceptQuant))
+            Assert.Equal(Color.Red, lineColor)
+            Assert.Equal(Color.Red, totalColor)
             frm.Close()
         End Using
     End Sub
