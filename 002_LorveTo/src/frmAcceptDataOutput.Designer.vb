@@ -13,6 +13,8 @@ Partial Class frmAcceptDataOutput
         MyBase.Dispose(disposing)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
     'Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更できます。
     ' ｺｰﾄﾞ ｴﾃﾞｨﾀを使って変更しないでください。

@@ -11,6 +11,8 @@ Partial Class frmCreditSaleDataOutput
         MyBase.Dispose(disposing)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
     '注意: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更できます。  
     'コード エディタを使って変更しないでください。

@@ -11,6 +11,8 @@ Partial Public Class frmReturnDataOutput
         MyBase.Dispose(disposing)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
     'メモ: 以下のプロシージャは、Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更できます。  
     'コード エディタを使って変更しないでください。
