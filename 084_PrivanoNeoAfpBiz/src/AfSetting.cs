@@ -1,5 +1,4 @@
 using Privano.Neo.Afp.DataAccess;
-using Privano.Neo.Afp.DataAccess.Classes.ApplicationFlow;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using System;
 
@@ -8,7 +7,7 @@ namespace Privano.Neo.Afp.Biz
     /// <summary>
     /// アプリケーション・フロー設定情報ビジネスロジッククラスです。
     /// </summary>
-    public class AfSetting : DataAccess.Classes.ApplicationFlow.BusinessLogics
+    public class AfSetting : BusinessLogics
     {
 
         #region 定数

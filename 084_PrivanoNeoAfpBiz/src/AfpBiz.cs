@@ -1,5 +1,5 @@
 using Privano.Neo.Afp.DataAccess;
-using Privano.Neo.Afp.DataAccess.Classes;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.DataAccesses;
 using System;

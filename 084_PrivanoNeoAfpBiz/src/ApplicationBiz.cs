@@ -1,8 +1,7 @@
 using System;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.BusinessLogics.Entities;
-using Privano.Neo.Base.Da;
-using Privano.Neo.Afp.DataAccess.Classes;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
 
 namespace Privano.Neo.Afp.Biz
 {

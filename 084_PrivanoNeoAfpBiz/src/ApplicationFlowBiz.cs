@@ -7,7 +7,7 @@ using System.Xml.Linq;
 using Privano.Neo.Afp.Biz.Entities;
 using Privano.Neo.Afp.Biz.Resources;
 using Privano.Neo.Afp.DataAccess;
-using Privano.Neo.Afp.DataAccess.Classes;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.BusinessLogics.Entities;
 using Privano.Neo.Base.DataAccesses;

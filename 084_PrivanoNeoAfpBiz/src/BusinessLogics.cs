@@ -9,7 +9,6 @@ using System.Xml.Linq;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Afp.DataAccess.ClassesV1.Attributes;
-using Privano.Neo.Afp.DataAccess.ClassesV1.Handlers;
 
 namespace Privano.Neo.Afp.Biz
 {
@@ -592,6 +591,7 @@ namespace Privano.Neo.Afp.Biz
         /// </summary>
         /// <param name="instance">The instance.</param>
         /// <returns></returns>
+#if CLASSES_V0 // 旧モデル（085 Classes\）は ClassesV1 と一つにしたため、この向きの変換は下の Convert と同じになります。
         public static ApplicationFlow Convert(Privano.Neo.Afp.DataAccess.Classes.ApplicationFlow instance)
         {
             ApplicationFlow result = null;
@@ -608,14 +608,15 @@ namespace Privano.Neo.Afp.Biz
             return result;
         }
 
+#endif
         /// <summary>
         /// Converts the specified instance.
         /// </summary>
         /// <param name="instance">The instance.</param>
         /// <returns></returns>
-        public static Privano.Neo.Afp.DataAccess.Classes.ApplicationFlow Convert(ApplicationFlow instance)
+        public static Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationFlow Convert(ApplicationFlow instance)
         {
-            Privano.Neo.Afp.DataAccess.Classes.ApplicationFlow result = null;
+            Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationFlow result = null;
 
             try
             {

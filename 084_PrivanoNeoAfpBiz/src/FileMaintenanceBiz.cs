@@ -2,8 +2,6 @@ using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.Biz.Entities;
 using Privano.Neo.Base.BusinessLogics.Entities;
 using Privano.Neo.Base.DataAccesses;
-using Common;
-using Common.Exceptions;
 using System;
 using System.Data;
 using System.Diagnostics;

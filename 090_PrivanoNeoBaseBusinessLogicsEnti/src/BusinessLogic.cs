@@ -1,3 +1,4 @@
+using Privano.Neo.Base.BusinessLogics.Entities;
 namespace Privano.Neo.Base.BusinessLogics
 {
     /// <summary>
@@ -10,6 +11,18 @@ namespace Privano.Neo.Base.BusinessLogics
         private static bool _isOutput = true;
 
         public BusinessLogic() { }
+
+        // 画面の業務ロジック（084 ApplicationFlowBiz / ApplicationBiz / FileMaintenanceBiz）が上書きする手順。
+        /// <summary>新しいエンティティを作ります。</summary>
+        public virtual Entity New() { return null; }
+        /// <summary>保存されている内容をエンティティにします。</summary>
+        public virtual Entity Edit() { return null; }
+        /// <summary>エンティティを検査し、誤りの一覧を返します。</summary>
+        public virtual ErrorList Check(Entity entity) { return new ErrorList(); }
+        /// <summary>二つのエンティティの内容が異なるとき true。</summary>
+        public virtual bool IsDifferent(Entity update, Entity current) { return !ReferenceEquals(update, current); }
+        /// <summary>スキーマ検査で見つかった誤りを受け取ります。</summary>
+        protected virtual void getSchemaValidationMessages(int line, int position, string path, string message) { }
 
         /// <summary>動作ログに使う Logging を決めます。isOutput が false なら記録しません（呼び出し側が自ら報告する場合）。</summary>
         public static void SetLogging(Logging logging, bool isOutput)

@@ -5,8 +5,8 @@ using System.Drawing;
 using Privano.Neo.Base.BusinessLogics.Entities;
 using Privano.Neo.Afp.Biz.Resources;
 using Privano.Neo.Afp.DataAccess;
-using Privano.Neo.Afp.DataAccess.Classes;
-using Common;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
+using OrderOfApplications = Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationSequence.OrderOfApplications;
 
 namespace Privano.Neo.Afp.Biz.Entities 
 {

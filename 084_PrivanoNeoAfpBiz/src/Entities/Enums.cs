@@ -1,5 +1,4 @@
 using System.Windows.Forms;
-using Privano.Neo.Base.Primitives;
 
 namespace Privano.Neo.Afp.Biz.Entities
 {

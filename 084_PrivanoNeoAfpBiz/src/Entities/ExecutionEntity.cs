@@ -1,6 +1,7 @@
 using System.Drawing;
 
 using Privano.Neo.Base.BusinessLogics.Entities;
+using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 
 namespace Privano.Neo.Afp.Biz.Entities

@@ -1,6 +1,6 @@
 using System;
 using System.Data;
-using Privano.Neo.Afp.DataAccess.Classes;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Base.BusinessLogics.Entities;
 
 namespace Privano.Neo.Afp.Biz.Entities

@@ -36,7 +36,9 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
             /// <summary>マージ</summary>
             Merge                   = 4,
             /// <summary>後捨てユーザープログラム</summary>
-            BackwardUserProgram     = 5
+            BackwardUserProgram     = 5,
+            // 084 の画面側が使う位置の名前
+            First = ForwardUserProgram, Second = ForwardAny, Third = Jxc, Fourth = BackwardAny, Fifth = Merge, Sixth = BackwardUserProgram
         }
 
         /// <summary>
