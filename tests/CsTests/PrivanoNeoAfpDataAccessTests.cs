@@ -35,7 +35,8 @@ namespace CsTests
             }
             finally
             {
-                AppDomain.Unload(domain);
+                // The domain is left loaded: under Mono, unloading it while a child process's exit callback is
+                // still pending in it can end the test host.
                 try { Directory.Delete(root, true); } catch (IOException) { }
             }
         }
