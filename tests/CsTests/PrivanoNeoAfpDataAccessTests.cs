@@ -70,6 +70,14 @@ namespace CsTests
         }
 
         [Fact]
+        public void Flow_AbortRequested_RunsNoStepAndReturnsCancelled()
+        {
+            string[] r = Run(j => j.RunFlow("0", true));
+            Assert.Equal((int)ApplicationFlowReturnCodes.Cancelled + "|True", r[0]);
+            Assert.Empty(XElement.Parse(r[2]).Element("ApplicationFlow").Elements("ApplicationUnit"));
+        }
+
+        [Fact]
         public void AfpDa_Write_WithoutLicence_IsRefused()
         {
             Assert.Equal("LicenseViolationException|False", Run(j => j.WriteFlowWithoutLicence()));
@@ -80,7 +88,7 @@ namespace CsTests
     public partial class AfpJobs : MarshalByRefObject
     {
         /// <summary>フロー F1：前処理プログラム（Any_Tran.exe を利用者プログラムとして h→H）、前変換（e→E）。</summary>
-        public string[] RunFlow(string userProgramSuccess)
+        public string[] RunFlow(string userProgramSuccess, bool abort = false)
         {
             string root = Common.GetNeoRoot();
             string input = Path.Combine(root, "in.txt");
@@ -104,6 +112,7 @@ namespace CsTests
             var any = (Any)af.Sequence.Applications[1];
             any.IsActive = true;
             any.SettingPath = map2;
+            if (abort) StaticData.RequestAbort();   // Ctrl+C in NeoAfp
             af.Execute();
             using (var recent = new RecentResult()) recent.Write();
 
@@ -113,7 +122,7 @@ namespace CsTests
                 af.ReturnCode + "|" + af.EndedNormally,
                 output != null && File.Exists(output) ? File.ReadAllText(output, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty,
                 File.ReadAllText(Path.Combine(afp, "RecentResult.xml")),
-                File.ReadAllText(Path.Combine(afp, "RealTimeInformation.xml")) };
+                read(Path.Combine(afp, "RealTimeInformation.xml")) };
         }
 
         public string WriteFlowWithoutLicence()
