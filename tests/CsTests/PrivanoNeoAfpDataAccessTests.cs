@@ -78,6 +78,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void ReceiveInformation_KeepsEachReceivedFilesStateInTheUsersFile()
+        {
+            // a received file starts as Received (the schema's default) and counts as in process until Processed
+            Assert.Equal("1|r1.dat=Processed,r2.dat=Received|0", Run(j => j.ReceiveStates()));
+        }
+
+        [Fact]
         public void AfpDa_Write_WithoutLicence_IsRefused()
         {
             Assert.Equal("LicenseViolationException|False", Run(j => j.WriteFlowWithoutLicence()));
@@ -123,6 +130,23 @@ namespace CsTests
                 output != null && File.Exists(output) ? File.ReadAllText(output, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty,
                 File.ReadAllText(Path.Combine(afp, "RecentResult.xml")),
                 read(Path.Combine(afp, "RealTimeInformation.xml")) };
+        }
+
+        public string ReceiveStates()
+        {
+            var ri = new ReceiveInformationDa("JX");
+            var ds = new System.Data.DataSet();
+            ri.Create(ds);
+            ri.SetReceived(ds, "u1", "F", "Receive", "fmt", "type", string.Empty, "r1.dat");
+            ri.SetReceived(ds, "u1", "F", "Receive", "fmt", "type", string.Empty, "r2.dat");
+            ri.SetProcessed(ds, "r1.dat");
+            ri.Write(ds, "u1");
+            var back = new System.Data.DataSet();
+            ri.Read(back, "u1");
+            string processing = ri.CountProcessing(back).ToString();
+            string states = string.Join(",", back.Tables[0].Rows.Cast<System.Data.DataRow>().Select(r => r["ReceiveDataFileName"] + "=" + r["State"]));
+            ri.SetProcessed(back, "r2.dat");
+            return processing + "|" + states + "|" + ri.CountProcessing(back);
         }
 
         public string WriteFlowWithoutLicence()
