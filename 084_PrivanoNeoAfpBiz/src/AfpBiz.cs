@@ -1,4 +1,5 @@
 using Privano.Neo.Afp.DataAccess;
+using static Privano.Neo.Common;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.DataAccesses;

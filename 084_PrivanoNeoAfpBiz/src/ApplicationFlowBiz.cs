@@ -231,11 +231,11 @@ namespace Privano.Neo.Afp.Biz
             ApplicationFlow instance = (ApplicationFlow)entity.GetSource();
 
             // ライセンス認証します。
-            Neo.Access.License license = new Neo.Access.License();
+            Neo.License license = new Neo.License();
             string function, message;
 
             // function is received but not used. Only the message is passed into error 10202157.
-            if (!license.IsActivateFunctionCheck(Neo.Access.License.FunctionMode.Flow, out function, out message))
+            if (!license.IsActivateFunctionCheck(Neo.License.FunctionMode.Flow, out function, out message))
             {
                 // The message is both logged through putError and returned in the list, so the
                 // caller can show it.
@@ -507,7 +507,7 @@ namespace Privano.Neo.Afp.Biz
                 da.Write((ApplicationFlow)entity.GetSource());
                 BusinessLogic.putInfo("10202100", ((ApplicationFlow)entity.GetSource()).Name);
             }
-            catch (Neo.Access.LicenseViolationException licenseViolationException)
+            catch (Neo.LicenseViolationException licenseViolationException)
             {
                 ApplicationFlow instance = (ApplicationFlow)entity.GetSource();
                 el.Add(new ErrorInfoEx("License", string.Format(
@@ -968,28 +968,28 @@ namespace Privano.Neo.Afp.Biz
             {
                 ExecutionEntity entry = new ExecutionEntity(instance);
                 // Each option falls back to its second value unless StaticData matches the first
-                // name exactly. For example, "wait" in lowercase gives NonWait.
-                entry.ExclusiveControl = StaticData.ExclusiveControl.Equals(Parameters.ExclusiveControlOptionValues.Wait.ToString()) ? Parameters.ExclusiveControlOptionValues.Wait : Parameters.ExclusiveControlOptionValues.NonWait;
+                // name exactly. For example, "wait" in lowercase gives NotWait.
+                entry.ExclusiveControl = StaticData.ExclusiveControl.Equals(Parameters.ExclusiveControlOptionValues.Wait.ToString()) ? Parameters.ExclusiveControlOptionValues.Wait : Parameters.ExclusiveControlOptionValues.NotWait;
                 entry.File = StaticData.File;
                 entry.Flow = StaticData.ApplicationFlowName;
                 entry.InFile = StaticData.InFile;
                 entry.MessageId = StaticData.MessageId;
-                entry.Mode = StaticData.Mode.Equals(Parameters.ModeOptionValues.Force.ToString()) ? Parameters.ModeOptionValues.Force : Parameters.ModeOptionValues.Normal;
+                entry.Mode = StaticData.Mode.Equals(Parameters.ModeOptionValues.Force.ToString()) ? Parameters.ModeOptionValues.Force : Parameters.ModeOptionValues.Start;
                 entry.ModeOnStarting = entry.Mode.ToString();
                 entry.OutFile = StaticData.OutFile;
                 // Jxc reads ReceiveType as Restart or Continue, and every other protocol reads it
                 // as Specified or Normal.
                 if (StaticData.Protocol.Equals(Common.Protocol.Jxc.ToString()))
                 {
-                    entry.ReceiveType = StaticData.ReceiveType.Equals(Parameters.ReceiveTypeOptionValues.Restart.ToString()) ? Parameters.ReceiveTypeOptionValues.Restart : Parameters.ReceiveTypeOptionValues.Continue;
+                    entry.ReceiveType = StaticData.ReceiveType.Equals(Parameters.ReceiveTypeOptionValues.Restart.ToString()) ? Parameters.ReceiveTypeOptionValues.Restart : Parameters.ReceiveTypeOptionValues.Start;
                 }
                 else
                 {
-                    entry.ReceiveType = StaticData.ReceiveType.Equals(Parameters.ReceiveTypeOptionValues.Specified.ToString()) ? Parameters.ReceiveTypeOptionValues.Specified : Parameters.ReceiveTypeOptionValues.Normal;
+                    entry.ReceiveType = StaticData.ReceiveType.Equals(Parameters.ReceiveTypeOptionValues.Specified.ToString()) ? Parameters.ReceiveTypeOptionValues.Specified : Parameters.ReceiveTypeOptionValues.All;
                 }
 
                 entry.RelationId = StaticData.RelationId;
-                entry.Starter = StaticData.Starter.Equals(Parameters.StarterOptionValues.Gui.ToString()) ? Parameters.StarterOptionValues.Gui : Parameters.StarterOptionValues.System;
+                entry.Starter = StaticData.Starter.Equals(Parameters.StarterOptionValues.Gui.ToString()) ? Parameters.StarterOptionValues.Gui : Parameters.StarterOptionValues.Command;
                 entry.User = StaticData.User;
                 // Valid is compared with the enum value itself, not with its ToString as the other
                 // options are.
@@ -1056,6 +1056,29 @@ namespace Privano.Neo.Afp.Biz
             }
 
             return result;
+        }
+
+        /// <summary>
+        /// 手順の並びの規則（085 AfpDa.IsSequenceValid と同じ）を画面のエンティティで確かめます：送信では後変換（4番目）と
+        /// マージ（5番目）、受信では前変換（2番目）を使えず、全銀ではマージを使えません。誤りは el に加えます。
+        /// </summary>
+        private void CheckSequence(Entity entity)
+        {
+            ApplicationFlow flow = (ApplicationFlow)entity.GetSource();
+            ApplicationUnit[] units = flow.Sequence.Applications;
+            Com com = units[2] as Com;
+            string sendOrReceive = com == null ? string.Empty : (com.SendOrReceive ?? string.Empty);
+            if (sendOrReceive.Equals("Receive"))
+            {
+                if (units[1].IsActive) this.el.Add(this.getError("10202257", new[] { this.getControlName(entity, "IsSecondActive") }, flow.Name));
+            }
+            else
+            {
+                if (units[3].IsActive) this.el.Add(this.getError("10202256", new[] { this.getControlName(entity, "IsFourthActive") }, flow.Name));
+                if (units[4].IsActive) this.el.Add(this.getError("10202260", new[] { this.getControlName(entity, "IsFifthActive") }, flow.Name));
+            }
+            if (com is DataAccess.ClassesV1.Zgn && units[4].IsActive)
+                this.el.Add(this.getError("10202265", new[] { this.getControlName(entity, "IsFifthActive") }, flow.Name));
         }
 
         /// <summary>

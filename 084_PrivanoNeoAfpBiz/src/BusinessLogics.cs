@@ -316,7 +316,7 @@ namespace Privano.Neo.Afp.Biz
         {
             string ret = string.Empty;
 
-            XElement index = StaticHelper.GetIndex();
+            XElement index = StaticHelper.GetIndex().Root;
 
             var collection =
                 from c in index.Element("Settings").Elements("Setting")
@@ -338,7 +338,7 @@ namespace Privano.Neo.Afp.Biz
         {
             string ret = string.Empty;
 
-            XElement index = StaticHelper.GetIndex();
+            XElement index = StaticHelper.GetIndex().Root;
 
             var collection =
                 from c in index.Element("Settings").Elements("Setting")
@@ -361,7 +361,7 @@ namespace Privano.Neo.Afp.Biz
         {
             string ret = string.Empty;
 
-            XElement index = StaticHelper.GetIndex();
+            XElement index = StaticHelper.GetIndex().Root;
 
             var collection =
                 from c in index.Element("Settings").Elements("Setting")

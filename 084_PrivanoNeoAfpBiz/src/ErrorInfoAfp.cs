@@ -61,7 +61,7 @@ namespace Privano.Neo.Afp.Biz
             base.ErrorCode = code;
         }
 
-        public ErrorInfoAfp(string position, string message, string code, string[] controls)
+        public ErrorInfoAfp(string position, string message, string code, params string[] controls)
             : this(position, message, code)
         {
             base.ElementNames = controls;

@@ -12,6 +12,51 @@ namespace Privano.Neo.Base.BusinessLogics
 
         public BusinessLogic() { }
 
+        /// <summary>入力検査の途中のとき true（呼び出し側が立て、戻します）。</summary>
+        public static bool isEntryCheck { get; set; }
+
+        /// <summary>業務ロジックが使う動作ログ（SetLogging で渡したもの、無ければ作ります）。</summary>
+        protected static Logging log
+        {
+            get { return _logging ?? (_logging = new Logging()); }
+        }
+
+        /// <summary>メッセージIDの固定文。</summary>
+        protected string getMessage(string messageId, params string[] variables)
+        {
+            Common common = Common.GetInstance();
+            common.MessageID = messageId;
+            return variables == null || variables.Length == 0 ? common.GetFixedMessage() : common.GetFixedMessage() + common.GetVariableMessage(variables);
+        }
+
+        /// <summary>メッセージIDの可変文に値を埋めます。</summary>
+        protected string getVariableMessage(string messageId, params string[] variables)
+        {
+            Common common = Common.GetInstance();
+            common.MessageID = messageId;
+            return common.GetVariableMessage(variables);
+        }
+
+        /// <summary>固定文と可変文を改行でつなぎます。</summary>
+        protected string catenateMessage(string messageId, params string[] variables)
+        {
+            return getMessage(messageId) + System.Environment.NewLine + getVariableMessage(messageId, variables);
+        }
+
+        /// <summary>エンティティのプロパティに結び付いた画面の項目名（BindingTarget の名前）。</summary>
+        protected string getControlName(object entity, string propertyName)
+        {
+            System.Reflection.PropertyInfo property = entity == null ? null : entity.GetType().GetProperty(propertyName);
+            object[] attributes = property == null ? new object[0] : property.GetCustomAttributes(typeof(BindingTargetAttribute), true);
+            return attributes.Length == 0 ? string.Empty : ((BindingTargetAttribute)attributes[0]).GetName();
+        }
+
+        /// <summary>誤りの一件（メッセージと画面の項目名）。</summary>
+        protected ErrorInfoEx getError(string messageId, string[] controls, params string[] variables)
+        {
+            return new ErrorInfoEx(string.Empty, catenateMessage(messageId, variables), messageId, controls);
+        }
+
         // 画面の業務ロジック（084 ApplicationFlowBiz / ApplicationBiz / FileMaintenanceBiz）が上書きする手順。
         /// <summary>新しいエンティティを作ります。</summary>
         public virtual Entity New() { return null; }

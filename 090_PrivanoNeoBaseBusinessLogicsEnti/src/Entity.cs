@@ -79,6 +79,12 @@ namespace Privano.Neo.Base.BusinessLogics.Entities
             }
         }
 
+        // 実行画面（084 ExecutionEntity）が手順の有効・無効を表す字体と文字色（有効は太字、無効は灰色）。
+        protected static readonly System.Drawing.Font activeFont = new System.Drawing.Font("MS UI Gothic", 9, System.Drawing.FontStyle.Bold);
+        protected static readonly System.Drawing.Font inactiveFont = new System.Drawing.Font("MS UI Gothic", 9, System.Drawing.FontStyle.Regular);
+        protected static readonly System.Drawing.Color activeLabelForeColor = System.Drawing.SystemColors.ControlText;
+        protected static readonly System.Drawing.Color inactiveLabelForeColor = System.Drawing.SystemColors.GrayText;
+
         /// <summary>値が変わるとき true を返し、IsDirty を立てます。</summary>
         protected bool isDifference(object oldValue, object newValue)
         {
@@ -93,5 +99,14 @@ namespace Privano.Neo.Base.BusinessLogics.Entities
             if (d != null) d.Dispose();
             baseData = null;
         }
+    }
+
+    /// <summary>読み込みや検査で誤りがあったときに、エンティティの代わりに誤りの一覧を渡すもの（084 ApplicationFlowBiz）。</summary>
+    public class ErrorEntity : Entity
+    {
+        public ErrorEntity(ErrorList errors) : base(errors) { }
+
+        /// <summary>誤りの一覧。</summary>
+        public ErrorList Errors { get { return (ErrorList)baseData; } }
     }
 }

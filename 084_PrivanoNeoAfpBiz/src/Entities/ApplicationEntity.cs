@@ -53,7 +53,7 @@ namespace Privano.Neo.Afp.Biz.Entities
       {
         // The empty ArgumentsTable comes from the ArgumentTable.xsd schema, so the column names
         // used below have to match that schema.
-        new DataAccess(XsdAccess.GetSchema("ArgumentTable.xsd")).Create(ds);
+        new Base.DataAccesses.DataAccess(XsdAccess.GetSchema("ArgumentTable.xsd")).Create(ds);
 
         // 取得設定的參數列
         int ndx = 0;

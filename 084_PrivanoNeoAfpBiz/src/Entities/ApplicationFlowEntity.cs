@@ -491,7 +491,7 @@ namespace Privano.Neo.Afp.Biz.Entities
                 {
                     p = Common.Protocol.Jxc.ToString();
                 }
-                else if(com.GetType() == typeof(Zgn))
+                else if(com.GetType() == typeof(DataAccess.ClassesV1.Zgn))
                 {
                     p = Common.Protocol.Zgn.ToString();
                 }

@@ -95,7 +95,7 @@ namespace Privano.Neo.Afp.Biz.Entities
                 // The third step's type decides what the radio button stands for: a Jxc step gives
                 // All, a Zgn step gives Start, and any other type also gives All.
                 if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Jxc)) return Parameters.ReceiveTypeOptionValues.All.ToString();
-                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Zgn)) return Parameters.ReceiveTypeOptionValues.Start.ToString();
+                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(DataAccess.ClassesV1.Zgn)) return Parameters.ReceiveTypeOptionValues.Start.ToString();
                 return Parameters.ReceiveTypeOptionValues.All.ToString();
             }
         }
@@ -108,7 +108,7 @@ namespace Privano.Neo.Afp.Biz.Entities
                 // Pairs with AllOfReceiveType: Jxc gives Specified, Zgn gives Restart, anything
                 // else Specified.
                 if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Jxc)) return Parameters.ReceiveTypeOptionValues.Specified.ToString();
-                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Zgn)) return Parameters.ReceiveTypeOptionValues.Restart.ToString();
+                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(DataAccess.ClassesV1.Zgn)) return Parameters.ReceiveTypeOptionValues.Restart.ToString();
                 return Parameters.ReceiveTypeOptionValues.Specified.ToString();
             }
         }
@@ -121,7 +121,7 @@ namespace Privano.Neo.Afp.Biz.Entities
                 // The caption follows the same third-step rule as the value, so text and value
                 // stay matched for each step type.
                 if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Jxc)) return Resources.Statements.rdoAllTextJXC;
-                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Zgn)) return Resources.Statements.rdoAllTextZGN;
+                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(DataAccess.ClassesV1.Zgn)) return Resources.Statements.rdoAllTextZGN;
                 return Resources.Statements.rdoAllTextJXC;
             }
         }
@@ -132,7 +132,7 @@ namespace Privano.Neo.Afp.Biz.Entities
             get
             {
                 if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Jxc)) return Resources.Statements.rdoSpecifiedTextJXC;
-                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(Zgn)) return Resources.Statements.rdoSpecifiedTextZGN;
+                if (((ApplicationFlow)baseData).Sequence.Applications[2].GetType() == typeof(DataAccess.ClassesV1.Zgn)) return Resources.Statements.rdoSpecifiedTextZGN;
                 return Resources.Statements.rdoSpecifiedTextJXC;
             }
         }

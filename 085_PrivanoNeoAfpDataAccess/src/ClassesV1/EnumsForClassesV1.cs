@@ -87,6 +87,8 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
     ProgramExecuting = 20201964,
     ProgramExecuted = 20201965,
     SendingEnded = Sent,
+    BoxBeingMade = StartedFlowBox,
+    BoxFinishing = EndedFlowBox,
     ReceivingEnded = Received
   }
   #endregion

@@ -7,6 +7,7 @@ using System.Xml.Linq;
 using Privano.Neo.Afp.Biz;
 using static Privano.Neo.Afp.Biz.Parameters;
 using Privano.Neo.Afp.DataAccess;
+using static Privano.Neo.Common;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Base.DataAccesses;
 using Privano.Neo.Zgn.DataAccess;
@@ -224,7 +225,7 @@ namespace Privano.Neo.Afp
             {
                 fileSkips = new Dictionary<string, bool>();
 
-                foreach (var processing in processingView)
+                foreach (System.Data.DataRowView processing in processingView)
                 {
                     var flag2 = false;
                     // A file already marked skipped, after failing in Force mode, is not run
@@ -699,7 +700,7 @@ namespace Privano.Neo.Afp
                 // The copy is a clone, so changing its step flags and file names leaves the
                 // assigned flow in the dictionary as it was.
                 var flowBox = _assignments.Values.First().Clone();
-                flowBox.Name = Utility.GetIndexString("FlowBoxName");
+                flowBox.Name = DataAccess.Utility.GetIndexString("FlowBoxName");
                 flowBox.Sequence.InputDataFileName = string.Empty;
                 flowBox.Sequence.OutputDataFileName = string.Empty;
                 for (int i = 0; i < flowBox.Sequence.Applications.Length; i++)
@@ -707,7 +708,7 @@ namespace Privano.Neo.Afp
                     if (i.Equals(2))
                     {
                         flowBox.Sequence.Applications[i].IsActive = true;
-                        flowBox.Sequence.Applications[i].Name = Utility.GetProgressMessageString("BoxReceiveJxcName");
+                        flowBox.Sequence.Applications[i].Name = DataAccess.Utility.GetProgressMessageString("BoxReceiveJxcName");
                         ((Com)flowBox.Sequence.Applications[i]).NoReceiveFileType = false;
                         ((Com)flowBox.Sequence.Applications[i]).NoReceiveFileActionProgramPath = string.Empty;
                     }

@@ -1,0 +1,33 @@
+using Privano.Neo.Afp.Biz.Entities;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
+
+namespace Privano.Neo.Afp.Biz
+{
+    /// <summary>
+    /// フローの中のユーザープログラム 1 つの画面用ロジック（初版に無かったため ApplicationFlowBiz の呼び方から書き起こし）。
+    /// 検査はユーザープログラムの検査 UpaSetting に任せます。
+    /// </summary>
+    public class UserProgramBiz
+    {
+        private readonly ApplicationFlow _applicationFlow;
+        private readonly int _index;
+
+        public UserProgramBiz(ApplicationFlow applicationFlow, int index)
+        {
+            _applicationFlow = applicationFlow;
+            _index = index;
+        }
+
+        /// <summary>位置 index のユーザープログラムのエンティティ。</summary>
+        public UserProgramEntity Edit()
+        {
+            return new UserProgramEntity((UserProgram)_applicationFlow.Sequence.Applications[_index]);
+        }
+
+        /// <summary>ユーザープログラムの設定を検査します。</summary>
+        public ErrorList Check(UserProgramEntity entity)
+        {
+            return new UpaSetting(_applicationFlow, (ApplicationUnit)entity.GetSource()).Check();
+        }
+    }
+}
