@@ -5,6 +5,7 @@ using System.IO;
 
 //ADD 2011/06/10 BEGIN
 using System.ServiceModel;
+using Privano.Neo.Afp.DataAccess;
 //ADD 2011/06/10 END
 
 namespace Privano.Neo.Afp
@@ -449,7 +450,7 @@ namespace Privano.Neo.Afp
 
 			_param.Check();
 
-			if (_param.Result == Results.Success)
+			if (_param.Result == Results.Ok)
 			{
 				isParamsEnable = true;
 			}
@@ -491,7 +492,7 @@ namespace Privano.Neo.Afp
 				_valid.CheckSpecifiedFlow();
 			}
 
-			if (_valid.Result == Results.Success)
+			if (_valid.Result == Results.Ok)
 			{
 				isValidEnable = true;
 			}

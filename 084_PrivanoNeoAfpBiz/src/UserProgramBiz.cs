@@ -12,9 +12,9 @@ namespace Privano.Neo.Afp.Biz
         private readonly ApplicationFlow _applicationFlow;
         private readonly int _index;
 
-        public UserProgramBiz(ApplicationFlow applicationFlow, int index)
+        public UserProgramBiz(object applicationFlow, int index)
         {
-            _applicationFlow = applicationFlow;
+            _applicationFlow = (ApplicationFlow)applicationFlow;
             _index = index;
         }
 
@@ -25,9 +25,15 @@ namespace Privano.Neo.Afp.Biz
         }
 
         /// <summary>ユーザープログラムの設定を検査します。</summary>
-        public ErrorList Check(UserProgramEntity entity)
+        public ErrorList Check(ApplicationEntity entity)
         {
             return new UpaSetting(_applicationFlow, (ApplicationUnit)entity.GetSource()).Check();
+        }
+
+        /// <summary>画面で変えたユーザープログラムをフローの位置 index に戻します。</summary>
+        public void Save(ApplicationEntity entity)
+        {
+            _applicationFlow.Sequence.Applications[_index] = (ApplicationUnit)entity.GetSource();
         }
     }
 }

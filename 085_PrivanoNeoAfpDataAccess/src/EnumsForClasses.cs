@@ -24,7 +24,10 @@ namespace Privano.Neo.Afp.DataAccess
   {
     FileSystem,
     Memory,
-    Unknown
+    Unknown,
+    // 083 Exclusive（多重起動の制御）が使う原因
+    LicenseGeneral,
+    None
   }
   #endregion
 
@@ -37,7 +40,13 @@ namespace Privano.Neo.Afp.DataAccess
     Logging, 
     RealTimeInformation, 
     ReceiveInformation,
-    Unknown
+    Unknown,
+    // 083 Exclusive の内部の誤り、087 frmExecution が通信の失敗を分けて示す種類
+    Inner,
+    ConnectionError,
+    DirectoryNotExist,
+    NoRecordError,
+    TimeoutError
   }
   #endregion
 

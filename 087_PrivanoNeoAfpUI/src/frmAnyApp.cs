@@ -14,7 +14,7 @@ namespace Privano.Neo.Afp.UI
     /// <summary>
     ///  Any plug-in
     /// </summary>
-    public class frmAnyApp : frmApplicationSettingBase
+    public class frmAnyApp : ClassesV1.frmApplicationSettingBase
     {
         #region fileds
 

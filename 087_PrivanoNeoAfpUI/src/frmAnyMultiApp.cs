@@ -8,7 +8,7 @@ namespace Privano.Neo.Afp.UI
 	using Privano.Neo.Afp.DataAccess;
 	using Privano.Neo.Afp.DataAccess.ClassesV1;
 	using Privano.Neo.Afp.Biz.Entities;
-	using DataClasses = Privano.Neo.Afp.DataAccess.Classes;
+	using DataClasses = Privano.Neo.Afp.DataAccess.ClassesV1;
     using Privano.Neo.Afp.UI.ClassesV1;
 	using Privano.Neo.Afp.UI.Resources;
 

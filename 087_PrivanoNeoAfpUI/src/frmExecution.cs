@@ -12,7 +12,7 @@ using Privano.Neo.Afp.UI.Resources;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.Biz;
 using Privano.Neo.Afp.Biz.Entities;
-using Privano.Neo.Afp.Biz.Parameters;
+using static Privano.Neo.Afp.Biz.Parameters;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 
 namespace Privano.Neo.Afp.UI
@@ -158,7 +158,7 @@ namespace Privano.Neo.Afp.UI
 		{
 			// Initialization that difference depending on starter
 
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				InitializeComponent();
 				this.lblName.Text = String.Empty;
@@ -213,7 +213,7 @@ namespace Privano.Neo.Afp.UI
 		{
 			Logging.DebugBegan();
 
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Enable switch
 				this.btnOK.Enabled = false;
@@ -242,7 +242,7 @@ namespace Privano.Neo.Afp.UI
 		{
 			Logging.DebugBegan();
 
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Enable switch
 				this.btnOK.Enabled = true;
@@ -307,7 +307,7 @@ namespace Privano.Neo.Afp.UI
 			// Checked means keep the window open for review after the run; unchecked lets the
 			// window close itself.
 			bool isButtonDisabled = this.chkIsConnectEndNotified.Checked;
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Enable switch
 				// ReturnCodeが異常時は、強制的にあとしまつが必要なのでチェック値は無効にしてOKボタン有効に決まっている
@@ -446,7 +446,7 @@ namespace Privano.Neo.Afp.UI
 				return;
 			}
 
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Link entity be displayed
 				this.bindProperties(this._entity);
@@ -470,7 +470,7 @@ namespace Privano.Neo.Afp.UI
 			this._af.Sequence.ApplicationEnded += new EventHandler<ApplicationEventArgs>(this.applicationEnded);
 
 			// Active display
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				WindowsUtility.Activate(this);
 			}
@@ -497,7 +497,7 @@ namespace Privano.Neo.Afp.UI
 				return;
 			}
 
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Return to default the icon image
 				for (int pos = point; pos < 6; pos++)
@@ -543,7 +543,7 @@ namespace Privano.Neo.Afp.UI
 
 			WindowsUtility.Activate(this);
 
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				Application.DoEvents();
 			}
@@ -606,7 +606,7 @@ namespace Privano.Neo.Afp.UI
 			}
 
 			// Gets the display type from the value of the starter
-			if (this._entity.Starter == StarterOptionValues.Console)
+			if (this._entity.Starter == StarterOptionValues.Command)
 			{
 				// For the console
 				Console.WriteLine(String.Format("{0} {1}", e.Name, e.Message));
@@ -672,7 +672,7 @@ namespace Privano.Neo.Afp.UI
 			}
 
 			// Gets the display type from the value of the starter
-			if (this._entity.Starter == StarterOptionValues.Console)
+			if (this._entity.Starter == StarterOptionValues.Command)
 			{
 				// For the console
 				Console.WriteLine(String.Format("{0} {1}", e.Name, e.Message));
@@ -715,14 +715,14 @@ namespace Privano.Neo.Afp.UI
 			{
 				// When exclusive control is allowed, the run waits for the other job instead of
 				// failing. A cancel in either dialog requests an abort and returns false.
-				if (StaticData.ExclusiveControl.Equals(ExclusiveControlOptionValues.OK.ToString()) == true)
+				if (StaticData.ExclusiveControl.Equals(ExclusiveControlOptionValues.Wait.ToString()) == true)
 				{
 					// Reference other job
 					StaticData.PutWarn("20201583",
 						StaticData.ApplicationFlowName,
 						Process.GetCurrentProcess().Id.ToString());
 
-					if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+					if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 					{
 						// Form or console
 						using (frmExecutionExclusion dialog = new frmExecutionExclusion(StaticData.ApplicationFlowName, StaticData.User, StaticData.File))
@@ -812,17 +812,17 @@ namespace Privano.Neo.Afp.UI
 			if (this._type == ApplicationFlowTypes.SystemUnknown) return result;
 			if (StaticData.Files.Length == 0) return result;
 			if (this._type == ApplicationFlowTypes.Send &&
-				StaticData.IsStockUntreatedFile.Equals(StockUntreatedFileOptionValues.OK.ToString()) == true)
+				StaticData.IsStockUntreatedFile.Equals(StockUntreatedFileOptionValues.On.ToString()) == true)
 			{
 				return result;
 			}
 
 			Logging.Debug(String.Format("Application flow {0} started by {1} start.",
 				StaticData.ApplicationFlowName,
-				StaticData.Clean.Equals(ValidOptionValues.NG.ToString()) ? "cold" : "warm"));
+				StaticData.Clean.Equals(ValidOptionValues.Off.ToString()) ? "cold" : "warm"));
 
 			// Executes processing unless a cold start
-			if (StaticData.Clean.Equals(ValidOptionValues.OK.ToString()) == true)
+			if (StaticData.Clean.Equals(ValidOptionValues.On.ToString()) == true)
 			{
 				// nop
 			}
@@ -1294,7 +1294,7 @@ namespace Privano.Neo.Afp.UI
 					if (this.rdoSpecified.Checked == true)
 					{
 						// 指定
-						StaticData.ReceiveType = ReceiveTypeOptionValues.SPECIFIED.ToString();
+						StaticData.ReceiveType = ReceiveTypeOptionValues.Specified.ToString();
 
 						// Execution of "Send" is possible (free space)
 						if (StaticData.ExecutionType == ApplicationFlowExecutionTypes.Receive)
@@ -1312,7 +1312,7 @@ namespace Privano.Neo.Afp.UI
 					else
 					{
 						// すべて
-						StaticData.ReceiveType = ReceiveTypeOptionValues.ALL.ToString();
+						StaticData.ReceiveType = ReceiveTypeOptionValues.All.ToString();
 
 						// Runnable is only "Receive"
 						if (StaticData.ExecutionType == ApplicationFlowExecutionTypes.ResendingWithReceive)
@@ -1504,7 +1504,7 @@ namespace Privano.Neo.Afp.UI
 					{
 						// Help is switched to the running-state index only in window mode. In
 						// console mode the help provider is left as it is.
-						if (this._entity.Starter != StarterOptionValues.Console)
+						if (this._entity.Starter != StarterOptionValues.Command)
 						{
 							// Ready about help
 							this._helpResource = Statements.HelpIndex2;
@@ -1794,7 +1794,7 @@ namespace Privano.Neo.Afp.UI
 			Logging.Debug(e.Name, e.Message, e.ReturnCode.ToString());
 
 			// Output method change
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// GUI processing at startup (Repeat)
 				setDisplayingItems();
@@ -1829,7 +1829,7 @@ namespace Privano.Neo.Afp.UI
 				this.unsetDisplayingItems();
 			}
 
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Ready about help
 				this._helpResource = Statements.HelpIndex3;
@@ -1855,7 +1855,7 @@ namespace Privano.Neo.Afp.UI
 			Logging.DebugBegan();
 
 			// Output method change
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// GUI processing at startup (Repeat)
 				this.resetDisplayingItems(e.RepetitionPoint);
@@ -1881,7 +1881,7 @@ namespace Privano.Neo.Afp.UI
 			Logging.Debug(e.Position.ToString("00"), e.Name, e.FileName, e.Message, e.ReturnCode.ToString("00"));
 
 			// Output method change
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Starting process (wanted to align with the console application processing please put out screen)
 				this.setStarting(e);
@@ -1905,7 +1905,7 @@ namespace Privano.Neo.Afp.UI
 			Logging.Debug(e.Position.ToString("00"), e.Name, e.FileName, e.Message, e.ReturnCode.ToString("00"));
 
 			// Output method change
-			if (StaticData.Starter.Equals(StarterOptionValues.Window.ToString()) == true)
+			if (StaticData.Starter.Equals(StarterOptionValues.Gui.ToString()) == true)
 			{
 				// Starting process (wanted to align with the console application processing please put out screen)
 				this.setStatus(e);

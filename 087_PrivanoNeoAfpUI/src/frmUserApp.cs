@@ -48,7 +48,7 @@ namespace Privano.Neo.Afp.UI
         protected override void frm_Load(object sender, EventArgs e)
         {
             // 起動引数定義読み込み
-            this.entity = new UserProgramBiz(this.parent.GetSource(), this.index).Edit();
+            this.entity = new UserProgramBiz(((Privano.Neo.Base.BusinessLogics.Entities.Entity)this.parent).GetSource(), this.index).Edit();
 
             // 共通処理
             base.frm_Load(sender, e);
@@ -114,7 +114,7 @@ namespace Privano.Neo.Afp.UI
             ((UserProgramEntity)this.entity).Commit();
 
             // Bizを作成する
-            var biz = new UserProgramBiz(this.parent.GetSource(), this.index);
+            var biz = new UserProgramBiz(((Privano.Neo.Base.BusinessLogics.Entities.Entity)this.parent).GetSource(), this.index);
 
             // 入力チェックをするとエラーがある場合、エラー表示する
             var errorList = new ErrorList();

@@ -31,5 +31,7 @@ namespace Privano.Neo.Afp.Biz.Entities
         Failure = 1,
         Running = 2,
         Cancelled = 3,
+        // 087 frmExecution がアイコンを消すときの名前（画像なし）
+        Blank = Standing,
     }
 }

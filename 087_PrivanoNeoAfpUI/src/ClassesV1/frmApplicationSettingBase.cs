@@ -46,7 +46,7 @@ namespace Privano.Neo.Afp.UI.ClassesV1 {
 
             // The V1 copy is converted from the entity's source flow. Editing then works on a
             // clone, so cancelling the form leaves both flows untouched.
-            this.compatible = Biz.BusinessLogics.Convert((DataAccess.Classes.ApplicationFlow)((Biz.Entities.ApplicationFlowEntity)parent).GetSource());
+            this.compatible = Biz.BusinessLogics.Convert((DataAccess.ClassesV1.ApplicationFlow)((Biz.Entities.ApplicationFlowEntity)parent).GetSource());
             this.clone = compatible.Sequence.Applications[index].Clone();
             this.clone.Position = index;
             // The clone starts clean. Only later edits should count as changes.
@@ -74,8 +74,8 @@ namespace Privano.Neo.Afp.UI.ClassesV1 {
             this.compatible.IsDirty = true;
 
             //値設定
-            DataAccess.Classes.ApplicationFlow reload = Biz.BusinessLogics.Convert(this.compatible);
-            ((DataAccess.Classes.ApplicationFlow)((Biz.Entities.ApplicationFlowEntity)this.parent).GetSource())
+            DataAccess.ClassesV1.ApplicationFlow reload = Biz.BusinessLogics.Convert(this.compatible);
+            ((DataAccess.ClassesV1.ApplicationFlow)((Biz.Entities.ApplicationFlowEntity)this.parent).GetSource())
                 .Sequence.Applications[this.index] = reload.Sequence.Applications[this.index];
            // DialogResult is set to OK before Close. This lets frm_FormClosing skip the discard
            // prompt for a save.

@@ -263,13 +263,20 @@ namespace Privano.Neo.Base.Presentation
         {
             errorProvider.SetIconAlignment(control, ErrorIconAlignment.TopRight);
             errorProvider.SetError(control, message);
+            if (!string.IsNullOrEmpty(message)) _errorControls.Add(control);
         }
 
         /// <summary>エラー表示を消します。</summary>
         protected void clearError()
         {
             errorProvider.Clear();
+            _errorControls.Clear();
         }
+
+        private readonly HashSet<Control> _errorControls = new HashSet<Control>();
+
+        /// <summary>エラーを示しているコントロールの数（087 の設定画面が閉じるときに見ます）。</summary>
+        protected int ErrorCount { get { return _errorControls.Count; } }
         #endregion
 
         #region 補助
