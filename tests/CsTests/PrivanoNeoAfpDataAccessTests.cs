@@ -7,6 +7,10 @@ using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Xunit;
 
+// Under Mono the test host sometimes ends with SIGSEGV when test classes start at the same time (seen before these
+// tests too): the tests of this assembly run one class at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace CsTests
 {
     // The flow engine (085) keeps its run state in statics and takes its root (System.settings, Data\, Log\) from the
