@@ -2,8 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' ClsITB011 の Neo(JX/PRIVANO Lite Neo)分岐。ClsITB061/062 と同じく 025_CylaNor が要るので、
-''' CylaNor がビルドに入るまで ITBP.vbproj で外している(外れている間、プロトコル 5 は False を返す)。
+''' ClsITB011 の Neo(JX/PRIVANO Lite Neo)分岐。ClsITB061/062 と同じく 025_CylaNor を使う。
 ''' </summary>
 Partial Public Class ClsITB011
     Private Sub LPNeoControlProc(ByRef blnRet As Boolean)

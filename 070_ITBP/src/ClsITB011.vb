@@ -69,7 +69,7 @@ Partial Public Class ClsITB011
         End Select
     End Function
 
-    ''' <summary>Neo の送受信(ClsITB011.Neo.vb: ClsITB061 と共に CylaNor が要る)</summary>
+    ''' <summary>Neo の送受信(ClsITB011.Neo.vb: ClsITB061 から CylaNor で NeoJxClient を動かす)</summary>
     Partial Private Sub LPNeoControlProc(ByRef blnRet As Boolean)
     End Sub
 
