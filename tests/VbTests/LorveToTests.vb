@@ -346,4 +346,117 @@ Public Class LorveToTests
         End Using
     End Sub
 
+    ' 印刷の xsd と rpt（app/xsd/9999, app/rpt/9999）を一時フォルダへ、印刷の設定を info へ
+    Private Sub UsePrintFiles()
+        For Each kind As String In New String() {"xsd", "rpt"}
+            Dim src As String = AppDomain.CurrentDomain.BaseDirectory
+            Do Until Directory.Exists(Path.Combine(src, "app", kind, "9999"))
+                src = Path.GetDirectoryName(src.TrimEnd(Path.DirectorySeparatorChar))
+            Loop
+            Directory.CreateDirectory(Path.Combine(dir, kind))
+            For Each f As String In Directory.GetFiles(Path.Combine(src, "app", kind, "9999"))
+                File.Copy(f, Path.Combine(dir, kind, Path.GetFileName(f)), True)
+            Next
+        Next
+        info.DIR_CHAIN_XSD = Path.Combine(dir, "xsd")
+        info.DIR_CHAIN_RPT = Path.Combine(dir, "rpt")
+        info.SYSCONF_FILE = "sysconf.xml"
+        info.CHAIN_BMS_SYSTEM = 7
+    End Sub
+
+    ' 返品（数量はマイナスで持つ伝票も）：R1 は期間内（2 行）、R2 は期間外
+    Private Sub SeedReturns()
+        For Each v As String In New String() {"'R1','9999','U01','H001',20261205", "'R2','9999','U01','H002',20261120"}
+            Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_ADD_TRADE_NUMBER, RL_TRANS_OWNERSHIP_DATE) VALUES (" & v & ")")
+        Next
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R1',1,'りんご',-2)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R1',2,'みかん',1)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R2',1,'なし',3)")
+    End Sub
+
+    ' 返品の印刷 V7（FrmV7PrintOutAcceptReturn、サブメニューの帳票出力）：税率の注意書きは 18001 / 21001 / 14003
+    ' だけに出る。返品一覧表は期間の返品明細をプレビューする（基底の作成）。
+    <Fact>
+    Public Sub V7ReturnPrintShowsTaxRateNoticeAndPreviewsTheReturnsOfThePeriod()
+        UsePrintFiles()
+        SeedReturns()
+        info.CHAIN_MODE = 0
+        Using frm As New LorveTo.FrmV7PrintOutAcceptReturn(info)
+            frm.Show()
+            Application.DoEvents()
+            Assert.False(frm.Controls.Find("lblMsg", True)(0).Visible)
+            frm.Close()
+        End Using
+        info.CHAIN_MODE = 18001
+        Using guard As New MsgBoxGuard, frm As New LorveTo.FrmV7PrintOutAcceptReturn(info)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.True(frm.Controls.Find("lblMsg", True)(0).Visible)
+            Assert.Contains("[税率]が設定されていない場合", frm.Controls.Find("lblMsg", True)(0).Text)
+            frm.txtWhere1.Text = "20261201"
+            frm.txtWhere2.Text = "20261231"
+            Dim preview As String = Nothing
+            guard.Inspect = Sub(f As Form) preview = f.Text
+            frm.outPint(1)
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("印刷プレビュー", preview)
+            Assert.Equal(2, frm.ParentDs.Tables(0).Rows.Count)
+            frm.Close()
+        End Using
+    End Sub
+
+    ' 差異リストの作成（clsDiffPrintDataSet）：プラス/マイナス式の数量をプラスだけにして帳票の表へ写す。
+    ' 注残一覧表（clsCYDEVIK_DiffListmakeXsd）は同じ取得をそのまま渡す。回収明細（clsTALNEZA_ReceiptList_makeXSD）
+    ' は明細を xsd の表へ写し、xsd のヘッダーの表には最初の行を写す。
+    <Fact>
+    Public Sub ReturnPrintBuildersFillTheReportDataSet()
+        UsePrintFiles()
+        SeedReturns()
+        Dim print As New SelsaRex.clsPrintOutProc(info)
+        Assert.True(print.initPrint("RETURN_LIST"), print.ERR_MSG)
+
+        Dim ds As DataSet = Nothing
+        Dim diff As New SelsaRex.clsDiffPrintDataSet(print, Nothing)
+        diff.CHAIN_MODE = info.CHAIN_MODE
+        diff.CHAIN_CODE = info.CHAIN_CODE
+        diff.USER_CODE = info.USER_CODE
+        Assert.True(diff.CreateDiffDataSet(ds, print.strXsdFile, New WeldeVio.IT2EXHashTable), print.ERR_MSG)
+        Assert.True(print.setXsdDsFromSimgleDs(ds), print.ERR_MSG)
+        Dim quants = print.printDs.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CDec(r("RETURN_QUANT"))).ToList
+        Assert.Equal(New Decimal() {3D, 2D, 1D}, quants.ToArray)
+
+        Dim cyd As New SelsaRex.clsCYDEVIK_DiffListmakeXsd(print, Nothing)
+        Assert.True(cyd.CreateDiffDataSet(ds, print.strXsdFile, New WeldeVio.IT2EXHashTable), print.ERR_MSG)
+        Assert.Equal(-2D, CDec(ds.Tables(0).Rows(1)("RD_RET_QUANT")))
+
+        ' ヘッダーの表（RECEIPT_HEAD）を足した xsd
+        Dim xsd As String = Path.Combine(dir, "xsd", "RECEIPT.xsd")
+        File.WriteAllText(xsd, File.ReadAllText(print.strXsdFile).Replace("</xs:choice>",
+            "<xs:element name=""RECEIPT_HEAD""><xs:complexType><xs:sequence><xs:element name=""RETURN_NUMBER"" type=""xs:string"" minOccurs=""0"" /></xs:sequence></xs:complexType></xs:element></xs:choice>"))
+        Dim out As DataSet = Nothing
+        Assert.True(New SelsaRex.clsTALNEZA_ReceiptList_makeXSD(print.strRptDefFile).setXsd(ds, xsd, out))
+        Assert.Equal(3, out.Tables("RETURN_LIST").Rows.Count)
+        Assert.Equal("なし", out.Tables("RETURN_LIST").Rows(0)("ITEM_NAME"))
+        Assert.Equal(1, out.Tables("RECEIPT_HEAD").Rows.Count)
+        Assert.Equal("H002", out.Tables("RECEIPT_HEAD").Rows(0)("RETURN_NUMBER"))
+    End Sub
+
+    ' メニュー番号 3 / 4（060 clsDLLcontrol.MenuTable）は受領・返品のサブメニューを開く
+    <Fact>
+    Public Sub MenuThreeAndFourOpenTheReceivingSubMenus()
+        Dim dll As New IT2DLLctl.clsDLLcontrol(info)
+        Assert.Equal(GetType(LorveTo.FrmV7SubMenuREC), dll.getMenuType(3))
+        Assert.Equal(GetType(LorveTo.FrmV7SubMenuSHR), dll.getMenuType(4))
+        For Each no As Integer In New Integer() {3, 4}
+            Using guard As New MsgBoxGuard, frm As Form = dll.getMenuForm(no)
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+                Assert.Equal("受領・返品メニュー", frm.Text)
+                frm.Close()
+            End Using
+        Next
+    End Sub
+
 End Class
