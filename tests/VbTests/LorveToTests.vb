@@ -454,6 +454,11 @@ Public Class LorveToTests
                 Application.DoEvents()
                 Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
                 Assert.Equal("受領・返品メニュー", frm.Text)
+                ' 帳票出力のボタンは V7 の受領・返品印刷を開く
+                Dim opened As String = Nothing
+                guard.Inspect = Sub(f As Form) opened = f.GetType.Name
+                CType(frm.Controls.Find("Button4", True)(0), Button).PerformClick()
+                Assert.Equal("FrmV7PrintOutAcceptReturn", opened)
                 frm.Close()
             End Using
         Next
