@@ -50,7 +50,7 @@ Partial Public Class CLSITA064
             Next intCnt
 
             ' チェーンモードが3の時、以下の処理
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 ' Only in chain mode 3 do the unit count and free item F boxes recalculate
                 ' amounts. The classification and cboFree1 selection handlers are also wired only
                 ' in this mode.
@@ -146,7 +146,7 @@ Partial Public Class CLSITA064
             Next intCnt
 
             ' チェーンモードが3の時、以下の処理
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 ' Removal follows the same p_intChainMod test as wiring. If the mode changes
                 ' between the True call and the False call, the mode 3 handlers stay attached or
                 ' are never removed.
@@ -260,9 +260,9 @@ Partial Public Class CLSITA064
         ' run. This happens once per actual close, never on a cancelled one.
         MyBase.OnClosed(e)
 
-        p_ITZ09E.DropConfData("ITAP", c_STRFUNCCONF)
+        ITZ99Z.p_ITZ09E.DropConfData("ITAP", c_STRFUNCCONF)
         ' The history text is the form name followed by "終了".
-        p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, p_strVenderCD, p_strVenderNM, p_ITZ09C.GetFormName(Me), p_ITZ09C.GetFormName(Me) & "終了")
+        ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
 
     End Sub
     '0Checked End
@@ -314,7 +314,7 @@ Partial Public Class CLSITA064
 
         ' Chain mode 1 checks cboFree5 and cboFree6. Every other mode checks cboGroup and
         ' cboBusiten instead.
-        Select Case p_intChainMod
+        Select Case ITZ99Z.p_intChainMod
             Case 1
                 If Not LPblnCheckInput(cboFree5, False, True) Then
                     strErrControls.Add("cboFree5", lblGroup.Text)
@@ -366,7 +366,7 @@ Partial Public Class CLSITA064
 
         ' Modes other than 1 and 3 skip cboFree1 and cboFree3 entirely. The order within Case 3
         ' does not change the message, because the list is sorted.
-        Select Case p_intChainMod
+        Select Case ITZ99Z.p_intChainMod
             Case 1
                 If Not LPblnCheckInput(cboFree1, False, True) Then
                     strErrControls.Add("cboFree1", lblFree1.Text)
@@ -420,7 +420,7 @@ Partial Public Class CLSITA064
             Next
             If strErrMsg <> String.Empty Then
                 strErrMsg = "以下の項目で必須入力エラーが発生しました。" & vbNewLine & strErrMsg.Substring(1)
-                p_ITZ09C.ShowMsgBox(92, strErrMsg, Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(92, strErrMsg, Me.Text)
             End If
 
             strErrMsg = String.Empty
@@ -430,7 +430,7 @@ Partial Public Class CLSITA064
             Next
             If strErrMsg <> String.Empty Then
                 strErrMsg = "以下の項目で日付エラーが発生しました。" & vbNewLine & strErrMsg.Substring(1)
-                p_ITZ09C.ShowMsgBox(92, strErrMsg, Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(92, strErrMsg, Me.Text)
             End If
 
             LPblnCheckHeader = False
@@ -614,7 +614,7 @@ Partial Public Class CLSITA064
             Next
             If strMsg <> String.Empty Then
                 strMsg = "以下の項目で必須入力エラーが発生しました。" & strMsg
-                p_ITZ09C.ShowMsgBox(92, strMsg, Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(92, strMsg, Me.Text)
             End If
 
 
@@ -635,7 +635,7 @@ Partial Public Class CLSITA064
             Next
             If strMsg <> String.Empty Then
                 strMsg = "以下の項目で端数エラーが発生しました。" & strMsg
-                p_ITZ09C.ShowMsgBox(92, strMsg, Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(92, strMsg, Me.Text)
             End If
 
             LPblnCheckDetail = False

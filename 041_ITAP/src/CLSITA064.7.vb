@@ -20,32 +20,32 @@ Partial Public Class CLSITA064
         If cboDen.Text.Trim = String.Empty Then
             strDenNo = String.Empty
         Else
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 8
                     If intKinouMode = 0 Then    '新規モードの場合
                         If cboDen.Text <> String.Empty Then
                             ' In chain mode 8 a new slip never accepts a typed number. The text is
                             ' already non-blank here, so this always rejects, and the number has
                             ' to come from auto-numbering.
-                            p_ITZ09C.ShowMsgBox(90, "伝票番号欄に値が入力されています" & vbNewLine & "伝票番号欄には、値の直接入力を行わないで下さい", Me.Text)
+                            ITZ99Z.p_ITZ09C.ShowMsgBox(90, "伝票番号欄に値が入力されています" & vbNewLine & "伝票番号欄には、値の直接入力を行わないで下さい", Me.Text)
                             Return False
                         End If
                     End If
             End Select
 
             If IsNumeric(cboDen.Text.Trim) = False Then
-                p_ITZ09C.ShowMsgBox(93, "数値を入力して下さい", Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(93, "数値を入力して下さい", Me.Text)
                 Return False
             Else
                 'マスタから伝票書式を取得
-                strFormat = GetTblVal(p_ITZ09D, "ITMSAI", "SAI_DEN_FMT", _
-                                {"SAI_SYA_CD='" & LPstrSqlText(p_strChainCD) & "'", _
-                                 "SAI_TRI_CD = '" & LPstrSqlText(p_strVenderCD) & "'"})
+                strFormat = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMSAI", "SAI_DEN_FMT", _
+                                {"SAI_SYA_CD='" & LPstrSqlText(ITZ99Z.p_strChainCD) & "'", _
+                                 "SAI_TRI_CD = '" & LPstrSqlText(ITZ99Z.p_strVenderCD) & "'"})
 
                 ' Without a numbering format for this chain and vendor, the number cannot be
                 ' checked, so the whole check fails.
                 If strFormat = String.Empty Then
-                    p_ITZ09C.ShowMsgBox(92, "採番マスタが登録されていないため伝票番号のチェックができません", Me.Text)
+                    ITZ99Z.p_ITZ09C.ShowMsgBox(92, "採番マスタが登録されていないため伝票番号のチェックができません", Me.Text)
                     Return False
                 End If
 
@@ -69,7 +69,7 @@ Partial Public Class CLSITA064
                     '入力値が存在する場合はエラー
                     If LPblnIsExistDenNo(strDenNo) = True Then
                         ' A typed number for a new slip must not exist yet.
-                        p_ITZ09C.ShowMsgBox(92, "入力した伝票番号は既に存在します", Me.Text)
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(92, "入力した伝票番号は既に存在します", Me.Text)
                         Return False
                     End If
                     blnAutoNumber = False
@@ -121,7 +121,7 @@ Partial Public Class CLSITA064
         If intKinouMode = 0 Then
             'DBから読み込み行を追加しておく
             '伝票ヘッダ
-            p_ITZ09D.GetMDBTableDataSet("ITTDNH", dsDenpyo)
+            ITZ99Z.p_ITZ09D.GetMDBTableDataSet("ITTDNH", dsDenpyo)
             ' Clone takes the schema only, so in new mode dtDNH stays empty and only dtDNHTemp
             ' receives the default row. In the other modes, Copy takes the loaded rows into both
             ' tables.
@@ -131,16 +131,16 @@ Partial Public Class CLSITA064
             drcDNHTemp = dtDNHTemp.Rows
 
             '伝票明細
-            p_ITZ09D.GetMDBTableDataSet("ITTDNM", dsDenpyo)
+            ITZ99Z.p_ITZ09D.GetMDBTableDataSet("ITTDNM", dsDenpyo)
             dtDNM = dsDenpyo.Tables("ITTDNM").Clone
             dtDNMTemp = dsDenpyo.Tables("ITTDNM").Clone
             drcDNM = dtDNM.Rows
             drcDNMTemp = dtDNMTemp.Rows
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 2      '釣具
                     'トリマスタ
-                    p_ITZ09D.GetMDBTableDataSet("ITMTRI", dsDenpyo)
+                    ITZ99Z.p_ITZ09D.GetMDBTableDataSet("ITMTRI", dsDenpyo)
                     dtTRI = dsDenpyo.Tables("ITMTRI").Clone
                     dtTRITemp = dsDenpyo.Tables("ITMTRI").Clone
                     drcTRI = dtTRI.Rows
@@ -152,7 +152,7 @@ Partial Public Class CLSITA064
             'データセットの追加
             drcTemp("DNH_MSE_CD") = Space(10)
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 1      'デジカメ
                     drcTemp("DNH_DEN_KBN") = "01"           'デフォルトは発注
                 Case Else
@@ -161,7 +161,7 @@ Partial Public Class CLSITA064
 
             drcTemp("DNH_BIN") = Space(1)
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 8
                     drcTemp("DNH_BUN_CD") = String.Empty
                 Case Else
@@ -174,16 +174,16 @@ Partial Public Class CLSITA064
             drcTemp("DNH_GRP_CD") = Space(10)
             drcTemp("DNH_BST_CD") = Space(10)
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 1      'デジカメ
                     drcTemp("DNH_DAT_KBN") = "01"       'デフォルト：標準
                     drcTemp("DNH_FIL_NUM1") = 9         'デフォルト：標準
                     drcTemp("DNH_URI_KBN") = Space(1)
-                    drcTemp("DNH_TRI_CD") = p_strVenderCD
+                    drcTemp("DNH_TRI_CD") = ITZ99Z.p_strVenderCD
                 Case 3      '工具
                     drcTemp("DNH_FIL_CHR1") = Space(2)
                     drcTemp("DNH_FIL_CHR4") = Space(1)
-                    drcTemp("DNH_TRI_CD") = p_strVenderCD
+                    drcTemp("DNH_TRI_CD") = ITZ99Z.p_strVenderCD
                 Case 8      'ゲーム
                     drcTemp("DNH_URI_KBN") = Space(1)
                     drcTemp("DNH_FIL_NUM1") = 0         'コウコク区分
@@ -199,7 +199,7 @@ Partial Public Class CLSITA064
             ' ITMTRI row.
             drcDNHTemp.Add(drcTemp)
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 2      '釣具
                     'データテーブル：ITTDNH
                     drcTemp("DNH_FIL_CHR1") = String.Empty
@@ -228,7 +228,7 @@ Partial Public Class CLSITA064
                 drcTemp("DNM_GEN_GAK") = 0
                 drcTemp("DNM_BAI_GAK") = 0
 
-                Select Case p_intChainMod
+                Select Case ITZ99Z.p_intChainMod
                     Case 2      '釣具
                         drcTemp("DNM_FIL_NUM1") = 0
                 End Select
@@ -243,13 +243,13 @@ Partial Public Class CLSITA064
         '伝票ヘッダー
         strSQL = "SELECT * " & vbNewLine
         strSQL = strSQL & "FROM ITTDNH" & vbNewLine
-        strSQL = strSQL & "WHERE DNH_SYA_CD = '" & LPstrSqlText(p_strChainCD) & "'" & vbNewLine
-        strSQL = strSQL & "AND   DNH_TRI_CD = '" & LPstrSqlText(p_strVenderCD) & "'" & vbNewLine
+        strSQL = strSQL & "WHERE DNH_SYA_CD = '" & LPstrSqlText(ITZ99Z.p_strChainCD) & "'" & vbNewLine
+        strSQL = strSQL & "AND   DNH_TRI_CD = '" & LPstrSqlText(ITZ99Z.p_strVenderCD) & "'" & vbNewLine
         strSQL = strSQL & "AND   DNH_DEN_NO = '" & Replace(strDenNo, "'", "''") & "'" & vbNewLine
         ' Headers without DNH_TEL_DT are never loaded, so such slips are reported as not existing.
         strSQL = strSQL & "AND   DNH_TEL_DT IS NOT NULL" & vbNewLine
         strSQL = strSQL & "ORDER BY DNH_NOU_DT" & vbNewLine
-        p_ITZ09D.OpenDataSet(dsDenpyo, "ITTDNH", strSQL)
+        ITZ99Z.p_ITZ09D.OpenDataSet(dsDenpyo, "ITTDNH", strSQL)
         dtDNH = dsDenpyo.Tables("ITTDNH").Copy
         dtDNHTemp = dsDenpyo.Tables("ITTDNH").Copy
         drcDNH = dtDNH.Rows
@@ -257,7 +257,7 @@ Partial Public Class CLSITA064
         ' Three checks follow, each with its own message: no row at all, every row flagged deleted
         ' (DNH_DEL_F = "1"), or every remaining row already has DNH_SHS_DT set.
         If drcDNH.Count = 0 Then
-            p_ITZ09C.ShowMsgBox(92, "該当の伝票は存在しません", Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(92, "該当の伝票は存在しません", Me.Text)
             Return False
         End If
         '削除されている行を削除
@@ -271,7 +271,7 @@ Partial Public Class CLSITA064
             End If
         Next
         If drcDNH.Count = 0 Then
-            p_ITZ09C.ShowMsgBox(92, "該当の伝票は削除されています", Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(92, "該当の伝票は削除されています", Me.Text)
             Return False
         End If
         '出荷送信済の物を削除
@@ -282,7 +282,7 @@ Partial Public Class CLSITA064
             End If
         Next
         If drcDNH.Count = 0 Then
-            p_ITZ09C.ShowMsgBox(92, "該当の伝票は出荷送信済です", Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(92, "該当の伝票は出荷送信済です", Me.Text)
             Return False
         End If
         '先頭の１行を残して削除
@@ -311,18 +311,18 @@ Partial Public Class CLSITA064
         strSQL = strSQL & "AND   DNM_DEN_EDA = " & drcTemp.Item("DNH_DEN_EDA") & vbNewLine
 
         strSQL = strSQL & "ORDER BY DNM_GYO_NO" & vbNewLine
-        p_ITZ09D.OpenDataSet(dsDenpyo, "ITTDNM", strSQL)
+        ITZ99Z.p_ITZ09D.OpenDataSet(dsDenpyo, "ITTDNM", strSQL)
         dtDNM = dsDenpyo.Tables("ITTDNM").Copy
         dtDNMTemp = dsDenpyo.Tables("ITTDNM").Copy
         drcDNM = dtDNM.Rows
         drcDNMTemp = dtDNMTemp.Rows
         If drcDNM.Count = 0 Then
             ' A header with no detail lines is rejected rather than shown with blank lines.
-            p_ITZ09C.ShowMsgBox(91, "伝票ヘッダと伝票明細の関係が不正です", Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(91, "伝票ヘッダと伝票明細の関係が不正です", Me.Text)
             Return False
         End If
 
-        Select Case p_intChainMod
+        Select Case ITZ99Z.p_intChainMod
             Case 2      '釣具
                 drcTemp = drcDNH.Item(0)
                 strSQL = "SELECT * " & vbNewLine
@@ -330,7 +330,7 @@ Partial Public Class CLSITA064
                 strSQL = strSQL & "WHERE TRI_SYA_CD = '" & LPstrSqlText(drcTemp.Item("DNH_SYA_CD")) & "'" & vbNewLine
                 strSQL = strSQL & "AND TRI_TRI_CD = '" & LPstrSqlText(drcTemp.Item("DNH_TRI_CD")) & "'" & vbNewLine
                 strSQL = strSQL & "AND TRI_DEL_F = 0" & vbNewLine
-                p_ITZ09D.OpenDataSet(dsDenpyo, "ITMTRI", strSQL)
+                ITZ99Z.p_ITZ09D.OpenDataSet(dsDenpyo, "ITMTRI", strSQL)
                 dtTRI = dsDenpyo.Tables("ITMTRI").Copy
                 dtTRITemp = dsDenpyo.Tables("ITMTRI").Copy
                 drcTRI = dtTRI.Rows
@@ -354,7 +354,7 @@ Partial Public Class CLSITA064
             drcTemp("DNM_GEN_GAK") = 0
             drcTemp("DNM_BAI_GAK") = 0
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 2      '釣具
                     drcTemp("DNM_FIL_NUM1") = 0
             End Select
@@ -387,7 +387,7 @@ Partial Public Class CLSITA064
 
             cboMise.SelectedIndex = cboMise.FindString(drcTemp("DNH_MSE_CD"))
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 8      'ゲーム
                     cboDenKbn.SelectedIndex = cboDenKbn.FindString(drcTemp("DNH_URI_KBN"))
                 Case Else
@@ -396,12 +396,12 @@ Partial Public Class CLSITA064
 
             cboBin.SelectedIndex = cboBin.FindString(drcTemp("DNH_BIN"))
             cboBunCD.SelectedIndex = cboBunCD.FindString(drcTemp("DNH_BUN_CD"))
-            dtpHattyubi.Value = CDate(p_ITZ09B.EditDateSrash(drcTemp("DNH_HAT_DT")))
-            dtpNouhinbi.Value = CDate(p_ITZ09B.EditDateSrash(drcTemp("DNH_NOU_DT")))
+            dtpHattyubi.Value = CDate(ITZ99Z.p_ITZ09B.EditDateSrash(drcTemp("DNH_HAT_DT")))
+            dtpNouhinbi.Value = CDate(ITZ99Z.p_ITZ09B.EditDateSrash(drcTemp("DNH_NOU_DT")))
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 8      'ゲーム
-                    dtpSyukkabi.Value = CDate(p_ITZ09B.EditDateSrash(drcTemp("DNH_FIL_NUM4")))
+                    dtpSyukkabi.Value = CDate(ITZ99Z.p_ITZ09B.EditDateSrash(drcTemp("DNH_FIL_NUM4")))
             End Select
 
             cboGroup.SelectedIndex = cboGroup.FindString(drcTemp("DNH_GRP_CD"))
@@ -415,7 +415,7 @@ Partial Public Class CLSITA064
             txtFree6.Text = LPstrGetBindTrnValue("txtFree6", drcTemp)
             txtFree7.Text = LPstrGetBindTrnValue("txtFree7", drcTemp)
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 1      'デジカメ
                     cboFree6.SelectedIndex = cboFree6.FindString(drcTemp("DNH_DAT_KBN"))
                     cboFree1.SelectedIndex = cboFree1.FindString(drcTemp("DNH_FIL_NUM1"))
@@ -457,7 +457,7 @@ Partial Public Class CLSITA064
             ' The row read is intRow plus the scroll offset. Example: intStartRow 3 and intRow 1
             ' give index 2, the third line.
             drcTemp = drcDNMTemp.Item(intRow - 1 + (intStartRow - 1))
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 1      'デジカメ
                     'データセットの追加
                     strShoCD = LPstrGetBindTrnValue("cboShoCD", drcTemp)
@@ -491,7 +491,7 @@ Partial Public Class CLSITA064
             CType(clcDetail("txtTani" & intRow.ToString), ClsITY011).Text = drcTemp("DNM_TANI")
             CType(clcDetail("txtLine" & intRow.ToString), ClsITY011).Text = drcTemp("DNM_GYO_NO")
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 2      '釣具
                     CType(clcDetail("numTanisu" & intRow.ToString), ClsITY012).ValueText = drcTemp("DNM_HTN_SU")
                 Case Else
@@ -516,7 +516,7 @@ Partial Public Class CLSITA064
             drcTemp = drcDNHTemp.Item(0)
             If Not IsDBNull(drcTemp.Item("DNH_SHK_DT")) Then
                 ctlPictureBox.Visible = True
-                p_ITZ09C.ShowMsgBox(93, "該当の伝票は出荷確定済です", Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(93, "該当の伝票は出荷確定済です", Me.Text)
             Else
                 ctlPictureBox.Visible = False
             End If

@@ -30,7 +30,7 @@ Partial Public Class ClsITA013
         '------------------------------------------------
         '　設定ファイル（保守用）より情報取得
         '------------------------------------------------
-        With p_ITZ09E
+        With ITZ99Z.p_ITZ09E
 
             If .GetConfInfo("OPTION", "MAXROWS", .p_dsSubConf.Tables(0), objRows) = True Then
                 '明細表示件数
@@ -53,7 +53,7 @@ Partial Public Class ClsITA013
 
         strSQL = "SELECT DISTINCT TRI_TRI_CD,TRI_TRI_NM" & vbNewLine
         strSQL &= "FROM  ITMTRI" & vbNewLine
-        strSQL &= "WHERE TRI_SYA_CD = '" & Replace(p_strChainCD & String.Empty, "'", "''") & "'" & vbNewLine
+        strSQL &= "WHERE TRI_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD & String.Empty, "'", "''") & "'" & vbNewLine
         strSQL &= "AND   TRI_DEL_F = 0" & vbNewLine
 
         ' Slot 0 is a placeholder, so real supplier codes start at index 1, which is why the match
@@ -61,7 +61,7 @@ Partial Public Class ClsITA013
         ReDim datTrCd(0)
         datTrCd(0) = New Object
 
-        With p_ITZ09D
+        With ITZ99Z.p_ITZ09D
             If .OpenReader(.p_oleRdr, strSQL) = True Then
                 Do While .p_oleRdr.Read = True
                     intRec += 1
@@ -125,7 +125,7 @@ Partial Public Class ClsITA013
             If Trim(dr("DNH_SYA_CD") & String.Empty) <> String.Empty Then
                 ' A company code may be blank, in which case it is filled below, but if given it
                 ' must equal the current chain code.
-                If dr("DNH_SYA_CD") <> p_strChainCD Then
+                If dr("DNH_SYA_CD") <> ITZ99Z.p_strChainCD Then
                     dr("DNH_DEL_F") = 999
                     blnOK = False
                 End If
@@ -151,7 +151,7 @@ Partial Public Class ClsITA013
 
                 ' Formatting to "000000" pads the value to at least six digits, for example 50401
                 ' becomes "050401", and IsDate then tests the slashed form.
-                strErrMsg = p_ITZ09B.EditDateSrash(Format(dr("DNH_NOU_DT"), "000000"))
+                strErrMsg = ITZ99Z.p_ITZ09B.EditDateSrash(Format(dr("DNH_NOU_DT"), "000000"))
 
                 If IsDate(strErrMsg) = False Then
                     dr("DNH_DEL_F") = 999
@@ -161,7 +161,7 @@ Partial Public Class ClsITA013
                     If blnConvert = True Then
 
                         'システム日付を西暦に変換
-                        strErrMsg = p_ITZ09B.GetSeireki(dr("DNH_NOU_DT"), p_ITZ09E.p_dsiTeranConf.Tables(0))
+                        strErrMsg = ITZ99Z.p_ITZ09B.GetSeireki(dr("DNH_NOU_DT"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0))
 
                         ' With WSHENKAN on, GetSeireki decides the stored form. Otherwise the date
                         ' is stored as yyyyMMdd.
@@ -183,7 +183,7 @@ Partial Public Class ClsITA013
 
             Else
 
-                strErrMsg = p_ITZ09B.EditDateSrash(Format(dr("DNH_HAT_DT"), "000000"))
+                strErrMsg = ITZ99Z.p_ITZ09B.EditDateSrash(Format(dr("DNH_HAT_DT"), "000000"))
 
                 If IsDate(strErrMsg) = False Then
                     dr("DNH_DEL_F") = 999
@@ -193,7 +193,7 @@ Partial Public Class ClsITA013
                     '西暦変換
                     If blnConvert = True Then
 
-                        strErrMsg = p_ITZ09B.GetSeireki(dr("DNH_HAT_DT"), p_ITZ09E.p_dsiTeranConf.Tables(0))
+                        strErrMsg = ITZ99Z.p_ITZ09B.GetSeireki(dr("DNH_HAT_DT"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0))
                         dr("DNH_HAT_DT") = strErrMsg
                     Else
 
@@ -208,12 +208,12 @@ Partial Public Class ClsITA013
             If Trim(dr("DNH_SYA_CD") & String.Empty) = String.Empty Then
                 ' The company code must be filled before the department code, because the
                 ' department code copies it when blank.
-                dr("DNH_SYA_CD") = p_strChainCD
+                dr("DNH_SYA_CD") = ITZ99Z.p_strChainCD
             End If
 
             '取引先NULL
             If Trim(dr("DNH_TRI_CD") & String.Empty) = String.Empty Then
-                dr("DNH_TRI_CD") = p_strVenderCD
+                dr("DNH_TRI_CD") = ITZ99Z.p_strVenderCD
             End If
 
             '部課コード=社コードnull
@@ -233,7 +233,7 @@ Partial Public Class ClsITA013
                 ' In ITMBST, the DATA_KBN '0' row supplies the company name and the '1' row
                 ' supplies the department name. Codes are already filled, so the lookup keys are
                 ' never blank here.
-                dr("DNH_SYA_NM") = GetTblVal(p_ITZ09D, _
+                dr("DNH_SYA_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                              "ITMBST", _
                                              "BST_BST_NM", _
                                              {"BST_DATA_KBN='0'", _
@@ -243,7 +243,7 @@ Partial Public Class ClsITA013
 
             '部課名=null時マスタから取得
             If Trim(dr("DNH_BST_NM") & String.Empty) = String.Empty Then
-                dr("DNH_BST_NM") = GetTblVal(p_ITZ09D, _
+                dr("DNH_BST_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                              "ITMBST", _
                                              "BST_BST_NM", _
                                              {"BST_DATA_KBN='1'", _
@@ -254,7 +254,7 @@ Partial Public Class ClsITA013
 
             'グループ名=null時マスタから取得
             If Trim(dr("DNH_GRP_NM") & String.Empty) = String.Empty Then
-                dr("DNH_GRP_NM") = GetTblVal(p_ITZ09D, _
+                dr("DNH_GRP_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                              "ITMMSE", _
                                              "MSE_MSE_NM", _
                                              {"MSE_DATA_KBN='0'", _
@@ -264,7 +264,7 @@ Partial Public Class ClsITA013
             End If
             'メーカー名=null時マスタから取得
             If Trim(dr("DNH_MSE_NM") & String.Empty) = String.Empty Then
-                dr("DNH_MSE_NM") = GetTblVal(p_ITZ09D, _
+                dr("DNH_MSE_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                              "ITMMSE", _
                                              "MSE_MSE_NM", _
                                              {"MSE_DATA_KBN='1'", _
@@ -280,17 +280,17 @@ Partial Public Class ClsITA013
 
                 ' The master names are fetched only when all three name fields are blank. A partly
                 ' filled name is kept as it is.
-                dr("DNH_TRI_NM1") = GetTblVal(p_ITZ09D, _
+                dr("DNH_TRI_NM1") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                               "ITMTRI", _
                                               "TRI_TRI_NM1", _
                                               {"TRI_SYA_CD='" & Replace(dr("DNH_SYA_CD") & String.Empty, "'", "''") & "'", _
                                                "TRI_TRI_CD='" & Replace(dr("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
-                dr("DNH_TRI_NM2") = GetTblVal(p_ITZ09D, _
+                dr("DNH_TRI_NM2") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                               "ITMTRI", _
                                               "TRI_TRI_NM2", _
                                               {"TRI_SYA_CD='" & Replace(dr("DNH_SYA_CD") & String.Empty, "'", "''") & "'", _
                                                "TRI_TRI_CD='" & Replace(dr("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
-                dr("DNH_TRI_NM3") = GetTblVal(p_ITZ09D, _
+                dr("DNH_TRI_NM3") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                               "ITMTRI", _
                                               "TRI_TRI_NM3", _
                                               {"TRI_SYA_CD='" & Replace(dr("DNH_SYA_CD") & String.Empty, "'", "''") & "'", _
@@ -308,7 +308,7 @@ Partial Public Class ClsITA013
                 End If
 
                 '変換方法が自動チェック(WSK_HENKAN_KBN=9)
-                If p_intChainMod <> 6 Then
+                If ITZ99Z.p_intChainMod <> 6 Then
 
                     'JANCD、標準コード、伝票行番号
                     If Trim(drDnm(intRec)("DNM_JAN_CD") & String.Empty) = String.Empty And _
@@ -342,7 +342,7 @@ Partial Public Class ClsITA013
                 '商品名＝null時マスタから取得
                 If Trim(drDnm(intRec)("DNM_SHO_NM") & String.Empty) = String.Empty Then
 
-                    drDnm(intRec)("DNM_SHO_NM") = GetTblVal(p_ITZ09D, _
+                    drDnm(intRec)("DNM_SHO_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, _
                                               "ITMSHO", _
                                                "SHO_SHO_NM", _
                                                {"SHO_SYA_CD='" & Replace(dr("DNH_SYA_CD") & String.Empty, "'", "''") & "'", _
@@ -380,7 +380,7 @@ Partial Public Class ClsITA013
 
             'DB内　該当レコード件数
             strSQL = "SELECT COUNT(*) FROM ITTDNH WHERE" & strSQL
-            With p_ITZ09D
+            With ITZ99Z.p_ITZ09D
                 .OpenReader(.p_oleRdr, strSQL)
                 .p_oleRdr.Read()
                 lngCnt = .p_oleRdr(0)

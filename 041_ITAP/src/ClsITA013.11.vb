@@ -11,6 +11,11 @@ Partial Public Class ClsITA013
     '================================================================================
     ' チェック
     '================================================================================
+    ' チェーンモード 9 の整合性チェック (最初のコミットに無かった): 同じチェック LPblnCheck_Joyful に結ぶ
+    Private Function LPblnCheck_RensaRix(ByRef ds As DataSet) As Boolean
+        Return LPblnCheck_Joyful(ds)
+    End Function
+
     Private Function LPblnCheck_Joyful(ByRef ds As DataSet) As Boolean
         ' Validates every slip header in ITTDNH and its detail rows in ITTDNM. Each failing row is
         ' marked with DEL_F 999 and each passing row with 0. Returns False if any row failed, but
@@ -195,24 +200,24 @@ Partial Public Class ClsITA013
             If Trim(YZROW.Item("DNH_BST_CD") & String.Empty) = String.Empty Then YZROW.Item("DNH_BST_CD") = YZROW.Item("DNH_SYA_CD")
             If Trim(YZROW.Item("DNH_GRP_CD") & String.Empty) = String.Empty Then YZROW.Item("DNH_GRP_CD") = YZROW.Item("DNH_MSE_CD")
             If Trim(YZROW.Item("DNH_SYA_NM") & String.Empty) = String.Empty Then YZROW.Item("DNH_SYA_NM") = _
-                GetTblVal(ITZ99Z.p_ITZ09D, "ITMBST", "BST_BST_NM", New String() {"BST_DATA_KBN='0'", "BST_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "BST_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
+                ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMBST", "BST_BST_NM", New String() {"BST_DATA_KBN='0'", "BST_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "BST_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
             If Trim(YZROW.Item("DNH_BST_NM") & String.Empty) = String.Empty Then YZROW.Item("DNH_BST_NM") = _
-                GetTblVal(ITZ99Z.p_ITZ09D, "ITMBST", "BST_BST_NM", New String() {"BST_DATA_KBN='1'", "BST_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "BST_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "BST_BST_CD='" & Replace(YZROW.Item("DNH_BST_CD") & String.Empty, "'", "''") & "'"})
+                ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMBST", "BST_BST_NM", New String() {"BST_DATA_KBN='1'", "BST_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "BST_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "BST_BST_CD='" & Replace(YZROW.Item("DNH_BST_CD") & String.Empty, "'", "''") & "'"})
             If Trim(YZROW.Item("DNH_GRP_NM") & String.Empty) = String.Empty Then YZROW.Item("DNH_GRP_NM") = _
-                GetTblVal(ITZ99Z.p_ITZ09D, "ITMMSE", "MSE_MSE_NM", New String() {"MSE_DATA_KBN='0'", "MSE_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "MSE_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "MSE_GRP_CD='" & Replace(YZROW.Item("DNH_GRP_CD") & String.Empty, "'", "''") & "'"})
+                ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMMSE", "MSE_MSE_NM", New String() {"MSE_DATA_KBN='0'", "MSE_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "MSE_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "MSE_GRP_CD='" & Replace(YZROW.Item("DNH_GRP_CD") & String.Empty, "'", "''") & "'"})
             If Trim(YZROW.Item("DNH_MSE_NM") & String.Empty) = String.Empty Then YZROW.Item("DNH_MSE_NM") = _
-                GetTblVal(ITZ99Z.p_ITZ09D, "ITMMSE", "MSE_MSE_NM", New String() {"MSE_DATA_KBN='1'", "MSE_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "MSE_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "MSE_GRP_CD='" & Replace(YZROW.Item("DNH_GRP_CD") & String.Empty, "'", "''") & "'", "MSE_MSE_CD='" & Replace(YZROW.Item("DNH_MSE_CD") & String.Empty, "'", "''") & "'"})
+                ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMMSE", "MSE_MSE_NM", New String() {"MSE_DATA_KBN='1'", "MSE_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "MSE_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "MSE_GRP_CD='" & Replace(YZROW.Item("DNH_GRP_CD") & String.Empty, "'", "''") & "'", "MSE_MSE_CD='" & Replace(YZROW.Item("DNH_MSE_CD") & String.Empty, "'", "''") & "'"})
             ' Supplier names are looked up only when all three are blank; a partly filled set is
             ' kept as imported.
             If Trim(YZROW.Item("DNH_TRI_NM1") & String.Empty) = String.Empty And _
             Trim(YZROW.Item("DNH_TRI_NM2") & String.Empty) = String.Empty And _
             Trim(YZROW.Item("DNH_TRI_NM3") & String.Empty) = String.Empty Then
                 YZROW.Item("DNH_TRI_NM1") = _
-                    GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM1", New String() {"TRI_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "TRI_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
+                    ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM1", New String() {"TRI_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "TRI_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
                 YZROW.Item("DNH_TRI_NM2") = _
-                    GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM2", New String() {"TRI_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "TRI_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
+                    ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM2", New String() {"TRI_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "TRI_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
                 YZROW.Item("DNH_TRI_NM3") = _
-                    GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM3", New String() {"TRI_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "TRI_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
+                    ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM3", New String() {"TRI_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "TRI_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'"})
             End If
             '==========================================
             '仕入明細
@@ -251,7 +256,7 @@ Partial Public Class ClsITA013
                 ZZROW(LPintCount).Item("DNM_FIL_CHR2") = Right("00" & ZZROW(LPintCount).Item("DNM_FIL_CHR2"), 2)
                 'マスター情報
                 If Trim(ZZROW(LPintCount).Item("DNM_SHO_NM") & String.Empty) = String.Empty Then ZZROW(LPintCount).Item("DNM_SHO_NM") = _
-                    GetTblVal(ITZ99Z.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", New String() {"SHO_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "SHO_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "SHO_" & UNIQUE & "='" & Replace(ZZROW(LPintCount).Item("DNM_" & UNIQUE) & String.Empty, "'", "''") & "'"})
+                    ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", New String() {"SHO_SYA_CD='" & Replace(YZROW.Item("DNH_SYA_CD") & String.Empty, "'", "''") & "'", "SHO_TRI_CD='" & Replace(YZROW.Item("DNH_TRI_CD") & String.Empty, "'", "''") & "'", "SHO_" & UNIQUE & "='" & Replace(ZZROW(LPintCount).Item("DNM_" & UNIQUE) & String.Empty, "'", "''") & "'"})
             Next
         Next
 

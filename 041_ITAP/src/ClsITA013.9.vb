@@ -188,6 +188,11 @@ Partial Public Class ClsITA013
         End If
     End Function
 
+    Private Function LPstrEditSQL(ByRef objCol As Object) As String
+        '引数1つの呼び出し: 文字列の値は引用符で囲み、数値・日付はそのまま
+        Return LPstrEditSQL(objCol, TypeOf objCol Is String)
+    End Function
+
     ''' <summary>
     ''' Returns one "column = value" piece for an UPDATE, reading strColName from dr and writing it
     ''' as strColName2. It returns an empty string when the value is null, blank after Trim, or

@@ -41,7 +41,7 @@ Partial Public Class ClsITA014
 
 
         'DB項目サブセット選択
-        If p_intChainMod = 10 Then
+        If ITZ99Z.p_intChainMod = 10 Then
             '合算
             cDSH_SRT = "DSH_TRI_CD,DSH_NOU_DT,DSH_HAT_DT,DSH_HSI_CD," & _
                         "DSH_MSE_CD,DSH_NOS_CD,DSH_DEN_NO,DSH_REN_NO"
@@ -80,7 +80,7 @@ Partial Public Class ClsITA014
                     inqrow = ds.Tables(0).NewRow
                     inqrow("RA033_RCV_DT") = strReceive                     '受信日付
                     inqrow("RA033_TRI_CD") = da(intCnt).Item("DSH_TRI_CD")  '取引先コード
-                    inqrow("RA033_TRI_NM") = p_strVenderNM                  '取引先名
+                    inqrow("RA033_TRI_NM") = ITZ99Z.p_strVenderNM                  '取引先名
                     inqrow("RA033_SYA_CD") = da(intCnt).Item("DSH_SYA_CD")  '車種コード
                     inqrow("RA033_SYA_NM") = da(intCnt).Item("DSH_SYA_NM")  '車名
 
@@ -111,7 +111,7 @@ Partial Public Class ClsITA014
 
                         ' In mode 10 the names are not part of the group key, so they are left as
                         ' they are.
-                        If p_intChainMod <> 10 Then
+                        If ITZ99Z.p_intChainMod <> 10 Then
                             '通常モードの時は初期化
                             WK_SEI_NM = ""
                             WK_MSE_NM = ""
@@ -127,7 +127,7 @@ Partial Public Class ClsITA014
                     End If
 
                     '金属一括
-                    If p_intChainMod = 10 Then
+                    If ITZ99Z.p_intChainMod = 10 Then
 
                         ' On a key change, the current detail line becomes the first line of a new
                         ' group and carries every header field. Later lines in the same group get
@@ -156,13 +156,13 @@ Partial Public Class ClsITA014
                             Else
                                 ' Format pads the number to eight digits, so 123456 becomes
                                 ' "00123456" before EditDateSrash.
-                                inqrow("RA033_NOU_DT") = p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_NOU_DT"), "00000000"))
+                                inqrow("RA033_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_NOU_DT"), "00000000"))
                             End If
 
                             If IsDBNull(da(intCnt).Item("DSH_HAT_DT")) Then
                                 inqrow("RA033_HAT_DT") = String.Empty
                             Else
-                                inqrow("RA033_HAT_DT") = p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_HAT_DT"), "00000000"))
+                                inqrow("RA033_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_HAT_DT"), "00000000"))
                             End If
                             inqrow("RA033_HSI_CD") = da(intCnt).Item("DSH_HSI_CD")  '品単位
                             inqrow("RA033_MSE_CD") = da(intCnt).Item("DSH_MSE_CD")  '見積コード
@@ -283,13 +283,13 @@ Partial Public Class ClsITA014
                             If IsDBNull(da(intCnt).Item("DSH_NOU_DT")) Then
                                 inqrow("RA033_NOU_DT") = String.Empty
                             Else
-                                inqrow("RA033_NOU_DT") = p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_NOU_DT"), "00000000"))
+                                inqrow("RA033_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_NOU_DT"), "00000000"))
                             End If
 
                             If IsDBNull(da(intCnt).Item("DSH_HAT_DT")) Then
                                 inqrow("RA033_HAT_DT") = String.Empty
                             Else
-                                inqrow("RA033_HAT_DT") = p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_HAT_DT"), "00000000"))
+                                inqrow("RA033_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(Format(da(intCnt).Item("DSH_HAT_DT"), "00000000"))
                             End If
 
                             inqrow("RA033_HSI_CD") = da(intCnt).Item("DSH_HSI_CD")  '品単位
@@ -425,7 +425,7 @@ Partial Public Class ClsITA014
             If intINSCnt = 0 Then
                 ' The count is of output lines, not headers, so headers that all lack details also
                 ' end up here.
-                Call p_ITZ09C.ShowMsgBox(10, Nothing, "CLSITA014")
+                Call ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, "CLSITA014")
                 Return False
             End If
 
@@ -433,7 +433,7 @@ Partial Public Class ClsITA014
             ' Any failure shows the full exception text to the user and writes ex.Message to the
             ' log before returning False.
             MsgBox(ex.ToString)
-            Call WriteLog(New String() {"ClsITA014", "LPblnCreateDS", ex.Message})
+            Call ITZ99Z.WriteLog(New String() {"ClsITA014", "LPblnCreateDS", ex.Message})
             Return False
         End Try
 

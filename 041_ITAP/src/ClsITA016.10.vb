@@ -300,6 +300,11 @@ Partial Public Class ClsITA016
         End If
     End Function
 
+    Private Function LPstrEditSQL(ByRef objCol As Object) As String
+        '引数1つの呼び出し: 文字列の値は引用符で囲み、数値・日付はそのまま
+        Return LPstrEditSQL(objCol, TypeOf objCol Is String)
+    End Function
+
     ''' <summary>
     ''' UpdateSQLç·¨é›†
     ''' </summary>

@@ -37,7 +37,7 @@ Partial Public Class ClsITA016
 		Dim strSHOSHO_CD As String
 		Dim blnWSHENKAN As Boolean
 		'最大行数取得(オプションマスタより)
-		With p_ITZ09E
+		With ITZ99Z.p_ITZ09E
             If .GetConfInfo("OPTION", "MAXROWS", .p_dsSubConf.Tables(0), drSHO) Then
                 intMaxRows = CInt(Val(drSHO(0)("VALUE")))
             End If
@@ -57,11 +57,11 @@ Partial Public Class ClsITA016
 		strBuf = "SELECT DISTINCT TRI_TRI_CD,TRI_TRI_NM" & vbCrLf
 		strBuf = strBuf & "FROM  ITMTRI" & vbCrLf
 		' Quotes are doubled so the chain code stays a single SQL string literal.
-		strBuf = strBuf & "WHERE TRI_SYA_CD = '" & Replace(p_strChainCD, "'", "''") & "'" & vbCrLf
+		strBuf = strBuf & "WHERE TRI_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
 		strBuf = strBuf & "AND   TRI_DEL_F = 0" & vbCrLf
 
 		'取引先 ＣＨＥＣＫ用
-        With p_ITZ09D
+        With ITZ99Z.p_ITZ09D
             ReDim objTRI(0)
             objTRI(0) = New Object
             If .OpenReader(.p_oleRdr, strBuf) Then
@@ -126,7 +126,7 @@ Partial Public Class ClsITA016
 			If Trim(drDNH("DNH_SYA_CD") & String.Empty) <> String.Empty Then
 				' A company code given in the file must equal the current chain code. A blank one
 				' is filled in later.
-				If drDNH("DNH_SYA_CD") <> p_strChainCD Then
+				If drDNH("DNH_SYA_CD") <> ITZ99Z.p_strChainCD Then
 					drDNH("DNH_DEL_F") = 999
 					blnOK = False
 				End If
@@ -150,14 +150,14 @@ Partial Public Class ClsITA016
 				blnOK = False
 			Else
 				' The value is padded to six digits first, so 50401 becomes "050401".
-				strDATE = p_ITZ09B.EditDateSrash(Format(drDNH("DNH_NOU_DT"), "000000"))
+				strDATE = ITZ99Z.p_ITZ09B.EditDateSrash(Format(drDNH("DNH_NOU_DT"), "000000"))
 				If IsDate(strDATE) = False Then
 					drDNH("DNH_DEL_F") = 999
 					blnOK = False
 				ElseIf blnWSHENKAN Then
 					' The stored date is replaced by converting the original value, not strDATE.
 					' Otherwise it is normalised to yyyyMMdd.
-					strDATE = p_ITZ09B.GetSeireki(drDNH("DNH_NOU_DT"), p_ITZ09E.p_dsiTeranConf.Tables(0))
+					strDATE = ITZ99Z.p_ITZ09B.GetSeireki(drDNH("DNH_NOU_DT"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0))
 					drDNH("DNH_NOU_DT") = strDATE
 				Else
 					strDATE = Format(CDate(strDATE), "yyyyMMdd")
@@ -171,12 +171,12 @@ Partial Public Class ClsITA016
 				strDATE = Format(Date.Today, "yyyyMMdd")
 				drDNH("DNH_HAT_DT") = strDATE
 			Else
-				strDATE = p_ITZ09B.EditDateSrash(Format(drDNH("DNH_HAT_DT"), "000000"))
+				strDATE = ITZ99Z.p_ITZ09B.EditDateSrash(Format(drDNH("DNH_HAT_DT"), "000000"))
 				If IsDate(strDATE) = False Then
 					drDNH("DNH_DEL_F") = 999
 					blnOK = False
 				ElseIf blnWSHENKAN Then
-					strDATE = p_ITZ09B.GetSeireki(drDNH("DNH_HAT_DT"), p_ITZ09E.p_dsiTeranConf.Tables(0))
+					strDATE = ITZ99Z.p_ITZ09B.GetSeireki(drDNH("DNH_HAT_DT"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0))
 					drDNH("DNH_HAT_DT") = strDATE
 				Else
 					strDATE = Format(CDate(strDATE), "yyyyMMdd")
@@ -188,12 +188,12 @@ Partial Public Class ClsITA016
 			If Trim(drDNH("DNH_SYA_CD") & String.Empty) = String.Empty Then
 				' Company is filled before location (180) and the name lookups, so they use the
 				' defaulted code.
-				drDNH("DNH_SYA_CD") = p_strChainCD
+				drDNH("DNH_SYA_CD") = ITZ99Z.p_strChainCD
 			End If
 
 			'取引先
 			If Trim(drDNH("DNH_TRI_CD") & String.Empty) = String.Empty Then
-				drDNH("DNH_TRI_CD") = p_strVenderCD
+				drDNH("DNH_TRI_CD") = ITZ99Z.p_strVenderCD
 			End If
 
 			'場所
@@ -208,14 +208,14 @@ Partial Public Class ClsITA016
 
 			'車種名
 			If Trim(drDNH("DNH_SYA_NM") & String.Empty) = String.Empty Then
-				drDNH("DNH_SYA_NM") = ITA099.GetTblVal(p_ITZ09D, "ITMBST", "BST_BST_NM", _
+				drDNH("DNH_SYA_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMBST", "BST_BST_NM", _
 				 "BST_DATA_KBN='0'", "BST_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", _
 				 "BST_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'")
 			End If
 
 			'場所名
 			If Trim(drDNH("DNH_BST_NM") & String.Empty) = String.Empty Then
-				drDNH("DNH_BST_NM") = ITA099.GetTblVal(p_ITZ09D, "ITMBST", "BST_BST_NM", _
+				drDNH("DNH_BST_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMBST", "BST_BST_NM", _
 				 "BST_DATA_KBN='1'", "BST_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", _
 				 "BST_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'", _
 				 "BST_BST_CD='" & Replace(drDNH("DNH_BST_CD") & "", "'", "''") & "'")
@@ -223,7 +223,7 @@ Partial Public Class ClsITA016
 
 			'課名
 			If Trim(drDNH("DNH_GRP_NM") & String.Empty) = String.Empty Then
-				drDNH("DNH_GRP_NM") = ITA099.GetTblVal(p_ITZ09D, "ITMMSE", "MSE_MSE_NM", _
+				drDNH("DNH_GRP_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMMSE", "MSE_MSE_NM", _
 				 "MSE_DATA_KBN='0'", "MSE_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", _
 				 "MSE_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'", _
 				 "MSE_GRP_CD='" & Replace(drDNH("DNH_GRP_CD") & "", "'", "''") & "'")
@@ -231,7 +231,7 @@ Partial Public Class ClsITA016
 
 			'係
 			If Trim(drDNH("DNH_MSE_NM") & String.Empty) = String.Empty Then
-				drDNH("DNH_MSE_NM") = ITA099.GetTblVal(p_ITZ09D, "ITMMSE", "MSE_MSE_NM", _
+				drDNH("DNH_MSE_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMMSE", "MSE_MSE_NM", _
 				 "MSE_DATA_KBN='1'", "MSE_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", _
 				 "MSE_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'", _
 				 "MSE_GRP_CD='" & Replace(drDNH("DNH_GRP_CD") & "", "'", "''") & "'", _
@@ -242,11 +242,11 @@ Partial Public Class ClsITA016
 			If Trim(drDNH("DNH_TRI_NM1") & String.Empty) = String.Empty And _
 			   Trim(drDNH("DNH_TRI_NM2") & String.Empty) = String.Empty And _
 			   Trim(drDNH("DNH_TRI_NM3") & String.Empty) = String.Empty Then
-				drDNH("DNH_TRI_NM1") = ITA099.GetTblVal(p_ITZ09D, "ITMTRI", "TRI_TRI_NM1", _
+				drDNH("DNH_TRI_NM1") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM1", _
 				 "TRI_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", "TRI_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'")
-				drDNH("DNH_TRI_NM2") = ITA099.GetTblVal(p_ITZ09D, "ITMTRI", "TRI_TRI_NM2", _
+				drDNH("DNH_TRI_NM2") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM2", _
 				 "TRI_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", "TRI_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'")
-				drDNH("DNH_TRI_NM3") = ITA099.GetTblVal(p_ITZ09D, "ITMTRI", "TRI_TRI_NM3", _
+				drDNH("DNH_TRI_NM3") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMTRI", "TRI_TRI_NM3", _
 				 "TRI_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", "TRI_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'")
 			End If
 			For i = 0 To drDNM.GetUpperBound(0)
@@ -281,7 +281,7 @@ Partial Public Class ClsITA016
 
 				'商品名
 				If Trim(drDNM(i)("DNM_SHO_NM") & String.Empty) = String.Empty Then
-					drDNM(i)("DNM_SHO_NM") = ITA099.GetTblVal(p_ITZ09D, "ITMSHO", "SHO_SHO_NM", _
+					drDNM(i)("DNM_SHO_NM") = ITA099.GetTblVal(ITZ99Z.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", _
 					 "SHO_SYA_CD='" & Replace(drDNH("DNH_SYA_CD") & "", "'", "''") & "'", _
 					  "SHO_TRI_CD='" & Replace(drDNH("DNH_TRI_CD") & "", "'", "''") & "'", _
 					  "SHO_" & strSHOSHO_CD & "='" & Replace(drDNM(i)("DNM_" & strSHOSHO_CD) & "", "'", "''") & "'")
@@ -323,7 +323,7 @@ Partial Public Class ClsITA016
 			strBuf = strBuf & " AND DNH_DEN_NO = " & LPstrEditSQL(Right(drDNH("DNH_DEN_NO"), 7), True, False, "")
 			'SELECT SQL文生成
 			strBuf = "SELECT COUNT(*) FROM ITTDNH WHERE" & strBuf
-			With p_ITZ09D
+			With ITZ99Z.p_ITZ09D
 				.OpenReader(.p_oleRdr, strBuf)
 				.p_oleRdr.Read()
 				lngCNT = .p_oleRdr(0)

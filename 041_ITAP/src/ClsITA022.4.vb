@@ -35,17 +35,17 @@ Partial Public Class ClsITA022
         '環境情報の取得などを行う----------------------
         '   システムコントロール情報取得
         '   備考項目
-        If p_ITZ09E.GetConfInfo("ITMMSE", "MSEGRP", p_ITZ09E.p_dsSysConf.Tables(0), ca_drConfInfo) Then
+        If ITZ99Z.p_ITZ09E.GetConfInfo("ITMMSE", "MSEGRP", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ca_drConfInfo) Then
             ' Each setting is read only when GetConfInfo finds it. Otherwise the field keeps the
             ' value it already had.
             strGroupUse = Trim(ca_drConfInfo(0).Item("VALUE"))
         End If
         '   セグメント項目
-        If p_ITZ09E.GetConfInfo("ITMBST", "BUSITEN", p_ITZ09E.p_dsSysConf.Tables(0), ca_drConfInfo) Then
+        If ITZ99Z.p_ITZ09E.GetConfInfo("ITMBST", "BUSITEN", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ca_drConfInfo) Then
             strBusitenUse = Trim(ca_drConfInfo(0).Item("VALUE"))
         End If
         '   明細取得件数
-        If p_ITZ09E.GetConfInfo("OPTION", "MAXROWS", p_ITZ09E.p_dsSubConf.Tables(0), ca_drConfInfo) Then
+        If ITZ99Z.p_ITZ09E.GetConfInfo("OPTION", "MAXROWS", ITZ99Z.p_ITZ09E.p_dsSubConf.Tables(0), ca_drConfInfo) Then
             ' Val reads leading digits and returns 0 for non-numeric text. For example, "50" gives
             ' 50 and "abc" gives 0.
             intMaxRows = Val(ca_drConfInfo(0).Item("VALUE"))
@@ -53,117 +53,117 @@ Partial Public Class ClsITA022
 
         '   パラメータ情報読み込み
         '   発注管理システムの取得チェック
-        If p_ITZ09E.GetConfFile("ITAP", "ITA02", c_STRMODCONF) Then
-            p_ITZ09E.SetFrmProp(Name, Me, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))        '   フォームの設定情報取得・設定
+        If ITZ99Z.p_ITZ09E.GetConfFile("ITAP", "ITA02", c_STRMODCONF) Then
+            ITZ99Z.p_ITZ09E.SetFrmProp(Name, Me, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))        '   フォームの設定情報取得・設定
             '   グループボックスの設定情報取得・設定
-            p_ITZ09E.SetCtlProp(Name, grpDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, grpHeader, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, grpDetail, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, grpDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, grpHeader, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, grpDetail, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
             'ラベルの設定情報取得・設定
-            p_ITZ09E.SetCtlProp(Name, lblNouhin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblMse, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblMise, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblDenKbn, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblBunCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblBin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblHattyubi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblNouhinbi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblGroup, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblBusiten, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFree1, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFree2, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFree3, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFree4, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFree5, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFree6, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblNouhin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblMse, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblMise, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblDenKbn, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblBunCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblBin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblHattyubi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblNouhinbi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblGroup, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblBusiten, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFree1, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFree2, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFree3, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFree4, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFree5, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFree6, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
             'ヘッダーコントロール
-            ITA099.SetHeaderProp(Name, cboNouhin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, cboDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtMise, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtDenKbn, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtBunCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtBin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtHattyubi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, dtpNouhinbi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtGroup, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtBusiten, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtFree1, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtFree2, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtFree3, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtFree4, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, ttbDenhakkou, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, txtFree5, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, dtpFree1, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, cboNouhin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, cboDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtMise, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtDenKbn, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtBunCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtBin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtHattyubi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, dtpNouhinbi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtGroup, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtBusiten, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtFree1, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtFree2, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtFree3, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtFree4, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, ttbDenhakkou, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, txtFree5, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, dtpFree1, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
-            If p_intChainMod = ChainMod.Face Then
+            If ITZ99Z.p_intChainMod = ChainMod.Face Then
                 ' Character set 128 is the GDI Shift-JIS set, so the Face-only label renders
                 ' Japanese text in this font.
                 lblFreeE.Font = New Font("ＭＳ ゴシック", 8, FontStyle.Regular, GraphicsUnit.Point, CByte(128))
             End If
 
             'ラベル
-            p_ITZ09E.SetCtlProp(Name, lblShoCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblIrisu, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblTani, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblLine, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblTanisu, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblSuryo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblSuryoBF, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblGentan, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblGenkin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblBaitan, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblBaikin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFreeA, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFreeB, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFreeC, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFreeD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblFreeE, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblReason, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblShoCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblIrisu, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblTani, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblLine, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblTanisu, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblSuryo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblSuryoBF, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblGentan, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblGenkin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblBaitan, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblBaikin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFreeA, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFreeB, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFreeC, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFreeD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblFreeE, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblReason, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
             'クロスタブコントロール
-            ITA099.SetDetailProp(Name, "txtShoCD", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numIrisu", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "txtTani", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "txtLine", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numTanisu", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numSuryo", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numSuryoBF", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numGentan", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numGenkin", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numBaitan", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numBaikin", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "txtFreeA", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "txtFreeB", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "txtFreeC", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numFreeD", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "numFreeE", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            ITA099.SetDetailProp(Name, "cboReason", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "txtShoCD", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numIrisu", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "txtTani", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "txtLine", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numTanisu", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numSuryo", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numSuryoBF", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numGentan", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numGenkin", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numBaitan", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numBaikin", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "txtFreeA", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "txtFreeB", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "txtFreeC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numFreeD", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "numFreeE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            ITA099.SetDetailProp(Name, "cboReason", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
 
             ' Only Valvaren, Face and Cydevik lay out both numFreeF and numFreeG, and Prilemex lays
             ' out only numFreeF. Mellelor and every other chain get neither.
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case ChainMod.Valvaren, ChainMod.Face, ChainMod.Cydevik
-                    ITA099.SetDetailProp(Name, "numFreeF", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-                    ITA099.SetDetailProp(Name, "numFreeG", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+                    ITA099.SetDetailProp(Name, "numFreeF", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+                    ITA099.SetDetailProp(Name, "numFreeG", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
                 Case ChainMod.Prilemex
-                    ITA099.SetDetailProp(Name, "numFreeF", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+                    ITA099.SetDetailProp(Name, "numFreeF", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
                     cboMse.DropDownWidth = 200
                 Case ChainMod.Mellelor
             End Select
 
-            p_ITZ09E.SetCtlProp(Name, lblSuryoSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblGenkinSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            p_ITZ09E.SetCtlProp(Name, lblBaikinSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblSuryoSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblGenkinSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITZ99Z.p_ITZ09E.SetCtlProp(Name, lblBaikinSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
             'フッターコントロール
-            ITA099.SetHeaderProp(Name, numSuryoSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, numGenkinSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            ITA099.SetHeaderProp(Name, numBaikinSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, numSuryoSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, numGenkinSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            ITA099.SetHeaderProp(Name, numBaikinSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
             '   ヘッダー開始時の商品名入力制御
-            If p_ITZ09E.GetConfInfo("OPTION", "HAT_CTRLMODE", p_ITZ09E.p_dsSubConf.Tables(0), ca_drConfInfo) Then
+            If ITZ99Z.p_ITZ09E.GetConfInfo("OPTION", "HAT_CTRLMODE", ITZ99Z.p_ITZ09E.p_dsSubConf.Tables(0), ca_drConfInfo) Then
                 ' With Option Strict Off, the setting text is converted to Boolean implicitly.
                 ' "True" and "False" work, and numeric text such as "0" or "1" converts as a
                 ' number. Any other text throws InvalidCastException during load.
@@ -174,9 +174,9 @@ Partial Public Class ClsITA022
         '   本日日付取得
         If Format(Date.Now, "yyyy").Length < 4 Then
             '   日付を和暦（西暦下2桁）から西暦4桁に変更
-            strNowYMD = p_ITZ09B.EditDateSrash(p_ITZ09B.GetSeireki(Format(Date.Now, "yyMMdd"), p_ITZ09E.p_dsiTeranConf.Tables(0)))
+            strNowYMD = ITZ99Z.p_ITZ09B.EditDateSrash(ITZ99Z.p_ITZ09B.GetSeireki(Format(Date.Now, "yyMMdd"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0)))
         Else
-            strNowYMD = p_ITZ09B.EditDateSrash(Format(Date.Now, "yyyyMMdd"))
+            strNowYMD = ITZ99Z.p_ITZ09B.EditDateSrash(Format(Date.Now, "yyyyMMdd"))
         End If
 
         '   初期設定
@@ -216,7 +216,7 @@ Partial Public Class ClsITA022
                 AddHandler CType(clcDetail("numIrisu" & intCnt.ToString()), ClsITY012).TextChanged, AddressOf numCalc_TextChanged
             Next
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case ChainMod.Talrevo
                     For intCnt = 1 To 6
                         ' For Talrevo, a change to numFreeE also triggers the row recalculation.
@@ -224,7 +224,7 @@ Partial Public Class ClsITA022
                     Next
             End Select
             'FACEの場合は流通区分のイベント追加
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case ChainMod.Face      'FACE
                     Dim headerCtlinstance As Control
                     headerCtlinstance = New ClsITY011
@@ -286,14 +286,14 @@ Partial Public Class ClsITA022
             For intCnt = 1 To 6
                 RemoveHandler CType(clcDetail("numIrisu" & intCnt.ToString()), ClsITY012).TextChanged, AddressOf numCalc_TextChanged
             Next
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case ChainMod.Talrevo
                     For intCnt = 1 To 6
                         RemoveHandler CType(clcDetail("numFreeE" & intCnt.ToString()), ClsITY012).TextChanged, AddressOf numCalc_TextChanged
                     Next
             End Select
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case ChainMod.Face      'FACE
                     Dim headerCtlinstance As Control
                     headerCtlinstance = New ClsITY011
@@ -361,16 +361,16 @@ Partial Public Class ClsITA022
         MyBase.OnClosed(e)
 
         'パラメータ情報を開放
-        p_ITZ09E.DropConfData("ITAP", "ITA02", c_STRMODCONF)
+        ITZ99Z.p_ITZ09E.DropConfData("ITAP", "ITA02", c_STRMODCONF)
 
         '   オペレーション記録
-        p_ITZ09F.WriteOPHistory(EditMode.None, _
-                                p_strChainCD, _
-                                p_strChainNM, _
-                                p_strVenderCD, _
-                                p_strVenderNM, _
-                                p_ITZ09C.GetFormName(Me), _
-                                p_ITZ09C.GetFormName(Me) & "終了")
+        ITZ99Z.p_ITZ09F.WriteOPHistory(EditMode.None, _
+                                ITZ99Z.p_strChainCD, _
+                                ITZ99Z.p_strChainNM, _
+                                ITZ99Z.p_strVenderCD, _
+                                ITZ99Z.p_strVenderNM, _
+                                ITZ99Z.p_ITZ09C.GetFormName(Me), _
+                                ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
     End Sub
 
 #End Region
@@ -404,10 +404,10 @@ Partial Public Class ClsITA022
         End If
 
         'FACE専用
-        If p_intChainMod = ChainMod.Face Then
+        If ITZ99Z.p_intChainMod = ChainMod.Face Then
             '適用開始日付
             If txtFree5.Text = String.Empty Then
-                p_ITZ09C.ShowMsgBox(90, lblFree5.Text & "に値を入力して下さい", Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(90, lblFree5.Text & "に値を入力して下さい", Me.Text)
                 ' When both Face checks fail, focus ends on txtFree4, because the later Focus call
                 ' wins.
                 txtFree5.Focus()
@@ -436,7 +436,7 @@ Partial Public Class ClsITA022
             If strTemp <> String.Empty Then
                 ' Substring(1) drops the leading comma. For example, ",A,B" becomes "A,B".
                 strTemp = "以下の項目で日付エラーが発生しました。" & vbCrLf & strTemp.Substring(1)
-                p_ITZ09C.ShowMsgBox(92, strTemp, Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(92, strTemp, Me.Text)
             End If
             LPblnCheckHeader = False
             Exit Function

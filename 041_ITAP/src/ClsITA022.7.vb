@@ -42,7 +42,7 @@ Partial Public Class ClsITA022
 
             ' The label shows only for chain 2 when DNH_FIL_CHR3 trims to "1". Null or any other
             ' value hides it.
-            If p_intChainMod = 2 Then
+            If ITZ99Z.p_intChainMod = 2 Then
                 If drDNH.Item("DNH_FIL_CHR3") Is DBNull.Value Then
                     lblCoopnet.Visible = False
                 Else
@@ -54,7 +54,7 @@ Partial Public Class ClsITA022
                 End If
             End If
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
 
                 Case 8
                     ' Shows "code:name"; a null code leaves the box empty.
@@ -62,18 +62,18 @@ Partial Public Class ClsITA022
                     txtDenKbn.Text = drDNH.Item("DNH_BUN_CD")
                     txtBunCD.Text = drDNH.Item("DNH_FIL_CHR5")
                     txtBin.Text = LPstrGetName("ITTDNH", "DEN_KBN", drDNH.Item("DNH_URI_KBN") & String.Empty)
-                    txtHattyubi.Text = p_ITZ09B.EditDateSrash(drDNH.Item("DNH_HAT_DT"))
-                    dtpNouhinbi.Value = p_ITZ09B.EditDateSrash(drDNH.Item("DNH_TNH_DT"))
+                    txtHattyubi.Text = ITZ99Z.p_ITZ09B.EditDateSrash(drDNH.Item("DNH_HAT_DT"))
+                    dtpNouhinbi.Value = ITZ99Z.p_ITZ09B.EditDateSrash(drDNH.Item("DNH_TNH_DT"))
                     txtFree5.Text = drDNH.Item("DNH_FIL_NUM1")
-                    dtpFree1.Value = p_ITZ09B.EditDateSrash(drDNH.Item("DNH_FIL_NUM4"))
+                    dtpFree1.Value = ITZ99Z.p_ITZ09B.EditDateSrash(drDNH.Item("DNH_FIL_NUM4"))
 
                 Case 9
                     txtMise.Text = IIf(IsDBNull(drDNH.Item("DNH_MSE_CD")), String.Empty, drDNH.Item("DNH_MSE_CD") & ":" & drDNH.Item("DNH_MSE_NM"))
                     ' Chain 9 reads DNH_NOU_DT as eight characters split 4/2/2, e.g. "12345678"
                     ' becomes "1234/56/78".
                     txtBin.Text = Mid(drDNH.Item("DNH_NOU_DT"), 1, 4) & "/" & Mid(drDNH.Item("DNH_NOU_DT"), 5, 2) & "/" & Mid(drDNH.Item("DNH_NOU_DT"), 7, 2)
-                    txtHattyubi.Text = p_ITZ09B.EditDateSrash(drDNH.Item("DNH_HAT_DT"))
-                    dtpNouhinbi.Value = p_ITZ09B.EditDateSrash(drDNH.Item("DNH_TNH_DT"))
+                    txtHattyubi.Text = ITZ99Z.p_ITZ09B.EditDateSrash(drDNH.Item("DNH_HAT_DT"))
+                    dtpNouhinbi.Value = ITZ99Z.p_ITZ09B.EditDateSrash(drDNH.Item("DNH_TNH_DT"))
 
                 Case Else
                     txtMise.Text = IIf(IsDBNull(drDNH.Item("DNH_MSE_CD")), String.Empty, drDNH.Item("DNH_MSE_CD") & ":" & drDNH.Item("DNH_MSE_NM"))
@@ -82,15 +82,15 @@ Partial Public Class ClsITA022
                     txtDenKbn.Text = LPstrGetName("ITTDNH", "DEN_KBN", drDNH.Item("DNH_DEN_KBN") & String.Empty)
                     txtBin.Text = LPstrGetName("ITTDNH", "BIN", drDNH.Item("DNH_BIN") & String.Empty)
                     txtBunCD.Text = LPstrGetName("ITTDNH", "BUN_CD", drDNH.Item("DNH_BUN_CD") & String.Empty)
-                    txtHattyubi.Text = p_ITZ09B.EditDateSrash(drDNH.Item("DNH_HAT_DT"))
-                    dtpNouhinbi.Value = p_ITZ09B.EditDateSrash(drDNH.Item("DNH_TNH_DT"))
+                    txtHattyubi.Text = ITZ99Z.p_ITZ09B.EditDateSrash(drDNH.Item("DNH_HAT_DT"))
+                    dtpNouhinbi.Value = ITZ99Z.p_ITZ09B.EditDateSrash(drDNH.Item("DNH_TNH_DT"))
             End Select
 
             ' Only the exact text "YES" switches to group code and name.
             If strGroupUse = "YES" Then
                 txtGroup.Text = IIf(IsDBNull(drDNH.Item("DNH_GRP_CD")), String.Empty, drDNH.Item("DNH_GRP_CD") & ":" & drDNH.Item("DNH_GRP_NM"))
             Else
-                Select Case p_intChainMod
+                Select Case ITZ99Z.p_intChainMod
                     Case 1,
                          7
                         txtGroup.Text = IIf(IsDBNull(drDNH.Item("DNH_TRI_CD")), String.Empty, drDNH.Item("DNH_TRI_CD"))
@@ -106,7 +106,7 @@ Partial Public Class ClsITA022
             If strBusitenUse = "YES" Then
                 txtBusiten.Text = IIf(IsDBNull(drDNH.Item("DNH_BST_CD")), String.Empty, drDNH.Item("DNH_BST_CD") & ":" & drDNH.Item("DNH_BST_NM"))
             Else
-                Select Case p_intChainMod
+                Select Case ITZ99Z.p_intChainMod
                     Case 1
                         txtBusiten.Text = LPstrGetName("ITTDNH", "DAT_KBN", drDNH.Item("DNH_DAT_KBN") & String.Empty)
                     Case 3
@@ -128,7 +128,7 @@ Partial Public Class ClsITA022
 
             ' This block has to stay after the group and branch selects. For chain 6 it overrides
             ' whatever they wrote, including a branch set while strBusitenUse is "YES".
-            If p_intChainMod = 6 Then
+            If ITZ99Z.p_intChainMod = 6 Then
                 txtBusiten.Text = String.Empty
                 ' Chain 6 splits DNH_MSE_CD. The first four characters go to the slip type and the
                 ' rest to the department.
@@ -138,7 +138,7 @@ Partial Public Class ClsITA022
                 txtMise.Text = drDNH.Item("DNH_GRP_NM") & "/" & drDNH.Item("DNH_MSE_NM")
             End If
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 1
                     txtFree1.Text = LPstrGetName("ITTDNH", "txtFree1", drDNH.Item("DNH_FIL_NUM1") & String.Empty)        'C18荷姿名称
                     txtFree2.Text = LPstrGetBindTrnValue("txtFree2", drDNH)                                              '納品先名称
@@ -177,7 +177,7 @@ Partial Public Class ClsITA022
             drDNM = drcDNMTemp.Item(intDetCnt - 1 + (intStartRow - 1))
 
             '-- Detail parts --
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 1
                     strKeyPad = LPstrGetBindTrnValue("txtShoCD", drDNM)
                     If strKeyPad = String.Empty Then
@@ -222,7 +222,7 @@ Partial Public Class ClsITA022
             DirectCast(clcDetail.Item("numIrisu" & intDetCnt.ToString), ClsITY012).ValueText = drDNM.Item("DNM_IRISU")                                            '入数
 
             ' Chain 9 never shows a unit.
-            If p_intChainMod <> 9 Then
+            If ITZ99Z.p_intChainMod <> 9 Then
                 DirectCast(clcDetail.Item("txtTani" & intDetCnt.ToString), ClsITY011).Text = String.Empty & drDNM.Item("DNM_TANI")                             '単位
             Else
                 DirectCast(clcDetail.Item("txtTani" & intDetCnt.ToString), ClsITY011).Text = String.Empty
@@ -251,7 +251,7 @@ Partial Public Class ClsITA022
                 DirectCast(clcDetail.Item("cboReason" & intDetCnt.ToString), ComboBox).FindString("" & drDNM.Item("DNM_KPN_RYU"))           '理由
             DirectCast(clcDetail.Item("numSuryoBF" & intDetCnt.ToString), ClsITY012).ValueText = drDNM.Item("DNM_TEI_SU")                                 '入荷後総数量
 
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 2
                     ' Chain 2 always shows 0 units. Chain 9 shows the per-piece count DNM_TEI_HTN
                     ' instead of DNM_HTN_SU.
@@ -263,7 +263,7 @@ Partial Public Class ClsITA022
             End Select
 
             '-- Freeの値を表示してる --
-            Select Case p_intChainMod
+            Select Case ITZ99Z.p_intChainMod
                 Case 2
                     DirectCast(clcDetail.Item("numFreeF" & intDetCnt.ToString), ClsITY012).ValueText = Val(LPstrGetBindTrnValue("numFreeF", drDNM))                                              'Ａ倉庫在庫
                     DirectCast(clcDetail.Item("numFreeG" & intDetCnt.ToString), ClsITY012).ValueText = drDNM.Item("DNM_TEI_HTN")                                                                  '単位数(1個入数)
@@ -300,7 +300,7 @@ Partial Public Class ClsITA022
                 DirectCast(clcDetail.Item("cboReason" & intDetCnt.ToString), ComboBox).Visible = False
                 ' Chain 7 keeps numFreeF and numFreeG visible on empty slots. Chain 6 hides only
                 ' F, and other chains leave both untouched.
-                Select Case p_intChainMod
+                Select Case ITZ99Z.p_intChainMod
                     Case 7
                     Case 2, _
                          8, _
@@ -322,7 +322,7 @@ Partial Public Class ClsITA022
 
                 '-- 出荷確定済みの場合  --
                 ctlPictureBox.Visible = True
-                Select Case p_intChainMod
+                Select Case ITZ99Z.p_intChainMod
                     Case 7
                         ' Chain 7 locks only the slots in use. The lock stays on those slot
                         ' controls while later rows scroll through them.
@@ -332,11 +332,11 @@ Partial Public Class ClsITA022
                             '-- 理由 --
                             DirectCast(clcDetail.Item("cboReason" & intDetCnt.ToString), ComboBox).Enabled = False
                         Next intDetCnt
-                        p_ITZ09C.ShowMsgBox(93, _
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(93, _
                                             "該当の伝票はASNデータ作成済です。" & vbCrLf & vbCrLf & "該当の伝票の修正を行う場合は、" & vbCrLf & "ASN業務より該当データを一旦削除した後、修正して下さい。", _
                                             Me.Text)
                     Case Else
-                        p_ITZ09C.ShowMsgBox(93, _
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(93, _
                                             "該当の伝票は出荷確定済です", _
                                             Me.Text)
                 End Select
@@ -372,8 +372,8 @@ Partial Public Class ClsITA022
             Return String.Empty
 
             '-- 設定情報を取得 --
-        ElseIf Not p_ITZ09E.GetConfInfo(strKubun, strKey1, strKey2, _
-                             p_ITZ09E.p_dsSubConf.Tables(0), drShashu) Then
+        ElseIf Not ITZ99Z.p_ITZ09E.GetConfInfo(strKubun, strKey1, strKey2, _
+                             ITZ99Z.p_ITZ09E.p_dsSubConf.Tables(0), drShashu) Then
             Return String.Empty
 
         ElseIf drShashu.GetLength(0) = 0 Then
@@ -408,10 +408,10 @@ Partial Public Class ClsITA022
         Dim strValue As String              'バインド情報
 
         '-　バインドTRNとモジュールＣＯＮＦからバインド情報を取得　--
-        Dim dtTable As DataTable = p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF)
+        Dim dtTable As DataTable = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF)
 
         ' The binding comes from module config for this form's name and the control name given.
-        p_ITZ09E.GetConfInfo("CONTROL", Me.Name(), strName, "BINDTRN", dtTable, drBind)
+        ITZ99Z.p_ITZ09E.GetConfInfo("CONTROL", Me.Name(), strName, "BINDTRN", dtTable, drBind)
 
         If drBind.GetLength(0) = 0 Then
             Return String.Empty
@@ -438,7 +438,7 @@ Partial Public Class ClsITA022
     'リーダー用
     ''--------------------------------------
     Private Function LPstrGetBindMstValue(ByVal strName As String, _
-                                          ByRef oleRdr As OleDbDataReader) As String
+                                          ByRef oleRdr As OleDb.OleDbDataReader) As String
 
         Dim drBind() As DataRow             'バインド情報
 
@@ -446,9 +446,9 @@ Partial Public Class ClsITA022
 
 
         '-　バインドTRNとモジュールＣＯＮＦからバインド情報を取得　--
-        Dim dtTable As DataTable = p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF)
+        Dim dtTable As DataTable = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF)
 
-        p_ITZ09E.GetConfInfo("CONTROL", Me.Name(), strName, "BINDMST", dtTable, drBind)
+        ITZ99Z.p_ITZ09E.GetConfInfo("CONTROL", Me.Name(), strName, "BINDMST", dtTable, drBind)
 
         If drBind.GetLength(0) = 0 Then
             ' vbNullChar, not an empty string, marks "no binding" or "column absent". This keeps
@@ -460,7 +460,7 @@ Partial Public Class ClsITA022
         ' Only a column present in the current reader result is read.
         For Index1 As Integer = 0 To oleRdr.FieldCount - 1 Step 1
             If oleRdr.GetName(Index1) = strValue Then
-                Return p_ITZ09D.GetString(oleRdr, strValue)
+                Return ITZ99Z.p_ITZ09D.GetString(oleRdr, strValue)
             End If
         Next
         Return vbNullChar

@@ -269,7 +269,7 @@ Partial Public Class ClsITA061
     '返値：文字列
     '---------------------------------------------------------------------
     Private Function LPstrGetBindMstValue(ByVal strName As String, _
-                                          ByRef oleRdr As OleDbDataReader) As String
+                                          ByRef oleRdr As OleDb.OleDbDataReader) As String
         Dim drwConfig() As DataRow              'ファンクションコンフィグデータテーブル行
         Dim dtbConfig As DataTable              'ファンクションコンフィグデータテーブル行
         Dim i As Integer                        'インデックス
@@ -309,7 +309,7 @@ Partial Public Class ClsITA061
     '---------------------------------------------------------------------
     Private Sub LPsubGetBindMstValue(ByRef ctlPara As ITYP.ClsITY011, _
                                      ByVal strName As String, _
-                                     ByRef oleRdr As OleDbDataReader)
+                                     ByRef oleRdr As OleDb.OleDbDataReader)
         Dim Ret As String
 
         Ret = LPstrGetBindMstValue(strName, oleRdr)
@@ -327,7 +327,7 @@ Partial Public Class ClsITA061
     '---------------------------------------------------------------------
     Private Sub LPsubGetBindMstValue(ByRef ctlPara As ITYP.ClsITY012, _
                                      ByVal strName As String, _
-                                     ByRef oleRdr As OleDbDataReader)
+                                     ByRef oleRdr As OleDb.OleDbDataReader)
         Dim Ret As String
 
         Ret = LPstrGetBindMstValue(strName, oleRdr)

@@ -207,7 +207,7 @@ Partial Public Class ClsITA061
                 aMsg = "以下の項目で必須入力エラーが発生しました。" & aMsg
                 ' The required-field box is shown before the fraction box. Each box appears only
                 ' if its own list produced text.
-                Call p_ITZ09C.ShowMsgBox(92, aMsg, Me.Text)
+                Call ITZ99Z.p_ITZ09C.ShowMsgBox(92, aMsg, Me.Text)
             End If
 
             aMsg = String.Empty
@@ -225,7 +225,7 @@ Partial Public Class ClsITA061
             Next
             If aMsg <> String.Empty Then
                 aMsg = "以下の項目で端数エラーが発生しました。" & aMsg
-                Call p_ITZ09C.ShowMsgBox(92, aMsg, Me.Text)
+                Call ITZ99Z.p_ITZ09C.ShowMsgBox(92, aMsg, Me.Text)
             End If
 
             blnWkReturnValue = False
@@ -277,22 +277,22 @@ Partial Public Class ClsITA061
         bakHED(14) = cboFree1.Tag
         bakHED(15) = cboFree3.Tag
 
-        Call p_ITZ09C.ReleaseCtlError(cboMise)     '営業所
-        Call p_ITZ09C.ReleaseCtlError(cboDenKbn)    '伝票区分
-        Call p_ITZ09C.ReleaseCtlError(cboBunCD)   '分類コード
-        Call p_ITZ09C.ReleaseCtlError(cboBin)  '便
-        Call p_ITZ09C.ReleaseCtlError(dtpNouhinbi)  '納品日
-        Call p_ITZ09C.ReleaseCtlError(dtpHattyubi)  '発注日
-        Call p_ITZ09C.ReleaseCtlError(cboGroup)  'グループ名
-        Call p_ITZ09C.ReleaseCtlError(cboBusiten)    '部店名
-        Call p_ITZ09C.ReleaseCtlError(txtFree1)    'ユーザーパラメータ1
-        Call p_ITZ09C.ReleaseCtlError(txtFree2)    'ユーザーパラメータ2
-        Call p_ITZ09C.ReleaseCtlError(txtFree3)    'ユーザーパラメータ3
-        Call p_ITZ09C.ReleaseCtlError(txtFree4)    'ユーザーパラメータ4
-        Call p_ITZ09C.ReleaseCtlError(cboFree5)    'ユーザーマスタパラメータ1
-        Call p_ITZ09C.ReleaseCtlError(cboFree6)    'ユーザーマスタパラメータ2
-        Call p_ITZ09C.ReleaseCtlError(cboFree1)     'パラメータマスタパラメータ1
-        Call p_ITZ09C.ReleaseCtlError(cboFree3)    'パラメータマスタパラメータ3
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboMise)     '営業所
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboDenKbn)    '伝票区分
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboBunCD)   '分類コード
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboBin)  '便
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(dtpNouhinbi)  '納品日
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(dtpHattyubi)  '発注日
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboGroup)  'グループ名
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboBusiten)    '部店名
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(txtFree1)    'ユーザーパラメータ1
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(txtFree2)    'ユーザーパラメータ2
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(txtFree3)    'ユーザーパラメータ3
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(txtFree4)    'ユーザーパラメータ4
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboFree5)    'ユーザーマスタパラメータ1
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboFree6)    'ユーザーマスタパラメータ2
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboFree1)     'パラメータマスタパラメータ1
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(cboFree3)    'パラメータマスタパラメータ3
 
         cboMise.Tag = bakHED(0)     '営業所
         cboDenKbn.Tag = bakHED(1)    '伝票区分
@@ -337,23 +337,23 @@ Partial Public Class ClsITA061
         bakDTL(14) = clcDetail("cboFreeE" & (intIndex).ToString).Tag
 
         '商品CD ～ ケース数
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeA" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeB" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeC" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeD" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeE" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numFreeF" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numFreeG" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeA" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeB" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeC" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeD" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("txtFreeE" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numFreeF" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numFreeG" & (intIndex).ToString))
 
         '数量 ～ 売上金額
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numSuryo" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numTanisu" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numGentan" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numBaitan" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numGenkin" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("numBaikin" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("cboFreeD" & (intIndex).ToString))
-        Call p_ITZ09C.ReleaseCtlError(clcDetail("cboFreeE" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numSuryo" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numTanisu" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numGentan" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numBaitan" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numGenkin" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("numBaikin" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("cboFreeD" & (intIndex).ToString))
+        Call ITZ99Z.p_ITZ09C.ReleaseCtlError(clcDetail("cboFreeE" & (intIndex).ToString))
 
         '商品CD～　保留
         clcDetail("txtFreeA" & (intIndex).ToString).Tag = bakDTL(0)
@@ -430,8 +430,8 @@ Partial Public Class ClsITA061
 
         If intNumOpe = 1 Then
         ElseIf intNumOpe = 2 Then
-            If IsExistDecimal(num.ValueText) Then
-                Call p_ITZ09C.SetCtlError(num)
+            If ITA099.IsExistDecimal(num.ValueText) Then
+                Call ITZ99Z.p_ITZ09C.SetCtlError(num)
                 Return False
             End If
         End If
@@ -463,13 +463,13 @@ Partial Public Class ClsITA061
                 ' Both sides are fixed-width digit strings, so string order matches date order.
                 ' CDate throws if the picker text or strNowYMD cannot be parsed as a date.
                 If Format(CDate(dtp.Text), "yyyyMMdd") < Format(CDate(strNowYMD), "yyyyMMdd") Then
-                    Call p_ITZ09C.SetCtlError(dtp)
+                    Call ITZ99Z.p_ITZ09C.SetCtlError(dtp)
                     Return False
                 End If
             Case 3    '当月以降チェック
                 ' Only year and month are compared, so any day of the current month passes.
                 If Format(CDate(dtp.Text), "yyyyMM") < Format(CDate(strNowYMD), "yyyyMM") Then
-                    Call p_ITZ09C.SetCtlError(dtp)
+                    Call ITZ99Z.p_ITZ09C.SetCtlError(dtp)
                     Return False
                 End If
         End Select

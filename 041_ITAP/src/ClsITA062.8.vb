@@ -260,7 +260,7 @@ Partial Public Class ClsITA062
     ' 　　：oleRdr　--> データリーダーオブジェクト
     ' 戻値：表示すべきテーブルのフィールドの値
     '---------------------------------------------------------------------------
-    Private Function LPstrGetBindMstValue(ByVal strName As String, ByRef oleRdr As OleDbDataReader) As String
+    Private Function LPstrGetBindMstValue(ByVal strName As String, ByRef oleRdr As OleDb.OleDbDataReader) As String
 
         Dim dsConf As DataSet
         Dim drConf As DataRow()
@@ -287,7 +287,7 @@ Partial Public Class ClsITA062
 
     End Function
 
-    Private Sub LPsubGetBindMstValue(ByRef ctlPara As ClsITY011, ByVal strName As String, ByRef oleRdr As OleDbDataReader)
+    Private Sub LPsubGetBindMstValue(ByRef ctlPara As ClsITY011, ByVal strName As String, ByRef oleRdr As OleDb.OleDbDataReader)
 
         Dim strData As String
 
@@ -301,7 +301,7 @@ Partial Public Class ClsITA062
 
     End Sub
 
-    Private Sub LPsubGetBindMstValue(ByRef ctlPara As ClsITY012, ByVal strName As String, ByRef oleRdr As OleDbDataReader)
+    Private Sub LPsubGetBindMstValue(ByRef ctlPara As ClsITY012, ByVal strName As String, ByRef oleRdr As OleDb.OleDbDataReader)
 
         Dim strData As String
         strData = LPstrGetBindMstValue(strName, oleRdr)

@@ -32,12 +32,10 @@ Partial Public Class ClsITA062
     Private drcDSM As DataRowCollection        'ITThtm   サーバー読込時の伝票明細データコレクション
     Private drcDSHTemp As DataRowCollection    'ITThtk_T 画面上の伝票ヘッダーデータコレクション
     Private drcDSMTemp As DataRowCollection    'ITThtm_T 画面上の伝票明細データコレクション
-    Private strHTK_KBN As String               '仕入区分
 
     ''' <summary>
     ''' When True, strHTK_KBN is recomputed for each detail row before that row's SQL is built.
     ''' </summary>
-    Private bln128a_0020 As Boolean            '仕入変換区分「０」対応 Ver1.28a対応
 
 #End Region
 
@@ -566,6 +564,11 @@ Partial Public Class ClsITA062
             End If
         End If
 
+    End Function
+
+    Private Function LPstrEditSQL(ByRef objCol As Object) As String
+        '引数1つの呼び出し: 文字列の値は引用符で囲み、数値・日付はそのまま
+        Return LPstrEditSQL(objCol, TypeOf objCol Is String)
     End Function
 
     '---------------------------------------------------------------------------------------

@@ -48,23 +48,17 @@ Partial Public Class ClsITA062
 #Region "【メンバー宣言】"
 
     '共通クラスモジュール
-    Private ITZ99Z As ClsITZ99Z
 
     'ボタンクラス
-    Private ITA099 As ClsITA099
 
     'コントロール項目保持クラス
 
     '移動状態管理フラグ
     Private intGamenMode As Integer
 
-    Private intKinouMode As Integer
 
-    Private intStartRow As Integer
 
-    Private lngAutoNumber As Long
 
-    Private blnAutoNumber As Boolean
 
     Private blnChange As Boolean
 
@@ -82,10 +76,6 @@ Partial Public Class ClsITA062
     ''' table field is reassigned, the matching drc field keeps pointing at the old table's rows
     ''' until it is fetched again.
     ''' </summary>
-    Private drcDSH As DataRowCollection
-    Private drcDSM As DataRowCollection
-    Private drcDSHTemp As DataRowCollection
-    Private drcDSMTemp As DataRowCollection
 
     '伝票見出・明細配列最大要素数
 
@@ -140,13 +130,9 @@ Partial Public Class ClsITA062
     Friend WithEvents numGenkin1 As ClsITY012
     Friend WithEvents numBaitan1 As ClsITY012
     Friend WithEvents numGentan1 As ClsITY012
-    Friend WithEvents numSuryoSum As ClsITY012
-    Friend WithEvents numGenkinSum As ClsITY012
-    Friend WithEvents numBaikinSum As ClsITY012
     Friend WithEvents tbbDenhakkou As ToolBarButton
     Friend WithEvents ctlVScrollBar As VScrollBar
     Friend WithEvents ctlImageList As ImageList
-    Friend WithEvents ctlToolBar As ToolBar
     Friend WithEvents ctlToolBar_Exit As ToolBar
     Friend WithEvents tbbExit As ToolBarButton
     Friend WithEvents lblKSeikyoCD As Label

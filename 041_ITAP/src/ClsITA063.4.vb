@@ -30,10 +30,10 @@ Partial Public Class ClsITA063
         ' clsFunc only points at the shared p_ITZ09E object, and setting it to Nothing at the end
         ' releases just this local reference.
         Dim clsFunc As ClsITZ09E '共通デザインクラス
-        clsFunc = p_ITZ09E
+        clsFunc = ITZ99Z.p_ITZ09E
         ' If the settings file cannot be read, every layout call below is skipped and the form
         ' opens with its designer defaults without a message.
-        If p_ITZ09E.GetConfFile("ITAP", c_STRFUNCCONF) = True Then
+        If ITZ99Z.p_ITZ09E.GetConfFile("ITAP", c_STRFUNCCONF) = True Then
 
             'フォームのプロパティを一括設定
             clsFunc.SetFrmProp( _
@@ -401,11 +401,11 @@ Partial Public Class ClsITA063
             ' This branch runs when the current culture's calendar gives a year shorter than four
             ' digits. The six-digit date is then turned into a Western year through GetSeireki,
             ' using the first table of p_dsiTeranConf.
-            strNowYMD = p_ITZ09B.EditDateSrash(p_ITZ09B.GetSeireki(Format(Date.Now, "yyMMdd"), p_ITZ09E.p_dsiTeranConf.Tables(0)))
+            strNowYMD = ITZ99Z.p_ITZ09B.EditDateSrash(ITZ99Z.p_ITZ09B.GetSeireki(Format(Date.Now, "yyMMdd"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0)))
         Else
             ' This is the normal case. The date is formatted as yyyyMMdd and slashes are added,
             ' e.g. 20240105 becomes the slashed form from EditDateSrash.
-            strNowYMD = p_ITZ09B.EditDateSrash(Format(Date.Now, "yyyyMMdd"))
+            strNowYMD = ITZ99Z.p_ITZ09B.EditDateSrash(Format(Date.Now, "yyyyMMdd"))
         End If
         '各種初期設定
         LPsubChangeMode(0, 0)
@@ -423,13 +423,14 @@ Partial Public Class ClsITA063
         strSQL &= "FROM  ITMCOP "
         ' Doubling single quotes keeps a quote inside the chain or vendor code from ending the SQL
         ' string literal.
-        strSQL &= "WHERE COP_SYA_CD = '" & Replace(p_strChainCD, "'", "''") & "'"
-        strSQL &= "  AND COP_TRI_CD = '" & Replace(p_strVenderCD, "'", "''") & "'"
+        strSQL &= "WHERE COP_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'"
+        strSQL &= "  AND COP_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'"
         strSQL &= "  AND COP_DEL_F = 0"
         strSQL &= "  ORDER BY COP_COP_CD"       '//準備取得における中央共通メソッド実行（コンボリスト以外）
         ' On failure the rest of loading is skipped: no store dataset, no history entry and no
         ' supplier read. The form still opens.
-        If p_ITZ09G.GetCboString(strCboStrings, 1, strSQL, True) = False Then
+        ITZ99Z.p_ITZ09G.GetCboString(strCboStrings, 1, strSQL, True)
+        If strCboStrings Is Nothing Then
             ' Style 0 + 48 is an OK button with an exclamation icon.
             MsgBox("準備取得時の中央共通メソッド実行失敗", 0 + 48, "ITA063")
             Exit Sub
@@ -447,20 +448,20 @@ Partial Public Class ClsITA063
         ' changed together. It selects all columns and has no DISTINCT, so the row count can
         ' differ from the combo item count if duplicate pairs exist.
         strSQL &= "FROM  ITMCOP "
-        strSQL &= "WHERE COP_SYA_CD = '" & Replace(p_strChainCD, "'", "''") & "'"
-        strSQL &= "  AND COP_TRI_CD = '" & Replace(p_strVenderCD, "'", "''") & "'"
+        strSQL &= "WHERE COP_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'"
+        strSQL &= "  AND COP_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'"
         strSQL &= "  AND COP_DEL_F = 0"
         strSQL &= "  ORDER BY COP_COP_CD"
         '清区マスタのデータセットを作成
-        p_ITZ09D.OpenDataSet(dsSeiKyo, "ITMCOP", strSQL)
+        ITZ99Z.p_ITZ09D.OpenDataSet(dsSeiKyo, "ITMCOP", strSQL)
         ' Copy detaches the table from dsSeiKyo. drcSeikyo reads this copy, so later changes to
         ' dsSeiKyo do not show through it.
         dtSeiKyo = dsSeiKyo.Tables("ITMCOP").Copy
         drcSeikyo = dtSeiKyo.Rows
 
         '自動処理時操作履歴書込
-        p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, p_strVenderCD, p_strVenderNM, p_ITZ09C.GetFormName(Me), _
-                             p_ITZ09C.GetFormName(Me) & "開始")
+        ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), _
+                             ITZ99Z.p_ITZ09C.GetFormName(Me) & "開始")
 
         '取引先読込
         LPsubReadTRI()

@@ -504,7 +504,7 @@ Partial Public Class ClsITA063
     '　備考  : LPsubGetBindMstValueから呼ばれ、ファンクション情報にあるフィールドのデータを整形
     '************************************************************************
     Private Function LPstrGetBindMstValue(ByVal strName As String, _
-                                          ByRef oleRdr As System.Data.OleDb.OleDbDataReader) _
+                                          ByRef oleRdr As OleDb.OleDbDataReader) _
                                           As String
 
         Dim tblCnf As DataTable
@@ -546,7 +546,7 @@ Partial Public Class ClsITA063
     '************************************************************************
     Private Sub LPsubGetBindMstValue(ByRef ctlPara As ITYP.ClsITY011, _
                                      ByVal strName As String, _
-                                     ByRef oleRdr As System.Data.OleDb.OleDbDataReader)
+                                     ByRef oleRdr As OleDb.OleDbDataReader)
 
         Dim strString As String
 
@@ -567,7 +567,7 @@ Partial Public Class ClsITA063
     '************************************************************************
     Private Sub LPsubGetBindMstValue(ByRef ctlPara As ITYP.ClsITY012, _
                                      ByVal strName As String, _
-                                     ByRef oleRdr As System.Data.OleDb.OleDbDataReader)
+                                     ByRef oleRdr As OleDb.OleDbDataReader)
 
         Dim strString As String
 

@@ -48,7 +48,7 @@ Partial Public Class CLSITA064
 		'-------------------------------------
 		Dim P_dtrRow() As DataRow
 
-		With P_ITZ09E
+		With ITZ99Z.P_ITZ09E
 			' When GetConfInfo returns True, only the first matching row is read. When it returns
 			' False, the default set above is kept.
 			If .GetConfInfo("ITMMSE", "MSEGRP", .p_dsSysConf.Tables(0), P_dtrRow) = True Then
@@ -79,111 +79,111 @@ Partial Public Class CLSITA064
         If ITZ99Z.p_ITZ09E.GetConfFile("ITAP", c_STRFUNCCONF) = True Then
             ' Layout from the function configuration is applied only when the file loads.
             ' Otherwise every control keeps its designer properties.
-            Call ITZ99Z.p_ITZ09E.SetFrmProp(Me.Name, Me, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.grpDen, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.grpHeader, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.grpDetail, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblDen, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblMise, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblDenKbn, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBunCD, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBin, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblHattyubi, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblNouhinbi, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGroup, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBusiten, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree1, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree2, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree3, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree4, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetFrmProp(Me.Name, Me, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.grpDen, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.grpHeader, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.grpDetail, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblDen, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblMise, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblDenKbn, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBunCD, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBin, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblHattyubi, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblNouhinbi, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGroup, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBusiten, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree1, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree2, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree3, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFree4, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
 
             'Header
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboDen, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboMise, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboDenKbn, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboBunCD, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboBin, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.dtpHattyubi, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.dtpNouhinbi, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboGroup, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboBusiten, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree1, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree2, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree3, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree4, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree5, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree6, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree7, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.tbbDenhakkou, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree1, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree3, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree5, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree6, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.dtpSyukkabi, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboDen, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboMise, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboDenKbn, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboBunCD, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboBin, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.dtpHattyubi, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.dtpNouhinbi, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboGroup, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboBusiten, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree1, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree2, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree3, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree4, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree5, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree6, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.txtFree7, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.tbbDenhakkou, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree1, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree3, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree5, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.cboFree6, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.dtpSyukkabi, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
 
             'Detail 
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblShoCD, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblIrisu, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblTani, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblLine, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblTanisu, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblSuryo, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGentan, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGenkin, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBaitan, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBaikin, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeA, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeB, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeC, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeD, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeE, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeF, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeG, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblShoCD, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblIrisu, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblTani, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblLine, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblTanisu, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblSuryo, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGentan, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGenkin, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBaitan, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBaikin, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeA, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeB, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeC, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeD, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeE, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeF, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblFreeG, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
 
             ' SetDetailProp receives a base name and the row range 1 to c_INTMAXDETAIL, and it
             ' resolves each row through clcDetail. Renaming a detail control, or changing the
             ' number of rows, has to keep the name-plus-number pattern intact.
-            Call ITA099.SetDetailProp(Me.Name, "cboShoCD", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtKikaku", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtColor", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtSize", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numIrisu", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtTani", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtLine", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numTanisu", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numSuryo", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numGentan", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numGenkin", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numBaitan", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numBaikin", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtFreeA", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtFreeB", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtFreeC", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtFreeD", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "txtFreeE", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numFreeF", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
-            Call ITA099.SetDetailProp(Me.Name, "numFreeG", P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "cboShoCD", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtKikaku", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtColor", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtSize", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numIrisu", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtTani", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtLine", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numTanisu", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numSuryo", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numGentan", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numGenkin", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numBaitan", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numBaikin", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtFreeA", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtFreeB", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtFreeC", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtFreeD", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "txtFreeE", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numFreeF", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
+            Call ITA099.SetDetailProp(Me.Name, "numFreeG", ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF), Me.clcDetail, 1, c_INTMAXDETAIL)
 
             'Footer
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblSuryoSum, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGenkinSum, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBaikinSum, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblSuryoSum, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblGenkinSum, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, Me.lblBaikinSum, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
 
-            Call ITA099.SetHeaderProp(Me.Name, Me.numSuryoSum, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.numGenkinSum, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
-            Call ITA099.SetHeaderProp(Me.Name, Me.numBaikinSum, P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.numSuryoSum, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.numGenkinSum, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
+            Call ITA099.SetHeaderProp(Me.Name, Me.numBaikinSum, ITZ99Z.P_ITZ09E.p_dsFuncConf.Tables(c_STRFUNCCONF))
         End If
 
         '日付の取得
         '取得した日付内容について、西暦４桁に編集
         If Format(Date.Now, "yyyy").Length < 4 Then
             '西暦４ケタでない場合
-            strNowYMD = P_ITZ09B.EditDateSrash(P_ITZ09B.GetSeireki(Format(Date.Now, "yyMMdd"), P_ITZ09E.p_dsiTeranConf.Tables(0)))
+            strNowYMD = ITZ99Z.P_ITZ09B.EditDateSrash(ITZ99Z.P_ITZ09B.GetSeireki(Format(Date.Now, "yyMMdd"), ITZ99Z.P_ITZ09E.p_dsiTeranConf.Tables(0)))
         Else
             ' When the current culture renders the year with fewer than four digits, the two-digit
             ' yyMMdd form is converted with GetSeireki using p_dsiTeranConf. Otherwise the
             ' four-digit yyyyMMdd form is passed straight to EditDateSrash.
-            strNowYMD = P_ITZ09B.EditDateSrash(Format(Date.Now, "yyyyMMdd"))
+            strNowYMD = ITZ99Z.P_ITZ09B.EditDateSrash(Format(Date.Now, "yyyyMMdd"))
         End If
 
         ' This runs after strNowYMD is set and before any list is filled.
@@ -200,14 +200,14 @@ Partial Public Class CLSITA064
 		'-------------------------------------
         'ミセ
 
-        Call P_ITZ09G.GetCboStringMSECD(varBumon, 1)
+        Call ITZ99Z.P_ITZ09G.GetCboStringMSECD(varBumon, 1)
         With cboMise
             .Items.AddRange(CType(varBumon.Clone, Object()))
         End With
 		' For chain modes 1, 2, 3 and 8, the general store list loaded above is cleared and
 		' refilled with stores of the logged-in chain and vendor only. Other modes keep the
 		' general list.
-		Select Case p_intChainMod
+		Select Case ITZ99Z.p_intChainMod
 			Case 1, 2, 3, 8
 				With cboMise
 					.Items.Clear()
@@ -216,11 +216,11 @@ Partial Public Class CLSITA064
 					strSQL &= "WHERE MSE_DATA_KBN = '1'"
 					' Single quotes in the codes are doubled so that the value stays inside the
 					' SQL literal.
-					strSQL &= "  AND MSE_SYA_CD = '" & Replace(P_strChainCD, "'", "''") & "'"
-					strSQL &= "  AND MSE_TRI_CD = '" & Replace(P_strVenderCD, "'", "''") & "'"
+					strSQL &= "  AND MSE_SYA_CD = '" & Replace(ITZ99Z.P_strChainCD, "'", "''") & "'"
+					strSQL &= "  AND MSE_TRI_CD = '" & Replace(ITZ99Z.P_strVenderCD, "'", "''") & "'"
 					strSQL &= "  AND MSE_DEL_F = 0"
 					strSQL &= "  ORDER BY MSE_MSE_CD"
-					Call P_ITZ09G.GetCboString(varBumon, 1, strSQL, True)
+					Call ITZ99Z.P_ITZ09G.GetCboString(varBumon, 1, strSQL, True)
 					.Items.AddRange(CType(varBumon.Clone, Object()))
 				End With
 		End Select
@@ -230,23 +230,23 @@ Partial Public Class CLSITA064
 			' The group list exists only when the ITMMSE/MSEGRP setting is exactly "YES" after
 			' trimming. In chain mode 2, it is replaced by group codes from ITMMSE rows with data
 			' kind '0', while stores use '1'.
-			Call P_ITZ09G.GetCboStringGRPCD(varBumon, 1)
+			Call ITZ99Z.P_ITZ09G.GetCboStringGRPCD(varBumon, 1)
 			With cboGroup
 				.Items.AddRange(CType(varBumon.Clone, Object()))
 			End With
 
-			Select Case p_intChainMod
+			Select Case ITZ99Z.p_intChainMod
 				Case 2
 					With cboGroup
 						.Items.Clear()
 						strSQL = "SELECT DISTINCT MSE_GRP_CD,MSE_MSE_KANA "
 						strSQL &= "FROM  ITMMSE "
 						strSQL &= "WHERE MSE_DATA_KBN = '0'"
-						strSQL &= "  AND MSE_SYA_CD = '" & Replace(P_strChainCD, "'", "''") & "'"
-						strSQL &= "  AND MSE_TRI_CD = '" & Replace(P_strVenderCD, "'", "''") & "'"
+						strSQL &= "  AND MSE_SYA_CD = '" & Replace(ITZ99Z.P_strChainCD, "'", "''") & "'"
+						strSQL &= "  AND MSE_TRI_CD = '" & Replace(ITZ99Z.P_strVenderCD, "'", "''") & "'"
 						strSQL &= "  AND MSE_DEL_F = 0"
 						strSQL &= "  ORDER BY MSE_GRP_CD"
-						Call P_ITZ09G.GetCboString(varBumon, 1, strSQL, True)
+						Call ITZ99Z.P_ITZ09G.GetCboString(varBumon, 1, strSQL, True)
 						.Items.AddRange(CType(varBumon.Clone, Object()))
 					End With
 			End Select
@@ -255,7 +255,7 @@ Partial Public Class CLSITA064
 		' The branch list is filled only when ITMBST/BUSITEN is exactly "YES". It gets no
 		' chain-specific filtering.
 		If strBST = "YES" Then
-			Call P_ITZ09G.GetCboStringBSTCD(varBumon, 1)
+			Call ITZ99Z.P_ITZ09G.GetCboStringBSTCD(varBumon, 1)
 			With cboBusiten
 				.Items.AddRange(CType(varBumon.Clone, Object()))
 			End With
@@ -274,7 +274,7 @@ Partial Public Class CLSITA064
 			'                                  このソースExcel資料の記述
 			'抽出条件１ データ区分              [DNH][DAT_KBN]
 			'抽出条件２ 項目キー               [  ]["txtDATKBN"]
-			drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+			drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
 				("Kubun = 'ITTDNH' and Key1 = 'DEN_KBN'", "key2 ASC")
 
 			' When no rows match, Select returns an empty array whose upper bound is -1, so the
@@ -300,7 +300,7 @@ Partial Public Class CLSITA064
 			'                                  このソースExcel資料の記述
 			'抽出条件１ データ区分              [DNH][DAT_KBN]
 			'抽出条件２ 項目キー               [  ]["txtDATKBN"]
-			drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+			drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
 				("Kubun = 'ITTDNH' and Key1 = 'BUN_CD'", "key2 ASC")
 
 			For intCnt As Integer = drsDNH.GetLowerBound(0) To drsDNH.GetUpperBound(0)
@@ -320,7 +320,7 @@ Partial Public Class CLSITA064
 			'                                  このソースExcel資料の記述
 			'抽出条件１ データ区分              [DNH][DAT_KBN]
 			'抽出条件２ 項目キー               [  ]["txtDATKBN"]
-			drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+			drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
 				("Kubun = 'ITTDNH' and Key1 = 'BIN'", "key2 ASC")
 
 			For intCnt As Integer = drsDNH.GetLowerBound(0) To drsDNH.GetUpperBound(0)
@@ -331,7 +331,7 @@ Partial Public Class CLSITA064
 			Next
 		End With
 		'自由項目１~７：コンボボックスの内容をセット
-		Select Case p_intChainMod
+		Select Case ITZ99Z.p_intChainMod
             ' In chain mode 1, free items 1 and 3 come from configuration entries, item 5 from the
             ' TRI codes, and item 6 from the DAT_KBN entries. Modes other than 1 and 3 leave the
             ' free-item lists as designed.
@@ -346,7 +346,7 @@ Partial Public Class CLSITA064
                     'Key2、VALUEが対象
                     '抽出条件１ データ区分              [DNH][DAT_KBN]
                     '抽出条件２ 項目キー               [  ]["txtDATKBN"]
-                    drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+                    drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
                         ("Kubun = 'ITTDNH' and Key1 = 'txtFree1'", "key2 ASC")
 
                     For intCnt As Integer = drsDNH.GetLowerBound(0) To drsDNH.GetUpperBound(0)
@@ -366,7 +366,7 @@ Partial Public Class CLSITA064
                     'Key2、VALUEが対象
                     '抽出条件１ データ区分              [DNH][DAT_KBN]
                     '抽出条件２ 項目キー               [  ]["txtDATKBN"]
-                    drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+                    drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
                         ("Kubun = 'ITTDNH' and Key1 = 'txtFree3'", "key2 ASC")
 
                     For intCnt As Integer = drsDNH.GetLowerBound(0) To drsDNH.GetUpperBound(0)
@@ -377,7 +377,7 @@ Partial Public Class CLSITA064
                     Next
                 End With
                 '自由項目５
-                Call P_ITZ09G.GetCboStringTRICD(varBumon, 0)
+                Call ITZ99Z.P_ITZ09G.GetCboStringTRICD(varBumon, 0)
                 ' cboFree5 is not cleared first, so any items it already holds stay ahead of the
                 ' TRI codes.
                 With cboFree5
@@ -392,7 +392,7 @@ Partial Public Class CLSITA064
                     .Items.Clear()
                     .Items.Add(Space(4))
                     Dim drsDNH() As DataRow
-                    drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+                    drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
                         ("Kubun = 'ITTDNH' and Key1 = 'DAT_KBN'", "key2 ASC")
                     For intCnt As Integer = drsDNH.GetLowerBound(0) To drsDNH.GetUpperBound(0)
                         Dim strsubkubun As String = CStr(drsDNH(intCnt).Item("Key2"))
@@ -414,7 +414,7 @@ Partial Public Class CLSITA064
                     'Key2、VALUEが対象
                     '抽出条件１ データ区分              [DNH][DAT_KBN]
                     '抽出条件２ 項目キー               [  ]["txtDATKBN"]
-                    drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+                    drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
                         ("Kubun = 'ITTDNH' and Key1 = 'txtFree1'", "key2 ASC")
 
                     For intCnt As Integer = drsDNH.GetLowerBound(0) To drsDNH.GetUpperBound(0)
@@ -434,7 +434,7 @@ Partial Public Class CLSITA064
                     'Key2、VALUEが対象
                     '抽出条件１ データ区分              [DNH][DAT_KBN]
                     '抽出条件２ 項目キー               [  ]["txtDATKBN"]
-                    drsDNH = P_ITZ09E.p_dsSubConf.Tables(0).Select _
+                    drsDNH = ITZ99Z.P_ITZ09E.p_dsSubConf.Tables(0).Select _
                         ("Kubun = 'ITTDNH' and Key1 = 'txtGroup'", "key2 ASC")
 
                     For intCnt As Integer = drsDNH.GetLowerBound(0) To drsDNH.GetUpperBound(0)
@@ -446,7 +446,7 @@ Partial Public Class CLSITA064
                 End With
                 'cboFree3
 
-                Call P_ITZ09G.GetCboStringTRICD(varBumon, 0)
+                Call ITZ99Z.P_ITZ09G.GetCboStringTRICD(varBumon, 0)
                 ' cboFree3 is not cleared here either, so the codes are appended to whatever it
                 ' already holds.
                 With cboFree3
@@ -476,8 +476,8 @@ Partial Public Class CLSITA064
 		'４．Ｆ１６対応
 		'-------------------------------------
 		'画面ヒストリーfile出力
-		Call P_ITZ09F.WriteOPHistory(2, P_strChainCD, P_strChainNM,
-				P_strVenderCD, P_strVenderNM, P_ITZ09C.GetFormName(Me), P_ITZ09C.GetFormName(Me) & "開始")
+		Call ITZ99Z.P_ITZ09F.WriteOPHistory(2, ITZ99Z.P_strChainCD, ITZ99Z.P_strChainNM,
+				ITZ99Z.P_strVenderCD, ITZ99Z.P_strVenderNM, ITZ99Z.P_ITZ09C.GetFormName(Me), ITZ99Z.P_ITZ09C.GetFormName(Me) & "開始")
 
 		'-------------------------------------
 		'５．独自処理

@@ -6,69 +6,36 @@ Imports ITYP ' ITYPクラス定義用
 Partial Public Class ClsITA025
     Inherits System.Windows.Forms.Form
 
-	Friend WithEvents lblSuryo As System.Windows.Forms.Label
-	Friend WithEvents numGentan1 As ITYP.ClsITY012
-	Friend WithEvents numSuryo1 As ITYP.ClsITY012
-    Friend WithEvents ctlVScrollBar As System.Windows.Forms.VScrollBar
-    Friend WithEvents cboDen As System.Windows.Forms.ComboBox
-    Friend WithEvents cboReason1 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboRenDen As System.Windows.Forms.ComboBox
-    Friend WithEvents cboKJigyou As System.Windows.Forms.ComboBox
-    Friend WithEvents cboUnsoten As System.Windows.Forms.ComboBox
-	Friend WithEvents txtRenrakusaki As ITYP.ClsITY011
-	Friend WithEvents txtOkurijyo As ITYP.ClsITY011
-	Friend WithEvents lblSyukabi As System.Windows.Forms.Label
-	Friend WithEvents lblNouhinbi As System.Windows.Forms.Label
-	Friend WithEvents txtBMessage As ITYP.ClsITY011
-	Friend WithEvents btnSeizoubi1 As System.Windows.Forms.Button
-    Friend WithEvents txtSyukabi As ITYP.ClsITY011
-	Friend WithEvents txtNouhinbi As ITYP.ClsITY011
-    Friend WithEvents txtSeizoubi1 As ITYP.ClsITY011
-	Friend WithEvents ctlToolBar2 As System.Windows.Forms.ToolBar
 	
-	Dim ITZ99Z As ITZP.ClsITZ99Z
-    Dim ITA099 As ClsITA099
 
     '明細項目の格納用コレクション
-    Private clcDetail As Collection
     '開始表示行の格納用変数
-    Private intStartRow As Integer
 
     '更新時に使用
-    Private intDataPos_T As Integer
 
     '============================= preserve ===========================*
-    Private blnChange As Boolean            'Changeイベント済みflag
 
     ''' <summary>
     ''' dtDSS and dtDSSTemp are passed to ClsITA026 from btnDetail_Click.
     ''' </summary>
-    Dim dtDSS As dataTable 'サイズテーブル
-    Dim dtDSSTemp As dataTable 'サイズテーブル退避用
 
 
     '伝票データテーブルのロウコレクション (デフォルトメンバ)
-    Dim drcDSH As DataRowCollection
     ''' <summary>
     ''' Rows as loaded. The handlers only read them, to decide blnChange. Edits go to the Temp rows.
     ''' </summary>
-    Dim drcDSM As DataRowCollection
 
 
     '伝票データテーブル退避用のロウコレクション(デフォルトメンバ)
-    Dim drcDSHTemp As DataRowCollection
     ''' <summary>
     ''' Working copies at the same index as drcDSM and drcDSH. Every edit is written here.
     ''' </summary>
-    Dim drcDSMTemp As DataRowCollection
 
     '2002/06/11 変更(S)=======================================*
-    Dim intIdx As Integer
     '2002/06/11 変更(E)=======================================*
 
 #Region "2002/06/28 不定貫に対応"
     'Add 2002/06/28 不定貫に対応
-    Dim bln128a_0010 As Boolean '商品マスタ不定貫フラグ
 #End Region
 
 #Region "数値項目ロストフォーカスイベント"
