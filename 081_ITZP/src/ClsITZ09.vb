@@ -131,10 +131,8 @@ Public Class ClsITZ09A
         ' intLen is clamped to the byte count, so asking for more returns the whole string.
         If bytData.GetUpperBound(0) < intLen Then intLen = bytData.GetUpperBound(0) + 1
 
-        ' Bytes are encoded as Shift_JIS but decoded with Encoding.Default, so the result
-        ' matches only where the system code page is Shift_JIS. A cut through a two-byte
-        ' character leaves its first byte to be decoded alone.
-        LeftB = System.Text.Encoding.Default.GetString(bytData, 0, intLen)
+        ' A cut through a two-byte character leaves its first byte to be decoded alone.
+        LeftB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(bytData, 0, intLen)
 
     End Function
     '*****************************************
@@ -159,7 +157,7 @@ Public Class ClsITZ09A
 
         If bytData.GetUpperBound(0) < (intStart + intLen - 1) Then intLen = bytData.GetUpperBound(0) - intStart + 1
 
-        MidB = System.Text.Encoding.Default.GetString(bytData, intStart, intLen)
+        MidB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(bytData, intStart, intLen)
 
     End Function
     '*****************************************
@@ -176,7 +174,7 @@ Public Class ClsITZ09A
 
         ' The start byte is the byte count minus intLen, e.g. RightB("ABCDE", 2) starts at
         ' byte index 3 and gives "DE".
-        RightB = System.Text.Encoding.Default.GetString(bytData, bytData.GetUpperBound(0) + 1 - intLen, intLen)
+        RightB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(bytData, bytData.GetUpperBound(0) + 1 - intLen, intLen)
 
     End Function
 

@@ -264,6 +264,7 @@ internal static class JetSql
         int where = nodes.FindIndex(set, x => Is(x, "WHERE"));
         var setPart = nodes.GetRange(set + 1, (where < 0 ? nodes.Count : where) - set - 1);
         string target = tables[0];
+        int setLen = setPart.Count;
         bool lhs = true;
         for (int i = 0; i < setPart.Count; i++)
         {
@@ -280,7 +281,7 @@ internal static class JetSql
         }
         if (tables.Count == 1)
         {
-            nodes.RemoveRange(set + 1, setPart.Count);
+            nodes.RemoveRange(set + 1, setLen);
             nodes.InsertRange(set + 1, setPart);
             return;
         }

@@ -1,0 +1,126 @@
+Imports System.IO
+Imports System.Text
+Imports Xunit
+
+' 041_ITAP (IT1 の直接 EDI 受注・出荷) の仕事を、一時フォルダの bin\ conf\ mdb\ の形で動かす。
+' ClsITZ09E は自分の DLL の場所から ..\conf\ を探すので、DLL の写しを置いた別 AppDomain で実行する。
+Public Class ITAPTests
+
+    Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding("Shift_JIS")
+
+    Private Shared Function MakeApp(ByVal sql As String) As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), "itap_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "bin"))
+        Directory.CreateDirectory(Path.Combine(root, "conf", "C1"))
+        Directory.CreateDirectory(Path.Combine(root, "mdb"))
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
+            File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
+        Next
+        Dim db As String = Path.Combine(root, "mdb", "it1.mdb")
+        File.WriteAllText(Path.Combine(root, "conf", "quateren.xml"),
+            "<iTeranConfiguration>" & Row("SYSTEM", "", "", "0") & Row("VERSION", "", "", "1.0") &
+            Row("DBPATH", "", "", db) & "</iTeranConfiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "sysconf.xml"),
+            "<SYSCONFiguration>" & Row("RECPATH", "", "", Path.Combine(root, "double.dat")) & "</SYSCONFiguration>")
+        File.WriteAllText(Path.Combine(root, "mdb", "it1.sql"), sql)
+        Return root
+    End Function
+
+    Private Shared Function Row(ByVal kubun As String, ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, Optional ByVal value As String = Nothing) As String
+        If value Is Nothing Then value = k3 : k3 = ""
+        Return "<Conf><KUBUN>" & kubun & "</KUBUN><KEY1>" & k1 & "</KEY1><KEY2>" & k2 & "</KEY2><KEY3>" & k3 & "</KEY3><VALUE>" & value & "</VALUE></Conf>"
+    End Function
+
+    Private Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
+        Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
+        Dim dom As AppDomain = AppDomain.CreateDomain("itap", Nothing, setup)
+        Try
+            dom.SetData("root", root)
+            Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
+            th.Start()
+            Assert.True(th.Join(60000), "job did not finish (a message box?)")
+            Return CStr(dom.GetData("result"))
+        Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Function
+
+    Private Shared Sub Answer(ByVal f As Func(Of String))
+        Try
+            AppDomain.CurrentDomain.SetData("result", f())
+        Catch ex As Exception
+            AppDomain.CurrentDomain.SetData("result", "ERR " & ex.ToString)
+        End Try
+    End Sub
+
+    Private Shared Function Root() As String
+        Return CStr(AppDomain.CurrentDomain.GetData("root"))
+    End Function
+
+    Private Shared Function Session() As ITZP.ClsITZ99Z
+        Dim s As New ITZP.ClsITZ99Z()
+        s.p_strChainCD = "C1"
+        s.p_strVenderCD = "V1"
+        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_ITZ09E.GetConfFile()
+        Return s
+    End Function
+
+    ' --- 受信ファイルの分割 (ClsITA012.SplitData): 識別子ごとに使う行と二重配信ファイルに分け、件数を通信履歴へ ---
+    Private Shared Sub JobSplit()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   File.WriteAllText(Path.Combine(Root(), "conf", "C1", "FJ01.xml"),
+                       "<FJ01Configuration>" & Row("LAYOUT", "FILE", "BASELEN", "", "10") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") &
+                       Row("LAYOUT", "FILE", "IDTLEN", "", "1") & Row("LAYOUT", "FILE", "IDTLINE", "", "CRLF") &
+                       Row("LAYOUT", "RECORD", "R1", "IDENT", "A") & Row("LAYOUT", "RECORD", "R1", "USAGE", "YES") & Row("LAYOUT", "RECORD", "R1", "RECLEN", "10") &
+                       Row("LAYOUT", "RECORD", "R2", "IDENT", "B") & Row("LAYOUT", "RECORD", "R2", "USAGE", "NO") & Row("LAYOUT", "RECORD", "R2", "RECLEN", "10") &
+                       "</FJ01Configuration>")
+                   Dim inFile As String = Path.Combine(Root(), "recv.dat")
+                   File.WriteAllText(inFile, "A商品0001" & vbCrLf & "B000000002" & vbCrLf & "A000000003" & vbCrLf, SJIS)
+                   Dim split As New ITAP.ClsITA012(s, New ITAP.ClsITA099) With {.strFileID = "FJ01", .strInFileName = inFile, .strFormat = "FIX"}
+                   Dim ok As Boolean = split.SplitData()
+                   Dim cnt As Object = Nothing
+                   With s.p_ITZ09D
+                       If .OpenReader(.p_oleRdr, "SELECT CMH_SR_CNT FROM ITCCMH WHERE CMH_ADD_DT = '20240102'") AndAlso .p_oleRdr.Read() Then cnt = .p_oleRdr.GetValue(0)
+                       .p_oleRdr.Close()
+                   End With
+                   Return String.Join("|", ok, Path.GetFileName(split.strOutfileName),
+                                      File.ReadAllText(split.strOutfileName, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"),
+                                      File.ReadAllText(Path.Combine(Root(), "double.dat"), SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"), cnt)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedFileIsSplitByRecordIdentAndCountedInHistory()
+        Dim sql As String = "CREATE TABLE ITCCMH (CMH_SYA_CD TEXT, CMH_TRI_CD TEXT, CMH_SR_KBN TEXT, CMH_ADD_DT TEXT, CMH_SR_CNT INTEGER);" & vbLf &
+                            "INSERT INTO ITCCMH VALUES ('C1', 'V1', '1', '20240101', 0);" & vbLf &
+                            "INSERT INTO ITCCMH VALUES ('C1', 'V1', '1', '20240102', 0);"
+        Assert.Equal("True|recv.dt1|A商品0001/A000000003/|B000000002/|3", RunInApp(MakeApp(sql), AddressOf JobSplit))
+    End Sub
+
+    ' --- 金額・数量の端数処理と、マスタの値の取得 (ClsITA099) ---
+    Private Shared Sub JobHelper()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim h As New ITAP.ClsITA099
+                   Dim r As New List(Of String) From {
+                       h.Round(12.345D, 2).ToString(), h.Round(-12.345D, 2).ToString(), h.RoundUp(12.35D, 1).ToString(),
+                       h.RoundUp(-12.301D, 1).ToString(), h.RoundDown(12.399D, 2).ToString(), h.RoundDown(-12.399D, 2).ToString(),
+                       h.IsExistDecimal(3D).ToString(), h.IsExistDecimal(3.5D).ToString(),
+                       h.GetTblVal(s.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", "SHO_SYA_CD = 'C1'", "SHO_SHO_CD = '002'"),
+                       "[" & h.GetTblVal(s.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", "SHO_SHO_CD = '009'") & "]"}
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub AmountsAreRoundedPerModeAndMasterValuesAreLookedUp()
+        Dim sql As String = "CREATE TABLE ITMSHO (SHO_SYA_CD TEXT, SHO_SHO_CD TEXT, SHO_SHO_NM TEXT);" & vbLf &
+                            "INSERT INTO ITMSHO VALUES ('C1', '001', 'りんご');" & vbLf &
+                            "INSERT INTO ITMSHO VALUES ('C1', '002', 'みかん');"
+        Assert.Equal("12.35|-12.34|12.4|-12.3|12.39|-12.4|False|True|みかん|[]", RunInApp(MakeApp(sql), AddressOf JobHelper))
+    End Sub
+
+End Class
