@@ -64,6 +64,8 @@ Public Class ITAPTests
         s.p_strVenderCD = "V1"
         s.p_ITZ09E.p_strChainID = "C1"
         s.p_ITZ09E.GetConfFile()
+        ' メニュー (quateRenGM) がチェーン選択後に作るコード変換
+        s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         Return s
     End Function
 
@@ -122,5 +124,67 @@ Public Class ITAPTests
                             "INSERT INTO ITMSHO VALUES ('C1', '002', 'みかん');"
         Assert.Equal("12.35|-12.34|12.4|-12.3|12.39|-12.4|False|True|みかん|[]", RunInApp(MakeApp(sql), AddressOf JobHelper))
     End Sub
+
+    ' --- 受注データのファイル出力 (ClsITA072): 作成対象日の未出荷伝票を CSV レイアウト (CJYFMT / CJYRLDM) で Shift_JIS に ---
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Sub JobExport()
+        Answer(Function()
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   s.blnITTMR = True
+                   Dim c As String = Path.Combine(Root(), "conf", "C1")
+                   File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & Row("OPTION", "", "", "") & "</ITAPConfiguration>")
+                   File.WriteAllText(Path.Combine(c, "ClsITA072.xml"), "<ClsITA072Configuration>" & Row("CTL", "ClsITA072", "x", "", "") & "</ClsITA072Configuration>")
+                   Dim recs As String = ""
+                   For Each r As String In {"FH", "DH", "HO", "MO", "DT", "FT"}
+                       recs &= Row("LAYOUT", "RECORD", r, "USAGE", "NO") & Row("LAYOUT", "RECORD", r, "IDENT", r)
+                   Next
+                   File.WriteAllText(Path.Combine(c, "CJYFMT.xml"), "<CJYFMTConfiguration>" & Row("LAYOUT", "FILE", "IDTPOS", "", "1") &
+                       Row("LAYOUT", "FILE", "IDTLINE", "", "CRLF") & recs & Row("LAYOUT", "RECORD", "DM", "USAGE", "YES") &
+                       Row("LAYOUT", "RECORD", "DM", "IDENT", "D") & "</CJYFMTConfiguration>")
+                   File.WriteAllText(Path.Combine(c, "CJYRLDM.xml"), "<CJYRLDMConfiguration>" & Row("LAYOUT", "RECORD", "NAME", "", "CJYRLDM") &
+                       Row("LAYOUT", "RECORD", "LENGTH", "", "22") & Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "1") & Row("LAYOUT", "RECORD", "IDTLEN", "", "1") &
+                       Row("LAYOUT", "COL", "C01", "START", "1") & Row("LAYOUT", "COL", "C01", "LENGTH", "7") & Row("LAYOUT", "COL", "C01", "DATATYPE", "X") & Row("LAYOUT", "COL", "C01", "BINDCOL", "DNH_DEN_NO") &
+                       Row("LAYOUT", "COL", "C02", "START", "8") & Row("LAYOUT", "COL", "C02", "LENGTH", "10") & Row("LAYOUT", "COL", "C02", "DATATYPE", "X") & Row("LAYOUT", "COL", "C02", "BINDCOL", "DNM_SHO_NM") &
+                       Row("LAYOUT", "COL", "C03", "START", "18") & Row("LAYOUT", "COL", "C03", "LENGTH", "5") & Row("LAYOUT", "COL", "C03", "DATATYPE", "9") & Row("LAYOUT", "COL", "C03", "BINDCOL", "DNM_SU") & "</CJYRLDMConfiguration>")
+                   Dim outFile As String = Path.Combine(Root(), "order.csv")
+                   Using f As New ITAP.ClsITA072(s, New ITAP.ClsITA099)
+                       f.Show()
+                       Application.DoEvents()
+                       Dim cbo As ComboBox = Ctl(Of ComboBox)(f, "cboSyoriDate")
+                       Dim dates As String = String.Join(",", cbo.Items.Cast(Of Object).Select(Function(o) CStr(o).Trim()))
+                       cbo.SelectedIndex = cbo.Items.IndexOf("2024/01/05")
+                       Ctl(Of TextBox)(f, "txtpath").Text = outFile
+                       Ctl(Of RadioButton)(f, "rdoCSV").Checked = True
+                       Ctl(Of Button)(f, "btnSubmit").PerformClick()
+                       f.Close()
+                       Return dates & "|" & File.ReadAllText(outFile, SJIS).Replace(vbCrLf, "/")
+                   End Using
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub OrdersOfTheChosenDateAreExportedAsShiftJisCsv()
+        Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, 0);" & vbLf &
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240107, '0000102', 0, 20240104, 0);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 2, 'みかん', 3);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, 'りんご', 12);"
+        ' 作成対象日の一覧 (先頭は空欄、新しい日から) と、その日の伝票だけを行番号順に
+        Assert.Equal(",2024/01/05,2024/01/04|""D"",""0000101"",""りんご"",12/""D"",""0000101"",""みかん"",3/",
+                     RunInApp(MakeApp(sql), AddressOf JobExport))
+    End Sub
+
+    ' リポジトリの app フォルダ (IT1 のスキーマ app/mdb/quateRen.sql)
+    Private Shared Function RepoApp() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(d, "app", "mdb"))
+            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Return Path.Combine(d, "app")
+    End Function
 
 End Class
