@@ -28,8 +28,8 @@ Partial Public Class FrmSupport
                                       ByVal strContents As String, _
                                       Optional ByVal intLevel As Integer = 0) As Boolean
 
-        Dim con As System.Data.OleDb.OleDbConnection = Nothing
-        Dim scmd As System.Data.OleDb.OleDbCommand = Nothing
+        Dim con As OleDbConnection = Nothing
+        Dim scmd As OleDbCommand = Nothing
         Dim sql As String   'SQL分格納先
         Dim strManageNo As String
         Dim strProcContents As String
@@ -68,7 +68,7 @@ Partial Public Class FrmSupport
             ' separator.
             strMdbPath = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMyPath & MDB_DIR & strMdbName
 
-            con = New System.Data.OleDb.OleDbConnection(strMdbPath)
+            con = New OleDbConnection(strMdbPath)
             'DBオープン
             con.Open()
             scmd = con.CreateCommand()
@@ -102,7 +102,7 @@ Partial Public Class FrmSupport
             ' The add date is stored as text in the current culture's date format, not as a date
             ' value.
             scmd.Parameters.AddWithValue("@PH_ADD_DATE", CStr(Now()))
-            Dim tran As System.Data.OleDb.OleDbTransaction
+            Dim tran As OleDbTransaction
             tran = con.BeginTransaction
 
             'コマンドオブジェクトとトランザクションを関連付けるように設定
@@ -111,7 +111,7 @@ Partial Public Class FrmSupport
                 If scmd.ExecuteNonQuery < 0 Then
                     Return False
                 End If
-            Catch ex As System.Data.OleDb.OleDbException
+            Catch ex As OleDbException
                 tran.Rollback()
                 Return False
             End Try
@@ -316,12 +316,12 @@ Partial Public Class FrmSupport
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function ExecuteSQLAry(ByVal SQLArray As ArrayList, _
-                                     ByVal dbCon As System.Data.OleDb.OleDbConnection, _
-                                     ByVal dbCmd As System.Data.OleDb.OleDbCommand) As Boolean
+                                     ByVal dbCon As OleDbConnection, _
+                                     ByVal dbCmd As OleDbCommand) As Boolean
 
         Try
 
-            Dim tran As System.Data.OleDb.OleDbTransaction '//トランザクション管理
+            Dim tran As OleDbTransaction '//トランザクション管理
 
             ' dbCon must already be open. All statements run in one transaction: either all commit
             ' or, on the first failure, none do.
@@ -340,7 +340,7 @@ Partial Public Class FrmSupport
                         Return False
                     End If
 
-                Catch ex As System.Data.OleDb.OleDbException
+                Catch ex As OleDbException
 
                     '//SQL実行でエラーが発生した場合はロールバックする
                     MsgBox("SQL実行に失敗しました" & vbCrLf & ex.Message & vbCrLf & str, MsgBoxStyle.Exclamation, "更新処理")

@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports IT2Compress
 Imports System.Runtime.InteropServices.Marshal
 Imports System.Runtime.InteropServices
@@ -8,24 +8,6 @@ Partial Public Class FrmSupport
     Inherits System.Windows.Forms.Form
 
 #Region "変数宣言"
-    Public Structure OSVERSIONINFOEX
-        Dim dwOSVersionInfoSize As Int32
-        Dim dwMajorVersion As Int32
-        Dim dwMinorVersion As Int32
-        Dim dwBuildNumber As Int32
-        Dim dwPlatformId As Int32
-        ''' <summary>
-        ''' Field order and sizes must stay as they are, because the structure is marshalled by
-        ''' position.
-        ''' </summary>
-        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=128)>
-        Dim szCSDVersion As String
-        Dim wServicePackMajor As Int16
-        Dim wServicePackMinor As Int16
-        Dim wSuiteMask As Int16
-        Dim wProductType As Byte
-        Dim wReserved As Byte
-    End Structure
 #End Region
 
     ''' <summary>

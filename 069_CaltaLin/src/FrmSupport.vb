@@ -1,4 +1,4 @@
-Imports System.Management
+﻿Imports System.Management
 Imports WINAPI.Kernel32
 Imports WINAPI.Advapi32
 Imports WINAPI.Netapi32
@@ -54,6 +54,12 @@ Partial Public Class FrmSupport
     ''' Like the file list, this starts as an empty list rather than Nothing.
     ''' </summary>
     Private SQLArray As ArrayList = New ArrayList
+    Private Const strXmlPath As String = "\conf\quateRen.xml"
+    Private Const strXmlPath_AE As String = "\conf\IT2System.xml"
+    Private Const strSupportXmlName As String = "CaltaLin"
+    Private strExpPath As String
+    Private strCheckPath As String
+    Private strImpPath As String
 
     Public Sub New()
         ' In Visual Basic, field initializers run right after MyBase.New and before

@@ -119,7 +119,7 @@ Partial Public Class FrmV7Support
             ' The count is taken before the new copy is made, so pruning starts only when more
             ' than two backup folders already exist.
             If dirs.Length > 2 Then
-                For Each dir In dirs
+                For Each dir As String In dirs
                     '初回ループ処理もしくは現在の最古フォルダよりも新しいフォルダが出現した場合の処理
                     If IsNothing(creationTime) OrElse creationTime < Directory.GetCreationTime(strBackupPath) Then
                         '現在の最古フォルダを記録

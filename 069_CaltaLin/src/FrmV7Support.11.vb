@@ -19,8 +19,8 @@ Partial Public Class FrmV7Support
     ''' <returns>成否</returns>
     Private Function AEONInvoiceUpdate(ByVal strUserCode As String) As Boolean
 
-        Dim cn As OleDb.OleDbConnection = Nothing
-        Dim cm As OleDb.OleDbCommand = Nothing
+        Dim cn As OleDbConnection = Nothing
+        Dim cm As OleDbCommand = Nothing
 
         Try
 
@@ -28,7 +28,7 @@ Partial Public Class FrmV7Support
             '   領域設定
             '-----------------------------------------------------
             Dim strConn As String
-            Dim dr As OleDb.OleDbDataReader
+            Dim dr As OleDbDataReader
 
             Dim strInvoiceListTbl As String = "INVOICE_LIST"
             Dim strInvoiceSourceTbl As String = "INVOICE_SOURCE"
@@ -44,7 +44,7 @@ Partial Public Class FrmV7Support
 
             strConn = Nothing
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMyPath & "\mdb\BMS13data03.mdb"
-            cn = New OleDb.OleDbConnection(strConn)
+            cn = New OleDbConnection(strConn)
             cn.Open()
             cm = cn.CreateCommand
             ' The send dates are read before the DELETE is queued. Afterwards the test rows in
@@ -120,8 +120,8 @@ Partial Public Class FrmV7Support
     ''' </summary>
     Public Function AEONregistProcHistory(ByVal strTitle As String, ByVal strContents As String, Optional ByVal intLevel As Integer = 0) As Boolean
 
-        Dim cn As OleDb.OleDbConnection = Nothing
-        Dim cm As OleDb.OleDbCommand = Nothing
+        Dim cn As OleDbConnection = Nothing
+        Dim cm As OleDbCommand = Nothing
 
         Try
             '-----------------------------------------------------
@@ -152,7 +152,7 @@ Partial Public Class FrmV7Support
             strConn = Nothing
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMyPath & MDB_DIR & strDBname
 
-            cn = New OleDb.OleDbConnection(strConn)
+            cn = New OleDbConnection(strConn)
             cn.Open()
 
             cm = cn.CreateCommand()
@@ -169,7 +169,7 @@ Partial Public Class FrmV7Support
             strSql = strSql & " VALUES ('" & strManageNo & "','" & strChainCd & "','" & strChainName & "','" & Replace(strClaimCode, "'", "''") & "','" & Replace(strClaimName, "'", "''") & "'," & intLevel & ",'" & Replace(strTitle, "'", "''") & "','" & Replace(strCont, "'", "''") & "','" & strVer & "','" & Now & "')"
 
             cm.CommandText = strSql
-            Dim tr As OleDb.OleDbTransaction = cn.BeginTransaction()
+            Dim tr As OleDbTransaction = cn.BeginTransaction()
 
             cm.Transaction = tr
 
@@ -177,7 +177,7 @@ Partial Public Class FrmV7Support
                 If (cm.ExecuteNonQuery() < 0) Then
                     Return False
                 End If
-            Catch oleex As OleDb.OleDbException
+            Catch oleex As OleDbException
                 tr.Rollback()
                 Return False
             End Try
@@ -706,9 +706,9 @@ Partial Public Class FrmV7Support
     ''' <returns>成否</returns>
     Private Function setChainComboForURL() As Boolean
 
-        Dim cn As OleDb.OleDbConnection
-        Dim cm As OleDb.OleDbCommand
-        Dim dr As OleDb.OleDbDataReader
+        Dim cn As OleDbConnection
+        Dim cm As OleDbCommand
+        Dim dr As OleDbDataReader
 
         Try
             cboChainForURL.Items.Clear()
@@ -720,7 +720,7 @@ Partial Public Class FrmV7Support
 
             Dim strConn As String = Nothing
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMyPath & striTERAN_MDBPath
-            cn = New OleDb.OleDbConnection(strConn)
+            cn = New OleDbConnection(strConn)
             cn.Open()
 
             cm = cn.CreateCommand

@@ -111,7 +111,7 @@ Partial Public Class FrmV7Support
         Me.cboSendChain = New System.Windows.Forms.ComboBox
         Me.Label14 = New System.Windows.Forms.Label
         Me.btnSendEdit = New System.Windows.Forms.Button
-        Me.btnGALROVIKSet = New System.Windows.Forms.Button
+        Me.btnAEONSet = New System.Windows.Forms.Button
         Me.GroupBox10 = New System.Windows.Forms.GroupBox
         Me.txtPassWord = New System.Windows.Forms.TextBox
         Me.btnPassword = New System.Windows.Forms.Button
@@ -1145,7 +1145,7 @@ Partial Public Class FrmV7Support
         Me.GrpReSendSetting.Controls.Add(Me.cboSendChain)
         Me.GrpReSendSetting.Controls.Add(Me.Label14)
         Me.GrpReSendSetting.Controls.Add(Me.btnSendEdit)
-        Me.GrpReSendSetting.Controls.Add(Me.btnGALROVIKSet)
+        Me.GrpReSendSetting.Controls.Add(Me.btnAEONSet)
         Me.GrpReSendSetting.Enabled = False
         Me.GrpReSendSetting.Location = New System.Drawing.Point(7, 127)
         Me.GrpReSendSetting.Name = "GrpReSendSetting"
@@ -1245,16 +1245,16 @@ Partial Public Class FrmV7Support
         Me.btnSendEdit.TabIndex = 6
         Me.btnSendEdit.Text = "未送信に修正する"
         '
-        'btnGALROVIKSet
+        'btnAEONSet
         '
-        Me.btnGALROVIKSet.BackgroundImage = CType(resources.GetObject("btnGALROVIKSet.BackgroundImage"), System.Drawing.Image)
-        Me.btnGALROVIKSet.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.btnGALROVIKSet.Enabled = False
-        Me.btnGALROVIKSet.Location = New System.Drawing.Point(298, 184)
-        Me.btnGALROVIKSet.Name = "btnGALROVIKSet"
-        Me.btnGALROVIKSet.Size = New System.Drawing.Size(156, 35)
-        Me.btnGALROVIKSet.TabIndex = 14
-        Me.btnGALROVIKSet.Text = "設定"
+        Me.btnAEONSet.BackgroundImage = CType(resources.GetObject("btnAEONSet.BackgroundImage"), System.Drawing.Image)
+        Me.btnAEONSet.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnAEONSet.Enabled = False
+        Me.btnAEONSet.Location = New System.Drawing.Point(298, 184)
+        Me.btnAEONSet.Name = "btnAEONSet"
+        Me.btnAEONSet.Size = New System.Drawing.Size(156, 35)
+        Me.btnAEONSet.TabIndex = 14
+        Me.btnAEONSet.Text = "設定"
         '
         'GroupBox10
         '

@@ -51,7 +51,7 @@ Partial Public Class FrmV7Support
             Call dispSendEdit()
 
             '【AEON対応】AEONタブを取得
-            Call dispGalrovikTab()
+            Call dispAeonTab()
 
             '【AEON対応】EX処理結果表示フォームに、基本情報として　
             '・日本語OS名

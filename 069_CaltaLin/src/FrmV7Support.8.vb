@@ -241,7 +241,7 @@ Partial Public Class FrmV7Support
             End If
 
             strMDBpath = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMyPath & striTERAN_MDBPath
-            connMDB = New System.Data.OleDb.OleDbConnection(strMDBpath)
+            connMDB = New OleDbConnection(strMDBpath)
             connMDB.Open()
 
             cmd = connMDB.CreateCommand
@@ -294,7 +294,7 @@ Partial Public Class FrmV7Support
             End If
 
             strMDBpath = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMyPath & strBMS13Master_MDBPath
-            connMDB = New System.Data.OleDb.OleDbConnection(strMDBpath)
+            connMDB = New OleDbConnection(strMDBpath)
             connMDB.Open()
             cmd = connMDB.CreateCommand
 
@@ -558,7 +558,7 @@ Partial Public Class FrmV7Support
             strMDBpath = Nothing
             strMDBpath = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMyPath & MDB_DIR & strDB
 
-            connMDB = New System.Data.OleDb.OleDbConnection(strMDBpath)
+            connMDB = New OleDbConnection(strMDBpath)
             connMDB.Open()
             cmd = connMDB.CreateCommand
 

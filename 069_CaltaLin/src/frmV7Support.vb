@@ -1,4 +1,4 @@
-Imports System.Xml
+﻿Imports System.Xml
 Imports mdbBinder
 Imports Microsoft.Win32
 Imports System.Security.AccessControl
@@ -274,6 +274,4 @@ Partial Public Class FrmV7Support
 
 #End Region
 
-    ' Win32 APIでOS情報を取得します。
-    Public Declare Ansi Function GetVersionEx Lib "Kernel32.dll" Alias "GetVersionExA" (ByRef o As OSVERSIONINFOEX) As Integer
 End Class
