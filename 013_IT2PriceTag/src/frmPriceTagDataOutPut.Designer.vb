@@ -3,6 +3,9 @@ Option Explicit On
 
 Partial Class frmPriceTagDataOutPut
 	Inherits PrivoLia.frmOutputBase
+
+	'デザイナーのコンポーネント（基底の components は Private）
+	Private components As System.ComponentModel.IContainer
 #Region "Windows フォーム デザイナ で生成されたコード "
 	
 	'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。

@@ -2,6 +2,9 @@ Option Strict Off
 Option Explicit On
 Partial Class frmPriceTagPtsDataOutput
 	Inherits PrivoLia.frmOutputBase
+
+	'デザイナーのコンポーネント（基底の components は Private）
+	Private components As System.ComponentModel.IContainer
 #Region "Windows フォーム デザイナ で生成されたコード "
 	
 	'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。

@@ -1,6 +1,9 @@
 Partial Class FrmV7PriceTagDataOutput
     Inherits PrivoLia.FrmV7OutputBase
 
+    'デザイナーのコンポーネント（基底の components は Private）
+    Private components As System.ComponentModel.IContainer
+
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing AndAlso Not components Is Nothing Then

@@ -84,9 +84,8 @@ Partial Class Form1
         End If
 
         Try
-            ' Encoding.Default is the system ANSI code page. Files without a byte order mark are
-            ' read in that code page.
-            hReader = New System.IO.StreamReader(InFilePath.Text, System.Text.Encoding.Default)
+            ' Shift_JIS (ANSI) で読む。BOM のあるファイルは BOM に従う。
+            hReader = New System.IO.StreamReader(InFilePath.Text, System.Text.Encoding.GetEncoding("Shift_JIS"))
         Catch ex As Exception
             MsgBox("入力ファイルの読み込みに失敗しました。" & ControlChars.CrLf & ex.Message & ControlChars.CrLf & "このファイルを閉じてください。", MsgBoxStyle.Exclamation, "ファイル読込エラー")
             Exit Sub

@@ -26,6 +26,12 @@ Public Class clsDLLcontrol
         {"52", "IT2MasterManage.FrmV7SellerMaster, IT2MasterManage", ""},
         {"53", "", ""},
         {"55", "IT2SetupWizard.frmMainWizard, IT2SetupWizard", ""},
+        {"71", "IT2PriceTag.frmPriceTagDataOutPut, IT2PriceTag", "IT2PriceTag.FrmV7PriceTagDataOutput, IT2PriceTag"},
+        {"72", "IT2PriceTag.frmPriceTagPtsDataOutput, IT2PriceTag", "IT2PriceTag.PriceTagPtsDataOutput, IT2PriceTag"},
+        {"73", "GarbeZa.Form1, GarbeZa", ""},
+        {"74", "JalveTix.FrmV7PrintOutOrderPlanList, JalveTix", ""},
+        {"75", "JalveTix.FrmV7PrintOutWeekOrderPlanList, JalveTix", ""},
+        {"76", "JalveTix.FrmV7OrderPlanDataOutput, JalveTix", ""},
         {"93", "CaltaLin.FrmSupport, CaltaLin", "CaltaLin.FrmV7Support, CaltaLin"}}
 
     Public Const MENU_ALL_HISTORY As Integer = 92
