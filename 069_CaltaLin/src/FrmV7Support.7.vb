@@ -227,6 +227,9 @@ Partial Public Class FrmV7Support
 
             Return strRe
 
+        Catch ex As NotImplementedException
+            'WMI の無い環境（Mono）
+            Return strGetErr
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, "基本情報")
             Return strGetErr
