@@ -376,6 +376,9 @@ namespace IT2ShareInfo
 
 		public string c_GN_TEST_FLG_FILE;
 
+		// MDI の親フォーム(無いときは null: 画面は単独で開く)
+		public System.Windows.Forms.Form frmMDI;
+
 		public int CHAIN_DECIMAL_TAX_CALC;
 
 		public int CHAIN_DECIMAL_TAX_CALC_TEL;

@@ -24,6 +24,9 @@ Public Class clsGeneralXml
     Private Const c_KEY3 As String = "KEY3"
     Private Const c_VALUE As String = "VALUE"
 
+    '--設定ファイルの拡張子
+    Public Const XML_EXT As String = ".xml"
+
 #End Region
 
 #Region "プロパティ"

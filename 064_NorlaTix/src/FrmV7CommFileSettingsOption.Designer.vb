@@ -157,7 +157,7 @@ Partial Class FrmV7CommFileSettingsOption
         Me.cboDelLFCode.PressSearchMode = WeldeVio.IT2EXCcmbBox.keyMode.valueAndName
         Me.cboDelLFCode.Size = New System.Drawing.Size(149, 20)
         Me.cboDelLFCode.SplitChr = ":"
-        Me.cboDelLFCode.SplitMode = WeldeVio.IT2EXCcmbBox.splitMode.Split_TextAfter
+        Me.cboDelLFCode.SplitMode = 1
         Me.cboDelLFCode.TabIndex = 266
         Me.cboDelLFCode.TextMode = WeldeVio.IT2EXCcmbBox.modeSet.Defalt
         Me.cboDelLFCode.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
@@ -297,7 +297,7 @@ Partial Class FrmV7CommFileSettingsOption
         Me.cboAddLFCode.PressSearchMode = WeldeVio.IT2EXCcmbBox.keyMode.valueAndName
         Me.cboAddLFCode.Size = New System.Drawing.Size(149, 20)
         Me.cboAddLFCode.SplitChr = ":"
-        Me.cboAddLFCode.SplitMode = WeldeVio.IT2EXCcmbBox.splitMode.Split_TextAfter
+        Me.cboAddLFCode.SplitMode = 1
         Me.cboAddLFCode.TabIndex = 266
         Me.cboAddLFCode.TextMode = WeldeVio.IT2EXCcmbBox.modeSet.Defalt
         Me.cboAddLFCode.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
