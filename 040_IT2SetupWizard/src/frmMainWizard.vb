@@ -170,6 +170,11 @@ Public Class frmMainWizard
 
     End Sub
 
+    ''' <summary>メニュー 55 (clsDLLcontrol は New(info) で作る): 手順 1 から始める</summary>
+    Public Sub New(ByRef prmInfo As IT2ShareInfo.clsShareInfo)
+        Me.New(prmInfo, 1)
+    End Sub
+
     ''' <summary>
     ''' prmMode is the first step to show. It is stored in mode and drawn during OnLoad.
     ''' </summary>
