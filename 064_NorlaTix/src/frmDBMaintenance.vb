@@ -246,7 +246,7 @@ Public Class frmDBMaintenance
 
                     Try
                         '最適化されたファイルのコネクションを開く
-                        Dim tmp_cn As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(m_ConStringComp)
+                        Dim tmp_cn As OleDbConnection = New OleDbConnection(m_ConStringComp)
                         tmp_cn.Open()
                         tmp_cn.Close()
                         Me.ctlProgressBar.Increment(10)
@@ -1160,7 +1160,7 @@ Public Class frmDBMaintenance
 
                     Try
                         '最適化されたファイルのコネクションを開く
-                        Dim tmp_cn As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(m_ConStringComp)
+                        Dim tmp_cn As OleDbConnection = New OleDbConnection(m_ConStringComp)
                         tmp_cn.Open()
                         tmp_cn.Close()
                         Me.ctlProgressBar.Increment(10)
