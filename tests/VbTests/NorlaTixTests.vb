@@ -99,4 +99,48 @@ Public Class NorlaTixTests
         Assert.Equal(1, deleted.getDataTypeList(0).Count)
     End Sub
 
+    ' 利用会社の設定 (ウィザード手順 7、FrmV7SetupUser 2 頁): テスト区分を保存すると GN_TEST_FLG.xml に利用会社ごとに残る
+    <Fact>
+    Public Sub SetupUserSavesTheTestFlagsOfTheUser()
+        Dim info = MakeSystem("")
+        info.USER_NAME = "テスト商事"
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_FrmV7SetupUser.xml"), "<?xml version=""1.0"" encoding=""utf-8""?><DISP><TITLE><TITLE_NAME>利用会社設定</TITLE_NAME></TITLE></DISP>")
+        Using guard As New MsgBoxGuard
+            Using frm As New NorlaTix.FrmV7SetupUser(info, 2, 1)
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("rbTestKbn_2", True)(0), RadioButton).Checked = True
+                CType(frm.Controls.Find("rbTestKbn_3", True)(0), RadioButton).Checked = True
+                CType(frm.Controls.Find("btnSave_TestKbn", True)(0), Button).PerformClick()
+            End Using
+            Assert.Equal(1, guard.Shown.Count)
+        End Using
+        Dim xml As New WeldeVio.clsGeneralXml(Path.Combine(info.DIR_CHAIN_XML, "GN_TEST_FLG.xml"))
+        Assert.True(xml.initReadXml())
+        Assert.Equal("1", xml.getValue("U01", "TEST_FLG_SHIP"))
+        Assert.Equal("0", xml.getValue("U01", "TEST_FLG_CLAIM"))
+        Assert.Equal("1", info.TEST_FLG_SHIP)
+    End Sub
+
+    ' 画面が出すメッセージボックスを閉じて数える (テストが止まらないように)
+    Private Class MsgBoxGuard
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private WithEvents tmr As New Timer With {.Interval = 50}
+        Public Sub New()
+            tmr.Start()
+        End Sub
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.GetType.Name.Contains("MessageBox") Then
+                    Shown.Add(f.Text)
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+        End Sub
+    End Class
+
 End Class
