@@ -1,0 +1,42 @@
+Imports System.IO
+Imports Xunit
+
+Public Class IT2HistoryTests
+
+    ' 履歴照会 (メニュー 92、チェーン指定のモード 1): 今日のこのチェーンの処理履歴だけを新しい順に一覧する
+    <Fact>
+    Public Sub V7HistoryListsTodaysProcessHistoryOfTheChain()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "history_" & Guid.NewGuid.ToString("N"))
+        Dim conf As String = Path.Combine(root, "conf")
+        Dim mdb As String = Path.Combine(root, "mdb")
+        Directory.CreateDirectory(conf)
+        Directory.CreateDirectory(mdb)
+        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "IT2history.sql"))
+            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        File.Copy(Path.Combine(repo, "app", "mdb", "IT2history.sql"), Path.Combine(mdb, "IT2history.sql"))
+        File.Copy(Path.Combine(repo, "app", "conf", "IT2System.xml"), Path.Combine(conf, "IT2System.xml"))
+        Dim info As New IT2ShareInfo.clsShareInfo()
+        info.DIR_MDB = mdb
+        info.setHistoryDBOpen()
+        Dim hist As IT2History.clsRegistHistory = CType(info.HISTORY_OBJECT, IT2History.clsRegistHistory)
+        hist.setChainInfo("C01", "チェーン1")
+        hist.setUserInfo("U01", "テスト商事")
+        info.setProcHistory("出荷", "一件目", 0)
+        info.setProcHistory("出荷", "二件目", 0)
+        hist.setChainInfo("C02", "チェーン2")
+        info.setProcHistory("出荷", "他チェーン", 0)
+        Dim dbctl As TelteVik.clsdbctl = CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl)
+        Assert.Equal(0, dbctl.Execute("INSERT INTO PROC_HISTORY (PH_NO, PH_CHAIN_CD, PH_PROC_NAME, PH_PROC_CONTENTS, PH_ADD_DATE) VALUES ('20000101000000', 'C01', '出荷', '昔', #2000/01/01 10:00:00#)"))
+
+        Using frm As New IT2History.FrmV7History(Nothing, dbctl, "C01", conf, 1)
+            frm.Show()
+            Application.DoEvents()
+            Dim grd As DataGrid = CType(frm.Controls.Find("grdSyori", True)(0), DataGrid)
+            Dim tbl As DataTable = CType(grd.DataSource, DataSet).Tables("PROC_HISTORY")
+            Assert.Equal({"二件目", "一件目"}, tbl.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OPH_OP_MSG"))).ToArray())
+        End Using
+    End Sub
+
+End Class
