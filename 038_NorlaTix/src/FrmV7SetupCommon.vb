@@ -37,7 +37,7 @@ Public Class FrmV7SetupCommon
     'XML file variable for creating new the backup settings's xml file
     Private CONF_DIR_PATH As String
     Private Const DIR_KEY As String = "WkDir"
-    Private DirSep As String
+    Private DirSep As String = System.IO.Path.DirectorySeparatorChar
 
 #End Region
 

@@ -122,6 +122,27 @@ Public Class NorlaTixTests
         Assert.Equal("1", info.TEST_FLG_SHIP)
     End Sub
 
+    ' 共通設定 (ウィザード手順 9、FrmV7SetupCommon 2 頁): 自動バックアップの方式を Backuptool.xml に作って保存する (作業先 wk の backupAt)
+    <Fact>
+    Public Sub SetupCommonSavesTheAutoBackupMode()
+        Dim info = MakeSystem("")
+        info.DIR_XML = Path.Combine(info.DIR_ROOT, "conf") & Path.DirectorySeparatorChar
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_FrmV7SetupCommon.xml"), "<?xml version=""1.0"" encoding=""utf-8""?><DISP><TITLE><TITLE_NAME>共通設定</TITLE_NAME></TITLE></DISP>")
+        Using guard As New MsgBoxGuard
+            Using frm As New NorlaTix.FrmV7SetupCommon(info, 2, 1)
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("rdbAutoSetting3", True)(0), RadioButton).Checked = True
+                CType(frm.Controls.Find("btnAutoBackupSave", True)(0), Button).PerformClick()
+            End Using
+            Assert.Equal(1, guard.Shown.Count)
+        End Using
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(info.DIR_XML, "Backuptool.xml"))
+        Assert.Equal("2", CStr(ds.Tables("Setting").Rows(0)("Used")))
+        Assert.Equal(Path.Combine("wk", "backupAt"), CStr(ds.Tables("Setting").Rows(0)("WkDir")))
+    End Sub
+
     ' 画面が出すメッセージボックスを閉じて数える (テストが止まらないように)
     Private Class MsgBoxGuard
         Implements IDisposable
