@@ -143,6 +143,27 @@ Public Class NorlaTixTests
         Assert.Equal(Path.Combine("wk", "backupAt"), CStr(ds.Tables("Setting").Rows(0)("WkDir")))
     End Sub
 
+    ' チェーン共通設定 (ウィザード手順 4、FrmV7SetupChain 4 頁): 商品マスタ自動登録の新規 / 更新を GN_SetupChain.xml に保存する
+    <Fact>
+    Public Sub SetupChainSavesTheItemAutoRegistration()
+        Dim info = MakeSystem("")
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_FrmV7SetupChain.xml"), "<?xml version=""1.0"" encoding=""utf-8""?><DISP><TITLE><TITLE_NAME>チェーン設定</TITLE_NAME></TITLE></DISP>")
+        Using guard As New MsgBoxGuard
+            Using frm As New NorlaTix.FrmV7SetupChain(info, 4, 1)
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("chkNew", True)(0), CheckBox).Checked = True
+                CType(frm.Controls.Find("chkUp", True)(0), CheckBox).Checked = False
+                CType(frm.Controls.Find("Button3", True)(0), Button).PerformClick()
+            End Using
+            Assert.Equal(1, guard.Shown.Count)
+        End Using
+        Dim xml As New WeldeVio.clsGeneralXml(Path.Combine(info.DIR_CHAIN_XML, "GN_SetupChain.xml"))
+        Assert.True(xml.initReadXml())
+        Assert.Equal("TRUE", xml.getValue("ITEM_AUTO_REC", "NEW"))
+        Assert.Equal("FALSE", xml.getValue("ITEM_AUTO_REC", "UP"))
+    End Sub
+
     ' 画面が出すメッセージボックスを閉じて数える (テストが止まらないように)
     Private Class MsgBoxGuard
         Implements IDisposable
