@@ -24,7 +24,7 @@ Public Class clsDLLcontrol
         {"12", "NorlaTix.frmDBMaintenance, NorlaTix", ""},
         {"13", "DranoVel.frmCommunicationBasicSet, DranoVel", ""},
         {"52", "IT2MasterManage.FrmV7SellerMaster, IT2MasterManage", ""},
-        {"53", "", ""},
+        {"53", "IT2MasterManage.FrmV7SellerMaster, IT2MasterManage", ""},
         {"55", "IT2SetupWizard.frmMainWizard, IT2SetupWizard", ""},
         {"71", "IT2PriceTag.frmPriceTagDataOutPut, IT2PriceTag", "IT2PriceTag.FrmV7PriceTagDataOutput, IT2PriceTag"},
         {"72", "IT2PriceTag.frmPriceTagPtsDataOutput, IT2PriceTag", "IT2PriceTag.PriceTagPtsDataOutput, IT2PriceTag"},
