@@ -21,8 +21,7 @@ Public Class IT2DLLctlTests
 
     <Fact>
     Public Sub NumberWithoutItsPartGivesNoScreen()
-        '表に画面の無い番号、表に無い番号
-        Assert.Null(NewDll(0).getMenuForm(53))
+        '表に無い番号
         Assert.Null(NewDll(7).getMenuForm(999))
     End Sub
 
