@@ -317,9 +317,7 @@ Public Class ClsITH071
         strSQL = strSQL & " And (ITTDNH.DNH_NOU_DT = ITTDNM.DNM_NOU_DT) " & vbCrLf
         strSQL = strSQL & " WHERE ITTDNH.DNH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
         strSQL = strSQL & " And ITTDNH.DNH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
-        ' CStr of a Date follows the current culture's short date pattern. The match works only
-        ' where that pattern gives yyyy/MM/dd, like FORMAT does.
-        strSQL = strSQL & " And FORMAT(ITTDNH.DNH_TNH_DT,'0000/00/00') = '" & CStr(datTemp) & "'"
+        strSQL = strSQL & " And FORMAT(ITTDNH.DNH_TNH_DT,'0000/00/00') = '" & Format(datTemp, "yyyy/MM/dd") & "'"
         strSQL = strSQL & " AND ITTDNH.DNH_DEL_F = 0" & vbCrLf
         ' This sort keeps each slip's lines together and in line order, and the file is written in
         ' this order.

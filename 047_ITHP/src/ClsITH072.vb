@@ -448,9 +448,7 @@ Public Class ClsITH072
         strSql = strSql & " And (ITTDNH.DNH_NOU_DT = ITTDNM.DNM_NOU_DT) " & vbCrLf
         strSql = strSql & " WHERE ITTDNH.DNH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
         strSql = strSql & " And ITTDNH.DNH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
-        ' Here the date goes through CDate and CStr, so the current culture's short date pattern
-        ' must give the same yyyy/mm/dd text as the FORMAT expression for any rows to match.
-        strSql = strSql & " And FORMAT(ITTDNH.DNH_TNH_DT,'0000/00/00') = '" & CStr(dtmSyori) & "'"
+        strSql = strSql & " And FORMAT(ITTDNH.DNH_TNH_DT,'0000/00/00') = '" & Format(dtmSyori, "yyyy/MM/dd") & "'"
         strSql = strSql & " AND ITTDNH.DNH_DEL_F = 0" & vbCrLf
         strSql = strSql & " order by ITTDNH.DNH_BST_CD,ITTDNH.DNH_GRP_CD,ITTDNH.DNH_MSE_CD, "
         strSql = strSql & " ITTDNH.DNH_NOU_DT,ITTDNH.DNH_DEN_NO,ITTDNH.DNH_DEN_EDA,ITTDNM.DNM_GYO_NO " & vbCrLf

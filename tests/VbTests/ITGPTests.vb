@@ -75,7 +75,19 @@ Public Class IT1PartApp
         s.p_strChainCD = "9999" : s.p_strChainNM = "チェーン"
         s.p_strVenderCD = "111111" : s.p_strVenderNM = "取引先"
         s.p_ITZ09E.p_strChainID = "9999"
+        s.p_ITZ09E.GetConfFile()
+        s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         Return s
+    End Function
+
+    ' 名前で子孫のコントロールを探す
+    Public Shared Function Ctl(ByVal parent As Control, ByVal name As String) As Control
+        For Each c As Control In parent.Controls
+            If c.Name = name Then Return c
+            Dim d As Control = Ctl(c, name)
+            If d IsNot Nothing Then Return d
+        Next
+        Return Nothing
     End Function
 
     Public Shared Function Invoke(ByVal o As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
