@@ -1,5 +1,6 @@
 using Privano.Neo.Afp.DataAccess;
-using Privano.Neo.Afp.DataAccess.Classes;
+using static Privano.Neo.Common;
+using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.DataAccesses;
 using System;

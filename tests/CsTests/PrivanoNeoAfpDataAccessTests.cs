@@ -7,6 +7,10 @@ using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.DataAccess.ClassesV1;
 using Xunit;
 
+// Under Mono the test host sometimes ends with SIGSEGV when test classes start at the same time (seen before these
+// tests too): the tests of this assembly run one class at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace CsTests
 {
     // The flow engine (085) keeps its run state in statics and takes its root (System.settings, Data\, Log\) from the
@@ -35,7 +39,8 @@ namespace CsTests
             }
             finally
             {
-                AppDomain.Unload(domain);
+                // The domain is left loaded: under Mono, unloading it while a child process's exit callback is
+                // still pending in it can end the test host.
                 try { Directory.Delete(root, true); } catch (IOException) { }
             }
         }
@@ -69,6 +74,21 @@ namespace CsTests
         }
 
         [Fact]
+        public void Flow_AbortRequested_RunsNoStepAndReturnsCancelled()
+        {
+            string[] r = Run(j => j.RunFlow("0", true));
+            Assert.Equal((int)ApplicationFlowReturnCodes.Cancelled + "|True", r[0]);
+            Assert.Empty(XElement.Parse(r[2]).Element("ApplicationFlow").Elements("ApplicationUnit"));
+        }
+
+        [Fact]
+        public void ReceiveInformation_KeepsEachReceivedFilesStateInTheUsersFile()
+        {
+            // a received file starts as Received (the schema's default) and counts as in process until Processed
+            Assert.Equal("1|r1.dat=Processed,r2.dat=Received|0", Run(j => j.ReceiveStates()));
+        }
+
+        [Fact]
         public void AfpDa_Write_WithoutLicence_IsRefused()
         {
             Assert.Equal("LicenseViolationException|False", Run(j => j.WriteFlowWithoutLicence()));
@@ -79,7 +99,7 @@ namespace CsTests
     public partial class AfpJobs : MarshalByRefObject
     {
         /// <summary>フロー F1：前処理プログラム（Any_Tran.exe を利用者プログラムとして h→H）、前変換（e→E）。</summary>
-        public string[] RunFlow(string userProgramSuccess)
+        public string[] RunFlow(string userProgramSuccess, bool abort = false)
         {
             string root = Common.GetNeoRoot();
             string input = Path.Combine(root, "in.txt");
@@ -103,6 +123,7 @@ namespace CsTests
             var any = (Any)af.Sequence.Applications[1];
             any.IsActive = true;
             any.SettingPath = map2;
+            if (abort) StaticData.RequestAbort();   // Ctrl+C in NeoAfp
             af.Execute();
             using (var recent = new RecentResult()) recent.Write();
 
@@ -112,7 +133,24 @@ namespace CsTests
                 af.ReturnCode + "|" + af.EndedNormally,
                 output != null && File.Exists(output) ? File.ReadAllText(output, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty,
                 File.ReadAllText(Path.Combine(afp, "RecentResult.xml")),
-                File.ReadAllText(Path.Combine(afp, "RealTimeInformation.xml")) };
+                read(Path.Combine(afp, "RealTimeInformation.xml")) };
+        }
+
+        public string ReceiveStates()
+        {
+            var ri = new ReceiveInformationDa("JX");
+            var ds = new System.Data.DataSet();
+            ri.Create(ds);
+            ri.SetReceived(ds, "u1", "F", "Receive", "fmt", "type", string.Empty, "r1.dat");
+            ri.SetReceived(ds, "u1", "F", "Receive", "fmt", "type", string.Empty, "r2.dat");
+            ri.SetProcessed(ds, "r1.dat");
+            ri.Write(ds, "u1");
+            var back = new System.Data.DataSet();
+            ri.Read(back, "u1");
+            string processing = ri.CountProcessing(back).ToString();
+            string states = string.Join(",", back.Tables[0].Rows.Cast<System.Data.DataRow>().Select(r => r["ReceiveDataFileName"] + "=" + r["State"]));
+            ri.SetProcessed(back, "r2.dat");
+            return processing + "|" + states + "|" + ri.CountProcessing(back);
         }
 
         public string WriteFlowWithoutLicence()
