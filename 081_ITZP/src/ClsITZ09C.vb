@@ -248,7 +248,7 @@ Public Class ClsITZ09C
         Return Result
     End Function
 
-    Public Function ShowMsgBox(ByVal MSG_CODE As Integer, ByVal strErrMessage As String, ByVal strFormText As String) As MsgBoxResult
+    Public Function ShowMsgBox(ByVal MSG_CODE As Integer, Optional ByVal strErrMessage As String = Nothing, Optional ByVal strFormText As String = "") As MsgBoxResult
         If strFormText.IndexOf("(") > -1 Then strFormText = strFormText.Split(New Char() {"("c})(0)
         Dim Result As MsgBoxResult
         Dim strBuf As String = strErrMessage
