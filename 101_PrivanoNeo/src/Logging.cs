@@ -376,6 +376,9 @@ namespace Privano.Neo
             FileMonitor
         }
 
+        /// <summary>終了コードの種類（108 Zgn の設定ロジックが Common.ExitCode に渡します）。</summary>
+        public enum ExitCodeType { SUCCESS, FAILED, ERROR, WRITE_ERROR }
+
         /// <summary>
         /// 動作状態の種類を表します。
         /// </summary>

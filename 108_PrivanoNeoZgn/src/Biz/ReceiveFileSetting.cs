@@ -6,11 +6,10 @@ using System.Linq;
 using Privano.Neo.Zgn.DataAccess;
 using Privano.Neo.Zgn.Biz.Entities;
 using Privano.Neo.Base.BusinessLogics.Entities;
-using Privano.Neo.Os.Da;
-using Privano.Neo.License.Lib;
 
 namespace Privano.Neo.Zgn.Biz
 {
+    using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     /// <summary>
     /// 受信ファイル定義書ビジネスロジッククラス
     /// </summary>

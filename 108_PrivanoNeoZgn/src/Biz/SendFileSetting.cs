@@ -15,6 +15,7 @@ using Privano.Neo.Zgn.Resources;
 
 namespace Privano.Neo.Zgn.Biz
 {
+    using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     /// <summary>
     /// Business logic for outgoing-file definitions in a user's settings XML; each public entry
     /// point builds a fresh Settings for the user and clears the shared error list first.

@@ -7,6 +7,7 @@ using Privano.Neo.Zgn.Biz.Entities;
 
 namespace Privano.Neo.Zgn.Biz
 {
+    using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     /// <summary>
     /// Builds the settings tree index, collecting schema errors and optionally logging them.
     /// </summary>

@@ -17,6 +17,7 @@ using Privano.Neo.Zgn.Resources;
 
 namespace Privano.Neo.Zgn.Biz
 {
+    using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     /// <summary>
     /// 依頼人情報データ処理クラス
     /// </summary>

@@ -6,13 +6,13 @@ using System.Text.RegularExpressions;
 using System.Xml.Linq;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.BusinessLogics.Entities;
-using Privano.Neo.Base.DataAccesses.ComSettings;
-using Privano.Neo.Zgn.Biz.Entities.ComSettings;
+using static Privano.Neo.Base.DataAccesses.ComSettings;
 using Privano.Neo.Zgn.DataAccess;
 using Privano.Neo.Zgn.Resources;
 
 namespace Privano.Neo.Zgn.Biz
 {
+    using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     /// <summary>
     /// 業務クラス:入力チェック
     /// </summary>

@@ -1,7 +1,4 @@
 using System;
-using Privano.Neo.Base.Biz;
-using Privano.Neo.Base.Da;
-using Privano.Neo.Zgn.Da;
 using System.IO;
 using System.Reflection;
 using System.Diagnostics;

@@ -9,6 +9,7 @@ using System.Xml.Linq;
 
 namespace Privano.Neo.Zgn.Biz.Entities
 {
+    using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     /// <summary>
     /// 受信ファイル設定エンティティクラス
     /// </summary>
