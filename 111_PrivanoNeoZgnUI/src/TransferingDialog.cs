@@ -108,7 +108,7 @@ namespace Privano.Neo.Zgn.UI {
       public string DataFile { get; set; }
 
       [Browsable(false)]
-      public Privano.Neo.Logger.Logging NeoLog { get; set; }
+      public Privano.Neo.Logging NeoLog { get; set; }
 
       #endregion
 

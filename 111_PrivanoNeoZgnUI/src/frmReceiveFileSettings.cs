@@ -6,7 +6,6 @@ using System.Windows.Forms;
 using Privano.Neo.Base;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.BusinessLogics.Entities;
-using Privano.Neo.Base.DataAccess;
 using Privano.Neo.Base.Presentation;
 using Privano.Neo.Zgn;
 using Privano.Neo.Zgn.Biz;
