@@ -1,6 +1,7 @@
 namespace Privano.Neo.Zgn.Client {
 	public enum PrivanoWsErrorType {
 		APC,
+		None = APC,
 		COM,
 		RAS,
 	}
@@ -35,6 +36,8 @@ namespace Privano.Neo.Zgn.Client {
 		NoRecept,
 		Failure,
 		Cancel,
+		SendEnd = Sent,
+		ReceiveEnd = Recept,
 	}
 	public enum LicenseId {
 		License = 200,

@@ -1,6 +1,5 @@
 using Privano.Neo.Afp;
 using Privano.Neo.Afp.DataAccess;
-using Privano.Neo.Base.Assists;
 using Privano.Neo.Base.DataAccesses;
 using Privano.Neo.Base.Presentation;
 using Privano.Neo.Zgn.DataAccess;
@@ -20,6 +19,7 @@ using Privano.Neo.Zgn.Client.UI;
 
 namespace Privano.Neo.Zgn.Client
 {
+    using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     public class Flow
     {
         /// <summary>
@@ -867,12 +867,12 @@ namespace Privano.Neo.Zgn.Client
                         // settings.
                         if (Parameters.SendOrReceive.ToString().ToLower().Equals(Common.SendOrReceive.SEND.ToString().ToLower()))
                         {
-                            sendRecv = Base.DataAccesses.ComSettings.SendOrReceiveValues.SEND;
+                            sendRecv = Base.DataAccesses.ComSettings.SendOrReceiveValues.Send;
                             FileReceiveDataFile = "SendDataFile";
                         }
                         else
                         {
-                            sendRecv = Base.DataAccesses.ComSettings.SendOrReceiveValues.RECV;
+                            sendRecv = Base.DataAccesses.ComSettings.SendOrReceiveValues.Receive;
                             FileReceiveDataFile = "ReceiveDataFile";
                         }
                         XElement setting = Settings.GetFile(settings, Parameters.File, sendRecv);

@@ -289,5 +289,61 @@ namespace Privano.Neo.Zgn.Resx {
                 return ResourceManager.GetString("UserIsDifferentFromFileName", resourceCulture);
             }
         }
+    
+        // 109 NeoZgnClient の排他ファイル（初版の設計ファイルに無かった鍵）
+        
+        internal static string ExclusionFileName {
+            get {
+                return ResourceManager.GetString("ExclusionFileName", resourceCulture);
+            }
+        }
+        
+        internal static string Protocol {
+            get {
+                return ResourceManager.GetString("Protocol", resourceCulture);
+            }
+        }
+        
+        internal static string XVersion {
+            get {
+                return ResourceManager.GetString("XVersion", resourceCulture);
+            }
+        }
+        
+        internal static string XEncode {
+            get {
+                return ResourceManager.GetString("XEncode", resourceCulture);
+            }
+        }
+        
+        internal static string XXRoot {
+            get {
+                return ResourceManager.GetString("XXRoot", resourceCulture);
+            }
+        }
+        
+        internal static string XXMember {
+            get {
+                return ResourceManager.GetString("XXMember", resourceCulture);
+            }
+        }
+        
+        internal static string XXDateTime {
+            get {
+                return ResourceManager.GetString("XXDateTime", resourceCulture);
+            }
+        }
+        
+        internal static string XXId {
+            get {
+                return ResourceManager.GetString("XXId", resourceCulture);
+            }
+        }
+        
+        internal static string XXName {
+            get {
+                return ResourceManager.GetString("XXName", resourceCulture);
+            }
+        }
     }
 }
