@@ -465,7 +465,7 @@ namespace Privano.Neo.Zgn.Resources {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to ~\Data\PrivanoNeo.xsl.
+        ///   Looks up a localized string similar to PrivanoNeo.xsl.
         /// </summary>
         internal static string FileXSL {
             get {
