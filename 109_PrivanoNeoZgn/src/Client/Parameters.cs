@@ -124,7 +124,7 @@ namespace Privano.Neo.Zgn.Client
                 return;
             }
             ZenginFileName = (string)file.Element(Settings.XE_ZFNAME) ?? string.Empty;
-            // 0 が真（Settings の *Values 列挙）
+            // True / False（Settings の *Values 列挙の名前）
             IsCycleControl = isTrue(file, Settings.XE_CYCLE);
             IsDeleteSendFile = isTrue(file, Settings.XE_ISDELETESENDFILE);
             IsNoReceiveFile = isTrue(file, Settings.XE_ISNORECEIVEFILE);
@@ -148,7 +148,7 @@ namespace Privano.Neo.Zgn.Client
 
         private static bool isTrue(XElement file, string name)
         {
-            return ((string)file.Element(name) ?? string.Empty).Trim() == "0";
+            return Common.TryParseBool((string)file.Element(name));
         }
 
         private static void fail(string message)
