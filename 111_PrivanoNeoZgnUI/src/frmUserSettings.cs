@@ -125,8 +125,9 @@ namespace Privano.Neo.Zgn.UI
         private EnumGroupBox addGroup(string name, string caption, int height, params string[] radios)
         {
             EnumGroupBox group = new EnumGroupBox { Name = name, Text = caption, Location = new Point(12, 10 + _row * 26), Size = new Size(560, height) };
-            for (int i = 0; i < radios.Length; i += 2)
-                group.Controls.Add(new EnumRadioButton { Name = radios[i], Text = radios[i + 1], TabIndex = i / 2, AutoSize = true, Location = new Point(12 + (i / 2) * 170, 20) });
+            // ラジオボタンの値（CheckedValue）は設定ファイルに書く名前（エンティティの *Values と同じ）
+            for (int i = 0; i < radios.Length; i += 3)
+                group.Controls.Add(new EnumRadioButton { Name = radios[i], Text = radios[i + 1], CheckedValue = radios[i + 2], TabIndex = i / 3, AutoSize = true, Location = new Point(12 + (i / 3) * 170, 20) });
             Controls.Add(group);
             _row += (height + 25) / 26;
             return group;
@@ -151,12 +152,12 @@ namespace Privano.Neo.Zgn.UI
             addText(this, "txtRasPassword", "RASパスワード", 12, 200);
             addText(this, "txtRedialCount", "再呼出回数", 12, 60);
             addText(this, "txtRedialInterval", "再呼出間隔", 12, 60);
-            addGroup("grpProxySettings", "Proxy", 46, "rboNone", "使わない", "rboDefaultProxy", "既定の設定", "rboProxySetting", "指定する");
+            addGroup("grpProxySettings", "Proxy", 46, "rboNone", "使わない", "NONE", "rboDefaultProxy", "既定の設定", "DEFAULT", "rboProxySetting", "指定する", "PROXYSETTING");
             addText(this, "txtProxyServer", "Proxyサーバ", 12, 200);
             addText(this, "txtProxyPortNo", "Proxyポート番号", 12, 80);
             addText(this, "txtProxyUser", "ProxyユーザID", 12, 120);
             addText(this, "txtProxyPassword", "Proxyパスワード", 12, 120);
-            addGroup("grpSSLSettings", "SSL", 46, "rboServer", "サーバー認証", "rboPeer", "クライアント認証");
+            addGroup("grpSSLSettings", "SSL", 46, "rboServer", "サーバー認証", "SERVER", "rboPeer", "クライアント認証", "PEER");
             TextBox cert = addText(this, "txtSSLCertFile", "SSL証明書ファイル", 12, 330);
             TextBox key = addText(this, "txtSSLPrivateKey", "SSL秘密鍵ファイル", 12, 330);
             addText(this, "txtSSLPassword", "SSLパスワード", 12, 120);
@@ -166,8 +167,8 @@ namespace Privano.Neo.Zgn.UI
             browseKey.Click += btnSSLPrivateKey_Click;
             Controls.Add(browseCert);
             Controls.Add(browseKey);
-            addGroup("grpSSLCheckRevocation", "証明書の失効確認", 46, "rboSSLCheckRevocationEnabled", "する", "rboSSLCheckRevocationDisabled", "しない");
-            addGroup("grpSSLCheckServerCommonName", "サーバー名の確認", 46, "rboSSLCheckServerCommonNameEnabled", "する", "rboSSLCheckServerCommonNameDisabled", "しない");
+            addGroup("grpSSLCheckRevocation", "証明書の失効確認", 46, "rboSSLCheckRevocationEnabled", "する", "ENABLED", "rboSSLCheckRevocationDisabled", "しない", "DISABLED");
+            addGroup("grpSSLCheckServerCommonName", "サーバー名の確認", 46, "rboSSLCheckServerCommonNameEnabled", "する", "ENABLED", "rboSSLCheckServerCommonNameDisabled", "しない", "DISABLED");
             Controls.Add(new Label { Text = "コメント", Location = new Point(12, 13 + _row * 26), AutoSize = true });
             Controls.Add(new Privano.Neo.UI.NeoMultilineTextBox { Name = "nxtComment", Location = new Point(162, 10 + _row * 26), Size = new Size(410, 50) });
             _row += 2;

@@ -44,11 +44,13 @@ namespace Privano.Neo.Zgn.Client.UI
         public ConsoleInterface(QuitFromUserInterface quit, FreeAtUserInterface free)
             : base(quit, free)
         {
-            Console.CancelKeyPress += (sender, e) =>
-            {
-                e.Cancel = true;
-                if (Quit != null) Quit();
-            };
+            // Ctrl+C の受け口はプロセスに一つ：プログラム（既定の AppDomain）でだけ付けます（降ろされる AppDomain に残さない）。
+            if (AppDomain.CurrentDomain.IsDefaultAppDomain())
+                Console.CancelKeyPress += (sender, e) =>
+                {
+                    e.Cancel = true;
+                    if (Quit != null) Quit();
+                };
         }
 
         public override void Wait()
