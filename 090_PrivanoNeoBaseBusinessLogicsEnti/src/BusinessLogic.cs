@@ -12,29 +12,10 @@ namespace Privano.Neo.Base.BusinessLogics
 
         public BusinessLogic() { }
 
-        /// <summary>入力検査の途中のとき true（呼び出し側が立て、戻します）。</summary>
-        public static bool isEntryCheck { get; set; }
-
         /// <summary>業務ロジックが使う動作ログ（SetLogging で渡したもの、無ければ作ります）。</summary>
         protected static Logging log
         {
             get { return _logging ?? (_logging = new Logging()); }
-        }
-
-        /// <summary>メッセージIDの固定文。</summary>
-        protected string getMessage(string messageId, params string[] variables)
-        {
-            Common common = Common.GetInstance();
-            common.MessageID = messageId;
-            return variables == null || variables.Length == 0 ? common.GetFixedMessage() : common.GetFixedMessage() + common.GetVariableMessage(variables);
-        }
-
-        /// <summary>メッセージIDの可変文に値を埋めます。</summary>
-        protected string getVariableMessage(string messageId, params string[] variables)
-        {
-            Common common = Common.GetInstance();
-            common.MessageID = messageId;
-            return common.GetVariableMessage(variables);
         }
 
         /// <summary>固定文と可変文を改行でつなぎます。</summary>
@@ -96,5 +77,48 @@ namespace Privano.Neo.Base.BusinessLogics
             log.OperationStatus = status;
             log.OperationAppend(variables ?? new string[0]);
         }
+
+        // 108 Zgn の設定ロジックが使う手順（入力検査の要否、メッセージ表 Message.xml の文、種別付きの検査結果）。
+        /// <summary>画面入力の検査を行うとき true（削除の間は false）。</summary>
+        public static bool isEntryCheck = true;
+
+        /// <summary>メッセージ ID の固定文。</summary>
+        protected static string getMessage(string messageId)
+        {
+            Common common = Common.GetInstance();
+            common.MessageID = messageId;
+            return common.GetFixedMessage();
+        }
+
+        /// <summary>メッセージ ID の固定文と可変文。</summary>
+        protected static string getMessage(string messageId, params string[] variables)
+        {
+            return getMessage(messageId) + getVariableMessage(messageId, variables);
+        }
+
+        /// <summary>メッセージ ID の可変文に値を埋めます。</summary>
+        protected static string getVariableMessage(string messageId, params string[] variables)
+        {
+            Common common = Common.GetInstance();
+            common.MessageID = messageId;
+            return common.GetVariableMessage(variables);
+        }
+
+        /// <summary>メッセージ ID の対処方法。</summary>
+        protected static string getGuidance(string messageId)
+        {
+            Common common = Common.GetInstance();
+            common.MessageID = messageId;
+            return common.GetGuidance();
+        }
+
+        /// <summary>画面に出す定型の文（"DiskFull" など、メッセージ表の ID）。</summary>
+        protected static string getDialogMessage(string messageId)
+        {
+            return getMessage(messageId);
+        }
+
+        /// <summary>設定ファイルの検査で見つかった誤りを受け取ります。</summary>
+        protected virtual void getSchemaValidationMessages(Privano.Neo.Base.DataAccesses.InvalidationTypeValues type, int line, int position, string elementName, string directoryName, string fileName, string message) { }
     }
 }
