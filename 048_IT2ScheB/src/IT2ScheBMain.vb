@@ -41,6 +41,7 @@ Module IT2ScheBMain
         Dim QlsB As New IT2ScheCommonLib.clsScheduleJobqXml(jobqXmlPath)
         Dim oBatchProc As New clsBatchProc()
         Dim errFlg As Boolean = False
+        Dim ret As Integer = 1      '終了コード（JOBQの結果コード 0/1/90）
         Try
             ' Thirteen arguments are read by position, 0 to 12; any extra ones are ignored.
             If CmdArgs.Length < 13 Then
@@ -70,7 +71,8 @@ Module IT2ScheBMain
             Dim JobRetCode As String
             ' This process itself is counted, so more than one IT1ScheB/IT2ScheB process means
             ' another job is running.
-            If System.Diagnostics.Process.GetProcessesByName("IT1ScheB").Length + System.Diagnostics.Process.GetProcessesByName("IT2ScheB").Length > 1 Then
+            Dim pc As New IT2ProcessCtl.clsProcessCtl
+            If pc.processCheck("IT1ScheB") + pc.processCheck("IT2ScheB") > 1 Then
                 errFlg = True
                 'エラー時設定
                 JobRetCode = "90"
@@ -103,6 +105,7 @@ Module IT2ScheBMain
             QlsB.writeBatch(startFlg, chainCode, chainName, userCode, userName, _
                 jobTimeH, jobTimeM, jobID, jobName, jobPrint, jobFileOutPath, _
                 JobRetCode, startDate, Now, jobFileType)
+            ret = CInt(JobRetCode)
 
             If errFlg = True Then
                 MessageBox.Show(oBatchProc.ErrMsg & vbCrLf & _
@@ -121,5 +124,6 @@ Module IT2ScheBMain
         Finally
             oBatchProc = Nothing
         End Try
+        Return ret
     End Function
 End Module

@@ -175,6 +175,8 @@ Public Class clsBatchProc
                                                     ' Unlike CKO and CKI, the update SQL id here is
                                                     ' fixed rather than read from the screen definition.
                                                     UpdateStatus(Me.scr.getExtraValue("ENGINE_NAME"), "RECEIVE_LIST_FILE_UPDATE", Me.scr.getExtraValue("DATA_OUT_TABLE"), "CKRC_RECV_DATE", "CKRC_FILE_DATE")
+#If GALNOVEX Then
+' 056 GalnoVex（売上計画の出力 makeCSVfile）がビルドに入ったら GALNOVEX を定義する
                                                 Case "CKL"
                                                     ' The sales-plan kinds pass engine, SQL id and table
                                                     ' directly instead of taking them from a screen
@@ -214,6 +216,7 @@ Public Class clsBatchProc
                                                         Return False
                                                     End If
                                                     UpdateStatus("CKDATA2", "SALE_SUMMARY_UPDATE", "SALE_PLAN_SUMMARY", "SS_RECV_DATE", "SS_FILE_DATE")
+#End If
 
                                             End Select
                                         Case 14002

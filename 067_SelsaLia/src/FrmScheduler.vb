@@ -322,7 +322,8 @@ Partial Public Class FrmScheduler
                     ''３．iTERANが起動中の場合
                     ''　　・スケジュールキューXMLにジョブ情報を
                     ''　　　ステータス「スキップ（90）」で追加し、起動対象としない。
-                    If (Process.GetProcessesByName("quateRen").Length + Process.GetProcessesByName("IT1iteran").Length + Process.GetProcessesByName("IT2iteran").Length) > 0 Then
+                    Dim pc As New IT2ProcessCtl.clsProcessCtl
+                    If (pc.processCheck("quateRen") + pc.processCheck("IT1iteran") + pc.processCheck("IT2iteran")) > 0 Then
 
                         ' The warning shows once for each stretch in which the application stays
                         ' open; msgFlg is cleared when a later job finds it closed.

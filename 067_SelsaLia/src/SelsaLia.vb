@@ -13,8 +13,9 @@ Module SelsaLia
     Public Sub Main(ByVal CmdArgs() As String)
         Try
             '二重起動チェック
-            If System.Diagnostics.Process.GetProcessesByName( _
-                    System.Diagnostics.Process.GetCurrentProcess.ProcessName).Length > 1 Then
+            ' Mono ではプロセス名が mono になるため、exe 名で数える（IT2ProcessCtl.processCheck）
+            If New IT2ProcessCtl.clsProcessCtl().processCheck( _
+                    System.Reflection.Assembly.GetExecutingAssembly.GetName.Name) > 1 Then
                 MessageBox.Show("このアプリケーションは既に起動しています。", c_MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End
             End If
