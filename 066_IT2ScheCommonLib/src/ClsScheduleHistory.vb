@@ -112,13 +112,13 @@ Public Class clsScheduleHistory
 
     Private Function GetManageNo() As String
         Try
-            ' The suffix runs 001 to 999, then 000 (1000 formatted and cut to three digits), then
-            ' starts again at 001. Mid from position 4 drops the first three year digits and keeps
-            ' 11 characters, so the number is 14 characters long. Two calls in the same second
-            ' differ only by the suffix.
+            ' The suffix runs down from 999, so that it does not meet the numbers that the session's
+            ' own history writer (061 clsRegistHistory, counting up from 001) takes in the same
+            ' second. Mid from position 4 drops the first three year digits and keeps 11
+            ' characters, so the number is 14 characters long.
             If strSystemCount >= 1000 Then strSystemCount = 0
             strSystemCount += 1
-            Return Mid(Now.ToString("yyyyMMddHHmmss"), 4) & Right(Format(strSystemCount, "000"), 3)
+            Return Mid(Now.ToString("yyyyMMddHHmmss"), 4) & Right(Format(1000 - strSystemCount, "000"), 3)
         Catch ex As Exception
             Throw New Exception("管理番号取得エラー : GetManageNo" & System.Environment.NewLine & ex.Message.ToString)
         End Try

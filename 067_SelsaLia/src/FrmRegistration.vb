@@ -9,7 +9,7 @@ Public Class FrmRegistration
 
     Private Shared ReadOnly c_ITEMS() As String = {"チェーンコード", "チェーン名", "利用会社コード", "利用会社名", _
         "起動時(HH)", "起動分(mm)", "ジョブID", "ジョブ名", "帳票出力", "ファイル出力先", "ファイル種別"}
-    Friend txtItems(c_ITEMS.Length - 1) As TextBox
+    Public txtItems(c_ITEMS.Length - 1) As TextBox
     Friend WithEvents btnEntry As Button
     Friend WithEvents btnCancel As Button
     ''' <summary>スケジュール設定XMLのパス（既定は ..\conf\SCHEDULE_SET.xml）</summary>

@@ -81,6 +81,8 @@ Partial Public Class FrmScheduler
                 strMyPath = Mid(strMyPath, i + 1)
 
             End While
+            ' Mono では区切りが "/" のためループが回らない：フォルダ名をそのまま取る
+            If strQUATEREN_Path = "" Then strQUATEREN_Path = Path.GetDirectoryName(strMyPath)
 
             ' Relative paths then resolve against the program folder rather than the folder the
             ' program was started from.

@@ -1,0 +1,84 @@
+Imports System.IO
+Imports Xunit
+
+' スケジューラのバッチ（048 IT2ScheB.exe）：067 が渡す13個の引数で受信ジョブを1件走らせ、結果がJOBQに残る。
+' app/bin2 の組み立てを一時フォルダの bin2 に写し、conf / mdb / wk はテストが作る。
+Public Class IT2ScheBTests
+
+    Private Shared Function RepoApp() As String
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until Directory.Exists(Path.Combine(d.FullName, "app", "conf"))
+            d = d.Parent
+        Loop
+        Return Path.Combine(d.FullName, "app")
+    End Function
+
+    Private Shared Function NewRoot() As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Dim bin2 As String = Path.Combine(root, "bin2")
+        Dim conf As String = Path.Combine(root, "conf")
+        Dim mdb As String = Path.Combine(root, "mdb")
+        Directory.CreateDirectory(bin2)
+        Directory.CreateDirectory(Path.Combine(conf, "9999"))
+        Directory.CreateDirectory(mdb)
+        Directory.CreateDirectory(Path.Combine(root, "wk", "data", "Backup"))
+        For Each f In Directory.GetFiles(Path.Combine(RepoApp(), "bin2"))
+            If f.EndsWith(".dll") OrElse f.EndsWith(".exe") OrElse f.EndsWith(".config") Then
+                File.Copy(f, Path.Combine(bin2, Path.GetFileName(f)))
+            End If
+        Next
+        For Each f In Directory.GetFiles(Path.Combine(RepoApp(), "conf", "9999"))
+            File.Copy(f, Path.Combine(conf, "9999", Path.GetFileName(f)))
+        Next
+        File.Copy(Path.Combine(RepoApp(), "conf", "IT2System.xml"), Path.Combine(conf, "IT2System.xml"))
+        File.WriteAllText(Path.Combine(conf, "NonDisplay.xml"), "<NonDisplay/>")
+        Dim cx As New DranoVel.clsCommXml(Path.Combine(conf, "9999"), "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        cx.setUserProtocol("FILE")
+        For Each f In Directory.GetFiles(Path.Combine(RepoApp(), "mdb"), "*.sql")
+            File.Copy(f, Path.Combine(mdb, Path.GetFileName(f)))
+        Next
+        Dim db As New TelteVik.clsdbctl(Path.Combine(mdb, "quateRen.mdb"))
+        db.DBOpen()
+        db.Execute("INSERT INTO ITMBST (BST_SYA_CD,BST_BST_NM,BST_KANA_NM,BST_DATA_KBN,BST_FIL_NUM2) VALUES ('9999','サンプル','ｻﾝﾌﾟﾙ','0',2)")
+        db.Execute("INSERT INTO SELLER_MASTER (SM_CHAIN_CD,SM_USER_CD,SM_CLAIM_NAME,SM_CLAIM_NAME_KANA,SM_CLAIM_CD,SM_CLAIM_GLN) VALUES ('9999','001','テスト商事','ﾃｽﾄ','C01','4900000000001')")
+        db.DBClose()
+        Return root
+    End Function
+
+    <Fact>
+    Public Sub ScheduledReceiveRunsAndRecordsItsResult()
+        Dim root As String = NewRoot()
+        Dim jobq As String = Path.Combine(root, "conf", "SCHEDULE_JOBQ.xml")
+        ' 067 の引数（システム区分2：ファイル種別あり）。空の値は DUMMY
+        Dim args As String = "True ""9999"" ""サンプル"" ""001"" ""テスト商事"" 09 05 ""RECEIVE"" ""受信"" ""DUMMY"" ""0"" ""DUMMY"" """ & jobq & """"
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(root, "bin2", "IT2ScheB.exe") & """ " & args)
+        psi.UseShellExecute = False
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p As Process = Process.Start(psi)
+            If Not p.WaitForExit(120000) Then
+                p.Kill()
+                Assert.True(False, "IT2ScheB did not end (a message box?)")
+            End If
+            Assert.Equal(0, p.ExitCode)
+        End Using
+
+        Dim q As New IT2ScheCommonLib.clsScheduleJobqXml(jobq)
+        q.initScheduleJobqXml()
+        Dim rows() As DataRow = q.MyDs.Tables("SCHEDULE").Select("SCHEDULE_DATE = '" & Format(Now, "MMdd") & "'")
+        Assert.Single(rows)
+        Assert.Equal("RECEIVE", rows(0)("JOB_ID"))
+        Assert.Equal("0", rows(0)("JOB_STATUS"))
+        Assert.Equal("09", rows(0)("JOB_TIME_H"))
+        ' 受信は行われ、ファイルなしで正常終了した（履歴）
+        Dim hist As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        hist.DBOpen()
+        Dim ds As DataSet = Nothing
+        hist.OpenDataSet(ds, "PROC_HISTORY", "SELECT PH_PROC_CONTENTS FROM PROC_HISTORY")
+        hist.DBClose()
+        Assert.Contains(ds.Tables(0).Rows.Cast(Of DataRow), Function(r) CStr(r(0)) = "[受信]ジョブ正常終了：受信データなし")
+        Directory.Delete(root, True)
+    End Sub
+
+End Class
