@@ -462,12 +462,12 @@ Partial Public Class FrmScheduler
                                     ' 履歴書き込み ADD 2010.02.04
                                     clsHistory.WriteHistoryForiteranMDB("[" & scsxml.getJobName(drSet(j)) & "]ジョブ起動")
                                     ''システム区分が「０：bbSelのみ」の場合、IT1SCHEB起動
-                                    objProcess = Process.Start(strQUATEREN_Path.Replace("bin2", "bin") & "\IT1ScheB.exe", strParam)
+                                    objProcess = Process.Start(Path.Combine(strQUATEREN_Path.Replace("bin2", "bin"), "IT1ScheB.exe"), strParam)
                                 Case 2
                                     ' 履歴書き込み ADD 2010.02.04
                                     clsHistory.WriteHistoryForIT2History("[" & scsxml.getJobName(drSet(j)) & "]ジョブ起動")
                                     ''システム区分が「２：vbXebのみ」の場合、IT2SCHEB起動
-                                    objProcess = Process.Start(strQUATEREN_Path & "\IT2ScheB.exe", strParam)
+                                    objProcess = Process.Start(Path.Combine(strQUATEREN_Path, "IT2ScheB.exe"), strParam)
                             End Select
                             ' Waits at most 1,800,000 ms (30 minutes); after that the steps below
                             ' run whether or not the batch program has exited.
