@@ -81,6 +81,8 @@ Partial Public Class FrmScheduler
                 strMyPath = Mid(strMyPath, i + 1)
 
             End While
+            ' Mono では区切りが "/" のためループが回らない：フォルダ名をそのまま取る
+            If strQUATEREN_Path = "" Then strQUATEREN_Path = Path.GetDirectoryName(strMyPath)
 
             ' Relative paths then resolve against the program folder rather than the folder the
             ' program was started from.
@@ -322,7 +324,8 @@ Partial Public Class FrmScheduler
                     ''３．iTERANが起動中の場合
                     ''　　・スケジュールキューXMLにジョブ情報を
                     ''　　　ステータス「スキップ（90）」で追加し、起動対象としない。
-                    If (Process.GetProcessesByName("quateRen").Length + Process.GetProcessesByName("IT1iteran").Length + Process.GetProcessesByName("IT2iteran").Length) > 0 Then
+                    Dim pc As New IT2ProcessCtl.clsProcessCtl
+                    If (pc.processCheck("quateRen") + pc.processCheck("IT1iteran") + pc.processCheck("IT2iteran")) > 0 Then
 
                         ' The warning shows once for each stretch in which the application stays
                         ' open; msgFlg is cleared when a later job finds it closed.
@@ -459,12 +462,12 @@ Partial Public Class FrmScheduler
                                     ' 履歴書き込み ADD 2010.02.04
                                     clsHistory.WriteHistoryForiteranMDB("[" & scsxml.getJobName(drSet(j)) & "]ジョブ起動")
                                     ''システム区分が「０：bbSelのみ」の場合、IT1SCHEB起動
-                                    objProcess = Process.Start(strQUATEREN_Path.Replace("bin2", "bin") & "\IT1ScheB.exe", strParam)
+                                    objProcess = Process.Start(Path.Combine(strQUATEREN_Path.Replace("bin2", "bin"), "IT1ScheB.exe"), strParam)
                                 Case 2
                                     ' 履歴書き込み ADD 2010.02.04
                                     clsHistory.WriteHistoryForIT2History("[" & scsxml.getJobName(drSet(j)) & "]ジョブ起動")
                                     ''システム区分が「２：vbXebのみ」の場合、IT2SCHEB起動
-                                    objProcess = Process.Start(strQUATEREN_Path & "\IT2ScheB.exe", strParam)
+                                    objProcess = Process.Start(Path.Combine(strQUATEREN_Path, "IT2ScheB.exe"), strParam)
                             End Select
                             ' Waits at most 1,800,000 ms (30 minutes); after that the steps below
                             ' run whether or not the batch program has exited.
