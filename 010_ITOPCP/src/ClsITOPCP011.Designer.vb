@@ -171,12 +171,12 @@ Partial Class ClsITOPCP011
         Me.chkMeisai.TabIndex = 6
         Me.chkMeisai.Text = "仕入明細リスト"
         '
-        'ClsITOP011
+        'ClsITOPCP011
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.ClientSize = New System.Drawing.Size(394, 375)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.ctlToolBar_Exit, Me.ctlToolBar, Me.ctlPanel})
-        Me.Name = "ClsITOP011"
+        Me.Name = "ClsITOPCP011"
         Me.ctlPanel.ResumeLayout(False)
         Me.grpReport.ResumeLayout(False)
         Me.grpMode.ResumeLayout(False)
