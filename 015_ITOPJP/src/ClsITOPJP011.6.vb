@@ -261,11 +261,11 @@ Partial Public Class ClsITOPJP011
 
         Select Case intRound
             Case 1  ' 切捨て
-                Return RoundDown(decPara, intDec)
+                Return ITOPJP098.RoundDown(decPara, intDec)
             Case 2  ' 四捨五入
-                Return Round(decPara, intDec)
+                Return ITOPJP098.Round(decPara, intDec)
             Case 3  ' 切上げ
-                Return RoundUp(decPara, intDec)
+                Return ITOPJP098.RoundUp(decPara, intDec)
             ' Fix drops the fraction toward zero and ignores intDec; for example 2.7 becomes 2 and
             ' -2.7 becomes -2.
             Case 10  ' 小数部切捨て
@@ -273,7 +273,7 @@ Partial Public Class ClsITOPJP011
         End Select
 
         ' Any setting other than 1, 2, 3 or 10 rounds down.
-        Return RoundDown(decPara, intDec)
+        Return ITOPJP098.RoundDown(decPara, intDec)
     End Function
 
     ' 機能      : 端数処理を行う。
@@ -295,7 +295,7 @@ Partial Public Class ClsITOPJP011
         Select Case intRoundCheck
 
             Case 2
-                If IsExistDecimal(num.ValueText) Then
+                If ITOPJP098.IsExistDecimal(num.ValueText) Then
                     ITZ99Z.p_ITZ09C.SetCtlError(num)
                     Return False
                 End If

@@ -156,7 +156,7 @@ Public Class ClsITOPJP098
 
         If s > 0 Then
             '¬Êº©èbêÌêÍ»Ìã
-            If Len(CStr(X)) - Len(Left(CStr(X), InStr(CStr(X), "."))) <= s Then
+            If Len(CStr(X)) - Len(Strings.Left(CStr(X), InStr(CStr(X), "."))) <= s Then
                 RoundDown = X
             Else
                 ' Int floors, so negative values move away from zero. -1.234 with s=2 gives
