@@ -98,7 +98,7 @@ Public Class ClsITOPD099
         'SELECT
         With ITZ99Z.p_ITZ09D
 
-            If .p_oleRdr().Read Then
+            If .p_oleRdr.Read Then
 
                 Dim strNou As String
                 strNou = .GetString(.p_oleRdr, "NOU")
@@ -141,7 +141,7 @@ Public Class ClsITOPD099
         'SELECT
         With ITZ99Z.p_ITZ09D
 
-            If .p_oleRdr().Read Then
+            If .p_oleRdr.Read Then
 
                 p_datDefRcvhinDate = .GetDate(.p_oleRdr, "RCV")
 
@@ -208,7 +208,7 @@ Public Class ClsITOPD099
             End If
 
             'SELECT
-            If Not .p_oleRdr().Read Then
+            If Not .p_oleRdr.Read Then
                 Dicts.Add(SQL, String.Empty)
                 .p_oleRdr.Close()
                 Return Dicts(SQL)
@@ -261,7 +261,7 @@ Public Class ClsITOPD099
             End If
 
             'SELECT
-            If Not .p_oleRdr().Read Then
+            If Not .p_oleRdr.Read Then
                 Dicts.Add(SQL, String.Empty)
                 .p_oleRdr.Close()
                 Return Dicts(SQL)
@@ -358,7 +358,7 @@ Public Class ClsITOPD099
 
         Dim K As Decimal = Math.Pow(10, Math.Abs(s))
         If s > 0 Then
-            If Len(X) - Len(Left(X, InStr(X, "."))) <= s Then
+            If Len(X) - Len(Strings.Left(X, InStr(X, "."))) <= s Then
                 Return X
             Else
                 ' Int floors, so a negative value moves away from zero. Example: 1.239 with s = 2

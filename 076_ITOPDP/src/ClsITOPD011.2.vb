@@ -19,9 +19,9 @@ Partial Public Class ClsITOPD011
 
       ' The start entry is written to the OP history only when the config file loads. OnClosed
       ' writes the end entry in every case.
-      If p_ITZ09E.GetConfFile(strSysID, strSysSubID) = True Then
+      If ITZ99Z.p_ITZ09E.GetConfFile(strSysID, strSysSubID) = True Then
          '確認メッセージ共通設定メソッドをコール
-         With p_ITZ09E
+         With ITZ99Z.p_ITZ09E
             .SetFrmProp(Me.Name, Me, .p_dsFuncConf.Tables(strSysSubID))
 
             .SetCtlProp(Me.Name, lblKoumoku1, .p_dsFuncConf.Tables(strSysSubID))
@@ -44,17 +44,17 @@ Partial Public Class ClsITOPD011
          End With
 
          '履歴情報（処理開始時）をＯＰ履歴に書き込み
-         p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, p_strVenderCD, p_strVenderNM, p_ITZ09C.GetFormName(Me), p_ITZ09C.GetFormName(Me) & "開始")
+         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "開始")
 
       End If
 
       'ユーザーコントロールの初期化
 
-      strSQL_allWhere = " WHERE ITTDNH.DNH_SYA_CD = '" & p_strChainCD & "'" & vbCrLf
+      strSQL_allWhere = " WHERE ITTDNH.DNH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
       ' This is the base filter for every read: the logged-in chain and vendor, a delivery date
       ' that is set and nonzero, SHS_DT and TEL_DT both NULL, and not deleted. LP_DataReadProc
       ' appends further AND conditions after it.
-      strSQL_allWhere &= "  AND ITTDNH.DNH_TRI_CD = '" & p_strVenderCD & "'" & vbCrLf
+      strSQL_allWhere &= "  AND ITTDNH.DNH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
       strSQL_allWhere &= "  AND ITTDNH.DNH_TNH_DT <> 0 "
       strSQL_allWhere &= "  AND ITTDNH.DNH_TNH_DT IS NOT NULL " & vbCrLf
       strSQL_allWhere &= "  AND ITTDNH.DNH_SHS_DT IS NULL " & vbCrLf
@@ -90,10 +90,10 @@ Partial Public Class ClsITOPD011
    '******************************************************************************
    Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
       '確認メッセージ共通設定のオブジェクトを破棄
-      p_ITZ09E.DropConfData(strSysID, strSysSubID)
+      ITZ99Z.p_ITZ09E.DropConfData(strSysID, strSysSubID)
 
       '履歴情報（処理終了時）をＯＰ履歴に書き込み
-      p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, p_strVenderCD, p_strVenderNM, p_ITZ09C.GetFormName(Me), p_ITZ09C.GetFormName(Me) & "終了")
+      ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
    End Sub
    '******************************************************************************
    '機能：コントロール初期化メソッド
@@ -311,12 +311,12 @@ Partial Public Class ClsITOPD011
             ' コミットデータ生成処理
 
             If LP_UpdateProc() = False Then
-               p_ITZ09C.ShowMsgBox(7, , Me.Text)
+               ITZ99Z.p_ITZ09C.ShowMsgBox(7, , Me.Text)
             Else
                If optMikakutei.Checked = True Then
-                  p_ITZ09C.ShowMsgBox(93, "入荷予定データの確定をしました", Me.Text)
+                  ITZ99Z.p_ITZ09C.ShowMsgBox(93, "入荷予定データの確定をしました", Me.Text)
                Else
-                  p_ITZ09C.ShowMsgBox(93, "確定解除しました", Me.Text)
+                  ITZ99Z.p_ITZ09C.ShowMsgBox(93, "確定解除しました", Me.Text)
                End If
             End If
             ' The screen returns to the key state whether the update succeeded or not.
@@ -496,12 +496,12 @@ Partial Public Class ClsITOPD011
       Dim clcErr As New Collection      'エラーコントロール収集用
 
       'エラーコントロール初期化
-      p_ITZ09C.ReleaseCtlError(cboMakerCD)
-      p_ITZ09C.ReleaseCtlError(cboNohinDate)
-      p_ITZ09C.ReleaseCtlError(cboMse)
-      p_ITZ09C.ReleaseCtlError(CboNouTM)
-      p_ITZ09C.ReleaseCtlError(cboSyuDt)
-      p_ITZ09C.ReleaseCtlError(cboNioro)
+      ITZ99Z.p_ITZ09C.ReleaseCtlError(cboMakerCD)
+      ITZ99Z.p_ITZ09C.ReleaseCtlError(cboNohinDate)
+      ITZ99Z.p_ITZ09C.ReleaseCtlError(cboMse)
+      ITZ99Z.p_ITZ09C.ReleaseCtlError(CboNouTM)
+      ITZ99Z.p_ITZ09C.ReleaseCtlError(cboSyuDt)
+      ITZ99Z.p_ITZ09C.ReleaseCtlError(cboNioro)
 
       'メーカーコード
       If Trim(cboMakerCD.Text) = String.Empty Then
@@ -535,7 +535,7 @@ Partial Public Class ClsITOPD011
       End If
 
       'エラー指示処理
-      p_ITZ09C.SetCtlError(clcErr)
+      ITZ99Z.p_ITZ09C.SetCtlError(clcErr)
       If clcErr.Count = 0 Then
          LP_DataCheckProc = True
       Else
@@ -655,7 +655,7 @@ Partial Public Class ClsITOPD011
       strSQL &= " GROUP BY ITTDNH.DNH_DEN_NO,ITTDNH.DNH_MSE_CD,ITTDNH.DNH_TRI_CD,DNH_SYA_CD" & vbCrLf
       strSQL &= " ORDER BY ITTDNH.DNH_DEN_NO"
 
-      With p_ITZ09D
+      With ITZ99Z.p_ITZ09D
          ' On a failed open this returns False without showing a message here.
          If .OpenReader(.p_oleRdr, strSQL) = False Then
             LP_DataReadProc = False
@@ -694,7 +694,7 @@ Partial Public Class ClsITOPD011
 
          'データが存在しない場合
          If lngCnt = 0 Then
-            p_ITZ09C.ShowMsgBox(10, , Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(10, , Me.Text)
             Exit Function
          End If
 
