@@ -1,0 +1,134 @@
+Imports System.IO
+Imports Xunit
+
+' IT1 出力系画面 (005/028 ITOPEP、010 ITOPCP、015 ITOPJP、018/076 ITOPDP) の試験に共通の一時アプリ (bin\ conf\ mdb\)。
+' ClsITZ09E は自分の DLL の場所から ..\conf\ を探すので、DLL の写しを置いた別 AppDomain で動かす。
+Friend Class ITOPTestApp
+
+    Friend Shared Function MakeApp(ByVal sql As String) As String
+        Dim root As String = Path.Combine(Path.GetTempPath(), "itop_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "bin"))
+        Directory.CreateDirectory(Path.Combine(root, "conf", "C1"))
+        Directory.CreateDirectory(Path.Combine(root, "mdb"))
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
+            File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
+        Next
+        Dim db As String = Path.Combine(root, "mdb", "it1.mdb")
+        File.WriteAllText(Path.Combine(root, "conf", "quateren.xml"),
+            "<iTeranConfiguration>" & Row("SYSTEM", "", "", "0") & Row("VERSION", "", "", "1.0") &
+            Row("DBPATH", "", "", db) & "</iTeranConfiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "sysconf.xml"),
+            "<SYSCONFiguration>" & Row("WKPATH", "", "", root) & "</SYSCONFiguration>")
+        ' 画面の設定 (業務・機能・モジュール): 行一つだけの最小のもの
+        For Each c As String In ("ITOPEP ITOPEP01 ITOPEP021 ITOPEP022 ITOPEP03 ITOPEP04 ITOPEP05 ITOPJP ITOPJP01 ITOPJP011 ITOPJP02 ITOPJP03 ITOPJP04 ITOPJP05 ITOPJP06 " &
+                                 "ITOPD ITOPD01 ITOPD02 ITOPD03 ITOPD04 ITOPD05 ITOPD06 ITOPCP ITOPCP01 ITOPCP03 ITOPCP04 ITOPCP05").Split(" "c)
+            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<" & c & "Configuration>" & Row("OPTION", "", "", "") & "</" & c & "Configuration>")
+        Next
+        ' 通信の接続先 (ITBP の CFTRN: プロトコル 1)
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "CFTRN.xml"), "<CFTRNConfiguration><CFTRN><CF010_SYA_CD>C1</CF010_SYA_CD>" &
+                          "<CF010_TRI_CD>V1</CF010_TRI_CD><CF010_PRT_NO>1</CF010_PRT_NO></CFTRN></CFTRNConfiguration>")
+        ' IT1 のスキーマ (app/mdb/quateRen.sql) に試験のデータを足す
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(d, "app", "mdb"))
+            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        File.WriteAllText(Path.Combine(root, "mdb", "it1.sql"), File.ReadAllText(Path.Combine(d, "app", "mdb", "quateRen.sql")) & vbLf & sql)
+        Return root
+    End Function
+
+    Friend Shared Function Row(ByVal kubun As String, ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, Optional ByVal value As String = Nothing) As String
+        If value Is Nothing Then value = k3 : k3 = ""
+        Return "<Conf><KUBUN>" & kubun & "</KUBUN><KEY1>" & k1 & "</KEY1><KEY2>" & k2 & "</KEY2><KEY3>" & k3 & "</KEY3><VALUE>" & value & "</VALUE></Conf>"
+    End Function
+
+    Friend Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
+        Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
+        Dim dom As AppDomain = AppDomain.CreateDomain("itop", Nothing, setup)
+        Try
+            dom.SetData("root", root)
+            Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
+                        th.Start()
+            Assert.True(th.Join(40000), "job did not finish (a message box?)")
+            Return CStr(dom.GetData("result"))
+        Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Function
+
+    Friend Shared Sub Answer(ByVal f As Func(Of String))
+        Try
+            AppDomain.CurrentDomain.SetData("result", f())
+        Catch ex As Exception
+            AppDomain.CurrentDomain.SetData("result", "ERR " & ex.ToString)
+        End Try
+    End Sub
+
+    Friend Shared Function Root() As String
+        Return CStr(AppDomain.CurrentDomain.GetData("root"))
+    End Function
+
+    ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z
+    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
+        Dim s As New ITZP.ClsITZ99Z()
+        s.p_strChainCD = "C1"
+        s.p_strVenderCD = "V1"
+        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_ITZ09E.GetConfFile()
+        s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
+        ito = New ITOP.ClsITO99Z(False)
+        ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
+        ito.p_strChainCD = "C1" : ito.p_strVenderCD = "V1"
+        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "C1", "V1")
+        Return s
+    End Function
+
+    ' 開いたモーダル画面の名前を集めて閉じる (画面以外のモーダル = メッセージは "MSG 題名")
+    Friend Shared Function Closer(ByVal seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
+                                 If top Is Nothing Then Exit Sub
+                                 seen.Add(If(top.Name.StartsWith("ClsITOP"), top.Name, "MSG " & top.Text))
+                                 top.DialogResult = DialogResult.Cancel
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ' メニューを開き、ボタンを順に押す
+    Friend Shared Function PressAll(ByVal menu As Form, ByVal buttons As String(), Optional ByVal seen As List(Of String) = Nothing) As String
+        If seen Is Nothing Then seen = New List(Of String)
+        Dim tmr As Timer = Closer(seen)
+        menu.Show()
+        Application.DoEvents()
+        For Each b As String In buttons
+            CType(menu.Controls.Find(b, True)(0), Button).PerformClick()
+            Application.DoEvents()
+        Next
+        tmr.Stop()
+        Return String.Join(",", seen)
+    End Function
+
+End Class
+
+' 005/028 ITOPEP: メニュー ClsITOPEP000 から各画面 (011 受信 / 021 比較 / 031 出力 / 041 プルーフ / 051 差異) が開く
+Public Class ITOPEPTests
+
+    Private Shared Sub JobMenu()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using m As New ITOPEP.ClsITOPEP000(s, ito)
+                                   Return ITOPTestApp.PressAll(m, {"Button1", "Button2", "Button3", "Button6", "Button7"})
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensEachScreen()
+        Assert.Equal("ClsITOPEP011,ClsITOPEP021,ClsITOPEP031,ClsITOPEP041,ClsITOPEP051",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenu))
+    End Sub
+
+End Class
