@@ -1,4 +1,4 @@
-' ClsITA012 の続き: EOS 回線 (ITBP.ClsITB011) からの受信。ITBP がビルドに入るまでこのファイルは外す。
+' ClsITA012 の続き: EOS 回線 (ITBP.ClsITB011) からの受信。
 Partial Class ClsITA012
 
 
