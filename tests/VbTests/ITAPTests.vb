@@ -178,6 +178,53 @@ Public Class ITAPTests
                      RunInApp(MakeApp(sql), AddressOf JobExport))
     End Sub
 
+    ' --- オンライン受信 (ClsITA011 の開始で ClsITA012.BiginDownload): ITBP.ClsITB011 が全銀TCP (Z_TCP) で受け、識別子で分割 ---
+    Private Shared Sub JobOnline()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim s As New ITZP.ClsITZ99Z()
+                   s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+                   s.p_ITZ09E.p_strChainID = "C1"
+                   s.p_ITZ09E.GetConfFile()
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & Row("OPTION", "", "", "") & "</ITAPConfiguration>")
+                   File.WriteAllText(Path.Combine(c, "TJYFMT.xml"),
+                       "<TJYFMTConfiguration>" & Row("LAYOUT", "FILE", "BASELEN", "", "10") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") &
+                       Row("LAYOUT", "FILE", "IDTLEN", "", "1") & Row("LAYOUT", "FILE", "IDTLINE", "", "CRLF") &
+                       Row("LAYOUT", "RECORD", "R1", "IDENT", "A") & Row("LAYOUT", "RECORD", "R1", "USAGE", "YES") & Row("LAYOUT", "RECORD", "R1", "RECLEN", "10") &
+                       Row("LAYOUT", "RECORD", "R2", "IDENT", "B") & Row("LAYOUT", "RECORD", "R2", "USAGE", "NO") & Row("LAYOUT", "RECORD", "R2", "RECLEN", "10") &
+                       "</TJYFMTConfiguration>")
+                   Dim r As New List(Of String)
+                   Dim d As New ITAP.ClsITA012(s, New ITAP.ClsITA099) With {.strFileID = "TJYFMT"}
+                   r.Add(d.BiginDownload() & "/" & d.lngCMHNO & "/" & Path.GetFileName(d.strOutfileName.Replace("\", "/")))
+                   r.Add(File.ReadAllText(d.strOutfileName, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"))
+                   With s.p_ITZ09D
+                       .OpenReader(.p_oleRdr, "SELECT CMH_CMH_NO, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH ORDER BY CMH_CMH_NO")
+                       While .p_oleRdr.Read()
+                           r.Add(.GetString(.p_oleRdr, 0) & "/" & .GetString(.p_oleRdr, 1) & "/" & .GetString(.p_oleRdr, 2))
+                       End While
+                       .p_oleRdr.Close()
+                   End With
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub OnlineReceiveTakesTheDataThroughZTcpAndSplitsIt()
+        Dim root As String = ITBPTests.NewApp("3")
+        Try
+            Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+            ITBPTests.ZtcpConf(root, host)
+            ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
+            Directory.CreateDirectory(Path.Combine(host, "RECV"))
+            File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), "A000000001B000000002" & vbCrLf & "A000000003" & vbCrLf, SJIS)
+            ' 受信して (通信管理番号 1) 使う行 (A) だけを出力へ、完了コードと件数を通信履歴へ
+            Assert.Equal("True/1/TJYRCV.dt1|A000000001/A000000003/|1/0000/2", ITBPTests.RunInApp(root, AddressOf JobOnline, root))
+        Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Sub
+
     ' リポジトリの app フォルダ (IT1 のスキーマ app/mdb/quateRen.sql)
     Private Shared Function RepoApp() As String
         Dim d As String = AppDomain.CurrentDomain.BaseDirectory
