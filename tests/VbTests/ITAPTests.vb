@@ -178,6 +178,69 @@ Public Class ITAPTests
                      RunInApp(MakeApp(sql), AddressOf JobExport))
     End Sub
 
+    ' --- 受注データの取り込み (ClsITA013.ImportData): 固定長の明細行 (DM) を伝票にまとめ、名称をマスタから引いて ITTDNH / ITTDNM へ ---
+    Private Shared Sub JobImport()
+        Answer(Function()
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                   Dim c As String = Path.Combine(Root(), "conf", "C1")
+                   File.WriteAllText(Path.Combine(c, "sysconf.xml"), "<SYSCONFiguration>" & Row("ITMSHO", "UNIQUE", "", "JAN_CD") & "</SYSCONFiguration>")
+                   File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & Row("OPTION", "MAXROWS", "", "6") & "</ITAPConfiguration>")
+                   Dim recs As String = Row("LAYOUT", "FILE", "BASELEN", "", "38") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") & Row("LAYOUT", "FILE", "IDTLEN", "", "1")
+                   For Each rc As String In {"FH", "DH", "HO", "MO", "DT", "FT"}
+                       recs &= Row("LAYOUT", "RECORD", rc, "IDENT", rc.Substring(0, 1).ToLower) & Row("LAYOUT", "RECORD", rc, "USAGE", "NO")
+                   Next
+                   File.WriteAllText(Path.Combine(c, "TJYFMT.xml"), "<TJYFMTConfiguration>" & recs & Row("LAYOUT", "RECORD", "DM", "IDENT", "D") &
+                       Row("LAYOUT", "RECORD", "DM", "USAGE", "YES") & Row("LAYOUT", "RECORD", "DM", "RECLEN", "38") & "</TJYFMTConfiguration>")
+                   Dim cols As String = ""
+                   Dim n As Integer = 0, pos As Integer = 2
+                   For Each col As String In {"DNH_MSE_CD:4:X", "DNH_DEN_NO:7:X", "DNH_NOU_DT:6:9", "DNM_GYO_NO:2:9", "DNM_JAN_CD:13:X", "DNM_SU:5:9"}
+                       Dim a() As String = col.Split(":"c)
+                       n += 1
+                       Dim k As String = "C" & n.ToString("00")
+                       cols &= Row("LAYOUT", "COL", k, "START", pos.ToString) & Row("LAYOUT", "COL", k, "LENGTH", a(1)) & Row("LAYOUT", "COL", k, "DATATYPE", a(2)) & Row("LAYOUT", "COL", k, "BINDCOL", a(0))
+                       pos += CInt(a(1))
+                   Next
+                   File.WriteAllText(Path.Combine(c, "TJYRLDM.xml"), "<TJYRLDMConfiguration>" & Row("LAYOUT", "RECORD", "NAME", "", "TJYRLDM") &
+                       Row("LAYOUT", "RECORD", "LENGTH", "", "38") & Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "1") &
+                       Row("LAYOUT", "RECORD", "IDTLEN", "", "1") & cols & "</TJYRLDMConfiguration>")
+                   Dim inFile As String = Path.Combine(Root(), "recv.dt1")
+                   File.WriteAllText(inFile, "D0001000010124010601490000000001100012" & vbCrLf & "D0001000010124010602490000000002800003" & vbCrLf, SJIS)
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   s.blnITTMR = True
+                   s.p_ITZ09E.GetConfFile("ITAP")
+                   Dim imp As New ITAP.ClsITA013(s, New ITAP.ClsITA099) With {.p_strFileID = "TJYFMT", .p_strFormat = "FIXED", .p_strFilePath = inFile, .p_intCMHNO = 7}
+                   Dim r As New List(Of String) From {imp.ImportData() & "/" & imp.p_blnContainsData & "/" & imp.p_blnContainError}
+                   With s.p_ITZ09D
+                       .OpenReader(.p_oleRdr, "SELECT DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_SYA_NM, DNH_BST_NM, DNH_GRP_NM, DNH_MSE_NM, DNH_TRI_NM1 FROM ITTDNH")
+                       While .p_oleRdr.Read()
+                           r.Add(String.Join(",", Enumerable.Range(0, 12).Select(Function(i) .GetString(.p_oleRdr, i))))
+                       End While
+                       .p_oleRdr.Close()
+                       .OpenReader(.p_oleRdr, "SELECT DNM_MSE_CD, DNM_DEN_NO, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU FROM ITTDNM ORDER BY DNM_GYO_NO")
+                       While .p_oleRdr.Read()
+                           r.Add(String.Join(",", Enumerable.Range(0, 6).Select(Function(i) .GetString(.p_oleRdr, i))))
+                       End While
+                       .p_oleRdr.Close()
+                   End With
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedOrdersAreImportedAsSlipsWithMasterNames()
+        Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM) VALUES ('C1', 'V1', '', '0', 'チェーン');" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM) VALUES ('C1', 'V1', 'C1', '1', '本部');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '', '0', '東地区');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_NM1) VALUES ('C1', 'V1', '取引先', '山田商店');" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_JAN_CD, SHO_SHO_NM) VALUES ('C1', 'V1', '4900000000011', 'りんご');"
+        ' 2 行が 1 枚の伝票 (チェーン・部署は会社コード、グループは店) になり、名称はマスタから (無い商品は空)
+        Assert.Equal("True/True/False|C1,V1,C1,0001,0001,20240106,0000101,チェーン,本部,東地区,駅前店,山田商店|" &
+                     "0001,0000101,01,4900000000011,りんご,12|0001,0000101,02,4900000000028,,3",
+                     RunInApp(MakeApp(sql), AddressOf JobImport))
+    End Sub
+
     ' --- オンライン受信 (ClsITA011 の開始で ClsITA012.BiginDownload): ITBP.ClsITB011 が全銀TCP (Z_TCP) で受け、識別子で分割 ---
     Private Shared Sub JobOnline()
         Answer(Function()
