@@ -14,11 +14,11 @@ Public Class IT2MasterManageTests
         Do Until File.Exists(Path.Combine(repo, "app", "mdb", "IT2history.sql"))
             repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
         Loop
-        For Each f As String In New String() {"IT2history.sql", "quateRen.sql"}
-            File.Copy(Path.Combine(repo, "app", "mdb", f), Path.Combine(mdb, f))
+        For Each f As String In Directory.GetFiles(Path.Combine(repo, "app", "mdb"), "*.sql")
+            File.Copy(f, Path.Combine(mdb, Path.GetFileName(f)))
         Next
-        For Each f As String In New String() {"sysconf.xml", "SQL_MASTER.xml", "DISP_FrmV7SellerMaster.xml"}
-            File.Copy(Path.Combine(repo, "app", "conf", "9999", f), Path.Combine(conf, f))
+        For Each f As String In Directory.GetFiles(Path.Combine(repo, "app", "conf", "9999"))
+            File.Copy(f, Path.Combine(conf, Path.GetFileName(f)))
         Next
         Dim info As New IT2ShareInfo.clsShareInfo()
         info.CHAIN_CODE = "9999"
