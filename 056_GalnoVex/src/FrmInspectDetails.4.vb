@@ -64,13 +64,13 @@ Partial Public Class FrmInspectDetails
 
             ' Columns are read by position 0 to 6, so ListDr must have at least seven columns.
             ' They map in order to txtListColA to txtListColG in setListShow.
-            str0 = ListDr.ItemArray.Item(0).ToString
-            str1 = ListDr.ItemArray.Item(1).ToString
-            str2 = ListDr.ItemArray.Item(2).ToString
-            str3 = ListDr.ItemArray.Item(3).ToString
-            str4 = ListDr.ItemArray.Item(4).ToString
-            str5 = ListDr.ItemArray.Item(5).ToString
-            str6 = ListDr.ItemArray.Item(6).ToString
+            str0 = ListDr.ItemArray(0).ToString
+            str1 = ListDr.ItemArray(1).ToString
+            str2 = ListDr.ItemArray(2).ToString
+            str3 = ListDr.ItemArray(3).ToString
+            str4 = ListDr.ItemArray(4).ToString
+            str5 = ListDr.ItemArray(5).ToString
+            str6 = ListDr.ItemArray(6).ToString
 
         Catch ex As Exception
             MsgBox("画面の作成に失敗しました(LISTデータ取得失敗)" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)

@@ -316,7 +316,7 @@ Partial Public Class FrmOutputBase
 
         Try
             scr = New clsScreenCtl(info.DBECTL, info.CHAIN_CODE, info.USER_CODE)
-            scr.initScreen(Path.Combine(info.DIR_CHAIN_XML(), DISPLAY_ID & ".xml"))
+            scr.initScreen(Path.Combine(info.DIR_CHAIN_XML, DISPLAY_ID & ".xml"))
 
             Me.Text = scr.getMyTitle
             scr.setSimpleObjectProperty(lblPath)
@@ -434,7 +434,7 @@ Partial Public Class FrmOutputBase
             Call setComboData()
 
             ' initWriteXml is called before getSetFileInfo reads the stored path.
-            GnXml = New clsGeneralXml(System.IO.Path.Combine(info.DIR_CHAIN_XML(), GnSetFile))
+            GnXml = New clsGeneralXml(System.IO.Path.Combine(info.DIR_CHAIN_XML, GnSetFile))
             Call GnXml.initWriteXml()
             getSetFileInfo()
             info.setProcHistory(Me.Text, Me.Text & "画面開始", 0)

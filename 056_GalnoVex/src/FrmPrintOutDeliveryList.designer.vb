@@ -1,5 +1,6 @@
 Partial Public Class FrmPrintOutDeliveryList
     Inherits SelsaRex.FrmBasePrintOut
+    Private components As System.ComponentModel.IContainer
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
             If Not (components Is Nothing) Then components.Dispose()

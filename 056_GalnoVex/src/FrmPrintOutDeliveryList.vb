@@ -11,6 +11,7 @@ Imports System.Runtime.CompilerServices
 
 Partial Public Class FrmPrintOutDeliveryList
     Inherits FrmBasePrintOut
+    Public ListDataDataRowAry As DataRow()  '一覧用保持データ
 
     Sub New(ByRef paraInfo As IT2ShareInfo.clsShareInfo)
         ' This screen ID is passed to the base form, which uses it for this screen's settings.

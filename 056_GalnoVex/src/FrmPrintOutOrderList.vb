@@ -4,6 +4,7 @@
 ''' </summary>
 Public Class FrmPrintOutOrderList
     Inherits SelsaRex.FrmBasePrintOut
+    Public ListDataDataRowAry As DataRow()  '一覧用保持データ
 
     '''
     ''' -------------- ''' <FUNCTION> :

@@ -237,3 +237,16 @@ Namespace IT2TextBox
         FullType = 0
     End Enum
 End Namespace
+
+'056 FrmShipTrans の MySorted 区分（1:降順、それ以外:昇順）
+Partial Public Class IT2EXCcmbBox
+    Public Enum SortConstants
+        None = 0
+        Str2 = 2
+    End Enum
+End Class
+
+'clsScreenCtl.setDBWhereHash の項目型区分（0:文字 1:整数 2:Decimal 3:日付）
+Public Enum FieldKindNO
+    Number = 1
+End Enum

@@ -1748,7 +1748,7 @@ Public Class clsScreenCtl
     '=====================================================================================================================================
     '汎用オブジェクトに関するメソッド
     'オブジェクトの名前からオブジェクト選択によるプロパティセット
-    Public Sub setGroupBoxAllObjectProperty(ByRef grpBox As GroupBox, ByVal GroupItemExists As Boolean)
+    Public Sub setGroupBoxAllObjectProperty(ByRef grpBox As GroupBox, Optional ByVal GroupItemExists As Boolean = True)
         Dim tmpGroupName As String
         Try
             '空白セット

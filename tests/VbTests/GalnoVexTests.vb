@@ -1,0 +1,108 @@
+Imports System.IO
+Imports Xunit
+
+' GalnoVex：メニューから開く受注・出荷・受信一覧・売上画面
+Public Class GalnoVexTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "GalnoVexTests_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(dir, True)
+        Catch
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensEveryGalnoVexScreen()
+        Dim info As New IT2ShareInfo.clsShareInfo
+        info.DIR_CHAIN_XML = dir
+        Dim dll As New IT2DLLctl.clsDLLcontrol(info)
+        Dim n As Integer = 0
+        For i As Integer = 0 To IT2DLLctl.clsDLLcontrol.MenuTable.GetUpperBound(0)
+            If Not IT2DLLctl.clsDLLcontrol.MenuTable(i, 1).EndsWith(", GalnoVex") Then Continue For
+            Using frm = dll.getMenuForm(CInt(IT2DLLctl.clsDLLcontrol.MenuTable(i, 0)))
+                Assert.NotNull(frm)
+                Assert.Equal(IT2DLLctl.clsDLLcontrol.MenuTable(i, 1).Split(","c)(0), frm.GetType().FullName)
+            End Using
+            n += 1
+        Next
+        Assert.Equal(15, n)
+    End Sub
+
+    Private Shared Function SalePlanData() As DataSet
+        Dim cols() As String = {"SP_DATA_MAKE_DATE", "SP_SELLER_CD", "SP_SELLER_NAME", "SP_BIND_NO", "SP_SALE_POST", "SP_JAN_CD",
+            "SP_ITEM_CD", "SP_ITEM_STANDRAD", "SP_SALE_PLAN_NO", "SP_SALE_PLAN_NAME", "SP_ROUTE_CD", "SP_ORIGNL_PRICE", "SP_SELL_PRICE",
+            "SP_HANDBILL_FLG", "SP_STORE_COUNT", "SP_SALE_START", "SP_SALE_END", "SP_DELV_START_DATE", "SP_DELV_END_DATE", "SP_UNIT"}
+        Dim t As New DataTable("SALE_PLAN")
+        For Each c In cols
+            t.Columns.Add(c, GetType(String))
+        Next
+        t.Rows.Add("20261201", "1234", "テスト商事", "12", "3", "4901234567894", "55", "規格", "7", "企画", "1",
+                   "123.5", "298", "1", "12", "20261201", "20261231", "20261125", "20261130", "2.5")
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Return ds
+    End Function
+
+    '048 のスケジュールと同じ：引数なしで作り makeCSVfile だけを呼ぶ
+    <Fact>
+    Public Sub SalePlanCsvWritesTwentyFixedWidthColumns()
+        Dim path As String = IO.Path.Combine(dir, "plan.csv")
+        Using frm As New GalnoVex.frmSalePlanList()
+            Assert.True(frm.makeCSVfile(SalePlanData(), path))
+        End Using
+        Dim lines() As String = File.ReadAllLines(path, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Single(lines)
+        Dim f() As String = lines(0).Split(","c)
+        Assert.Equal(20, f.Length)
+        Assert.Equal("20261201", f(0))
+        Assert.Equal(13, f(1).Length)
+        Assert.Equal("4901234567894", f(5))
+        Assert.Equal(10, f(11).Length)
+        Assert.Equal(7, f(19).Length)
+    End Sub
+
+    'ケース以外の出荷：DataSet から 128 バイトの固定長電文
+    <Fact>
+    Public Sub ShipmentRecordsAre128Characters()
+        Dim cols() As String = {"CKOL_STORE_DELV_DATE", "CKOL_BUYER_CD", "CKOL_DELV_JIGYO_CD", "CKOL_SELLER_CD", "CKOL_SHIP_PLACE",
+            "CKOL_SHIP_PLACE_SHORT", "CKOL_SHIP_PACKING_NO", "CKOL_SALE_TYPE", "CKOL_BUYER_JIGYO_CD", "CKOL_ORDER_NO", "CKOD_ORDER_NO",
+            "CKOD_ORDER_LINE_NO", "CKOD_COLOR", "CKOD_ITEM_CD", "CKOD_ITEM_EXP_DATE", "CKOD_ITEM_MAKE_DATE", "CKOD_ITEM_NAME", "CKOD_JAN_CD",
+            "CKOD_QUANT", "CKOD_SELL_PLACE", "CKOD_SHIP_QUANT", "CKOD_SHIP_UNIT_QUANT", "CKOD_SIZE", "CKOD_STOCKOUT_CD", "CKOD_UNIT",
+            "CKOD_UNIT_QUANT", "CKOL_DELV_FORM_CD", "CKOL_LINE_CD", "CKOL_ORDER_DATE", "CKOL_ORDER_TYPE", "CKOL_SHIP_PACKING_QUANT"}
+        Dim t As New DataTable
+        For Each c In cols
+            t.Columns.Add(c, GetType(String))
+        Next
+        For line As Integer = 1 To 2
+            Dim r As DataRow = t.NewRow()
+            For Each c In cols
+                r(c) = "1"
+            Next
+            r("CKOD_ORDER_LINE_NO") = CStr(line)
+            r("CKOD_ITEM_NAME") = "商品"
+            r("CKOL_DELV_FORM_CD") = "2"
+            t.Rows.Add(r)
+        Next
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Dim path As String = IO.Path.Combine(dir, "CKShip.dat")
+        Using frm As New GalnoVex.FrmShipTrans(New IT2ShareInfo.clsShareInfo)
+            Assert.True(frm.OutputDS2FIX_Shipment(ds, path))
+        End Using
+        '出荷(B)・売上(C)・明細行ごとの(D)：改行なしの 128 文字電文
+        Dim data As String = File.ReadAllText(path, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(4 * 128, data.Length)
+        Assert.StartsWith("B01NYUKOYTE", data)
+        Assert.Equal("C01", data.Substring(128, 3))
+        Assert.Equal("D01", data.Substring(256, 3))
+        Assert.Equal("D01", data.Substring(384, 3))
+    End Sub
+
+End Class
