@@ -105,4 +105,98 @@ Public Class GalnoVexTests
         Assert.Equal("D01", data.Substring(384, 3))
     End Sub
 
+    ' 画面が出すメッセージボックスを閉じて記録する（テストが止まらないように）
+    Private Class MsgBoxGuard
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private WithEvents tmr As New Timer With {.Interval = 50}
+        Public Sub New()
+            tmr.Start()
+        End Sub
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.GetType.Name.Contains("MessageBox") Then
+                    Shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+        End Sub
+    End Class
+
+    Private Shared Function RepoDir() As String
+        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "CKORDER.sql"))
+            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Return repo
+    End Function
+
+    ' サンプルチェーン 9999 の受注・出荷定義（app/conf/9999, app/mdb）で一時フォルダに環境を作る
+    Private Function ShipSystem() As IT2ShareInfo.clsShareInfo
+        Dim repo As String = RepoDir()
+        Dim conf As String = Path.Combine(dir, "conf", "9999")
+        Dim mdb As String = Path.Combine(dir, "mdb")
+        Directory.CreateDirectory(conf)
+        Directory.CreateDirectory(mdb)
+        For Each f In New String() {"DISP_FrmOrderShipment.xml", "SQL_SHIP.xml"}
+            File.Copy(Path.Combine(repo, "app", "conf", "9999", f), Path.Combine(conf, f))
+        Next
+        For Each f In New String() {"IT2history.sql", "CKORDER.sql"}
+            File.Copy(Path.Combine(repo, "app", "mdb", f), Path.Combine(mdb, f))
+        Next
+        File.WriteAllText(Path.Combine(conf, "sysconf.xml"), _
+            "<sysconf><DB_CONTROL><DB_KEY>SHIP</DB_KEY><MDB_FILE>CKORDER.mdb</MDB_FILE></DB_CONTROL>" & _
+            "<DB_ENGINE><ENGINE_NAME>SHIP</ENGINE_NAME><SQL_FILE_NAME>SQL_SHIP.xml</SQL_FILE_NAME><DB_KEY>SHIP</DB_KEY></DB_ENGINE>" & _
+            "<DB_DEFAULT_WHERE><TABLE_KEY>CK_ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>CKOL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>CKOL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE></sysconf>")
+        Dim info As New IT2ShareInfo.clsShareInfo()
+        info.CHAIN_CODE = "9999"
+        info.USER_CODE = "U01"
+        info.DIR_CHAIN_XML = conf
+        info.DIR_MDB = mdb
+        info.setHistoryDBOpen()
+        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(conf, "sysconf.xml"))
+        info.DBECTL.setMDBPath(mdb)
+        info.DBECTL.setSQLPath(conf)
+        Assert.True(info.DBECTL.setEngine())
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.True(eng.engineStart())
+        For Each r As String In New String() {"1,'9999','U01','A001','0','2'", "2,'9999','U01','A002','0','1'", "3,'9998','U01','B001','0','2'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_LIST (CKOL_INDEX, CKOL_CHAIN_CD, CKOL_USER_CD, CKOL_ORDER_NO, CKOL_STATUS, CKOL_DELV_FORM_CD) VALUES (" & r & ")"))
+        Next
+        Return info
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    '出荷確定：未確定の一覧からチェックした行だけに確定日を入れる
+    <Fact>
+    Public Sub ShipmentConfirmStampsTickedRows()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(562)
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of RadioButton)(frm, "rdbNoFix").Checked = True
+            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.True(Ctl(Of CheckBox)(frm, "chkColA2").Visible)
+            Assert.False(Ctl(Of CheckBox)(frm, "chkColA3").Visible)      '他チェーンは出ない
+            Ctl(Of CheckBox)(frm, "chkColA1").Checked = True
+            Dim bar As ToolBar = Ctl(Of ToolBar)(frm, "ctlToolBer")
+            Dim click = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("確定しました"), String.Join("|", guard.Shown))
+        End Using
+        Dim ds As New DataSet
+        Assert.True(info.DBECTL.getEngine("SHIP").getDataDataSet(ds, "CK_ORDER_LIST", "SELECT CKOL_INDEX, CKOL_SHIPFIX_DATE FROM CK_ORDER_LIST ORDER BY CKOL_INDEX"))
+        Assert.False(IsDBNull(ds.Tables(0).Rows(0)("CKOL_SHIPFIX_DATE")))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(1)("CKOL_SHIPFIX_DATE")))
+    End Sub
+
 End Class
