@@ -132,7 +132,8 @@ Partial Public Class IT2EXCcmbBox
 		End Get
 		Set(ByVal Value As String)
 			strFormat = Value
-			Me.Text = String.Format(CStr(decValue), strFormat)
+			'数値モードのときだけ表示を書き直す（ValueText と同じ）
+			If intTextMode = NUM_MODE Then Me.Text = String.Format(CStr(decValue), strFormat)
 		End Set
 	End Property
 

@@ -142,7 +142,7 @@ Public Class GalnoVexTests
         Dim mdb As String = Path.Combine(dir, "mdb")
         Directory.CreateDirectory(conf)
         Directory.CreateDirectory(mdb)
-        For Each f In New String() {"DISP_FrmOrderShipment.xml", "SQL_SHIP.xml"}
+        For Each f In New String() {"DISP_FrmOrderShipment.xml", "DISP_FrmShipTrans.xml", "SQL_SHIP.xml", "COMMUNICATION.xml"}
             File.Copy(Path.Combine(repo, "app", "conf", "9999", f), Path.Combine(conf, f))
         Next
         For Each f In New String() {"IT2history.sql", "CKORDER.sql"}
@@ -151,12 +151,15 @@ Public Class GalnoVexTests
         File.WriteAllText(Path.Combine(conf, "sysconf.xml"), _
             "<sysconf><DB_CONTROL><DB_KEY>SHIP</DB_KEY><MDB_FILE>CKORDER.mdb</MDB_FILE></DB_CONTROL>" & _
             "<DB_ENGINE><ENGINE_NAME>SHIP</ENGINE_NAME><SQL_FILE_NAME>SQL_SHIP.xml</SQL_FILE_NAME><DB_KEY>SHIP</DB_KEY></DB_ENGINE>" & _
+            "<DB_ENGINE><ENGINE_NAME>HISTORY</ENGINE_NAME><SQL_FILE_NAME>SQL_SHIP.xml</SQL_FILE_NAME><DB_KEY>SHIP</DB_KEY></DB_ENGINE>" & _
             "<DB_DEFAULT_WHERE><TABLE_KEY>CK_ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>CKOL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>CKOL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE></sysconf>")
         Dim info As New IT2ShareInfo.clsShareInfo()
         info.CHAIN_CODE = "9999"
         info.USER_CODE = "U01"
         info.DIR_CHAIN_XML = conf
         info.DIR_MDB = mdb
+        info.DIR_WK = Path.Combine(dir, "wk") & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(info.DIR_WK)
         info.setHistoryDBOpen()
         info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(conf, "sysconf.xml"))
         info.DBECTL.setMDBPath(mdb)
@@ -197,6 +200,42 @@ Public Class GalnoVexTests
         Assert.True(info.DBECTL.getEngine("SHIP").getDataDataSet(ds, "CK_ORDER_LIST", "SELECT CKOL_INDEX, CKOL_SHIPFIX_DATE FROM CK_ORDER_LIST ORDER BY CKOL_INDEX"))
         Assert.False(IsDBNull(ds.Tables(0).Rows(0)("CKOL_SHIPFIX_DATE")))
         Assert.True(IsDBNull(ds.Tables(0).Rows(1)("CKOL_SHIPFIX_DATE")))
+    End Sub
+
+    '出荷送信：確定済・未送信の明細を 128 文字電文にして FILE 手順で送り、送信履歴と送信日を残す
+    <Fact>
+    Public Sub ShipSendWritesRecordsSendsAndStampsSendDate()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim cx As New DranoVel.clsCommXml(info.DIR_CHAIN_XML, info.USER_CODE)
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("FILE"))
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00', CKOL_STORE_DELV_DATE = '20261203', CKOL_SHIP_PLACE = 'P1' WHERE CKOL_INDEX IN (1, 3)"))
+        For Each r As String In New String() {"1,'A001','01','4901234567894'", "1,'A001','02','4901234567900'", "2,'A002','01','4901234567917'", "3,'B001','01','4901234567924'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_NO, CKOD_ORDER_LINE_NO, CKOD_JAN_CD) VALUES (" & r & ")"))
+        Next
+        Using guard As New MsgBoxGuard, frm As GalnoVex.FrmShipTrans = CType(New IT2DLLctl.clsDLLcontrol(info).getMenuForm(563), GalnoVex.FrmShipTrans)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("1", Ctl(Of Label)(frm, "lblResult").Text)       '確定済・未送信・自チェーンの受注 1 件
+            Assert.True(frm.SendProc(False))
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("送信が完了しました"), String.Join("|", guard.Shown))
+        End Using
+        'B（出荷）、C（売上）、明細 2 行の D（256 文字単位）
+        Dim data As String = File.ReadAllText(info.DIR_WK & "CKShip.dat", System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(4 * 128, data.Length)
+        Assert.Equal(New String() {"B01", "C01", "D01", "D01"}, Enumerable.Range(0, 4).Select(Function(i) data.Substring(i * 128, 3)).ToArray())
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "CK_ORDER_LIST", "SELECT CKOL_INDEX, CKOL_SHIPSEND_DATE FROM CK_ORDER_LIST ORDER BY CKOL_INDEX"))
+        Assert.False(IsDBNull(ds.Tables(0).Rows(0)("CKOL_SHIPSEND_DATE")))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(1)("CKOL_SHIPSEND_DATE")))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(2)("CKOL_SHIPSEND_DATE")))    '他チェーン
+        Dim h As New DataSet
+        CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl).OpenDataSet(h, "H", "SELECT CH_DATA_KIND FROM COMMUNICATION_HISTORY")
+        Assert.Equal(1, h.Tables(0).Select("CH_DATA_KIND = 'CKA'").Length)
     End Sub
 
 End Class
