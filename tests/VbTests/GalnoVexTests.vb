@@ -142,7 +142,7 @@ Public Class GalnoVexTests
         Dim mdb As String = Path.Combine(dir, "mdb")
         Directory.CreateDirectory(conf)
         Directory.CreateDirectory(mdb)
-        For Each f In New String() {"DISP_FrmOrderShipment.xml", "DISP_FrmShipTrans.xml", "SQL_SHIP.xml", "COMMUNICATION.xml"}
+        For Each f In New String() {"DISP_FrmOrderShipList.xml", "DISP_FrmOrderShipment.xml", "DISP_FrmShipTrans.xml", "SQL_SHIP.xml", "COMMUNICATION.xml"}
             File.Copy(Path.Combine(repo, "app", "conf", "9999", f), Path.Combine(conf, f))
         Next
         For Each f In New String() {"IT2history.sql", "CKORDER.sql"}
@@ -236,6 +236,23 @@ Public Class GalnoVexTests
         Dim h As New DataSet
         CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl).OpenDataSet(h, "H", "SELECT CH_DATA_KIND FROM COMMUNICATION_HISTORY")
         Assert.Equal(1, h.Tables(0).Select("CH_DATA_KIND = 'CKA'").Length)
+    End Sub
+
+    '受注一覧：自チェーン・自社の受注を一覧に出し、納品形態名（明細画面の選択に使う）と状態名を表示する
+    <Fact>
+    Public Sub OrderListShowsOwnOrders()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(561)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("A001", Ctl(Of TextBox)(frm, "txtColB1").Text)
+            Assert.Equal("ケース", Ctl(Of TextBox)(frm, "txtColI2").Text)
+            Assert.Equal("未確定", Ctl(Of TextBox)(frm, "txtColL1").Text)
+            Assert.Equal(Color.Red, Ctl(Of TextBox)(frm, "txtColL1").ForeColor)
+            Assert.Equal("明細", Ctl(Of Button)(frm, "btnColA1").Text)
+            Assert.False(Ctl(Of TextBox)(frm, "txtColB3").Visible)        '他チェーンは出ない
+        End Using
     End Sub
 
 End Class
