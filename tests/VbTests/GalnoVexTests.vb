@@ -68,9 +68,9 @@ Public Class GalnoVexTests
         Assert.Equal(7, f(19).Length)
     End Sub
 
-    'ケース以外の出荷：DataSet から 128 バイトの固定長電文
+    'ケース納品（納品形態 1）：明細ごとの E レコード、256 文字に満たない分は空白 1 レコード
     <Fact>
-    Public Sub ShipmentRecordsAre128Characters()
+    Public Sub CaseShipmentRecordsArePaddedTo256()
         Dim cols() As String = {"CKOL_STORE_DELV_DATE", "CKOL_BUYER_CD", "CKOL_DELV_JIGYO_CD", "CKOL_SELLER_CD", "CKOL_SHIP_PLACE",
             "CKOL_SHIP_PLACE_SHORT", "CKOL_SHIP_PACKING_NO", "CKOL_SALE_TYPE", "CKOL_BUYER_JIGYO_CD", "CKOL_ORDER_NO", "CKOD_ORDER_NO",
             "CKOD_ORDER_LINE_NO", "CKOD_COLOR", "CKOD_ITEM_CD", "CKOD_ITEM_EXP_DATE", "CKOD_ITEM_MAKE_DATE", "CKOD_ITEM_NAME", "CKOD_JAN_CD",
@@ -87,7 +87,7 @@ Public Class GalnoVexTests
             Next
             r("CKOD_ORDER_LINE_NO") = CStr(line)
             r("CKOD_ITEM_NAME") = "商品"
-            r("CKOL_DELV_FORM_CD") = "2"
+            r("CKOL_DELV_FORM_CD") = "1"
             t.Rows.Add(r)
         Next
         Dim ds As New DataSet
@@ -96,13 +96,10 @@ Public Class GalnoVexTests
         Using frm As New GalnoVex.FrmShipTrans(New IT2ShareInfo.clsShareInfo)
             Assert.True(frm.OutputDS2FIX_Shipment(ds, path))
         End Using
-        '出荷(B)・売上(C)・明細行ごとの(D)：改行なしの 128 文字電文
         Dim data As String = File.ReadAllText(path, System.Text.Encoding.GetEncoding("Shift_JIS"))
         Assert.Equal(4 * 128, data.Length)
-        Assert.StartsWith("B01NYUKOYTE", data)
-        Assert.Equal("C01", data.Substring(128, 3))
-        Assert.Equal("D01", data.Substring(256, 3))
-        Assert.Equal("D01", data.Substring(384, 3))
+        Assert.Equal(New String() {"B01", "E01", "E01"}, Enumerable.Range(0, 3).Select(Function(i) data.Substring(i * 128, 3)).ToArray())
+        Assert.Equal(New String(" "c, 128), data.Substring(384))
     End Sub
 
     ' 画面が出すメッセージボックスを閉じて記録する（テストが止まらないように）
