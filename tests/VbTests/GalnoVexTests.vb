@@ -1,0 +1,255 @@
+Imports System.IO
+Imports Xunit
+
+' GalnoVex：メニューから開く受注・出荷・受信一覧・売上画面
+Public Class GalnoVexTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "GalnoVexTests_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(dir, True)
+        Catch
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensEveryGalnoVexScreen()
+        Dim info As New IT2ShareInfo.clsShareInfo
+        info.DIR_CHAIN_XML = dir
+        Dim dll As New IT2DLLctl.clsDLLcontrol(info)
+        Dim n As Integer = 0
+        For i As Integer = 0 To IT2DLLctl.clsDLLcontrol.MenuTable.GetUpperBound(0)
+            If Not IT2DLLctl.clsDLLcontrol.MenuTable(i, 1).EndsWith(", GalnoVex") Then Continue For
+            Using frm = dll.getMenuForm(CInt(IT2DLLctl.clsDLLcontrol.MenuTable(i, 0)))
+                Assert.NotNull(frm)
+                Assert.Equal(IT2DLLctl.clsDLLcontrol.MenuTable(i, 1).Split(","c)(0), frm.GetType().FullName)
+            End Using
+            n += 1
+        Next
+        Assert.Equal(15, n)
+    End Sub
+
+    Private Shared Function SalePlanData() As DataSet
+        Dim cols() As String = {"SP_DATA_MAKE_DATE", "SP_SELLER_CD", "SP_SELLER_NAME", "SP_BIND_NO", "SP_SALE_POST", "SP_JAN_CD",
+            "SP_ITEM_CD", "SP_ITEM_STANDRAD", "SP_SALE_PLAN_NO", "SP_SALE_PLAN_NAME", "SP_ROUTE_CD", "SP_ORIGNL_PRICE", "SP_SELL_PRICE",
+            "SP_HANDBILL_FLG", "SP_STORE_COUNT", "SP_SALE_START", "SP_SALE_END", "SP_DELV_START_DATE", "SP_DELV_END_DATE", "SP_UNIT"}
+        Dim t As New DataTable("SALE_PLAN")
+        For Each c In cols
+            t.Columns.Add(c, GetType(String))
+        Next
+        t.Rows.Add("20261201", "1234", "テスト商事", "12", "3", "4901234567894", "55", "規格", "7", "企画", "1",
+                   "123.5", "298", "1", "12", "20261201", "20261231", "20261125", "20261130", "2.5")
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Return ds
+    End Function
+
+    '048 のスケジュールと同じ：引数なしで作り makeCSVfile だけを呼ぶ
+    <Fact>
+    Public Sub SalePlanCsvWritesTwentyFixedWidthColumns()
+        Dim path As String = IO.Path.Combine(dir, "plan.csv")
+        Using frm As New GalnoVex.frmSalePlanList()
+            Assert.True(frm.makeCSVfile(SalePlanData(), path))
+        End Using
+        Dim lines() As String = File.ReadAllLines(path, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Single(lines)
+        Dim f() As String = lines(0).Split(","c)
+        Assert.Equal(20, f.Length)
+        Assert.Equal("20261201", f(0))
+        Assert.Equal(13, f(1).Length)
+        Assert.Equal("4901234567894", f(5))
+        Assert.Equal(10, f(11).Length)
+        Assert.Equal(7, f(19).Length)
+    End Sub
+
+    'ケース納品（納品形態 1）：明細ごとの E レコード、256 文字に満たない分は空白 1 レコード
+    <Fact>
+    Public Sub CaseShipmentRecordsArePaddedTo256()
+        Dim cols() As String = {"CKOL_STORE_DELV_DATE", "CKOL_BUYER_CD", "CKOL_DELV_JIGYO_CD", "CKOL_SELLER_CD", "CKOL_SHIP_PLACE",
+            "CKOL_SHIP_PLACE_SHORT", "CKOL_SHIP_PACKING_NO", "CKOL_SALE_TYPE", "CKOL_BUYER_JIGYO_CD", "CKOL_ORDER_NO", "CKOD_ORDER_NO",
+            "CKOD_ORDER_LINE_NO", "CKOD_COLOR", "CKOD_ITEM_CD", "CKOD_ITEM_EXP_DATE", "CKOD_ITEM_MAKE_DATE", "CKOD_ITEM_NAME", "CKOD_JAN_CD",
+            "CKOD_QUANT", "CKOD_SELL_PLACE", "CKOD_SHIP_QUANT", "CKOD_SHIP_UNIT_QUANT", "CKOD_SIZE", "CKOD_STOCKOUT_CD", "CKOD_UNIT",
+            "CKOD_UNIT_QUANT", "CKOL_DELV_FORM_CD", "CKOL_LINE_CD", "CKOL_ORDER_DATE", "CKOL_ORDER_TYPE", "CKOL_SHIP_PACKING_QUANT"}
+        Dim t As New DataTable
+        For Each c In cols
+            t.Columns.Add(c, GetType(String))
+        Next
+        For line As Integer = 1 To 2
+            Dim r As DataRow = t.NewRow()
+            For Each c In cols
+                r(c) = "1"
+            Next
+            r("CKOD_ORDER_LINE_NO") = CStr(line)
+            r("CKOD_ITEM_NAME") = "商品"
+            r("CKOL_DELV_FORM_CD") = "1"
+            t.Rows.Add(r)
+        Next
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Dim path As String = IO.Path.Combine(dir, "CKShip.dat")
+        Using frm As New GalnoVex.FrmShipTrans(New IT2ShareInfo.clsShareInfo)
+            Assert.True(frm.OutputDS2FIX_Shipment(ds, path))
+        End Using
+        Dim data As String = File.ReadAllText(path, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(4 * 128, data.Length)
+        Assert.Equal(New String() {"B01", "E01", "E01"}, Enumerable.Range(0, 3).Select(Function(i) data.Substring(i * 128, 3)).ToArray())
+        Assert.Equal(New String(" "c, 128), data.Substring(384))
+    End Sub
+
+    ' 画面が出すメッセージボックスを閉じて記録する（テストが止まらないように）
+    Private Class MsgBoxGuard
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private WithEvents tmr As New Timer With {.Interval = 50}
+        Public Sub New()
+            tmr.Start()
+        End Sub
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.GetType.Name.Contains("MessageBox") Then
+                    Shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+        End Sub
+    End Class
+
+    Private Shared Function RepoDir() As String
+        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "CKORDER.sql"))
+            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Return repo
+    End Function
+
+    ' サンプルチェーン 9999 の受注・出荷定義（app/conf/9999, app/mdb）で一時フォルダに環境を作る
+    Private Function ShipSystem() As IT2ShareInfo.clsShareInfo
+        Dim repo As String = RepoDir()
+        Dim conf As String = Path.Combine(dir, "conf", "9999")
+        Dim mdb As String = Path.Combine(dir, "mdb")
+        Directory.CreateDirectory(conf)
+        Directory.CreateDirectory(mdb)
+        For Each f In New String() {"DISP_FrmOrderShipList.xml", "DISP_FrmOrderShipment.xml", "DISP_FrmShipTrans.xml", "SQL_SHIP.xml", "COMMUNICATION.xml"}
+            File.Copy(Path.Combine(repo, "app", "conf", "9999", f), Path.Combine(conf, f))
+        Next
+        For Each f In New String() {"IT2history.sql", "CKORDER.sql"}
+            File.Copy(Path.Combine(repo, "app", "mdb", f), Path.Combine(mdb, f))
+        Next
+        File.WriteAllText(Path.Combine(conf, "sysconf.xml"), _
+            "<sysconf><DB_CONTROL><DB_KEY>SHIP</DB_KEY><MDB_FILE>CKORDER.mdb</MDB_FILE></DB_CONTROL>" & _
+            "<DB_ENGINE><ENGINE_NAME>SHIP</ENGINE_NAME><SQL_FILE_NAME>SQL_SHIP.xml</SQL_FILE_NAME><DB_KEY>SHIP</DB_KEY></DB_ENGINE>" & _
+            "<DB_ENGINE><ENGINE_NAME>HISTORY</ENGINE_NAME><SQL_FILE_NAME>SQL_SHIP.xml</SQL_FILE_NAME><DB_KEY>SHIP</DB_KEY></DB_ENGINE>" & _
+            "<DB_DEFAULT_WHERE><TABLE_KEY>CK_ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>CKOL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>CKOL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE></sysconf>")
+        Dim info As New IT2ShareInfo.clsShareInfo()
+        info.CHAIN_CODE = "9999"
+        info.USER_CODE = "U01"
+        info.DIR_CHAIN_XML = conf
+        info.DIR_MDB = mdb
+        info.DIR_WK = Path.Combine(dir, "wk") & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(info.DIR_WK)
+        info.setHistoryDBOpen()
+        info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(conf, "sysconf.xml"))
+        info.DBECTL.setMDBPath(mdb)
+        info.DBECTL.setSQLPath(conf)
+        Assert.True(info.DBECTL.setEngine())
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.True(eng.engineStart())
+        For Each r As String In New String() {"1,'9999','U01','A001','0','2'", "2,'9999','U01','A002','0','1'", "3,'9998','U01','B001','0','2'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_LIST (CKOL_INDEX, CKOL_CHAIN_CD, CKOL_USER_CD, CKOL_ORDER_NO, CKOL_STATUS, CKOL_DELV_FORM_CD) VALUES (" & r & ")"))
+        Next
+        Return info
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    '出荷確定：未確定の一覧からチェックした行だけに確定日を入れる
+    <Fact>
+    Public Sub ShipmentConfirmStampsTickedRows()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(562)
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of RadioButton)(frm, "rdbNoFix").Checked = True
+            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.True(Ctl(Of CheckBox)(frm, "chkColA2").Visible)
+            Assert.False(Ctl(Of CheckBox)(frm, "chkColA3").Visible)      '他チェーンは出ない
+            Ctl(Of CheckBox)(frm, "chkColA1").Checked = True
+            Dim bar As ToolBar = Ctl(Of ToolBar)(frm, "ctlToolBer")
+            Dim click = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("確定しました"), String.Join("|", guard.Shown))
+        End Using
+        Dim ds As New DataSet
+        Assert.True(info.DBECTL.getEngine("SHIP").getDataDataSet(ds, "CK_ORDER_LIST", "SELECT CKOL_INDEX, CKOL_SHIPFIX_DATE FROM CK_ORDER_LIST ORDER BY CKOL_INDEX"))
+        Assert.False(IsDBNull(ds.Tables(0).Rows(0)("CKOL_SHIPFIX_DATE")))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(1)("CKOL_SHIPFIX_DATE")))
+    End Sub
+
+    '出荷送信：確定済・未送信の明細を 128 文字電文にして FILE 手順で送り、送信履歴と送信日を残す
+    <Fact>
+    Public Sub ShipSendWritesRecordsSendsAndStampsSendDate()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim cx As New DranoVel.clsCommXml(info.DIR_CHAIN_XML, info.USER_CODE)
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("FILE"))
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00', CKOL_STORE_DELV_DATE = '20261203', CKOL_SHIP_PLACE = 'P1' WHERE CKOL_INDEX IN (1, 3)"))
+        For Each r As String In New String() {"1,'A001','01','4901234567894'", "1,'A001','02','4901234567900'", "2,'A002','01','4901234567917'", "3,'B001','01','4901234567924'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_NO, CKOD_ORDER_LINE_NO, CKOD_JAN_CD) VALUES (" & r & ")"))
+        Next
+        Using guard As New MsgBoxGuard, frm As GalnoVex.FrmShipTrans = CType(New IT2DLLctl.clsDLLcontrol(info).getMenuForm(563), GalnoVex.FrmShipTrans)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("1", Ctl(Of Label)(frm, "lblResult").Text)       '確定済・未送信・自チェーンの受注 1 件
+            Assert.True(frm.SendProc(False))
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("送信が完了しました"), String.Join("|", guard.Shown))
+        End Using
+        'B（出荷）、C（売上）、明細 2 行の D（256 文字単位）
+        Dim data As String = File.ReadAllText(info.DIR_WK & "CKShip.dat", System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(4 * 128, data.Length)
+        Assert.Equal(New String() {"B01", "C01", "D01", "D01"}, Enumerable.Range(0, 4).Select(Function(i) data.Substring(i * 128, 3)).ToArray())
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "CK_ORDER_LIST", "SELECT CKOL_INDEX, CKOL_SHIPSEND_DATE FROM CK_ORDER_LIST ORDER BY CKOL_INDEX"))
+        Assert.False(IsDBNull(ds.Tables(0).Rows(0)("CKOL_SHIPSEND_DATE")))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(1)("CKOL_SHIPSEND_DATE")))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(2)("CKOL_SHIPSEND_DATE")))    '他チェーン
+        Dim h As New DataSet
+        CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl).OpenDataSet(h, "H", "SELECT CH_DATA_KIND FROM COMMUNICATION_HISTORY")
+        Assert.Equal(1, h.Tables(0).Select("CH_DATA_KIND = 'CKA'").Length)
+    End Sub
+
+    '受注一覧：自チェーン・自社の受注を一覧に出し、納品形態名（明細画面の選択に使う）と状態名を表示する
+    <Fact>
+    Public Sub OrderListShowsOwnOrders()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(561)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("A001", Ctl(Of TextBox)(frm, "txtColB1").Text)
+            Assert.Equal("ケース", Ctl(Of TextBox)(frm, "txtColI2").Text)
+            Assert.Equal("未確定", Ctl(Of TextBox)(frm, "txtColL1").Text)
+            Assert.Equal(Color.Red, Ctl(Of TextBox)(frm, "txtColL1").ForeColor)
+            Assert.Equal("明細", Ctl(Of Button)(frm, "btnColA1").Text)
+            Assert.False(Ctl(Of TextBox)(frm, "txtColB3").Visible)        '他チェーンは出ない
+        End Using
+    End Sub
+
+End Class
