@@ -1,0 +1,14 @@
+// Index.resx の厳密な型のリソースクラス（初版に無かったため呼び出し側から書き起こし）。
+namespace Privano.Neo.Schedule.Da.Resources {
+    public class Index {
+        private static global::System.Resources.ResourceManager resourceMan;
+        public static global::System.Resources.ResourceManager ResourceManager {
+            get {
+                if (resourceMan == null) resourceMan = new global::System.Resources.ResourceManager("Privano.Neo.Schedule.Da.Resources.Index", typeof(Index).Assembly);
+                return resourceMan;
+            }
+        }
+        public static global::System.Globalization.CultureInfo Culture { get; set; }
+        public static string SettingXsdPath { get { return ResourceManager.GetString("SettingXsdPath", Culture); } }
+    }
+}
