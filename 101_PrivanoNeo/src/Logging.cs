@@ -356,7 +356,9 @@ namespace Privano.Neo
             /// <summary>
             /// 中止を表します。
             /// </summary>
-            Cancel
+            Cancel,
+            // 102 が使う名前（同じ状態を指す）
+            Normal = Success, Error = Failure
         }
 
         /// <summary>
@@ -373,7 +375,9 @@ namespace Privano.Neo
             UserAP,
             Transform,
             Schedule,
-            FileMonitor
+            FileMonitor,
+            // 102 のスケジュール実行終了
+            CloseTrans = Schedule
         }
 
         /// <summary>
@@ -431,7 +435,9 @@ namespace Privano.Neo
             command,
             fm,
             gui,
-            sch
+            sch,
+            // 102 のスケジュール起動
+            PrivateLog = sch
         }
 
         /// <summary>

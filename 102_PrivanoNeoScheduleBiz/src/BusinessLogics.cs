@@ -451,7 +451,7 @@ namespace Privano.Neo.Schedule.Biz {
         protected bool SetDisplayInformation(DataSet dsSource) {
             bool returnValue = false;
             try {
-                NextList nextList = new NextList();
+                Privano.Neo.Schedule.Da.NextList nextList = new Privano.Neo.Schedule.Da.NextList();
 
                 //表示用テーブルが無ければ生成して追加する
                 if (dsSource.Tables.Contains(nextList.TableNameDisplay) == false) {

@@ -2,7 +2,6 @@ using System;
 using System.Data;
 
 using Privano.Neo.Base.BusinessLogics;
-using Privano.Neo.Base.Common.Logging;
 
 namespace Privano.Neo.Schedule.Biz
 {

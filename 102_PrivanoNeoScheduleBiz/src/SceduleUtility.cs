@@ -6,7 +6,6 @@ using System.IO;
 using System.Text.RegularExpressions;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Schedule.Da;
-using NeoBase.Common;
 
 namespace Privano.Neo.Schedule.Biz
 {

@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using NeoBase.Common;
 using Privano.Neo.Schedule.Da;
 
 namespace Privano.Neo.Schedule.Biz
@@ -453,7 +452,7 @@ namespace Privano.Neo.Schedule.Biz
         /// </summary>
         public DataSet InitialScheduleList()
         {
-            NextList nextList = new NextList();
+            Privano.Neo.Schedule.Da.NextList nextList = new Privano.Neo.Schedule.Da.NextList();
             DataSet _dsx = nextList.CreateNextList();
             return _dsx;
         }

@@ -1,4 +1,3 @@
-using Privano.Neo.Sud.Best.Client;
 using System;
 using System.Collections;
 using System.Data;
