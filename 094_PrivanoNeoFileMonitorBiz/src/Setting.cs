@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.Base.BusinessLogics.Entities;
-using Privano.Neo.Base.Utilities;
 using Privano.Neo.FileMonitor.Biz.Entities;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.FileMonitor.Biz.Resources;
@@ -1690,7 +1689,7 @@ namespace Privano.Neo.FileMonitor.Biz
         {
             // DataSet.Copy copies both structure and rows, so edits to the copy leave the source
             // untouched.
-            return new SettingEntities(entity.GetSource().Copy());
+            return new SettingEntities(((DataSet)entity.GetSource()).Copy());
         }
 
         /// <summary>

@@ -5,6 +5,7 @@ using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Text.RegularExpressions;
+using Privano.Neo.Afp.DataAccess;
 
 namespace Privano.Neo.FileMonitor.Biz
 {
