@@ -54,6 +54,25 @@ namespace CsTests
                 "Daily past period end 9999/12/31 23:59",
             }, r);
         }
+
+        [Fact]
+        public void Setting_AddWithChecks_Edit_Delete()
+        {
+            string[] r = Run(j => j.AddEditDelete());
+            Assert.Equal("10204114", r[0]);                  // prohibited character in the schedule name
+            Assert.Equal("saved|S1|S1", r[1]);                // Setting.xml and NextSchedule.xml hold the new schedule
+            Assert.Equal("S1|1||True", r[2]);                 // edit opens the saved row and saves it back
+            Assert.Equal("True|0", r[3]);                     // deleted from Setting.xml
+        }
+
+        [Fact]
+        public void DueSchedule_StartsNeoAfpWithItsOptions()
+        {
+            string r = Run(j => j.RunDueSchedule());
+            Assert.Contains("-User U1 -File BOX -Mode start", r);   // the BOX schedule: user, file and its error setting
+            Assert.Contains("-RelationId", r);
+            Assert.Contains("-ExclusiveControl wait -Clean off", r);
+        }
     }
 
     public class ScheduleJobs : MarshalByRefObject
@@ -73,6 +92,67 @@ namespace CsTests
             var calc = new GetScheduleDateTime();
             calc.SettingDataLoad(row);
             return calc.SetNextDay(calc.PrevScheduleDateTime).ToString("yyyy/MM/dd HH:mm");
+        }
+
+        private static string root { get { return Common.GetNeoRoot(); } }
+
+        private static SettingEntities newBoxSchedule(Setting setting, string name)
+        {
+            // the tray program (089) keeps the scheduler's state here; the next-run list is written while it is on
+            File.WriteAllText(Path.Combine(root, "NeoAutoOperation.exe.config"),
+                "<configuration><appSettings><add key=\"IsActiveScheduler\" value=\"true\"/></appSettings></configuration>");
+            Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
+            File.WriteAllText(Path.Combine(root, "Settings", "JX", "U1.xml"), "<x/>");
+            var e = (SettingEntities)setting.New("JX", "U1", "BOX", string.Empty);
+            e.Schedule = name;
+            e.PeriodEnd = DateTime.Parse("9000-12-31T00:00:00");   // the screen's "no end"
+            e.ErrorSettings = e.ErrorSettingsStart;                  // the screen's default radio button
+            e.ExecutionTime.Rows.Add("09:00", "09:00");
+            return e;
+        }
+
+        private static string codes(ErrorList list) { return string.Join(",", list.Cast<ErrorInfo>().Select(x => x.ErrorCode)); }
+
+        private static string names(string file, string table)
+        {
+            var ds = new DataSet();
+            ds.ReadXml(Path.Combine(root, file));
+            return ds.Tables.Contains(table) ? string.Join(",", ds.Tables[table].Rows.Cast<DataRow>().Select(x => x["Schedule"].ToString())) : string.Empty;
+        }
+
+        public string[] AddEditDelete()
+        {
+            var r = new string[4];
+            var setting = new Setting();
+            var e = newBoxSchedule(setting, "S/1");
+            r[0] = codes(setting.Save(e));
+            e.Schedule = "S1";
+            string err = codes(setting.Save(e));
+            r[1] = (err.Length == 0 ? "saved" : err) + "|" + names(@"Settings/Schedule/Setting.xml", "Setting") + "|" + names("NextSchedule.xml", "Setting");
+            var editing = new Setting();
+            var edit = (SettingEntities)editing.Edit("JX", "U1", "BOX", string.Empty, "S1");
+            edit.Comment = "edited";   // the screen reads every bound property (ExecutionTime too) before saving
+            r[2] = edit.Schedule + "|" + edit.ExecutionTime.Rows.Count + "|" + codes(editing.Save(edit)) + "|" + File.ReadAllText(Path.Combine(root, "Settings", "Schedule", "Setting.xml")).Contains("<Comment>edited</Comment>");
+            r[3] = new Watch().DeleteSetting("JX", "U1", "BOX", string.Empty, "S1") + "|" + names(@"Settings/Schedule/Setting.xml", "Setting").Length;
+            return r;
+        }
+
+        public string RunDueSchedule()
+        {
+            var setting = new Setting();
+            string err = codes(setting.Save(newBoxSchedule(setting, "S1")));
+            if (err.Length > 0) return err;
+            // NeoAfp.exe (083) in its place: a script that writes its command line.
+            string args = Path.Combine(root, "args.txt");
+            File.WriteAllText(Path.Combine(root, "NeoAfp.exe"), "#!/bin/sh\necho \"$@\" > '" + args + "'\n");
+            System.Diagnostics.Process.Start("chmod", "+x '" + Path.Combine(root, "NeoAfp.exe") + "'").WaitForExit();
+            var da = new Privano.Neo.Schedule.Da.NextList();
+            DataSet next = da.CreateNextList();
+            da.Read(next);
+            next.Tables["Setting"].Rows[0]["ScheduleDateTime"] = DateTime.Now.AddMinutes(-1);
+            da.Write(next);
+            new Watch().Execute();
+            return File.Exists(args) ? File.ReadAllText(args) : "not started";
         }
 
         public string[] NextRuns()
