@@ -14,7 +14,9 @@ namespace CsTests
     [Collection("Afp processes")] // NeoAfp.exe is started as a child process: one test at a time
     public class PrivanoNeoScheduleBizTests
     {
-        internal static T Run<T>(Func<ScheduleJobs, T> job)
+        internal static T Run<T>(Func<ScheduleJobs, T> job) { return Run<ScheduleJobs, T>(job); }
+
+        internal static T Run<J, T>(Func<J, T> job) where J : MarshalByRefObject
         {
             string root = Path.Combine(Path.GetTempPath(), "sch-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(root);
@@ -29,7 +31,7 @@ namespace CsTests
             AppDomain domain = AppDomain.CreateDomain("sch", null, new AppDomainSetup { ApplicationBase = root });
             try
             {
-                var jobs = (ScheduleJobs)domain.CreateInstanceAndUnwrap(typeof(ScheduleJobs).Assembly.FullName, typeof(ScheduleJobs).FullName);
+                var jobs = (J)domain.CreateInstanceAndUnwrap(typeof(J).Assembly.FullName, typeof(J).FullName);
                 return job(jobs);
             }
             finally
