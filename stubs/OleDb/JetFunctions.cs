@@ -143,12 +143,6 @@ internal static class JetFunctions
         }
     }
 
-    [SqliteFunction(Name = "NOW", Arguments = 0, FuncType = FunctionType.Scalar)]
-    private class Now : SqliteFunction
-    {
-        public override object Invoke(object[] a) { return DateTime.Now.ToString(JetTypes.DateFormat, CultureInfo.InvariantCulture); }
-    }
-
     [SqliteFunction(Name = "FIX", Arguments = 1, FuncType = FunctionType.Scalar)]
     private class Fix : SqliteFunction
     {

@@ -184,9 +184,17 @@ internal static class JetSql
             // Function names that are keywords of SQLite.
             if ((Is(nodes[i], "IsNull") || Is(nodes[i], "Right")) && NextSolid(nodes, i)?.Kind == 'g')
                 nodes[i].Text = "JET_" + nodes[i].Text.ToUpperInvariant();
-            // Now without parentheses, as VBA allows.
-            if (Is(nodes[i], "Now") && NextSolid(nodes, i)?.Kind != 'g' && (i == 0 || nodes[i - 1].Text != "."))
-                nodes[i].Text = "NOW()";
+            // Now, with or without parentheses (VBA allows both), as SQLite's own local time in the stand-in's date form:
+            // a zero-argument SqliteFunction can't be called under Mono (its callback fails on an empty argument list).
+            if (Is(nodes[i], "Now") && (i == 0 || nodes[i - 1].Text != "."))
+            {
+                var next = NextSolid(nodes, i);
+                if (next == null || next.Kind != 'g' || next.Children.TrueForAll(c => c.Kind == 'w'))
+                {
+                    if (next != null && next.Kind == 'g') { next.Kind = 'w'; next.Text = ""; }
+                    nodes[i].Text = "strftime('%Y/%m/%d %H:%M:%S','now','localtime')";
+                }
+            }
         }
         int at = 0, runStart = 0;
         while (at <= nodes.Count)
