@@ -1,5 +1,5 @@
 // Part of the Jet OLE DB stand-in: the Jet / VBA functions that the project's SQL calls and SQLite
-// lacks, registered as SQLite functions (Format, Mid, Right, CStr, CDate, Fix, Int, Round, Sgn, Switch, Now,
+// lacks, registered as SQLite functions (Format, Mid, Right, CStr, CDate, Fix, Int, Round, Sgn, Switch,
 // IsNull, JETDATE for the date columns, and the "+" / "&" of Jet as JETADD / JETCAT).
 using System;
 using System.Globalization;
