@@ -23,6 +23,9 @@ Public Class IT2DLLctlTests
     Public Sub NumberWithoutItsPartGivesNoScreen()
         '表に無い番号
         Assert.Null(NewDll(7).getMenuForm(999))
+        'V7 だけの画面（PSTN 通信ファイル設定・送信データ）は V7 以外のチェーンには無い
+        Assert.Null(NewDll(5).getMenuType(15))
+        Assert.Equal(GetType(DALDETOR.FrmV7PSTNSendData), NewDll(7).getMenuType(15))
     End Sub
 
 End Class
