@@ -140,7 +140,7 @@ namespace Privano.Neo.Afp.Biz
                 // Exception with message 10202150. The original exception is kept only as text,
                 // not as InnerException.
                 throw new Exception(string.Format(
-                    "{0}{1}{2}", this.getMessage("10202150"), Environment.NewLine, getVariableMessage("10202150", name, ex.Message)));
+                    "{0}{1}{2}", getMessage("10202150"), Environment.NewLine, getVariableMessage("10202150", name, ex.Message)));
             }
         }
 
@@ -186,7 +186,7 @@ namespace Privano.Neo.Afp.Biz
             {
                 // Unlike Edit, this builds the 10202150 text with the name and cause in one call,
                 // without the header line and newline.
-                throw new Exception(this.getMessage("10202150", name, ex.Message));
+                throw new Exception(getMessage("10202150", name, ex.Message));
             }
         }
 
@@ -511,7 +511,7 @@ namespace Privano.Neo.Afp.Biz
             {
                 ApplicationFlow instance = (ApplicationFlow)entity.GetSource();
                 el.Add(new ErrorInfoEx("License", string.Format(
-                    "{0}{1}{2}", this.getMessage("10202157"), Environment.NewLine, getVariableMessage("10202157", instance.Name, licenseViolationException.Message))));
+                    "{0}{1}{2}", getMessage("10202157"), Environment.NewLine, getVariableMessage("10202157", instance.Name, licenseViolationException.Message))));
 
                 BusinessLogic.putError("10202157", instance.Name, licenseViolationException.Message);
             }
@@ -519,7 +519,7 @@ namespace Privano.Neo.Afp.Biz
             {
                 ApplicationFlow instance = (ApplicationFlow)entity.GetSource();
                 el.Add(new ErrorInfoEx("IO", string.Format(
-                    "{0}{1}{2}", this.getMessage("10202157"), Environment.NewLine, getVariableMessage("10202157", instance.Name, ioException.Message))));
+                    "{0}{1}{2}", getMessage("10202157"), Environment.NewLine, getVariableMessage("10202157", instance.Name, ioException.Message))));
 
                 BusinessLogic.putError("10202157", instance.Name, ioException.Message);
             }
@@ -527,7 +527,7 @@ namespace Privano.Neo.Afp.Biz
             {
                 ApplicationFlow instance = (ApplicationFlow)entity.GetSource();
                 el.Add(new ErrorInfoEx("Exception", string.Format(
-                    "{0}{1}{2}", this.getMessage("10202157"), Environment.NewLine, getVariableMessage("10202157", instance.Name, ex.Message))));
+                    "{0}{1}{2}", getMessage("10202157"), Environment.NewLine, getVariableMessage("10202157", instance.Name, ex.Message))));
 
                 BusinessLogic.putError("10202157", instance.Name, ex.Message);
             }
@@ -1052,7 +1052,7 @@ namespace Privano.Neo.Afp.Biz
             }
             catch (Exception ex)
             {
-                throw new Exception(this.getMessage("10202150", user, ex.Message));
+                throw new Exception(getMessage("10202150", user, ex.Message));
             }
 
             return result;
