@@ -70,12 +70,33 @@ namespace Privano.Neo.Afp {
         Logging.Debug( "Challenge to wait one." );
         // A timeout of zero polls instead of blocking. On failure the handle is closed and the
         // poll repeats every two seconds until it succeeds or DiscontinueWatching is called.
-        if ( mutex.WaitOne( MUTEX_WAIT_INTERVAL, false ) ) break;
+        if ( mutex.WaitOne( MUTEX_WAIT_INTERVAL, false ) ) {
+          if ( lockAcrossProcesses() ) break;
+          mutex.ReleaseMutex();
+        }
         Logging.Debug( "Fail to wait one." );
 
         mutex.Close();
         mutex = null;
         Thread.Sleep( MUTEX_WATCH_INTERVAL );
+      }
+    }
+
+    // Mono の名前付きミューテックスはプロセスの中だけで効くため、Mono ではプロセス間の排他を
+    // 一時フォルダのロックファイル（<名前>.lock の先頭 1 バイトのロック）で取ります。プロセスが終わればロックは解けます。
+    protected FileStream mutexFile;
+    private bool lockAcrossProcesses() {
+      if ( Type.GetType( "Mono.Runtime" ) == null || mutexFile != null ) return true;
+      FileStream f = null;
+      try {
+        f = new FileStream( Path.Combine( Path.GetTempPath(), gm + ".lock" ), FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite );
+        f.Lock( 0, 1 );
+        mutexFile = f;
+        return true;
+      } catch ( IOException e ) {
+        Logging.DebugException( e );
+        if ( f != null ) f.Close();
+        return false;
       }
     }
 
@@ -87,6 +108,10 @@ namespace Privano.Neo.Afp {
       mutex.ReleaseMutex();
       mutex.Close();
       mutex = null;
+      if ( mutexFile != null ) {
+        mutexFile.Close();
+        mutexFile = null;
+      }
       Logging.Debug( "Released mutex." );
     }
 

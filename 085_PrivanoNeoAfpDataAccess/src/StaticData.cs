@@ -32,7 +32,7 @@ namespace Privano.Neo.Afp.DataAccess
         static StaticData()
         {
             Log = new Log();
-            SetDefaultValues();
+            clear();
         }
 
         #region コマンドラインの値
@@ -91,8 +91,18 @@ namespace Privano.Neo.Afp.DataAccess
         public static string RelationID { get { return Log.RelationID; } }
         #endregion
 
-        /// <summary>値を実行前の既定にします。</summary>
+        /// <summary>
+        /// 083 Processor が起動引数とフローの検査の後に呼びます：指定の無かった起動元・モードを既定値（Command / Start）にします。
+        /// 指定された値と検査で決まったフローはそのまま残します。
+        /// </summary>
         public static void SetDefaultValues()
+        {
+            if (string.IsNullOrEmpty(Starter)) Starter = "Command";
+            if (string.IsNullOrEmpty(Mode)) Mode = "Start";
+        }
+
+        /// <summary>値を実行前の既定にします。</summary>
+        private static void clear()
         {
             ApplicationFlowName = User = File = Protocol = SendOrReceive = ReceiveType = Mode = string.Empty;
             InFile = OutFile = InfoFile = Starter = ExclusiveControl = Valid = MessageId = RelationId = string.Empty;

@@ -90,8 +90,8 @@ namespace Privano.Neo.Afp.UI
 
         public void ShowConsole()
         {
-            System.Console.WriteLine(lblState1);
-            System.Console.WriteLine(lblState2);
+            System.Console.WriteLine(lblState1.Text);
+            System.Console.WriteLine(lblState2.Text);
         }
     }
 }
