@@ -3,7 +3,6 @@ using System.Data;
 using System.Windows.Forms;
 using System.Diagnostics;
 
-using Privano.Neo.License.DBCommon;
 
 namespace Privano.Neo.AutoOperation
 {
@@ -58,7 +57,8 @@ namespace Privano.Neo.AutoOperation
 
                     // A zero wait does not block. False means another instance holds the mutex, so
                     // this copy logs 30001206 and ends without showing anything.
-                    if (!mutex.WaitOne(0, false))
+                    // Mono の名前付きミューテックスはプロセスを越えないため、設置フォルダのロックファイルでも確かめる
+                    if (!mutex.WaitOne(0, false) || !Utility.LockInstance())
                     {
                         int sessionid = Process.GetCurrentProcess().SessionId;
                         Utility.PutError("30001206", new string[] { Environment.UserName, sessionid.ToString() });

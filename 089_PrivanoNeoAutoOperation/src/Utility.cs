@@ -1,7 +1,6 @@
 using System;
 using System.Windows.Forms;
 
-using Privano.Neo.License.DBCommon;
 
 namespace Privano.Neo.AutoOperation
 {
@@ -42,6 +41,33 @@ namespace Privano.Neo.AutoOperation
         /// 常駐終了状態
         /// </summary>
         public static EndStatusCode EndStatus = EndStatusCode.None;
+        #endregion
+
+        #region 多重起動の確認
+        /// <summary>
+        /// 占有中のロックファイル（プロセスの終了で解放）
+        /// </summary>
+        private static System.IO.FileStream instanceLock;
+
+        /// <summary>
+        /// 設置フォルダの NeoAutoOperation.lock を占有する（他のプロセスが占有中なら false）
+        /// </summary>
+        public static bool LockInstance()
+        {
+            try
+            {
+                instanceLock = new System.IO.FileStream(System.IO.Path.Combine(Common.GetNeoRoot(), "NeoAutoOperation.lock"),
+                    System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.ReadWrite, System.IO.FileShare.ReadWrite);
+                instanceLock.Lock(0, 1);
+                return true;
+            }
+            catch (System.IO.IOException)
+            {
+                if (instanceLock != null) instanceLock.Dispose();
+                instanceLock = null;
+                return false;
+            }
+        }
         #endregion
 
         #region Utilityの呼出し

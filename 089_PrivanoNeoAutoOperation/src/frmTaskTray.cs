@@ -10,7 +10,6 @@ using System.Configuration;
 using System.Xml;
 using System.Xml.Xsl;
 
-using Privano.Neo.License.DBCommon;
 using Privano.Neo.Schedule.Biz;
 using Privano.Neo.FileMonitor.Biz;
 using Privano.Neo.Schedule.UI;

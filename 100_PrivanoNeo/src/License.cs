@@ -37,6 +37,16 @@ namespace Privano.Neo
 			TermOver = 2,
 			NA = -1
 		}
+		// 089（常駐）が使う名前：機能別チェックの機能と、GetLicenseInformation の戻り値（LicenseCode）の読み方
+		public enum FunctionType { NeoSchedule = FunctionMode.Base }
+		public enum LicenseStatus
+		{
+			NORMAL = LicenseCode.Success, TERMINAL = LicenseCode.WarningNormal,       // 稼働可（恒久／期間契約）
+			EXPIRED = LicenseCode.Over, NOT_EXPIRED = LicenseCode.NomalError,         // 期限切れ（恒久／期間契約）
+			DIFFERENT_MACHINE = LicenseCode.MissMatch,                                // 稼働OSの不適合
+			TERMINATED = LicenseCode.LicenseError,                                    // 機能のライセンスなし
+			NONE_REGIST = LicenseCode.InvalidLicenseKeyForPrivanoSrv                  // 有効なキーの登録なし
+		}
 
 		//---------------------------------------------------------
 		// Court  string   提供形態   Serial[1]  "C" or "S"
@@ -522,6 +532,12 @@ namespace Privano.Neo
 				PutOperation(Logging.OperationStatusType.Failed, "10201901", new string[] { ex.Message });
 			}
 			return ret;
+		}
+
+		/// <summary>機能（FunctionType）で GetLicenseInformation を呼びます。</summary>
+		public int GetLicenseInformation(FunctionType function, out int iLimitDate)
+		{
+			return GetLicenseInformation((int)function, out iLimitDate);
 		}
 
 		/// <summary>

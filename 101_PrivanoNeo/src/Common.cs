@@ -556,6 +556,23 @@ namespace Privano.Neo
             return true;
         }
 
+        /// <summary>更新インストール（097 Element Insert）：System.settings に無い設定要素を既定値で加えます（ある値は変えません）。</summary>
+        public void ElementInsert()
+        {
+            string[,] defaults = {
+                { "NeoName", "NEO" }, { "Version", "" }, { "SerialNo", "" }, { "LicenseKey", "" }, { "InstallDate", "" },
+                { "LicenseRenewalDate", "" }, { "IsStartUpScheduler", "False" }, { "IsStartUpFileMonitor", "False" },
+                { "OutputOperationLogFolder", @"Log\Operation" }, { "OutputExecuteLogFolder", @"Log\Execute" },
+                { "OutputOperationLogLevel", "Info" }, { "LogStoragePeriod", "30" } };
+            GetSystemSettingsDocument();
+            Dictionary<string, string> missing = new Dictionary<string, string>();
+            for (int i = 0; i < defaults.GetLength(0); i++)
+            {
+                if (!settingElements().Any(x => (string)x.Attribute("name") == defaults[i, 0])) missing.Add(defaults[i, 0], defaults[i, 1]);
+            }
+            if (missing.Count > 0 && !SetSetting(missing)) throw new IOException(SystemSettingPath);
+        }
+
         /// <summary>ネットワークトレース（System.Net）を構成ファイルに書く／外します。</summary>
         public void SetConfig(bool traceSwitch, string traceFilePath, string configFileName)
         {
