@@ -15,7 +15,7 @@ Partial Public Class ClsITA013
     Public p_intCMHNO As Integer
     Public p_blnContainsData As Boolean
     Public p_blnContainError As Boolean
-    Dim dsTemp As DataSet
+    Friend dsTemp As DataSet
     Dim strReceive As String
     Private Const c_STRFUNCCONF As String = "ITA01"
     Private ITZ99Z As ClsITZ99Z

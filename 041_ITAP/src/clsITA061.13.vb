@@ -398,7 +398,7 @@ Partial Public Class ClsITA061
 
     End Function
 
-    Private Function LPstrGetCheckDigit_peldenix(ByVal val As String) As String
+    Private Function LPstrGetCheckDigit_samit(ByVal val As String) As String
 
         Dim K As Integer
         Dim strK As String
