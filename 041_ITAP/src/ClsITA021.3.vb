@@ -19,7 +19,8 @@ Partial Public Class ClsITA021
         Me.cboNouhin = New System.Windows.Forms.ComboBox
         Me.lblNouhin = New System.Windows.Forms.Label
         Me.grpDetail = New System.Windows.Forms.GroupBox
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        ' Mono では Minimum を後から上げると ValueChanged が起き、まだ組み立て前の画面の処理が走るので、作るときに与える
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.numGenkin6 = New ITYP.ClsITY012
         Me.numBaikin6 = New ITYP.ClsITY012
         Me.numGenkin5 = New ITYP.ClsITY012

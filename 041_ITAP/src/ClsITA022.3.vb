@@ -49,7 +49,8 @@ Partial Public Class ClsITA022
         Me.txtShoCD4 = New ITYP.ClsITY011
         Me.txtShoCD3 = New ITYP.ClsITY011
         Me.txtShoCD2 = New ITYP.ClsITY011
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        ' Mono では Minimum を後から上げると ValueChanged が起き、まだ組み立て前の画面の処理が走るので、作るときに与える
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.numSuryo1 = New ITYP.ClsITY012
         Me.lblSuryoBF = New System.Windows.Forms.Label
         Me.numSuryoBF6 = New ITYP.ClsITY012

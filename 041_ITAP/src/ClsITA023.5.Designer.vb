@@ -282,7 +282,8 @@ Partial Class ClsITA023
         Me.numGenkin11 = New ITYP.ClsITY012
         Me.numTanisu11 = New ITYP.ClsITY012
         Me.numIrisu11 = New ITYP.ClsITY012
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        ' Mono では Minimum を後から上げると ValueChanged が起き、まだ組み立て前の画面の処理が走るので、作るときに与える
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.lblSuryoAF1 = New System.Windows.Forms.Label
         Me.numSuryoBF11 = New ITYP.ClsITY012
         Me.numSuryoAF11 = New ITYP.ClsITY012

@@ -48,7 +48,8 @@ Partial Public Class ClsITA024
         Me.txtHTKKbn3 = New ITYP.ClsITY011
         Me.txtHTKKbn2 = New ITYP.ClsITY011
         Me.txtHTKKbn1 = New ITYP.ClsITY011
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        ' Mono では Minimum を後から上げると ValueChanged が起き、まだ組み立て前の画面の処理が走るので、作るときに与える
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.lblSeizoubi = New System.Windows.Forms.Label
         Me.lblShoNM = New System.Windows.Forms.Label
         Me.txtUkeire7 = New ITYP.ClsITY011

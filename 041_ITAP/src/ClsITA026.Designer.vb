@@ -136,7 +136,8 @@ Partial Class ClsITA026
         Me.numTanisu1 = New ITYP.ClsITY012()
         Me.txtSyoumibi1 = New ITYP.ClsITY011()
         Me.txtSeizoubi1 = New ITYP.ClsITY011()
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar()
+        ' Mono では Minimum を後から上げると ValueChanged が起き、まだ組み立て前の画面の処理が走るので、作るときに与える
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.ctlScrollBar = New System.Windows.Forms.VScrollBar()
         Me.lblMSuryo2 = New System.Windows.Forms.Label()
         Me.lblMTanisu2 = New System.Windows.Forms.Label()

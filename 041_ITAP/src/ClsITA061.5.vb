@@ -40,7 +40,8 @@ Partial Public Class ClsITA061
         Me.cboDen = New System.Windows.Forms.ComboBox
         Me.lblDen = New System.Windows.Forms.Label
         Me.grpDetail = New System.Windows.Forms.GroupBox
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        ' Mono では Minimum を後から上げると ValueChanged が起き、まだ組み立て前の画面の処理が走るので、作るときに与える
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.numSuryo1 = New ITYP.ClsITY012
         Me.lblFreeG = New System.Windows.Forms.Label
         Me.numFreeG6 = New ITYP.ClsITY012

@@ -298,3 +298,96 @@ Public Class ITAPTests
     End Function
 
 End Class
+
+' 041 ITAP のメニュー (ClsITA001 / ClsITA000) と伝票入力・訂正の画面 (I3c)
+Public Class ITAPMenuTests
+
+    ' 開いたモーダル画面の名前を集めて閉じる (画面以外のモーダル = メッセージは "MSG 題名")。
+    ' 開いている途中 (OnLoad) の画面は閉じない: 次の刻みでもまだ一番上なら閉じる
+    Private Shared Function Closer(ByVal seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 200}
+        Dim pending As Form = Nothing
+        AddHandler tmr.Tick, Sub()
+                                 Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                 If top Is Nothing OrElse top IsNot pending Then pending = top : Exit Sub
+                                 seen.Add(If(top.GetType.Namespace = "ITAP", top.GetType.Name, "MSG " & top.Text))
+                                 top.DialogResult = DialogResult.Cancel
+                                 pending = Nothing
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    Private Shared Function PressAll(ByVal menu As Form, ByVal buttons As String()) As String
+        Dim seen As New List(Of String)
+        Dim tmr As Timer = Closer(seen)
+        menu.Show()
+        Application.DoEvents()
+        For Each b As String In buttons
+            Try
+                CType(menu.Controls.Find(b, True)(0), Button).PerformClick()
+            Catch ex As Exception
+                seen.Add(b & " ERR " & ex.GetType.Name & " " & ex.StackTrace.Split({vbLf}, StringSplitOptions.None).FirstOrDefault(Function(l) l.Contains("ITAP.")))
+                menu.Enabled = True
+            End Try
+            Application.DoEvents()
+        Next
+        tmr.Stop()
+        menu.Hide()
+        Return String.Join(",", seen)
+    End Function
+
+    Private Shared Function Session(ByVal version As String) As ITZP.ClsITZ99Z
+        Dim ito As ITOP.ClsITO99Z = Nothing
+        Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+        s.p_strVersion = version
+        Return s
+    End Function
+
+    Private Shared Sub JobMenus()
+        ITOPTestApp.Answer(Function()
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               ' 業務・機能・画面の設定: 行一つだけの最小のもの
+                               For Each id As String In ("ITAP ITA01 ITA06 ClsITA025 CLSITA062").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim r As New List(Of String)
+                               Using m As New ITAP.ClsITA001(Session(""))
+                                   r.Add(PressAll(m, {"Button1"}))
+                               End Using
+                               Using m As New ITAP.ClsITA000(Session(""))
+                                   r.Add(PressAll(m, {"Button1"}))
+                               End Using
+                               Return String.Join(" | ", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MenusOpenTheReceiveScreen()
+        Assert.Equal("ClsITA011 | ClsITA011", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenus))
+    End Sub
+
+    ' InitializeComponent を組み立て直した NSK の訂正・入力画面: ツールバーのボタン順 (コードの Buttons.IndexOf) と明細 6 行
+    Private Shared Sub JobRebuiltScreens()
+        ITOPTestApp.Answer(Function()
+                               Dim s As ITZP.ClsITZ99Z = Session("NSK")
+                               Dim r As New List(Of String)
+                               For Each f As Form In New Form() {New ITAP.ClsITA025(s, New ITAP.ClsITA099), New ITAP.ClsITA062(s, New ITAP.ClsITA099)}
+                                   Dim bar As ToolBar = CType(f.Controls.Find("ctlToolBar", True)(0), ToolBar)
+                                   Dim grp As Control = f.Controls.Find("grpDetail", True)(0)
+                                   r.Add(f.Name & ":" & String.Join("/", bar.Buttons.Cast(Of ToolBarButton).Select(Function(b) b.Text)) & ":" &
+                                         Enumerable.Range(1, 6).Count(Function(i) grp.Controls.ContainsKey("numSuryo" & i)) & ":" &
+                                         f.Controls.Find("cboDen", True)(0).Parent.Name)
+                                   f.Dispose()
+                               Next
+                               Return String.Join(" | ", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub RebuiltNskScreensHaveTheirToolbarsAndDetailRows()
+        Assert.Equal("ClsITA025:確定:6:grpDen | ClsITA062:確定/印刷/新規/変更/削除:6:grpDen",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobRebuiltScreens))
+    End Sub
+
+End Class
