@@ -391,3 +391,35 @@ Public Class ITAPMenuTests
     End Sub
 
 End Class
+
+' 電話注文の伝票入力 (ClsITA061): 採番マスタ ITMSAI からの自動採番。チェーン 3 は 6 桁 + SAMIT 検査数字、
+' 最大を越えたら最小へ戻る
+Public Class ITAPSlipNumberTests
+
+    Private Shared Sub JobNumbers()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA061(s, New ITAP.ClsITA099)
+                                   Dim auto As Reflection.MethodInfo = GetType(ITAP.ClsITA061).GetMethod("LPstrGetAutoNumber", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                   s.p_intChainMod = 3
+                                   r.Add(CStr(auto.Invoke(f, Nothing)))
+                                   s.p_intChainMod = 0
+                                   s.p_strVenderCD = "V2"
+                                   r.Add(CStr(auto.Invoke(f, Nothing)))
+                               End Using
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub AutoNumberAddsTheCheckDigitAndWrapsAtTheMaximum()
+        Dim sql As String = "CREATE TABLE ITMSAI (SAI_SYA_CD TEXT, SAI_TRI_CD TEXT, SAI_DEN_NO INTEGER, SAI_DEN_MIN INTEGER, SAI_DEN_MAX INTEGER, SAI_DEN_FMT TEXT);" & vbLf &
+                            "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+                            "INSERT INTO ITMSAI VALUES ('C1', 'V2', 100, 1, 100, '000000');"
+        ' 42 → 000042 + 検査数字 2 (右から 2,1,2… の重み: 2×2 + 4×1 = 8 → 10 - 8)。V2 は 101 が最大を越え 1 へ
+        Assert.Equal("0000422|000001", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobNumbers))
+    End Sub
+
+End Class
