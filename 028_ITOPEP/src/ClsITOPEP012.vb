@@ -35,6 +35,8 @@ Public Class ClsITOPEP012
     Private objSWriter As System.IO.StreamWriter
 
     Private Const c_Jushin As String = "RCV"
+    Protected strSubSysID As String = "ITOPEP"   '業務設定 (ITOPKP の ClsITOPKP012 が差し替える)
+    Protected strDataID As String = "TSY"        'データ種
     Private aryCol As SortedList
 
     Public Sub New()
@@ -56,7 +58,7 @@ Public Class ClsITOPEP012
             .ITB099.strProcMode = c_Jushin          'PROCMODE
             ' "R" requests rerun mode when the screen sets p_blnSaiJyushin.
             .ITB099.strReRunMode = IIf(p_blnSaiJyushin = True, "R", "")  'RERUNMODE
-            .DATA_ID = "TSY"
+            .DATA_ID = strDataID
             If .ControlProc() = False Then
                 Select Case .ITB099.strProtocol
                     Case "JX_NEO", "FILE"
@@ -92,7 +94,7 @@ Public Class ClsITOPEP012
         End With
         oITBP011 = Nothing
 
-        If Not ITZ99Z.p_ITZ09E.GetConfFile("ITOPEP") Then
+        If Not ITZ99Z.p_ITZ09E.GetConfFile(strSubSysID) Then
             BiginDownload = False
             Exit Function
         End If

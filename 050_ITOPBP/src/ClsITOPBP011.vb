@@ -366,15 +366,15 @@ Public Class CLSITOPBP011
                                         ' Issue-time update failures only show message 91; the
                                         ' report has already gone out, and nothing is rolled back.
                                         If LPblnUpd_SAI() = False Then
-                                            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=91, strMsg:="差異リスト発行日時の更新に失敗しました。", SELF_Form:=Me.Text)
+                                            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=91, strErrMessage:="差異リスト発行日時の更新に失敗しました。", strFormText:=Me.Text)
                                         End If
                                     ElseIf rbo_Henpin.Checked Then
                                         If LPblnUpdHPH() = False Then
-                                            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=91, strMsg:="返品リスト発行日時の更新に失敗しました。", SELF_Form:=Me.Text)
+                                            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=91, strErrMessage:="返品リスト発行日時の更新に失敗しました。", strFormText:=Me.Text)
                                         End If
                                     ElseIf rbo_Jyuryo.Checked Then
                                         If LPblnUpdJRH() = False Then
-                                            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=91, strMsg:="受領リスト発行日時の更新に失敗しました。", SELF_Form:=Me.Text)
+                                            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=91, strErrMessage:="受領リスト発行日時の更新に失敗しました。", strFormText:=Me.Text)
                                         End If
                                     End If
                                 End If
@@ -384,15 +384,15 @@ Public Class CLSITOPBP011
                                 If ITZ99Z.p_ITZ014_IsPrinted Then
                                     If rbo_Sai.Checked Then
                                         If LPblnUpd_SAI() = False Then
-                                            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=91, strMsg:="差異リスト発行日時の更新に失敗しました。", SELF_Form:=Me.Text)
+                                            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=91, strErrMessage:="差異リスト発行日時の更新に失敗しました。", strFormText:=Me.Text)
                                         End If
                                     ElseIf rbo_Henpin.Checked Then
                                         If LPblnUpdHPH() = False Then
-                                            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=91, strMsg:="返品リスト発行日時の更新に失敗しました。", SELF_Form:=Me.Text)
+                                            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=91, strErrMessage:="返品リスト発行日時の更新に失敗しました。", strFormText:=Me.Text)
                                         End If
                                     ElseIf rbo_Jyuryo.Checked Then
                                         If LPblnUpdJRH() = False Then
-                                            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=91, strMsg:="受領リスト発行日時の更新に失敗しました。", SELF_Form:=Me.Text)
+                                            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=91, strErrMessage:="受領リスト発行日時の更新に失敗しました。", strFormText:=Me.Text)
                                         End If
                                     End If
                                 End If
@@ -852,14 +852,14 @@ LP_EXIT:
         If dtp_NOU_ST.Text > dtp_NOU_end.Text Then
             ' The message is built from the two label texts, so renaming those labels changes the
             ' message.
-            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=90, strMsg:=lbl_Start.Text & " <= " & lbl_END.Text & "を指定して下さい", SELF_Form:=Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=90, strErrMessage:=lbl_Start.Text & " <= " & lbl_END.Text & "を指定して下さい", strFormText:=Me.Text)
             Return False
         End If
 
         ' Radio buttons in one group allow at most one choice, but none may be checked initially,
         ' hence this check.
         If rbo_Sai.Checked = False And rbo_Henpin.Checked = False And rbo_Jyuryo.Checked = False Then
-            ITZ99Z.p_ITZ09C.ShowMsgBox(nMsgNo:=90, strMsg:="出力リストを選択してください", SELF_Form:=Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=90, strErrMessage:="出力リストを選択してください", strFormText:=Me.Text)
             Return False
         End If
 
