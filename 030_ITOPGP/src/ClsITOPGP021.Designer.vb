@@ -182,6 +182,8 @@ Partial Public Class ClsITOPGP021
 		'dtp_NOU_end
 		'
 		Me.dtp_NOU_end.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+		' 和暦でない短い日付 (Windows の日本語の既定): Mono は CustomFormat の無い Custom を空の Text にする
+		Me.dtp_NOU_end.CustomFormat = "yyyy/MM/dd"
 		Me.dtp_NOU_end.Location = New System.Drawing.Point(160, 30)
 		Me.dtp_NOU_end.Name = "dtp_NOU_end"
 		Me.dtp_NOU_end.Size = New System.Drawing.Size(95, 19)
@@ -190,6 +192,8 @@ Partial Public Class ClsITOPGP021
 		'dtp_NOU_ST
 		'
 		Me.dtp_NOU_ST.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+		' 和暦でない短い日付 (Windows の日本語の既定): Mono は CustomFormat の無い Custom を空の Text にする
+		Me.dtp_NOU_ST.CustomFormat = "yyyy/MM/dd"
 		Me.dtp_NOU_ST.Location = New System.Drawing.Point(40, 30)
 		Me.dtp_NOU_ST.Name = "dtp_NOU_ST"
 		Me.dtp_NOU_ST.Size = New System.Drawing.Size(95, 19)

@@ -231,6 +231,10 @@ Public Class ClsITOPKP013
                 p_blnContainsData = False
                 Call ITZ99Z.p_ITZ09C.ShowMsgBox(93, c_StrMSG8, "買掛データ受信")
                 Return (False)
+            ElseIf LPblnCheck(dsTemp) = False Then
+                '   整合性チェック
+                Call ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_StrMSG9 & vbCrLf & c_StrMSG2, "買掛データ受信")
+                Return (False)
             Else
                 '   トランザクション処理開始
                 ITO99Z.p_ITZ09D.BeginTrans()

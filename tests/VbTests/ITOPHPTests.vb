@@ -1,0 +1,57 @@
+Imports System.IO
+Imports Xunit
+
+' 078 ITOPHP: ピッキングリスト (ClsITOPH41)。納品日の一覧から 1 日を選び、店別 (RptITA042) のプレビューで
+' その日の削除されていない伝票の明細が帳票のデータになる。納品センター対応 (conf\CenterCorrespond.xml) があれば売区分が出る
+Public Class ITOPHPTests
+    Inherits IT1AppTest
+
+    Private Shared Sub JobPreview()
+        ITOP8.Answer(Function(seen)
+                         Dim ito As ITOP.ClsITO99Z = Nothing
+                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
+                         s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
+                         Dim dnh As String = "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_TRI_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_MSE_NM,DNH_URI_KBN,DNH_DEL_F) VALUES "
+                         Dim dnm As String = "INSERT INTO ITTDNM (DNM_SYA_CD,DNM_TRI_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SHO_NM,DNM_SU) VALUES "
+                         ITOP8.Exec(s, dnh & "('C1','V1','G1','M1',20261205,'D1',0,20261205,'店1','',0)",
+                                    dnh & "('C1','V1','G1','M2',20261205,'D2',0,20261205,'店2','',1)",
+                                    dnh & "('C1','V1','G1','M3',20261206,'D3',0,20261206,'店3','',0)",
+                                    dnm & "('C1','V1','G1','M1',20261205,'D1',0,'01','4901234567890','品A',6)",
+                                    dnm & "('C1','V1','G1','M1',20261205,'D1',0,'02','4901234567891','品B',2)",
+                                    dnm & "('C1','V1','G1','M2',20261205,'D2',0,'01','4901234567890','品A',9)")
+                         Dim out As New List(Of String)
+                         For Each center As Boolean In {False, True}
+                             If center Then IO.File.WriteAllText(Path.Combine(ITOP8.Root(), "conf", "CenterCorrespond.xml"), "<CONF/>")
+                             Using frm As New ITOPHP.ClsITOPH41(s)
+                                 frm.Show()
+                                 Dim cbo As ComboBox = CType(frm.Controls.Find("cboNouhin", True)(0), ComboBox)
+                                 cbo.SelectedItem = "2026/12/05"
+                                 CType(frm.Controls.Find("rdoMise", True)(0), RadioButton).Checked = True
+                                 Dim tb As ToolBar = CType(frm.Controls.Find("ctlToolBar", True)(0), ToolBar)
+                                 GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(3))})
+                                 out.Add(String.Join(",", cbo.Items.Cast(Of Object)) & "|" &
+                                         String.Join(";", frm.dsTemp.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("RA042_MSE_CD") & "/" & r("RA042_JAN_CD") & "/" & r("RA042_SU") & "/" & r("RA042_URI_KBN"))))
+                                 frm.Close()
+                             End Using
+                         Next
+                         Return String.Join(",", seen) & vbLf & String.Join(vbLf, out) & vbLf & ITOP8.Query(s, "SELECT COUNT(*) FROM ITTDNH WHERE DNH_PCK_DT IS NOT NULL")
+                     End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PickingListPreviewsTheDaysLines()
+        Dim root As String = MakeApp("1")
+        ITOP8.Screens(root, "ITOPH", "ITOPH041", "RptITA042")
+        ITOP8.SysConf(root, ITOP8.Report(root, "RptITA042", "RA042",
+                                         {"RA042_BAI_GAK", "RA042_BAI_TAN", "RA042_BUN_CD", "RA042_DEN_KBN", "RA042_DEN_NO", "RA042_GEN_GAK", "RA042_GEN_TAN", "RA042_GRP_CD", "RA042_GRP_NM",
+                                          "RA042_GYO_NO", "RA042_HAT_DT", "RA042_HSH_CD", "RA042_HTN_SU", "RA042_IRISU", "RA042_JAN_CD", "RA042_MSE_CD", "RA042_MSE_NM", "RA042_NOU_DT",
+                                          "RA042_RCV_DT", "RA042_SHO_CD", "RA042_SHO_HIN", "RA042_SHO_IRO", "RA042_SHO_KKK", "RA042_SHO_NM", "RA042_SHO_SIZ", "RA042_SU", "RA042_SYA_CD",
+                                          "RA042_SYA_NM", "RA042_TANI", "RA042_TRI_CD", "RA042_TRI_NM", "RA042_URI_KBN", "RA042_YOBI1", "RA042_YOBI2", "RA042_YOBI3"}, True))
+        Assert.Equal({"ClsITZ014,ClsITZ014",
+                      "         ,2026/12/06,2026/12/05|M1/4901234567890/6/#;M1/4901234567891/2/#",
+                      "         ,2026/12/06,2026/12/05|M1/4901234567890/6/@;M1/4901234567891/2/@",
+                      "0"},
+                     ITBPTests.RunInApp(root, AddressOf JobPreview, root).Split(CChar(vbLf)))
+    End Sub
+
+End Class
