@@ -38,10 +38,8 @@ Public Class ITOPKPTests
                          Dim out As New List(Of String)
                          For Each tri As String In {"V9      ", "V1      "}
                              Dim file As String = Path.Combine(ITOP8.Root(), "wk", "tpa.dt2")
-                             Dim blocks As String = "000000000001" & "12345" & "20261201" & "0000001500" &
-                                                    "000000000002" & "12345" & "20261202" & "0000000300" & New String("0"c, 35 * 5)
                              IO.File.WriteAllLines(file, {"D" & tri & "1" & "20261101" & "20261130" & "0000001800",
-                                                          "M" & "0001" & blocks}, Text.Encoding.GetEncoding("Shift_JIS"))
+                                                          "M" & "0001" & Blocks}, Text.Encoding.GetEncoding("Shift_JIS"))
                              Dim imp As New ITOPKP.ClsITOPKP013(s, ito)
                              imp.p_strFileID = "TPAFMT"
                              imp.p_strFormat = "FIXED"
@@ -53,14 +51,99 @@ Public Class ITOPKPTests
                      End Function)
     End Sub
 
-    <Fact>
-    Public Sub ImportStoresThePaymentListAfterTheCheck()
-        Dim root As String = MakeApp("1")
+    ' 買掛データのファイル構成と、伝票ヘッダ (D) / 明細 (M) のレイアウト
+    Private Shared Sub Layouts(ByVal root As String)
         ITOP8.Fmt(root, "TPAFMT", 250, {"DH=D", "DM=M"}, 1)
         ITOP8.Layout(root, "TPARLDH", "D", {({"TWL_TRI_CD", "X", "8"}), ({"TWL_HOUJIN_KBN", "X", "1"}), ({"TWL_PAY_BEGI_DATE", "X", "8"}),
                                           ({"TWL_PAY_END_DATE", "X", "8"}), ({"TWL_CUR_PAY_FIX_AMT", "9", "10"})})
         ITOP8.Layout(root, "TPARLDM", "M", {({"TWD1_REC_AREA_CD", "X", "4"}), ({"TWD1_DEN_NO", "X", "12"}), ({"TWD1_TENPO_CD", "X", "5"}),
                                           ({"TWD1_DEN_DATE", "X", "8"}), ({"TWD1_SIIRE_AMT", "9", "10"})})
+    End Sub
+
+    Private Shared ReadOnly Blocks As String = "000000000001" & "12345" & "20261201" & "0000001500" &
+                                               "000000000002" & "12345" & "20261202" & "0000000300" & New String("0"c, 35 * 5)
+
+    ' 受信 (011 の開始): ClsITOPKP012 (028 の ClsITOPEP012 を ITOPKP の設定で) が全銀TCP で TPAFMT を受けて分け、ClsITOPKP013 が取り込む
+    Private Shared Sub JobReceive()
+        ITOP8.Answer(Function(seen)
+                         Dim ito As ITOP.ClsITO99Z = Nothing
+                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('C1','V1','取引先',0)")
+                         Using frm As New ITOPKP.ClsITOPKP011(s, ito)
+                             frm.Show()
+                             CType(frm.Controls.Find("btnStart", True)(0), Button).PerformClick()
+                             frm.Close()
+                         End Using
+                         Return String.Join(",", seen) & vbLf &
+                                ITOP8.Query(s, "SELECT TWL_TRI_CD, TWL_CUR_PAY_FIX_AMT FROM TALDEBEX_PAYMENT_LIST") & vbLf &
+                                ITOP8.Query(s, "SELECT TWD1_DEN_NO, TWD1_SIIRE_AMT FROM TALDEBEX_PAYMENT_DETAILS1 ORDER BY TWD1_DEN_NO") & vbLf &
+                                ITOP8.Query(s, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH")
+                     End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveDownloadsSplitsAndImports()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TPAFMT", "TPARCV"))
+        ITOP8.Screens(root, "ITOPKP", "ITOPKP01")
+        Layouts(root)
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TPARCV.dt0"), "DV1      12026110120261130000000180" & "0" & vbCrLf & "M0001" & Blocks & vbCrLf,
+                          Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal({"MSG 買掛データ受信処理を開始します,MSG データの取り込みが完了しました。 伝票件数 = 2", "V1|1800",
+                      "000000000001|1500;000000000002|300", "1|2"},
+                     ITBPTests.RunInApp(root, AddressOf JobReceive, root).Split(CChar(vbLf)))
+    End Sub
+
+    ' 支払案内書 (021): 受信日を選んでプレビューすると、その日に取り込んだ一覧と明細が、取引先マスタの仕入先情報と店名付きで帳票のデータになる
+    Private Shared Sub JobStatement()
+        ITOP8.Answer(Function(seen)
+                         Dim ito As ITOP.ClsITO99Z = Nothing
+                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
+                         s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_PST_CD,TRI_ADD,TRI_TEL,TRI_DEL_F) VALUES ('C1','V1','取引先','100-0001','東京都','03-0000-0000',0)",
+                                    "INSERT INTO ITMMSE (MSE_SYA_CD,MSE_TRI_CD,MSE_MSE_CD,MSE_MSE_NM) VALUES ('C1','V1','12345','店12345')")
+                         Dim file As String = Path.Combine(ITOP8.Root(), "wk", "tpa.dt2")
+                         IO.File.WriteAllLines(file, {"DV1      1" & "20261101" & "20261130" & "0000001800", "M0001" & Blocks}, Text.Encoding.GetEncoding("Shift_JIS"))
+                         Dim imp As New ITOPKP.ClsITOPKP013(s, ito) With {.p_strFileID = "TPAFMT", .p_strFormat = "FIXED", .p_strFilePath = file}
+                         imp.ImportData()
+                         seen.Clear()
+                         Using frm As New ITOPKP.ClsITOPKP021(s, ito)
+                             frm.Show()
+                             Dim cbo As ComboBox = CType(frm.Controls.Find("cboJyusin", True)(0), ComboBox)
+                             cbo.SelectedIndex = cbo.Items.Count - 1
+                             Dim tb As ToolBar = CType(frm.Controls.Find("ctlToolBar", True)(0), ToolBar)
+                             GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(3))})
+                             Dim rows As String = String.Join(";", frm.dsTemp.Tables(0).Rows.Cast(Of DataRow).Select(
+                                 Function(r) r("PK001_TWL_TRI_NM") & "/" & r("PK001_TWD1_POST") & "/" & r("PK001_TWD1_DEN_NO") & "/" & r("PK001_TWD1_TENPO_NAME") & "/" & r("PK001_TWD1_SIIRE_AMT")))
+                             frm.Close()
+                             Return String.Join(",", seen) & "|" & rows
+                         End Using
+                     End Function)
+    End Sub
+
+    <Fact>
+    Public Sub StatementPreviewsTheDaysPayments()
+        Dim root As String = MakeApp("1")
+        ITOP8.Screens(root, "ITOPKP", "ITOPKP021", "RPTOPK001")
+        Layouts(root)
+        ' 帳票のスキーマ: 画面が書く PK001_ の列すべて
+        Dim cols As New List(Of String)
+        For Each line As String In File.ReadAllLines(Path.Combine(ITBPTests.RepoRoot, "037_ITOPKP/src/CLSITOPKP021.vb"))
+            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(line, "tempDR\(""(PK001_\w+)""\)")
+            If m.Success AndAlso Not cols.Contains(m.Groups(1).Value) Then cols.Add(m.Groups(1).Value)
+        Next
+        ITOP8.SysConf(root, ITOP8.Report(root, "RPTOPK001", "PK001", cols.ToArray, True))
+        Assert.Equal("ClsITZ014|取引先/100-0001/000000000001/店12345/1500;取引先/100-0001/000000000002/店12345/300",
+                     ITBPTests.RunInApp(root, AddressOf JobStatement, root))
+    End Sub
+
+    <Fact>
+    Public Sub ImportStoresThePaymentListAfterTheCheck()
+        Dim root As String = MakeApp("1")
+        Layouts(root)
         Assert.Equal({"MSG データの整合性に矛盾がありました。 データの取込処理を中止しました。,MSG データの取り込みが完了しました。 伝票件数 = 2",
                       "False::",
                       "True:V1|20261101|1800:000000000001|12345|1500;000000000002|12345|300"},
