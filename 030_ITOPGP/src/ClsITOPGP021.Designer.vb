@@ -182,7 +182,7 @@ Partial Public Class ClsITOPGP021
 		'dtp_NOU_end
 		'
 		Me.dtp_NOU_end.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-		' 和暦でない短い日付 (Windows の日本語の既定): Mono は CustomFormat の無い Custom を空の Text にする
+		' Windows (日本語) の既定の短い日付。Mono は CustomFormat の無い Custom の Text を空にする
 		Me.dtp_NOU_end.CustomFormat = "yyyy/MM/dd"
 		Me.dtp_NOU_end.Location = New System.Drawing.Point(160, 30)
 		Me.dtp_NOU_end.Name = "dtp_NOU_end"
@@ -192,7 +192,7 @@ Partial Public Class ClsITOPGP021
 		'dtp_NOU_ST
 		'
 		Me.dtp_NOU_ST.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-		' 和暦でない短い日付 (Windows の日本語の既定): Mono は CustomFormat の無い Custom を空の Text にする
+		' Windows (日本語) の既定の短い日付。Mono は CustomFormat の無い Custom の Text を空にする
 		Me.dtp_NOU_ST.CustomFormat = "yyyy/MM/dd"
 		Me.dtp_NOU_ST.Location = New System.Drawing.Point(40, 30)
 		Me.dtp_NOU_ST.Name = "dtp_NOU_ST"
