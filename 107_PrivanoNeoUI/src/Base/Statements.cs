@@ -14,5 +14,8 @@ namespace Privano.Neo.UI.Resources
                 return resourceMan;
             }
         }
+
+        /// <summary>Utilitiy.SetHelp が読むヘルプ索引（DataSet の XML：Contents / Topics）の埋め込み名。</summary>
+        internal static string HelpIndex { get { return ResourceManager.GetString("HelpIndex"); } }
     }
 }
