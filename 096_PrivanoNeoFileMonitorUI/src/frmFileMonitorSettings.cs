@@ -199,7 +199,7 @@ namespace Privano.Neo.FileMonitor.UI
                 if (_Mode == "Edit")
                 {
                     txtFileMonitor.Enabled = false;
-                    _Entity = this._Setting.Edit(this._Protocol, this._User, this._File, this._Flow, this._FileMonitor);
+                    _Entity = (SettingEntities)this._Setting.Edit(this._Protocol, this._User, this._File, this._Flow, this._FileMonitor);
                     DataSet dt = (DataSet)this._Entity.GetSource();
                     // When the entry cannot be loaded or has no rows, the dialog closes with OK
                     // and binds nothing.
@@ -231,7 +231,7 @@ namespace Privano.Neo.FileMonitor.UI
                 else if (_Mode == "New")
                 {
                     txtFileMonitor.Enabled = true;
-                    this._Entity = this._Setting.New(this._Protocol, this._User, this._File, this._Flow);
+                    this._Entity = (SettingEntities)this._Setting.New(this._Protocol, this._User, this._File, this._Flow);
                 }
                 // Binding needs _Entity; for a Mode other than New or Edit it stays the empty
                 // entity from the constructor.

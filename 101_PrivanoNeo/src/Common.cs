@@ -49,7 +49,7 @@ namespace Privano.Neo
         {
             JX, JXC, ZGN, FTP, AFP, Afp, Jx, Jxc, J, Zgn, Z, ZG, Zt, ZENGIN, Zenginbasic, NEOZGN,
             ASNX, Aws, EDI, FC, Generic, IL, JCA, Jediam, KTF, SC, SFTP, SOAPCOM, TML, Webdav, cFAX,
-            Http, Zengin
+            Http, Zengin, ASNX0101
         }
         /// <summary>受信情報ファイル(CSV)の列。並びが列の順になります。</summary>
         public enum ReceiveInformationDatColumns

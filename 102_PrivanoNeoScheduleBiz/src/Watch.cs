@@ -32,7 +32,10 @@ namespace Privano.Neo.Schedule.Biz
         public enum ListType
         {
             NextList,       // 30101551
-            ScheduleList    // 30101552
+            ScheduleList,   // 30101552
+            // 104 の呼び名（次回予約一覧 = フロー監視状態画面、スケジュール一覧 = スケジュール監視状態画面）
+            NEXT = NextList, FlowWatch = NextList,
+            SCHEDULE = ScheduleList, ScheduleWatch = ScheduleList
         }
 
         // 表示処理 *****************************************************

@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Reflection;
 
-using Privano.Neo.Base.Biz;
 using Privano.Neo.Base.Presentation;
 using Privano.Neo.Schedule.Biz;
 using static Privano.Neo.Schedule.Biz.Watch;

@@ -6,7 +6,6 @@ using System.Diagnostics;
 using System.IO;
 using System.Reflection;
 using System.Windows.Forms;
-using Privano.BizCommon;
 using Privano.Neo.Base.BusinessLogics.Entities;
 using Privano.Neo.Base.Presentation;
 using Privano.Neo.Base.Presentation.Controls;
@@ -14,8 +13,6 @@ using Privano.Neo.Schedule.Biz;
 using Privano.Neo.Schedule.Biz.Entities;
 using Privano.Neo.Schedule.UI.Resources;
 using Privano.Neo.UI;
-using Neo.Common;
-using Neo.Common.Logging;
 
 namespace Privano.Neo.Schedule.UI
 {

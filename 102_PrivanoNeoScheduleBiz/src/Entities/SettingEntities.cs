@@ -773,6 +773,21 @@ namespace Privano.Neo.Schedule.Biz.Entities
             }
         }
 
+        /// <summary>リスト（実行日・指定日・実行時刻）に値を加えます（初版に無かったため 104 の呼び出しから書き起こし）。</summary>
+        public void AddListData(DataTable list, string value)
+        {
+            list.Rows.Add(value, value);
+        }
+
+        /// <summary>リストからその値の行を除きます。</summary>
+        public void RemoveListData(DataTable list, string value)
+        {
+            foreach (DataRow dr in list.Select())
+            {
+                if (dr[DataBinding.ListColumns.ValueMember.ToString()].ToString().Equals(value)) list.Rows.Remove(dr);
+            }
+        }
+
         public SettingEntities()
         {
             _Mode = "New";
