@@ -100,6 +100,11 @@ namespace Privano.Neo.Afp {
       }
     }
 
+    // Mono の Process.Responding は常に false を返すため（自分自身でも）、Mono では応答ありとみなします。
+    private static bool isResponding( Process pp ) {
+      return Type.GetType( "Mono.Runtime" ) != null || pp.Responding;
+    }
+
     protected virtual void endMutex() {
       Logging.DebugBegan();
       if ( mutex == null ) {
@@ -251,7 +256,7 @@ namespace Privano.Neo.Afp {
                 row.Delete();
                 procId = 0;
                 continue;
-              } else if ( !pp.Responding ) {
+              } else if ( !isResponding( pp ) ) {
                 Logging.Debug( string.Format( "    ■---Delete coz {0}", "Id is not responding." ) );
                 row.Delete();
                 procId = 0;
@@ -304,7 +309,7 @@ namespace Privano.Neo.Afp {
           } else {
             try {
               Process pp = Process.GetProcessById( procId );
-              if ( !pp.Responding ) {
+              if ( !isResponding( pp ) ) {
                 procId = 0;
                 continue;
               }
