@@ -128,7 +128,7 @@ namespace CsTests
             return root;
         }
 
-        private static void clearOptions()
+        internal static void clearOptions()
         {
             StaticData.ApplicationFlowName = StaticData.User = StaticData.File = StaticData.Protocol = StaticData.SendOrReceive = string.Empty;
             StaticData.ReceiveType = StaticData.Mode = StaticData.Starter = StaticData.ExclusiveControl = StaticData.MessageId = string.Empty;
@@ -178,17 +178,8 @@ namespace CsTests
         /// <summary>Processor.Main after the licence: options, file system, settings checks, defaults, ControlBiz in frmExecution.</summary>
         public string NeoAfpRun(params string[] args)
         {
-            WriteFlow("F1");
-            clearOptions();
-            StaticData.SetRelationId();
-            var param = new Parameters(args);
-            param.Check();
-            if (param.Result != Results.Ok) return "Param|" + StaticData.GetFirstMessageOnRelationId();
-            Privano.Neo.Afp.DataAccess.Utility.PrepareFileSystem();
-            var valid = new Validation(param);
-            if (StaticData.ApplicationFlowName.Length == 0) valid.CheckSpecifiedUser(); else valid.CheckSpecifiedFlow();
-            if (valid.Result != Results.Ok) return valid.Result + "|" + StaticData.GetFirstMessageOnRelationId().Substring(0, 10);
-            StaticData.SetDefaultValues();
+            string refused = PrepareRun(args);
+            if (refused != null) return refused;
 
             var exclusive = new Exclusive("Ctest" + Guid.NewGuid().ToString("N"));
             var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
@@ -206,6 +197,23 @@ namespace CsTests
                     outFile != null && File.Exists(outFile) ? File.ReadAllText(outFile, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty,
                     File.Exists(Path.Combine(root, "Data", "Afp", "MultipleStartingControl.xml")), recent);
             }
+        }
+
+        /// <summary>Processor.Main up to the run: flow F1 in place, options, file system, settings checks, defaults. Null when ready.</summary>
+        public static string PrepareRun(params string[] args)
+        {
+            WriteFlow("F1");
+            clearOptions();
+            StaticData.SetRelationId();
+            var param = new Parameters(args);
+            param.Check();
+            if (param.Result != Results.Ok) return "Param|" + StaticData.GetFirstMessageOnRelationId();
+            Privano.Neo.Afp.DataAccess.Utility.PrepareFileSystem();
+            var valid = new Validation(param);
+            if (StaticData.ApplicationFlowName.Length == 0) valid.CheckSpecifiedUser(); else valid.CheckSpecifiedFlow();
+            if (valid.Result != Results.Ok) return valid.Result + "|" + StaticData.GetFirstMessageOnRelationId().Substring(0, 10);
+            StaticData.SetDefaultValues();
+            return null;
         }
 
         /// <summary>Exclusive's start-order list: a live process of this name started earlier comes first (this run waits);

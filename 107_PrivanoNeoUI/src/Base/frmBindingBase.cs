@@ -210,6 +210,8 @@ namespace Privano.Neo.Base.Presentation
                 case BindingTypes.SourceTable: case BindingTypes.IsListData: case BindingTypes.UnderlyingTable: return "DataSource";
                 case BindingTypes.Radio: case BindingTypes.RadioString: case BindingTypes.RadioGrpString: case BindingTypes.CheckedGroup:
                 case BindingTypes.EnumValue: case BindingTypes.EnumFieldToValue:
+                    // EnumFieldToValue: the enum field a radio stands for (its CheckedValue), not whether it is checked
+                    if (type == BindingTypes.EnumFieldToValue && control is EnumRadioButton) return "CheckedValue";
                     return control is RadioButton ? "Checked" : "SelectedValue";
                 default: return type.ToString();
             }

@@ -1,0 +1,83 @@
+using System;
+using System.Linq;
+using System.Windows.Forms;
+using Privano.Neo.Afp;
+using Privano.Neo.Afp.DataAccess;
+using Privano.Neo.Afp.UI;
+using Xunit;
+
+namespace CsTests
+{
+    // 087 frmExecution: the run window of NeoAfp.exe (flow F1 of NeoAfpTests, behind the licence).
+    [Collection("Afp processes")]
+    public class PrivanoNeoAfpUITests
+    {
+        [Fact]
+        public void ExecutionWindow_ShowsTheRunningFlowsSteps()
+        {
+            string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.AfpWindow()).Split('|');
+            Assert.Equal("0", r[0]);
+            Assert.Equal("フローの実行", r[1]);       // Statements.frmExecutionStartingTitle
+            Assert.Equal("Success", r[2]);            // the first step's status icon
+            Assert.Equal("Standing", r[3]);           // an inactive step keeps none (Blank)
+            Assert.Equal("実行", r[4]);               // the window's own resources (frmExecution.resx)
+        }
+
+        [Fact]
+        public void AnotherRunAhead_NotWaitRefuses_WaitWaitsThenRuns()
+        {
+            Assert.Equal(new[] { "4|[20201583]|False", "0||True" }, PrivanoNeoAfpDataAccessTests.Run(j => new[] {
+                j.AfpWaiting("notwait"), j.AfpWaiting("wait") }));
+        }
+    }
+
+    public partial class AfpJobs
+    {
+        public string AfpWindow()
+        {
+            // the user's "notify at the end" setting keeps the window open after a successful run
+            string settings = System.IO.Path.Combine(Privano.Neo.Common.GetNeoRoot(), "System.settings");
+            System.IO.File.WriteAllText(settings, System.IO.File.ReadAllText(settings).Replace("</settings>", "<setting name=\"IsConnectEndNotified\">true</setting></settings>"));
+            Privano.Neo.Common.GetInstance().GetSystemSettingsDocument();
+            string refused = PrepareRun("-Flow", "F1", "-Starter", "gui");
+            if (refused != null) return refused;
+            var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
+            using (var execution = new frmExecution(control, ApplicationFlowTypes.None))
+            {
+                execution.SetIsWaitingCallback(() => false);
+                execution.SetLoadCallback(() => { });
+                execution.SetUnloadCallback(() => { });
+                Func<string, Control> find = name => execution.Controls.Find(name, true).First();
+                execution.DoWorkWithView();
+                Application.DoEvents();
+                string result = string.Join("|", execution.ReturnCode, execution.Text,
+                    ((CheckBox)find("chkFirst")).ImageKey, ((CheckBox)find("chkSecond")).ImageKey, find("btnOK").Text);
+                find("btnClose").Enabled = true;   // so that closing asks nothing
+                execution.Hide();
+                return result;
+            }
+        }
+
+        /// <summary>Another run is ahead in the start order (the waiting callback answers true for the first two asks).</summary>
+        public string AfpWaiting(string exclusiveControl)
+        {
+            string refused = PrepareRun("-Flow", "F1", "-Starter", "command", "-ExclusiveControl", exclusiveControl);
+            if (refused != null) return refused;
+            int asks = 0;
+            var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
+            using (var execution = new frmExecution(control, ApplicationFlowTypes.None))
+            {
+                execution.SetIsWaitingCallback(() => ++asks <= 2);
+                execution.SetLoadCallback(() => { });
+                execution.SetUnloadCallback(() => { });
+                execution.DoWorkWithoutView();
+                // the duplicate-start refusal (20201583) in the operation log
+                string log = System.IO.Path.Combine(Privano.Neo.Common.GetNeoRoot(), "Log");
+                bool duplicate = System.IO.Directory.Exists(log) && System.IO.Directory.GetFiles(log, "*", System.IO.SearchOption.AllDirectories)
+                    .Any(f => System.IO.File.ReadAllText(f).Contains("20201583"));
+                return string.Join("|", execution.ReturnCode, duplicate && execution.ReturnCode != 0 ? "[20201583]" : string.Empty,
+                    System.IO.File.Exists(DataFiles.GetOutputDataFileName() ?? "none"));
+            }
+        }
+    }
+}
