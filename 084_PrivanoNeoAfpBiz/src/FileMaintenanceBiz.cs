@@ -54,6 +54,7 @@ namespace Privano.Neo.Afp.Biz
                     string ReceiveInformationXml = XsdAccess.GetSchema("ReceiveInformation.xsd");
                     Privano.Neo.Base.DataAccesses.DataAccess dataAccess = new Privano.Neo.Base.DataAccesses.DataAccess(ReceiveInformationXml);
                     dataAccess.Create(JxcReadDs, ReceiveInformationXml);
+                    FileMaintenanceDa.NameReceiveInformation(JxcReadDs);
                 }
 
                 //プロトコルテーブル作成処理
@@ -77,6 +78,7 @@ namespace Privano.Neo.Afp.Biz
                     string ReceiveInformationXml = XsdAccess.GetSchema("ReceiveInformation.xsd");
                     Privano.Neo.Base.DataAccesses.DataAccess dataAccess = new Privano.Neo.Base.DataAccesses.DataAccess(ReceiveInformationXml);
                     dataAccess.Create(ZgnReadDs, ReceiveInformationXml);
+                    FileMaintenanceDa.NameReceiveInformation(ZgnReadDs);
                 }
 
                 //プロトコルテーブル作成処理

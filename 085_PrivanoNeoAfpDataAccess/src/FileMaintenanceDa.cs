@@ -92,12 +92,23 @@ namespace Privano.Neo.Afp.DataAccess
                 {
                     Read(ds, _dir, _filter);
                 }
+                NameReceiveInformation(ds);
             }
             catch (Exception ex)
             {
                 throw ex;
             }
 
+        }
+
+        /// <summary>
+        /// 受信情報ファイルの表（ReceiveInformationDa の名前 ParameterClass.TableNameReceiveInformation）を、
+        /// 転送管理が読む名前 TN_RI にします。Write はファイルの名前に戻して書きます。
+        /// </summary>
+        public static void NameReceiveInformation(DataSet ds)
+        {
+            if (ds.Tables.Contains(ParameterClass.TableNameReceiveInformation) && !ds.Tables.Contains(TN_RI))
+                ds.Tables[ParameterClass.TableNameReceiveInformation].TableName = TN_RI;
         }
 
         public override void Write(DataSet ds, string path)
@@ -108,6 +119,7 @@ namespace Privano.Neo.Afp.DataAccess
             {
                 // The schema is written with the data so the file reads back with its column
                 // types.
+                if (ds.Tables.Contains(TN_RI)) ds.Tables[TN_RI].TableName = ParameterClass.TableNameReceiveInformation;
                 ds.WriteXml(path, XmlWriteMode.WriteSchema);
             }
             catch (Exception ex)
