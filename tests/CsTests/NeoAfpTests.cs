@@ -78,7 +78,7 @@ namespace CsTests
         {
             string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.NeoAfpRun("-Flow", "F1", "-Starter", "command").Split('|'));
             Assert.Equal("0", r[0]);                // frmExecution.ReturnCode, NeoAfp's exit code
-            Assert.Equal("HELLO\r\n", r[1]);        // the user program's output
+            Assert.Equal("HEllo\r\n", r[1]);        // the user program's output converted by AnyTran
             Assert.Equal("False", r[2]);            // Exclusive's list is gone once the run unloaded
             Assert.Equal("F1", r[3]);               // Data\Afp\RecentResult.xml names the flow
         }
@@ -153,13 +153,14 @@ namespace CsTests
             }).ToArray();
         }
 
-        /// <summary>フロー F1：利用者プログラム（Any_Tran.exe、h→H、e→E…）だけが有効。設定は置かれたもの（保存はライセンスの後ろ）。</summary>
+        /// <summary>フロー F1：利用者プログラム（Any_Tran.exe を利用者プログラムとして h→H）、変換（AnyConnector、e→E）。設定は置かれたもの（保存はライセンスの後ろ）。</summary>
         public static void WriteFlow(string name)
         {
             string root = Common.GetNeoRoot();
             File.WriteAllText(Path.Combine(root, "in.txt"), "hello\n");
-            string map = Path.Combine(root, "m1.txt");
-            File.WriteAllText(map, "h=H\ne=E\nl=L\no=O\n");
+            string map = Path.Combine(root, "m1.txt"), map2 = Path.Combine(root, "m2.txt");
+            File.WriteAllText(map, "h=H\n");
+            File.WriteAllText(map2, "e=E\n");
             var da = new AfpDa();
             ApplicationFlow af = da.Create(name);
             af.Sequence.InputDataFileName = Path.Combine(root, "in.txt");
@@ -170,6 +171,9 @@ namespace CsTests
             up.ProgramArguments = new[] { map, string.Empty, string.Empty, Path.Combine(root, "up.log") };
             up.IndexOfInput = 2;
             up.IndexOfOutput = 3;
+            var any = (Any)af.Sequence.Applications[1];
+            any.IsActive = true;
+            any.SettingPath = map2;
             string dir = Path.Combine(root, "Settings", "Afp");
             Directory.CreateDirectory(dir);
             Privano.Neo.Base.DataAccesses.DataAccess.Write(typeof(ApplicationFlow), af, Path.Combine(dir, name + ".xml"), AfpDa.GetNamespaces());

@@ -18,9 +18,9 @@ namespace CsTests
             string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.AfpWindow()).Split('|');
             Assert.Equal("0", r[0]);
             Assert.Equal("フローの実行", r[1]);       // Statements.frmExecutionStartingTitle
-            Assert.Equal("Success", r[2]);            // the first step's status icon
-            Assert.Equal("Standing", r[3]);           // an inactive step keeps none (Blank)
-            Assert.Equal("実行", r[4]);               // the window's own resources (frmExecution.resx)
+            Assert.Equal("Success|Success", r[2] + "|" + r[3]);   // the status icons of the user program and the conversion
+            Assert.Equal("Standing", r[4]);           // an inactive step keeps none (Blank)
+            Assert.Equal("実行", r[5]);               // the window's own resources (frmExecution.resx)
         }
 
         [Fact]
@@ -51,7 +51,7 @@ namespace CsTests
                 execution.DoWorkWithView();
                 Application.DoEvents();
                 string result = string.Join("|", execution.ReturnCode, execution.Text,
-                    ((CheckBox)find("chkFirst")).ImageKey, ((CheckBox)find("chkSecond")).ImageKey, find("btnOK").Text);
+                    ((CheckBox)find("chkFirst")).ImageKey, ((CheckBox)find("chkSecond")).ImageKey, ((CheckBox)find("chkThird")).ImageKey, find("btnOK").Text);
                 find("btnClose").Enabled = true;   // so that closing asks nothing
                 execution.Hide();
                 return result;
