@@ -24,6 +24,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void StateMode_TheWindowRunsTheFlowOnItsWorker_WhenStarted()
+        {
+            // -Mode state: Processor shows the window modally; here it is shown and its OK button pressed
+            Assert.Equal("0|Success|Success|True|HEllo\r\n", PrivanoNeoAfpDataAccessTests.Run(j => j.AfpStateWindow()));
+        }
+
+        [Fact]
         public void AnotherRunAhead_NotWaitRefuses_WaitWaitsThenRuns()
         {
             Assert.Equal(new[] { "4|[20201583]|False", "0||True" }, PrivanoNeoAfpDataAccessTests.Run(j => new[] {
@@ -33,12 +40,49 @@ namespace CsTests
 
     public partial class AfpJobs
     {
-        public string AfpWindow()
+        /// <summary>The user's "notify at the end" setting keeps the window open after a successful run.</summary>
+        private static void keepWindowOpen()
         {
-            // the user's "notify at the end" setting keeps the window open after a successful run
             string settings = System.IO.Path.Combine(Privano.Neo.Common.GetNeoRoot(), "System.settings");
             System.IO.File.WriteAllText(settings, System.IO.File.ReadAllText(settings).Replace("</settings>", "<setting name=\"IsConnectEndNotified\">true</setting></settings>"));
             Privano.Neo.Common.GetInstance().GetSystemSettingsDocument();
+        }
+
+        public string AfpStateWindow()
+        {
+            keepWindowOpen();
+            string refused = PrepareRun("-Flow", "F1", "-Mode", "state");
+            if (refused != null) return refused;
+            var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
+            using (var execution = new frmExecution(control, ApplicationFlowTypes.None))
+            {
+                execution.SetIsWaitingCallback(() => false);
+                execution.SetLoadCallback(() => { });
+                execution.SetUnloadCallback(() => { });
+                Func<string, Control> find = name => execution.Controls.Find(name, true).First();
+                execution.Show();
+                Application.DoEvents();
+                ((Button)find("btnOK")).PerformClick();
+                var chkSecond = (CheckBox)find("chkSecond");
+                DateTime until = DateTime.Now.AddSeconds(60);
+                while (DateTime.Now < until && !(chkSecond.ImageKey == "Success" && find("btnClose").Enabled))
+                {
+                    Application.DoEvents();
+                    System.Threading.Thread.Sleep(50);
+                }
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                string outFile = DataFiles.GetOutputDataFileName();
+                string result = string.Join("|", execution.ReturnCode, ((CheckBox)find("chkFirst")).ImageKey, chkSecond.ImageKey, find("btnClose").Enabled,
+                    outFile != null && System.IO.File.Exists(outFile) ? System.IO.File.ReadAllText(outFile, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty);
+                find("btnClose").Enabled = true;
+                execution.Hide();
+                return result;
+            }
+        }
+
+        public string AfpWindow()
+        {
+            keepWindowOpen();
             string refused = PrepareRun("-Flow", "F1", "-Starter", "gui");
             if (refused != null) return refused;
             var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
