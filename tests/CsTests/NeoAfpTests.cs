@@ -74,6 +74,12 @@ namespace CsTests
         }
 
         [Fact]
+        public void TransferFlow_NeedsItsJxUsersSettings_AndThenStopsAtTheLicence()
+        {
+            Assert.Equal("Validation|[20201564]|5", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoAfpTransfer()));
+        }
+
+        [Fact]
         public void Flow_RunsBehindTheLicence_InTheExecutionWindowsHeadlessMode()
         {
             string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.NeoAfpRun("-Flow", "F1", "-Starter", "command").Split('|'));
@@ -156,6 +162,18 @@ namespace CsTests
         /// <summary>フロー F1：利用者プログラム（Any_Tran.exe を利用者プログラムとして h→H）、変換（AnyConnector、e→E）。設定は置かれたもの（保存はライセンスの後ろ）。</summary>
         public static void WriteFlow(string name)
         {
+            WriteFlow(BuildFlow(name));
+        }
+
+        public static void WriteFlow(ApplicationFlow af)
+        {
+            string dir = Path.Combine(Common.GetNeoRoot(), "Settings", "Afp");
+            Directory.CreateDirectory(dir);
+            Privano.Neo.Base.DataAccesses.DataAccess.Write(typeof(ApplicationFlow), af, Path.Combine(dir, af.Name + ".xml"), AfpDa.GetNamespaces());
+        }
+
+        public static ApplicationFlow BuildFlow(string name)
+        {
             string root = Common.GetNeoRoot();
             File.WriteAllText(Path.Combine(root, "in.txt"), "hello\n");
             string map = Path.Combine(root, "m1.txt"), map2 = Path.Combine(root, "m2.txt");
@@ -174,9 +192,33 @@ namespace CsTests
             var any = (Any)af.Sequence.Applications[1];
             any.IsActive = true;
             any.SettingPath = map2;
-            string dir = Path.Combine(root, "Settings", "Afp");
-            Directory.CreateDirectory(dir);
-            Privano.Neo.Base.DataAccesses.DataAccess.Write(typeof(ApplicationFlow), af, Path.Combine(dir, name + ".xml"), AfpDa.GetNamespaces());
+            return af;
+        }
+
+        /// <summary>True when the operation log (Log\ under the Neo root) holds the message id.</summary>
+        public static bool Logged(string id)
+        {
+            string log = Path.Combine(Common.GetNeoRoot(), "Log");
+            return Directory.Exists(log) && Directory.GetFiles(log, "*", SearchOption.AllDirectories).Any(f => File.ReadAllText(f).Contains(id));
+        }
+
+        /// <summary>Flow F2 sends file f1 of JX user u1 (a transfer step through NeoJxClient.exe): without the user's settings
+        /// file the checks refuse it; with one, the run reads the JX users, which stay refused without a licence.</summary>
+        public string NeoAfpTransfer()
+        {
+            string root = Common.GetNeoRoot();
+            ApplicationFlow af = BuildFlow("F2");
+            var com = (Jxc)af.Sequence.Applications[2];
+            com.IsActive = true;
+            com.User = "u1";
+            com.File = "f1";
+            WriteFlow(af);
+            string missing = NeoAfpRun("-Flow", "F2").Split('|')[0] + (Logged("20201564") ? "|[20201564]" : "|");
+            Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
+            File.WriteAllText(Path.Combine(root, "Settings", "JX", "u1.xml"),
+                "<Config><UserType><Protcol>JXC</Protcol></UserType><FileType><JXCFileTypeSend><File>f1</File><SendOrReceive>Send</SendOrReceive></JXCFileTypeSend></FileType></Config>");
+            string run = NeoAfpRun("-Flow", "F2");
+            return missing + "|" + run.Split('|')[0];
         }
 
         /// <summary>Processor.Main after the licence: options, file system, settings checks, defaults, ControlBiz in frmExecution.</summary>
@@ -206,7 +248,7 @@ namespace CsTests
         /// <summary>Processor.Main up to the run: flow F1 in place, options, file system, settings checks, defaults. Null when ready.</summary>
         public static string PrepareRun(params string[] args)
         {
-            WriteFlow("F1");
+            if (!File.Exists(Path.Combine(Common.GetNeoRoot(), "Settings", "Afp", "F1.xml"))) WriteFlow("F1");
             clearOptions();
             StaticData.SetRelationId();
             var param = new Parameters(args);

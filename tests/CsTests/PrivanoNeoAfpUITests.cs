@@ -115,10 +115,7 @@ namespace CsTests
                 execution.SetLoadCallback(() => { });
                 execution.SetUnloadCallback(() => { });
                 execution.DoWorkWithoutView();
-                // the duplicate-start refusal (20201583) in the operation log
-                string log = System.IO.Path.Combine(Privano.Neo.Common.GetNeoRoot(), "Log");
-                bool duplicate = System.IO.Directory.Exists(log) && System.IO.Directory.GetFiles(log, "*", System.IO.SearchOption.AllDirectories)
-                    .Any(f => System.IO.File.ReadAllText(f).Contains("20201583"));
+                bool duplicate = Logged("20201583");   // the duplicate-start refusal in the operation log
                 return string.Join("|", execution.ReturnCode, duplicate && execution.ReturnCode != 0 ? "[20201583]" : string.Empty,
                     System.IO.File.Exists(DataFiles.GetOutputDataFileName() ?? "none"));
             }
