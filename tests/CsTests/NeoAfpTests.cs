@@ -46,7 +46,7 @@ namespace CsTests
         {
             Assert.Equal(new[] {
                     "Ok|Command|Start",                     // -Flow alone; defaults filled after the checks
-                    "Help|",                                // -?
+                    "Help|text",                            // -? prints the embedded help
                     "Param|[20201506]",                     // -Flow with -User
                     "Option|[20201501]",                    // neither -Flow nor -User/-File
                     "Param|[20201520]",                     // an option without its value
@@ -148,6 +148,7 @@ namespace CsTests
                 StaticData.SetRelationId();
                 var param = new Parameters(args);
                 param.Check();
+                if (param.Result == Results.Help) return "Help|" + (param.Help().Contains("-Flow") ? "text" : string.Empty);
                 if (param.Result != Results.Ok)
                 {
                     string first = StaticData.GetFirstMessageOnRelationId();
