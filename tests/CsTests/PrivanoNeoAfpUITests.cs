@@ -1,0 +1,124 @@
+using System;
+using System.Linq;
+using System.Windows.Forms;
+using Privano.Neo.Afp;
+using Privano.Neo.Afp.DataAccess;
+using Privano.Neo.Afp.UI;
+using Xunit;
+
+namespace CsTests
+{
+    // 087 frmExecution: the run window of NeoAfp.exe (flow F1 of NeoAfpTests, behind the licence).
+    [Collection("Afp processes")]
+    public class PrivanoNeoAfpUITests
+    {
+        [Fact]
+        public void ExecutionWindow_ShowsTheRunningFlowsSteps()
+        {
+            string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.AfpWindow()).Split('|');
+            Assert.Equal("0", r[0]);
+            Assert.Equal("フローの実行", r[1]);       // Statements.frmExecutionStartingTitle
+            Assert.Equal("Success|Success", r[2] + "|" + r[3]);   // the status icons of the user program and the conversion
+            Assert.Equal("Standing", r[4]);           // an inactive step keeps none (Blank)
+            Assert.Equal("実行", r[5]);               // the window's own resources (frmExecution.resx)
+        }
+
+        [Fact]
+        public void StateMode_TheWindowRunsTheFlowOnItsWorker_WhenStarted()
+        {
+            // -Mode state: Processor shows the window modally; here it is shown and its OK button pressed
+            Assert.Equal("0|Success|Success|True|HEllo\r\n", PrivanoNeoAfpDataAccessTests.Run(j => j.AfpStateWindow()));
+        }
+
+        [Fact]
+        public void AnotherRunAhead_NotWaitRefuses_WaitWaitsThenRuns()
+        {
+            Assert.Equal(new[] { "4|[20201583]|False", "0||True" }, PrivanoNeoAfpDataAccessTests.Run(j => new[] {
+                j.AfpWaiting("notwait"), j.AfpWaiting("wait") }));
+        }
+    }
+
+    public partial class AfpJobs
+    {
+        /// <summary>The user's "notify at the end" setting keeps the window open after a successful run.</summary>
+        private static void keepWindowOpen()
+        {
+            string settings = System.IO.Path.Combine(Privano.Neo.Common.GetNeoRoot(), "System.settings");
+            System.IO.File.WriteAllText(settings, System.IO.File.ReadAllText(settings).Replace("</settings>", "<setting name=\"IsConnectEndNotified\">true</setting></settings>"));
+            Privano.Neo.Common.GetInstance().GetSystemSettingsDocument();
+        }
+
+        public string AfpStateWindow()
+        {
+            keepWindowOpen();
+            string refused = PrepareRun("-Flow", "F1", "-Mode", "state");
+            if (refused != null) return refused;
+            var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
+            using (var execution = new frmExecution(control, ApplicationFlowTypes.None))
+            {
+                execution.SetIsWaitingCallback(() => false);
+                execution.SetLoadCallback(() => { });
+                execution.SetUnloadCallback(() => { });
+                Func<string, Control> find = name => execution.Controls.Find(name, true).First();
+                execution.Show();
+                Application.DoEvents();
+                ((Button)find("btnOK")).PerformClick();
+                var chkSecond = (CheckBox)find("chkSecond");
+                DateTime until = DateTime.Now.AddSeconds(60);
+                while (DateTime.Now < until && !(chkSecond.ImageKey == "Success" && find("btnClose").Enabled))
+                {
+                    Application.DoEvents();
+                    System.Threading.Thread.Sleep(50);
+                }
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                string outFile = DataFiles.GetOutputDataFileName();
+                string result = string.Join("|", execution.ReturnCode, ((CheckBox)find("chkFirst")).ImageKey, chkSecond.ImageKey, find("btnClose").Enabled,
+                    outFile != null && System.IO.File.Exists(outFile) ? System.IO.File.ReadAllText(outFile, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty);
+                find("btnClose").Enabled = true;
+                execution.Hide();
+                return result;
+            }
+        }
+
+        public string AfpWindow()
+        {
+            keepWindowOpen();
+            string refused = PrepareRun("-Flow", "F1", "-Starter", "gui");
+            if (refused != null) return refused;
+            var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
+            using (var execution = new frmExecution(control, ApplicationFlowTypes.None))
+            {
+                execution.SetIsWaitingCallback(() => false);
+                execution.SetLoadCallback(() => { });
+                execution.SetUnloadCallback(() => { });
+                Func<string, Control> find = name => execution.Controls.Find(name, true).First();
+                execution.DoWorkWithView();
+                Application.DoEvents();
+                string result = string.Join("|", execution.ReturnCode, execution.Text,
+                    ((CheckBox)find("chkFirst")).ImageKey, ((CheckBox)find("chkSecond")).ImageKey, ((CheckBox)find("chkThird")).ImageKey, find("btnOK").Text);
+                find("btnClose").Enabled = true;   // so that closing asks nothing
+                execution.Hide();
+                return result;
+            }
+        }
+
+        /// <summary>Another run is ahead in the start order (the waiting callback answers true for the first two asks).</summary>
+        public string AfpWaiting(string exclusiveControl)
+        {
+            string refused = PrepareRun("-Flow", "F1", "-Starter", "command", "-ExclusiveControl", exclusiveControl);
+            if (refused != null) return refused;
+            int asks = 0;
+            var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
+            using (var execution = new frmExecution(control, ApplicationFlowTypes.None))
+            {
+                execution.SetIsWaitingCallback(() => ++asks <= 2);
+                execution.SetLoadCallback(() => { });
+                execution.SetUnloadCallback(() => { });
+                execution.DoWorkWithoutView();
+                bool duplicate = Logged("20201583");   // the duplicate-start refusal in the operation log
+                return string.Join("|", execution.ReturnCode, duplicate && execution.ReturnCode != 0 ? "[20201583]" : string.Empty,
+                    System.IO.File.Exists(DataFiles.GetOutputDataFileName() ?? "none"));
+            }
+        }
+    }
+}
