@@ -121,8 +121,8 @@ Public Class ClsITF000
                 frm = New ClsITF031(ITZ99Z, ITF099)
                 frm.ShowDialog()
             Case "Button4"
-                '計画編集
-                frm = New ClsITF070(ITZ99Z, ITF099)
+                '計画編集 (ClsITF070 は通信起動画面 ClsITF060 の名: どこからも開かれていなかった)
+                frm = New ClsITF060(ITZ99Z, ITF099)
                 frm.ShowDialog()
             Case "Button6"
                 '日計帳票出力

@@ -28,8 +28,8 @@ Partial Public Class ClsITF041
         ' value is exactly TRUE. A blank, missing or lower-case value keeps it off.
         pr_blnMultiData = False
 
-        clsConf = p_ITZ09E
-        drDR = p_ITZ09E.p_dsSysConf.Tables(0).Select("KUBUN='MULTIDATA'")
+        clsConf = ITZ99Z.p_ITZ09E
+        drDR = ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0).Select("KUBUN='MULTIDATA'")
         If drDR.Length > 0 Then
             strkubun = drDR(0)("VALUE")
             '値が無い時
@@ -98,7 +98,7 @@ Partial Public Class ClsITF041
         strFT(9) = c_SND_FIX_FT_IN
 
         '項目属性の取得
-        With p_ITZ09E
+        With ITZ99Z.p_ITZ09E
             'フォームプロパティのセット
             If .GetConfFile("ITFP", "ITF04", "CLSITF041") = False Then
                 ' If the module settings cannot be read, the form opens without its status set
@@ -129,10 +129,10 @@ Partial Public Class ClsITF041
 
             CboDataKind.Visible = True
 
-            With p_ITZ09E
+            With ITZ99Z.p_ITZ09E
 
                 CboDataKind.Items.Clear()
-                drDR = p_ITZ09E.p_dsModConf.Tables("CLSITF041").Select("KUBUN = 'DATAKIND' and Key2 = 'NAME'")
+                drDR = ITZ99Z.p_ITZ09E.p_dsModConf.Tables("CLSITF041").Select("KUBUN = 'DATAKIND' and Key2 = 'NAME'")
 
                 For intRowCnt = drDR.GetLowerBound(0) To drDR.GetUpperBound(0)
                     ' Each DATAKIND NAME row becomes an entry of the form Value:Key1.
@@ -155,29 +155,29 @@ Partial Public Class ClsITF041
         End If
 
         ' 処理履歴書込み
-        Call p_ITZ09F.WriteOPHistory(2, _
-                                            p_strChainCD, _
-                                            p_strChainNM, _
-                                            p_strVenderCD, _
-                                            p_strVenderNM, _
-                                            p_ITZ09C.GetFormName(Me), _
-                                            p_ITZ09C.GetFormName(Me) & "開始")
+        Call ITZ99Z.p_ITZ09F.WriteOPHistory(2, _
+                                            ITZ99Z.p_strChainCD, _
+                                            ITZ99Z.p_strChainNM, _
+                                            ITZ99Z.p_strVenderCD, _
+                                            ITZ99Z.p_strVenderNM, _
+                                            ITZ99Z.p_ITZ09C.GetFormName(Me), _
+                                            ITZ99Z.p_ITZ09C.GetFormName(Me) & "開始")
     End Sub
 
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         ' This releases both the screen's own settings and the layout opened under strXmlNM,
         ' as the back and save buttons do.
-        p_ITZ09E.DropConfData("ITFP", "ITF04", "CLSITF041")
-        p_ITZ09E.DropConfData("", "", strXmlNM) '内部用XML　別名でOPEN *RCV* *SND* *KSN*
+        ITZ99Z.p_ITZ09E.DropConfData("ITFP", "ITF04", "CLSITF041")
+        ITZ99Z.p_ITZ09E.DropConfData("", "", strXmlNM) '内部用XML　別名でOPEN *RCV* *SND* *KSN*
 
         ' 処理履歴書込み
-        Call p_ITZ09F.WriteOPHistory(2, _
-                                         p_strChainCD, _
-                                         p_strChainNM, _
-                                         p_strVenderCD, _
-                                         p_strVenderNM, _
-                                         p_ITZ09C.GetFormName(Me), _
-                                         p_ITZ09C.GetFormName(Me) & "終了")
+        Call ITZ99Z.p_ITZ09F.WriteOPHistory(2, _
+                                         ITZ99Z.p_strChainCD, _
+                                         ITZ99Z.p_strChainNM, _
+                                         ITZ99Z.p_strVenderCD, _
+                                         ITZ99Z.p_strVenderNM, _
+                                         ITZ99Z.p_ITZ09C.GetFormName(Me), _
+                                         ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
 
     End Sub
 
@@ -210,10 +210,10 @@ Partial Public Class ClsITF041
         For Each ctlCt In grpData.Controls
             If Mid(ctlCt.Name, 1, 3) = "txt" Or Mid(ctlCt.Name, 1, 3) = "cbo" Then
                 ctlCt.Text = ""
-                p_ITZ09C.ReleaseCtlError(ctlCt)
+                ITZ99Z.p_ITZ09C.ReleaseCtlError(ctlCt)
             ElseIf Mid(ctlCt.Name, 1, 3) = "num" Then
                 ctlCt.Text = 0
-                p_ITZ09C.ReleaseCtlError(ctlCt)
+                ITZ99Z.p_ITZ09C.ReleaseCtlError(ctlCt)
             ElseIf Mid(ctlCt.Name, 1, 3) = "chk" Then
                 chk = ctlCt
 
@@ -359,7 +359,7 @@ Partial Public Class ClsITF041
                 Select Case intIdx
                     Case 0
                         ''戻る
-                        Call p_ITZ09E.DropConfData("", "", strXmlNM) '内部用XML　別名でOPEN *RCV* *SND* *KSN*
+                        Call ITZ99Z.p_ITZ09E.DropConfData("", "", strXmlNM) '内部用XML　別名でOPEN *RCV* *SND* *KSN*
                         FLG_CTL = "KEY"
                         Call LP_InitForm(0)
                         Call LP_SetDisplayStatus()
@@ -409,7 +409,7 @@ Partial Public Class ClsITF041
                                 ' The cache is dropped after saving so the next read sees the
                                 ' saved file. The form then returns to key entry with the
                                 ' default selection.
-                                p_ITZ09E.DropConfData("", "", strXmlNM) '内部用XML　別名でOPEN *RCV* *SND* *KSN*
+                                ITZ99Z.p_ITZ09E.DropConfData("", "", strXmlNM) '内部用XML　別名でOPEN *RCV* *SND* *KSN*
                                 FLG_CTL = "KEY"
                                 'ステータスの初期化
                                 Call LP_InitForm(0)
@@ -513,8 +513,8 @@ Partial Public Class ClsITF041
 
 
         'ファイルを読む
-        strPathNm = Combine(p_ITZ09E.p_strXMLPath, p_ITZ09E.p_strChainID)
-        strPathNm = Combine(strPathNm, strXmlNM & ".xml")
+        strPathNm = ITZ99Z.Combine(ITZ99Z.p_ITZ09E.p_strXMLPath, ITZ99Z.p_ITZ09E.p_strChainID)
+        strPathNm = ITZ99Z.Combine(strPathNm, strXmlNM & ".xml")
 
         FileObj = New FileInfo(strPathNm)
 
@@ -525,7 +525,7 @@ Partial Public Class ClsITF041
             Call LP_SetDisplayStatus()
         Else
 
-            If p_ITZ09E.GetConfFile("", "", strXmlNM) = True Then
+            If ITZ99Z.p_ITZ09E.GetConfFile("", "", strXmlNM) = True Then
                 Call LP_DispSetProc()
             End If
         End If
@@ -541,23 +541,23 @@ Partial Public Class ClsITF041
     Private Sub LP_DispSetProc()
         Dim dreRow() As DataRow = Nothing
 
-        With p_ITZ09E
+        With ITZ99Z.p_ITZ09E
             '項目表示処理
-            If .GetConfInfo(strXmlNM, "FILE", "IDTPOS", "", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "FILE", "IDTPOS", "", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 ' The stored value must be numeric. CInt rounds a fraction to the nearest even
                 ' integer.
                 numStrtPos.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "FILE", "IDTLINE", "", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "FILE", "IDTLINE", "", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 cboLine.Text() = dreRow(0).Item("VALUE")
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DM", "IDENT", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DM", "IDENT", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 txtDMIdt.Text = dreRow(0).Item("VALUE")
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DM", "USAGE", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DM", "USAGE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 ' Only the exact values YES and NO change a check box. Any other value leaves
                 ' the default from LP_InitForm and LP_SetDisplayStatus.
                 If dreRow(0).Item("VALUE") = "YES" Then
@@ -574,10 +574,10 @@ Partial Public Class ClsITF041
                 Exit Sub
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "FH", "IDENT", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO3
+            If .GetConfInfo(strXmlNM, "RECORD", "FH", "IDENT", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO3
                 txtFHIdt.Text = dreRow(0).Item("VALUE")
             End If
-            If .GetConfInfo(strXmlNM, "RECORD", "FH", "USAGE", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "FH", "USAGE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkFHUsg.Checked = True
                 End If
@@ -587,11 +587,11 @@ Partial Public Class ClsITF041
                 Me.Refresh()
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DH", "IDENT", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
+            If .GetConfInfo(strXmlNM, "RECORD", "DH", "IDENT", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
                 txtDHIdt.Text = dreRow(0).Item("VALUE")
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DH", "USAGE", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DH", "USAGE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkDHUsg.Checked = True
                 End If
@@ -600,11 +600,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "HO", "IDENT", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
+            If .GetConfInfo(strXmlNM, "RECORD", "HO", "IDENT", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
                 txtHOIdt.Text = dreRow(0).Item("VALUE")
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "HO", "USAGE", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "HO", "USAGE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkHOUsg.Checked = True
                 End If
@@ -613,11 +613,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "MO", "IDENT", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
+            If .GetConfInfo(strXmlNM, "RECORD", "MO", "IDENT", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
                 txtMOIdt.Text = dreRow(0).Item("VALUE")
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "MO", "USAGE", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "MO", "USAGE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkMOUsg.Checked = True
                 End If
@@ -626,11 +626,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DT", "IDENT", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
+            If .GetConfInfo(strXmlNM, "RECORD", "DT", "IDENT", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
                 txtDTIdt.Text = dreRow(0).Item("VALUE")
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DT", "USAGE", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DT", "USAGE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkDTUsg.Checked = True
                 End If
@@ -639,11 +639,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "FT", "IDENT", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
+            If .GetConfInfo(strXmlNM, "RECORD", "FT", "IDENT", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO4
                 txtFTIdt.Text = dreRow(0).Item("VALUE")
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "FT", "USAGE", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "FT", "USAGE", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkFTUsg.Checked = True
                 End If
@@ -653,15 +653,15 @@ Partial Public Class ClsITF041
             End If
 
 
-            If .GetConfInfo(strXmlNM, "FILE", "BASELEN", "", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "FILE", "BASELEN", "", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numKihonRLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "FILE", "IDTLEN", "", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "FILE", "IDTLEN", "", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numRLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "FH", "MIXEDREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "FH", "MIXEDREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkFHMix.Checked = True
                 End If
@@ -670,11 +670,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "FH", "RECLEN", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "RECORD", "FH", "RECLEN", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numFHRLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DH", "MIXEDREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DH", "MIXEDREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkDHMix.Checked = True
                 End If
@@ -683,11 +683,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DH", "RECLEN", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "RECORD", "DH", "RECLEN", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numDHRLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "HO", "MIXEDREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "HO", "MIXEDREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkHOMix.Checked = True
                 End If
@@ -696,11 +696,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "HO", "RECLEN", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "RECORD", "HO", "RECLEN", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numHORLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DM", "MULTIREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DM", "MULTIREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkDMMlt.Checked = True
                 End If
@@ -709,7 +709,7 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DM", "MIXEDREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DM", "MIXEDREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkDMMix.Checked = True
                 End If
@@ -718,11 +718,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DM", "RECLEN", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "RECORD", "DM", "RECLEN", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numDMRLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "MO", "MIXEDREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "MO", "MIXEDREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkMOMix.Checked = True
                 End If
@@ -731,11 +731,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "MO", "RECLEN", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "RECORD", "MO", "RECLEN", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numMORLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DT", "MIXEDREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "DT", "MIXEDREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkDTMix.Checked = True
                 End If
@@ -744,11 +744,11 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "DT", "RECLEN", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "RECORD", "DT", "RECLEN", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numDTRLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "FT", "MIXEDREC", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
+            If .GetConfInfo(strXmlNM, "RECORD", "FT", "MIXEDREC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO2
                 If dreRow(0).Item("VALUE") = "YES" Then
                     chkFTMix.Checked = True
                 End If
@@ -757,7 +757,7 @@ Partial Public Class ClsITF041
                 End If
             End If
 
-            If .GetConfInfo(strXmlNM, "RECORD", "FT", "RECLEN", p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
+            If .GetConfInfo(strXmlNM, "RECORD", "FT", "RECLEN", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strXmlNM), dreRow) = True Then 'NO1
                 numFTRLen.ValueText() = CInt(dreRow(0).Item("VALUE"))
             End If
 

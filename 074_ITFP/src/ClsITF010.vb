@@ -597,7 +597,7 @@ Public Class ClsITF010
                 Dim V7CommNeoImportDs As DataSet = New DataSet
                 Dim objXmlSettings As New XmlReaderSettings
                 ' DTDs are rejected and no external resources are resolved while reading.
-                objXmlSettings.DtdProcessing = LorveTo.Prohibit
+                objXmlSettings.DtdProcessing = DtdProcessing.Prohibit
                 objXmlSettings.XmlResolver = Nothing
                 Using objXmlReader As XmlReader = XmlReader.Create(strCommunicationNeoXmlPath, objXmlSettings)
                     V7CommNeoImportDs.ReadXml(objXmlReader)

@@ -571,7 +571,7 @@ Partial Public Class ClsITX091
         stlSQL = ""
         stlSQL = stlSQL & "DELETE FROM ITMBST " & vbNewLine
         stlSQL = stlSQL & "WHERE BST_SYA_CD = '" & Replace(strCHainCD, "'", "''") & "'" & vbNewLine
-        stlSQL = stlSQL & " AND  BST_DATA_KBN = '0 '" & vbNewLine
+        stlSQL = stlSQL & " AND  BST_DATA_KBN = '0'" & vbNewLine
         If ITZ99Z.p_ITZ09D.Execute(stlSQL) = False Then
             'エラー処理
             Dim msg As String

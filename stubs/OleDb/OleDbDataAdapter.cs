@@ -23,6 +23,8 @@ public class OleDbDataAdapter : DbDataAdapter
 
 public class OleDbCommandBuilder : DbCommandBuilder
 {
+    public OleDbCommandBuilder() : this(null) { }
+
     public OleDbCommandBuilder(OleDbDataAdapter adapter)
     {
         QuotePrefix = "[";
