@@ -1,0 +1,123 @@
+Imports System.IO
+Imports Xunit
+
+' 009/074 ITFP 運用保守: メニュー ClsITF000 の画面、データ整理、退避・復元
+Public Class ITFPTests
+
+    ' 開いたモーダル画面の名前 (メッセージは "MSG 本文") を集めて閉じる
+    Friend Shared Function Closer(ByVal seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                 If top Is Nothing Then Exit Sub
+                                 seen.Add(If(top.Name.StartsWith("ClsIT"), top.Name, "MSG " & MsgText(top)))
+                                 top.DialogResult = DialogResult.Cancel
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ' Mono の MessageBox の本文
+    Friend Shared Function MsgText(ByVal f As Form) As String
+        Dim fld As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return If(fld Is Nothing, f.Text, CStr(fld.GetValue(f)))
+    End Function
+
+    ' IT1 のチェーン設定 (KUBUN の行) で 9999 の sysconf.xml を置き換えたセッション
+    Friend Shared Function Session(ByVal ParamArray rows() As String) As ITZP.ClsITZ99Z
+        Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+        File.WriteAllText(Path.Combine(root, "conf", "9999", "sysconf.xml"), "<SYSCONFiguration>" & IT1PartApp.Row("WKPATH", root) & String.Join("", rows) & "</SYSCONFiguration>")
+        Return IT1PartApp.Session()
+    End Function
+
+    ' メニューの各ボタンが開く画面
+    Private Shared Sub JobMenu()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              ' 通信起動 (060) が並べる送受信ファイル
+                              File.WriteAllText(Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "conf", "9999", "CFSNDRCV.xml"),
+                                  "<CFSNDRCVConfiguration><CFSNDRCV><CF019_SYA_CD>9999</CF019_SYA_CD><CF019_TRI_CD>111111</CF019_TRI_CD><CF019_PRT_NO>1</CF019_PRT_NO>" &
+                                  "<CF019_SR_KBN>1</CF019_SR_KBN><CF019_FILE_ID>TJYFMT</CF019_FILE_ID><CF019_DATA_NM>受注データ</CF019_DATA_NM></CFSNDRCV></CFSNDRCVConfiguration>")
+                              Dim seen As New List(Of String)
+                              AddHandler Application.ThreadException, Sub(o, ev) seen.Add("ERR " & ev.Exception.ToString)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim menu As New ITFP.ClsITF000(s)
+                              menu.Show()
+                              Application.DoEvents()
+                              Dim caps As New List(Of String)
+                              For Each b As String In {"Button1", "Button2", "Button3", "Button4", "Button6"}
+                                  Dim btn As Button = CType(IT1PartApp.Ctl(menu, b), Button)
+                                  caps.Add(btn.Text)
+                                  btn.PerformClick()
+                                  Application.DoEvents()
+                              Next
+                              tmr.Stop()
+                              menu.Close()
+                              Return menu.Text & "|" & String.Join(",", caps) & "|" & String.Join(",", seen)
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensTheMaintenanceScreens()
+        ' Button4 (ClsITF070 の名で呼ばれていた通信起動) は ClsITF060。帳票設定は帳票の行の無いチェーンでそう告げる
+        Assert.Equal("運用保守(チェーン) 取引先|送受信先設定,システム設定,帳票設定,通信起動,入出力レイアウト設定|" &
+                     "ClsITF010,ClsITF021,MSG 印刷のための帳票情報が設定されていません,ClsITF031,ClsITF060,ClsITF041",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMenu))
+    End Sub
+
+    Private Const Slips As String =
+        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 0);" & vbLf &
+        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 0);" & vbLf &
+        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 1, '4901234567894', 12, 0);" & vbLf &
+        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 1, '4900000000000', 1, 0);" & vbLf
+
+    Private Shared Function Rows(ByVal s As ITZP.ClsITZ99Z, ByVal sql As String) As String
+        Dim ds As DataSet = Nothing
+        s.p_ITZ09D.OpenDataSet(ds, "T", sql)
+        Return String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join("/", r.ItemArray)))
+    End Function
+
+    ' データ整理 (ClsITF021 の「データ整理」が呼ぶ ClsITF022.SubmitDelete): 保存期限の日までの伝票を消す
+    Private Shared Sub JobPurge()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim f022 As New ITFP.ClsITF022(s, New ITFP.ClsITF099)
+                              f022.strDataSave = "2026/01/10"
+                              f022.strLogSave = "2026/01/01"
+                              Dim ok As Boolean = f022.SubmitDelete("2026/12/14 10:00:00")
+                              tmr.Stop()
+                              Return String.Join(",", seen) & ok & "|" & Rows(s, "SELECT DNH_DEN_NO FROM ITTDNH") & "|" & Rows(s, "SELECT DNM_DEN_NO, DNM_JAN_CD FROM ITTDNM")
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PurgeDeletesTheSlipsUpToTheKeepDate()
+        Assert.Equal("True|DEN00009|DEN00009/4900000000000", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobPurge))
+    End Sub
+
+    ' 退避 (ClsITF051 が呼ぶ ClsITF052): 表ごとに XML を書き出す (行の無い表はスキーマだけの .xsd)
+    Private Shared Sub JobBackup()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim dir As String = Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "backup")
+                              Directory.CreateDirectory(dir)
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim f052 As New ITFP.ClsITF052(s, New ITFP.ClsITF099) With {.strExportPath = dir}
+                              Dim exported As Boolean = f052.ExportAllData()
+                              tmr.Stop()
+                              Dim ds As New DataSet
+                              ds.ReadXml(Path.Combine(dir, "ITTDNM.xml"))
+                              Return String.Join(",", seen) & exported & "|" & File.Exists(Path.Combine(dir, "ITMCOP.xsd")) & "|" &
+                                  String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("DNM_DEN_NO") & "/" & r("DNM_SU")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BackupWritesEachTableAsXml()
+        Assert.Equal("True|True|DEN00001/12,DEN00009/1", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobBackup))
+    End Sub
+
+End Class
