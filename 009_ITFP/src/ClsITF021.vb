@@ -724,12 +724,12 @@ Public Class ClsITF021
 
             '3世代を超える場合は古い経理データを削除
             diList = Directory.GetDirectories(strBACKUPRoot)
-            ' With three or more existing backup folders, one of them is deleted before the new
-            ' copy is made.
+            ' With three or more existing backup folders, the one created first is deleted before
+            ' the new copy is made.
             If diList.Length > 2 Then
                 For Each strDir As String In diList
-                    If IsNothing(dtmWriteDate) OrElse dtmWriteDate < Directory.GetCreationTime(strBACKUPRoot) Then
-                        dtmWriteDate = Directory.GetCreationTime(strBACKUPRoot)
+                    If strOldDir = String.Empty OrElse Directory.GetCreationTime(strDir) < dtmWriteDate Then
+                        dtmWriteDate = Directory.GetCreationTime(strDir)
                         strOldDir = strDir
                     End If
                 Next

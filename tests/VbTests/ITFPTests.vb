@@ -120,4 +120,25 @@ Public Class ITFPTests
         Assert.Equal("True|True|DEN00001/12,DEN00009/1", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobBackup))
     End Sub
 
+    ' データ整理の前の mdb の退避 (ClsITF021.getMDBBackup): 3 世代あれば最初に作られたものを消してから写す
+    Private Shared Sub JobMdbBackup()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim backup As String = Path.Combine(root, "wk", "backup", "mdb_backup")
+                              For Each d As String In {"0b_MDB", "0a_MDB", "0c_MDB"}
+                                  Directory.CreateDirectory(Path.Combine(backup, d))
+                                  Threading.Thread.Sleep(1100)
+                              Next
+                              Dim f021 As New ITFP.ClsITF021(Session(), New ITFP.ClsITF099)
+                              Dim ok As Object = IT1PartApp.Invoke(f021, "getMDBBackup")
+                              Dim dirs As String() = Directory.GetDirectories(backup).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(d) d).ToArray()
+                              Return ok & "|" & String.Join(",", dirs.Take(2)) & "|" & dirs.Length & "|" & File.Exists(Path.Combine(backup, dirs.Last(), "quateren.mdb"))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MdbBackupKeepsThreeGenerationsDroppingTheOldest()
+        Assert.Equal("True|0a_MDB,0c_MDB|3|True", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMdbBackup))
+    End Sub
+
 End Class
