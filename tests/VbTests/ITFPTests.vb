@@ -141,4 +141,38 @@ Public Class ITFPTests
         Assert.Equal("True|0a_MDB,0c_MDB|3|True", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMdbBackup))
     End Sub
 
+    ' 送受信先設定 (ClsITF010): 取引先の行が無ければチェーンの既定 (DUMMY) を出し、保存で取引先の行を足す
+    Private Shared Sub JobDestination()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       seen.Add(MsgText(top))
+                                                       top.DialogResult = DialogResult.Yes
+                                                   End Sub
+                              tmr.Start()
+                              Dim f010 As New ITFP.ClsITF010(s, New ITFP.ClsITF099)
+                              f010.Show()
+                              Dim prt As ComboBox = CType(IT1PartApp.Ctl(f010, "cbo_PRT_NO"), ComboBox)
+                              Dim shown As Integer = prt.SelectedIndex
+                              prt.SelectedIndex = 3
+                              Dim bar As ToolBar = CType(IT1PartApp.Ctl(f010, "ctlToolBar"), ToolBar)
+                              IT1PartApp.Invoke(f010, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                              tmr.Stop()
+                              Dim ds As New DataSet
+                              ds.ReadXml(Path.Combine(root, "conf", "9999", "CFTRN.xml"))
+                              Return shown & "|" & String.Join(",", seen) & "|" & f010.IsDisposed & "|" &
+                                  String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("CF010_TRI_CD") & "/" & r("CF010_PRT_NO")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub DestinationSettingsSaveTheVendorsProtocol()
+        Assert.Equal("1|画面内容を設定ファイルに保存します。宜しいですか|True|DUMMY/1,111111/3", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobDestination))
+    End Sub
+
 End Class
