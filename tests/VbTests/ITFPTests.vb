@@ -175,4 +175,43 @@ Public Class ITFPTests
         Assert.Equal("1|画面内容を設定ファイルに保存します。宜しいですか|True|DUMMY/1,111111/3", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobDestination))
     End Sub
 
+    ' 入出力レイアウト設定 (ClsITF041): 受信 CSV のレイアウトを読み (無ければ新規)、改行コードを決めて保存する
+    Private Shared Sub JobLayout()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       seen.Add(MsgText(top))
+                                                       top.DialogResult = DialogResult.Yes
+                                                   End Sub
+                              tmr.Start()
+                              Dim f041 As New ITFP.ClsITF041(s, New ITFP.ClsITF099)
+                              f041.Show()
+                              CType(IT1PartApp.Ctl(f041, "rdoRcv"), RadioButton).Checked = True
+                              CType(IT1PartApp.Ctl(f041, "rdoCsv"), RadioButton).Checked = True
+                              Dim bar As ToolBar = CType(IT1PartApp.Ctl(f041, "ctlToolBar"), ToolBar)
+                              IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                              Dim line As ComboBox = CType(IT1PartApp.Ctl(f041, "cboLine"), ComboBox)
+                              line.SelectedIndex = 1
+                              IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(3)))
+                              tmr.Stop()
+                              Dim saved As String() = Directory.GetFiles(Path.Combine(root, "conf", "9999"), "C*FMT.xml")
+                              Dim ds As New DataSet
+                              ds.ReadXml(saved(0))
+                              Return String.Join(",", seen).Replace(root, "<root>") & "|" & Path.GetFileName(saved(0)) & "|" &
+                                  String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Where(Function(r) CStr(r("KEY1")) = "FILE").Select(Function(r) r("KEY2") & "=" & r("VALUE")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutSettingsSaveTheFileLayout()
+        ' 新しいレイアウトの保存では、まだ無いファイルを読もうとした知らせが出る (書かれたとおり)
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか,Could not find file ""<root>/conf/9999/CJYFMT.xml""|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
+    End Sub
+
 End Class
