@@ -173,7 +173,8 @@ public class OleDbConnection : DbConnection
     {
         if (Inner == null) throw new InvalidOperationException("The connection is closed.");
         if (CurrentTransaction != null) throw new InvalidOperationException("OleDbConnection does not support parallel transactions.");
-        CurrentTransaction = new OleDb.OleDbTransaction(this, Inner.BeginTransaction());
+        // Jet のように、書くまでは他の接続の書き込みを止めない (BEGIN DEFERRED)
+        CurrentTransaction = new OleDb.OleDbTransaction(this, Inner.BeginTransaction(true));
         return CurrentTransaction;
     }
 

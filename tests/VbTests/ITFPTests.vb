@@ -97,8 +97,8 @@ Public Class ITFPTests
         Assert.Equal("True|DEN00009|DEN00009/4900000000000", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobPurge))
     End Sub
 
-    ' 退避 (ClsITF051 が呼ぶ ClsITF052): 表ごとに XML を書き出す (行の無い表はスキーマだけの .xsd)
-    Private Shared Sub JobBackup()
+    ' 退避・復元 (ClsITF051 が呼ぶ ClsITF052 / ClsITF053): 表ごとの XML に書き出し (行の無い表はスキーマだけの .xsd)、消えた行を読み戻す
+    Private Shared Sub JobBackupRestore()
         IT1PartApp.Answer(Function()
                               Dim s As ITZP.ClsITZ99Z = Session()
                               Dim dir As String = Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "backup")
@@ -107,17 +107,18 @@ Public Class ITFPTests
                               Dim tmr As Timer = Closer(seen)
                               Dim f052 As New ITFP.ClsITF052(s, New ITFP.ClsITF099) With {.strExportPath = dir}
                               Dim exported As Boolean = f052.ExportAllData()
+                              s.p_ITZ09D.Execute("DELETE FROM ITTDNM WHERE DNM_DEN_NO = 'DEN00001'")
+                              Dim f053 As New ITFP.ClsITF053(s, New ITFP.ClsITF099) With {.strInportPath = dir}
+                              Dim imported As Boolean = f053.InportAllData()
                               tmr.Stop()
-                              Dim ds As New DataSet
-                              ds.ReadXml(Path.Combine(dir, "ITTDNM.xml"))
-                              Return String.Join(",", seen) & exported & "|" & File.Exists(Path.Combine(dir, "ITMCOP.xsd")) & "|" &
-                                  String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("DNM_DEN_NO") & "/" & r("DNM_SU")))
+                              Return String.Join(",", seen) & exported & "|" & File.Exists(Path.Combine(dir, "ITMCOP.xsd")) & "|" & imported & "|" &
+                                  Rows(s, "SELECT DNM_DEN_NO, DNM_SU FROM ITTDNM ORDER BY DNM_DEN_NO")
                           End Function)
     End Sub
 
     <Fact>
-    Public Sub BackupWritesEachTableAsXml()
-        Assert.Equal("True|True|DEN00001/12,DEN00009/1", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobBackup))
+    Public Sub BackupWritesTablesAndRestoreReadsThemBack()
+        Assert.Equal("True|True|True|DEN00001/12,DEN00009/1", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobBackupRestore))
     End Sub
 
     ' データ整理の前の mdb の退避 (ClsITF021.getMDBBackup): 3 世代あれば最初に作られたものを消してから写す
