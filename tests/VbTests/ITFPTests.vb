@@ -215,4 +215,42 @@ Public Class ITFPTests
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
     End Sub
 
+    ' システム設定 (ClsITF021): 保存で伝票採番 (ITMSAI) と iTERAN の設定 (quateRen.xml: ログ期間、お知らせ表示) を書く
+    Private Shared Sub JobSystemSettings()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       seen.Add(MsgText(top))
+                                                       top.DialogResult = DialogResult.Yes
+                                                   End Sub
+                              tmr.Start()
+                              Dim f021 As New ITFP.ClsITF021(s, New ITFP.ClsITF099)
+                              f021.Show()
+                              For Each v As String In "numGEN_YEAR=2020 numDATA_TERM=6 numLOG_TERM=3 numDEN_MIN=1 numDEN_MAX=999 numNextDEN_NO=5 txtDEN_FMT=000".Split(" "c)
+                                  IT1PartApp.Ctl(f021, v.Split("="c)(0)).Text = v.Split("="c)(1)
+                              Next
+                              CType(IT1PartApp.Ctl(f021, "cmbLOG_TANI"), ComboBox).SelectedIndex = 3
+                              CType(IT1PartApp.Ctl(f021, "cmbINFO_Disp"), ComboBox).SelectedIndex = 1
+                              Dim bar As ToolBar = CType(IT1PartApp.Ctl(f021, "ctlToolBar"), ToolBar)
+                              IT1PartApp.Invoke(f021, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                              tmr.Stop()
+                              f021.Close()
+                              Dim conf As New DataSet
+                              conf.ReadXml(Path.Combine(root, "conf", "quateRen.xml"))
+                              Return String.Join(",", seen) & "|" & Rows(s, "SELECT * FROM ITMSAI") & "|" &
+                                  String.Join(",", conf.Tables(0).Rows.Cast(Of DataRow).Where(Function(r) "LOGTERM INFODISP".Contains(CStr(r("KUBUN")))).Select(Function(r) r("KUBUN") & "=" & r("VALUE")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SystemSettingsSaveSlipNumberingAndRetention()
+        ' 採番は最後に採った番号 (次の番号 - 1) で持つ。お知らせ表示「しない」は行が無ければ足される
+        Assert.Equal("画面内容を保存します。宜しいですか|9999/111111/4/1/999/000|INFODISP=FALSE", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobSystemSettings))
+    End Sub
+
 End Class
