@@ -1,0 +1,256 @@
+Imports System.IO
+Imports Xunit
+
+' 009/074 ITFP 運用保守: メニュー ClsITF000 の画面、データ整理、退避・復元
+Public Class ITFPTests
+
+    ' 開いたモーダル画面の名前 (メッセージは "MSG 本文") を集めて閉じる
+    Friend Shared Function Closer(ByVal seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                 If top Is Nothing Then Exit Sub
+                                 seen.Add(If(top.Name.StartsWith("ClsIT"), top.Name, "MSG " & MsgText(top)))
+                                 top.DialogResult = DialogResult.Cancel
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ' Mono の MessageBox の本文
+    Friend Shared Function MsgText(ByVal f As Form) As String
+        Dim fld As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return If(fld Is Nothing, f.Text, CStr(fld.GetValue(f)))
+    End Function
+
+    ' IT1 のチェーン設定 (KUBUN の行) で 9999 の sysconf.xml を置き換えたセッション
+    Friend Shared Function Session(ByVal ParamArray rows() As String) As ITZP.ClsITZ99Z
+        Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+        File.WriteAllText(Path.Combine(root, "conf", "9999", "sysconf.xml"), "<SYSCONFiguration>" & IT1PartApp.Row("WKPATH", root) & String.Join("", rows) & "</SYSCONFiguration>")
+        Return IT1PartApp.Session()
+    End Function
+
+    ' メニューの各ボタンが開く画面
+    Private Shared Sub JobMenu()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              ' 通信起動 (060) が並べる送受信ファイル
+                              File.WriteAllText(Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "conf", "9999", "CFSNDRCV.xml"),
+                                  "<CFSNDRCVConfiguration><CFSNDRCV><CF019_SYA_CD>9999</CF019_SYA_CD><CF019_TRI_CD>111111</CF019_TRI_CD><CF019_PRT_NO>1</CF019_PRT_NO>" &
+                                  "<CF019_SR_KBN>1</CF019_SR_KBN><CF019_FILE_ID>TJYFMT</CF019_FILE_ID><CF019_DATA_NM>受注データ</CF019_DATA_NM></CFSNDRCV></CFSNDRCVConfiguration>")
+                              Dim seen As New List(Of String)
+                              AddHandler Application.ThreadException, Sub(o, ev) seen.Add("ERR " & ev.Exception.ToString)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim menu As New ITFP.ClsITF000(s)
+                              menu.Show()
+                              Application.DoEvents()
+                              Dim caps As New List(Of String)
+                              For Each b As String In {"Button1", "Button2", "Button3", "Button4", "Button6"}
+                                  Dim btn As Button = CType(IT1PartApp.Ctl(menu, b), Button)
+                                  caps.Add(btn.Text)
+                                  btn.PerformClick()
+                                  Application.DoEvents()
+                              Next
+                              tmr.Stop()
+                              menu.Close()
+                              Return menu.Text & "|" & String.Join(",", caps) & "|" & String.Join(",", seen)
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensTheMaintenanceScreens()
+        ' Button4 (ClsITF070 の名で呼ばれていた通信起動) は ClsITF060。帳票設定は帳票の行の無いチェーンでそう告げる
+        Assert.Equal("運用保守(チェーン) 取引先|送受信先設定,システム設定,帳票設定,通信起動,入出力レイアウト設定|" &
+                     "ClsITF010,ClsITF021,MSG 印刷のための帳票情報が設定されていません,ClsITF031,ClsITF060,ClsITF041",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMenu))
+    End Sub
+
+    Private Const Slips As String =
+        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 0);" & vbLf &
+        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 0);" & vbLf &
+        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 1, '4901234567894', 12, 0);" & vbLf &
+        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 1, '4900000000000', 1, 0);" & vbLf
+
+    Private Shared Function Rows(ByVal s As ITZP.ClsITZ99Z, ByVal sql As String) As String
+        Dim ds As DataSet = Nothing
+        s.p_ITZ09D.OpenDataSet(ds, "T", sql)
+        Return String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join("/", r.ItemArray)))
+    End Function
+
+    ' データ整理 (ClsITF021 の「データ整理」が呼ぶ ClsITF022.SubmitDelete): 保存期限の日までの伝票を消す
+    Private Shared Sub JobPurge()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim f022 As New ITFP.ClsITF022(s, New ITFP.ClsITF099)
+                              f022.strDataSave = "2026/01/10"
+                              f022.strLogSave = "2026/01/01"
+                              Dim ok As Boolean = f022.SubmitDelete("2026/12/14 10:00:00")
+                              tmr.Stop()
+                              Return String.Join(",", seen) & ok & "|" & Rows(s, "SELECT DNH_DEN_NO FROM ITTDNH") & "|" & Rows(s, "SELECT DNM_DEN_NO, DNM_JAN_CD FROM ITTDNM")
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PurgeDeletesTheSlipsUpToTheKeepDate()
+        Assert.Equal("True|DEN00009|DEN00009/4900000000000", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobPurge))
+    End Sub
+
+    ' 退避・復元 (ClsITF051 が呼ぶ ClsITF052 / ClsITF053): 表ごとの XML に書き出し (行の無い表はスキーマだけの .xsd)、消えた行を読み戻す
+    Private Shared Sub JobBackupRestore()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim dir As String = Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "backup")
+                              Directory.CreateDirectory(dir)
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim f052 As New ITFP.ClsITF052(s, New ITFP.ClsITF099) With {.strExportPath = dir}
+                              Dim exported As Boolean = f052.ExportAllData()
+                              s.p_ITZ09D.Execute("DELETE FROM ITTDNM WHERE DNM_DEN_NO = 'DEN00001'")
+                              Dim f053 As New ITFP.ClsITF053(s, New ITFP.ClsITF099) With {.strInportPath = dir}
+                              Dim imported As Boolean = f053.InportAllData()
+                              tmr.Stop()
+                              Return String.Join(",", seen) & exported & "|" & File.Exists(Path.Combine(dir, "ITMCOP.xsd")) & "|" & imported & "|" &
+                                  Rows(s, "SELECT DNM_DEN_NO, DNM_SU FROM ITTDNM ORDER BY DNM_DEN_NO")
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BackupWritesTablesAndRestoreReadsThemBack()
+        Assert.Equal("True|True|True|DEN00001/12,DEN00009/1", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobBackupRestore))
+    End Sub
+
+    ' データ整理の前の mdb の退避 (ClsITF021.getMDBBackup): 3 世代あれば最初に作られたものを消してから写す
+    Private Shared Sub JobMdbBackup()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim backup As String = Path.Combine(root, "wk", "backup", "mdb_backup")
+                              For Each d As String In {"0b_MDB", "0a_MDB", "0c_MDB"}
+                                  Directory.CreateDirectory(Path.Combine(backup, d))
+                                  Threading.Thread.Sleep(1100)
+                              Next
+                              Dim f021 As New ITFP.ClsITF021(Session(), New ITFP.ClsITF099)
+                              Dim ok As Object = IT1PartApp.Invoke(f021, "getMDBBackup")
+                              Dim dirs As String() = Directory.GetDirectories(backup).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(d) d).ToArray()
+                              Return ok & "|" & String.Join(",", dirs.Take(2)) & "|" & dirs.Length & "|" & File.Exists(Path.Combine(backup, dirs.Last(), "quateren.mdb"))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MdbBackupKeepsThreeGenerationsDroppingTheOldest()
+        Assert.Equal("True|0a_MDB,0c_MDB|3|True", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMdbBackup))
+    End Sub
+
+    ' 送受信先設定 (ClsITF010): 取引先の行が無ければチェーンの既定 (DUMMY) を出し、保存で取引先の行を足す
+    Private Shared Sub JobDestination()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       seen.Add(MsgText(top))
+                                                       top.DialogResult = DialogResult.Yes
+                                                   End Sub
+                              tmr.Start()
+                              Dim f010 As New ITFP.ClsITF010(s, New ITFP.ClsITF099)
+                              f010.Show()
+                              Dim prt As ComboBox = CType(IT1PartApp.Ctl(f010, "cbo_PRT_NO"), ComboBox)
+                              Dim shown As Integer = prt.SelectedIndex
+                              prt.SelectedIndex = 3
+                              Dim bar As ToolBar = CType(IT1PartApp.Ctl(f010, "ctlToolBar"), ToolBar)
+                              IT1PartApp.Invoke(f010, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                              tmr.Stop()
+                              Dim ds As New DataSet
+                              ds.ReadXml(Path.Combine(root, "conf", "9999", "CFTRN.xml"))
+                              Return shown & "|" & String.Join(",", seen) & "|" & f010.IsDisposed & "|" &
+                                  String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("CF010_TRI_CD") & "/" & r("CF010_PRT_NO")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub DestinationSettingsSaveTheVendorsProtocol()
+        Assert.Equal("1|画面内容を設定ファイルに保存します。宜しいですか|True|DUMMY/1,111111/3", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobDestination))
+    End Sub
+
+    ' 入出力レイアウト設定 (ClsITF041): 受信 CSV のレイアウトを読み (無ければ新規)、改行コードを決めて保存する
+    Private Shared Sub JobLayout()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       seen.Add(MsgText(top))
+                                                       top.DialogResult = DialogResult.Yes
+                                                   End Sub
+                              tmr.Start()
+                              Dim f041 As New ITFP.ClsITF041(s, New ITFP.ClsITF099)
+                              f041.Show()
+                              CType(IT1PartApp.Ctl(f041, "rdoRcv"), RadioButton).Checked = True
+                              CType(IT1PartApp.Ctl(f041, "rdoCsv"), RadioButton).Checked = True
+                              Dim bar As ToolBar = CType(IT1PartApp.Ctl(f041, "ctlToolBar"), ToolBar)
+                              IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                              Dim line As ComboBox = CType(IT1PartApp.Ctl(f041, "cboLine"), ComboBox)
+                              line.SelectedIndex = 1
+                              IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(3)))
+                              tmr.Stop()
+                              Dim saved As String() = Directory.GetFiles(Path.Combine(root, "conf", "9999"), "C*FMT.xml")
+                              Dim ds As New DataSet
+                              ds.ReadXml(saved(0))
+                              Return String.Join(",", seen).Replace(root, "<root>") & "|" & Path.GetFileName(saved(0)) & "|" &
+                                  String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Where(Function(r) CStr(r("KEY1")) = "FILE").Select(Function(r) r("KEY2") & "=" & r("VALUE")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutSettingsSaveTheFileLayout()
+        ' 新しいレイアウトの保存では、まだ無いファイルを読もうとした知らせが出る (書かれたとおり)
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか,Could not find file ""<root>/conf/9999/CJYFMT.xml""|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
+    End Sub
+
+    ' システム設定 (ClsITF021): 保存で伝票採番 (ITMSAI) と iTERAN の設定 (quateRen.xml: ログ期間、お知らせ表示) を書く
+    Private Shared Sub JobSystemSettings()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       seen.Add(MsgText(top))
+                                                       top.DialogResult = DialogResult.Yes
+                                                   End Sub
+                              tmr.Start()
+                              Dim f021 As New ITFP.ClsITF021(s, New ITFP.ClsITF099)
+                              f021.Show()
+                              For Each v As String In "numGEN_YEAR=2020 numDATA_TERM=6 numLOG_TERM=3 numDEN_MIN=1 numDEN_MAX=999 numNextDEN_NO=5 txtDEN_FMT=000".Split(" "c)
+                                  IT1PartApp.Ctl(f021, v.Split("="c)(0)).Text = v.Split("="c)(1)
+                              Next
+                              CType(IT1PartApp.Ctl(f021, "cmbLOG_TANI"), ComboBox).SelectedIndex = 3
+                              CType(IT1PartApp.Ctl(f021, "cmbINFO_Disp"), ComboBox).SelectedIndex = 1
+                              Dim bar As ToolBar = CType(IT1PartApp.Ctl(f021, "ctlToolBar"), ToolBar)
+                              IT1PartApp.Invoke(f021, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                              tmr.Stop()
+                              f021.Close()
+                              Dim conf As New DataSet
+                              conf.ReadXml(Path.Combine(root, "conf", "quateRen.xml"))
+                              Return String.Join(",", seen) & "|" & Rows(s, "SELECT * FROM ITMSAI") & "|" &
+                                  String.Join(",", conf.Tables(0).Rows.Cast(Of DataRow).Where(Function(r) "LOGTERM INFODISP".Contains(CStr(r("KUBUN")))).Select(Function(r) r("KUBUN") & "=" & r("VALUE")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SystemSettingsSaveSlipNumberingAndRetention()
+        ' 採番は最後に採った番号 (次の番号 - 1) で持つ。お知らせ表示「しない」は行が無ければ足される
+        Assert.Equal("画面内容を保存します。宜しいですか|9999/111111/4/1/999/000|INFODISP=FALSE", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobSystemSettings))
+    End Sub
+
+End Class
