@@ -1,6 +1,9 @@
 ' ClsITA012 の続き: EOS 回線 (ITBP.ClsITB011) からの受信。
 Partial Class ClsITA012
 
+    ' 設定を読む業務 ID (ITCP.ClsPRISATRO026 は ITCP)
+    Protected p_strSubSysID As String = "ITAP"
+
 
     '-----------------------------------
     ' 概要) 基幹処理メソッド
@@ -26,7 +29,7 @@ Partial Class ClsITA012
         End If
 
         '設定ファイルからの情報を取得する
-        If ITZ99Z.p_ITZ09E.GetConfFile("ITAP") = False Then
+        If ITZ99Z.p_ITZ09E.GetConfFile(p_strSubSysID) = False Then
             Return False
         End If
 

@@ -400,11 +400,11 @@ Partial Public Class ClsPRISATRO012
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
 
         '使用したテンポラリーファイルの削除
-        p_ITZ09E.DropConfData(c_STRITIP, "PRISATRO01", "PRISATRO012")
+        ITZ99Z.p_ITZ09E.DropConfData(c_STRITIP, "PRISATRO01", "PRISATRO012")
 
         '操作履歴データの作成（終了時）
-        p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, p_strVenderCD, p_strVenderNM, _
-        p_ITZ09C.GetFormName(Me), p_ITZ09C.GetFormName(Me) & "終了")
+        ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, _
+        ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
 
     End Sub
 
@@ -451,9 +451,9 @@ Partial Public Class ClsPRISATRO012
                     ' The mode is reset to c_MODE_NON whether or not the update succeeded.
                     If LP_UpdateProc(c_strOK) = False Then
                         'エラーメッセージ表示及びログ出力
-                        p_ITZ09C.ShowMsgBox(7, Nothing, Me.Text)
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(7, Nothing, Me.Text)
                     Else
-                        p_ITZ09C.ShowMsgBox(93, "出荷を確定しました", Me.Text)
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(93, "出荷を確定しました", Me.Text)
                     End If
                     'モード変更
                     LPblnChangeMode(c_MODE_NON, 0)
@@ -464,9 +464,9 @@ Partial Public Class ClsPRISATRO012
                     End If
                     If LP_UpdateProc(c_strCANCEL) = False Then
                         'エラーメッセージ表示及びログ出力
-                        p_ITZ09C.ShowMsgBox(7, Nothing, Me.Text)
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(7, Nothing, Me.Text)
                     Else
-                        p_ITZ09C.ShowMsgBox(93, "出荷を解除しました", Me.Text)
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(93, "出荷を解除しました", Me.Text)
                     End If
                     'モード変更
                     LPblnChangeMode(c_MODE_NON, 0)
@@ -553,7 +553,7 @@ Partial Public Class ClsPRISATRO012
         If strCHK1 = "ON" Then
             If strCHK2 = "ON" Then
                 '出荷日または製造日が未入力のデータがある場合
-                p_ITZ09C.ShowMsgBox(92, "出荷日または製造日が未入力のデータがあります", Me.Text)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(92, "出荷日または製造日が未入力のデータがあります", Me.Text)
             End If
             '対象が存在する場合
             Return True

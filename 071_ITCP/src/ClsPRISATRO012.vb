@@ -51,6 +51,8 @@ Partial Public Class ClsPRISATRO012
 
     ' 定数宣言 *****************************************************************************
     Private Const c_INTMAXDETAIL As Integer = 8         '詳細行数
+    Private Const c_MAX_DISP_LN As Integer = 8          '明細表示行数 (chkUPD1-8)
+    Private Const c_MODE_NON As Integer = 0             '検索モード (G_intGamen.Idou: 一覧は使えない)
     Private Const c_STRITIP As String = "ITCP"          '自企業名
     Private Const c_STRITI02 As String = "PRISATRO02"        '連携企業名
     Private Const c_STRMODCONF As String = "ClsPRISATRO012"  '本処理名

@@ -43,18 +43,18 @@ Partial Public Class ClsPRISATRO061
         Next
 
         '会社情報の取得
-        If p_ITZ09E.GetConfInfo("ITMMSE", "MSEGRP", p_ITZ09E.p_dsSysConf.Tables(0), L_rowGet) Then
+        If ITZ99Z.p_ITZ09E.GetConfInfo("ITMMSE", "MSEGRP", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), L_rowGet) Then
             ' Only the first matching row is used, and surrounding spaces are trimmed.
             strGroupUse = Trim(L_rowGet(0)("VALUE"))
         End If
 
         '部門情報の取得
-        If p_ITZ09E.GetConfInfo("ITMBST", "BUSITEN", p_ITZ09E.p_dsSysConf.Tables(0), L_rowGet) Then
+        If ITZ99Z.p_ITZ09E.GetConfInfo("ITMBST", "BUSITEN", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), L_rowGet) Then
             strBusitenUse = Trim(L_rowGet(0)("VALUE"))
         End If
 
         '最大行数情報の取得
-        If p_ITZ09E.GetConfInfo("OPTION", "MAXROWS", p_ITZ09E.p_dsSubConf.Tables(0), L_rowGet) Then
+        If ITZ99Z.p_ITZ09E.GetConfInfo("OPTION", "MAXROWS", ITZ99Z.p_ITZ09E.p_dsSubConf.Tables(0), L_rowGet) Then
             ' Val gives 0 for text that is not numeric, so a bad MAXROWS value sets intMaxRows to
             ' 0 instead of raising an error.
             intMaxRows = Val(L_rowGet(0)("VALUE"))
@@ -63,106 +63,106 @@ Partial Public Class ClsPRISATRO061
         'フォーマット設定
         '2004.06.14()
         'コンフィグ設定
-        If p_ITZ09E.GetConfFile("ITCP", "PRISATRO02", c_STRMODCONF) = True Then
+        If ITZ99Z.p_ITZ09E.GetConfFile("ITCP", "PRISATRO02", c_STRMODCONF) = True Then
             ' If GetConfFile fails, none of the layout below is applied and the designer defaults
             ' remain.
-            Call p_ITZ09E.SetFrmProp(Me.Name, Me, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, grpDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, grpHeader, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, grpDetail, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblNouhin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblKSeikyo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblRenDenJ, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblKJigyou, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblNounyu, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblKSeikyoNM, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblKSeikyoCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblMise, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblHattyubi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblSyukabi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblOkurijyo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblRenDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblNounyuNM, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblNounyuCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblKaiinjigyo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblSNouhinbi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblNouhinbi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblUnsoten, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblStatus, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblBMessage, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblRenrakusaki, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblFree1, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, cboDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, cboNouhin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, cboKSeikyo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, cboRenDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, cboKJigyou, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, cboNounyu, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtKSeikyoNM, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtKSeikyoCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtMise, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtHattyubi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtSyukabi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtOkurijyo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtRenDen, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtNounyuNM, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtNounyuCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtKaiinjigyo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtSNouhinbi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtNouhinbi, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtUnsoten, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtStatus, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtBMessage, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtRenrakusaki, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, txtFree1, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblSeizoubi1, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblJanCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblNaibuCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblShoCD, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblIrisu, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblLine, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblTanisuBF, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblGentan, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblTanisu, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblReason, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblFreeA, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblSeizoubi2, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblShoNM, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblBandor, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblTani, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblSuryoBF, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblGenkinBF, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblSuryo, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblGenkin, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblFreeB, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetFrmProp(Me.Name, Me, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, grpDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, grpHeader, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, grpDetail, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblNouhin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblKSeikyo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblRenDenJ, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblKJigyou, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblNounyu, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblKSeikyoNM, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblKSeikyoCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblMise, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblHattyubi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblSyukabi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblOkurijyo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblRenDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblNounyuNM, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblNounyuCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblKaiinjigyo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblSNouhinbi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblNouhinbi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblUnsoten, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblStatus, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblBMessage, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblRenrakusaki, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblFree1, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, cboDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, cboNouhin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, cboKSeikyo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, cboRenDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, cboKJigyou, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, cboNounyu, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtKSeikyoNM, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtKSeikyoCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtMise, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtHattyubi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtSyukabi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtOkurijyo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtRenDen, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtNounyuNM, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtNounyuCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtKaiinjigyo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtSNouhinbi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtNouhinbi, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtUnsoten, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtStatus, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtBMessage, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtRenrakusaki, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, txtFree1, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblSeizoubi1, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblJanCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblNaibuCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblShoCD, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblIrisu, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblLine, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblTanisuBF, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblGentan, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblTanisu, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblReason, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblFreeA, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblSeizoubi2, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblShoNM, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblBandor, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblTani, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblSuryoBF, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblGenkinBF, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblSuryo, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblGenkin, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblFreeB, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
             ' Keep the arguments 1 and 6 in step with the 1 To 6 loops in LPsubSetEvent and
             ' LPblnCheckDetail.
-            Call PRISATRO099.SetDetailProp(Me.Name, "lblJanCD", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "txtNaibuCD", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "txtShoCD", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numIrisu", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "txtLine", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numTanisuBF", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numGentan", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numTanisu", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "txtReason", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numFreeA", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numSeizoubu", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "txtShoNM", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numBandor", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "txtTani", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numSuryoBF", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numGenkinBF", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numSuryo", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numGenkin", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "numFreeB", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call PRISATRO099.SetDetailProp(Me.Name, "txtFreeC", p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblGenkinSumBF, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call p_ITZ09E.SetCtlProp(Me.Name, lblGenkinSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, numGenkinSumBF, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
-            Call PRISATRO099.SetHeaderProp(Me.Name, numGenkinSum, p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetDetailProp(Me.Name, "lblJanCD", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "txtNaibuCD", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "txtShoCD", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numIrisu", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "txtLine", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numTanisuBF", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numGentan", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numTanisu", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "txtReason", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numFreeA", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numSeizoubu", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "txtShoNM", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numBandor", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "txtTani", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numSuryoBF", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numGenkinBF", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numSuryo", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numGenkin", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "numFreeB", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call PRISATRO099.SetDetailProp(Me.Name, "txtFreeC", ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF), clcDetail, 1, 6)
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblGenkinSumBF, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call ITZ99Z.p_ITZ09E.SetCtlProp(Me.Name, lblGenkinSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, numGenkinSumBF, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
+            Call PRISATRO099.SetHeaderProp(Me.Name, numGenkinSum, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
         End If
 
         LPsubChangeMode(0)
@@ -255,10 +255,10 @@ Partial Public Class ClsPRISATRO061
         MyBase.OnClosed(e)
 
         'DB切断
-        L_blnRet = p_ITZ09E.DropConfData("ITCP", "PRISATRO02", c_STRMODCONF)
+        L_blnRet = ITZ99Z.p_ITZ09E.DropConfData("ITCP", "PRISATRO02", c_STRMODCONF)
 
         '履歴書き込み
-        L_blnRet = p_ITZ09F.WriteOPHistory(2, p_strChainCD, p_strChainNM, p_strVenderCD, p_strVenderNM, p_ITZ09C.GetFormName(Me), p_ITZ09C.GetFormName(Me) & "終了")
+        L_blnRet = ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
 
     End Sub
 
@@ -357,7 +357,7 @@ Partial Public Class ClsPRISATRO061
             If L_strMsg <> String.Empty Then
                 '必須入力エラー
                 L_strMsg = "以下の項目で必須入力エラーが発生しました。" & L_strMsg
-                Call p_ITZ09C.ShowMsgBox(92, L_strMsg, Text)
+                Call ITZ99Z.p_ITZ09C.ShowMsgBox(92, L_strMsg, Text)
             End If
 
             L_strMsg = String.Empty
@@ -375,7 +375,7 @@ Partial Public Class ClsPRISATRO061
             If L_strMsg <> String.Empty Then
                 '不定貫エラー
                 L_strMsg = "以下の項目で不定貫エラーが発生しました。" & L_strMsg
-                Call p_ITZ09C.ShowMsgBox(92, L_strMsg, Text)
+                Call ITZ99Z.p_ITZ09C.ShowMsgBox(92, L_strMsg, Text)
             End If
 
             LPblnCheckDetail = False
