@@ -121,4 +121,33 @@ Public Class ITCPTests
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
+    ' --- 出荷報告の受信 (025 の受信開始: 026.BiginDownload): ITBP.ClsITB011 が Z_TCP で受け、ITCP の設定で識別子ごとに分割 ---
+    Private Shared Sub JobReceive()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   FileLayout(c, "TSYFMT", 10, "DH:H", "DM:D")
+                   Dim s As ITZP.ClsITZ99Z = Session(1)
+                   Dim d As New ITCP.ClsPRISATRO026(s, New ITCP.ClsPRISATRO099(s)) With {.strFileID = "TSYFMT", .p_blnSaiJyushin = False}
+                   Dim r As New List(Of String) From {d.BiginDownload() & "/" & d.lngCMHNO & "/" & Path.GetFileName(d.strOutfileName.Replace("\", "/"))}
+                   r.Add(File.ReadAllText(d.strOutfileName, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"))
+                   r.Add(Query(s, "SELECT CMH_CMH_NO, CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH"))
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentReportIsReceivedWithTheItcpSettingsAndSplit()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), "H000000101D000000012" & vbCrLf & "x000000000" & vbCrLf, SJIS)
+        ' 使うレコード (H / D) だけが出力 (.dt1) に、件数は通信履歴へ。ITAP の設定 (ITAP.xml) は無くても受けられる
+        Assert.Equal("True/1/TSYRCV.dt1|H000000101/D000000012/|1,1,0000,2",
+                     ITBPTests.RunInApp(root, AddressOf JobReceive, root))
+    End Sub
+
 End Class
