@@ -334,7 +334,7 @@ internal static class JetSql
             }
             if (Is(x, "ON")) { cond = new List<Node>(); continue; }
             if (cond != null) cond.Add(x);
-            else if (x.Kind == 'i' || x.Kind == 'b') tables.Add(x.Text);
+            else if ((x.Kind == 'i' || x.Kind == 'b') && !tables.Contains(x.Text, StringComparer.OrdinalIgnoreCase)) tables.Add(x.Text); // "T T" (alias = name) is one table
         }
         if (cond != null) conds.Add(Flatten(cond).Trim());
         return inner;

@@ -150,4 +150,66 @@ Public Class ITCPTests
                      ITBPTests.RunInApp(root, AddressOf JobReceive, root))
     End Sub
 
+    ' --- 出荷報告送信 NSK (029 の TSYFMT / NSK): 023 が出荷確定 (ITTDS*) を送信台帳 (ITTSS*) に写し、024 が固定長で Z_TCP へ、状況区分と件数を更新 ---
+    Private Shared Sub JobSendNsk()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
+                   RecordLayout(c, "TSYRLDH", "H", 14, "SSH_DEN_NO:7:X")
+                   RecordLayout(c, "TSYRLDM", "D", 14, "SSM_GYO_NO:2:9", "SSM_SU:5:9")
+                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   Dim h As New ITCP.ClsPRISATRO099(s)
+                   s.p_ITZ09E.GetConfFile("ITCP")
+                   Dim r As New List(Of String)
+                   Using f23 As New ITCP.ClsPRISATRO023(s, h)
+                       r.Add(f23.LP_DataCheckProc().ToString)
+                       f23.p_STRUpdateTime = "2024/01/06 09:30:00"
+                       r.Add(f23.LPblnInsertDB().ToString)
+                       f23.LP_CreateDataSet()
+                       Dim f24 As New ITCP.ClsPRISATRO024(s, h, f23.p_STRUpdateTime) With {.dsTemp = f23.dsTemp, .strFileID = "TSYFMT", .strFormat = "FIXED", .strReRunMode = ""}
+                       r.Add(f24.ControlProc().ToString)
+                       r.Add(f23.LP_UpdJYO_KBN() & "/" & f23.LPblnUpdCMH(f24))
+                   End Using
+                   r.Add(Query(s, "SELECT SSH_DEN_NO, SSH_JYO_KBN FROM ITTSSH WHERE SSH_SHS_DT = #2024/01/06 09:30:00# ORDER BY SSH_DEN_NO"))
+                   r.Add(Query(s, "SELECT SSM_DEN_NO, SSM_GYO_NO, SSM_SU, SSM_SIR_SU FROM ITTSSM ORDER BY SSM_DEN_NO, SSM_GYO_NO"))
+                   r.Add(Query(s, "SELECT CMH_CMH_NO, CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH"))
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskShipmentIsStagedWrittenAndSent()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        ' 伝票 201 は仕入計上 (ITTKSH / KSM) と一致、202 は 2 行目の数量が違う (計上 2、出荷 3)
+        Dim ins As New StringBuilder
+        For Each den In {"0000201:12,3:12,3", "0000202:7,3:7,2"}
+            Dim a() As String = den.Split(":"c)
+            Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
+            Dim su() As String = a(1).Split(","c), ksu() As String = a(2).Split(","c)
+            Dim total As Integer = su.Sum(Function(x) CInt(x) * 100)
+            ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" & key & ", 20240106, '2024/01/05 10:00:00', '3', 0);")
+            ins.AppendLine("INSERT INTO ITTKSH (KSH_SYA_CD, KSH_TRI_CD, KSH_BST_CD, KSH_SEI_CD, KSH_MSE_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_REN_NO, KSH_JUR_DT, KSH_NGK_GOU) VALUES (" & key & ", 20240106, " & total & ");")
+            For g As Integer = 1 To su.Length
+                Dim line As String = key & ", " & g
+                ins.AppendLine("INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" &
+                               line & ", '490" & g & "', '490" & g & "', " & su(g - 1) & ", " & CInt(su(g - 1)) * 100 & ", '0', '0', 0);")
+                ins.AppendLine("INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SU, DSS_DEL_F) VALUES (" &
+                               line & ", 1, " & su(g - 1) & ", 0);")
+                ins.AppendLine("INSERT INTO ITTKSM (KSM_SYA_CD, KSM_TRI_CD, KSM_BST_CD, KSM_SEI_CD, KSM_MSE_CD, KSM_NOU_DT, KSM_DEN_NO, KSM_REN_NO, KSM_GYO_NO, KSM_SU, KSM_NSK_GAK) VALUES (" &
+                               line & ", " & ksu(g - 1) & ", " & CInt(su(g - 1)) * 100 & ");")
+            Next
+        Next
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
+        ' 送信台帳に写した 2 伝票 (送信日時 = この回の時刻) の状況区分は一致 0 / 差異 1、計上数量は仕入計上から。通信履歴に件数 (見出し 2 + 明細 4)
+        Assert.Equal("True|True|True|True/True|0000201,0/0000202,1|0000201,1,12,12/0000201,2,3,3/0000202,1,7,7/0000202,2,3,2|1,2,0000,6",
+                     ITBPTests.RunInApp(root, AddressOf JobSendNsk, root))
+        Assert.Equal({"H0000201", "D0100012", "D0200003", "H0000202", "D0100007", "D0200003"},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
 End Class
