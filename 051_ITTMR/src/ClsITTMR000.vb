@@ -19,6 +19,7 @@ Public Class ClsITTMR000
     Private datFrom As DateTime = Now
     Private blnSuccess As Boolean = False
     Private strNow As String
+    Private MyDeBugMode As Boolean = False      'デバッグ表示 (受信の開始・終了を MsgBox で示す。宣言が無かった: 通常は表示しない)
 #End Region
 
     Public Sub New()
@@ -594,9 +595,9 @@ Public Class ClsITTMR000
             ' The running process is counted too, so more than one process with this name means
             ' another copy is running. A process with the same name started from another folder
             ' also counts.
-            retBool = _
-                (System.Diagnostics.Process.GetProcessesByName( _
-                System.Diagnostics.Process.GetCurrentProcess.ProcessName).Length > 1)
+            ' Mono ではプロセス名が mono になるため、exe 名で数える（IT2ProcessCtl.processCheck）
+            retBool = (New IT2ProcessCtl.clsProcessCtl().processCheck( _
+                System.Reflection.Assembly.GetExecutingAssembly.GetName.Name) > 1)
         Catch ex As System.InvalidOperationException
             ' If the process list cannot be read, startup goes on as if no other copy exists.
             retBool = False

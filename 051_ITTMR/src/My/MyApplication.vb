@@ -1,0 +1,12 @@
+' 起動フォームの設定 (最初のコミットに無かった: 元のプロジェクトはアプリケーション フレームワークで ClsITTMR000 を起動フォームにしていた)
+Namespace My
+
+    Partial Friend Class MyApplication
+
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.ITTMR.ClsITTMR000
+        End Sub
+
+    End Class
+
+End Namespace
