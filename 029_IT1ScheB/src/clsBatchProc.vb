@@ -291,6 +291,9 @@ Public Class clsBatchProc
                 'nop
         End Select
 
+        ' NSD と同じく、選んだ処理を終えたら True (無かったため標準版のジョブは常に異常終了と記録されていた)
+        Return True
+
     End Function
 
 

@@ -9,12 +9,12 @@ Public Class ITCPTests
 
     Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding("Shift_JIS")
 
-    Private Shared Function K(ByVal kubun As String, ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, ByVal value As String) As String
+    Friend Shared Function K(ByVal kubun As String, ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, ByVal value As String) As String
         Return ITBPTests.Row("Conf", "KUBUN", kubun, "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", value)
     End Function
 
     ' ファイル構成 (<ID>.xml): 使うレコードは IDENT / RECLEN、他は USAGE NO
-    Private Shared Sub FileLayout(ByVal c As String, ByVal id As String, ByVal baseLen As Integer, ByVal ParamArray used() As String)
+    Friend Shared Sub FileLayout(ByVal c As String, ByVal id As String, ByVal baseLen As Integer, ByVal ParamArray used() As String)
         Dim rows As New List(Of String) From {K("LAYOUT", "FILE", "BASELEN", "", baseLen.ToString), K("LAYOUT", "FILE", "IDTPOS", "", "1"),
                                               K("LAYOUT", "FILE", "IDTLEN", "", "1"), K("LAYOUT", "FILE", "IDTLINE", "", "CRLF")}
         For Each rc As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
@@ -27,7 +27,7 @@ Public Class ITCPTests
     End Sub
 
     ' レコードレイアウト (ClsITZ09H): 識別子は 1 桁目、列は "列名:長さ:型" を 2 桁目から順に
-    Private Shared Sub RecordLayout(ByVal c As String, ByVal name As String, ByVal ident As String, ByVal len As Integer, ByVal ParamArray cols() As String)
+    Friend Shared Sub RecordLayout(ByVal c As String, ByVal name As String, ByVal ident As String, ByVal len As Integer, ByVal ParamArray cols() As String)
         Dim rows As New List(Of String) From {K("LAYOUT", "RECORD", "NAME", "", name), K("LAYOUT", "RECORD", "LENGTH", "", len.ToString),
                                               K("LAYOUT", "RECORD", "IDENT", "", ident), K("LAYOUT", "RECORD", "IDTPOS", "", "1"), K("LAYOUT", "RECORD", "IDTLEN", "", "1")}
         Dim pos As Integer = 2

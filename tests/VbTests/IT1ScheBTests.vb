@@ -1,0 +1,58 @@
+Imports System.IO
+Imports System.Text
+Imports Xunit
+
+' 029 IT1ScheB.exe: 067 SelsaLia が渡す 12 個の引数でジョブを 1 件走らせ、結果が JOBQ と終了コードに残る。
+' IT1 の一時配置 (ITBPTests.NewApp) に app/bin の組み立てを写し、別プロセス (mono) で起動する。
+Public Class IT1ScheBTests
+    Inherits IT1AppTest
+
+    Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding("Shift_JIS")
+
+    ' 標準版の出荷報告送信 (TSYFMT): ITCP 021 / 022 が固定長を書き Z_TCP で送り、伝票に送信日
+    <Fact>
+    Public Sub ScheduledShipmentReportSendRunsAndRecordsItsResult()
+        Dim root As String = MakeApp("3")
+        Dim appBin As String = Path.Combine(ITBPTests.RepoRoot, "app", "bin")
+        For Each f As String In Directory.GetFiles(appBin)
+            Dim dst As String = Path.Combine(root, "bin", Path.GetFileName(f))
+            If (f.EndsWith(".dll") OrElse f.EndsWith(".exe")) AndAlso Not File.Exists(dst) Then File.Copy(f, dst)
+        Next
+        Dim c As String = Path.Combine(root, "conf", "C1")
+        ITBPTests.Conf(Path.Combine(c, "sysconf.xml"), ITCPTests.K("WKPATH", "", "", "", Path.Combine(root, "wk")), ITCPTests.K("CHAIN_MOD_FLG", "", "", "", "1"))
+        ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), ITCPTests.K("OPTION", "", "", "", ""))
+        ITCPTests.FileLayout(c, "TSYFMT", 12, "DH:H", "DM:D")
+        ITCPTests.RecordLayout(c, "TSYRLDH", "H", 12, "DNH_DEN_NO:7:X", "DNH_SEQ_CNT:3:9")
+        ITCPTests.RecordLayout(c, "TSYRLDM", "D", 12, "DNM_SEQ_CNT:3:9", "DNM_SU:5:9")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(c, "CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000301', 0, '2024/01/05 10:00:00');" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES ('C1', 'B', 'G', 'M', 'V1', 20240106, '0000301', 0, '01', 5);")
+
+        Dim jobq As String = Path.Combine(root, "conf", "SCHEDULE_JOBQ.xml")
+        ' 067 の引数 (システム区分 0: ファイル種別なしの 12 個)。空の値は DUMMY
+        Dim args As String = "True ""C1"" ""チェーン"" ""V1"" ""取引先"" 09 05 ""TSYFMT"" ""出荷"" ""DUMMY"" ""DUMMY"" """ & jobq & """"
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(root, "bin", "IT1ScheB.exe") & """ " & args)
+        psi.UseShellExecute = False
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p As Process = Process.Start(psi)
+            If Not p.WaitForExit(120000) Then
+                p.Kill()
+                Assert.True(False, "IT1ScheB did not end (a message box?)")
+            End If
+            Assert.Equal(0, p.ExitCode)
+        End Using
+
+        Dim q As New IT2ScheCommonLib.clsScheduleJobqXml(jobq)
+        q.initScheduleJobqXml()
+        Dim rows() As DataRow = q.MyDs.Tables("SCHEDULE").Select("SCHEDULE_DATE = '" & Format(Now, "MMdd") & "'")
+        Assert.Single(rows)
+        Assert.Equal("TSYFMT", rows(0)("JOB_ID"))
+        Assert.Equal("0", rows(0)("JOB_STATUS"))
+        Assert.Equal({"H0000301001", "D00200005"},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
+End Class
