@@ -48,7 +48,7 @@ Public Class ClsITTMR000
             ' Rebuilds the path without its last segment, which gives the folder of the running
             ' assembly. Example: "C:\a\b\x.exe" becomes "C:\a\b". Later "..\" paths for reports
             ' and schemas depend on this current directory.
-            strPath = System.Reflection.Assembly.GetExecutingAssembly.Location
+            strPath = System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\")
             strPathW = ""
             Do While InStr(strPath, "\") <> 0
                 intPos = InStr(strPath, "\")
@@ -60,6 +60,8 @@ Public Class ClsITTMR000
             Loop
 
             strPath = strPathW
+            ' Mono (Linux) の "/" のパスも同じく分け、ルートからの "/" に戻す (ClsITZ09E と同じ)
+            If IO.Path.DirectorySeparatorChar = "/"c Then strPath = "/" & strPath.Replace("\", "/")
             'カレントパスの設定
             System.IO.Directory.SetCurrentDirectory(strPath)
 
