@@ -1,0 +1,215 @@
+Imports System.IO
+Imports System.Text
+Imports Xunit
+
+' 071_ITCP (出荷報告: PRISATRO) の仕事を ITCP のクラスで、スケジューラ (029 / 051) が呼ぶ順に動かす。
+' 一時フォルダに bin\ conf\ mdb\ wk\ の形 (ITBPTests.NewApp) を作り、別 AppDomain で実行する。送受信は Z_TCP の代わり (stubs/ZTCP)。
+Public Class ITCPTests
+    Inherits IT1AppTest
+
+    Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding("Shift_JIS")
+
+    Friend Shared Function K(ByVal kubun As String, ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, ByVal value As String) As String
+        Return ITBPTests.Row("Conf", "KUBUN", kubun, "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", value)
+    End Function
+
+    ' ファイル構成 (<ID>.xml): 使うレコードは IDENT / RECLEN、他は USAGE NO
+    Friend Shared Sub FileLayout(ByVal c As String, ByVal id As String, ByVal baseLen As Integer, ByVal ParamArray used() As String)
+        Dim rows As New List(Of String) From {K("LAYOUT", "FILE", "BASELEN", "", baseLen.ToString), K("LAYOUT", "FILE", "IDTPOS", "", "1"),
+                                              K("LAYOUT", "FILE", "IDTLEN", "", "1"), K("LAYOUT", "FILE", "IDTLINE", "", "CRLF")}
+        For Each rc As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            Dim u As String = used.FirstOrDefault(Function(x) x.StartsWith(rc & ":"))
+            rows.Add(K("LAYOUT", "RECORD", rc, "USAGE", If(u Is Nothing, "NO", "YES")))
+            rows.Add(K("LAYOUT", "RECORD", rc, "IDENT", If(u Is Nothing, rc.ToLower, u.Split(":"c)(1))))
+            rows.Add(K("LAYOUT", "RECORD", rc, "RECLEN", baseLen.ToString))
+        Next
+        ITBPTests.Conf(Path.Combine(c, id & ".xml"), rows.ToArray)
+    End Sub
+
+    ' レコードレイアウト (ClsITZ09H): 識別子は 1 桁目、列は "列名:長さ:型" を 2 桁目から順に
+    Friend Shared Sub RecordLayout(ByVal c As String, ByVal name As String, ByVal ident As String, ByVal len As Integer, ByVal ParamArray cols() As String)
+        Dim rows As New List(Of String) From {K("LAYOUT", "RECORD", "NAME", "", name), K("LAYOUT", "RECORD", "LENGTH", "", len.ToString),
+                                              K("LAYOUT", "RECORD", "IDENT", "", ident), K("LAYOUT", "RECORD", "IDTPOS", "", "1"), K("LAYOUT", "RECORD", "IDTLEN", "", "1")}
+        Dim pos As Integer = 2
+        For n As Integer = 0 To cols.Length - 1
+            Dim a() As String = cols(n).Split(":"c)
+            Dim key As String = "C" & (n + 1).ToString("00")
+            rows.AddRange({K("LAYOUT", "COL", key, "START", pos.ToString), K("LAYOUT", "COL", key, "LENGTH", a(1)),
+                           K("LAYOUT", "COL", key, "DATATYPE", a(2)), K("LAYOUT", "COL", key, "BINDCOL", a(0))})
+            pos += CInt(a(1))
+        Next
+        ITBPTests.Conf(Path.Combine(c, name & ".xml"), rows.ToArray)
+    End Sub
+
+    Private Shared Function Session(ByVal chainMod As Integer) As ITZP.ClsITZ99Z
+        Dim s As New ITZP.ClsITZ99Z()
+        s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+        s.p_intChainMod = chainMod
+        s.blnITTMR = True
+        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_ITZ09E.GetConfFile()
+        s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
+        Return s
+    End Function
+
+    Private Shared Function Query(ByVal s As ITZP.ClsITZ99Z, ByVal sql As String) As String
+        Dim r As New List(Of String)
+        With s.p_ITZ09D
+            .OpenReader(.p_oleRdr, sql)
+            While .p_oleRdr.Read()
+                r.Add(String.Join(",", Enumerable.Range(0, .p_oleRdr.FieldCount).Select(Function(i) .GetString(.p_oleRdr, i))))
+            End While
+            .p_oleRdr.Close()
+        End With
+        Return String.Join("/", r)
+    End Function
+
+    Private Shared Sub Answer(ByVal f As Func(Of String))
+        Try
+            AppDomain.CurrentDomain.SetData("result", f())
+        Catch ex As Exception
+            AppDomain.CurrentDomain.SetData("result", "ERR " & ex.ToString)
+        End Try
+    End Sub
+
+    ' --- 出荷報告送信 標準 (029 の TSYFMT / STD): 021.LP_CreateDataSet → 022.ControlProc が固定長ファイルを書き、Z_TCP で送り、伝票に送信日 ---
+    Private Shared Sub JobSendStd()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
+                   RecordLayout(c, "TSYRLDH", "H", 14, "DNH_DEN_NO:7:X", "DNH_SEQ_CNT:3:9", "DNH_RCD_CNT:3:9")
+                   RecordLayout(c, "TSYRLDM", "D", 14, "DNM_GYO_NO:2:X", "DNM_SEQ_CNT:3:9", "DNM_SU:5:9")
+                   Dim s As ITZP.ClsITZ99Z = Session(1)
+                   Dim h As New ITCP.ClsPRISATRO099(s)
+                   s.p_ITZ09E.GetConfFile("ITCP")
+                   Dim r As New List(Of String)
+                   Using f21 As New ITCP.ClsPRISATRO021(s, h)
+                       f21.LP_CreateDataSet()
+                       Dim f22 As New ITCP.ClsPRISATRO022(s, h) With {.dsTemp = f21.dsTemp, .strFileID = "TSYFMT", .strFormat = "FIXED", .strReRunMode = ""}
+                       r.Add(f22.ControlProc().ToString)
+                   End Using
+                   r.Add(Query(s, "SELECT DNH_DEN_NO, DNH_UPD_KBN, CASE WHEN DNH_SHS_DT IS NULL THEN 'unsent' ELSE 'sent' END FROM ITTDNH ORDER BY DNH_DEN_NO"))
+                   r.Add(Query(s, "SELECT CMH_CMH_NO, CMH_SR_KBN, CMH_CMP_CD FROM ITCCMH"))
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentReportIsWrittenAsFixedLengthSentAndSlipsMarkedSent()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        Dim ins As New StringBuilder
+        For Each d In {"0000101:1:2024/01/05 10:00:00", "0000102:1:2024/01/05 10:00:00", "0000103:1:"}
+            Dim a() As String = d.Split(":"c)
+            ins.AppendLine("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES " &
+                           "('C1', 'V1', 'B', 'G', 'M', 20240106, '" & a(0) & "', 0, " & If(d.EndsWith(":"), "NULL", "'" & d.Substring(10) & "'") & ");")
+        Next
+        For Each d In {"0000101:01:12", "0000101:02:3", "0000102:01:7", "0000103:01:1"}
+            Dim a() As String = d.Split(":"c)
+            ins.AppendLine("INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES " &
+                           "('C1', 'B', 'G', 'M', 'V1', 20240106, '" & a(0) & "', 0, '" & a(1) & "', " & a(2) & ");")
+        Next
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
+        ' 出荷済み (DNH_SHK_DT あり) で未送信の 2 伝票だけ。チェーン区分 1 の通番はファイル通し (見出し 1, 明細 2, 3, 見出し 4, 明細 5; 総数 6)
+        Assert.Equal("True|0000101,2,sent/0000102,2,sent/0000103,,unsent|1,2,0000",
+                     ITBPTests.RunInApp(root, AddressOf JobSendStd, root))
+        Assert.Equal({"H0000101001006", "D0100200012", "D0200300003", "H0000102004000", "D0100500007"},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
+    ' --- 出荷報告の受信 (025 の受信開始: 026.BiginDownload): ITBP.ClsITB011 が Z_TCP で受け、ITCP の設定で識別子ごとに分割 ---
+    Private Shared Sub JobReceive()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   FileLayout(c, "TSYFMT", 10, "DH:H", "DM:D")
+                   Dim s As ITZP.ClsITZ99Z = Session(1)
+                   Dim d As New ITCP.ClsPRISATRO026(s, New ITCP.ClsPRISATRO099(s)) With {.strFileID = "TSYFMT", .p_blnSaiJyushin = False}
+                   Dim r As New List(Of String) From {d.BiginDownload() & "/" & d.lngCMHNO & "/" & Path.GetFileName(d.strOutfileName.Replace("\", "/"))}
+                   r.Add(File.ReadAllText(d.strOutfileName, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"))
+                   r.Add(Query(s, "SELECT CMH_CMH_NO, CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH"))
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentReportIsReceivedWithTheItcpSettingsAndSplit()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), "H000000101D000000012" & vbCrLf & "x000000000" & vbCrLf, SJIS)
+        ' 使うレコード (H / D) だけが出力 (.dt1) に、件数は通信履歴へ。ITAP の設定 (ITAP.xml) は無くても受けられる
+        Assert.Equal("True/1/TSYRCV.dt1|H000000101/D000000012/|1,1,0000,2",
+                     ITBPTests.RunInApp(root, AddressOf JobReceive, root))
+    End Sub
+
+    ' --- 出荷報告送信 NSK (029 の TSYFMT / NSK): 023 が出荷確定 (ITTDS*) を送信台帳 (ITTSS*) に写し、024 が固定長で Z_TCP へ、状況区分と件数を更新 ---
+    Private Shared Sub JobSendNsk()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
+                   RecordLayout(c, "TSYRLDH", "H", 14, "SSH_DEN_NO:7:X")
+                   RecordLayout(c, "TSYRLDM", "D", 14, "SSM_GYO_NO:2:9", "SSM_SU:5:9")
+                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   Dim h As New ITCP.ClsPRISATRO099(s)
+                   s.p_ITZ09E.GetConfFile("ITCP")
+                   Dim r As New List(Of String)
+                   Using f23 As New ITCP.ClsPRISATRO023(s, h)
+                       r.Add(f23.LP_DataCheckProc().ToString)
+                       f23.p_STRUpdateTime = "2024/01/06 09:30:00"
+                       r.Add(f23.LPblnInsertDB().ToString)
+                       f23.LP_CreateDataSet()
+                       Dim f24 As New ITCP.ClsPRISATRO024(s, h, f23.p_STRUpdateTime) With {.dsTemp = f23.dsTemp, .strFileID = "TSYFMT", .strFormat = "FIXED", .strReRunMode = ""}
+                       r.Add(f24.ControlProc().ToString)
+                       r.Add(f23.LP_UpdJYO_KBN() & "/" & f23.LPblnUpdCMH(f24))
+                   End Using
+                   r.Add(Query(s, "SELECT SSH_DEN_NO, SSH_JYO_KBN FROM ITTSSH WHERE SSH_SHS_DT = #2024/01/06 09:30:00# ORDER BY SSH_DEN_NO"))
+                   r.Add(Query(s, "SELECT SSM_DEN_NO, SSM_GYO_NO, SSM_SU, SSM_SIR_SU FROM ITTSSM ORDER BY SSM_DEN_NO, SSM_GYO_NO"))
+                   r.Add(Query(s, "SELECT CMH_CMH_NO, CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH"))
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskShipmentIsStagedWrittenAndSent()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        ' 伝票 201 は仕入計上 (ITTKSH / KSM) と一致、202 は 2 行目の数量が違う (計上 2、出荷 3)
+        Dim ins As New StringBuilder
+        For Each den In {"0000201:12,3:12,3", "0000202:7,3:7,2"}
+            Dim a() As String = den.Split(":"c)
+            Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
+            Dim su() As String = a(1).Split(","c), ksu() As String = a(2).Split(","c)
+            Dim total As Integer = su.Sum(Function(x) CInt(x) * 100)
+            ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" & key & ", 20240106, '2024/01/05 10:00:00', '3', 0);")
+            ins.AppendLine("INSERT INTO ITTKSH (KSH_SYA_CD, KSH_TRI_CD, KSH_BST_CD, KSH_SEI_CD, KSH_MSE_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_REN_NO, KSH_JUR_DT, KSH_NGK_GOU) VALUES (" & key & ", 20240106, " & total & ");")
+            For g As Integer = 1 To su.Length
+                Dim line As String = key & ", " & g
+                ins.AppendLine("INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" &
+                               line & ", '490" & g & "', '490" & g & "', " & su(g - 1) & ", " & CInt(su(g - 1)) * 100 & ", '0', '0', 0);")
+                ins.AppendLine("INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SU, DSS_DEL_F) VALUES (" &
+                               line & ", 1, " & su(g - 1) & ", 0);")
+                ins.AppendLine("INSERT INTO ITTKSM (KSM_SYA_CD, KSM_TRI_CD, KSM_BST_CD, KSM_SEI_CD, KSM_MSE_CD, KSM_NOU_DT, KSM_DEN_NO, KSM_REN_NO, KSM_GYO_NO, KSM_SU, KSM_NSK_GAK) VALUES (" &
+                               line & ", " & ksu(g - 1) & ", " & CInt(su(g - 1)) * 100 & ");")
+            Next
+        Next
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
+        ' 送信台帳に写した 2 伝票 (送信日時 = この回の時刻) の状況区分は一致 0 / 差異 1、計上数量は仕入計上から。通信履歴に件数 (見出し 2 + 明細 4)
+        Assert.Equal("True|True|True|True/True|0000201,0/0000202,1|0000201,1,12,12/0000201,2,3,3/0000202,1,7,7/0000202,2,3,2|1,2,0000,6",
+                     ITBPTests.RunInApp(root, AddressOf JobSendNsk, root))
+        Assert.Equal({"H0000201", "D0100012", "D0200003", "H0000202", "D0100007", "D0200003"},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
+End Class
