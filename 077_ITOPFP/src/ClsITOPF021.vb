@@ -23,6 +23,7 @@ Partial Public Class ClsITOPF021
     ''' </summary>
     Private Const c_SUBSYSID As String = "ITOPF02"
     Private Const c_CLSID As String = "ITOPF02"
+    Private START_LINE As Integer       'ｻｰﾊﾞｰカウント (OnLoad で取得)
 
     ''' <summary>
     ''' First record position for the current page of results.

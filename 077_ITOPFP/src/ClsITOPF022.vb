@@ -13,11 +13,11 @@ Public Class ClsITOPF022
     Public Sub New()
         InitializeComponent()       'この方法は初期化
         ' InitializeComponentの呼び出し。InitializeComponent()中にControlの初期処理がある。
-        ITZ99Z = New ClsITZ99Z(False)
+        ITZ99Z = New ITZP.ClsITZ99Z(False)
     End Sub
 
 
-    Public Sub New(ByRef paraITZ99Z As ClsITZ99Z)
+    Public Sub New(ByRef paraITZ99Z As ITZP.ClsITZ99Z)
         MyBase.New()
         InitializeComponent()
 
@@ -28,7 +28,7 @@ Public Class ClsITOPF022
     ''' Only this constructor sets ITO99Z and dsTaxInfo. OnLoad needs ITO99Z and the tax calculation
     ''' needs dsTaxInfo, so the other constructors leave the form unable to load.
     ''' </summary>
-    Public Sub New(ByRef paraITZ99Z As ClsITZ99Z, ByRef paraITO99Z As ITOP.ClsITO99Z, paraDs As DataSet)
+    Public Sub New(ByRef paraITZ99Z As ITZP.ClsITZ99Z, ByRef paraITO99Z As ITOP.ClsITO99Z, paraDs As DataSet)
         MyBase.New()
         InitializeComponent()
 
@@ -50,7 +50,7 @@ Public Class ClsITOPF022
 #Region "プロパティ"
 
     '共通クラス Moudle
-    Private ITZ99Z As ClsITZ99Z
+    Private ITZ99Z As ITZP.ClsITZ99Z
     Private ITO99Z As ITOP.ClsITO99Z
     Private Zeiritu As Double = 0.05
 

@@ -332,7 +332,7 @@ Partial Public Class CLSITOPIP041
 
                         ' Issue times are written only when printing is reported. A failed
                         ' update shows a message but does not undo the print.
-                        If ITZ99Z.p_ITZ014_IsPrinted() Then
+                        If ITZ99Z.p_ITZ014_IsPrinted Then
                             If rboNou_List.Checked = True Then
                                 ' Here the constants mean list kinds, not sent or unsent: 0
                                 ' writes the detail-list issue time (NHH_NHL_DT), and 1 writes

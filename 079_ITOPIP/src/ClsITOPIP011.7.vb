@@ -126,7 +126,7 @@ Partial Public Class ClsITOPIP011
                     End If
                     strUni_KEYDATE = CStr(drowDetail.Item("NHH_KEY_DATE"))
                     txtNOU_TIME.Text = CStr(drowDetail.Item("NHH_NOU_TIME"))
-                    dtpSyukkabi.Value = EditDateSrash(CStr(drowDetail.Item("NHH_SHK_DT")))
+                    dtpSyukkabi.Value = ITZ99Z.p_ITZ09B.EditDateSrash(CStr(drowDetail.Item("NHH_SHK_DT")))
                     txtSyukkaTime.Text = CStr(drowDetail.Item("NHH_SHK_TIME"))
                     numCase_SU.ValueText = CDbl(drowDetail.Item("NHH_HTN_SU"))
                     numHako_SU.ValueText = CDbl(drowDetail.Item("NHH_SU"))
@@ -193,7 +193,7 @@ Partial Public Class ClsITOPIP011
             LPblnDisplay = True
         Catch EXCEPT As Exception
             MsgBox(EXCEPT.ToString)
-            ShowMsgBox(91, c_STRMSG2, "ITOPIP01")
+            ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, "ITOPIP01")
             Return False
         End Try
     End Function
@@ -289,8 +289,8 @@ Partial Public Class ClsITOPIP011
             strUpdateSql = strUpdateSql & " ,NHH_ASNK_DT = '" & strNow & "'"
             strUpdateSql = strUpdateSql & " ,NHH_UPD_DT = '" & strNow & "'"
             strUpdateSql = strUpdateSql & " WHERE "
-            strUpdateSql = strUpdateSql & " NHH_SYA_CD = '" & p_strChainCD & "'"
-            strUpdateSql = strUpdateSql & " AND NHH_TRI_CD = '" & p_strVenderCD & "'"
+            strUpdateSql = strUpdateSql & " NHH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
+            strUpdateSql = strUpdateSql & " AND NHH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"
             Dim arrNOU_DT() As String = cboNOU_DT.Text.Split(CChar("/"))
 
             strUpdateSql = strUpdateSql & " AND NHH_NOU_DT = " & CStr(CLng(arrNOU_DT(0) & arrNOU_DT(1) & arrNOU_DT(2))) & vbCrLf
@@ -333,8 +333,8 @@ Partial Public Class ClsITOPIP011
             Dim strDeleteNHHSQL As String
             strDeleteNHHSQL = " DELETE FROM ITTNHH "
             strDeleteNHHSQL = strDeleteNHHSQL & " WHERE "
-            strDeleteNHHSQL = strDeleteNHHSQL & " NHH_SYA_CD = '" & p_strChainCD & "'"
-            strDeleteNHHSQL = strDeleteNHHSQL & " AND NHH_TRI_CD = '" & p_strVenderCD & "'"
+            strDeleteNHHSQL = strDeleteNHHSQL & " NHH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
+            strDeleteNHHSQL = strDeleteNHHSQL & " AND NHH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"
             Dim arrNOU_DT() As String = cboNOU_DT.Text.Split(CChar("/"))
 
             strDeleteNHHSQL = strDeleteNHHSQL & " AND NHH_NOU_DT = " & CStr(CLng(arrNOU_DT(0) & arrNOU_DT(1) & arrNOU_DT(2))) & vbCrLf
@@ -351,8 +351,8 @@ Partial Public Class ClsITOPIP011
             Dim strDeleteNHMSQL As String
             strDeleteNHMSQL = " DELETE FROM ITTNHM "
             strDeleteNHMSQL = strDeleteNHMSQL & " WHERE "
-            strDeleteNHMSQL = strDeleteNHMSQL & " NHM_SYA_CD = '" & p_strChainCD & "'"
-            strDeleteNHMSQL = strDeleteNHMSQL & " AND NHM_TRI_CD = '" & p_strVenderCD & "'"
+            strDeleteNHMSQL = strDeleteNHMSQL & " NHM_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
+            strDeleteNHMSQL = strDeleteNHMSQL & " AND NHM_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"
             arrNOU_DT = cboNOU_DT.Text.Split(CChar("/"))
 
             strDeleteNHMSQL = strDeleteNHMSQL & " AND NHM_NOU_DT = " & CStr(CLng(arrNOU_DT(0) & arrNOU_DT(1) & arrNOU_DT(2))) & vbCrLf
@@ -396,8 +396,8 @@ Partial Public Class ClsITOPIP011
             Dim strDeleteNHHSQL As String
             strDeleteNHHSQL = " DELETE FROM ITTNHH "
             strDeleteNHHSQL = strDeleteNHHSQL & " WHERE "
-            strDeleteNHHSQL = strDeleteNHHSQL & " NHH_SYA_CD = '" & p_strChainCD & "'"
-            strDeleteNHHSQL = strDeleteNHHSQL & " AND NHH_TRI_CD = '" & p_strVenderCD & "'"
+            strDeleteNHHSQL = strDeleteNHHSQL & " NHH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
+            strDeleteNHHSQL = strDeleteNHHSQL & " AND NHH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"
             Dim arrNOU_DT() As String = cboNOU_DT.Text.Split(CChar("/"))
 
             strDeleteNHHSQL = strDeleteNHHSQL & " AND NHH_NOU_DT = " & CStr(CLng(arrNOU_DT(0) & arrNOU_DT(1) & arrNOU_DT(2))) & vbCrLf
@@ -414,8 +414,8 @@ Partial Public Class ClsITOPIP011
             Dim strDeleteNHMSQL As String
             strDeleteNHMSQL = " DELETE FROM ITTNHM "
             strDeleteNHMSQL = strDeleteNHMSQL & " WHERE "
-            strDeleteNHMSQL = strDeleteNHMSQL & " NHM_SYA_CD = '" & p_strChainCD & "'"
-            strDeleteNHMSQL = strDeleteNHMSQL & " AND NHM_TRI_CD = '" & p_strVenderCD & "'"
+            strDeleteNHMSQL = strDeleteNHMSQL & " NHM_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
+            strDeleteNHMSQL = strDeleteNHMSQL & " AND NHM_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"
             arrNOU_DT = cboNOU_DT.Text.Split(CChar("/"))
 
             strDeleteNHMSQL = strDeleteNHMSQL & " AND NHM_NOU_DT = " & CStr(CLng(arrNOU_DT(0) & arrNOU_DT(1) & arrNOU_DT(2))) & vbCrLf

@@ -15,7 +15,7 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         ' This opens its own transaction and commits it. When Execute fails, it rolls back and
         ' returns False.
         Try
-            p_ITZ09D.BeginTrans()
+            ITZ99Z.p_ITZ09D.BeginTrans()
 
             Dim strSQLWork As String = " UPDATE ITTDNH SET "
 
@@ -28,8 +28,8 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
             End If
 
             strSQLWork &= " WHERE "
-            strSQLWork = strSQLWork & " DNH_SYA_CD = '" & p_strChainCD & "'"               '社コード：チェーンマスタ．チェーン
-            strSQLWork = strSQLWork & " AND DNH_TRI_CD = '" & p_strVenderCD & "'"          '取引先コード：ベンダマスタ．ベンダ
+            strSQLWork = strSQLWork & " DNH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"               '社コード：チェーンマスタ．チェーン
+            strSQLWork = strSQLWork & " AND DNH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"          '取引先コード：ベンダマスタ．ベンダ
             ' cboNOU_DT.Text must be in yyyy/MM/dd form. With fewer than three parts, LPstrDateNum
             ' fails on the index, and here the Catch turns that into False.
             Dim stWork() As String = cboNOU_DT.Text.Split(New Char() {CChar("/")})                      '納品日：コンボボックス「伝票日付」の分解文字列
@@ -40,18 +40,18 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
             ' Rows that already have DNH_SHS_DT are never changed.
             strSQLWork += " AND DNH_SHS_DT IS NULL " & vbCrLf                                  '2001/06/29 add
             '実行
-            If Not p_ITZ09D.Execute(strSQLWork) Then
-                p_ITZ09D.RollbackTrans()
+            If Not ITZ99Z.p_ITZ09D.Execute(strSQLWork) Then
+                ITZ99Z.p_ITZ09D.RollbackTrans()
 
                 Return False
             End If
 
-            p_ITZ09D.CommitTrans()
+            ITZ99Z.p_ITZ09D.CommitTrans()
 
         Catch ex As Exception
 
             ex.Message.ToString()
-            p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ステータス更新エラー", Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ステータス更新エラー", Me.Text)
             Return False
 
         End Try
@@ -71,8 +71,8 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         strSql = " SELECT NHH_KEY_DATE FROM ITTNHH"
 
         strSql = strSql & " WHERE "
-        strSql = strSql & " NHH_SYA_CD = '" & p_strChainCD & "'"                    '社コード：チェーンマスタ．チェーン
-        strSql = strSql & " AND NHH_TRI_CD = '" & p_strVenderCD & "'"               '取引先コード：ベンダマスタ．ベンダ
+        strSql = strSql & " NHH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"                    '社コード：チェーンマスタ．チェーン
+        strSql = strSql & " AND NHH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"               '取引先コード：ベンダマスタ．ベンダ
         ' There is no Try here, so a date text without three parts raises an exception to the
         ' caller.
         Dim stWork() As String = cboNOU_DT.Text.Split(New Char() {CChar("/")})               '納品日：コンボボックス「伝票日付」の分解文字列
@@ -82,13 +82,13 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         strSql = strSql & " AND NHH_ASNK_DT IS NOT NULL " & vbCrLf
         strSql = strSql & " AND NHH_ASNS_DT IS NULL " & vbCrLf
 
-        With p_ITZ09D
+        With ITZ99Z.p_ITZ09D
             If .OpenReader(.p_oleRdr, strSql) Then
                 While .p_oleRdr.Read
 
                     intCnt += 1
 
-                    strKEY_DT = p_ITZ09D.GetString(p_ITZ09D.p_oleRdr, 0)
+                    strKEY_DT = ITZ99Z.p_ITZ09D.GetString(ITZ99Z.p_ITZ09D.p_oleRdr, 0)
                 End While
             End If
             ' The reader is closed whether or not OpenReader succeeded.
@@ -390,7 +390,7 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
                     Case 3  '実行ボタン ==================================================================
                         'ステータス更新日に使われる現在時刻を取得
                         If Format(System.DateTime.Now, "yyyy").Length < 4 Then
-                            strNow = p_ITZ09B.EditDateSrash(Mid(p_ITZ09B.GetSeireki(Format(DateTime.Now, "yyMMdd"), p_ITZ09E.p_dsiTeranConf.Tables(0)), 3, 6)) & " " & Format(System.DateTime.Now, "HH:mm:ss")
+                            strNow = ITZ99Z.p_ITZ09B.EditDateSrash(Mid(ITZ99Z.p_ITZ09B.GetSeireki(Format(DateTime.Now, "yyMMdd"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0)), 3, 6)) & " " & Format(System.DateTime.Now, "HH:mm:ss")
                         Else
                             strNow = Format(System.DateTime.Now, "yyyy/MM/dd HH:mm:ss")
                         End If
@@ -398,7 +398,7 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
 
                         ' With no detail rows loaded, the run stops before anything is written.
                         If (drcDNHMWork.Count = 0) Then
-                            p_ITZ09C.ShowMsgBox(MSGCD.ST_DBNoDataErr, "該当データは存在しません。", Me.Text)
+                            ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_DBNoDataErr, "該当データは存在しません。", Me.Text)
                             Exit Sub
                         End If
 
@@ -419,10 +419,10 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
                             ' After this delete, the form is reset below, so creation is never
                             ' attempted in the same run.
                             If (LPDelDB_ForRptData()) Then
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを削除しました。" & ControlChars.CrLf & _
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを削除しました。" & ControlChars.CrLf & _
                                       "再度該当のキーのASNデータ作成を行って下さい。", Me.Text)
                             Else
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ削除に失敗しました。", Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ削除に失敗しました。", Me.Text)
                             End If
 
                         ElseIf rboNew.Checked Then    '新規の場合
@@ -435,11 +435,11 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
 
                             If Not LPblnInsertDB() Then
 
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ作成に失敗しました。", Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ作成に失敗しました。", Me.Text)
 
                             Else
 
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを作成しました。", Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを作成しました。", Me.Text)
 
                             End If
 
@@ -453,11 +453,11 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
 
                             If Not LPblnUpdateDB() Then
 
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ更新に失敗しました。", Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ更新に失敗しました。", Me.Text)
 
                             Else
 
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを更新しました。", Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを更新しました。", Me.Text)
 
                             End If
 
@@ -471,11 +471,11 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
 
                             If Not LPblnDeleteDB() Then
 
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ削除に失敗しました。", Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_LimitErr, "ASNデータ削除に失敗しました。", Me.Text)
 
                             Else
 
-                                p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを削除しました。", Me.Text)
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(MSGCD.ST_CompDel, "該当ASNデータを削除しました。", Me.Text)
 
                             End If
 
@@ -631,8 +631,8 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
                 strSel &= " Mid(ITTDNH.DNH_TNH_DT,5,2) & '/' &" & vbCrLf
                 strSel &= " Mid(ITTDNH.DNH_TNH_DT,7,2) as NOU_DT " & vbCrLf
                 strSel &= " FROM ITTDNH " & vbCrLf
-                strSel &= " WHERE ITTDNH.DNH_SYA_CD = '" & p_strChainCD & "'" & vbCrLf
-                strSel &= "  AND ITTDNH.DNH_TRI_CD = '" & p_strVenderCD & "'" & vbCrLf
+                strSel &= " WHERE ITTDNH.DNH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
+                strSel &= "  AND ITTDNH.DNH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
                 ' Zero dates are excluded here because they would not cut into a valid yyyy/MM/dd
                 ' entry.
                 strSel &= "  AND ITTDNH.DNH_TNH_DT <> 0 "
@@ -643,7 +643,7 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
                 strSel &= "  AND ITTDNH.DNH_DEL_F = 0"
 
                 strDate = Nothing
-                p_ITZ09G.GetCboString(strDate, 0, strSel, True)
+                ITZ99Z.p_ITZ09G.GetCboString(strDate, 0, strSel, True)
                 ' An early exit leaves all three combos empty, because they were cleared above.
                 If strDate.GetLength(0) = 0 Then Exit Sub
 
@@ -652,15 +652,15 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
                 strSel &= " Mid(ITTNHH.NHH_NOU_DT,5,2) & '/' &" & vbCrLf
                 strSel &= " Mid(ITTNHH.NHH_NOU_DT,7,2) as NOU_DT " & vbCrLf
                 strSel &= " FROM ITTNHH " & vbCrLf
-                strSel &= " WHERE ITTNHH.NHH_SYA_CD = '" & p_strChainCD & "'" & vbCrLf
-                strSel &= "  AND ITTNHH.NHH_TRI_CD = '" & p_strVenderCD & "'" & vbCrLf
+                strSel &= " WHERE ITTNHH.NHH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
+                strSel &= "  AND ITTNHH.NHH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
                 strSel &= "  AND ITTNHH.NHH_NOU_DT IS NOT NULL " & vbCrLf
                 strSel &= "  AND ITTNHH.NHH_ASNK_DT IS NOT NULL " & vbCrLf
                 strSel &= "  AND ITTNHH.NHH_ASNS_DT IS NULL " & vbCrLf
                 strSel &= "  AND ITTNHH.NHH_DEL_F = 0"
 
                 strDate = Nothing
-                p_ITZ09G.GetCboString(strDate, 0, strSel, True)
+                ITZ99Z.p_ITZ09G.GetCboString(strDate, 0, strSel, True)
                 If strDate.GetLength(0) = 0 Then Exit Sub
 
         End Select
@@ -698,8 +698,8 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
             Case 0 '新規
                 strSel = "SELECT DISTINCT DNH_MSE_CD,DNH_MSE_NM" & vbCrLf
                 strSel &= " FROM  ITTDNH" & vbCrLf
-                strSel &= " WHERE  DNH_SYA_CD = '" & p_strChainCD & "'" & vbCrLf
-                strSel &= " AND    DNH_TRI_CD = '" & p_strVenderCD & "'" & vbCrLf
+                strSel &= " WHERE  DNH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
+                strSel &= " AND    DNH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
                 ' Unlike the date list, this also requires DNH_RCV_DT, so a listed date can yield
                 ' no departments.
                 strSel &= " AND    DNH_RCV_DT IS NOT NULL" & vbCrLf
@@ -712,7 +712,7 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
                 strSel &= " AND    DNH_TNH_DT = " & LPstrDateNum(stWork) & vbCrLf  '納品日
 
                 strDate = Nothing
-                p_ITZ09G.GetCboString(strDate, 0, strSel, True)
+                ITZ99Z.p_ITZ09G.GetCboString(strDate, 0, strSel, True)
                 If strDate.GetLength(0) = 0 Then Exit Sub
 
                 ' Here every element is added, unlike the date combo, which drops the first one.
@@ -729,8 +729,8 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         '修正用
         strSel = " SELECT DISTINCT ITTNHH.NHH_MSE_CD " & vbCrLf
         strSel &= " FROM  ITTNHH " & vbCrLf
-        strSel &= " WHERE ITTNHH.NHH_SYA_CD  = '" & p_strChainCD & "'" & vbCrLf
-        strSel &= " AND   ITTNHH.NHH_TRI_CD  = '" & p_strVenderCD & "'" & vbCrLf
+        strSel &= " WHERE ITTNHH.NHH_SYA_CD  = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
+        strSel &= " AND   ITTNHH.NHH_TRI_CD  = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
         strSel &= " AND ITTNHH.NHH_ASNK_DT IS NOT NULL " & vbCrLf
         strSel &= " AND ITTNHH.NHH_ASNS_DT IS NULL " & vbCrLf
         strSel &= " AND ITTNHH.NHH_DEL_F   = 0 " & vbCrLf
@@ -738,10 +738,10 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         stWork = cboNOU_DT.Text.Split(New Char() {CChar("/")})                      '納品日：コンボボックス「伝票日付」の分解文字列
         strSel &= " AND ITTNHH.NHH_NOU_DT = " & LPstrDateNum(stWork) & vbCrLf
 
-        With p_ITZ09D
+        With ITZ99Z.p_ITZ09D
             If .OpenReader(.p_oleRdr, strSel) Then
                 While .p_oleRdr.Read
-                    Dim strWork As String = p_ITZ09D.GetString(p_ITZ09D.p_oleRdr, 0)
+                    Dim strWork As String = ITZ99Z.p_ITZ09D.GetString(ITZ99Z.p_ITZ09D.p_oleRdr, 0)
                     cboMSE.Items.Add(strWork)
                 End While
             End If
@@ -764,8 +764,8 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
             Case 0 '新規
                 strSel = "SELECT DISTINCT DNH_BUN_CD" & vbCrLf
                 strSel &= " FROM  ITTDNH" & vbCrLf
-                strSel &= " WHERE  DNH_SYA_CD = '" & p_strChainCD & "'" & vbCrLf
-                strSel &= " AND    DNH_TRI_CD = '" & p_strVenderCD & "'" & vbCrLf
+                strSel &= " WHERE  DNH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
+                strSel &= " AND    DNH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
                 strSel &= " AND    DNH_RCV_DT IS NOT NULL" & vbCrLf
                 strSel &= " AND    DNH_TEL_DT IS NULL " & vbCrLf
                 strSel &= " AND    DNH_SHK_DT IS NULL " & vbCrLf
@@ -778,7 +778,7 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
                 strSel &= " AND    DNH_TNH_DT = " & LPstrDateNum(stWork) & vbCrLf  '納品日
 
                 strDate = Nothing
-                p_ITZ09G.GetCboString(strDate, 0, strSel, True)
+                ITZ99Z.p_ITZ09G.GetCboString(strDate, 0, strSel, True)
                 If strDate.GetLength(0) = 0 Then Exit Sub
 
                 cboBUMON.Items.AddRange(strDate.Clone)
@@ -792,8 +792,8 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         '修正用
         strSel = " SELECT DISTINCT ITTNHH.NHH_BUN_CD " & vbCrLf
         strSel &= " FROM  ITTNHH " & vbCrLf
-        strSel &= " WHERE ITTNHH.NHH_SYA_CD  = '" & p_strChainCD & "'" & vbCrLf
-        strSel &= " AND   ITTNHH.NHH_TRI_CD  = '" & p_strVenderCD & "'" & vbCrLf
+        strSel &= " WHERE ITTNHH.NHH_SYA_CD  = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
+        strSel &= " AND   ITTNHH.NHH_TRI_CD  = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
         strSel &= " AND ITTNHH.NHH_ASNK_DT IS NOT NULL " & vbCrLf
         strSel &= " AND ITTNHH.NHH_ASNS_DT IS NULL " & vbCrLf
         strSel &= " AND ITTNHH.NHH_DEL_F   = 0 " & vbCrLf
@@ -802,10 +802,10 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         stWork = cboNOU_DT.Text.Split(New Char() {CChar("/")})                      '納品日：コンボボックス「伝票日付」の分解文字列
         strSel &= " AND ITTNHH.NHH_NOU_DT = " & LPstrDateNum(stWork) & vbCrLf
 
-        With p_ITZ09D
+        With ITZ99Z.p_ITZ09D
             If .OpenReader(.p_oleRdr, strSel) Then
                 While .p_oleRdr.Read
-                    Dim strWork As String = p_ITZ09D.GetString(p_ITZ09D.p_oleRdr, 0)
+                    Dim strWork As String = ITZ99Z.p_ITZ09D.GetString(ITZ99Z.p_ITZ09D.p_oleRdr, 0)
                     cboBUMON.Items.Add(strWork)
                 End While
             End If

@@ -37,6 +37,11 @@ Public Class ClsITZ011
     Protected WithEvents Button8 As System.Windows.Forms.Button
     Protected WithEvents Button9 As System.Windows.Forms.Button
     Protected WithEvents Button10 As System.Windows.Forms.Button
+    ' 見出しと ctlPanel の間の説明ラベル (ClsITOPIP000 が設定ファイルで整える。既定は空)
+    Protected WithEvents Label1 As System.Windows.Forms.Label
+    Protected WithEvents Label2 As System.Windows.Forms.Label
+    Protected WithEvents Label3 As System.Windows.Forms.Label
+    Protected WithEvents Label4 As System.Windows.Forms.Label
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
@@ -127,7 +132,11 @@ Public Class ClsITZ011
         Me.ctlPanel.Controls.Add(Me.Button10)
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.ClientSize = New System.Drawing.Size(394, 375)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblMenu, Me.ctlPanel, Me.ctlToolBar})
+        Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Location = New System.Drawing.Point(0, 56), .Size = New System.Drawing.Size(98, 24)}
+        Me.Label2 = New System.Windows.Forms.Label With {.Name = "Label2", .Location = New System.Drawing.Point(98, 56), .Size = New System.Drawing.Size(98, 24)}
+        Me.Label3 = New System.Windows.Forms.Label With {.Name = "Label3", .Location = New System.Drawing.Point(196, 56), .Size = New System.Drawing.Size(98, 24)}
+        Me.Label4 = New System.Windows.Forms.Label With {.Name = "Label4", .Location = New System.Drawing.Point(294, 56), .Size = New System.Drawing.Size(98, 24)}
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblMenu, Me.ctlPanel, Me.ctlToolBar, Me.Label1, Me.Label2, Me.Label3, Me.Label4})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.Name = "ClsITZ011"
