@@ -89,7 +89,7 @@ Friend Class ITOPTestApp
         AddHandler tmr.Tick, Sub()
                                  Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
                                  If top Is Nothing Then Exit Sub
-                                 seen.Add(If(top.Name.StartsWith("ClsITOP"), top.Name, "MSG " & top.Text))
+                                 seen.Add(If(top.Name.StartsWith("ClsITOP", StringComparison.OrdinalIgnoreCase), top.Name, "MSG " & top.Text))
                                  top.DialogResult = DialogResult.Cancel
                              End Sub
         tmr.Start()
