@@ -1380,7 +1380,7 @@ LP_END:
             strOldMENSYU = String.Empty
             For i = daTempRows.GetLowerBound(0) To daTempRows.GetUpperBound(0)
 
-                If Not (strOldSIME = strOldSIME) = daTempRows(i).Item("SKH_MSE_CD") Then
+                If Not strOldSIME = daTempRows(i).Item("SKH_MSE_CD") Then
                     ' '１つ前のデータを出力してから伝票ヘッダを出力する
                     If Not IsNothing(bosMSE) Then
                         If CType(aryCol("DT"), structRec).strUsage = "YES" Then

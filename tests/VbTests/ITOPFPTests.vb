@@ -38,4 +38,93 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobLauncherAndMenu))
     End Sub
 
+    ' 出力のレイアウト (ClsITZ09H): ファイル形式 fmt は DM だけ使い、明細レイアウト rl の列は 20 桁ずつ
+    Friend Shared Sub Layout(ByVal root As String, ByVal fmt As String, ByVal rl As String, ByVal cols()() As String)
+        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", fmt & ".xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", rl & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+    End Sub
+
+    ' 出力画面 (051 / 151) で店舗は全店、対象期間は最初のもの、書式 CSV と保存先を指定して実行し、書いたファイルを返す
+    Friend Shared Function Export(ByVal frm As Form, ByVal file As String, ByVal seen As List(Of String)) As String
+        Dim tmr As Timer = ITOPTestApp.Closer(seen)
+        AddHandler Application.ThreadException, Sub(o, e) seen.Add("TEX " & e.Exception.ToString)
+        frm.Show()
+        Application.DoEvents()
+        With CType(frm.Controls.Find("CboKikan", True)(0), ComboBox) : .SelectedIndex = .Items.Count - 1 : End With
+        CType(frm.Controls.Find("rdoCSV", True)(0), RadioButton).Checked = True
+        frm.Controls.Find("txtpath", True)(0).Text = file
+        CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+        tmr.Stop()
+        Dim dg As String = "NOFILE " & String.Join(",", seen) & " [" & String.Join("|", CType(frm.Controls.Find("CboKikan", True)(0), ComboBox).Items.Cast(Of Object)) & "]" & CType(frm.Controls.Find("CboKikan", True)(0), ComboBox).SelectedIndex & " " & frm.Controls.Find("cboMse", True)(0).Text & " " & frm.Controls.Find("txtpath", True)(0).Tag & CType(frm.Controls.Find("CboKikan", True)(0), ComboBox).Tag
+        frm.Close()
+        If Not IO.File.Exists(file) Then Return dg
+        Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")))
+    End Function
+
+    ' 支払データ出力 (151): 受信済みの支払データ (ITTSHH) を CSHFMT の CSV で書く
+    Private Shared Sub JobPaymentExport()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               For Each r As String() In {New String() {"M01", "店一", "D0001", "12000"}, New String() {"M02", "店二", "D0002", "3400"}}
+                                   ito.p_ITZ09D.Execute("INSERT INTO ITTSHH (SHH_SYA_CD, SHH_TRI_CD, SHH_MSE_CD, SHH_MSE_NM, SHH_DEN_NO, SHH_SHR_GAK, SHH_SIME_DT, " &
+                                                        "SHH_KIKAN_ST, SHH_KIKAN_ED, SHH_DEL_F) VALUES ('C1', 'V1', '" & r(0) & "', '" & r(1) & "', '" & r(2) & "', " & r(3) &
+                                                        ", 20261231, 20261201, 20261231, 0)")
+                               Next
+                               Dim seen As New List(Of String)
+                               Using f As New ITOPFP.ClsITOPF151(s, ito)
+                                   Return Export(f, Path.Combine(ITOPTestApp.Root(), "pay.csv"), seen)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentExportWritesThePaymentRows()
+        Dim root As String = MakeApp("")
+        Layout(root, "CSHFMT", "CSHRLDM", {({"SHH_MSE_CD", "X"}), ({"SHH_DEN_NO", "X"}), ({"SHH_SHR_GAK", "9"})})
+        Assert.Equal("""DM"",""M01"",""D0001"",12000" & vbLf & """DM"",""M02"",""D0002"",3400",
+                     ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
+
+    End Sub
+
+    ' 請求データ出力 (051): 作成済みの請求データ (ITTSKH) を CSKFMT の CSV で書く (店が変わるごとに伝票ヘッダの区切り)
+    Private Shared Sub JobBillingExport()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               For Each r As String() In {New String() {"M01", "D0001", "5000"}, New String() {"M01", "D0002", "700"}, New String() {"M02", "D0003", "80"}}
+                                   ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SIME_DT, " &
+                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_DEL_F) VALUES ('C1', 'V1', '" & r(0) & "', '店', '" & r(1) & "', " & r(2) &
+                                                        ", 20261231, 20261201, 20261231, 0)")
+                               Next
+                               Dim seen As New List(Of String)
+                               Using f As New ITOPFP.ClsITOPF051(s, ito)
+                                   Return Export(f, Path.Combine(ITOPTestApp.Root(), "bill.csv"), seen)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BillingExportWritesTheBillingRows()
+        Dim root As String = MakeApp("")
+        Layout(root, "CSKFMT", "CSKRLDM", {({"SKH_MSE_CD", "X"}), ({"SKH_DEN_NO", "X"}), ({"SKH_SK_GAK", "9"})})
+        Assert.Equal("""DM"",""M01"",""D0001"",5000" & vbLf & """DM"",""M01"",""D0002"",700" & vbLf & """DM"",""M02"",""D0003"",80",
+                     ITOPTestApp.RunInApp(root, AddressOf JobBillingExport))
+
+    End Sub
+
 End Class
