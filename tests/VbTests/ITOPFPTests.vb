@@ -58,7 +58,7 @@ Public Class ITOPFPTests
         File.WriteAllText(Path.Combine(root, "conf", "C1", rl & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
     End Sub
 
-    ' 出力画面 (051 / 151) で店舗は全店、対象期間は最初のもの、書式 CSV と保存先を指定して実行し、書いたファイルを返す
+    ' 出力画面 (051 / 151) で店舗は全店、対象期間は一覧の最後 (先頭は空白)、書式 CSV と保存先を指定して実行し、書いたファイルを返す
     Friend Shared Function Export(ByVal frm As Form, ByVal file As String, ByVal seen As List(Of String)) As String
         Dim tmr As Timer = ITOPTestApp.Closer(seen)
         AddHandler Application.ThreadException, Sub(o, e) seen.Add("TEX " & e.Exception.ToString)
@@ -69,9 +69,8 @@ Public Class ITOPFPTests
         frm.Controls.Find("txtpath", True)(0).Text = file
         CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
         tmr.Stop()
-        Dim dg As String = "NOFILE " & String.Join(",", seen) & " [" & String.Join("|", CType(frm.Controls.Find("CboKikan", True)(0), ComboBox).Items.Cast(Of Object)) & "]" & CType(frm.Controls.Find("CboKikan", True)(0), ComboBox).SelectedIndex & " " & frm.Controls.Find("cboMse", True)(0).Text & " " & frm.Controls.Find("txtpath", True)(0).Tag & CType(frm.Controls.Find("CboKikan", True)(0), ComboBox).Tag
         frm.Close()
-        If Not IO.File.Exists(file) Then Return dg
+        If Not IO.File.Exists(file) Then Return "NOFILE " & String.Join(",", seen)
         Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")))
     End Function
 

@@ -32,4 +32,50 @@ Public Class ITOPIPTests
                      ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobMenu))
     End Sub
 
+    ' ASN データの行 (ITTNHH の 1 件と、その KEY_DATE を NHM_ADD_DT に持つ明細 ITTNHM)
+    Friend Shared Sub AddAsn(ByVal db As ITZP.ClsITZ09D, ByVal mse As String, ByVal key As String, ByVal asns As String, ByVal lines As String()())
+        db.Execute("INSERT INTO ITTNHH (NHH_SYA_CD, NHH_TRI_CD, NHH_NOU_DT, NHH_MSE_CD, NHH_BUN_CD, NHH_KEY_DATE, NHH_ASNK_DT, NHH_ASNS_DT, NHH_DEL_F) " &
+                   "VALUES ('C1', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '2026/12/04 10:00:00', " & If(asns Is Nothing, "NULL", "'" & asns & "'") & ", 0)")
+        For Each l As String() In lines
+            db.Execute("INSERT INTO ITTNHM (NHM_SYA_CD, NHM_TRI_CD, NHM_NOU_DT, NHM_MSE_CD, NHM_BUN_CD, NHM_ADD_DT, NHM_DEN_NO, NHM_GYO_NO, NHM_JAN_CD, NHM_SU, " &
+                       "NHM_KPN_FLG, NHM_DEL_F) VALUES ('C1', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '" & l(0) & "', '" & l(1) & "', '" & l(2) & "', " & l(3) & ", '0', 0)")
+        Next
+    End Sub
+
+    ' 外部データ連携 (061): 納品日を選び、書式 CSV と保存先を指定して実行すると、その日の ASN データを 022 が CSYFMT で書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               ' 日付の文字列は日本語 Windows の書式 (yyyy/MM/dd)
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}, New String() {"D001", "02", "4901234567891", "3"}})
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               AddHandler Application.ThreadException, Sub(o, e) seen.Add("TEX " & e.Exception.ToString)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root(), "asn.csv")
+                               Using frm As New ITOPIP.ClsITOPIP061(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   With CType(frm.Controls.Find("cboSyoriDate", True)(0), ComboBox) : .SelectedIndex = .Items.Count - 1 : End With
+                                   CType(frm.Controls.Find("rdoCSV", True)(0), RadioButton).Checked = True
+                                   frm.Controls.Find("txtpath", True)(0).Text = file
+                                   CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               If Not IO.File.Exists(file) Then Return "NOFILE " & String.Join(",", seen)
+                               Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExternalLinkWritesTheAsnLinesOfTheDay()
+        Dim root As String = MakeApp("")
+        ITOPFPTests.Layout(root, "CSYFMT", "CSYRLDM", {({"NHH_MSE_CD", "X"}), ({"NHM_DEN_NO", "X"}), ({"NHM_JAN_CD", "X"}), ({"NHM_SU", "9"})})
+        Assert.Equal("""DM"",""M01"",""D001"",""4901234567890"",12" & vbLf & """DM"",""M01"",""D001"",""4901234567891"",3",
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport))
+
+    End Sub
+
 End Class
