@@ -126,4 +126,118 @@ Public Class ITOPFPTests
 
     End Sub
 
+    Private Shared Function SkhRows(ByVal db As ITZP.ClsITZ09D) As String
+        Dim rows As New List(Of String)
+        With db
+            .OpenReader(.p_oleRdr, "SELECT SKH_MSE_CD, SKH_DEN_NO, SKH_SK_GAK, SKH_KIKAN_ST FROM ITTSKH ORDER BY SKH_MSE_CD, SKH_DEN_NO")
+            While .p_oleRdr.Read()
+                rows.Add(.GetString(.p_oleRdr, 0) & "/" & .GetString(.p_oleRdr, 1) & "/" & .GetString(.p_oleRdr, 2) & "/" & .GetString(.p_oleRdr, 3))
+            End While
+            .p_oleRdr.Close()
+        End With
+        Return String.Join(",", rows)
+    End Function
+
+    ' 請求データの書込み (023、021 の「作成確定」が呼ぶ): 店・期間の請求データを画面の伝票で置き換え、削除では店・期間の分を消す
+    Private Shared Sub JobBillingWriter()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               For Each r As String() In {New String() {"M01", "OLD1"}, New String() {"M02", "KEEP"}}
+                                   ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_DEN_NO, SKH_SK_GAK, SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_DEL_F) " &
+                                                        "VALUES ('C1', 'V1', '" & r(0) & "', '" & r(1) & "', 1, 20261201, 20261231, 0)")
+                               Next
+                               Dim dt As New DataTable
+                               For Each c As String In ("SKH_SYA_CD SKH_MSE_CD SKH_TRI_CD SKH_KIKAN_ST SKH_KIKAN_ED SKH_DEN_NO SKH_SEQ_NO SKH_DAT_KBN SKH_DEN_KBN SKH_URI_KBN " &
+                                                        "SKH_SYA_NM SKH_MSE_NM SKH_SIME_DT SKH_KEN_DT SKH_HAT_DT SKH_BUMON_CD SKH_KOU_CD SKH_SK_GAK SKH_SHO_GAK SKH_SK_KBN").Split(" "c)
+                                   dt.Columns.Add(c)
+                               Next
+                               dt.Rows.Add("C1", "M01", "V1", "20261201", "20261231", "D0001", "0", "1", "01", "1", "社", "店一", "20261231", "20261210", "20261205", "B1", "K1", "5000", "400", "00")
+                               dt.Rows.Add("C1", "M01", "V1", "20261201", "20261231", "D0002", "0", "1", "01", "1", "社", "店一", "20261231", "20261211", "20261206", "B1", "K1", "700", "56", "00")
+                               Dim w As New ITOPFP.ClsITOPF023(s, ito)
+                               Dim out As String = w.SetDRC2DR(dt.Rows) & " " & w.InsertWork2DB() & " " & SkhRows(ito.p_ITZ09D)
+                               out &= " | " & New ITOPFP.ClsITOPF023(s, ito).DeleteDB("M01", "20261201", "20261231") & " " & SkhRows(ito.p_ITZ09D)
+                               Return out
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BillingWriterReplacesAndDeletesTheStorePeriod()
+        Assert.Equal("True True M01/D0001/5000/20261201,M01/D0002/700/20261201,M02/KEEP/1/20261201 | True M02/KEEP/1/20261201",
+                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobBillingWriter))
+
+    End Sub
+
+    ' 固定長の受信レイアウト (ClsITZ09H): 列は {名前, 開始, 長さ, 型}
+    Friend Shared Sub RecordLayout(ByVal root As String, ByVal id As String, ByVal cols()() As String)
+        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "R"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(1))) : rows.Add(k("COL", n, "LENGTH", cols(i)(2)))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(3))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", id & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+    End Sub
+
+    ' 支払データ受信の取込 (111 の受信の後半: 112 が分けた TSHFMT のファイルを 113 が ITTSHH / ITTSHT に入れる)
+    Private Shared Sub JobPaymentImport()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               ' 112 の BiginDownload が読む業務設定 (取込の行数上限 MAXROWS)
+                               s.p_ITZ09E.GetConfFile("ITOPF11")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T00001', '取引先', 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Dim imp As New ITOPFP.ClsITOPF113(s, ito)
+                               imp.p_strFileID = "TSHFMT"
+                               imp.p_strFormat = "FIXED"
+                               imp.p_strFilePath = Path.Combine(ITOPTestApp.Root(), "TSHRCV.dt1")
+                               imp.p_intCMHNO = 7
+                               Dim out As New List(Of String) From {imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError}
+                               tmr.Stop()
+                               With ito.p_ITZ09D
+                                   .OpenReader(.p_oleRdr, "SELECT SHH_MSE_CD, SHH_TRI_CD, SHH_KIKAN_ST, SHH_DEN_NO, SHH_SHR_GAK, SHH_DEL_F FROM ITTSHH ORDER BY SHH_DEN_NO")
+                                   While .p_oleRdr.Read()
+                                       out.Add(String.Join("/", Enumerable.Range(0, 6).Select(Function(i) .GetString(.p_oleRdr, i))))
+                                   End While
+                                   .OpenReader(.p_oleRdr, "SELECT SHT_TRI_CD, SHT_KIKAN_ST, SHT_SHR_KEI FROM ITTSHT")
+                                   While .p_oleRdr.Read()
+                                       out.Add("SHT " & String.Join("/", Enumerable.Range(0, 3).Select(Function(i) .GetString(.p_oleRdr, i))))
+                                   End While
+                                   .p_oleRdr.Close()
+                               End With
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentImportWritesThePaymentData()
+        Dim root As String = MakeApp("")
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "ITOPF11.xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "", "100") & "</CONF>")
+        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2")}
+        For Each r As String In {"FH", "DH", "DM", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "FH", "NO", "YES"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSHFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        RecordLayout(root, "TSHRLFH", {({"SHH_FIL_CHR1", "3", "4", "X"})})
+        RecordLayout(root, "TSHRLDH", {({"SHH_MSE_CD", "3", "4", "X"}), ({"SHH_TRI_CD", "7", "6", "X"}), ({"SHH_KIKAN_ST", "13", "8", "9"}),
+                                       ({"SHH_KIKAN_ED", "21", "8", "9"}), ({"SHH_SIME_DT", "29", "8", "9"})})
+        RecordLayout(root, "TSHRLDM", {({"SHH_DEN_NO", "3", "8", "X"}), ({"SHH_DEN_KBN", "11", "2", "X"}), ({"SHH_SHR_GAK", "13", "8", "9"})})
+        RecordLayout(root, "TSHRLFT", {({"SHT_SHR_KEI", "3", "10", "9"})})
+        File.WriteAllText(Path.Combine(root, "TSHRCV.dt1"),
+            "DHM001T000012026120120261231" & "20261231".PadRight(32) & vbCrLf &
+            "DMD000000101" & "00012000".PadRight(48) & vbCrLf &
+            "DMD000000201" & "00003400".PadRight(48) & vbCrLf &
+            "FT" & "0000015400".PadRight(58) & vbCrLf)
+        ' 伝票 2 件が支払データ (ITTSHH) に、トレーラの合計が ITTSHT に入る
+        Assert.Equal({"True|True|False", "M001/T00001/20261201/D0000001/12000/0", "M001/T00001/20261201/D0000002/3400/0",
+                      "SHT T00001/20261201/15400", "MSG ClsITOPF113"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobPaymentImport)).Split(CChar(vbLf))
+
+    End Sub
+
 End Class
