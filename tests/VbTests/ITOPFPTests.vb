@@ -240,4 +240,52 @@ Public Class ITOPFPTests
 
     End Sub
 
+    ' 請求リスト (041 → 042、RPTOPF001) と支払リスト (141 → 142、RPTOPF101): 店・期間の行を帳票のスキーマの表に積む
+    Private Shared Sub JobLists()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               ' 帳票のスキーマ (設定 REPORT / SCHEMA が指すファイル): 両リストの列 F101_*
+                               Dim schema As New DataSet("RPTOPF")
+                               schema.Tables.Add("F101")
+                               For Each c As String In ("ERR RCV_DT TRI_CD TRI_NM SIME_DT KIKAN MSE_CD SYA_NM MSE_NM KEN_DT DEN_KBN DEN_NO URI_KBN BUMON_CD KOUMOKU_CD HAT_DT " &
+                                                        "SEI_KIN SEI_TAX SEI_KBN SHR_KIN SHR_CD SHR_KBN TTL_DEN_CNT TTL_SHR_CNT TTL_TEI_CNT TTL_MI_CNT TTL_SEI_KIN TTL_SEI_TAX " &
+                                                        "TTL_SHR_KIN TTL_SHR_TAX TTL_SHR_TTL").Split(" "c)
+                                   schema.Tables(0).Columns.Add("F101_" & c)
+                               Next
+                               Dim xsd As String = Path.Combine(ITOPTestApp.Root(), "RPTOPF.xsd")
+                               schema.WriteXmlSchema(xsd)
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_KANA, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 'ﾄﾘﾋｷｻｷ', 0)")
+                               ' 送信済みの請求 (SKS_DT あり) 1 件と未送信 1 件、支払 1 件と別の期間 1 件
+                               For Each r As String() In {New String() {"D0001", "20261210"}, New String() {"D0002", "NULL"}}
+                                   ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_DEN_NO, SKH_SK_GAK, SKH_SIME_DT, SKH_KIKAN_ST, SKH_KIKAN_ED, " &
+                                                        "SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('C1', 'V1', 'M01', '" & r(0) & "', 5000, 20261231, 20261201, 20261231, " &
+                                                        "'2026/12/05 09:00:00', " & r(1) & ", 0)")
+                               Next
+                               For Each r As String() In {New String() {"P0001", "20261201"}, New String() {"P0002", "20261101"}}
+                                   ito.p_ITZ09D.Execute("INSERT INTO ITTSHH (SHH_SYA_CD, SHH_TRI_CD, SHH_MSE_CD, SHH_DEN_NO, SHH_SHR_GAK, SHH_SIME_DT, SHH_KIKAN_ST, SHH_KIKAN_ED, " &
+                                                        "SHH_ADD_DT, SHH_DEL_F) VALUES ('C1', 'V1', 'M01', '" & r(0) & "', 1200, 20261231, " & r(1) & ", 20261231, '2026/12/06 09:00:00', 0)")
+                               Next
+                               Dim bill As New ITOPFP.ClsITOPF042(s, ito)
+                               Dim pay As New ITOPFP.ClsITOPF142(s, ito)
+                               Dim out As New List(Of String)
+                               out.Add("042 " & bill.LPblnCreateDS(bill.LPstrMakeSQL("M01", "", "20261201", "20261231"), xsd))
+                               For Each r As DataRow In bill.dstemp.Tables(0).Rows
+                                   out.Add(String.Join("/", r("F101_DEN_NO"), r("F101_TRI_NM"), r("F101_KIKAN"), r("F101_SEI_KIN"), r("F101_RCV_DT")))
+                               Next
+                               out.Add("142 " & pay.LPblnCreateDS(pay.LPstrMakeSQL("M01", "", "20261201", "20261231"), xsd))
+                               For Each r As DataRow In pay.dstemp.Tables(0).Rows
+                                   out.Add(String.Join("/", r("F101_DEN_NO"), r("F101_KIKAN"), r("F101_SHR_KIN"), r("F101_RCV_DT")))
+                               Next
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ListsTakeTheStorePeriodRows()
+        Assert.Equal({"042 True", "D0001/ﾄﾘﾋｷｻｷ/2026/12/01 ～ 2026/12/31/5000/2026/12/05", "142 True", "P0001/2026/12/01 ～ 2026/12/31/1200/2026/12/06"},
+                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobLists)).Split(CChar(vbLf))
+
+    End Sub
+
 End Class
