@@ -97,7 +97,6 @@ Public Class ITOPFPTests
         Layout(root, "CSHFMT", "CSHRLDM", {({"SHH_MSE_CD", "X"}), ({"SHH_DEN_NO", "X"}), ({"SHH_SHR_GAK", "9"})})
         Assert.Equal("""DM"",""M01"",""D0001"",12000" & vbLf & """DM"",""M02"",""D0002"",3400",
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
-
     End Sub
 
     ' 請求データ出力 (051): 作成済みの請求データ (ITTSKH) を CSKFMT の CSV で書く (店が変わるごとに伝票ヘッダの区切り)
@@ -123,7 +122,6 @@ Public Class ITOPFPTests
         Layout(root, "CSKFMT", "CSKRLDM", {({"SKH_MSE_CD", "X"}), ({"SKH_DEN_NO", "X"}), ({"SKH_SK_GAK", "9"})})
         Assert.Equal("""DM"",""M01"",""D0001"",5000" & vbLf & """DM"",""M01"",""D0002"",700" & vbLf & """DM"",""M02"",""D0003"",80",
                      ITOPTestApp.RunInApp(root, AddressOf JobBillingExport))
-
     End Sub
 
     Private Shared Function SkhRows(ByVal db As ITZP.ClsITZ09D) As String
@@ -165,7 +163,6 @@ Public Class ITOPFPTests
     Public Sub BillingWriterReplacesAndDeletesTheStorePeriod()
         Assert.Equal("True True M01/D0001/5000/20261201,M01/D0002/700/20261201,M02/KEEP/1/20261201 | True M02/KEEP/1/20261201",
                      ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobBillingWriter))
-
     End Sub
 
     ' 固定長の受信レイアウト (ClsITZ09H): 列は {名前, 開始, 長さ, 型}
@@ -236,8 +233,7 @@ Public Class ITOPFPTests
         ' 伝票 2 件が支払データ (ITTSHH) に、トレーラの合計が ITTSHT に入る
         Assert.Equal({"True|True|False", "M001/T00001/20261201/D0000001/12000/0", "M001/T00001/20261201/D0000002/3400/0",
                       "SHT T00001/20261201/15400", "MSG ClsITOPF113"},
-                     ITOPTestApp.RunInApp(root, AddressOf JobPaymentImport)).Split(CChar(vbLf))
-
+                     ITOPTestApp.RunInApp(root, AddressOf JobPaymentImport).Split(CChar(vbLf)))
     End Sub
 
     ' 請求リスト (041 → 042、RPTOPF001) と支払リスト (141 → 142、RPTOPF101): 店・期間の行を帳票のスキーマの表に積む
@@ -284,8 +280,7 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub ListsTakeTheStorePeriodRows()
         Assert.Equal({"042 True", "D0001/ﾄﾘﾋｷｻｷ/2026/12/01 ～ 2026/12/31/5000/2026/12/05", "142 True", "P0001/2026/12/01 ～ 2026/12/31/1200/2026/12/06"},
-                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobLists)).Split(CChar(vbLf))
-
+                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobLists).Split(CChar(vbLf)))
     End Sub
 
 End Class

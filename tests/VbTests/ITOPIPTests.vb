@@ -6,6 +6,7 @@ Imports Xunit
 ' 011 は Mono ではデザイナの ScrollBar.Minimum 設定で ValueChanged が起き、明細の準備前に表示が走って開けない。
 ' 051 は Mono では書式 Custom (CustomFormat 無し) の DateTimePicker に Text を入れると FormatException で開けない (README)。
 Public Class ITOPIPTests
+    Inherits IT1AppTest
 
     ' 画面の設定 (業務 ITOPIP と各機能): 行一つだけの最小のもの
     Friend Shared Function MakeApp(ByVal sql As String) As String
@@ -75,7 +76,66 @@ Public Class ITOPIPTests
         ITOPFPTests.Layout(root, "CSYFMT", "CSYRLDM", {({"NHH_MSE_CD", "X"}), ({"NHM_DEN_NO", "X"}), ({"NHM_JAN_CD", "X"}), ({"NHM_SU", "9"})})
         Assert.Equal("""DM"",""M01"",""D001"",""4901234567890"",12" & vbLf & """DM"",""M01"",""D001"",""4901234567891"",3",
                      ITOPTestApp.RunInApp(root, AddressOf JobExport))
+    End Sub
 
+    ' 出荷報告送信 (021 → 022、TSYFMT): 未送信の ASN データを固定長で書き、全銀TCP (Z_TCP.EXE の代わり) で送り、
+    ' 納品伝票の送信日時 (DNH_SHS_DT) を入れる。ASN の送信日時 (NHH_ASNS_DT) は同じ DB への二つ目の書込みトランザクションで、
+    ' OleDb の代わり (SQLite) ではロックされて入らない (README)
+    Private Shared Sub JobSend()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}})
+                               AddAsn(ito.p_ITZ09D, "M02", "2026/12/04 10:00:00", "2026/12/04 11:00:00", {New String() {"D009", "01", "4901234567899", "1"}})
+                               s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_BUN_CD, DNH_TNH_DT, DNH_DEN_NO, DNH_SHK_DT, DNH_DEL_F) " &
+                                                  "VALUES ('C1', 'V1', 'M01', 'B1', 20261205, 'D001', '2026/12/04 10:00:00', 0)")
+                               Using frm As New ITOPIP.ClsITOPIP021(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   CType(frm.Controls.Find("btnSoushin", True)(0), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               With ito.p_ITZ09D
+                                   .OpenReader(.p_oleRdr, "SELECT DNH_SHS_DT FROM ITTDNH")
+                                   While .p_oleRdr.Read()
+                                       out.Add("DNH " & If(.GetString(.p_oleRdr, 0) = "", "unsent", "sent"))
+                                   End While
+                                   .p_oleRdr.Close()
+                               End With
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendWritesAndSendsTheUnsentAsnAndStampsIt()
+        Dim root As String = MyBase.MakeApp("3")
+        For Each c As String In "ITOPIP ITOPIP02".Split(" "c)
+            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "", "", "") & "</CONF>")
+        Next
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "40"))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSYFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "40"), k("RECORD", "IDENT", "", "DM"), k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        For Each c As String() In {New String() {"01", "NHH_MSE_CD", "3", "4", "X"}, New String() {"02", "NHM_DEN_NO", "7", "8", "X"},
+                                   New String() {"03", "NHM_JAN_CD", "15", "13", "X"}, New String() {"04", "NHM_SU", "28", "5", "9"}}
+            rows.Add(k("COL", c(0), "NAME", c(1))) : rows.Add(k("COL", c(0), "START", c(2))) : rows.Add(k("COL", c(0), "LENGTH", c(3)))
+            rows.Add(k("COL", c(0), "DATATYPE", c(4))) : rows.Add(k("COL", c(0), "BINDCOL", c(1)))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSYRLDM.xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+        ' 未送信の店 M01 の 1 行だけが送られ (相手先の SEND に届く)、納品伝票に送信日時が入る
+        Assert.Equal("DNH sent", ITBPTests.RunInApp(root, AddressOf JobSend, root))
+        Assert.Equal("DMM01 D001    490123456789000012" & Space(8) & vbCrLf, File.ReadAllText(Path.Combine(host, "SEND/TSYSND.dt0")))
     End Sub
 
 End Class
