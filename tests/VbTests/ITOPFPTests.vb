@@ -6,6 +6,7 @@ Imports Xunit
 ' 141 支払リスト / 151 支払データ出力) が開く。ほかの番号は「提供されていません」。
 ' 021 / 121 は Mono ではデザイナの ScrollBar.Minimum 設定で ValueChanged が起き、明細の準備前に処理が走って開けない (README)。
 Public Class ITOPFPTests
+    Inherits IT1AppTest
 
     ' 画面の設定 (業務 ITOPF と各機能): 行一つだけの最小のもの
     Friend Shared Function MakeApp(ByVal sql As String) As String
@@ -177,45 +178,11 @@ Public Class ITOPFPTests
         File.WriteAllText(Path.Combine(root, "conf", "C1", id & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
     End Sub
 
-    ' 支払データ受信の取込 (111 の受信の後半: 112 が分けた TSHFMT のファイルを 113 が ITTSHH / ITTSHT に入れる)
-    Private Shared Sub JobPaymentImport()
-        ITOPTestApp.Answer(Function()
-                               Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
-                               ' 112 の BiginDownload が読む業務設定 (取込の行数上限 MAXROWS)
-                               s.p_ITZ09E.GetConfFile("ITOPF11")
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T00001', '取引先', 0)")
-                               Dim seen As New List(Of String)
-                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
-                               Dim imp As New ITOPFP.ClsITOPF113(s, ito)
-                               imp.p_strFileID = "TSHFMT"
-                               imp.p_strFormat = "FIXED"
-                               imp.p_strFilePath = Path.Combine(ITOPTestApp.Root(), "TSHRCV.dt1")
-                               imp.p_intCMHNO = 7
-                               Dim out As New List(Of String) From {imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError}
-                               tmr.Stop()
-                               With ito.p_ITZ09D
-                                   .OpenReader(.p_oleRdr, "SELECT SHH_MSE_CD, SHH_TRI_CD, SHH_KIKAN_ST, SHH_DEN_NO, SHH_SHR_GAK, SHH_DEL_F FROM ITTSHH ORDER BY SHH_DEN_NO")
-                                   While .p_oleRdr.Read()
-                                       out.Add(String.Join("/", Enumerable.Range(0, 6).Select(Function(i) .GetString(.p_oleRdr, i))))
-                                   End While
-                                   .OpenReader(.p_oleRdr, "SELECT SHT_TRI_CD, SHT_KIKAN_ST, SHT_SHR_KEI FROM ITTSHT")
-                                   While .p_oleRdr.Read()
-                                       out.Add("SHT " & String.Join("/", Enumerable.Range(0, 3).Select(Function(i) .GetString(.p_oleRdr, i))))
-                                   End While
-                                   .p_oleRdr.Close()
-                               End With
-                               out.AddRange(seen)
-                               Return String.Join(vbLf, out)
-                           End Function)
-    End Sub
-
-    <Fact>
-    Public Sub PaymentImportWritesThePaymentData()
-        Dim root As String = MakeApp("")
+    ' 支払データ (TSHFMT) の業務設定・ファイル形式・レコードレイアウト (ヘッダ DH、明細 DM、トレーラ FT)
+    Friend Shared Sub PaymentLayouts(ByVal root As String)
         File.WriteAllText(Path.Combine(root, "conf", "C1", "ITOPF11.xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "", "100") & "</CONF>")
         Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2")}
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
         For Each r As String In {"FH", "DH", "DM", "FT"}
             recs.Add(k("RECORD", r, "USAGE", If(r = "FH", "NO", "YES"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "60"))
         Next
@@ -225,16 +192,29 @@ Public Class ITOPFPTests
                                        ({"SHH_KIKAN_ED", "21", "8", "9"}), ({"SHH_SIME_DT", "29", "8", "9"})})
         RecordLayout(root, "TSHRLDM", {({"SHH_DEN_NO", "3", "8", "X"}), ({"SHH_DEN_KBN", "11", "2", "X"}), ({"SHH_SHR_GAK", "13", "8", "9"})})
         RecordLayout(root, "TSHRLFT", {({"SHT_SHR_KEI", "3", "10", "9"})})
-        File.WriteAllText(Path.Combine(root, "TSHRCV.dt1"),
-            "DHM001T000012026120120261231" & "20261231".PadRight(32) & vbCrLf &
-            "DMD000000101" & "00012000".PadRight(48) & vbCrLf &
-            "DMD000000201" & "00003400".PadRight(48) & vbCrLf &
-            "FT" & "0000015400".PadRight(58) & vbCrLf)
-        ' 伝票 2 件が支払データ (ITTSHH) に、トレーラの合計が ITTSHT に入る
-        Assert.Equal({"True|True|False", "M001/T00001/20261201/D0000001/12000/0", "M001/T00001/20261201/D0000002/3400/0",
-                      "SHT T00001/20261201/15400", "MSG ClsITOPF113"},
-                     ITOPTestApp.RunInApp(root, AddressOf JobPaymentImport).Split(CChar(vbLf)))
     End Sub
+
+    Friend Shared ReadOnly PaymentData As String =
+        "DHM001T000012026120120261231" & "20261231".PadRight(32) & vbCrLf &
+        "DMD000000101" & "00012000".PadRight(48) & vbCrLf &
+        "DMD000000201" & "00003400".PadRight(48) & vbCrLf &
+        "FT" & "0000015400".PadRight(58) & vbCrLf
+
+    Private Shared Function ShhRows(ByVal db As ITZP.ClsITZ09D) As List(Of String)
+        Dim out As New List(Of String)
+        With db
+            .OpenReader(.p_oleRdr, "SELECT SHH_MSE_CD, SHH_TRI_CD, SHH_KIKAN_ST, SHH_DEN_NO, SHH_SHR_GAK, SHH_DEL_F FROM ITTSHH ORDER BY SHH_DEN_NO")
+            While .p_oleRdr.Read()
+                out.Add(String.Join("/", Enumerable.Range(0, 6).Select(Function(i) .GetString(.p_oleRdr, i))))
+            End While
+            .OpenReader(.p_oleRdr, "SELECT SHT_TRI_CD, SHT_KIKAN_ST, SHT_SHR_KEI FROM ITTSHT")
+            While .p_oleRdr.Read()
+                out.Add("SHT " & String.Join("/", Enumerable.Range(0, 3).Select(Function(i) .GetString(.p_oleRdr, i))))
+            End While
+            .p_oleRdr.Close()
+        End With
+        Return out
+    End Function
 
     ' 請求リスト (041 → 042、RPTOPF001) と支払リスト (141 → 142、RPTOPF101): 店・期間の行を帳票のスキーマの表に積む
     Private Shared Sub JobLists()
@@ -281,6 +261,38 @@ Public Class ITOPFPTests
     Public Sub ListsTakeTheStorePeriodRows()
         Assert.Equal({"042 True", "D0001/ﾄﾘﾋｷｻｷ/2026/12/01 ～ 2026/12/31/5000/2026/12/05", "142 True", "P0001/2026/12/01 ～ 2026/12/31/1200/2026/12/06"},
                      ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobLists).Split(CChar(vbLf)))
+    End Sub
+
+    ' 支払データ受信 (111): 「開始」で 112 が全銀TCP (Z_TCP.EXE の代わり) から TSHFMT を受けてレコードに分け、113 が取り込む
+    Private Shared Sub JobReceive()
+        ITOPTestApp.Answer(Function()
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T00001', '取引先', 0)")
+                               Using frm As New ITOPFP.ClsITOPF111(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   CType(frm.Controls.Find("btnStart", True)(0), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, ShhRows(ito.p_ITZ09D))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveDownloadsSplitsAndImportsThePaymentData()
+        Dim root As String = MyBase.MakeApp("3")
+        PaymentLayouts(root)
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSHFMT", "TSHRCV"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSHRCV.dt0"), PaymentData)
+        Assert.Equal({"M001/T00001/20261201/D0000001/12000/0", "M001/T00001/20261201/D0000002/3400/0", "SHT T00001/20261201/15400"},
+                     ITBPTests.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
     End Sub
 
 End Class
