@@ -295,4 +295,70 @@ Public Class ITOPFPTests
                      ITBPTests.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
     End Sub
 
+    ' 請求データ送信 (031 → 032、TSKFMT): 締年月日を選んで「送信」すると、未送信の請求データの合計を ITTSKT に作り、明細とトレーラを固定長で書き、
+    ' 全銀TCP (Z_TCP.EXE の代わり) で送る。送信日時 (SKH_SKS_DT) はセッションの DB の書込みトランザクションの中で出力用 DB に書くので、
+    ' 両者が同じファイルだと OleDb の代わり (SQLite) ではロックされて入らない (README)
+    Private Shared Sub JobSend()
+        ITOPTestApp.Answer(Function()
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               For Each r As String() In {New String() {"D0001", "5000", "NULL"}, New String() {"D0002", "700", "NULL"}, New String() {"D0003", "80", "'2026/12/01 10:00:00'"}}
+                                   ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SHO_GAK, SKH_SHR_GAK, SKH_SIME_DT, " &
+                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('C1', 'V1', 'M01', '店', '" & r(0) & "', " & r(1) &
+                                                        ", 0, 0, 20261231, 20261201, 20261231, '2026/12/05 09:00:00', " & r(2) & ", 0)")
+                               Next
+                               Using frm As New ITOPFP.ClsITOPF031(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   With CType(frm.Controls.Find("cboSyoriDate", True)(0), ComboBox) : .SelectedIndex = .Items.Count - 1 : End With
+                                   CType(frm.Controls.Find("btnSoushin", True)(0), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               With ito.p_ITZ09D
+                                   .OpenReader(.p_oleRdr, "SELECT SKT_KIKAN_ST, SKT_KIKAN_ED, SKT_DEN_SU, SKT_SK_KEI FROM ITTSKT")
+                                   While .p_oleRdr.Read()
+                                       out.Add(String.Join("/", Enumerable.Range(0, 4).Select(Function(i) .GetString(.p_oleRdr, i))))
+                                   End While
+                                   .p_oleRdr.Close()
+                               End With
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendWritesAndSendsTheUnsentBillingWithItsTrailer()
+        Dim root As String = MyBase.MakeApp("3")
+        For Each c As String In "ITOPF ITOPF03".Split(" "c)
+            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "", "", "") & "</CONF>")
+        Next
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSKFMT", "TSKSND"))
+        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM" Or r = "FT", "YES", "NO"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "40"))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSKFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        ' 明細 DM は請求データの行、トレーラ FT は 032 が ITTSKT に作る合計 (伝票数と請求額)
+        For Each rl As String()() In {New String()() {({"DM"}), ({"01", "SKH_MSE_CD", "3", "4", "X"}), ({"02", "SKH_DEN_NO", "7", "8", "X"}), ({"03", "SKH_SK_GAK", "15", "8", "9"})},
+                                      New String()() {({"FT"}), ({"01", "SKT_DEN_SU", "3", "4", "9"}), ({"02", "SKT_SK_KEI", "7", "10", "9"})}}
+            Dim rows As New List(Of String) From {k("RECORD", "NAME", "", rl(0)(0)), k("RECORD", "LENGTH", "", "40"), k("RECORD", "IDENT", "", rl(0)(0)),
+                                                  k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+            For Each c As String() In rl.Skip(1)
+                rows.Add(k("COL", c(0), "NAME", c(1))) : rows.Add(k("COL", c(0), "START", c(2))) : rows.Add(k("COL", c(0), "LENGTH", c(3)))
+                rows.Add(k("COL", c(0), "DATATYPE", c(4))) : rows.Add(k("COL", c(0), "BINDCOL", c(1)))
+            Next
+            File.WriteAllText(Path.Combine(root, "conf", "C1", "TSKRL" & rl(0)(0) & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+        Next
+        ' 未送信の 2 件 (送信済みの D0003 は除く) の合計がトレーラになり、明細とともに相手先の SEND に届く
+        Assert.Equal("20261201/20261231/2/5700", ITBPTests.RunInApp(root, AddressOf JobSend))
+        Assert.Equal("DMM01 D0001   00005000" & Space(18) & vbCrLf & "DMM01 D0002   00000700" & Space(18) & vbCrLf & "FT00020000005700" & Space(24) & vbCrLf,
+                     File.ReadAllText(Path.Combine(host, "SEND/TSKSND.dt0")))
+    End Sub
+
 End Class
