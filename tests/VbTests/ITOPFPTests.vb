@@ -9,8 +9,8 @@ Public Class ITOPFPTests
     Inherits IT1AppTest
 
     ' 画面の設定 (業務 ITOPF と各機能): 行一つだけの最小のもの
-    Friend Shared Function MakeApp(ByVal sql As String) As String
-        Dim root As String = ITOPTestApp.MakeApp(sql)
+    Friend Shared Function MakeScreenApp() As String
+        Dim root As String = ITOPTestApp.MakeApp("")
         For Each c As String In "ITOPF ITOPF02 ITOPF021 ITOPF03 ITOPF04 ITOPF05 ITOPF11 ITOPF121 ITOPF14 ITOPF15".Split(" "c)
             File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<" & c & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & c & "Configuration>")
         Next
@@ -36,7 +36,7 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub LauncherOpensMenuAndMenuOpensEachScreen()
         Assert.Equal("ClsITOPF000,ClsITOPFP999,ClsITOPF031,ClsITOPF041,ClsITOPF051,ClsITOPF111,ClsITOPF141,ClsITOPF151",
-                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobLauncherAndMenu))
+                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobLauncherAndMenu))
     End Sub
 
     ' 出力のレイアウト (ClsITZ09H): ファイル形式 fmt は DM だけ使い、明細レイアウト rl の列は 20 桁ずつ
@@ -94,7 +94,7 @@ Public Class ITOPFPTests
 
     <Fact>
     Public Sub PaymentExportWritesThePaymentRows()
-        Dim root As String = MakeApp("")
+        Dim root As String = MakeScreenApp()
         Layout(root, "CSHFMT", "CSHRLDM", {({"SHH_MSE_CD", "X"}), ({"SHH_DEN_NO", "X"}), ({"SHH_SHR_GAK", "9"})})
         Assert.Equal("""DM"",""M01"",""D0001"",12000" & vbLf & """DM"",""M02"",""D0002"",3400",
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
@@ -119,7 +119,7 @@ Public Class ITOPFPTests
 
     <Fact>
     Public Sub BillingExportWritesTheBillingRows()
-        Dim root As String = MakeApp("")
+        Dim root As String = MakeScreenApp()
         Layout(root, "CSKFMT", "CSKRLDM", {({"SKH_MSE_CD", "X"}), ({"SKH_DEN_NO", "X"}), ({"SKH_SK_GAK", "9"})})
         Assert.Equal("""DM"",""M01"",""D0001"",5000" & vbLf & """DM"",""M01"",""D0002"",700" & vbLf & """DM"",""M02"",""D0003"",80",
                      ITOPTestApp.RunInApp(root, AddressOf JobBillingExport))
@@ -163,7 +163,7 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub BillingWriterReplacesAndDeletesTheStorePeriod()
         Assert.Equal("True True M01/D0001/5000/20261201,M01/D0002/700/20261201,M02/KEEP/1/20261201 | True M02/KEEP/1/20261201",
-                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobBillingWriter))
+                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobBillingWriter))
     End Sub
 
     ' 固定長の受信レイアウト (ClsITZ09H): 列は {名前, 開始, 長さ, 型}
@@ -260,7 +260,7 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub ListsTakeTheStorePeriodRows()
         Assert.Equal({"042 True", "D0001/ﾄﾘﾋｷｻｷ/2026/12/01 ～ 2026/12/31/5000/2026/12/05", "142 True", "P0001/2026/12/01 ～ 2026/12/31/1200/2026/12/06"},
-                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobLists).Split(CChar(vbLf)))
+                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobLists).Split(CChar(vbLf)))
     End Sub
 
     ' 支払データ受信 (111): 「開始」で 112 が全銀TCP (Z_TCP.EXE の代わり) から TSHFMT を受けてレコードに分け、113 が取り込む
@@ -284,7 +284,7 @@ Public Class ITOPFPTests
 
     <Fact>
     Public Sub ReceiveDownloadsSplitsAndImportsThePaymentData()
-        Dim root As String = MyBase.MakeApp("3")
+        Dim root As String = MakeApp("3")
         PaymentLayouts(root)
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
@@ -331,7 +331,7 @@ Public Class ITOPFPTests
 
     <Fact>
     Public Sub SendWritesAndSendsTheUnsentBillingWithItsTrailer()
-        Dim root As String = MyBase.MakeApp("3")
+        Dim root As String = MakeApp("3")
         For Each c As String In "ITOPF ITOPF03".Split(" "c)
             File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "", "", "") & "</CONF>")
         Next

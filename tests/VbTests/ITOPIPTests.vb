@@ -9,8 +9,8 @@ Public Class ITOPIPTests
     Inherits IT1AppTest
 
     ' 画面の設定 (業務 ITOPIP と各機能): 行一つだけの最小のもの
-    Friend Shared Function MakeApp(ByVal sql As String) As String
-        Dim root As String = ITOPTestApp.MakeApp(sql)
+    Friend Shared Function MakeScreenApp() As String
+        Dim root As String = ITOPTestApp.MakeApp("")
         For Each c As String In "ITOPIP ITOPIP01 ITOPIP02 ITOPIP03 ITOPIP041 ITOPIP05 ITOPIP061".Split(" "c)
             File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<" & c & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & c & "Configuration>")
         Next
@@ -30,7 +30,7 @@ Public Class ITOPIPTests
     <Fact>
     Public Sub MenuOpensEachScreen()
         Assert.Equal("ClsITOPIP021,CLSITOPIP031,CLSITOPIP041,ClsITOPIP061",
-                     ITOPTestApp.RunInApp(MakeApp(""), AddressOf JobMenu))
+                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobMenu))
     End Sub
 
     ' ASN データの行 (ITTNHH の 1 件と、その KEY_DATE を NHM_ADD_DT に持つ明細 ITTNHM)
@@ -72,7 +72,7 @@ Public Class ITOPIPTests
 
     <Fact>
     Public Sub ExternalLinkWritesTheAsnLinesOfTheDay()
-        Dim root As String = MakeApp("")
+        Dim root As String = MakeScreenApp()
         ITOPFPTests.Layout(root, "CSYFMT", "CSYRLDM", {({"NHH_MSE_CD", "X"}), ({"NHM_DEN_NO", "X"}), ({"NHM_JAN_CD", "X"}), ({"NHM_SU", "9"})})
         Assert.Equal("""DM"",""M01"",""D001"",""4901234567890"",12" & vbLf & """DM"",""M01"",""D001"",""4901234567891"",3",
                      ITOPTestApp.RunInApp(root, AddressOf JobExport))
@@ -113,7 +113,7 @@ Public Class ITOPIPTests
 
     <Fact>
     Public Sub SendWritesAndSendsTheUnsentAsnAndStampsIt()
-        Dim root As String = MyBase.MakeApp("3")
+        Dim root As String = MakeApp("3")
         For Each c As String In "ITOPIP ITOPIP02".Split(" "c)
             File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "", "", "") & "</CONF>")
         Next
