@@ -398,6 +398,8 @@ Partial Public Class ClsITOPIP011
         'dtpSyukkabi
         '
         Me.dtpSyukkabi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        ' Windows (日本語) の既定の短い日付。Mono は CustomFormat の無い Custom では Text を扱えない
+        Me.dtpSyukkabi.CustomFormat = "yyyy/MM/dd"
         Me.dtpSyukkabi.Location = New System.Drawing.Point(336, 24)
         Me.dtpSyukkabi.Name = "dtpSyukkabi"
         Me.dtpSyukkabi.Size = New System.Drawing.Size(104, 19)

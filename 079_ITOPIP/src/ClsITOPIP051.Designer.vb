@@ -70,6 +70,8 @@ Partial Class ClsITOPIP051
         '
         Me.dtpSEI_Date.Checked = False
         Me.dtpSEI_Date.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        ' Windows (日本語) の既定の短い日付。Mono は CustomFormat の無い Custom では Text を扱えない
+        Me.dtpSEI_Date.CustomFormat = "yyyy/MM/dd"
         Me.dtpSEI_Date.Location = New System.Drawing.Point(144, 72)
         Me.dtpSEI_Date.Name = "dtpSEI_Date"
         Me.dtpSEI_Date.Size = New System.Drawing.Size(120, 19)
@@ -127,6 +129,8 @@ Partial Class ClsITOPIP051
         '
         Me.dtp_SEI_end.Checked = False
         Me.dtp_SEI_end.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        ' Windows (日本語) の既定の短い日付。Mono は CustomFormat の無い Custom では Text を扱えない
+        Me.dtp_SEI_end.CustomFormat = "yyyy/MM/dd"
         Me.dtp_SEI_end.Location = New System.Drawing.Point(216, 40)
         Me.dtp_SEI_end.Name = "dtp_SEI_end"
         Me.dtp_SEI_end.Size = New System.Drawing.Size(95, 19)
@@ -138,6 +142,8 @@ Partial Class ClsITOPIP051
         '
         Me.dtp_SEI_ST.Checked = False
         Me.dtp_SEI_ST.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        ' Windows (日本語) の既定の短い日付。Mono は CustomFormat の無い Custom では Text を扱えない
+        Me.dtp_SEI_ST.CustomFormat = "yyyy/MM/dd"
         Me.dtp_SEI_ST.Location = New System.Drawing.Point(56, 40)
         Me.dtp_SEI_ST.Name = "dtp_SEI_ST"
         Me.dtp_SEI_ST.Size = New System.Drawing.Size(95, 19)
