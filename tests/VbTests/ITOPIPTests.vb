@@ -1,0 +1,140 @@
+Imports System.IO
+Imports Xunit
+
+' 079 ITOPIP: メニュー ClsITOPIP000 から各画面 (011 ASN データ作成 / 021 出荷報告送信 / 031 送信プルーフリスト /
+' 041 納品明細・個口リスト / 051 請求区分別内訳票 / 061 外部データ連携) が開く。
+' 011 は Mono ではデザイナの ScrollBar.Minimum 設定で ValueChanged が起き、明細の準備前に表示が走って開けない (README)。
+Public Class ITOPIPTests
+    Inherits IT1AppTest
+
+    ' 画面の設定 (業務 ITOPIP と各機能): 行一つだけの最小のもの
+    Friend Shared Function MakeScreenApp() As String
+        Dim root As String = ITOPTestApp.MakeApp("")
+        For Each c As String In "ITOPIP ITOPIP01 ITOPIP02 ITOPIP03 ITOPIP041 ITOPIP05 ITOPIP061".Split(" "c)
+            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<" & c & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & c & "Configuration>")
+        Next
+        Return root
+    End Function
+
+    Private Shared Sub JobMenu()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using m As New ITOPIP.ClsITOPIP000(s, ito)
+                                   Return ITOPTestApp.PressAll(m, {"Button2", "Button6", "Button7", "Button8", "Button10"})
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensEachScreen()
+        Assert.Equal("ClsITOPIP021,CLSITOPIP031,CLSITOPIP041,ClsITOPIP051,ClsITOPIP061",
+                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobMenu))
+    End Sub
+
+    ' ASN データの行 (ITTNHH の 1 件と、その KEY_DATE を NHM_ADD_DT に持つ明細 ITTNHM)
+    Friend Shared Sub AddAsn(ByVal db As ITZP.ClsITZ09D, ByVal mse As String, ByVal key As String, ByVal asns As String, ByVal lines As String()())
+        db.Execute("INSERT INTO ITTNHH (NHH_SYA_CD, NHH_TRI_CD, NHH_NOU_DT, NHH_MSE_CD, NHH_BUN_CD, NHH_KEY_DATE, NHH_ASNK_DT, NHH_ASNS_DT, NHH_DEL_F) " &
+                   "VALUES ('C1', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '2026/12/04 10:00:00', " & If(asns Is Nothing, "NULL", "'" & asns & "'") & ", 0)")
+        For Each l As String() In lines
+            db.Execute("INSERT INTO ITTNHM (NHM_SYA_CD, NHM_TRI_CD, NHM_NOU_DT, NHM_MSE_CD, NHM_BUN_CD, NHM_ADD_DT, NHM_DEN_NO, NHM_GYO_NO, NHM_JAN_CD, NHM_SU, " &
+                       "NHM_KPN_FLG, NHM_DEL_F) VALUES ('C1', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '" & l(0) & "', '" & l(1) & "', '" & l(2) & "', " & l(3) & ", '0', 0)")
+        Next
+    End Sub
+
+    ' 外部データ連携 (061): 納品日を選び、書式 CSV と保存先を指定して実行すると、その日の ASN データを 022 が CSYFMT で書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               ' 日付の文字列は日本語 Windows の書式 (yyyy/MM/dd)
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}, New String() {"D001", "02", "4901234567891", "3"}})
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               AddHandler Application.ThreadException, Sub(o, e) seen.Add("TEX " & e.Exception.ToString)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root(), "asn.csv")
+                               Using frm As New ITOPIP.ClsITOPIP061(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   With CType(frm.Controls.Find("cboSyoriDate", True)(0), ComboBox) : .SelectedIndex = .Items.Count - 1 : End With
+                                   CType(frm.Controls.Find("rdoCSV", True)(0), RadioButton).Checked = True
+                                   frm.Controls.Find("txtpath", True)(0).Text = file
+                                   CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               If Not IO.File.Exists(file) Then Return "NOFILE " & String.Join(",", seen)
+                               Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExternalLinkWritesTheAsnLinesOfTheDay()
+        Dim root As String = MakeScreenApp()
+        ITOPFPTests.Layout(root, "CSYFMT", "CSYRLDM", {({"NHH_MSE_CD", "X"}), ({"NHM_DEN_NO", "X"}), ({"NHM_JAN_CD", "X"}), ({"NHM_SU", "9"})})
+        Assert.Equal("""DM"",""M01"",""D001"",""4901234567890"",12" & vbLf & """DM"",""M01"",""D001"",""4901234567891"",3",
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport))
+    End Sub
+
+    ' 出荷報告送信 (021 → 022、TSYFMT): 未送信の ASN データを固定長で書き、全銀TCP (Z_TCP.EXE の代わり) で送り、
+    ' 納品伝票の送信日時 (DNH_SHS_DT) を入れる。ASN の送信日時 (NHH_ASNS_DT) は同じ DB への二つ目の書込みトランザクションで、
+    ' OleDb の代わり (SQLite) ではロックされて入らない (README)
+    Private Shared Sub JobSend()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}})
+                               AddAsn(ito.p_ITZ09D, "M02", "2026/12/04 10:00:00", "2026/12/04 11:00:00", {New String() {"D009", "01", "4901234567899", "1"}})
+                               s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_BUN_CD, DNH_TNH_DT, DNH_DEN_NO, DNH_SHK_DT, DNH_DEL_F) " &
+                                                  "VALUES ('C1', 'V1', 'M01', 'B1', 20261205, 'D001', '2026/12/04 10:00:00', 0)")
+                               Using frm As New ITOPIP.ClsITOPIP021(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   CType(frm.Controls.Find("btnSoushin", True)(0), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               With ito.p_ITZ09D
+                                   .OpenReader(.p_oleRdr, "SELECT DNH_SHS_DT FROM ITTDNH")
+                                   While .p_oleRdr.Read()
+                                       out.Add("DNH " & If(.GetString(.p_oleRdr, 0) = "", "unsent", "sent"))
+                                   End While
+                                   .p_oleRdr.Close()
+                               End With
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendWritesAndSendsTheUnsentAsnAndStampsIt()
+        Dim root As String = MakeApp("3")
+        For Each c As String In "ITOPIP ITOPIP02".Split(" "c)
+            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "", "", "") & "</CONF>")
+        Next
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "40"))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSYFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "40"), k("RECORD", "IDENT", "", "DM"), k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        For Each c As String() In {New String() {"01", "NHH_MSE_CD", "3", "4", "X"}, New String() {"02", "NHM_DEN_NO", "7", "8", "X"},
+                                   New String() {"03", "NHM_JAN_CD", "15", "13", "X"}, New String() {"04", "NHM_SU", "28", "5", "9"}}
+            rows.Add(k("COL", c(0), "NAME", c(1))) : rows.Add(k("COL", c(0), "START", c(2))) : rows.Add(k("COL", c(0), "LENGTH", c(3)))
+            rows.Add(k("COL", c(0), "DATATYPE", c(4))) : rows.Add(k("COL", c(0), "BINDCOL", c(1)))
+        Next
+        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSYRLDM.xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+        ' 未送信の店 M01 の 1 行だけが送られ (相手先の SEND に届く)、納品伝票に送信日時が入る
+        Assert.Equal("DNH sent", ITBPTests.RunInApp(root, AddressOf JobSend, root))
+        Assert.Equal("DMM01 D001    490123456789000012" & Space(8) & vbCrLf, File.ReadAllText(Path.Combine(host, "SEND/TSYSND.dt0")))
+    End Sub
+
+End Class
