@@ -510,8 +510,7 @@ Partial Public Class ClsITOPJP011
     '
     '備考    : 
 
-    Private Sub ctlVScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
-            Handles ctlVScrollBar.ValueChanged
+    Private Sub ctlVScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ' Scrolling is refused while the visible lines fail validation. The bar is put back with
         ' events off so this handler does not run again.

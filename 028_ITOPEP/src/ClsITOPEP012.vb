@@ -36,6 +36,8 @@ Public Class ClsITOPEP012
 
     Private Const c_Jushin As String = "RCV"
     Private aryCol As SortedList
+    Protected strSysID As String = "ITOPEP"     '業務設定 (ClsITOPCP012 は ITOPCP)
+    Protected strDataID As String = "TSY"       'データ種 (ClsITOPCP012 は TIY)
 
     Public Sub New()
         ITZ99Z = New ITZP.ClsITZ99Z(False)
@@ -56,7 +58,7 @@ Public Class ClsITOPEP012
             .ITB099.strProcMode = c_Jushin          'PROCMODE
             ' "R" requests rerun mode when the screen sets p_blnSaiJyushin.
             .ITB099.strReRunMode = IIf(p_blnSaiJyushin = True, "R", "")  'RERUNMODE
-            .DATA_ID = "TSY"
+            .DATA_ID = strDataID
             If .ControlProc() = False Then
                 Select Case .ITB099.strProtocol
                     Case "JX_NEO", "FILE"
@@ -92,7 +94,7 @@ Public Class ClsITOPEP012
         End With
         oITBP011 = Nothing
 
-        If Not ITZ99Z.p_ITZ09E.GetConfFile("ITOPEP") Then
+        If Not ITZ99Z.p_ITZ09E.GetConfFile(strSysID) Then
             BiginDownload = False
             Exit Function
         End If

@@ -96,6 +96,39 @@ Friend Class ITOPTestApp
         Return tmr
     End Function
 
+    ' ジョブのメッセージボックスに「はい」で答え、その文を集める
+    Friend Shared Function Replier(ByVal seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If f.GetType().Name = "MessageBoxForm" Then
+                                         Dim fld As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                         seen.Add(CStr(fld.GetValue(f)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                         f.DialogResult = DialogResult.Yes
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ' 表の行を "/" でつないで返す
+    Friend Shared Function Rows(ByVal db As ITZP.ClsITZ09D, ByVal sql As String) As List(Of String)
+        Dim out As New List(Of String)
+        Dim ds As New DataSet
+        db.OpenDataSet(ds, "T", sql)
+        For Each r As DataRow In ds.Tables("T").Rows
+            out.Add(String.Join("/", r.ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v)))))
+        Next
+        Return out
+    End Function
+
+    ' 画面の名前の付いたコントロール
+    Friend Shared Function Ctl(ByVal frm As Form, ByVal name As String) As Control
+        Return frm.Controls.Find(name, True)(0)
+    End Function
+
     ' メニューを開き、ボタンを順に押す
     Friend Shared Function PressAll(ByVal menu As Form, ByVal buttons As String(), Optional ByVal seen As List(Of String) = Nothing) As String
         If seen Is Nothing Then seen = New List(Of String)

@@ -1,8 +1,7 @@
 Imports Xunit
 
 ' 015 ITOPJP: 起動クラス ClsITOPJP099 が画面 0 でメニュー ClsITOPJP000 を開き、メニューから各画面
-' (021 請求データ作成 / 031 請求リスト / 041 送信 / 051 出力 / 061 確定) が開く。ほかの番号は「提供されていません」。
-' 011 (伝票修正) は Mono ではデザイナの ScrollBar.Minimum 設定で ValueChanged が起き、明細の準備前に検査が走って開けない (README)。
+' (011 伝票修正 / 021 請求データ作成 / 031 請求リスト / 041 送信 / 051 出力 / 061 確定) が開く。ほかの番号は「提供されていません」。
 Public Class ITOPJPTests
 
     Private Shared Sub JobLauncherAndMenu()
@@ -16,15 +15,91 @@ Public Class ITOPJPTests
                                launcher.MyClsFormShow(5)
                                tmr.Stop()
                                Using m As New ITOPJP.ClsITOPJP000(s, ito)
-                                   Return ITOPTestApp.PressAll(m, {"Button2", "Button3", "Button4", "Button5", "Button6"}, seen)
+                                   Return ITOPTestApp.PressAll(m, {"Button1", "Button2", "Button3", "Button4", "Button5", "Button6"}, seen)
                                End Using
                            End Function)
     End Sub
 
     <Fact>
     Public Sub LauncherOpensMenuAndMenuOpensEachScreen()
-        Assert.Equal("ClsITOPJP000,ClsITOPJP999,ClsITOPJP021,ClsITOPJP031,ClsITOPJP041,ClsITOPJP051,ClsITOPJP061",
+        Assert.Equal("ClsITOPJP000,ClsITOPJP999,ClsITOPJP011,ClsITOPJP021,ClsITOPJP031,ClsITOPJP041,ClsITOPJP051,ClsITOPJP061",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobLauncherAndMenu))
+    End Sub
+
+    Private Const KSH As String = "INSERT INTO ITTKSH (KSH_SYA_CD,KSH_BST_CD,KSH_MSE_CD,KSH_SEI_CD,KSH_TRI_CD,KSH_NOU_DT,KSH_DEN_NO,KSH_REN_NO,KSH_DEL_F," &
+        "KSH_FIL_NUM1,KSH_JUR_DT,KSH_HSI_CD,KSH_JKN_KANA,KSH_SEI_KANA,KSH_MSE_KANA,KSH_FIL_NUM2,KSH_ROT_KBN,KSH_NTS_CD) VALUES " &
+        "('C1','B1','M1','S1','V1',20261201,'D0001','0',0,0,20261205,'H1','ｶｲｲﾝ','ｾｲｷｭｳ','ﾐｾ',20261210,'1','N1');" & vbLf
+    Private Shared Function KSM(ByVal gyo As Integer, ByVal sho As String, ByVal su As Integer, ByVal tan As Integer, ByVal gak As String) As String
+        Return "INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DEL_F," &
+               "KSM_SHO_CD,KSM_JAN_CD,KSM_SHO_KANA,KSM_FIL_NUM2,KSM_FIL_NUM3,KSM_FIL_NUM4,KSM_FIL_NUM5,KSM_IRISU,KSM_HTN_KBN,KSM_ZEI_KBN,KSM_ZEI_RIT) VALUES " &
+               "('C1','B1','M1','S1','V1',20261201,'D0001','0'," & gyo & ",0,'" & sho & "','" & sho & "','ｼｮｳﾋﾝ'," & "20261210," & su & "," & tan & "," & gak & ",5,'1','1',10);" & vbLf
+    End Function
+
+    ' 請求データ作成 (021): 年月度までに受領した未確定の伝票 (ITTKSH/KSM) を請求 (ITTSKH/SKM) に写し、月の合計を入れる
+    Private Shared Sub JobCreate()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPJP.ClsITOPJP021(s, ito)
+                                   frm.Show()
+                                   ITOPTestApp.Ctl(frm, "txtYear").Text = "2026"
+                                   ITOPTestApp.Ctl(frm, "txtMonth").Text = "12"
+                                   CType(ITOPTestApp.Ctl(frm, "btnMake"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_DEN_NO, SKH_SKY_DT, SKH_TNH_DT, SKH_SHU_CD, SKH_DEN_GAK, SKH_SKY_GAK, SKH_SKY_CNT, SKH_SKY_FLG, SKH_NTS_CD FROM ITTSKH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_GYO_NO, SKM_SHO_CD, SKM_SKY_SU, SKM_SKY_TAN, SKM_SKY_GAK, SKM_HTN_SU, SKM_SKY_DT FROM ITTSKM ORDER BY SKM_GYO_NO"))
+                               out.Add(seen.Last)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BillingDataIsCreatedFromTheReceivedSlips()
+        Dim sql As String = KSH & KSM(1, "490123456789", 10, 120, "1200.6") & KSM(2, "490123456788", 3, 120, "360")
+        ' 伝票 1 件、明細 2 行: 金額は切り捨て、商品コードにはチェックデジット、ケース数 = 数量 / 入数
+        Assert.Equal({"D0001/202612/20261210/80/1560/1560/2/0/N1",
+                      "1/4901234567894/10/120/1200/2/202612", "2/4901234567887/3/120/360/0/202612",
+                      "2026年12月度の請求データを作成しました"},
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCreate).Split(CChar(vbLf)))
+    End Sub
+
+    ' 請求データ確定 (061): 送信済 (SKY_FLG 1) の請求を確定 (2) にし、元の伝票 (KSH_FIL_NUM1) も確定にする
+    Private Shared Sub JobConfirm()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPJP.ClsITOPJP061(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "btnMake"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_DEN_NO, SKH_SKY_FLG, SKH_SKY_GAK, SKH_SKY_CNT, length(SKH_SKK_DT) FROM ITTSKH ORDER BY SKH_DEN_NO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT KSH_DEN_NO, KSH_FIL_NUM1 FROM ITTKSH ORDER BY KSH_DEN_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmFixesTheSentBillingData()
+        Dim skh As Func(Of String, Integer, Integer, String) =
+            Function(den, flg, gak) "INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_DEN_GAK,SKH_DEL_F) " &
+                                    "VALUES ('C1','B1','M1','S1','V1',20261201,'" & den & "','0',202612," & flg & "," & gak & ",0);" & vbLf
+        Dim sql As String = skh("D0001", 1, 1000) & skh("D0002", 1, 500) & skh("D0003", 0, 70) &
+            KSH & KSH.Replace("'D0001'", "'D0002'").Replace(",0,0,20261205", ",0,1,20261205")
+        ' 送信済の 2 件が確定し、確定分の合計 (1500) と件数が入る。未送信の 1 件と未送信の伝票はそのまま
+        Assert.Equal({"D0001/2/1500/2/19", "D0002/2/1500/2/19", "D0003/0///", "D0001/0", "D0002/2",
+                      "送信済の請求データを確定します よろしいですか？", "請求データを確定しました"},
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobConfirm).Split(CChar(vbLf)))
     End Sub
 
 End Class
