@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Xunit
 
 ' 018/076 ITOPDP: メニュー ClsITOPD000 から各画面 (011 出荷確定 / 021 出荷報告送信 / 051 データ作成 / 031 プルーフ / 041 納品リスト / 061 送り状) が開く
@@ -17,6 +18,64 @@ Public Class ITOPDPTests
     Public Sub MenuOpensEachScreen()
         Assert.Equal("ClsITOPD011,ClsITOPD021,ClsITOPD051,ClsITOPD031,ClsITOPD041,ClsITOPD061",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenu))
+    End Sub
+
+    ' データ作成 (051 → 022 の CNYFMT): 出荷確定済の伝票を、選んだ納品日について設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root, "nouhin.csv")
+                               Dim dates As String
+                               Using frm As New ITOPDP.ClsITOPD051(s, New ITOPDP.ClsITOPD099(s), ito)
+                                   frm.Show()
+                                   Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, "cboSyoriDate"), ComboBox)
+                                   dates = String.Join(",", cbo.Items.Cast(Of Object))
+                                   cbo.Text = "2026/12/10"
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, {dates}.Concat(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS"))).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheShippedSlipsAsCsv()
+        Dim dnh As Func(Of String, String, String) =
+            Function(den, shk) "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
+                               "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & shk & ",0);" & vbLf
+        Dim dnm As Func(Of String, Integer, String, Integer, Integer, String) =
+            Function(den, gyo, jan, su, gak) "INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_GAK,DNM_DEL_F) " &
+                                             "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
+        Dim root As String = ITOPTestApp.MakeApp(dnh("D0001", "'2026/12/09 10:00:00'") & dnm("D0001", 1, "4901234567890", 10, 1200) & dnm("D0001", 2, "4901234567891", 3, 360) &
+                                                 dnh("D0002", "NULL") & dnm("D0002", 1, "4901234567892", 5, 500))
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CNYFMT.xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        Dim cols()() As String = {({"DNH_DEN_NO", "X"}), ({"DNM_GYO_NO", "X"}), ({"DNM_JAN_CD", "X"}), ({"DNM_SU", "9"}), ({"DNM_GEN_GAK", "9"})}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CNYRLDM.xml"), rows.ToArray)
+        ' 納品日の一覧は出荷確定済の伝票のもの。未確定の D0002 は書かない
+        Assert.Equal({"         ,2026/12/10", """DM"",""D0001"",""1"",""4901234567890"",10,1200", """DM"",""D0001"",""2"",""4901234567891"",3,360", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
 End Class

@@ -164,4 +164,61 @@ Public Class ITOPEPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenu))
     End Sub
 
+    ' 受信データ作成 (031): 検収日の範囲の仕入実績 (ITTSJH/ITTSJM) を設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = IO.Path.Combine(ITOPTestApp.Root, "shiire.csv")
+                               Using frm As New ITOPEP.ClsITOPEP031(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "rdoKenshu"), RadioButton).Checked = True
+                                   ' 検収日の一覧 (新しい順) から 12 月の日を始めと終わりに選ぶ
+                                   CType(ITOPTestApp.Ctl(frm, "cboJushinFROM"), ComboBox).SelectedItem = "2026/12/05"
+                                   CType(ITOPTestApp.Ctl(frm, "cboJushinTO"), ComboBox).SelectedItem = "2026/12/05"
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheReceivedSlipsOfTheInspectionDates()
+        Dim sjh As Func(Of String, Integer, String) =
+            Function(den, ken) "INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_DEL_F,SJH_ADD_DT) VALUES ('C1','M1','V1','" & den & "'," & ken & ",0,'2026/12/20 09:00:00');" & vbLf
+        Dim sjm As Func(Of String, Integer, String, Integer, Integer, String) =
+            Function(den, gyo, jan, su, gak) "INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_JAN_CD,SJM_SU,SJM_GEN_GAK,SJM_DEL_F) " &
+                                             "VALUES ('C1','M1','V1','" & den & "'," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
+        Dim root As String = ITOPTestApp.MakeApp(sjh("D0001", 20261205) & sjm("D0001", 1, "4901234567890", 10, 1200) & sjm("D0001", 2, "4901234567891", 3, 360) &
+                                                 sjh("D0002", 20261105) & sjm("D0002", 1, "4901234567892", 5, 500))
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(IO.Path.Combine(root, "conf/C1/CSJFMT.xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        Dim cols()() As String = {({"SJH_DEN_NO", "X"}), ({"SJM_JAN_CD", "X"}), ({"SJM_SU", "9"}), ({"SJM_GEN_GAK", "9"})}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(IO.Path.Combine(root, "conf/C1/CSJRLDM.xml"), rows.ToArray)
+        ' 12 月の検収の 1 伝票 (明細 2 行) だけ。11 月の D0002 は書かない
+        Assert.Equal({"""DM"",""D0001"",""4901234567890"",10,1200", """DM"",""D0001"",""4901234567891"",3,360", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
 End Class
