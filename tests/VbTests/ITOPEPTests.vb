@@ -69,7 +69,8 @@ Friend Class ITOPTestApp
     End Function
 
     ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z
-    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
+    ' outDb: 出力用 DB を別のファイルにする (011 の sche_dateGet が sysconf の OUT_DBPATH で作るのと同じ)
+    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z, Optional ByVal outDb As String = Nothing) As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
         s.p_strChainCD = "C1"
         s.p_strVenderCD = "V1"
@@ -79,6 +80,10 @@ Friend Class ITOPTestApp
         ito = New ITOP.ClsITO99Z(False)
         ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
         ito.p_strChainCD = "C1" : ito.p_strVenderCD = "V1"
+        If outDb IsNot Nothing Then
+            File.Copy(Path.ChangeExtension(s.p_strDBPath, ".sql"), Path.ChangeExtension(outDb, ".sql"))
+            ito.p_ITZ09D = New ITOP.ClsITO09D(outDb, True)
+        End If
         ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "C1", "V1")
         Return s
     End Function

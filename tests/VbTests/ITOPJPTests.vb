@@ -1,8 +1,10 @@
+Imports System.IO
 Imports Xunit
 
 ' 015 ITOPJP: 起動クラス ClsITOPJP099 が画面 0 でメニュー ClsITOPJP000 を開き、メニューから各画面
 ' (011 伝票修正 / 021 請求データ作成 / 031 請求リスト / 041 送信 / 051 出力 / 061 確定) が開く。ほかの番号は「提供されていません」。
 Public Class ITOPJPTests
+    Inherits IT1AppTest
 
     Private Shared Sub JobLauncherAndMenu()
         ITOPTestApp.Answer(Function()
@@ -100,6 +102,74 @@ Public Class ITOPJPTests
         Assert.Equal({"D0001/2/1500/2/19", "D0002/2/1500/2/19", "D0003/0///", "D0001/0", "D0002/2",
                       "送信済の請求データを確定します よろしいですか？", "請求データを確定しました"},
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobConfirm).Split(CChar(vbLf)))
+    End Sub
+
+    ' 請求データ送信 (041 → 042 の TSKFMT、JCA 手順): 同じ画面で 2 回送る。042 は読んだ接続先 (CFTRN) の行を消すが、
+    ' 送信 (ClsITB011) は設定をファイルから読み直すので 2 回目も送れる。請求 (ITTSKH/SKM) は出力用 DB、伝票 (ITTKSH) は本体の DB
+    Private Shared Sub JobSendTwice()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+                                                  "VALUES ('C1','B1','M1','S1','V1',20261201,'D0001','0',202612,0,'N1','2026/12/10 09:00:00',0)")
+                               ito.p_ITZ09D.Execute("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+                                                  "VALUES ('C1','B1','M1','S1','V1',20261201,'D0001','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0)")
+                               s.p_ITZ09D.Execute(KSH.TrimEnd(";"c, CChar(vbLf)))
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPJP.ClsITOPJP041(s, ito)
+                                   frm.Show()
+                                   For i As Integer = 1 To 2
+                                       CType(ITOPTestApp.Ctl(frm, "cboSyoriDate"), ComboBox).SelectedItem = "2026/12"
+                                       CType(ITOPTestApp.Ctl(frm, "btnSoushin"), Button).PerformClick()
+                                       out.Add(File.ReadAllText(Path.Combine(ITOPTestApp.Root, "JCA/SEND/TSKSND.dt0"), Text.Encoding.GetEncoding("Shift_JIS")).Replace(vbCrLf, "/"))
+                                   Next
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH ORDER BY CMH_CMH_NO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_SKY_FLG, length(SKH_SKS_DT) FROM ITTSKH"))
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT KSH_FIL_NUM1 FROM ITTKSH"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendTransmitsTheBillingDataTwiceInOneSession()
+        Dim root As String = MakeApp("2")
+        Dim host As String = ITBPTests.PlaceHost(root, "JCA", "J_MODULE.EXE")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFJCA.xml"),
+             ITBPTests.Row("CFJCA", "CF012_SYA_CD", "C1", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
+                 "CF012_LINE_TYPE", "1", "CF012_AUTO_DIAL", "0", "CF012_CENTERCODE_SND", "CEN001", "CF012_CUSTOMERCODE_SND", "CUST0001",
+                 "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
+                 "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", "TSKFMT", "TSKSND"))
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP.xml"), k("OPTION", "", "", ""))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP04.xml"), k("OPTION", "", "", ""))
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", r))
+            recs.Add(k("RECORD", r, "RECLEN", "40"))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TSKFMT.xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "40"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        Dim cols()() As String = {({"SKH_DEN_NO", "X", "3", "8"}), ({"SKM_SHO_CD", "X", "11", "13"}), ({"SKM_SKY_SU", "9", "24", "5"}), ({"SKM_SKY_GAK", "9", "29", "8"})}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(2))) : rows.Add(k("COL", n, "LENGTH", cols(i)(3)))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TSKRLDM.xml"), rows.ToArray)
+        Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSendTwice)
+        ' 2 回とも同じ固定長の 1 レコードを送り、通信履歴 (送信) に件数 1。請求は送信済 (1) と送信日時、元の伝票も送信済
+        Assert.Equal({"DMD0001   49012345678940001000001200    /", "DMD0001   49012345678940001000001200    /", "2/0000/1", "2/0000/1",
+                      "1/19", "1", "送信完了しました。", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
 End Class
