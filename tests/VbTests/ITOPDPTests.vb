@@ -3,6 +3,7 @@ Imports Xunit
 
 ' 018/076 ITOPDP: メニュー ClsITOPD000 から各画面 (011 出荷確定 / 021 出荷報告送信 / 051 データ作成 / 031 プルーフ / 041 納品リスト / 061 送り状) が開く
 Public Class ITOPDPTests
+    Inherits IT1AppTest
 
     Private Shared Sub JobMenu()
         ITOPTestApp.Answer(Function()
@@ -76,6 +77,48 @@ Public Class ITOPDPTests
         ' 納品日の一覧は出荷確定済の伝票のもの。未確定の D0002 は書かない
         Assert.Equal({"         ,2026/12/10", """DM"",""D0001"",""1"",""4901234567890"",10,1200", """DM"",""D0001"",""2"",""4901234567891"",3,360", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
+    ' 出荷報告送信 (021 → 022 の TNYFMT、JCA 手順): 出荷確定済で未送信の伝票を送り、送信日時を付け、入荷予定 (ITTNYH/NYM) を出力用 DB に作る
+    Private Shared Sub JobSend()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               For Each den As String In {"D0001", "D0002"}
+                                   s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
+                                                      "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & If(den = "D0001", "'2026/12/09 10:00:00'", "NULL") & ",0)")
+                                   s.p_ITZ09D.Execute("INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_TAN,DNM_GEN_GAK,DNM_DEL_F) " &
+                                                      "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,1,'4901234567890',10,120,1200,0)")
+                               Next
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPDP.ClsITOPD021(s, New ITOPDP.ClsITOPD099(s), ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "chkProofList"), CheckBox).Checked = False
+                                   CType(ITOPTestApp.Ctl(frm, "btnSoushin"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String) From {File.ReadAllText(Path.Combine(ITOPTestApp.Root, "JCA/SEND/TNYSND.dt0"), Text.Encoding.GetEncoding("Shift_JIS")).Replace(vbCrLf, "/")}
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_DEN_NO, length(DNH_SHS_DT) FROM ITTDNH ORDER BY DNH_DEN_NO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT NYH_DEN_NO, NYH_NYT_DT, NYH_TNH_DT FROM ITTNYH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT NYM_DEN_NO, NYM_GYO_NO, NYM_JAN_CD, NYM_SU, NYM_ZANSU, NYM_GEN_TAN, NYM_GEN_GAK FROM ITTNYM"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendReportsTheShippedSlipsAndMakesArrivalPlans()
+        Dim root As String = MakeApp("2")
+        ITOPTestApp.Jca(root, "TNYFMT", "TNYSND")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPD02.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        ITOPTestApp.Layout(root, "TNYFMT", "TNYRLDM", 40, {({"DNH_DEN_NO", "X", "3", "8"}), ({"DNM_JAN_CD", "X", "11", "13"}), ({"DNM_SU", "9", "24", "5"}), ({"DNM_GEN_GAK", "9", "29", "8"})})
+        Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSend)
+        ' 送るのは出荷確定済の D0001 だけ: 送信履歴の件数 1、送信日時、入荷予定 1 伝票 1 行 (残数 = 数量)
+        Assert.Equal({"DMD0001   49012345678900001000001200    /", "2/1", "D0001/19", "D0002/", "D0001/20261210/20261210",
+                      "D0001/1/4901234567890/10/10/120/1200", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
 End Class

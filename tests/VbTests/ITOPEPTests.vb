@@ -134,6 +134,38 @@ Friend Class ITOPTestApp
         Return frm.Controls.Find(name, True)(0)
     End Function
 
+    ' 送信先を JCA 手順 (stubs の J_MODULE.EXE) にする。送ったファイルは <root>\JCA\SEND\<pcFile>.dt0
+    Friend Shared Sub Jca(ByVal root As String, ByVal fileID As String, ByVal pcFile As String)
+        Dim host As String = ITBPTests.PlaceHost(root, "JCA", "J_MODULE.EXE")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFJCA.xml"),
+             ITBPTests.Row("CFJCA", "CF012_SYA_CD", "C1", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
+                 "CF012_LINE_TYPE", "1", "CF012_AUTO_DIAL", "0", "CF012_CENTERCODE_SND", "CEN001", "CF012_CUSTOMERCODE_SND", "CUST0001",
+                 "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
+                 "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", fileID, pcFile))
+    End Sub
+
+    ' ファイル構成 (<fmt>.xml: 明細 DM だけ使う) と明細のレイアウト (<rl>.xml)。cols は 名前, 型, 開始, 長さ
+    Friend Shared Sub Layout(ByVal root As String, ByVal fmt As String, ByVal rl As String, ByVal baseLen As Integer, ByVal cols()() As String)
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", CStr(baseLen)), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", r))
+            recs.Add(k("RECORD", r, "RECLEN", CStr(baseLen)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & fmt & ".xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", CStr(baseLen)), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(2))) : rows.Add(k("COL", n, "LENGTH", cols(i)(3)))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & rl & ".xml"), rows.ToArray)
+    End Sub
+
     ' メニューを開き、ボタンを順に押す
     Friend Shared Function PressAll(ByVal menu As Form, ByVal buttons As String(), Optional ByVal seen As List(Of String) = Nothing) As String
         If seen Is Nothing Then seen = New List(Of String)

@@ -139,33 +139,10 @@ Public Class ITOPJPTests
     <Fact>
     Public Sub SendTransmitsTheBillingDataTwiceInOneSession()
         Dim root As String = MakeApp("2")
-        Dim host As String = ITBPTests.PlaceHost(root, "JCA", "J_MODULE.EXE")
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFJCA.xml"),
-             ITBPTests.Row("CFJCA", "CF012_SYA_CD", "C1", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
-                 "CF012_LINE_TYPE", "1", "CF012_AUTO_DIAL", "0", "CF012_CENTERCODE_SND", "CEN001", "CF012_CUSTOMERCODE_SND", "CUST0001",
-                 "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
-                 "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", "TSKFMT", "TSKSND"))
-        Dim k As Func(Of String, String, String, String, String) =
-            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP.xml"), k("OPTION", "", "", ""))
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP04.xml"), k("OPTION", "", "", ""))
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
-            recs.Add(k("RECORD", r, "IDENT", r))
-            recs.Add(k("RECORD", r, "RECLEN", "40"))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/TSKFMT.xml"), recs.ToArray)
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "40"), k("RECORD", "IDENT", "", "DM"),
-                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        Dim cols()() As String = {({"SKH_DEN_NO", "X", "3", "8"}), ({"SKM_SHO_CD", "X", "11", "13"}), ({"SKM_SKY_SU", "9", "24", "5"}), ({"SKM_SKY_GAK", "9", "29", "8"})}
-        For i As Integer = 0 To cols.Length - 1
-            Dim n As String = (i + 1).ToString("00")
-            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(2))) : rows.Add(k("COL", n, "LENGTH", cols(i)(3)))
-            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/TSKRLDM.xml"), rows.ToArray)
+        ITOPTestApp.Jca(root, "TSKFMT", "TSKSND")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP04.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        ITOPTestApp.Layout(root, "TSKFMT", "TSKRLDM", 40, {({"SKH_DEN_NO", "X", "3", "8"}), ({"SKM_SHO_CD", "X", "11", "13"}), ({"SKM_SKY_SU", "9", "24", "5"}), ({"SKM_SKY_GAK", "9", "29", "8"})})
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSendTwice)
         ' 2 回とも同じ固定長の 1 レコードを送り、通信履歴 (送信) に件数 1。請求は送信済 (1) と送信日時、元の伝票も送信済
         Assert.Equal({"DMD0001   49012345678940001000001200    /", "DMD0001   49012345678940001000001200    /", "2/0000/1", "2/0000/1",
