@@ -121,4 +121,58 @@ Public Class ITOPDPTests
                       "D0001/1/4901234567890/10/10/120/1200", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
+    ' 出荷確定 (011): メーカー・納品日・店・時刻・出荷日・荷降場所を順に選んで一覧を出し、選んだ伝票に出荷確定日時と箱数・原価合計を入れる
+    Private Shared Sub JobConfirm()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPDP.ClsITOPD011(s, New ITOPDP.ClsITOPD099(s), ito)
+                                   frm.Show()
+                                   For Each c As String In {"cboNohinDate", "cboMse", "CboNouTM", "cboSyuDt", "cboNioro"}
+                                       Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, c), ComboBox)
+                                       cbo.SelectedIndex = cbo.Items.Count - 1
+                                       out.Add(c & "=" & cbo.Text)
+                                   Next
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBer"), ToolBar)
+                                   Dim click As Reflection.MethodInfo = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   out.Add(ITOPTestApp.Ctl(frm, "lblDenNO1").Text & "/" & ITOPTestApp.Ctl(frm, "lblDenNO2").Text & "/" & ITOPTestApp.Ctl(frm, "lblSumGenka1").Text)
+                                   CType(ITOPTestApp.Ctl(frm, "chkSel1"), CheckBox).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtSouHako").Text = "3"
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_DEN_NO, length(DNH_SHK_DT), DNH_FIL_NUM2, DNH_FIL_NUM3, DNH_FIL_NUM5 FROM ITTDNH ORDER BY DNH_DEN_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmStampsTheChosenSlipsAsShipped()
+        Dim sql As New Text.StringBuilder
+        For Each den As String In {"D0001", "D0002"}
+            sql.Append("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_MSE_NM,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_FIL_CHR2,DNH_FIL_NUM1,DNH_FIL_NUM4,DNH_DEL_F) " &
+                       "VALUES ('C1','B1','G1','M1','ミセ','V1',20261210,'" & den & "',0,20261210,'',0,0,0);" & vbLf)
+            For Each gyo As Integer In {1, 2}
+                sql.Append("INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_SU,DNM_GEN_GAK,DNM_BAI_GAK,DNM_DEL_F) " &
+                           "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",10,1200," & gyo * 100 & ",0);" & vbLf)
+            Next
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
+        ' 一覧の列 (KOUMOKU1-4, 6, 7) は問い合わせの列名
+        Dim cols() As String = {"NOU_DT", "DEN_NO", "MSE_CD", "MSE_NM", "", "GRP_CD", "BIN"}
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPD01.xml"),
+                       Enumerable.Range(1, 7).Where(Function(i) cols(i - 1) <> "").Select(Function(i) ITOPTestApp.Row("KOUMOKU", "KOUMOKU" & i, "", cols(i - 1))).ToArray)
+        Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobConfirm)
+        ' 2 伝票が並び、選んだ D0001 だけに確定日時、箱数 3、運送 0、原価合計 2400 (2 行分)
+        Assert.Equal({"cboNohinDate=2026/12/10", "cboMse=M1:ミセ", "CboNouTM=設定なし", "cboSyuDt=設定なし", "cboNioro=設定なし", "D0001/D0002/2,400",
+                      "D0001/19/3/0/2400", "D0002////", "入荷予定データの確定をしました"}, res.Split(CChar(vbLf)))
+    End Sub
+
 End Class
