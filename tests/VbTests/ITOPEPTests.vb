@@ -131,7 +131,9 @@ Friend Class ITOPTestApp
 
     ' 画面の名前の付いたコントロール
     Friend Shared Function Ctl(ByVal frm As Form, ByVal name As String) As Control
-        Return frm.Controls.Find(name, True)(0)
+        Dim found() As Control = frm.Controls.Find(name, True)
+        If found.Length = 0 Then Throw New ArgumentException("no control " & name)
+        Return found(0)
     End Function
 
     ' 送信先を JCA 手順 (stubs の J_MODULE.EXE) にする。送ったファイルは <root>\JCA\SEND\<pcFile>.dt0

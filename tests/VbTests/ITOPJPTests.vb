@@ -149,4 +149,56 @@ Public Class ITOPJPTests
                       "1/19", "1", "送信完了しました。", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
+    ' 伝票修正 (011): 納品日・伝票・店を選んで検索し、明細 8 行を 6 行ずつ出す。検査に通らない行があるとスクロールを戻し、
+    ' メッセージは 1 回だけ。直した数量を登録すると ITTKSM に入る
+    Private Shared Sub JobCorrect()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPJP.ClsITOPJP011(s, ito)
+                                   s.p_ITZ09E.GetConfFile("ITOPJP")    ' 業務の設定はメニュー (ClsITOPJP000) が読む
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   For Each c As String In {"cboNouhin", "cboDen", "cboMse"}
+                                       Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, c), ComboBox)
+                                       If cbo.SelectedIndex < 0 AndAlso cbo.Items.Count > 0 Then cbo.SelectedIndex = cbo.Items.Count - 1
+                                       out.Add(c & "=" & cbo.Text)
+                                   Next
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   Dim click As Reflection.MethodInfo = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   Dim bar2 As ScrollBar = CType(ITOPTestApp.Ctl(frm, "ctlVScrollBar"), ScrollBar)
+                                   out.Add(ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & ITOPTestApp.Ctl(frm, "txtShoCD6").Text & "|" & bar2.Maximum)
+                                   ITOPTestApp.Ctl(frm, "numSuryo1").Text = ""
+                                   bar2.Value = 2
+                                   out.Add(bar2.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & seen.Count)
+                                   ITOPTestApp.Ctl(frm, "numSuryo1").Text = "12"
+                                   bar2.Value = 2
+                                   out.Add(bar2.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text)
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(2))})
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT KSM_GYO_NO, KSM_FIL_NUM3, KSM_FIL_NUM5 FROM ITTKSM WHERE KSM_GYO_NO <= 2 ORDER BY KSM_GYO_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub CorrectionPagesTheLinesAndSavesTheQuantity()
+        Dim sql As String = KSH & "UPDATE ITTKSH SET KSH_HAT_DT = 20261201, KSH_MSE_NM = 'ミセ', KSH_SEI_NM = 'セイ';" & vbLf &
+            String.Concat(Enumerable.Range(1, 8).Select(Function(i) KSM(i, "49012345678" & i, 10, 120, "1200").Replace("'ｼｮｳﾋﾝ'", "'ｼｮｳﾋﾝ" & i & "'"))) &
+            "UPDATE ITTKSM SET KSM_SU = KSM_FIL_NUM3, KSM_JTN_SU = KSM_FIL_NUM3, KSM_NSK_GAK = KSM_FIL_NUM5;" & vbLf
+        Dim res As String = ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect)
+        ' 8 行のうち 6 行、スクロールの上限 8。数量を空にした行があるとスクロールは 1 に戻り、メッセージは 1 回。
+        ' 直すと 2 行目からの表示になり、登録で 1 行目の数量 12 と金額 (12 x 120) が入る
+        Assert.Equal({"cboNouhin=2026/12/10", "cboDen=D0001", "cboMse=S1：H1-M1:ミセ", "490123456781:|490123456786:|8", "1|490123456781:|1",
+                      "2|490123456782:", "1/12/1440", "2/10/1200", "以下の項目で必須入力エラーが発生しました １行目目:訂正数量"}, res.Split(CChar(vbLf)))
+    End Sub
+
 End Class
