@@ -147,18 +147,19 @@ Friend Class ITOPTestApp
         ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", fileID, pcFile))
     End Sub
 
-    ' ファイル構成 (<fmt>.xml: 明細 DM だけ使う) と明細のレイアウト (<rl>.xml)。cols は 名前, 型, 開始, 長さ
-    Friend Shared Sub Layout(ByVal root As String, ByVal fmt As String, ByVal rl As String, ByVal baseLen As Integer, ByVal cols()() As String)
+    ' ファイル構成 (<fmt>.xml: used のレコードを使う。fmt が Nothing なら書かない) とレコード <rl> (名前の末尾 2 文字) のレイアウト。cols は 名前, 型, 開始, 長さ
+    Friend Shared Sub Layout(ByVal root As String, ByVal fmt As String, ByVal rl As String, ByVal baseLen As Integer, ByVal cols()() As String, Optional ByVal used As String = "DM")
         Dim k As Func(Of String, String, String, String, String) =
             Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
         Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", CStr(baseLen)), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
         For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "USAGE", If(used.Contains(r), "YES", "NO")))
             recs.Add(k("RECORD", r, "IDENT", r))
             recs.Add(k("RECORD", r, "RECLEN", CStr(baseLen)))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & fmt & ".xml"), recs.ToArray)
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", CStr(baseLen)), k("RECORD", "IDENT", "", "DM"),
+        If fmt IsNot Nothing Then ITBPTests.Conf(Path.Combine(root, "conf/C1/" & fmt & ".xml"), recs.ToArray)
+        Dim rec As String = rl.Substring(rl.Length - 2)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", rec), k("RECORD", "LENGTH", "", CStr(baseLen)), k("RECORD", "IDENT", "", rec),
                                               k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
         For i As Integer = 0 To cols.Length - 1
             Dim n As String = (i + 1).ToString("00")
@@ -258,6 +259,46 @@ Public Class ITOPEPTests
         ' 12 月の検収の 1 伝票 (明細 2 行) だけ。11 月の D0002 は書かない
         Assert.Equal({"""DM"",""D0001"",""4901234567890"",10,1200", """DM"",""D0001"",""4901234567891"",3,360", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
+    ' 仕入実績の取込 (013: 011 の受信・分割の後半): 固定長の伝票ヘッダ / 明細を設定のレイアウトで読み、新規 (訂正フラグ 00) を出力用 DB の ITTSJH/ITTSJM に入れる
+    Private Shared Sub JobImport()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, IO.Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               s.p_ITZ09E.GetConfFile("ITOPEP")    ' 業務の設定はメニュー (ClsITOPEP000) が読む
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim imp As New ITOPEP.ClsITOPEP013(s, ito)
+                               imp.p_strFileID = "TSJFMT"
+                               imp.p_strFormat = "FIXED"
+                               imp.p_strFilePath = IO.Path.Combine(ITOPTestApp.Root, "TSJRCV.dt1")
+                               imp.p_intCMHNO = 7
+                               Dim out As New List(Of String) From {imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError}
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJH_SYA_CD, SJH_TRI_CD, SJH_MSE_CD, SJH_KEN_DT, SJH_DEN_NO, SJH_TEI_FLG FROM ITTSJH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJM_DEN_NO, SJM_GYO_NO, SJM_JAN_CD, SJM_SU, SJM_GEN_GAK FROM ITTSJM ORDER BY SJM_GYO_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ImportWritesTheReceivedPurchaseResults()
+        Dim root As String = ITOPTestApp.MakeApp("")
+        ' 伝票ヘッダ DH と明細 DM を使う
+        ITOPTestApp.Layout(root, "TSJFMT", "TSJRLDM", 60, {({"SJM_GYO_NO", "X", "3", "2"}), ({"SJM_JAN_CD", "X", "5", "13"}), ({"SJM_SU", "9", "18", "5"}), ({"SJM_GEN_TAN", "9", "23", "8"})}, "DH DM")
+        ITOPTestApp.Layout(root, Nothing, "TSJRLDH", 60, {({"SJH_TRI_CD", "X", "3", "2"}), ({"SJH_MSE_CD", "X", "5", "2"}), ({"SJH_KEN_DT", "9", "7", "8"}), ({"SJH_DEN_NO", "X", "15", "8"}),
+                                                          ({"SJH_FIL_CHR1", "X", "23", "4"}), ({"SJH_TEI_FLG", "X", "27", "2"}), ({"SJH_FIL_NUM5", "9", "29", "8"})})
+        File.WriteAllText(Path.Combine(root, "TSJRCV.dt1"),
+            "DHV1M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
+            "DM0149012345678900001000000120".PadRight(60) & vbCrLf &
+            "DM0249012345678910000300000120".PadRight(60) & vbCrLf)
+        ' 伝票 1 件 (チェーンは取り込み側で補う)、明細の原価金額 = 原単価 x 数量
+        Assert.Equal({"True|True|False", "C1/V1/M1/20261205/D0000001/00", "D0000001/01/4901234567890/10/1200", "D0000001/02/4901234567891/3/360",
+                      "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
     End Sub
 
 End Class
