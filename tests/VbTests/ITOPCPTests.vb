@@ -74,4 +74,47 @@ Public Class ITOPCPTests
         Assert.Equal({"True|TIYRCV.dt1|DH仕入0001/DM明細0001/|FH20261201/|1/3"}, ITBPTests.RunInApp(root, AddressOf JobDownload).Split(CChar(vbLf)))
     End Sub
 
+    ' 仕入計上の取込 (013: 011 の受信・分割の後半): ファイルヘッダ FH (取引先・計上月) / 伝票 DH / 明細 DM を読み、出力用 DB の ITTSKH / ITTSKG / ITTSKM に入れる
+    Private Shared Sub JobImport()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               s.p_ITZ09E.GetConfFile("ITOPCP")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim imp As New ITOPCP.ClsITOPCP013(s, ito)
+                               imp.p_strFileID = "TIYFMT"
+                               imp.p_strFormat = "FIXED"
+                               imp.p_strFilePath = Path.Combine(ITOPTestApp.Root, "TIYRCV.dt1")
+                               imp.p_intCMHNO = 7
+                               Dim out As New List(Of String) From {imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError}
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_TRI_CD, SKH_KEIJO, length(SKH_JYU_DT), SKH_ALL_CNT FROM ITTSKH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKG_TRI_CD, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_KEIJO, SKG_JYU_DT = (SELECT SKH_JYU_DT FROM ITTSKH) FROM ITTSKG"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_NO, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN FROM ITTSKM ORDER BY SKM_DEN_GYO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ImportWritesThePostingSlips()
+        Dim root As String = ITOPTestApp.MakeApp("")
+        ITOPTestApp.Layout(root, "TIYFMT", "TIYRLFH", 60, {({"SKH_TRI_CD", "X", "3", "2"}), ({"SKH_KEIJO", "9", "5", "6"})}, "FH DH DM FT")
+        ITOPTestApp.Layout(root, Nothing, "TIYRLFT", 60, {({"SKH_ALL_CNT", "9", "3", "6"})})
+        ITOPTestApp.Layout(root, Nothing, "TIYRLDH", 60, {({"SKG_SEI_CD", "X", "3", "4"}), ({"SKG_MSE_CD", "X", "7", "2"}), ({"SKG_NOU_DT", "9", "9", "8"}), ({"SKG_DEN_NO", "X", "17", "8"}), ({"SKG_DAT_KBN2", "X", "25", "2"})})
+        ITOPTestApp.Layout(root, Nothing, "TIYRLDM", 60, {({"SKM_NOU_DT", "9", "3", "8"}), ({"SKM_DEN_NO", "X", "11", "8"}), ({"SKM_DAT_KBN2", "X", "19", "2"}), ({"SKM_DEN_GYO", "X", "21", "2"}),
+                                                          ({"SKM_SU", "9", "23", "5"}), ({"SKM_GEN_TAN", "9", "28", "8"})})
+        File.WriteAllText(Path.Combine(root, "TIYRCV.dt1"),
+            "FHV1202612".PadRight(60) & vbCrLf &
+            "DHS001M120261201D000000101".PadRight(60) & vbCrLf &
+            "DM20261201D00000010101000100000120".PadRight(60) & vbCrLf &
+            "DM20261201D00000010102000030000120".PadRight(60) & vbCrLf &
+            "FT000002".PadRight(60) & vbCrLf)
+        ' ファイルヘッダ (取引先・計上月・件数) と伝票 1 件・明細 2 行。伝票は取引先と計上月をファイルヘッダから受け、受信日時も同じ
+        Assert.Equal({"True|True|False", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/10/120", "D0000001/2/3/120",
+                      "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
+    End Sub
+
 End Class
