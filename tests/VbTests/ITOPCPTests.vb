@@ -117,4 +117,43 @@ Public Class ITOPCPTests
                       "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
     End Sub
 
+    ' 仕入データ作成 (051 の CIYFMT): 受信日時を選び、その受信の伝票明細を設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root, "shiire.csv")
+                               Dim items As String
+                               Using frm As New ITOPCP.ClsITOPCP051(s, ito)
+                                   frm.Show()
+                                   Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, "cboJushinFROM"), ComboBox)
+                                   items = cbo.Items.Count.ToString
+                                   cbo.SelectedIndex = cbo.Items.Count - 1
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, {items}.Concat(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS"))).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheSlipsOfOneReceive()
+        Dim sql As New Text.StringBuilder
+        For Each j As String() In {({"'2026/12/10 09:30:00'", "D0001"}), ({"'2026/11/10 08:00:00'", "D0002"})}
+            sql.Append("INSERT INTO ITTSKH (SKH_TRI_CD, SKH_KEIJO, SKH_JYU_DT, SKH_DEL_F) VALUES ('V1', '202612', " & j(0) & ", 0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKG (SKG_TRI_CD, SKG_KEIJO, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_DAT_KBN2, SKG_JYU_DT, SKG_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', " & j(0) & ", 0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKM (SKM_TRI_CD, SKM_KEIJO, SKM_SEI_CD, SKM_MSE_CD, SKM_NOU_DT, SKM_DEN_NO, SKM_DAT_KBN2, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN, SKM_JYU_DT, SKM_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', '1', 10, 120, " & j(0) & ", 0);" & vbLf)
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
+        ITOPTestApp.Layout(root, "CIYFMT", "CIYRLDM", 60, {({"SKG_DEN_NO", "X", "1", "8"}), ({"SKM_DEN_GYO", "X", "2", "2"}), ({"SKM_SU", "9", "3", "5"}), ({"SKM_GEN_TAN", "9", "4", "8"})})
+        ' 受信日時の一覧は空行と 2 回分 (新しい順)。古い方 (11 月) を選ぶと、その受信の D0002 だけを書く
+        Assert.Equal({"3", """DM"",""D0002"",""1"",10,120", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
 End Class
