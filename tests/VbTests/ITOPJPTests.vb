@@ -201,4 +201,41 @@ Public Class ITOPJPTests
                       "2|490123456782:", "1/12/1440", "2/10/1200", "以下の項目で必須入力エラーが発生しました １行目目:訂正数量"}, res.Split(CChar(vbLf)))
     End Sub
 
+    ' 請求データ出力 (051 の CSKFMT): 請求年月度と確定済を選び、その請求の明細を設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root, "seikyu.csv")
+                               Using frm As New ITOPJP.ClsITOPJP051(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "CboSkyDT"), ComboBox).SelectedItem = "2026/12"
+                                   CType(ITOPTestApp.Ctl(frm, "rdoKakuteizumi"), RadioButton).Checked = True
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheConfirmedBillingOfTheMonth()
+        Dim sql As New Text.StringBuilder
+        For Each d As String() In {({"D0001", "2"}), ({"D0002", "0"})}
+            sql.Append("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_TNH_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+                       "VALUES ('C1','B1','M1','S1','V1',20261201,'" & d(0) & "','0',202612,20261210," & d(1) & ",'N1','2026/12/10 09:00:00',0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+                       "VALUES ('C1','B1','M1','S1','V1',20261201,'" & d(0) & "','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0);" & vbLf)
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
+        ITOPTestApp.Layout(root, "CSKFMT", "CSKRLDM", 60, {({"SKH_DEN_NO", "X", "1", "8"}), ({"SKM_SHO_CD", "X", "2", "13"}), ({"SKM_SKY_SU", "9", "3", "5"}), ({"SKM_SKY_GAK", "9", "4", "8"})})
+        ' 12 月度の確定済 (D0001) だけ。未確定の D0002 は書かない
+        Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
 End Class
