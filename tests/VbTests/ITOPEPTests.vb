@@ -301,4 +301,52 @@ Public Class ITOPEPTests
                       "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
     End Sub
 
+    ' 検収・納品比較 (021): 検収日の範囲の仕入実績 (ITTSJH/SJM) を入荷予定 (ITTNYH/NYM) と比べ、伝票ごとに状況を出す
+    Private Shared Sub JobCompare()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITOPEP")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPEP.ClsITOPEP021(s, ito)
+                                   frm.Show()
+                                   For Each c As String In {"cboSimeDT", "cboSimeDT_TO"}
+                                       Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, c), ComboBox)
+                                       cbo.SelectedIndex = cbo.Items.Count - 1
+                                       out.Add(c & "=" & cbo.Text)
+                                   Next
+                                   ITOPTestApp.Ctl(frm, "cboJoukyo").Text = ""     ' 状況は全部
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   For i As Integer = 1 To 4
+                                       out.Add(ITOPTestApp.Ctl(frm, "txtDenNO" & i).Text & "|" & ITOPTestApp.Ctl(frm, "txtJokyo" & i).Text & "|" & ITOPTestApp.Ctl(frm, "lblKDenTotal" & i).Text & "|" & ITOPTestApp.Ctl(frm, "lblSDenTotal" & i).Text)
+                                   Next
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ComparisonListShowsTheStatusOfEachSlip()
+        Dim sql As New Text.StringBuilder
+        ' D0001 は入荷予定と同じ、D0002 は数量が違う、D0003 は入荷予定が無い
+        For Each d As String() In {({"D0001", "10", "10"}), ({"D0002", "10", "8"}), ({"D0003", "5", ""})}
+            sql.Append("INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_MSE_NM,SJH_TEI_FLG,SJH_ADD_DT,SJH_FIL_CHR1,SJH_GEN_KEI,SJH_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "',20261205,'ミセ','00','2026/12/06 10:00:00','S001'," & CInt(d(1)) * 120 & ",0);" & vbLf)
+            sql.Append("INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_KEN_DT,SJM_SU,SJM_GEN_TAN,SJM_GEN_GAK,SJM_FIL_CHR1,SJM_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "','01',20261205," & d(1) & ",120," & CInt(d(1)) * 120 & ",'S001',0);" & vbLf)
+            If d(2) <> "" Then
+                sql.Append("INSERT INTO ITTNYH (NYH_SYA_CD,NYH_MSE_CD,NYH_TRI_CD,NYH_DEN_NO,NYH_NYT_DT,NYH_FIL_CHR1,NYH_GEN_KEI,NYH_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "',20261205,'S001'," & CInt(d(2)) * 120 & ",0);" & vbLf)
+                sql.Append("INSERT INTO ITTNYM (NYM_SYA_CD,NYM_MSE_CD,NYM_TRI_CD,NYM_DEN_NO,NYM_GYO_NO,NYM_NYT_DT,NYM_SU,NYM_GEN_TAN,NYM_GEN_GAK,NYM_FIL_CHR1,NYM_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "','01',20261205," & d(2) & ",120," & CInt(d(2)) * 120 & ",'S001',0);" & vbLf)
+            End If
+        Next
+        ' 状況と検収 / 納品の原価計。4 行目は空
+        Assert.Equal({"cboSimeDT=2026/12/05", "cboSimeDT_TO=2026/12/05", "D0001|一致|1,200|1,200", "D0002|差異有り|1,200|960", "D0003|比較対象無し|600|", "|||"},
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql.ToString), AddressOf JobCompare).Split(CChar(vbLf)))
+    End Sub
+
 End Class
