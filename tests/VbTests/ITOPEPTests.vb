@@ -187,6 +187,7 @@ End Class
 
 ' 005/028 ITOPEP: メニュー ClsITOPEP000 から各画面 (011 受信 / 021 比較 / 031 出力 / 041 プルーフ / 051 差異) が開く
 Public Class ITOPEPTests
+    Inherits IT1AppTest
 
     Private Shared Sub JobMenu()
         ITOPTestApp.Answer(Function()
@@ -261,6 +262,59 @@ Public Class ITOPEPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' 仕入実績ファイル (TSJFMT): 伝票ヘッダ DH と明細 DM を使う設定と、伝票 1 件・明細 2 行の中身
+    Private Shared Function Received(ByVal root As String) As String
+        ITOPTestApp.Layout(root, "TSJFMT", "TSJRLDM", 60, {({"SJM_GYO_NO", "X", "3", "2"}), ({"SJM_JAN_CD", "X", "5", "13"}), ({"SJM_SU", "9", "18", "5"}), ({"SJM_GEN_TAN", "9", "23", "8"})}, "DH DM")
+        ITOPTestApp.Layout(root, Nothing, "TSJRLDH", 60, {({"SJH_TRI_CD", "X", "3", "2"}), ({"SJH_MSE_CD", "X", "5", "2"}), ({"SJH_KEN_DT", "9", "7", "8"}), ({"SJH_DEN_NO", "X", "15", "8"}),
+                                                          ({"SJH_FIL_CHR1", "X", "23", "4"}), ({"SJH_TEI_FLG", "X", "27", "2"}), ({"SJH_FIL_NUM5", "9", "29", "8"})})
+        Return "DHV1M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
+               "DM0149012345678900001000000120".PadRight(60) & vbCrLf &
+               "DM0249012345678910000300000120".PadRight(60) & vbCrLf
+    End Function
+
+    ' 仕入実績受信 (011 の開始): 全銀TCP で受け (012)、分けて (ClsITOPEP012.SplitData)、取り込む (013)
+    Private Shared Sub JobReceive()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, IO.Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               s.p_ITZ09E.GetConfFile("ITOPEP")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPEP.ClsITOPEP011(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "chkProof"), CheckBox).Checked = False
+                                   CType(ITOPTestApp.Ctl(frm, "chkIsan"), CheckBox).Checked = False
+                                   CType(ITOPTestApp.Ctl(frm, "btnStart"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJH_DEN_NO, SJH_KEN_DT FROM ITTSJH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJM_GYO_NO, SJM_SU, SJM_GEN_GAK FROM ITTSJM ORDER BY SJM_GYO_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveDownloadsSplitsAndImports()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSJFMT", "TSJRCV"))
+        For Each c As String In {"ITOPEP", "ITOPEP01"}
+            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        Next
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSJRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
+        ' 確認に「はい」: 受信の履歴にレコード 3 件、伝票 1 件・明細 2 行が出力用 DB に入る
+        Assert.Equal({"1/3", "D0000001/20261205", "01/10/1200", "02/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
+    End Sub
+
     ' 仕入実績の取込 (013: 011 の受信・分割の後半): 固定長の伝票ヘッダ / 明細を設定のレイアウトで読み、新規 (訂正フラグ 00) を出力用 DB の ITTSJH/ITTSJM に入れる
     Private Shared Sub JobImport()
         ITOPTestApp.Answer(Function()
@@ -288,14 +342,7 @@ Public Class ITOPEPTests
     <Fact>
     Public Sub ImportWritesTheReceivedPurchaseResults()
         Dim root As String = ITOPTestApp.MakeApp("")
-        ' 伝票ヘッダ DH と明細 DM を使う
-        ITOPTestApp.Layout(root, "TSJFMT", "TSJRLDM", 60, {({"SJM_GYO_NO", "X", "3", "2"}), ({"SJM_JAN_CD", "X", "5", "13"}), ({"SJM_SU", "9", "18", "5"}), ({"SJM_GEN_TAN", "9", "23", "8"})}, "DH DM")
-        ITOPTestApp.Layout(root, Nothing, "TSJRLDH", 60, {({"SJH_TRI_CD", "X", "3", "2"}), ({"SJH_MSE_CD", "X", "5", "2"}), ({"SJH_KEN_DT", "9", "7", "8"}), ({"SJH_DEN_NO", "X", "15", "8"}),
-                                                          ({"SJH_FIL_CHR1", "X", "23", "4"}), ({"SJH_TEI_FLG", "X", "27", "2"}), ({"SJH_FIL_NUM5", "9", "29", "8"})})
-        File.WriteAllText(Path.Combine(root, "TSJRCV.dt1"),
-            "DHV1M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
-            "DM0149012345678900001000000120".PadRight(60) & vbCrLf &
-            "DM0249012345678910000300000120".PadRight(60) & vbCrLf)
+        File.WriteAllText(Path.Combine(root, "TSJRCV.dt1"), Received(root))
         ' 伝票 1 件 (チェーンは取り込み側で補う)、明細の原価金額 = 原単価 x 数量
         Assert.Equal({"True|True|False", "C1/V1/M1/20261205/D0000001/00", "D0000001/01/4901234567890/10/1200", "D0000001/02/4901234567891/3/360",
                       "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
