@@ -74,6 +74,63 @@ Public Class ITOPCPTests
         Assert.Equal({"True|TIYRCV.dt1|DH仕入0001/DM明細0001/|FH20261201/|1/3"}, ITBPTests.RunInApp(root, AddressOf JobDownload).Split(CChar(vbLf)))
     End Sub
 
+    ' 仕入計上ファイル (TIYFMT): ファイルヘッダ FH / 伝票 DH / 明細 DM / トレーラ FT の設定と、伝票 1 件・明細 2 行の中身
+    Private Shared Function Received(ByVal root As String) As String
+        ITOPTestApp.Layout(root, "TIYFMT", "TIYRLFH", 60, {({"SKH_TRI_CD", "X", "3", "2"}), ({"SKH_KEIJO", "9", "5", "6"})}, "FH DH DM FT")
+        ITOPTestApp.Layout(root, Nothing, "TIYRLFT", 60, {({"SKH_ALL_CNT", "9", "3", "6"})})
+        ITOPTestApp.Layout(root, Nothing, "TIYRLDH", 60, {({"SKG_SEI_CD", "X", "3", "4"}), ({"SKG_MSE_CD", "X", "7", "2"}), ({"SKG_NOU_DT", "9", "9", "8"}), ({"SKG_DEN_NO", "X", "17", "8"}), ({"SKG_DAT_KBN2", "X", "25", "2"})})
+        ITOPTestApp.Layout(root, Nothing, "TIYRLDM", 60, {({"SKM_NOU_DT", "9", "3", "8"}), ({"SKM_DEN_NO", "X", "11", "8"}), ({"SKM_DAT_KBN2", "X", "19", "2"}), ({"SKM_DEN_GYO", "X", "21", "2"}),
+                                                          ({"SKM_SU", "9", "23", "5"}), ({"SKM_GEN_TAN", "9", "28", "8"})})
+        Return "FHV1202612".PadRight(60) & vbCrLf &
+               "DHS001M120261201D000000101".PadRight(60) & vbCrLf &
+               "DM20261201D00000010101000100000120".PadRight(60) & vbCrLf &
+               "DM20261201D00000010102000030000120".PadRight(60) & vbCrLf &
+               "FT000002".PadRight(60) & vbCrLf
+    End Function
+
+    ' 仕入計上受信 (011 の開始: quateRen のメニューやスケジュールの入口): 全銀TCP で受け、ITOPEP の受信・分割 (ClsITOPCP012) で分け、013 で取り込む
+    Private Shared Sub JobReceive()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               s.p_ITZ09E.GetConfFile("ITOPCP")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPCP.ClsITOPCP011(s, ito)
+                                   frm.Show()
+                                   For Each c As String In {"chkProof", "chkGokei", "chkMeisai"}
+                                       CType(ITOPTestApp.Ctl(frm, c), CheckBox).Checked = False
+                                   Next
+                                   CType(ITOPTestApp.Ctl(frm, "btnStart"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKG_DEN_NO, SKG_KEIJO FROM ITTSKG"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_GYO, SKM_SU FROM ITTSKM ORDER BY SKM_DEN_GYO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveDownloadsSplitsAndImports()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
+        For Each c As String In {"ITOPCP", "ITOPCP01"}
+            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        Next
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
+        ' 確認に「はい」: 受信の履歴にレコード 5 件、伝票 1 件・明細 2 行が出力用 DB に入る
+        Assert.Equal({"1/5", "D0000001/202612", "1/10", "2/3", "仕入計上受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
+    End Sub
+
     ' 仕入計上の取込 (013: 011 の受信・分割の後半): ファイルヘッダ FH (取引先・計上月) / 伝票 DH / 明細 DM を読み、出力用 DB の ITTSKH / ITTSKG / ITTSKM に入れる
     Private Shared Sub JobImport()
         ITOPTestApp.Answer(Function()
@@ -101,17 +158,7 @@ Public Class ITOPCPTests
     <Fact>
     Public Sub ImportWritesThePostingSlips()
         Dim root As String = ITOPTestApp.MakeApp("")
-        ITOPTestApp.Layout(root, "TIYFMT", "TIYRLFH", 60, {({"SKH_TRI_CD", "X", "3", "2"}), ({"SKH_KEIJO", "9", "5", "6"})}, "FH DH DM FT")
-        ITOPTestApp.Layout(root, Nothing, "TIYRLFT", 60, {({"SKH_ALL_CNT", "9", "3", "6"})})
-        ITOPTestApp.Layout(root, Nothing, "TIYRLDH", 60, {({"SKG_SEI_CD", "X", "3", "4"}), ({"SKG_MSE_CD", "X", "7", "2"}), ({"SKG_NOU_DT", "9", "9", "8"}), ({"SKG_DEN_NO", "X", "17", "8"}), ({"SKG_DAT_KBN2", "X", "25", "2"})})
-        ITOPTestApp.Layout(root, Nothing, "TIYRLDM", 60, {({"SKM_NOU_DT", "9", "3", "8"}), ({"SKM_DEN_NO", "X", "11", "8"}), ({"SKM_DAT_KBN2", "X", "19", "2"}), ({"SKM_DEN_GYO", "X", "21", "2"}),
-                                                          ({"SKM_SU", "9", "23", "5"}), ({"SKM_GEN_TAN", "9", "28", "8"})})
-        File.WriteAllText(Path.Combine(root, "TIYRCV.dt1"),
-            "FHV1202612".PadRight(60) & vbCrLf &
-            "DHS001M120261201D000000101".PadRight(60) & vbCrLf &
-            "DM20261201D00000010101000100000120".PadRight(60) & vbCrLf &
-            "DM20261201D00000010102000030000120".PadRight(60) & vbCrLf &
-            "FT000002".PadRight(60) & vbCrLf)
+        File.WriteAllText(Path.Combine(root, "TIYRCV.dt1"), Received(root))
         ' ファイルヘッダ (取引先・計上月・件数) と伝票 1 件・明細 2 行。伝票は取引先と計上月をファイルヘッダから受け、受信日時も同じ
         Assert.Equal({"True|True|False", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/10/120", "D0000001/2/3/120",
                       "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
