@@ -108,8 +108,9 @@ Public Class ITOPCPTests
                                tmr.Stop()
                                Dim out As New List(Of String)
                                out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKG_DEN_NO, SKG_KEIJO FROM ITTSKG"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_GYO, SKM_SU FROM ITTSKM ORDER BY SKM_DEN_GYO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_TRI_CD, SKH_KEIJO, length(SKH_JYU_DT), SKH_ALL_CNT FROM ITTSKH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKG_TRI_CD, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_KEIJO, SKG_JYU_DT = (SELECT SKH_JYU_DT FROM ITTSKH) FROM ITTSKG"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_NO, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN FROM ITTSKM ORDER BY SKM_DEN_GYO"))
                                out.AddRange(seen)
                                Return String.Join(vbLf, out)
                            End Function)
@@ -126,42 +127,10 @@ Public Class ITOPCPTests
         Next
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
-        ' 確認に「はい」: 受信の履歴にレコード 5 件、伝票 1 件・明細 2 行が出力用 DB に入る
-        Assert.Equal({"1/5", "D0000001/202612", "1/10", "2/3", "仕入計上受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+        ' 確認に「はい」: 受信の履歴にレコード 5 件。ファイルヘッダ (取引先・計上月・件数) と伝票 1 件・明細 2 行が出力用 DB に入り、
+        ' 伝票は取引先と計上月をファイルヘッダから受け、受信日時も同じ
+        Assert.Equal({"1/5", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/10/120", "D0000001/2/3/120", "仕入計上受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
-    End Sub
-
-    ' 仕入計上の取込 (013: 011 の受信・分割の後半): ファイルヘッダ FH (取引先・計上月) / 伝票 DH / 明細 DM を読み、出力用 DB の ITTSKH / ITTSKG / ITTSKM に入れる
-    Private Shared Sub JobImport()
-        ITOPTestApp.Answer(Function()
-                               Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
-                               s.p_ITZ09E.GetConfFile("ITOPCP")
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
-                               Dim seen As New List(Of String)
-                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
-                               Dim imp As New ITOPCP.ClsITOPCP013(s, ito)
-                               imp.p_strFileID = "TIYFMT"
-                               imp.p_strFormat = "FIXED"
-                               imp.p_strFilePath = Path.Combine(ITOPTestApp.Root, "TIYRCV.dt1")
-                               imp.p_intCMHNO = 7
-                               Dim out As New List(Of String) From {imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError}
-                               tmr.Stop()
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_TRI_CD, SKH_KEIJO, length(SKH_JYU_DT), SKH_ALL_CNT FROM ITTSKH"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKG_TRI_CD, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_KEIJO, SKG_JYU_DT = (SELECT SKH_JYU_DT FROM ITTSKH) FROM ITTSKG"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_NO, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN FROM ITTSKM ORDER BY SKM_DEN_GYO"))
-                               out.AddRange(seen)
-                               Return String.Join(vbLf, out)
-                           End Function)
-    End Sub
-
-    <Fact>
-    Public Sub ImportWritesThePostingSlips()
-        Dim root As String = ITOPTestApp.MakeApp("")
-        File.WriteAllText(Path.Combine(root, "TIYRCV.dt1"), Received(root))
-        ' ファイルヘッダ (取引先・計上月・件数) と伝票 1 件・明細 2 行。伝票は取引先と計上月をファイルヘッダから受け、受信日時も同じ
-        Assert.Equal({"True|True|False", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/10/120", "D0000001/2/3/120",
-                      "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
     End Sub
 
     ' 仕入データ作成 (051 の CIYFMT): 受信日時を選び、その受信の伝票明細を設定のレイアウトの CSV に書く

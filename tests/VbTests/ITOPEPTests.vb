@@ -272,7 +272,7 @@ Public Class ITOPEPTests
                "DM0249012345678910000300000120".PadRight(60) & vbCrLf
     End Function
 
-    ' 仕入実績受信 (011 の開始): 全銀TCP で受け (012)、分けて (ClsITOPEP012.SplitData)、取り込む (013)
+    ' 仕入実績受信 (011 の開始): 全銀TCP で受け (012)、分けて (ClsITOPEP012.SplitData)、固定長の伝票ヘッダ / 明細を設定のレイアウトで取り込む (013)
     Private Shared Sub JobReceive()
         ITOPTestApp.Answer(Function()
                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
@@ -292,8 +292,8 @@ Public Class ITOPEPTests
                                tmr.Stop()
                                Dim out As New List(Of String)
                                out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJH_DEN_NO, SJH_KEN_DT FROM ITTSJH"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJM_GYO_NO, SJM_SU, SJM_GEN_GAK FROM ITTSJM ORDER BY SJM_GYO_NO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJH_SYA_CD, SJH_TRI_CD, SJH_MSE_CD, SJH_KEN_DT, SJH_DEN_NO, SJH_TEI_FLG FROM ITTSJH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJM_GYO_NO, SJM_JAN_CD, SJM_SU, SJM_GEN_GAK FROM ITTSJM ORDER BY SJM_GYO_NO"))
                                out.AddRange(seen)
                                Return String.Join(vbLf, out)
                            End Function)
@@ -310,42 +310,10 @@ Public Class ITOPEPTests
         Next
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TSJRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
-        ' 確認に「はい」: 受信の履歴にレコード 3 件、伝票 1 件・明細 2 行が出力用 DB に入る
-        Assert.Equal({"1/3", "D0000001/20261205", "01/10/1200", "02/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+        ' 確認に「はい」: 受信の履歴にレコード 3 件、新規 (訂正フラグ 00) の伝票 1 件 (チェーンは取り込み側で補う)・明細 2 行が出力用 DB に入る。
+        ' 明細の原価金額 = 原単価 x 数量
+        Assert.Equal({"1/3", "C1/V1/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
-    End Sub
-
-    ' 仕入実績の取込 (013: 011 の受信・分割の後半): 固定長の伝票ヘッダ / 明細を設定のレイアウトで読み、新規 (訂正フラグ 00) を出力用 DB の ITTSJH/ITTSJM に入れる
-    Private Shared Sub JobImport()
-        ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
-                               Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, IO.Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
-                               s.p_ITZ09E.GetConfFile("ITOPEP")    ' 業務の設定はメニュー (ClsITOPEP000) が読む
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
-                               Dim seen As New List(Of String)
-                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
-                               Dim imp As New ITOPEP.ClsITOPEP013(s, ito)
-                               imp.p_strFileID = "TSJFMT"
-                               imp.p_strFormat = "FIXED"
-                               imp.p_strFilePath = IO.Path.Combine(ITOPTestApp.Root, "TSJRCV.dt1")
-                               imp.p_intCMHNO = 7
-                               Dim out As New List(Of String) From {imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError}
-                               tmr.Stop()
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJH_SYA_CD, SJH_TRI_CD, SJH_MSE_CD, SJH_KEN_DT, SJH_DEN_NO, SJH_TEI_FLG FROM ITTSJH"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJM_DEN_NO, SJM_GYO_NO, SJM_JAN_CD, SJM_SU, SJM_GEN_GAK FROM ITTSJM ORDER BY SJM_GYO_NO"))
-                               out.AddRange(seen)
-                               Return String.Join(vbLf, out)
-                           End Function)
-    End Sub
-
-    <Fact>
-    Public Sub ImportWritesTheReceivedPurchaseResults()
-        Dim root As String = ITOPTestApp.MakeApp("")
-        File.WriteAllText(Path.Combine(root, "TSJRCV.dt1"), Received(root))
-        ' 伝票 1 件 (チェーンは取り込み側で補う)、明細の原価金額 = 原単価 x 数量
-        Assert.Equal({"True|True|False", "C1/V1/M1/20261205/D0000001/00", "D0000001/01/4901234567890/10/1200", "D0000001/02/4901234567891/3/360",
-                      "データの取り込みが完了しました。 伝票件数 = 1"}, ITOPTestApp.RunInApp(root, AddressOf JobImport).Split(CChar(vbLf)))
     End Sub
 
     ' 検収・納品比較 (021): 検収日の範囲の仕入実績 (ITTSJH/SJM) を入荷予定 (ITTNYH/NYM) と比べ、伝票ごとに状況を出す
