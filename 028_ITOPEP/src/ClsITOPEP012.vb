@@ -35,9 +35,9 @@ Public Class ClsITOPEP012
     Private objSWriter As System.IO.StreamWriter
 
     Private Const c_Jushin As String = "RCV"
-    Protected strSubSysID As String = "ITOPEP"   '業務設定 (ITOPKP の ClsITOPKP012 が差し替える)
-    Protected strDataID As String = "TSY"        'データ種
     Private aryCol As SortedList
+    Protected strSysID As String = "ITOPEP"     '業務設定 (ClsITOPCP012 は ITOPCP、ClsITOPKP012 は ITOPKP)
+    Protected strDataID As String = "TSY"       'データ種 (ClsITOPCP012 は TIY、ClsITOPKP012 は TPA)
 
     Public Sub New()
         ITZ99Z = New ITZP.ClsITZ99Z(False)
@@ -94,7 +94,7 @@ Public Class ClsITOPEP012
         End With
         oITBP011 = Nothing
 
-        If Not ITZ99Z.p_ITZ09E.GetConfFile(strSubSysID) Then
+        If Not ITZ99Z.p_ITZ09E.GetConfFile(strSysID) Then
             BiginDownload = False
             Exit Function
         End If

@@ -5,7 +5,7 @@ Public Class ClsITOPKP012
 
     Public Sub New(ByRef paraITZ99Z As ITZP.ClsITZ99Z, ByRef paraITOPKP098 As ClsITOPKP098)
         MyBase.New(paraITZ99Z, paraITOPKP098)
-        strSubSysID = "ITOPKP"
+        strSysID = "ITOPKP"
         strDataID = "TPA"
     End Sub
 End Class

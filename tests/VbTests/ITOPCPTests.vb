@@ -1,7 +1,9 @@
+Imports System.IO
 Imports Xunit
 
 ' 010 ITOPCP: quateRen のメニューの入口 ClsITOPCP011 (仕入計上受信) と、031 / 041 / 051 の画面が開く
 Public Class ITOPCPTests
+    Inherits IT1AppTest
 
     Private Shared Sub JobScreens()
         ITOPTestApp.Answer(Function()
@@ -23,6 +25,151 @@ Public Class ITOPCPTests
     Public Sub EachScreenOpens()
         Assert.Equal("ClsITOPCP011,ClsITOPCP031,ClsITOPCP041,ClsITOPCP051",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobScreens))
+    End Sub
+
+    ' 受信 (ClsITOPCP012 = ITOPEP の受信・分割に業務設定 ITOPCP): 全銀TCP で受け、使うレコードを .dt1 に、使わないものを RECPATH に分ける
+    Private Shared Sub JobDownload()
+        Dim seen As New List(Of String)
+        Dim tmr As Timer = ITOPTestApp.Replier(seen)
+        Dim out As String
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_ITZ09E.GetConfFile()
+            Dim d As New ITOPCP.ClsITOPCP012(s, New ITOPCP.ClsITOPCP098)
+            d.strFileID = "TIYFMT"
+            out = d.BiginDownload() & "|" & Path.GetFileName(d.strOutfileName.Replace("\", "/")) & "|" &
+                  File.ReadAllText(d.strOutfileName, Text.Encoding.GetEncoding("Shift_JIS")).Replace(vbCrLf, "/").Replace(vbLf, "/") & "|" &
+                  File.ReadAllText(Path.Combine(Path.GetDirectoryName(d.strOutfileName), "rec.dat")).Replace(vbCrLf, "/").Replace(vbLf, "/") & "|" &
+                  String.Join(",", ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
+        Catch ex As Exception
+            out = "ERR " & ex.ToString
+        End Try
+        tmr.Stop()
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, {out}.Concat(seen)))
+    End Sub
+
+    <Fact>
+    Public Sub DownloadSplitsThePostingRecords()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(kubun, k1, k2, v) ITBPTests.Row("Conf", "KUBUN", kubun, "KEY1", k1, "KEY2", k2, "KEY3", "", "VALUE", v)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/sysconf.xml"), k("WKPATH", "", "", Path.Combine(root, "wk")), k("RECPATH", "", "", Path.Combine(root, "wk/rec.dat")))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPCP.xml"), k("OPTION", "", "", ""))
+        Dim recs As New List(Of String) From {k("FMT", "FILE", "BASELEN", "10"), k("FMT", "FILE", "IDTPOS", "1"), k("FMT", "FILE", "IDTLEN", "2")}
+        For Each r As String In {"FH", "DH", "DM"}
+            For Each kv As String() In {({"IDENT", r}), ({"USAGE", If(r = "FH", "NO", "YES")}), ({"RECLEN", "10"}), ({"MULTIREC", "NO"}), ({"MIXEDREC", "NO"})}
+                recs.Add(ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", "RECORD", "KEY2", r, "KEY3", kv(0), "VALUE", kv(1)))
+            Next
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYFMT.xml"), recs.ToArray)
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), "FH20261201DH仕入0001DM明細0001", Text.Encoding.GetEncoding("Shift_JIS"))
+
+        ' 通信履歴 (受信) の件数はレコード 3 件
+        Assert.Equal({"True|TIYRCV.dt1|DH仕入0001/DM明細0001/|FH20261201/|1/3"}, ITBPTests.RunInApp(root, AddressOf JobDownload).Split(CChar(vbLf)))
+    End Sub
+
+    ' 仕入計上ファイル (TIYFMT): ファイルヘッダ FH / 伝票 DH / 明細 DM / トレーラ FT の設定と、伝票 1 件・明細 2 行の中身
+    Private Shared Function Received(ByVal root As String) As String
+        ITOPTestApp.Layout(root, "TIYFMT", "TIYRLFH", 60, {({"SKH_TRI_CD", "X", "3", "2"}), ({"SKH_KEIJO", "9", "5", "6"})}, "FH DH DM FT")
+        ITOPTestApp.Layout(root, Nothing, "TIYRLFT", 60, {({"SKH_ALL_CNT", "9", "3", "6"})})
+        ITOPTestApp.Layout(root, Nothing, "TIYRLDH", 60, {({"SKG_SEI_CD", "X", "3", "4"}), ({"SKG_MSE_CD", "X", "7", "2"}), ({"SKG_NOU_DT", "9", "9", "8"}), ({"SKG_DEN_NO", "X", "17", "8"}), ({"SKG_DAT_KBN2", "X", "25", "2"})})
+        ITOPTestApp.Layout(root, Nothing, "TIYRLDM", 60, {({"SKM_NOU_DT", "9", "3", "8"}), ({"SKM_DEN_NO", "X", "11", "8"}), ({"SKM_DAT_KBN2", "X", "19", "2"}), ({"SKM_DEN_GYO", "X", "21", "2"}),
+                                                          ({"SKM_SU", "9", "23", "5"}), ({"SKM_GEN_TAN", "9", "28", "8"})})
+        Return "FHV1202612".PadRight(60) & vbCrLf &
+               "DHS001M120261201D000000101".PadRight(60) & vbCrLf &
+               "DM20261201D00000010101000100000120".PadRight(60) & vbCrLf &
+               "DM20261201D00000010102000030000120".PadRight(60) & vbCrLf &
+               "FT000002".PadRight(60) & vbCrLf
+    End Function
+
+    ' 仕入計上受信 (011 の開始: quateRen のメニューやスケジュールの入口): 全銀TCP で受け、ITOPEP の受信・分割 (ClsITOPCP012) で分け、013 で取り込む
+    Private Shared Sub JobReceive()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               s.p_ITZ09E.GetConfFile("ITOPCP")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPCP.ClsITOPCP011(s, ito)
+                                   frm.Show()
+                                   For Each c As String In {"chkProof", "chkGokei", "chkMeisai"}
+                                       CType(ITOPTestApp.Ctl(frm, c), CheckBox).Checked = False
+                                   Next
+                                   CType(ITOPTestApp.Ctl(frm, "btnStart"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_TRI_CD, SKH_KEIJO, length(SKH_JYU_DT), SKH_ALL_CNT FROM ITTSKH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKG_TRI_CD, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_KEIJO, SKG_JYU_DT = (SELECT SKH_JYU_DT FROM ITTSKH) FROM ITTSKG"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_NO, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN FROM ITTSKM ORDER BY SKM_DEN_GYO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveDownloadsSplitsAndImports()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
+        For Each c As String In {"ITOPCP", "ITOPCP01"}
+            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        Next
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
+        ' 確認に「はい」: 受信の履歴にレコード 5 件。ファイルヘッダ (取引先・計上月・件数) と伝票 1 件・明細 2 行が出力用 DB に入り、
+        ' 伝票は取引先と計上月をファイルヘッダから受け、受信日時も同じ
+        Assert.Equal({"1/5", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/10/120", "D0000001/2/3/120", "仕入計上受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
+    End Sub
+
+    ' 仕入データ作成 (051 の CIYFMT): 受信日時を選び、その受信の伝票明細を設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root, "shiire.csv")
+                               Dim items As String
+                               Using frm As New ITOPCP.ClsITOPCP051(s, ito)
+                                   frm.Show()
+                                   Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, "cboJushinFROM"), ComboBox)
+                                   items = cbo.Items.Count.ToString
+                                   cbo.SelectedIndex = cbo.Items.Count - 1
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, {items}.Concat(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS"))).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheSlipsOfOneReceive()
+        Dim sql As New Text.StringBuilder
+        For Each j As String() In {({"'2026/12/10 09:30:00'", "D0001"}), ({"'2026/11/10 08:00:00'", "D0002"})}
+            sql.Append("INSERT INTO ITTSKH (SKH_TRI_CD, SKH_KEIJO, SKH_JYU_DT, SKH_DEL_F) VALUES ('V1', '202612', " & j(0) & ", 0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKG (SKG_TRI_CD, SKG_KEIJO, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_DAT_KBN2, SKG_JYU_DT, SKG_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', " & j(0) & ", 0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKM (SKM_TRI_CD, SKM_KEIJO, SKM_SEI_CD, SKM_MSE_CD, SKM_NOU_DT, SKM_DEN_NO, SKM_DAT_KBN2, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN, SKM_JYU_DT, SKM_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', '1', 10, 120, " & j(0) & ", 0);" & vbLf)
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
+        ITOPTestApp.Layout(root, "CIYFMT", "CIYRLDM", 60, {({"SKG_DEN_NO", "X", "1", "8"}), ({"SKM_DEN_GYO", "X", "2", "2"}), ({"SKM_SU", "9", "3", "5"}), ({"SKM_GEN_TAN", "9", "4", "8"})})
+        ' 受信日時の一覧は空行と 2 回分 (新しい順)。古い方 (11 月) を選ぶと、その受信の D0002 だけを書く
+        Assert.Equal({"3", """DM"",""D0002"",""1"",10,120", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
 End Class

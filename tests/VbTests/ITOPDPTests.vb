@@ -1,7 +1,9 @@
+Imports System.IO
 Imports Xunit
 
 ' 018/076 ITOPDP: メニュー ClsITOPD000 から各画面 (011 出荷確定 / 021 出荷報告送信 / 051 データ作成 / 031 プルーフ / 041 納品リスト / 061 送り状) が開く
 Public Class ITOPDPTests
+    Inherits IT1AppTest
 
     Private Shared Sub JobMenu()
         ITOPTestApp.Answer(Function()
@@ -17,6 +19,160 @@ Public Class ITOPDPTests
     Public Sub MenuOpensEachScreen()
         Assert.Equal("ClsITOPD011,ClsITOPD021,ClsITOPD051,ClsITOPD031,ClsITOPD041,ClsITOPD061",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenu))
+    End Sub
+
+    ' データ作成 (051 → 022 の CNYFMT): 出荷確定済の伝票を、選んだ納品日について設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root, "nouhin.csv")
+                               Dim dates As String
+                               Using frm As New ITOPDP.ClsITOPD051(s, New ITOPDP.ClsITOPD099(s), ito)
+                                   frm.Show()
+                                   Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, "cboSyoriDate"), ComboBox)
+                                   dates = String.Join(",", cbo.Items.Cast(Of Object))
+                                   cbo.Text = "2026/12/10"
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, {dates}.Concat(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS"))).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheShippedSlipsAsCsv()
+        Dim dnh As Func(Of String, String, String) =
+            Function(den, shk) "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
+                               "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & shk & ",0);" & vbLf
+        Dim dnm As Func(Of String, Integer, String, Integer, Integer, String) =
+            Function(den, gyo, jan, su, gak) "INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_GAK,DNM_DEL_F) " &
+                                             "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
+        Dim root As String = ITOPTestApp.MakeApp(dnh("D0001", "'2026/12/09 10:00:00'") & dnm("D0001", 1, "4901234567890", 10, 1200) & dnm("D0001", 2, "4901234567891", 3, 360) &
+                                                 dnh("D0002", "NULL") & dnm("D0002", 1, "4901234567892", 5, 500))
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CNYFMT.xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        Dim cols()() As String = {({"DNH_DEN_NO", "X"}), ({"DNM_GYO_NO", "X"}), ({"DNM_JAN_CD", "X"}), ({"DNM_SU", "9"}), ({"DNM_GEN_GAK", "9"})}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CNYRLDM.xml"), rows.ToArray)
+        ' 納品日の一覧は出荷確定済の伝票のもの。未確定の D0002 は書かない
+        Assert.Equal({"         ,2026/12/10", """DM"",""D0001"",""1"",""4901234567890"",10,1200", """DM"",""D0001"",""2"",""4901234567891"",3,360", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
+    ' 出荷報告送信 (021 → 022 の TNYFMT、JCA 手順): 出荷確定済で未送信の伝票を送り、送信日時を付け、入荷予定 (ITTNYH/NYM) を出力用 DB に作る
+    Private Shared Sub JobSend()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               For Each den As String In {"D0001", "D0002"}
+                                   s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
+                                                      "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & If(den = "D0001", "'2026/12/09 10:00:00'", "NULL") & ",0)")
+                                   s.p_ITZ09D.Execute("INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_TAN,DNM_GEN_GAK,DNM_DEL_F) " &
+                                                      "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,1,'4901234567890',10,120,1200,0)")
+                               Next
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPDP.ClsITOPD021(s, New ITOPDP.ClsITOPD099(s), ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "chkProofList"), CheckBox).Checked = False
+                                   CType(ITOPTestApp.Ctl(frm, "btnSoushin"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String) From {File.ReadAllText(Path.Combine(ITOPTestApp.Root, "JCA/SEND/TNYSND.dt0"), Text.Encoding.GetEncoding("Shift_JIS")).Replace(vbCrLf, "/")}
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_DEN_NO, length(DNH_SHS_DT) FROM ITTDNH ORDER BY DNH_DEN_NO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT NYH_DEN_NO, NYH_NYT_DT, NYH_TNH_DT FROM ITTNYH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT NYM_DEN_NO, NYM_GYO_NO, NYM_JAN_CD, NYM_SU, NYM_ZANSU, NYM_GEN_TAN, NYM_GEN_GAK FROM ITTNYM"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendReportsTheShippedSlipsAndMakesArrivalPlans()
+        Dim root As String = MakeApp("2")
+        ITOPTestApp.Jca(root, "TNYFMT", "TNYSND")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPD02.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        ITOPTestApp.Layout(root, "TNYFMT", "TNYRLDM", 40, {({"DNH_DEN_NO", "X", "3", "8"}), ({"DNM_JAN_CD", "X", "11", "13"}), ({"DNM_SU", "9", "24", "5"}), ({"DNM_GEN_GAK", "9", "29", "8"})})
+        Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSend)
+        ' 送るのは出荷確定済の D0001 だけ: 送信履歴の件数 1、送信日時、入荷予定 1 伝票 1 行 (残数 = 数量)
+        Assert.Equal({"DMD0001   49012345678900001000001200    /", "2/1", "D0001/19", "D0002/", "D0001/20261210/20261210",
+                      "D0001/1/4901234567890/10/10/120/1200", "送信完了しました。"}, res.Split(CChar(vbLf)))
+    End Sub
+
+    ' 出荷確定 (011): メーカー・納品日・店・時刻・出荷日・荷降場所を順に選んで一覧を出し、選んだ伝票に出荷確定日時と箱数・原価合計を入れる
+    Private Shared Sub JobConfirm()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPDP.ClsITOPD011(s, New ITOPDP.ClsITOPD099(s), ito)
+                                   frm.Show()
+                                   For Each c As String In {"cboNohinDate", "cboMse", "CboNouTM", "cboSyuDt", "cboNioro"}
+                                       Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, c), ComboBox)
+                                       cbo.SelectedIndex = cbo.Items.Count - 1
+                                       out.Add(c & "=" & cbo.Text)
+                                   Next
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBer"), ToolBar)
+                                   Dim click As Reflection.MethodInfo = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   out.Add(ITOPTestApp.Ctl(frm, "lblDenNO1").Text & "/" & ITOPTestApp.Ctl(frm, "lblDenNO2").Text & "/" & ITOPTestApp.Ctl(frm, "lblSumGenka1").Text)
+                                   CType(ITOPTestApp.Ctl(frm, "chkSel1"), CheckBox).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtSouHako").Text = "3"
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_DEN_NO, length(DNH_SHK_DT), DNH_FIL_NUM2, DNH_FIL_NUM3, DNH_FIL_NUM5 FROM ITTDNH ORDER BY DNH_DEN_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmStampsTheChosenSlipsAsShipped()
+        Dim sql As New Text.StringBuilder
+        For Each den As String In {"D0001", "D0002"}
+            sql.Append("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_MSE_NM,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_FIL_CHR2,DNH_FIL_NUM1,DNH_FIL_NUM4,DNH_DEL_F) " &
+                       "VALUES ('C1','B1','G1','M1','ミセ','V1',20261210,'" & den & "',0,20261210,'',0,0,0);" & vbLf)
+            For Each gyo As Integer In {1, 2}
+                sql.Append("INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_SU,DNM_GEN_GAK,DNM_BAI_GAK,DNM_DEL_F) " &
+                           "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",10,1200," & gyo * 100 & ",0);" & vbLf)
+            Next
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
+        ' 一覧の列 (KOUMOKU1-4, 6, 7) は問い合わせの列名
+        Dim cols() As String = {"NOU_DT", "DEN_NO", "MSE_CD", "MSE_NM", "", "GRP_CD", "BIN"}
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPD01.xml"),
+                       Enumerable.Range(1, 7).Where(Function(i) cols(i - 1) <> "").Select(Function(i) ITOPTestApp.Row("KOUMOKU", "KOUMOKU" & i, "", cols(i - 1))).ToArray)
+        Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobConfirm)
+        ' 2 伝票が並び、選んだ D0001 だけに確定日時、箱数 3、運送 0、原価合計 2400 (2 行分)
+        Assert.Equal({"cboNohinDate=2026/12/10", "cboMse=M1:ミセ", "CboNouTM=設定なし", "cboSyuDt=設定なし", "cboNioro=設定なし", "D0001/D0002/2,400",
+                      "D0001/19/3/0/2400", "D0002////", "入荷予定データの確定をしました"}, res.Split(CChar(vbLf)))
     End Sub
 
 End Class

@@ -69,7 +69,8 @@ Friend Class ITOPTestApp
     End Function
 
     ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z
-    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
+    ' outDb: 出力用 DB を別のファイルにする (011 の sche_dateGet が sysconf の OUT_DBPATH で作るのと同じ)
+    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z, Optional ByVal outDb As String = Nothing) As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
         s.p_strChainCD = "C1"
         s.p_strVenderCD = "V1"
@@ -79,6 +80,10 @@ Friend Class ITOPTestApp
         ito = New ITOP.ClsITO99Z(False)
         ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
         ito.p_strChainCD = "C1" : ito.p_strVenderCD = "V1"
+        If outDb IsNot Nothing Then
+            File.Copy(Path.ChangeExtension(s.p_strDBPath, ".sql"), Path.ChangeExtension(outDb, ".sql"))
+            ito.p_ITZ09D = New ITOP.ClsITO09D(outDb, True)
+        End If
         ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "C1", "V1")
         Return s
     End Function
@@ -95,6 +100,74 @@ Friend Class ITOPTestApp
         tmr.Start()
         Return tmr
     End Function
+
+    ' ジョブのメッセージボックスに「はい」で答え、その文を集める
+    Friend Shared Function Replier(ByVal seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If f.GetType().Name = "MessageBoxForm" Then
+                                         Dim fld As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                         seen.Add(CStr(fld.GetValue(f)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                         f.DialogResult = DialogResult.Yes
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ' 表の行を "/" でつないで返す
+    Friend Shared Function Rows(ByVal db As ITZP.ClsITZ09D, ByVal sql As String) As List(Of String)
+        Dim out As New List(Of String)
+        Dim ds As New DataSet
+        db.OpenDataSet(ds, "T", sql)
+        For Each r As DataRow In ds.Tables("T").Rows
+            out.Add(String.Join("/", r.ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v)))))
+        Next
+        Return out
+    End Function
+
+    ' 画面の名前の付いたコントロール
+    Friend Shared Function Ctl(ByVal frm As Form, ByVal name As String) As Control
+        Dim found() As Control = frm.Controls.Find(name, True)
+        If found.Length = 0 Then Throw New ArgumentException("no control " & name)
+        Return found(0)
+    End Function
+
+    ' 送信先を JCA 手順 (stubs の J_MODULE.EXE) にする。送ったファイルは <root>\JCA\SEND\<pcFile>.dt0
+    Friend Shared Sub Jca(ByVal root As String, ByVal fileID As String, ByVal pcFile As String)
+        Dim host As String = ITBPTests.PlaceHost(root, "JCA", "J_MODULE.EXE")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFJCA.xml"),
+             ITBPTests.Row("CFJCA", "CF012_SYA_CD", "C1", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
+                 "CF012_LINE_TYPE", "1", "CF012_AUTO_DIAL", "0", "CF012_CENTERCODE_SND", "CEN001", "CF012_CUSTOMERCODE_SND", "CUST0001",
+                 "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
+                 "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", fileID, pcFile))
+    End Sub
+
+    ' ファイル構成 (<fmt>.xml: used のレコードを使う。fmt が Nothing なら書かない) とレコード <rl> (名前の末尾 2 文字) のレイアウト。cols は 名前, 型, 開始, 長さ
+    Friend Shared Sub Layout(ByVal root As String, ByVal fmt As String, ByVal rl As String, ByVal baseLen As Integer, ByVal cols()() As String, Optional ByVal used As String = "DM")
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", CStr(baseLen)), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(used.Contains(r), "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", r))
+            recs.Add(k("RECORD", r, "RECLEN", CStr(baseLen)))
+        Next
+        If fmt IsNot Nothing Then ITBPTests.Conf(Path.Combine(root, "conf/C1/" & fmt & ".xml"), recs.ToArray)
+        Dim rec As String = rl.Substring(rl.Length - 2)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", rec), k("RECORD", "LENGTH", "", CStr(baseLen)), k("RECORD", "IDENT", "", rec),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(2))) : rows.Add(k("COL", n, "LENGTH", cols(i)(3)))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & rl & ".xml"), rows.ToArray)
+    End Sub
 
     ' メニューを開き、ボタンを順に押す
     Friend Shared Function PressAll(ByVal menu As Form, ByVal buttons As String(), Optional ByVal seen As List(Of String) = Nothing) As String
@@ -114,6 +187,7 @@ End Class
 
 ' 005/028 ITOPEP: メニュー ClsITOPEP000 から各画面 (011 受信 / 021 比較 / 031 出力 / 041 プルーフ / 051 差異) が開く
 Public Class ITOPEPTests
+    Inherits IT1AppTest
 
     Private Shared Sub JobMenu()
         ITOPTestApp.Answer(Function()
@@ -129,6 +203,165 @@ Public Class ITOPEPTests
     Public Sub MenuOpensEachScreen()
         Assert.Equal("ClsITOPEP011,ClsITOPEP021,ClsITOPEP031,ClsITOPEP041,ClsITOPEP051",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenu))
+    End Sub
+
+    ' 受信データ作成 (031): 検収日の範囲の仕入実績 (ITTSJH/ITTSJM) を設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = IO.Path.Combine(ITOPTestApp.Root, "shiire.csv")
+                               Using frm As New ITOPEP.ClsITOPEP031(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "rdoKenshu"), RadioButton).Checked = True
+                                   ' 検収日の一覧 (新しい順) から 12 月の日を始めと終わりに選ぶ
+                                   CType(ITOPTestApp.Ctl(frm, "cboJushinFROM"), ComboBox).SelectedItem = "2026/12/05"
+                                   CType(ITOPTestApp.Ctl(frm, "cboJushinTO"), ComboBox).SelectedItem = "2026/12/05"
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheReceivedSlipsOfTheInspectionDates()
+        Dim sjh As Func(Of String, Integer, String) =
+            Function(den, ken) "INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_DEL_F,SJH_ADD_DT) VALUES ('C1','M1','V1','" & den & "'," & ken & ",0,'2026/12/20 09:00:00');" & vbLf
+        Dim sjm As Func(Of String, Integer, String, Integer, Integer, String) =
+            Function(den, gyo, jan, su, gak) "INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_JAN_CD,SJM_SU,SJM_GEN_GAK,SJM_DEL_F) " &
+                                             "VALUES ('C1','M1','V1','" & den & "'," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
+        Dim root As String = ITOPTestApp.MakeApp(sjh("D0001", 20261205) & sjm("D0001", 1, "4901234567890", 10, 1200) & sjm("D0001", 2, "4901234567891", 3, 360) &
+                                                 sjh("D0002", 20261105) & sjm("D0002", 1, "4901234567892", 5, 500))
+        Dim k As Func(Of String, String, String, String, String) =
+            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
+        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
+        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
+            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
+            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
+            recs.Add(k("RECORD", r, "RECLEN", "60"))
+        Next
+        ITBPTests.Conf(IO.Path.Combine(root, "conf/C1/CSJFMT.xml"), recs.ToArray)
+        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
+                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
+        Dim cols()() As String = {({"SJH_DEN_NO", "X"}), ({"SJM_JAN_CD", "X"}), ({"SJM_SU", "9"}), ({"SJM_GEN_GAK", "9"})}
+        For i As Integer = 0 To cols.Length - 1
+            Dim n As String = (i + 1).ToString("00")
+            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
+            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
+        Next
+        ITBPTests.Conf(IO.Path.Combine(root, "conf/C1/CSJRLDM.xml"), rows.ToArray)
+        ' 12 月の検収の 1 伝票 (明細 2 行) だけ。11 月の D0002 は書かない
+        Assert.Equal({"""DM"",""D0001"",""4901234567890"",10,1200", """DM"",""D0001"",""4901234567891"",3,360", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
+    ' 仕入実績ファイル (TSJFMT): 伝票ヘッダ DH と明細 DM を使う設定と、伝票 1 件・明細 2 行の中身
+    Private Shared Function Received(ByVal root As String) As String
+        ITOPTestApp.Layout(root, "TSJFMT", "TSJRLDM", 60, {({"SJM_GYO_NO", "X", "3", "2"}), ({"SJM_JAN_CD", "X", "5", "13"}), ({"SJM_SU", "9", "18", "5"}), ({"SJM_GEN_TAN", "9", "23", "8"})}, "DH DM")
+        ITOPTestApp.Layout(root, Nothing, "TSJRLDH", 60, {({"SJH_TRI_CD", "X", "3", "2"}), ({"SJH_MSE_CD", "X", "5", "2"}), ({"SJH_KEN_DT", "9", "7", "8"}), ({"SJH_DEN_NO", "X", "15", "8"}),
+                                                          ({"SJH_FIL_CHR1", "X", "23", "4"}), ({"SJH_TEI_FLG", "X", "27", "2"}), ({"SJH_FIL_NUM5", "9", "29", "8"})})
+        Return "DHV1M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
+               "DM0149012345678900001000000120".PadRight(60) & vbCrLf &
+               "DM0249012345678910000300000120".PadRight(60) & vbCrLf
+    End Function
+
+    ' 仕入実績受信 (011 の開始): 全銀TCP で受け (012)、分けて (ClsITOPEP012.SplitData)、固定長の伝票ヘッダ / 明細を設定のレイアウトで取り込む (013)
+    Private Shared Sub JobReceive()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, IO.Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               s.p_ITZ09E.GetConfFile("ITOPEP")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPEP.ClsITOPEP011(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "chkProof"), CheckBox).Checked = False
+                                   CType(ITOPTestApp.Ctl(frm, "chkIsan"), CheckBox).Checked = False
+                                   CType(ITOPTestApp.Ctl(frm, "btnStart"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJH_SYA_CD, SJH_TRI_CD, SJH_MSE_CD, SJH_KEN_DT, SJH_DEN_NO, SJH_TEI_FLG FROM ITTSJH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SJM_GYO_NO, SJM_JAN_CD, SJM_SU, SJM_GEN_GAK FROM ITTSJM ORDER BY SJM_GYO_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiveDownloadsSplitsAndImports()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSJFMT", "TSJRCV"))
+        For Each c As String In {"ITOPEP", "ITOPEP01"}
+            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        Next
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSJRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
+        ' 確認に「はい」: 受信の履歴にレコード 3 件、新規 (訂正フラグ 00) の伝票 1 件 (チェーンは取り込み側で補う)・明細 2 行が出力用 DB に入る。
+        ' 明細の原価金額 = 原単価 x 数量
+        Assert.Equal({"1/3", "C1/V1/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
+    End Sub
+
+    ' 検収・納品比較 (021): 検収日の範囲の仕入実績 (ITTSJH/SJM) を入荷予定 (ITTNYH/NYM) と比べ、伝票ごとに状況を出す
+    Private Shared Sub JobCompare()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITOPEP")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPEP.ClsITOPEP021(s, ito)
+                                   frm.Show()
+                                   For Each c As String In {"cboSimeDT", "cboSimeDT_TO"}
+                                       Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, c), ComboBox)
+                                       cbo.SelectedIndex = cbo.Items.Count - 1
+                                       out.Add(c & "=" & cbo.Text)
+                                   Next
+                                   ITOPTestApp.Ctl(frm, "cboJoukyo").Text = ""     ' 状況は全部
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   For i As Integer = 1 To 4
+                                       out.Add(ITOPTestApp.Ctl(frm, "txtDenNO" & i).Text & "|" & ITOPTestApp.Ctl(frm, "txtJokyo" & i).Text & "|" & ITOPTestApp.Ctl(frm, "lblKDenTotal" & i).Text & "|" & ITOPTestApp.Ctl(frm, "lblSDenTotal" & i).Text)
+                                   Next
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ComparisonListShowsTheStatusOfEachSlip()
+        Dim sql As New Text.StringBuilder
+        ' D0001 は入荷予定と同じ、D0002 は数量が違う、D0003 は入荷予定が無い
+        For Each d As String() In {({"D0001", "10", "10"}), ({"D0002", "10", "8"}), ({"D0003", "5", ""})}
+            sql.Append("INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_MSE_NM,SJH_TEI_FLG,SJH_ADD_DT,SJH_FIL_CHR1,SJH_GEN_KEI,SJH_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "',20261205,'ミセ','00','2026/12/06 10:00:00','S001'," & CInt(d(1)) * 120 & ",0);" & vbLf)
+            sql.Append("INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_KEN_DT,SJM_SU,SJM_GEN_TAN,SJM_GEN_GAK,SJM_FIL_CHR1,SJM_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "','01',20261205," & d(1) & ",120," & CInt(d(1)) * 120 & ",'S001',0);" & vbLf)
+            If d(2) <> "" Then
+                sql.Append("INSERT INTO ITTNYH (NYH_SYA_CD,NYH_MSE_CD,NYH_TRI_CD,NYH_DEN_NO,NYH_NYT_DT,NYH_FIL_CHR1,NYH_GEN_KEI,NYH_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "',20261205,'S001'," & CInt(d(2)) * 120 & ",0);" & vbLf)
+                sql.Append("INSERT INTO ITTNYM (NYM_SYA_CD,NYM_MSE_CD,NYM_TRI_CD,NYM_DEN_NO,NYM_GYO_NO,NYM_NYT_DT,NYM_SU,NYM_GEN_TAN,NYM_GEN_GAK,NYM_FIL_CHR1,NYM_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "','01',20261205," & d(2) & ",120," & CInt(d(2)) * 120 & ",'S001',0);" & vbLf)
+            End If
+        Next
+        ' 状況と検収 / 納品の原価計。4 行目は空
+        Assert.Equal({"cboSimeDT=2026/12/05", "cboSimeDT_TO=2026/12/05", "D0001|一致|1,200|1,200", "D0002|差異有り|1,200|960", "D0003|比較対象無し|600|", "|||"},
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql.ToString), AddressOf JobCompare).Split(CChar(vbLf)))
     End Sub
 
 End Class

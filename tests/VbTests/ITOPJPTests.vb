@@ -1,9 +1,10 @@
+Imports System.IO
 Imports Xunit
 
 ' 015 ITOPJP: 起動クラス ClsITOPJP099 が画面 0 でメニュー ClsITOPJP000 を開き、メニューから各画面
-' (021 請求データ作成 / 031 請求リスト / 041 送信 / 051 出力 / 061 確定) が開く。ほかの番号は「提供されていません」。
-' 011 (伝票修正) は Mono ではデザイナの ScrollBar.Minimum 設定で ValueChanged が起き、明細の準備前に検査が走って開けない (README)。
+' (011 伝票修正 / 021 請求データ作成 / 031 請求リスト / 041 送信 / 051 出力 / 061 確定) が開く。ほかの番号は「提供されていません」。
 Public Class ITOPJPTests
+    Inherits IT1AppTest
 
     Private Shared Sub JobLauncherAndMenu()
         ITOPTestApp.Answer(Function()
@@ -16,15 +17,225 @@ Public Class ITOPJPTests
                                launcher.MyClsFormShow(5)
                                tmr.Stop()
                                Using m As New ITOPJP.ClsITOPJP000(s, ito)
-                                   Return ITOPTestApp.PressAll(m, {"Button2", "Button3", "Button4", "Button5", "Button6"}, seen)
+                                   Return ITOPTestApp.PressAll(m, {"Button1", "Button2", "Button3", "Button4", "Button5", "Button6"}, seen)
                                End Using
                            End Function)
     End Sub
 
     <Fact>
     Public Sub LauncherOpensMenuAndMenuOpensEachScreen()
-        Assert.Equal("ClsITOPJP000,ClsITOPJP999,ClsITOPJP021,ClsITOPJP031,ClsITOPJP041,ClsITOPJP051,ClsITOPJP061",
+        Assert.Equal("ClsITOPJP000,ClsITOPJP999,ClsITOPJP011,ClsITOPJP021,ClsITOPJP031,ClsITOPJP041,ClsITOPJP051,ClsITOPJP061",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobLauncherAndMenu))
+    End Sub
+
+    Private Const KSH As String = "INSERT INTO ITTKSH (KSH_SYA_CD,KSH_BST_CD,KSH_MSE_CD,KSH_SEI_CD,KSH_TRI_CD,KSH_NOU_DT,KSH_DEN_NO,KSH_REN_NO,KSH_DEL_F," &
+        "KSH_FIL_NUM1,KSH_JUR_DT,KSH_HSI_CD,KSH_JKN_KANA,KSH_SEI_KANA,KSH_MSE_KANA,KSH_FIL_NUM2,KSH_ROT_KBN,KSH_NTS_CD) VALUES " &
+        "('C1','B1','M1','S1','V1',20261201,'D0001','0',0,0,20261205,'H1','ｶｲｲﾝ','ｾｲｷｭｳ','ﾐｾ',20261210,'1','N1');" & vbLf
+    Private Shared Function KSM(ByVal gyo As Integer, ByVal sho As String, ByVal su As Integer, ByVal tan As Integer, ByVal gak As String) As String
+        Return "INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DEL_F," &
+               "KSM_SHO_CD,KSM_JAN_CD,KSM_SHO_KANA,KSM_FIL_NUM2,KSM_FIL_NUM3,KSM_FIL_NUM4,KSM_FIL_NUM5,KSM_IRISU,KSM_HTN_KBN,KSM_ZEI_KBN,KSM_ZEI_RIT) VALUES " &
+               "('C1','B1','M1','S1','V1',20261201,'D0001','0'," & gyo & ",0,'" & sho & "','" & sho & "','ｼｮｳﾋﾝ'," & "20261210," & su & "," & tan & "," & gak & ",5,'1','1',10);" & vbLf
+    End Function
+
+    ' 請求データ作成 (021): 年月度までに受領した未確定の伝票 (ITTKSH/KSM) を請求 (ITTSKH/SKM) に写し、月の合計を入れる
+    Private Shared Sub JobCreate()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPJP.ClsITOPJP021(s, ito)
+                                   frm.Show()
+                                   ITOPTestApp.Ctl(frm, "txtYear").Text = "2026"
+                                   ITOPTestApp.Ctl(frm, "txtMonth").Text = "12"
+                                   CType(ITOPTestApp.Ctl(frm, "btnMake"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_DEN_NO, SKH_SKY_DT, SKH_TNH_DT, SKH_SHU_CD, SKH_DEN_GAK, SKH_SKY_GAK, SKH_SKY_CNT, SKH_SKY_FLG, SKH_NTS_CD FROM ITTSKH"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_GYO_NO, SKM_SHO_CD, SKM_SKY_SU, SKM_SKY_TAN, SKM_SKY_GAK, SKM_HTN_SU, SKM_SKY_DT FROM ITTSKM ORDER BY SKM_GYO_NO"))
+                               out.Add(seen.Last)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BillingDataIsCreatedFromTheReceivedSlips()
+        Dim sql As String = KSH & KSM(1, "490123456789", 10, 120, "1200.6") & KSM(2, "490123456788", 3, 120, "360")
+        ' 伝票 1 件、明細 2 行: 金額は切り捨て、商品コードにはチェックデジット、ケース数 = 数量 / 入数
+        Assert.Equal({"D0001/202612/20261210/80/1560/1560/2/0/N1",
+                      "1/4901234567894/10/120/1200/2/202612", "2/4901234567887/3/120/360/0/202612",
+                      "2026年12月度の請求データを作成しました"},
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCreate).Split(CChar(vbLf)))
+    End Sub
+
+    ' 請求データ確定 (061): 送信済 (SKY_FLG 1) の請求を確定 (2) にし、元の伝票 (KSH_FIL_NUM1) も確定にする
+    Private Shared Sub JobConfirm()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPJP.ClsITOPJP061(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "btnMake"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Dim out As New List(Of String)
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_DEN_NO, SKH_SKY_FLG, SKH_SKY_GAK, SKH_SKY_CNT, length(SKH_SKK_DT) FROM ITTSKH ORDER BY SKH_DEN_NO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT KSH_DEN_NO, KSH_FIL_NUM1 FROM ITTKSH ORDER BY KSH_DEN_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmFixesTheSentBillingData()
+        Dim skh As Func(Of String, Integer, Integer, String) =
+            Function(den, flg, gak) "INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_DEN_GAK,SKH_DEL_F) " &
+                                    "VALUES ('C1','B1','M1','S1','V1',20261201,'" & den & "','0',202612," & flg & "," & gak & ",0);" & vbLf
+        Dim sql As String = skh("D0001", 1, 1000) & skh("D0002", 1, 500) & skh("D0003", 0, 70) &
+            KSH & KSH.Replace("'D0001'", "'D0002'").Replace(",0,0,20261205", ",0,1,20261205")
+        ' 送信済の 2 件が確定し、確定分の合計 (1500) と件数が入る。未送信の 1 件と未送信の伝票はそのまま
+        Assert.Equal({"D0001/2/1500/2/19", "D0002/2/1500/2/19", "D0003/0///", "D0001/0", "D0002/2",
+                      "送信済の請求データを確定します よろしいですか？", "請求データを確定しました"},
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobConfirm).Split(CChar(vbLf)))
+    End Sub
+
+    ' 請求データ送信 (041 → 042 の TSKFMT、JCA 手順): 同じ画面で 2 回送る。042 は読んだ接続先 (CFTRN) の行を消すが、
+    ' 送信 (ClsITB011) は設定をファイルから読み直すので 2 回目も送れる。請求 (ITTSKH/SKM) は出力用 DB、伝票 (ITTKSH) は本体の DB
+    Private Shared Sub JobSendTwice()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+                                                  "VALUES ('C1','B1','M1','S1','V1',20261201,'D0001','0',202612,0,'N1','2026/12/10 09:00:00',0)")
+                               ito.p_ITZ09D.Execute("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+                                                  "VALUES ('C1','B1','M1','S1','V1',20261201,'D0001','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0)")
+                               s.p_ITZ09D.Execute(KSH.TrimEnd(";"c, CChar(vbLf)))
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPJP.ClsITOPJP041(s, ito)
+                                   frm.Show()
+                                   For i As Integer = 1 To 2
+                                       CType(ITOPTestApp.Ctl(frm, "cboSyoriDate"), ComboBox).SelectedItem = "2026/12"
+                                       CType(ITOPTestApp.Ctl(frm, "btnSoushin"), Button).PerformClick()
+                                       out.Add(File.ReadAllText(Path.Combine(ITOPTestApp.Root, "JCA/SEND/TSKSND.dt0"), Text.Encoding.GetEncoding("Shift_JIS")).Replace(vbCrLf, "/"))
+                                   Next
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH ORDER BY CMH_CMH_NO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_SKY_FLG, length(SKH_SKS_DT) FROM ITTSKH"))
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT KSH_FIL_NUM1 FROM ITTKSH"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendTransmitsTheBillingDataTwiceInOneSession()
+        Dim root As String = MakeApp("2")
+        ITOPTestApp.Jca(root, "TSKFMT", "TSKSND")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP04.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
+        ITOPTestApp.Layout(root, "TSKFMT", "TSKRLDM", 40, {({"SKH_DEN_NO", "X", "3", "8"}), ({"SKM_SHO_CD", "X", "11", "13"}), ({"SKM_SKY_SU", "9", "24", "5"}), ({"SKM_SKY_GAK", "9", "29", "8"})})
+        Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSendTwice)
+        ' 2 回とも同じ固定長の 1 レコードを送り、通信履歴 (送信) に件数 1。請求は送信済 (1) と送信日時、元の伝票も送信済
+        Assert.Equal({"DMD0001   49012345678940001000001200    /", "DMD0001   49012345678940001000001200    /", "2/0000/1", "2/0000/1",
+                      "1/19", "1", "送信完了しました。", "送信完了しました。"}, res.Split(CChar(vbLf)))
+    End Sub
+
+    ' 伝票修正 (011): 納品日・伝票・店を選んで検索し、明細 8 行を 6 行ずつ出す。検査に通らない行があるとスクロールを戻し、
+    ' メッセージは 1 回だけ。直した数量を登録すると ITTKSM に入る
+    Private Shared Sub JobCorrect()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim out As New List(Of String)
+                               Using frm As New ITOPJP.ClsITOPJP011(s, ito)
+                                   s.p_ITZ09E.GetConfFile("ITOPJP")    ' 業務の設定はメニュー (ClsITOPJP000) が読む
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   For Each c As String In {"cboNouhin", "cboDen", "cboMse"}
+                                       Dim cbo As ComboBox = CType(ITOPTestApp.Ctl(frm, c), ComboBox)
+                                       If cbo.SelectedIndex < 0 AndAlso cbo.Items.Count > 0 Then cbo.SelectedIndex = cbo.Items.Count - 1
+                                       out.Add(c & "=" & cbo.Text)
+                                   Next
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   Dim click As Reflection.MethodInfo = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   Dim bar2 As ScrollBar = CType(ITOPTestApp.Ctl(frm, "ctlVScrollBar"), ScrollBar)
+                                   out.Add(ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & ITOPTestApp.Ctl(frm, "txtShoCD6").Text & "|" & bar2.Maximum)
+                                   ITOPTestApp.Ctl(frm, "numSuryo1").Text = ""
+                                   bar2.Value = 2
+                                   out.Add(bar2.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & seen.Count)
+                                   ITOPTestApp.Ctl(frm, "numSuryo1").Text = "12"
+                                   bar2.Value = 2
+                                   out.Add(bar2.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text)
+                                   click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(2))})
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT KSM_GYO_NO, KSM_FIL_NUM3, KSM_FIL_NUM5 FROM ITTKSM WHERE KSM_GYO_NO <= 2 ORDER BY KSM_GYO_NO"))
+                               out.AddRange(seen)
+                               Return String.Join(vbLf, out)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub CorrectionPagesTheLinesAndSavesTheQuantity()
+        Dim sql As String = KSH & "UPDATE ITTKSH SET KSH_HAT_DT = 20261201, KSH_MSE_NM = 'ミセ', KSH_SEI_NM = 'セイ';" & vbLf &
+            String.Concat(Enumerable.Range(1, 8).Select(Function(i) KSM(i, "49012345678" & i, 10, 120, "1200").Replace("'ｼｮｳﾋﾝ'", "'ｼｮｳﾋﾝ" & i & "'"))) &
+            "UPDATE ITTKSM SET KSM_SU = KSM_FIL_NUM3, KSM_JTN_SU = KSM_FIL_NUM3, KSM_NSK_GAK = KSM_FIL_NUM5;" & vbLf
+        Dim res As String = ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect)
+        ' 8 行のうち 6 行、スクロールの上限 8。数量を空にした行があるとスクロールは 1 に戻り、メッセージは 1 回。
+        ' 直すと 2 行目からの表示になり、登録で 1 行目の数量 12 と金額 (12 x 120) が入る
+        Assert.Equal({"cboNouhin=2026/12/10", "cboDen=D0001", "cboMse=S1：H1-M1:ミセ", "490123456781:|490123456786:|8", "1|490123456781:|1",
+                      "2|490123456782:", "1/12/1440", "2/10/1200", "以下の項目で必須入力エラーが発生しました １行目目:訂正数量"}, res.Split(CChar(vbLf)))
+    End Sub
+
+    ' 請求データ出力 (051 の CSKFMT): 請求年月度と確定済を選び、その請求の明細を設定のレイアウトの CSV に書く
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root, "seikyu.csv")
+                               Using frm As New ITOPJP.ClsITOPJP051(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "CboSkyDT"), ComboBox).SelectedItem = "2026/12"
+                                   CType(ITOPTestApp.Ctl(frm, "rdoKakuteizumi"), RadioButton).Checked = True
+                                   CType(ITOPTestApp.Ctl(frm, "rdoCSV"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(frm, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(frm, "btnSubmit"), Button).PerformClick()
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheConfirmedBillingOfTheMonth()
+        Dim sql As New Text.StringBuilder
+        For Each d As String() In {({"D0001", "2"}), ({"D0002", "0"})}
+            sql.Append("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_TNH_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+                       "VALUES ('C1','B1','M1','S1','V1',20261201,'" & d(0) & "','0',202612,20261210," & d(1) & ",'N1','2026/12/10 09:00:00',0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+                       "VALUES ('C1','B1','M1','S1','V1',20261201,'" & d(0) & "','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0);" & vbLf)
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
+        ITOPTestApp.Layout(root, "CSKFMT", "CSKRLDM", 60, {({"SKH_DEN_NO", "X", "1", "8"}), ({"SKM_SHO_CD", "X", "2", "13"}), ({"SKM_SKY_SU", "9", "3", "5"}), ({"SKM_SKY_GAK", "9", "4", "8"})})
+        ' 12 月度の確定済 (D0001) だけ。未確定の D0002 は書かない
+        Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
 End Class
