@@ -19,9 +19,8 @@ Public Class ClsPRISATRO052
 #Region "定数"
 
     ''' <summary>
-    ''' This is the key for SetFrmProp and the settings table name read in LPstrGetFuncInfo.
-    ''' DataTableCollection matches names without regard to case unless two tables differ only by
-    ''' case, so this and "CLSITC052" reach the same table.
+    ''' This is the key for SetFrmProp. The settings table that OnLoad reads is named "CLSITC052",
+    ''' and LPstrGetFuncInfo reads it under that name.
     ''' </summary>
     Private Const c_STRMODCONF As String = "ClsPRISATRO052"
 #End Region
@@ -623,7 +622,7 @@ Public Class ClsPRISATRO052
                                          ByVal strOptionName As String) As String
 
         Dim strRtn As String
-        Dim dtCleared As DataTable = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF)
+        Dim dtCleared As DataTable = ITZ99Z.p_ITZ09E.p_dsModConf.Tables("CLSITC052")
         Dim opeDataRow() As DataRow
 
         '画面オプションのデータを抽出する

@@ -212,4 +212,45 @@ Public Class ITCPTests
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
+    ' --- 訂正伝票データ出力 (052 の出力ボタン): 送信済みの出荷報告 (ITTSSH / SSM) を 024 が CSV レイアウト (CSYFMT) で Shift_JIS に ---
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Sub JobExport()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   ITBPTests.Conf(Path.Combine(c, "CLSITC052.xml"), K("CTL", "ClsPRISATRO052", "x", "", ""))
+                   FileLayout(c, "CSYFMT", 20, "DH:H", "DM:D")
+                   RecordLayout(c, "CSYRLDH", "H", 20, "SSH_DEN_NO:7:X", "SSH_NGK_GOU:6:9")
+                   RecordLayout(c, "CSYRLDM", "D", 20, "SSM_GYO_NO:2:9", "SSM_SHO_CD:4:X", "SSM_SU:5:9")
+                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   Dim outFile As String = Path.Combine(root, "corrected.csv")
+                   Using f As New ITCP.ClsPRISATRO052(s, New ITCP.ClsPRISATRO099(s))
+                       f.Show()
+                       Application.DoEvents()
+                       Ctl(Of TextBox)(f, "txtpath").Text = outFile
+                       Ctl(Of RadioButton)(f, "rdoCSV").Checked = True
+                       Ctl(Of Button)(f, "btnSubmit").PerformClick()
+                       f.Close()
+                   End Using
+                   Return File.ReadAllText(outFile, SJIS).Replace(vbCrLf, "/")
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SentShipmentReportsAreExportedAsShiftJisCsv()
+        Dim root As String = MakeApp("3")
+        Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '0000601', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES (" & key & ", '2024/01/07 10:00:00', 20240107, 1500, 0);" & vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES ('C1', 'V1', 'B', 'S', 'M', 20240106, '0000602', '1', 20240107, 900, 0);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU) VALUES (" & key & ", '01', 'A001', 'J001', 12);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU) VALUES (" & key & ", '02', 'A002', 'J002', 3);")
+        ' 送信済み (SSH_SHS_DT あり) の伝票 601 だけ: 見出し 1 行と明細 2 行
+        Assert.Equal("""0000601"",1500/""01"",""A001"",12/""02"",""A002"",3/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
+    End Sub
+
 End Class
