@@ -133,3 +133,94 @@ namespace CsTests
         }
     }
 }
+
+namespace CsTests
+{
+    using System;
+    using System.IO;
+    using System.Linq;
+
+    // 107 NeoTreeUser (N6a): the user tree reads the JX users (Settings\JX, beside Privano.Neo.dll) and the ZGN tree of 108,
+    // so it runs in the temp Neo root of the scheduler's tests (a form shown, not modal).
+    public class PrivanoNeoUITreeTests
+    {
+        [Fact]
+        public void UserTree_ReadsSettingsBehindTheLicence_AndShowsTheHostsLists()
+        {
+            string[] r = PrivanoNeoScheduleBizTests.Run<NeoTreeJobs, string[]>(j => j.UserTree());
+            Assert.Equal("ROOT(JXクライアント機能)", r[0]);                       // no licence: the user file is refused
+            Assert.Contains("<LogID>10000002</LogID>", r[1]);                   // and the refusal is logged
+            Assert.Equal("ROOT(JXクライアント機能(U1(F1,BOX受信(R1))),全銀クライアント機能)", r[2]);
+            Assert.Equal("U1|R1|JXC", r[3]);                                  // the remembered file is selected again
+            Assert.Equal("ROOT(JXクライアント機能(U1(F1)))", r[4]);                // send files only
+            Assert.Equal("Send|Receive|Send|Receive|", r[5]);
+            Assert.Contains("FileType", r[6]);                                   // 108's ZGN tree has the columns the tree reads
+            Assert.Contains("UserType", r[6]);
+        }
+    }
+
+    public class NeoTreeJobs : MarshalByRefObject
+    {
+        private static string dump(TreeNodeCollection nodes)
+        {
+            return string.Join(",", nodes.Cast<TreeNode>().Select(n => n.Text + (n.Nodes.Count > 0 ? "(" + dump(n.Nodes) + ")" : "")));
+        }
+
+        private static void lists(NeoTreeUser tree)
+        {
+            DataSet users = Privano.Neo.Settings.CreateUserList();
+            DataSet files = Privano.Neo.Settings.CreateFileList();
+            DataRow u = users.Tables[0].NewRow(); u["User"] = "U1"; u["Comment"] = "c"; users.Tables[0].Rows.Add(u);
+            foreach (string[] f in new[] { new[] { "F1", "Send" }, new[] { "BoxReceive", "BoxReceive" }, new[] { "R1", "Receive" } })
+            {
+                DataRow fr = files.Tables[0].NewRow();
+                fr["User"] = "U1"; fr["File"] = f[0]; fr["SendOrReceive"] = f[1];
+                fr["JXCSend_Comment"] = ""; fr["JXCReceive_Comment"] = ""; fr["JXCBox_Comment"] = "";
+                files.Tables[0].Rows.Add(fr);
+            }
+            tree.DstUser = users;
+            tree.DstFile = files;
+        }
+
+        public string[] UserTree()
+        {
+            string root = Common.GetNeoRoot();
+            Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
+            File.WriteAllText(Path.Combine(root, "Settings", "JX", "U9.xml"), "<x/>");
+            var r = new string[7];
+            using (var form = new Form { Name = "frmTest" })
+            {
+                var tree = new NeoTreeUser { NeoRootTreeName = "ROOT", LicenseJX = 0, LicenseZgn = 2, NeoProtocol = "", NeoUser = "", NeoFile = "" };
+                tree.NodeMouseClick += (s, e) => { };
+                form.Controls.Add(tree);
+                form.Show();
+                TreeView view = (TreeView)tree.Controls[0];
+
+                tree.RePaint(form);
+                r[0] = dump(view.Nodes);
+                string log = Path.Combine(root, "Log", "Operation");
+                r[1] = Directory.Exists(log) ? string.Join("", Directory.GetFiles(log).Select(File.ReadAllText)) : "";
+
+                // the host (082) hands the lists it holds, and the ZGN branch with them
+                lists(tree);
+                tree.LicenseZgn = 0;
+                tree.NeoProtocol = "JXクライアント機能"; tree.NeoUser = "U1"; tree.NeoFile = "R1";
+                tree.RePaint(form);
+                r[2] = dump(view.Nodes);
+                r[3] = tree.NeoUser + "|" + tree.NeoFile + "|" + tree.NeoSelectedProtocol;
+
+                lists(tree);
+                tree.LicenseZgn = 2;
+                tree.NeoSendOrReceive = "Send";
+                tree.RePaint(form);
+                r[4] = dump(view.Nodes);
+                r[5] = string.Join("|", new[] { "3", "7", "15", "17", "1" }.Select(tree.GetSendOrReceive));
+                form.Close();
+            }
+            var pane = new Privano.Neo.Zgn.Biz.TreePane();
+            pane.Edit();
+            r[6] = string.Join(",", pane.DsZgnTree.Tables[0].Columns.Cast<DataColumn>().Select(c => c.ColumnName));
+            return r;
+        }
+    }
+}

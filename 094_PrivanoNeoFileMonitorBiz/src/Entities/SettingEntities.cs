@@ -119,7 +119,7 @@ namespace Privano.Neo.FileMonitor.Biz.Entities
             set
             {
                 DataRow row = ((DataSet)baseData).Tables[0].Rows[0];
-                bool before = bool.Parse(row[5].ToString());
+                bool before = row.IsNull(5) ? !value : bool.Parse(row[5].ToString());   // 新規の行は未設定（DBNull）
                 if (this.isDifference(before, value))
                     row[5] = value;
             }
@@ -201,7 +201,7 @@ namespace Privano.Neo.FileMonitor.Biz.Entities
             set
             {
                 DataRow row = ((DataSet)baseData).Tables[0].Rows[0];
-                bool before = bool.Parse(row[8].ToString());
+                bool before = row.IsNull(8) ? !value : bool.Parse(row[8].ToString());   // 新規の行は未設定（DBNull）
                 if (this.isDifference(before, value))
                     row[8] = value;
             }

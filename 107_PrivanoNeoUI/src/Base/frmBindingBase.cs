@@ -30,7 +30,19 @@ namespace Privano.Neo.Base.Presentation
         private IContainer _baseComponents;
 
         /// <summary>入力エラーを示すアイコン。</summary>
-        protected ErrorProvider errorProvider;
+        protected PageErrorProvider errorProvider;
+
+        /// <summary>
+        /// タブページには何も付けない ErrorProvider（設計画面はどのページにも空のエラーを設定するが、Mono の ErrorProvider は
+        /// アイコンの窓をページの親の TabControl に入れようとして例外になるため）。
+        /// </summary>
+        public class PageErrorProvider : ErrorProvider
+        {
+            public PageErrorProvider(IContainer container) : base(container) { }
+            public new void SetError(Control control, string value) { if (!(control is TabPage)) base.SetError(control, value); }
+            public new void SetIconAlignment(Control control, ErrorIconAlignment value) { if (!(control is TabPage)) base.SetIconAlignment(control, value); }
+            public new void SetIconPadding(Control control, int padding) { if (!(control is TabPage)) base.SetIconPadding(control, padding); }
+        }
 
         /// <summary>閉じるときの確認の答え（確認しなかったときは No）。</summary>
         protected DialogResult closingConfirmation = DialogResult.No;
@@ -46,7 +58,7 @@ namespace Privano.Neo.Base.Presentation
         public frmBindingBase()
         {
             _baseComponents = new Container();
-            errorProvider = new ErrorProvider(_baseComponents);
+            errorProvider = new PageErrorProvider(_baseComponents);
             errorProvider.ContainerControl = this;
             ConfirmClosing = true;
             this.Load += new EventHandler(this.frm_Load);
@@ -122,7 +134,10 @@ namespace Privano.Neo.Base.Presentation
             _binding = true;
             try
             {
-                object value = pi.GetValue(data, null);
+                object value;
+                // 新規の行の未設定の値（094 の IsActive など）は読めない：コントロールはそのまま、残りの結び付けは続ける
+                try { value = pi.GetValue(data, null); }
+                catch (TargetInvocationException) { return; }
                 IEnumSelector selector = control as IEnumSelector;
                 if (selector != null && isSelection(binding.Type))
                     selector.SelectedCheckedValue = value == null ? null : value.ToString();
