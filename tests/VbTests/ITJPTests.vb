@@ -1,0 +1,152 @@
+Imports System.IO
+Imports System.Text
+Imports Xunit
+
+' 075_ITJP: 一括受信 (ClsITJ012) と一括送信 (ClsITJ016) を画面の開始ボタンで動かす。
+' 一時フォルダに IT1 の配置 (ITBPTests.NewApp) を作り別 AppDomain で実行、通信は Z_TCP の代わり (stubs/ZTCP)。
+Public Class ITJPTests
+    Inherits IT1AppTest
+
+    Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding("Shift_JIS")
+
+    Private Shared Function Query(ByVal s As ITZP.ClsITZ99Z, ByVal sql As String) As String
+        Dim r As New List(Of String)
+        With s.p_ITZ09D
+            .OpenReader(.p_oleRdr, sql)
+            While .p_oleRdr.Read()
+                r.Add(String.Join(",", Enumerable.Range(0, .p_oleRdr.FieldCount).Select(Function(i) .GetString(.p_oleRdr, i))))
+            End While
+            .p_oleRdr.Close()
+        End With
+        Return String.Join("/", r)
+    End Function
+
+    Private Shared Sub Answer(ByVal f As Func(Of String))
+        Try
+            AppDomain.CurrentDomain.SetData("result", f())
+        Catch ex As Exception
+            AppDomain.CurrentDomain.SetData("result", "ERR " & ex.ToString)
+        End Try
+    End Sub
+
+    Private Shared Function Session(ByVal chain As String) As ITZP.ClsITZ99Z
+        Dim s As New ITZP.ClsITZ99Z()
+        s.p_strChainCD = chain : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+        s.blnITTMR = True   ' 完了メッセージを出さない
+        s.p_ITZ09E.p_strChainID = chain
+        s.p_ITZ09E.GetConfFile()
+        Return s
+    End Function
+
+    ' 出荷される画面設定 (サンプルチェーン 9999) をチェーンのフォルダへ
+    Private Shared Sub ShipConf(ByVal root As String, ByVal chain As String)
+        For Each f As String In {"ITJP.xml", "CLSITJ012.xml", "ClsITJ016.xml"}
+            File.Copy(Path.Combine(ITBPTests.RepoRoot, "app/conf/9999", f), Path.Combine(root, "conf", chain, f))
+        Next
+    End Sub
+
+    Private Shared Sub Press(ByVal f As Form, ByVal ParamArray unchecked() As String)
+        f.Show()
+        Application.DoEvents()
+        For Each c As String In unchecked
+            CType(f.Controls.Find(c, True)(0), CheckBox).Checked = False
+        Next
+        CType(f.Controls.Find("btnStart", True)(0), Button).PerformClick()
+    End Sub
+
+    ' --- 一括受信: 取引先の会員生協 (ITMBST) ごとにチェーンを切り替え、TJYFMT を Z_TCP で受けて取り込み、元のチェーンに戻す ---
+    Private Shared Sub JobReceive()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITAP.xml"), ITCPTests.K("OPTION", "MAXROWS", "", "", "6"))
+                   ITCPTests.FileLayout(c, "TJYFMT", 38, "DM:D")
+                   ITCPTests.RecordLayout(c, "TJYRLDM", "D", 38, "DNH_MSE_CD:4:X", "DNH_DEN_NO:7:X", "DNH_NOU_DT:6:9", "DNM_GYO_NO:2:9", "DNM_JAN_CD:13:X", "DNM_SU:5:9")
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                   Dim s As ITZP.ClsITZ99Z = Session("C0")
+                   Using f As New ITJP.ClsITJ012(s, New ITJP.ClsITJ099)
+                       Press(f)
+                       f.Close()
+                   End Using
+                   Return s.p_strChainCD & "|" & Query(s, "SELECT DNH_SYA_CD, DNH_DEN_NO, DNH_NOU_DT FROM ITTDNH") & "|" &
+                          Query(s, "SELECT DNM_GYO_NO, DNM_JAN_CD, DNM_SU FROM ITTDNM ORDER BY DNM_GYO_NO") & "|" &
+                          Query(s, "SELECT CMH_CMH_NO, CMH_SYA_CD, CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH")
+                         End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BulkReceiveTakesTheOrdersOfEachMemberAndImportsThem()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
+        Directory.CreateDirectory(Path.Combine(root, "conf/C0"))
+        File.Copy(Path.Combine(root, "conf/C1/sysconf.xml"), Path.Combine(root, "conf/C0/sysconf.xml"))
+        ShipConf(root, "C0") : ShipConf(root, "C1")
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/sysconf.xml"), ITCPTests.K("WKPATH", "", "", "", Path.Combine(root, "wk")), ITCPTests.K("ITMSHO", "UNIQUE", "", "", "JAN_CD"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), "D0001000010124010601490000000001100012" & vbCrLf & "D0001000010124010602490000000002800003" & vbCrLf, SJIS)
+        ' 会員生協は会社の行 (区分 0) で削除されていないものだけ: C1 (C9 は削除済み、C1 の部署行は区分 1)
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('C1', 'V1', '', '0', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('C1', 'V1', 'C1', '1', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('C9', 'V1', '', '0', 1);" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '', '0', '東地区');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM) VALUES ('C1', 'V1', '取引先');" & vbLf)
+        ' C1 で受信 (通信管理番号 1) して 1 伝票 2 行を取り込み、画面のチェーンは C0 に戻る
+        Assert.Equal("C0|C1,0000101,20240106|01,4900000000011,12/02,4900000000028,3|1,C1,1,0000,2",
+                     ITBPTests.RunInApp(root, AddressOf JobReceive, root))
+    End Sub
+
+    ' --- 一括送信: チェーンの取引先 (ITMTRI) ごとに出荷確定を送信台帳に写し、Z_TCP で送り、送信日時と通信件数を記録 ---
+    Private Shared Sub JobSend()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), ITCPTests.K("OPTION", "", "", "", ""))
+                   ITCPTests.FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
+                   ITCPTests.RecordLayout(c, "TSYRLDH", "H", 14, "SSH_DEN_NO:7:X")
+                   ITCPTests.RecordLayout(c, "TSYRLDM", "D", 14, "SSM_GYO_NO:2:9", "SSM_SU:5:9")
+                   Dim s As ITZP.ClsITZ99Z = Session("C1")
+                   s.p_strVenderCD = "V0"
+                   Using f As New ITJP.ClsITJ016(s, New ITJP.ClsITJ099)
+                       Press(f, "chkProofList")
+                       f.Close()
+                   End Using
+                   Return s.p_strVenderCD & "|" & Query(s, "SELECT DSH_DEN_NO, CASE WHEN DSH_SHS_DT IS NULL THEN 'unsent' ELSE 'sent' END FROM ITTDSH ORDER BY DSH_DEN_NO") & "|" &
+                          Query(s, "SELECT SSH_TRI_CD, SSH_DEN_NO, SSH_JYO_KBN FROM ITTSSH ORDER BY SSH_DEN_NO") & "|" &
+                          Query(s, "SELECT CMH_CMH_NO, CMH_TRI_CD, CMH_SR_KBN, CMH_CMP_CD, CMH_SR_CNT FROM ITCCMH")
+                         End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BulkSendSendsTheUnsentShipmentsOfEachVendorAndMarksThem()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        ShipConf(root, "C1")
+        Dim ins As New StringBuilder
+        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0);")
+        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V2', 'データなし', 0);")
+        ' 伝票 201 は出荷確定で未送信、202 は送信済み (送らない)
+        For Each den In {"0000201:NULL", "0000202:'2024/01/05 12:00:00'"}
+            Dim a() As String = den.Split(":"c)
+            Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
+            ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_SHS_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" &
+                           key & ", 20240106, '2024/01/05 10:00:00', " & den.Substring(8) & ", '3', 0);")
+            ins.AppendLine("INSERT INTO ITTKSH (KSH_SYA_CD, KSH_TRI_CD, KSH_BST_CD, KSH_SEI_CD, KSH_MSE_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_REN_NO, KSH_JUR_DT, KSH_NGK_GOU) VALUES (" & key & ", 20240106, 1200);")
+            ins.AppendLine("INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" &
+                           key & ", 1, '4901', '4901', 12, 1200, '0', '0', 0);")
+            ins.AppendLine("INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SU, DSS_DEL_F) VALUES (" & key & ", 1, 1, 12, 0);")
+            ins.AppendLine("INSERT INTO ITTKSM (KSM_SYA_CD, KSM_TRI_CD, KSM_BST_CD, KSM_SEI_CD, KSM_MSE_CD, KSM_NOU_DT, KSM_DEN_NO, KSM_REN_NO, KSM_GYO_NO, KSM_SU, KSM_NSK_GAK) VALUES (" & key & ", 1, 12, 1200);")
+        Next
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
+        ' V1 の未送信 1 伝票だけを送り (見出し 1 + 明細 1)、V2 はデータなし; 画面の取引先は V0 に戻る
+        Assert.Equal("V0|0000201,sent/0000202,sent|V1,0000201,0|1,V1,2,0000,2",
+                     ITBPTests.RunInApp(root, AddressOf JobSend, root))
+        Assert.Equal({"H0000201", "D0100012"}, File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
+End Class
