@@ -149,4 +149,31 @@ Public Class ITJPTests
         Assert.Equal({"H0000201", "D0100012"}, File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
+    ' --- 接続先の表示: チェーン 4902220000005 だけ、sysconf の CONIP が画面ごとの西サーバの URL なら西、他は東 ---
+    Private Shared Sub JobServerLabel()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session("4902220000005")
+                   Dim r As New List(Of String)
+                   For Each f As Form In {New ITJP.ClsITJ012(s, New ITJP.ClsITJ099), CType(New ITJP.ClsITJ016(s, New ITJP.ClsITJ099), Form)}
+                       f.Show()
+                       Dim l As Control = f.Controls.Find("lblServer", True)(0)
+                       r.Add(If(l.Visible, l.Text, "-"))
+                       f.Close()
+                   Next
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ServerLabelTellsWestFromEastByTheConfiguredUrl()
+        Dim root As String = MakeApp("3")
+        Dim c As String = Path.Combine(root, "conf/4902220000005")
+        Directory.CreateDirectory(c)
+        ShipConf(root, "4902220000005")
+        ITBPTests.Conf(Path.Combine(c, "sysconf.xml"), ITCPTests.K("WKPATH", "", "", "", Path.Combine(root, "wk")),
+                       ITCPTests.K("CONIP", "", "", "", "https://west-server.example/fl340_http//HttpMainControlServlet"))
+        ' 一括受信の西サーバの URL: 一括送信 (別の URL と比べる) では東
+        Assert.Equal("西サーバ|東サーバ", ITBPTests.RunInApp(root, AddressOf JobServerLabel, root))
+    End Sub
+
 End Class
