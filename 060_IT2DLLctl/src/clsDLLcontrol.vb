@@ -49,6 +49,7 @@ Public Class clsDLLcontrol
         {"74", "JalveTix.FrmV7PrintOutOrderPlanList, JalveTix", ""},
         {"75", "JalveTix.FrmV7PrintOutWeekOrderPlanList, JalveTix", ""},
         {"76", "JalveTix.FrmV7OrderPlanDataOutput, JalveTix", ""},
+        {"77", "", "IT2InvoicePayment.FrmV7InvoiceFixSend, IT2InvoicePayment"},
         {"93", "CaltaLin.FrmSupport, CaltaLin", "CaltaLin.FrmV7Support, CaltaLin"}}
 
     Public Const MENU_ALL_HISTORY As Integer = 92
