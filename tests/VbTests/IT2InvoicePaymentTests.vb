@@ -71,7 +71,9 @@ Public Class IT2InvoicePaymentTests
         Seed("P2", "G2", "T5", 20261220)               ' 請求日の後
         Seed("P2", "G2", "T6", 20261201, sent:=True)   ' 送信済み
 
-        Using frm As New IT2InvoicePayment.FrmV7InvoiceFixSend(info)
+        ' メニュー 77（V7）の画面として開く
+        info.CHAIN_BMS_SYSTEM = 7
+        Using frm As IT2InvoicePayment.FrmV7InvoiceFixSend = CType(New IT2DLLctl.clsDLLcontrol(info).getMenuForm(77), IT2InvoicePayment.FrmV7InvoiceFixSend)
             Assert.Equal(4, frm.SendInvoice(#12/15/2026#))
         End Using
 
