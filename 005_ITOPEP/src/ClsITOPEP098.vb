@@ -9,7 +9,7 @@ Public Class ClsITOPEP098
     ''' items there is no WHERE clause. Each item is inserted as written, so it must already be
     ''' valid SQL, including its quoting.
     ''' </summary>
-    Friend Function GetTblVal(ByRef ITZ09D As ClsITZ09D, ByVal strTable As String, _
+    Public Function GetTblVal(ByRef ITZ09D As ClsITZ09D, ByVal strTable As String, _
                             ByVal strGetCol As String, ByVal ParamArray strWhere() As String) As String
 
         ' This Static local lives as long as this object, so every call on it shares one cache.
@@ -63,7 +63,7 @@ Public Class ClsITOPEP098
 
     End Function
 
-    Friend Function IsExistDecimal(ByVal dblPara As Decimal) As Boolean
+    Public Function IsExistDecimal(ByVal dblPara As Decimal) As Boolean
 
         Dim strBuff() As String
 
@@ -84,7 +84,7 @@ Public Class ClsITOPEP098
     ''' X=1.235, s=2 gives Int(123.5+0.5)/100 = 1.24. X=1250, s=-2 gives Int(12.5+0.5)*100 = 1300.
     ''' Int floors, so a negative half moves toward zero: -1.235 gives -1.23.
     ''' </summary>
-    Friend Function Round(ByVal X As Decimal, ByVal s As Integer) As Decimal
+    Public Function Round(ByVal X As Decimal, ByVal s As Integer) As Decimal
 
         'X=丸めたい数, s=小数点位置, X * 10 ^ s
         Dim nRet As Decimal
@@ -110,7 +110,7 @@ Public Class ClsITOPEP098
     ''' the last kept unit. Example: X=1.234, s=2 gives Int(123.4+0.9)=124, so 1.24. X=1.2001 gives
     ''' Int(120.01+0.9)=120, so 1.20.
     ''' </summary>
-    Friend Function RoundUp(ByVal X As Decimal, ByVal s As Integer) As Decimal
+    Public Function RoundUp(ByVal X As Decimal, ByVal s As Integer) As Decimal
         'X=丸めたい数, s=小数点位置, X * 10 ^ s
         Dim nRet As Decimal
         Dim nDec2 As Decimal
@@ -131,7 +131,7 @@ Public Class ClsITOPEP098
     ''' Floors at s places. Example: X=1.2345, s=2 gives Int(123.45)/100 = 1.23. X=1299, s=-2 gives
     ''' Int(12.99)*100 = 1200. Negative values move away from zero: -1.2345 gives -1.24.
     ''' </summary>
-    Friend Function RoundDown(ByVal X As Decimal, ByVal s As Integer) As Decimal
+    Public Function RoundDown(ByVal X As Decimal, ByVal s As Integer) As Decimal
         'X=丸めたい数, s=小数点位置, X * 10 ^ s
         Dim nDec2 As Decimal
 
@@ -158,7 +158,7 @@ Public Class ClsITOPEP098
     ''' apply in the order Select returns them, so a later row for the same property wins. With no
     ''' rows the loop does not run.
     ''' </summary>
-    Friend Sub SetHeaderProp(ByVal strClsName As String, _
+    Public Sub SetHeaderProp(ByVal strClsName As String, _
                              ByRef txtPara As ClsITY011, ByRef dtPara As DataTable)
 
         Dim intCnt As Integer
@@ -284,7 +284,7 @@ Public Class ClsITOPEP098
     ''' Same rules as the text-field overload, with numeric settings in place of the character
     ''' limits.
     ''' </summary>
-    Friend Sub SetHeaderProp(ByVal strClsName As String, _
+    Public Sub SetHeaderProp(ByVal strClsName As String, _
                              ByRef numPara As ClsITY012, ByRef dtPara As DataTable)
 
         Dim intCnt As Integer
@@ -382,7 +382,7 @@ Public Class ClsITOPEP098
     ''' For a plain Control only ENABLED, TEXT, VISIBLE and MUSTINPUT apply, and ENABLED sets
     ''' Enabled directly.
     ''' </summary>
-    Friend Sub SetHeaderProp(ByVal clsPara As String, _
+    Public Sub SetHeaderProp(ByVal clsPara As String, _
                              ByRef ctlPara As Control, ByRef dtPara As DataTable)
 
         Dim intCnt As Integer
@@ -437,7 +437,7 @@ Public Class ClsITOPEP098
     ''' index intL to intU; for example "txtQty" with 1 and 3 gives "txtQty1" to "txtQty3". If intL
     ''' &gt; intU, nothing changes.
     ''' </summary>
-    Friend Sub SetDetailProp(ByVal clsPara As String, ByVal ctlPara As String, _
+    Public Sub SetDetailProp(ByVal clsPara As String, ByVal ctlPara As String, _
                              ByRef dtPara As DataTable, ByRef clcPara As Collection, _
                              ByVal intL As Integer, ByVal intU As Integer)
 

@@ -34,7 +34,7 @@ Public Class ClsITOPEP012
     Private objSReader As System.IO.StreamReader
     Private objSWriter As System.IO.StreamWriter
 
-    Private Const c_Jushin As String = "RCV"
+    Protected Const c_Jushin As String = "RCV"
     Private aryCol As SortedList
     Protected strSysID As String = "ITOPEP"     '業務設定 (ClsITOPCP012 は ITOPCP、ClsITOPKP012 は ITOPKP)
     Protected strDataID As String = "TSY"       'データ種 (ClsITOPCP012 は TIY、ClsITOPKP012 は TPA)
@@ -544,7 +544,7 @@ Public Class ClsITOPEP012
         End If
     End Function
 
-    Private Function LPstrErr_Msg(ByVal paraProtocol As String) As String
+    Protected Function LPstrErr_Msg(ByVal paraProtocol As String) As String
         Dim strSQL As String
 
         Dim rtnStr As String = String.Empty 'メッセージ出力内容

@@ -2661,6 +2661,7 @@ Partial Public Class CLSITA064
         'dtpHattyubi
         '
         Me.dtpHattyubi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpHattyubi.CustomFormat = "yyyy/MM/dd"
         Me.dtpHattyubi.Location = New System.Drawing.Point(309, 57)
         Me.dtpHattyubi.Name = "dtpHattyubi"
         Me.dtpHattyubi.Size = New System.Drawing.Size(86, 19)
@@ -2669,6 +2670,7 @@ Partial Public Class CLSITA064
         'dtpNouhinbi
         '
         Me.dtpNouhinbi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi.Location = New System.Drawing.Point(309, 77)
         Me.dtpNouhinbi.Name = "dtpNouhinbi"
         Me.dtpNouhinbi.Size = New System.Drawing.Size(86, 19)
@@ -2759,6 +2761,7 @@ Partial Public Class CLSITA064
         'dtpSyukkabi
         '
         Me.dtpSyukkabi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpSyukkabi.CustomFormat = "yyyy/MM/dd"
         Me.dtpSyukkabi.Location = New System.Drawing.Point(395, 77)
         Me.dtpSyukkabi.Name = "dtpSyukkabi"
         Me.dtpSyukkabi.Size = New System.Drawing.Size(158, 19)

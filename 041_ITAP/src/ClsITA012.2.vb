@@ -1,14 +1,22 @@
-' ClsITA012 の続き: EOS 回線 (ITBP.ClsITB011) からの受信。
+' ClsITA012 の続き: EOS 回線 (ITBP.ClsITB011) からの受信。ITAP の受信は Neo / FILE を知らない (005 の形):
+' 028 の BiginDownload (DATA_ID、受信ファイルの backup 移動) ではなく、こちらを使う。
 Partial Class ClsITA012
 
-    ' 設定を読む業務 ID (ITCP.ClsPRISATRO026 は ITCP)
-    Protected p_strSubSysID As String = "ITAP"
+    ' 設定を読む業務 ID (ITCP.ClsPRISATRO026 は ITCP): 基底の strSysID
+    Protected Property p_strSubSysID As String
+        Get
+            Return strSysID
+        End Get
+        Set(ByVal value As String)
+            strSysID = value
+        End Set
+    End Property
 
 
     '-----------------------------------
     ' 概要) 基幹処理メソッド
     '-----------------------------------
-    Public Function BiginDownload() As Boolean
+    Public Shadows Function BiginDownload() As Boolean
 
         'TCPフリー受信クラスの呼び出し(受信データの取得)
         Dim objITB011 As New ITBP.ClsITB011(ITZ99Z)
@@ -29,7 +37,7 @@ Partial Class ClsITA012
         End If
 
         '設定ファイルからの情報を取得する
-        If ITZ99Z.p_ITZ09E.GetConfFile(p_strSubSysID) = False Then
+        If ITZ99Z.p_ITZ09E.GetConfFile(strSysID) = False Then
             Return False
         End If
 

@@ -1016,6 +1016,7 @@ Partial Public Class ClsITA021
         '
         Me.dtpNouhinbi6.Enabled = False
         Me.dtpNouhinbi6.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi6.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi6.Location = New System.Drawing.Point(649, 270)
         Me.dtpNouhinbi6.Name = "dtpNouhinbi6"
         Me.dtpNouhinbi6.Size = New System.Drawing.Size(86, 19)
@@ -1275,6 +1276,7 @@ Partial Public Class ClsITA021
         '
         Me.dtpNouhinbi5.Enabled = False
         Me.dtpNouhinbi5.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi5.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi5.Location = New System.Drawing.Point(649, 229)
         Me.dtpNouhinbi5.Name = "dtpNouhinbi5"
         Me.dtpNouhinbi5.Size = New System.Drawing.Size(86, 19)
@@ -1534,6 +1536,7 @@ Partial Public Class ClsITA021
         '
         Me.dtpNouhinbi4.Enabled = False
         Me.dtpNouhinbi4.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi4.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi4.Location = New System.Drawing.Point(649, 188)
         Me.dtpNouhinbi4.Name = "dtpNouhinbi4"
         Me.dtpNouhinbi4.Size = New System.Drawing.Size(86, 19)
@@ -1793,6 +1796,7 @@ Partial Public Class ClsITA021
         '
         Me.dtpNouhinbi3.Enabled = False
         Me.dtpNouhinbi3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi3.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi3.Location = New System.Drawing.Point(649, 147)
         Me.dtpNouhinbi3.Name = "dtpNouhinbi3"
         Me.dtpNouhinbi3.Size = New System.Drawing.Size(86, 19)
@@ -2052,6 +2056,7 @@ Partial Public Class ClsITA021
         '
         Me.dtpNouhinbi2.Enabled = False
         Me.dtpNouhinbi2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi2.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi2.Location = New System.Drawing.Point(649, 106)
         Me.dtpNouhinbi2.Name = "dtpNouhinbi2"
         Me.dtpNouhinbi2.Size = New System.Drawing.Size(86, 19)
@@ -2484,6 +2489,7 @@ Partial Public Class ClsITA021
         '
         Me.dtpNouhinbi1.Enabled = False
         Me.dtpNouhinbi1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi1.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi1.Location = New System.Drawing.Point(649, 65)
         Me.dtpNouhinbi1.Name = "dtpNouhinbi1"
         Me.dtpNouhinbi1.Size = New System.Drawing.Size(86, 19)

@@ -2703,6 +2703,7 @@ Partial Public Class ClsITA022
         'dtpNouhinbi
         '
         Me.dtpNouhinbi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi.Location = New System.Drawing.Point(309, 77)
         Me.dtpNouhinbi.Name = "dtpNouhinbi"
         Me.dtpNouhinbi.Size = New System.Drawing.Size(86, 19)
@@ -3027,6 +3028,7 @@ Partial Public Class ClsITA022
         'dtpFree1
         '
         Me.dtpFree1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpFree1.CustomFormat = "yyyy/MM/dd"
         Me.dtpFree1.Location = New System.Drawing.Point(472, 77)
         Me.dtpFree1.Name = "dtpFree1"
         Me.dtpFree1.Size = New System.Drawing.Size(81, 19)

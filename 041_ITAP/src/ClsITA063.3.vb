@@ -2644,6 +2644,7 @@ Partial Public Class ClsITA063
         'dtpHattyubi
         '
         Me.dtpHattyubi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpHattyubi.CustomFormat = "yyyy/MM/dd"
         Me.dtpHattyubi.Location = New System.Drawing.Point(309, 57)
         Me.dtpHattyubi.Name = "dtpHattyubi"
         Me.dtpHattyubi.Size = New System.Drawing.Size(86, 19)
@@ -2652,6 +2653,7 @@ Partial Public Class ClsITA063
         'dtpNouhinbi
         '
         Me.dtpNouhinbi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpNouhinbi.CustomFormat = "yyyy/MM/dd"
         Me.dtpNouhinbi.Location = New System.Drawing.Point(309, 77)
         Me.dtpNouhinbi.Name = "dtpNouhinbi"
         Me.dtpNouhinbi.Size = New System.Drawing.Size(86, 19)

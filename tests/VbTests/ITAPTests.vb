@@ -415,8 +415,8 @@ Public Class ITAPSlipNumberTests
 
     <Fact>
     Public Sub AutoNumberAddsTheCheckDigitAndWrapsAtTheMaximum()
-        Dim sql As String = "CREATE TABLE ITMSAI (SAI_SYA_CD TEXT, SAI_TRI_CD TEXT, SAI_DEN_NO INTEGER, SAI_DEN_MIN INTEGER, SAI_DEN_MAX INTEGER, SAI_DEN_FMT TEXT);" & vbLf &
-                            "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+        ' ITMSAI は app/mdb/quateRen.sql のもの
+        Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
                             "INSERT INTO ITMSAI VALUES ('C1', 'V2', 100, 1, 100, '000000');"
         ' 42 → 000042 + 検査数字 2 (右から 2,1,2… の重み: 2×2 + 4×1 = 8 → 10 - 8)。V2 は 101 が最大を越え 1 へ
         Assert.Equal("0000422|000001", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobNumbers))
