@@ -348,12 +348,13 @@ Public Class ITAPMenuTests
         ITOPTestApp.Answer(Function()
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
                                ' 業務・機能・画面の設定: 行一つだけの最小のもの
-                               For Each id As String In ("ITAP ITA01 ITA06 ClsITA025 CLSITA062").Split(" "c)
+                               ' 画面ごとの設定 (CLSITA021 が無いと訂正画面は開く途中で落ち、メニューの後のボタンも押せない)
+                               For Each id As String In ("ITAP ITA01 ITA02 ITA03 ITA04 ITA05 ITA06 ITA07 ITA08 ITA09 ITA039 CLSITA021 CLSITA022 ClsITA023 CLSITA024 ClsITA025 ClsITA026 CLSITA062 ClsITA072 ClsITA073").Split(" "c)
                                    File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
                                Next
                                Dim r As New List(Of String)
                                Using m As New ITAP.ClsITA001(Session(""))
-                                   r.Add(PressAll(m, {"Button1"}))
+                                   r.Add(PressAll(m, Enumerable.Range(1, 10).Select(Function(i) "Button" & i).ToArray()))
                                End Using
                                Using m As New ITAP.ClsITA000(Session(""))
                                    r.Add(PressAll(m, {"Button1"}))
@@ -363,8 +364,10 @@ Public Class ITAPMenuTests
     End Sub
 
     <Fact>
-    Public Sub MenusOpenTheReceiveScreen()
-        Assert.Equal("ClsITA011 | ClsITA011", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenus))
+    Public Sub MenusOpenTheirScreens()
+        ' 受信、訂正 (021 / 023 / 022)、電話注文の伝票入力、検品リスト、ピッキング、伝票発行、ファイル取込、ファイル出力
+        Assert.Equal("ClsITA011,ClsITA021,ClsITA023,ClsITA022,ClsITA061,ClsITA081,ClsITA041,ClsITA051,ClsITA031,ClsITA072 | ClsITA011",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenus))
     End Sub
 
     ' InitializeComponent を組み立て直した NSK の訂正・入力画面: ツールバーのボタン順 (コードの Buttons.IndexOf) と明細 6 行
