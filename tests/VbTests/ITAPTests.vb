@@ -426,3 +426,64 @@ Public Class ITAPSlipNumberTests
     End Sub
 
 End Class
+
+' 受注訂正 (ClsITA021, メニューのボタン 2): 一覧で読んだ伝票の数量を直すと原価・売価金額が数量×単価に、確定で ITTDNM へ
+Public Class ITAPCorrectionTests
+
+    Private Shared Sub JobCorrect()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               For Each id As String In ("ITAP ITA02 CLSITA021").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim seen As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 200}
+                               AddHandler tmr.Tick, Sub()
+                                                        Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                        If top IsNot Nothing Then seen.Add("MSG") : top.DialogResult = DialogResult.OK
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA021(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(f.Controls.Find("ctlToolBar", True)(0), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   Dim num As Func(Of String, ITYP.ClsITY012) = Function(n) CType(f.Controls.Find(n, True)(0), ITYP.ClsITY012)
+                                   press(1)                ' 一覧
+                                   Application.DoEvents()
+                                   r.Add(num("numSuryoAF1").ValueText & "/" & f.Controls.Find("txtDenNo1", True)(0).Text)
+                                   num("numSuryoAF1").ValueText = 4
+                                   Application.DoEvents()
+                                   r.Add(num("numGenkin1").ValueText & "/" & num("numBaikin1").ValueText)
+                                   press(2)                ' 確定
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               With s.p_ITZ09D
+                                   .OpenReader(.p_oleRdr, "SELECT DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN FROM ITTDNM")
+                                   While .p_oleRdr.Read()
+                                       r.Add(String.Join(",", Enumerable.Range(0, 4).Select(Function(i) .GetString(.p_oleRdr, i))))
+                                   End While
+                                   .p_oleRdr.Close()
+                               End With
+                               r.Add(seen.Count.ToString)
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub OrderCorrectionRecomputesAmountsAndSaves()
+        Dim sql As String =
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '駅前店', 0);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
+            "VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);"
+        ' 10 個 → 4 個: 原価 100 × 4、売価 150 × 4、更新区分 2 (訂正)、確認の画面なし
+        Assert.Equal("10/0000101|400/600|4,400,600,2|0", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect))
+    End Sub
+
+End Class
