@@ -9,9 +9,7 @@ using Privano.Neo.Afp.Biz;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.ChkSettings.Resources;
 using static Privano.Neo.Common;
-using Privano.Neo.License.Biz;
 using Privano.Neo.Schedule.Biz;
-using Privano.Neo.Settings;
 using Privano.Neo.Zgn.Biz;
 
 namespace Privano.Neo.ChkSettings
@@ -388,10 +386,10 @@ namespace Privano.Neo.ChkSettings
         var id = "20203200";  // JXC(Jx)の検査を開始します
         CommonData.PutInfo(id);
 
-        var dsUsers = Privano.Neo.Settings.Settings.CreateUserList();
-        var dsFiles = Privano.Neo.Settings.Settings.CreateFileList();
+        var dsUsers = Privano.Neo.Settings.CreateUserList();
+        var dsFiles = Privano.Neo.Settings.CreateFileList();
 
-        var obj = new Settings.Settings();
+        var obj = new Privano.Neo.Settings();
         var Errors = new ErrorList();
         if (Parameters.User.Equals(string.Empty))
         {
