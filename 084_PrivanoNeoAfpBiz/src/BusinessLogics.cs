@@ -28,7 +28,9 @@ namespace Privano.Neo.Afp.Biz
         public enum FlowType
         {
             Send,
-            Receive
+            Receive,
+            // BOX 受信のフロー（082 が数える：受信のフロー）
+            Box = Receive
         }
 
         #region Constructors

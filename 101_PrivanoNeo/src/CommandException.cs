@@ -19,5 +19,11 @@ namespace Privano.Neo
             MessageID = messageId;
             ResultCode = resultCode;
         }
+
+        public CommandException(string messageId, Common.GuiExitCodes resultCode, string message, Exception innerException) : base(message, innerException)
+        {
+            MessageID = messageId;
+            ResultCode = resultCode;
+        }
     }
 }

@@ -86,13 +86,32 @@ namespace Privano.Neo
             Success = 0, None = 0, Closed = 1, Warning = 2, Invalid = 3, Argument = 4, Duplicate = 5,
             Unlicensed = 6, Expired = 7, Tampering = 8, Unknown = 9
         }
-        public enum KeywordUser
+        /// <summary>JX 利用者設定の要素名（082 が DataRow の列名・XML の要素名として読む）。</summary>
+        public static class KeywordUser
         {
-            User, Protcol, Comment, JXC_HostURL, JXC_SelfURI, JXC_UserURI, JXC_SelfSpecification,
-            JXC_UserSpecification, JXC_IsHttpBasicCertification, JXC_HttpUser, JXC_HttpPassword, JXC_ProxyMode,
-            JXC_ProxyServer, JXC_ProxyUser, JXC_ProxyPassword, JXC_IsSSLCertification, JXC_ClientCertificateType,
-            JXC_SSLCertificationFileName, JXC_SSLCertificationPassword, JXC_ErrorRetryCount,
-            JXC_ErrorRetryInterval, JXC_NoFileRetryCount, JXC_NoFileRetryInterval
+            public const string User = "User";
+            public const string Protcol = "Protcol";
+            public const string Comment = "Comment";
+            public const string JXC_HostURL = "JXC_HostURL";
+            public const string JXC_SelfURI = "JXC_SelfURI";
+            public const string JXC_UserURI = "JXC_UserURI";
+            public const string JXC_SelfSpecification = "JXC_SelfSpecification";
+            public const string JXC_UserSpecification = "JXC_UserSpecification";
+            public const string JXC_IsHttpBasicCertification = "JXC_IsHttpBasicCertification";
+            public const string JXC_HttpUser = "JXC_HttpUser";
+            public const string JXC_HttpPassword = "JXC_HttpPassword";
+            public const string JXC_ProxyMode = "JXC_ProxyMode";
+            public const string JXC_ProxyServer = "JXC_ProxyServer";
+            public const string JXC_ProxyUser = "JXC_ProxyUser";
+            public const string JXC_ProxyPassword = "JXC_ProxyPassword";
+            public const string JXC_IsSSLCertification = "JXC_IsSSLCertification";
+            public const string JXC_ClientCertificateType = "JXC_ClientCertificateType";
+            public const string JXC_SSLCertificationFileName = "JXC_SSLCertificationFileName";
+            public const string JXC_SSLCertificationPassword = "JXC_SSLCertificationPassword";
+            public const string JXC_ErrorRetryCount = "JXC_ErrorRetryCount";
+            public const string JXC_ErrorRetryInterval = "JXC_ErrorRetryInterval";
+            public const string JXC_NoFileRetryCount = "JXC_NoFileRetryCount";
+            public const string JXC_NoFileRetryInterval = "JXC_NoFileRetryInterval";
         }
         public enum TransactionType { Normal, Flow, Protocol, User, USendFile, LSendFileOfFlow }
         /// <summary>WCF の名前付きパイプの宛先。082 が Info で受け 083 が Gui で呼ぶ画面の更新、083 が Service で受け
@@ -417,6 +436,10 @@ namespace Privano.Neo
         public FlowType NeoParentFlowType { get; set; }
         public bool IsProcessing { get; set; }
         public bool IsSettingUpdate { get; set; }
+        /// <summary>画面の操作ログペイン（082）：読んだログ、状態で選んだログ、表示する頁のログ。</summary>
+        public IEnumerable<XElement> Logs { get; set; }
+        public IEnumerable<XElement> SelectedLogs { get; set; }
+        public IEnumerable<XElement> TopLogs { get; set; }
 
         /// <summary>コマンドで開いた設定画面の結果（終了コードとメッセージ）。</summary>
         public int ExitCode { get; set; }
@@ -455,6 +478,64 @@ namespace Privano.Neo
                 case SendOrReceive.Receive: case SendOrReceive.RECEIVE: case SendOrReceive.RECV: case SendOrReceive.receive: return "受信";
                 default: return sendOrReceive.ToString();
             }
+        }
+
+        /// <summary>ログに書かれた送受信区分（Send / Receive / BoxReceive ...）の表示名。空や知らない値はそのまま。</summary>
+        public static string GetSendOrReceive(string sendOrReceive)
+        {
+            SendOrReceive value;
+            if (string.IsNullOrEmpty(sendOrReceive) || !Enum.TryParse(sendOrReceive, out value)) return sendOrReceive ?? string.Empty;
+            return GetSendOrReceive(value);
+        }
+
+        /// <summary>実行ログの Extend2（起動した命令行を " -" で切ったもの）を、空でない指示子ごとの一覧にします（082）。
+        /// 先頭の実行プログラムのパス（"\" を含む項）は指示子でないので除きます。</summary>
+        public static ArrayList GetExtend2Paramaters(string[] extend2, bool isFlow)
+        {
+            var list = new ArrayList();
+            foreach (var item in extend2 ?? new string[0])
+            {
+                var value = item.Trim();
+                if (value.Length == 0 || value.IndexOf('\\') >= 0 || value.IndexOf('/') >= 0) continue;
+                // フローの再実行は -Flow を、ファイル送受信は -User を頭に付けた形で照合します
+                if (isFlow && value.StartsWith("Flow ")) value = "-" + value;
+                if (value.StartsWith("User ")) value = "-" + value;
+                list.Add(value);
+            }
+            return list;
+        }
+
+        /// <summary>全銀の実行ログの Extend2 を指示子ごとの一覧にします（先頭の "-" は取ります）。</summary>
+        public static ArrayList GetExtend2ZgnParameters(string[] extend2)
+        {
+            var list = new ArrayList();
+            foreach (var item in extend2 ?? new string[0])
+            {
+                var value = item.Trim().TrimStart('-');
+                if (value.Length == 0 || value.IndexOf('\\') >= 0 || value.IndexOf('/') >= 0) continue;
+                list.Add(value);
+            }
+            return list;
+        }
+
+        /// <summary>実行ログの Transaction の表示名。</summary>
+        public static string GetTransactionName(string transaction)
+        {
+            switch (transaction ?? string.Empty)
+            {
+                case "Flow": return "フロー";
+                case "Protocol": return "手順";
+                case "User": return "利用者";
+                case "USendFile": case "LSendFileOfFlow": return "送信ファイル";
+                case "Normal": return "通常";
+                default: return transaction ?? string.Empty;
+            }
+        }
+
+        /// <summary>再実行の表示（実行ログの ReExecute が true のとき「再実行」）。</summary>
+        public static string GetReExecuteText(string reExecute, string status)
+        {
+            return string.Equals(reExecute, "true", StringComparison.OrdinalIgnoreCase) ? "再実行" : string.Empty;
         }
 
         /// <summary>値が無い（null / DBNull）ときは代わりの値。</summary>

@@ -4,13 +4,9 @@ using System.Windows.Forms;
 using System.Reflection;
 using System.Threading;
 using System.IO;
-using Privano.Neo.Base.Supports;
-using Privano.Neo.Base.Biz;
-using Privano.Neo.Base.Da;
 using Privano.Neo.Base.BusinessLogics.Entities;
 using Privano.Neo.Afp.Biz;
 using Privano.Neo.Zgn.Biz;
-using Privano.Neo.Gui.Data;
 
 namespace Privano.Neo.Gui
 {

@@ -1,5 +1,4 @@
 using System.ServiceModel;
-using Privano.Neo.Biz;
 
 namespace Privano.Neo.Gui
 {

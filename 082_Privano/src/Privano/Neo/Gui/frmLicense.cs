@@ -2,7 +2,6 @@ using System;
 using System.Windows.Forms;
 using System.Drawing;
 using Privano.Neo.Properties;
-using Privano.Neo.Util;
 using Privano.Neo.UI;
 
 namespace Privano.Neo.Gui
@@ -357,7 +356,7 @@ namespace Privano.Neo.Gui
             // Must run before SerialNo, LicenseKey, OptionList and LimitDate are read below.
             this._NeoLicense.SetLicenseProperty();
             // [Neo]アイコン設定
-            Icon icon = new Icon(Resources.neo, 48, 48);
+            Icon icon = new Icon(Properties.Resources.neo, 48, 48);
             this.pictureBox.Image = icon.ToBitmap();
             // [シリアルNo]値設定
             this._SerialNumberUndo = this._NeoLicense.SerialNo;

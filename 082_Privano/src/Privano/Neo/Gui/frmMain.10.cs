@@ -51,6 +51,17 @@ namespace Privano.Neo.Gui
             Schedule
             ,
             FileMonitor
+            ,
+            // 呼び出し元の別の名前（綴り違い・利用者の受信データボックス・実行前の検査の対象）
+            RecieveBox = ReceiveBox
+            ,
+            RecieveFile = ReceiveFile
+            ,
+            ReceiveDatabox = User
+            ,
+            FileSettings = SendFile
+            ,
+            FlowSettings = Flow
         }
     }
 }

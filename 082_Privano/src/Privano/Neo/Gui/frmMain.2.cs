@@ -1,10 +1,7 @@
 namespace Privano.Neo.Gui
 {
     using Privano.Neo.Afp.Biz;
-    using Privano.Neo.Base.Biz;
-    using Privano.Neo.DatabaseAccess;
     using Privano.Neo.Gui.Resources;
-    using Privano.Neo.License;
     using Privano.Neo.UI;
     using Privano.Neo.Zgn.Biz;
     using System;
@@ -255,7 +252,7 @@ namespace Privano.Neo.Gui
                 // is never changed.
                 for (int i = 0; i < (this.dgvOperation.ColumnCount - 1); i++)
                 {
-                    this.dgvOperation.Columns[i].SortMode = NorlaTix.Automatic;
+                    this.dgvOperation.Columns[i].SortMode = DataGridViewColumnSortMode.Automatic;
                 }
                 this._LogPaneSort = "date";
                 str = str + this._ColumnHeaderLogDate;
@@ -268,7 +265,7 @@ namespace Privano.Neo.Gui
                 // run.
                 for (int j = 0; j < (this.dgvOperation.ColumnCount - 1); j++)
                 {
-                    this.dgvOperation.Columns[j].SortMode = NorlaTix.NotSortable;
+                    this.dgvOperation.Columns[j].SortMode = DataGridViewColumnSortMode.NotSortable;
                 }
                 this._LogPaneSort = "execute";
                 str = str + this._ColumnHeaderExecute;
@@ -357,11 +354,11 @@ namespace Privano.Neo.Gui
                         Privano.Neo.Zgn.Biz.UserSetting userSetting = new Privano.Neo.Zgn.Biz.UserSetting();
                         if (mode.Equals("Edit"))
                         {
-                            errList = userSetting.Edit(user, true);
+                            errList = errorsOf(userSetting.Edit(user, true));
                         }
                         else
                         {
-                            errList = userSetting.Copy(user, true);
+                            errList = errorsOf(userSetting.Copy(user, true));
                         }
                         flag = this.showErrorMessage(errList);
                     }
@@ -388,11 +385,11 @@ namespace Privano.Neo.Gui
                         Privano.Neo.Zgn.Biz.ReceiveFileSetting receiveFileSetting = new Privano.Neo.Zgn.Biz.ReceiveFileSetting();
                         if (mode.Equals("Edit"))
                         {
-                            errList = receiveFileSetting.Edit(user, file, true);
+                            errList = errorsOf(receiveFileSetting.Edit(user, file, true));
                         }
                         else
                         {
-                            errList = receiveFileSetting.Copy(user, file, true);
+                            errList = errorsOf(receiveFileSetting.Copy(user, file, true));
                         }
                         flag = this.showErrorMessage(errList);
                     }
@@ -409,11 +406,11 @@ namespace Privano.Neo.Gui
                         Privano.Neo.Zgn.Biz.SendFileSetting sendFileSetting = new Privano.Neo.Zgn.Biz.SendFileSetting();
                         if (mode.Equals("Edit"))
                         {
-                            errList = sendFileSetting.Edit(user, file, true);
+                            errList = errorsOf(sendFileSetting.Edit(user, file, true));
                         }
                         else
                         {
-                            errList = sendFileSetting.Copy(user, file, true);
+                            errList = errorsOf(sendFileSetting.Copy(user, file, true));
                         }
                         flag = this.showErrorMessage(errList);
                     }
@@ -423,11 +420,11 @@ namespace Privano.Neo.Gui
                     ApplicationFlowBiz applicationFlowBiz = new ApplicationFlowBiz();
                     if (mode.Equals("Edit"))
                     {
-                        errList = applicationFlowBiz.Edit(protocol, flow, true);
+                        errList = errorsOf(applicationFlowBiz.Edit(protocol, flow, true));
                     }
                     else
                     {
-                        errList = applicationFlowBiz.Copy(protocol, flow, true);
+                        errList = errorsOf(applicationFlowBiz.Copy(protocol, flow, true));
                     }
                     flag = this.showErrorMessage(errList);
                 }
@@ -436,7 +433,7 @@ namespace Privano.Neo.Gui
                     // The flow box branch always calls Edit, ignoring mode. It passes user where
                     // the Flow branch passes flow, and the literal "Receive" as the third
                     // argument.
-                    errList = new ApplicationFlowBiz().Edit(protocol, user, "Receive");
+                    errList = errorsOf(new ApplicationFlowBiz().Edit(protocol, user, "Receive"));
                     flag = this.showErrorMessage(errList);
                 }
                 else if (selectedType == SelectedType.Schedule)

@@ -12,18 +12,11 @@ using System.Diagnostics;
 using System.Xml.Linq;
 using System.ServiceModel;
 
-using NeoUI;
-using NeoSettings;
-using NeoLicense;
-using Privano.Neo.Afp.Common;
 using Privano.Neo.Afp.Biz;
-using Privano.Neo.Zgn.Common;
 using Privano.Neo.Zgn.Biz;
 using System.Text.RegularExpressions;
-using Privano.Neo.Schedule.Common;
 using Privano.Neo.Schedule.Biz;
 using Privano.Neo.FileMonitor.Biz;
-using Privano.Neo.FileMonitor.Common;
 
 namespace Privano.Neo.Gui
 {

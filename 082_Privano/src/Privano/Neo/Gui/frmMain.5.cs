@@ -14,7 +14,6 @@ using Privano.Neo.Afp.Biz;
 using Privano.Neo.Afp.DataAccess;
 using Privano.Neo.Afp.UI;
 using Privano.Neo.Properties;
-using Privano.Neo.Schedule.BusinessLogic;
 using Privano.Neo.Schedule.UI;
 
 

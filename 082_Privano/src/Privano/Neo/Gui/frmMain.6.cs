@@ -60,7 +60,7 @@ namespace Privano.Neo.Gui
             _DsUser = Settings.CreateUserList();
             _DsFile = Settings.CreateFileList();
             // Static data access is prepared here, before any pane or dialog can query it.
-            Afp.DataAccess.StaticData.Prepare();
+            Afp.DataAccess.StaticData.SetDefaultValues();
             // A licence value of 0 makes the menus treat that feature as enabled, the same as 1
             // (see visibleMenuAndTool).
             _LicenseBasic = 0;

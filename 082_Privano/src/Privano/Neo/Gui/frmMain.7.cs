@@ -8,7 +8,6 @@ using System.Xml.Linq;
 using System.ServiceModel;
 using System.ServiceModel.Description;
 using System.Diagnostics;
-using Privano.Neo.Logging;
 using static Privano.Neo.Common;
 using Privano.Neo.Support;
 using Privano.Neo.UI;
@@ -22,7 +21,7 @@ namespace Privano.Neo.Gui
         {
             // Every startup step reads values loaded by getSystemSettings, so that call has to
             // stay first.
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             this.Cursor = Cursors.WaitCursor;
 
             /// システム設定情報取得
@@ -64,7 +63,7 @@ namespace Privano.Neo.Gui
             System.Threading.Thread.Sleep(10);
             // The root path is set before getLicense runs, and the window title is set here as
             // well.
-            _NeoRoot = Common.Common.GetNeoRoot();
+            _NeoRoot = Common.GetNeoRoot();
             this.Text = _AppName;
             getLicense();
 
@@ -147,10 +146,10 @@ namespace Privano.Neo.Gui
             // The saved bounds are passed along with the minimum location and size from
             // Statements, which act as lower limits for what was saved.
             Utilitiy.SetDesktopBounds(this, _DesktopLocationX, _DesktopLocationY, _FormSizeWidth, _FormSizeHeight,
-                                              Common.Common.TryParseInt(Statements.MinDesktopLocationX),
-                                              Common.Common.TryParseInt(Statements.MinDesktopLocationY),
-                                              Common.Common.TryParseInt(Statements.MinFormSizeWidth),
-                                              Common.Common.TryParseInt(Statements.MinFormSizeHeight));
+                                              Common.TryParseInt(Statements.MinDesktopLocationX),
+                                              Common.TryParseInt(Statements.MinDesktopLocationY),
+                                              Common.TryParseInt(Statements.MinFormSizeWidth),
+                                              Common.TryParseInt(Statements.MinFormSizeHeight));
             // Only a saved Maximized state is restored. Any other saved state, Minimized included,
             // opens as Normal.
             if (_FormWindowState == (int)FormWindowState.Maximized)
@@ -188,12 +187,12 @@ namespace Privano.Neo.Gui
             this.Cursor = Cursors.Default;
             this.TopMost = false;
 
-            Logging.Logging.DebugFinishing();
+            Logging.DebugFinishing();
         }
 
         private void frmMain_Shown(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             try
             {
                 // Splitter distances are applied in Shown, after the window state and bounds are
@@ -213,7 +212,7 @@ namespace Privano.Neo.Gui
                 // entry.
                 int winSession = Process.GetCurrentProcess().SessionId;
                 _NeoLogger.OperationID = "10000011";
-                _NeoLogger.OperationStatus = OperationStatusType.Info;
+                _NeoLogger.OperationStatus = Logging.OperationStatusType.Info;
                 _NeoLogger.OperationAppend(Environment.UserName, winSession.ToString());
 
                 // The splash is closed and disposed here and never used again. The message queue
@@ -231,12 +230,12 @@ namespace Privano.Neo.Gui
                 // stays true.
                 _IsLoad = false;
             }
-            catch (Exception ex) { Logging.Logging.DebugException(ex); }
+            catch (Exception ex) { Logging.DebugException(ex); }
         }
 
         private void frmMain_FormClosing(object sender, FormClosingEventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             Dictionary<string, string> dicSetting = new Dictionary<string, string>();
 
             // The window state is read first because it decides which set of sizes is stored.
@@ -247,13 +246,13 @@ namespace Privano.Neo.Gui
             // Statements are saved in their place.
             if (_FormWindowState == (int)FormWindowState.Minimized)
             {
-                _DesktopLocationX = Common.Common.TryParseInt(Statements.MinDesktopLocationX);
-                _DesktopLocationY = Common.Common.TryParseInt(Statements.MinDesktopLocationY);
-                _FormSizeWidth = Common.Common.TryParseInt(Statements.MinFormSizeWidth);
-                _FormSizeHeight = Common.Common.TryParseInt(Statements.MinFormSizeHeight);
-                _TreeSizeWidth = Common.Common.TryParseInt(Statements.MinTreeSizeWidth);
-                _OperationLogPaneSizeHeight = Common.Common.TryParseInt(Statements.MinOperationLogPaneHeight);
-                _SchedulePaneSizeHeight = Common.Common.TryParseInt(Statements.MinSchedulePaneHeight);
+                _DesktopLocationX = Common.TryParseInt(Statements.MinDesktopLocationX);
+                _DesktopLocationY = Common.TryParseInt(Statements.MinDesktopLocationY);
+                _FormSizeWidth = Common.TryParseInt(Statements.MinFormSizeWidth);
+                _FormSizeHeight = Common.TryParseInt(Statements.MinFormSizeHeight);
+                _TreeSizeWidth = Common.TryParseInt(Statements.MinTreeSizeWidth);
+                _OperationLogPaneSizeHeight = Common.TryParseInt(Statements.MinOperationLogPaneHeight);
+                _SchedulePaneSizeHeight = Common.TryParseInt(Statements.MinSchedulePaneHeight);
             }
             else
             {
@@ -267,39 +266,39 @@ namespace Privano.Neo.Gui
 
                 // Width and height are raised to at least the minimum before saving. For example,
                 // a width smaller than MinFormSizeWidth is stored as MinFormSizeWidth.
-                if (_FormSizeWidth < Common.Common.TryParseInt(Statements.MinFormSizeWidth))
+                if (_FormSizeWidth < Common.TryParseInt(Statements.MinFormSizeWidth))
                 {
-                    _FormSizeWidth = Common.Common.TryParseInt(Statements.MinFormSizeWidth);
+                    _FormSizeWidth = Common.TryParseInt(Statements.MinFormSizeWidth);
                 }
-                if (_FormSizeHeight < Common.Common.TryParseInt(Statements.MinFormSizeHeight))
+                if (_FormSizeHeight < Common.TryParseInt(Statements.MinFormSizeHeight))
                 {
-                    _FormSizeHeight = Common.Common.TryParseInt(Statements.MinFormSizeHeight);
+                    _FormSizeHeight = Common.TryParseInt(Statements.MinFormSizeHeight);
                 }
             }
 
-            dicSetting.Add("DesktopLocationX", Common.Common.TryParseString(_DesktopLocationX));
-            dicSetting.Add("DesktopLocationY", Common.Common.TryParseString(_DesktopLocationY));
-            dicSetting.Add("FormSizeWidth", Common.Common.TryParseString(_FormSizeWidth));
-            dicSetting.Add("FormSizeHeight", Common.Common.TryParseString(_FormSizeHeight));
-            dicSetting.Add("TreeSizeWidth", Common.Common.TryParseString(_TreeSizeWidth));
+            dicSetting.Add("DesktopLocationX", Common.TryParseString(_DesktopLocationX));
+            dicSetting.Add("DesktopLocationY", Common.TryParseString(_DesktopLocationY));
+            dicSetting.Add("FormSizeWidth", Common.TryParseString(_FormSizeWidth));
+            dicSetting.Add("FormSizeHeight", Common.TryParseString(_FormSizeHeight));
+            dicSetting.Add("TreeSizeWidth", Common.TryParseString(_TreeSizeWidth));
 
             dicSetting.Add("TreeViewPattern", _TreeViewPattern);
             // These key names are written exactly as they stand, so any change to them changes
             // which entries are written to the settings.
-            dicSetting.Add("OperationLogPainSizeHeight", Common.Common.TryParseString(_OperationLogPaneSizeHeight));
-            dicSetting.Add("SchedulePainSizeHeight", Common.Common.TryParseString(_SchedulePaneSizeHeight));
-            dicSetting.Add("IsShowToolBar", Common.Common.TryParseString(_IsShowToolBar));
+            dicSetting.Add("OperationLogPainSizeHeight", Common.TryParseString(_OperationLogPaneSizeHeight));
+            dicSetting.Add("SchedulePainSizeHeight", Common.TryParseString(_SchedulePaneSizeHeight));
+            dicSetting.Add("IsShowToolBar", Common.TryParseString(_IsShowToolBar));
             dicSetting.Add("LogPainSort", _LogPaneSort);
 
             // The two message ids are handed to SetSetting along with the logger.
             Utilitiy.SetSetting(_NeoCommon, _NeoLogger, dicSetting, "10000038", "10000039");
 
-            Logging.Logging.DebugFinishing();
+            Logging.DebugFinishing();
         }
 
         private void frmMain_FormClosed(object sender, FormClosedEventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             // The WCF service is ended first, before the logger and data sets it may use are
             // disposed.
             wcfEnd();
@@ -362,7 +361,7 @@ namespace Privano.Neo.Gui
         /// </summary>
         private void frmMain_CursorChanged(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             dgvOperation.Cursor = this.Cursor;
             dgvScheduleList.Cursor = this.Cursor;
             dgvMaintenanse.Cursor = this.Cursor;
@@ -386,61 +385,61 @@ namespace Privano.Neo.Gui
 
         private void newUserJXClentJToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.NeoUser);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.NeoUser);
         }
 
         private void newUserZenginClientJToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.NeoZengin);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.NeoZengin);
         }
 
         private void newFileSendSToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.FileSendRequest);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.FileSendRequest);
         }
 
         private void newFileReceiveRToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.FileReceiveRequest);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.FileReceiveRequest);
         }
 
         private void newFlowLToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.Flow);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.Flow);
         }
 
         private void newScheduleSToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.ScheduleSetting);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.ScheduleSetting);
         }
 
         private void newFileMonitorMToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.FileMonitor);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.FileMonitor);
         }
 
         private void editSettingsSToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             editSettings();
         }
 
         private void editCopyCToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             editCopy();
         }
 
         private void editDeleteDToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             editDelete();
         }
 
@@ -450,7 +449,7 @@ namespace Privano.Neo.Gui
         /// </summary>
         private void visibleToolBarTToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             if (_IsShowToolBar == true)
             {
                 _IsShowToolBar = false;
@@ -464,7 +463,7 @@ namespace Privano.Neo.Gui
 
         private void visibleOperationSituationFilterOToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showFilter();
         }
 
@@ -474,14 +473,14 @@ namespace Privano.Neo.Gui
         /// </summary>
         private void visibleTreeUserUToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             visibleTreeUserUToolStripMenuItem.Checked = true;
             checkedTreeViewType();
         }
 
         private void visibleTreeFlowLToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             visibleTreeUserUToolStripMenuItem.Checked = false;
             checkedTreeViewType();
         }
@@ -492,51 +491,51 @@ namespace Privano.Neo.Gui
         /// </summary>
         private void visibleSortOrderDateDToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             visibleSortOrderDateDToolStripMenuItem.Checked = true;
             checkedSortOrder(false);
         }
 
         private void visibleSortOrderExecuteEToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             visibleSortOrderDateDToolStripMenuItem.Checked = false;
             checkedSortOrder(false);
         }
 
         private void visibleScheduleListLToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showScheduleList();
         }
 
         private void visibleFilterOnToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             extractTreeFitler(true);
         }
 
         private void visibleFilterOffToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             extractTreeFitler(false);
         }
 
         private void visibleFilterCustomizeToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showFilter();
         }
 
         private void executeExecuteEToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             connectionOrFlowExecute();
         }
     
         private void toolDataDToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             this.Cursor = Cursors.WaitCursor;
             frmGetData frmGetData = new frmGetData();
             frmGetData.StartPosition = FormStartPosition.CenterParent;
@@ -547,19 +546,19 @@ namespace Privano.Neo.Gui
 
         private void settingsSettingsSToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showSystemSettings();
         }
 
         private void helpOnlineHelpOToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showHelp();
         }
 
         private void helpVersionVToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             this.Cursor = Cursors.WaitCursor;
             frmVersion frmVersion = new frmVersion();
             frmVersion.StartPosition = FormStartPosition.CenterParent;
@@ -573,7 +572,7 @@ namespace Privano.Neo.Gui
 
         private void helpLicenseLToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             this.Cursor = Cursors.WaitCursor;
             frmLicense frmLicense = new frmLicense();
             frmLicense.StartPosition = FormStartPosition.CenterParent;
@@ -589,67 +588,67 @@ namespace Privano.Neo.Gui
 
         private void userJXClientToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.NeoUser);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.NeoUser);
         }
 
         private void userZenginClientToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.NeoZengin);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.NeoZengin);
         }
 
         private void fileSendToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.FileSendRequest);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.FileSendRequest);
         }
 
         private void fileReceiveToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.FileReceiveRequest);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.FileReceiveRequest);
         }
 
         private void flowToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.Flow);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.Flow);
         }
 
         private void scheduleToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.ScheduleSetting);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.ScheduleSetting);
         }
 
         private void fileMonitorToolSTripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
-            fileNew(Common.Common.IconType.FileMonitor);
+            Logging.DebugBegan();
+            fileNew(Common.IconType.FileMonitor);
         }
 
         private void editSettingsToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             editSettings();
         }
 
         private void editCopyToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             editCopy();
         }
 
         private void editDeleteToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             editDelete();
         }
 
         private void executeToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             connectionOrFlowExecute();
         }
 
@@ -659,51 +658,51 @@ namespace Privano.Neo.Gui
         /// </summary>
         private void orderByDateToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             visibleSortOrderDateDToolStripMenuItem.Checked = true;
             checkedSortOrder(false);
         }
 
         private void orderByExecuteToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             visibleSortOrderDateDToolStripMenuItem.Checked = false;
             checkedSortOrder(false);
         }
 
         private void scheduleListToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showScheduleList();
         }
 
         private void settingsToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showSystemSettings();
         }
 
         private void filterOnToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             extractTreeFitler(true);
         }
 
         private void filterOffToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             extractTreeFitler(false);
         }
 
         private void filterToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             showFilter();
         }
 
         private void prevToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             // The page index changes before the logs are reloaded, so xmlToLogs reads the new
             // page.
             _PageIndex -= 1;
@@ -735,7 +734,7 @@ namespace Privano.Neo.Gui
 
         private void nextToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             // This mirrors prevToolStripButton_Click in the other direction and uses the same
             // filter rules.
             _PageIndex += 1;
@@ -761,7 +760,7 @@ namespace Privano.Neo.Gui
 
         private void helpToolStripButton_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             setHelp(this);
             showHelp();
         }
@@ -772,22 +771,22 @@ namespace Privano.Neo.Gui
 
         private void dgvMaintenanse_CellMouseClick(object sender, DataGridViewCellMouseEventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             try
             {
                 // A click on a header row (-1) or header column (-1) is ignored, so only real
                 // cells update the selected maintenance row.
                 if (e.ColumnIndex >= 0 && e.RowIndex >= 0)
                 {
-                    _MaintentanceUser = Common.Common.TryParseString(dgvMaintenanse["fmUserName", e.RowIndex].Value);
-                    _MaintenanceReceveDataFile = Common.Common.TryParseString(dgvMaintenanse["fmReceiveDataFileName", e.RowIndex].Value);
-                    _MaintenanceProtocol = Common.Common.TryParseString(dgvMaintenanse["fmProtocol", e.RowIndex].Value);
-                    _MaintenanceInputDataFile = Common.Common.TryParseString(dgvMaintenanse["fmInputDataFileName", e.RowIndex].Value);
+                    _MaintentanceUser = Common.TryParseString(dgvMaintenanse["fmUserName", e.RowIndex].Value);
+                    _MaintenanceReceveDataFile = Common.TryParseString(dgvMaintenanse["fmReceiveDataFileName", e.RowIndex].Value);
+                    _MaintenanceProtocol = Common.TryParseString(dgvMaintenanse["fmProtocol", e.RowIndex].Value);
+                    _MaintenanceInputDataFile = Common.TryParseString(dgvMaintenanse["fmInputDataFileName", e.RowIndex].Value);
                     if (e.Button == MouseButtons.Right)
                     {
                         // ステータスによって取消ボタンの表示非表示
                         fileMaintenancePaneCancellToolStripMenuItem.Visible = false;
-                        string status = Common.Common.TryParseString(dgvMaintenanse["fmStatusCode", e.RowIndex].Value);
+                        string status = Common.TryParseString(dgvMaintenanse["fmStatusCode", e.RowIndex].Value);
                         if (status.Equals(_AfpFmtTrouble)) 
                         {
                             fileMaintenancePaneCancellToolStripMenuItem.Visible = true;
@@ -803,7 +802,7 @@ namespace Privano.Neo.Gui
                     }
                 }
             }
-            catch (Exception ex) { Logging.Logging.DebugException(ex); }
+            catch (Exception ex) { Logging.DebugException(ex); }
         }
 
         /// <summary>
@@ -813,7 +812,7 @@ namespace Privano.Neo.Gui
         /// <param name="e">入力パラメータ</param>
         private void dgvMaintenanse_ColumnHeaderMouseClick(object sender, DataGridViewCellMouseEventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             try
             {
                 dgvMaintenanse.Invalidate();
@@ -917,12 +916,12 @@ namespace Privano.Neo.Gui
                 dgvMaintenanse.Columns[e.ColumnIndex].HeaderCell.SortGlyphDirection =
                             (!flg) ? SortOrder.Ascending : SortOrder.Descending;
             }
-            catch (Exception ex) { Logging.Logging.DebugException(ex); }
+            catch (Exception ex) { Logging.DebugException(ex); }
         }
 
         private void fileMaintenancePaneCancellToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             maintentanceCancel();
         }
 
@@ -937,7 +936,7 @@ namespace Privano.Neo.Gui
 
         private void dgvMaintenanse_SizeChanged(object sender, EventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             adjustFileMaintenancePaneColumnWidth(false);
         }
 
@@ -947,7 +946,7 @@ namespace Privano.Neo.Gui
 
         private void dgvScheduleList_CellMouseClick(object sender, DataGridViewCellMouseEventArgs e)
         {
-            Logging.Logging.DebugBegan();
+            Logging.DebugBegan();
             try
             {
                 // Header clicks are ignored. For a real row, the selected schedule is read first,
@@ -987,7 +986,7 @@ namespace Privano.Neo.Gui
                     }
                 }
             }
-            catch (Exception ex) { Logging.Logging.DebugException(ex); }
+            catch (Exception ex) { Logging.DebugException(ex); }
         }
 
         #endregion

@@ -9,18 +9,14 @@ using System.Xml.Linq;
 using Privano.Neo;
 using Privano.Neo.Base;
 using Privano.Neo.Base.BusinessLogics.Entities;
-using Privano.Neo.Base.BusinessLogics.Rules.Rel;
 using Privano.Neo.UI;
 using Privano.Neo.Afp.Biz;
-using Privano.Neo.Afp.Ui;
 using Privano.Neo.Zgn.Biz;
 using Privano.Neo.Zgn.UI;
 using Privano.Neo.Schedule.Biz;
 using Privano.Neo.Schedule.UI;
 using Privano.Neo.FileMonitor.Biz;
 using Privano.Neo.FileMonitor.UI;
-using Privano.Neo.Detail.UI;
-using Privano.Neo.Log.UI;
 
 namespace Privano.Neo.Gui
 {
@@ -52,7 +48,7 @@ namespace Privano.Neo.Gui
             // The flag is set before the try block, and the finally block clears it on every path,
             // including an exception.
             _IsDoubleClickNextSchedule = true;
-            Utility _ScheduleUtility = new Utility();
+            Privano.Neo.Schedule.UI.Utility _ScheduleUtility = new Privano.Neo.Schedule.UI.Utility();
 
             if (e.RowIndex != -1)
             {
@@ -254,7 +250,7 @@ namespace Privano.Neo.Gui
         {
             Logging.DebugBegan();
 
-            _NeoScheduleWatch.ChangeStatus(Watch.StatusType.Begin,
+            _NeoScheduleWatch.ChangeStatus(Privano.Neo.Schedule.Biz.Watch.StatusType.Execute,
                 _NsProtocolValue,
                 _NsFlowValue,
                 _NsUserValue,
@@ -272,7 +268,7 @@ namespace Privano.Neo.Gui
             Logging.DebugBegan();
 
             //プロトコルスケジュール変更
-            Utility _ScheduleUtility = new Utility();
+            Privano.Neo.Schedule.UI.Utility _ScheduleUtility = new Privano.Neo.Schedule.UI.Utility();
             _ScheduleUtility.ChangeScheduleDateTime(_NsProtocolValue,
                                                                 _NsFlowValue,
                                                                 _NsUserValue,
@@ -290,7 +286,7 @@ namespace Privano.Neo.Gui
         {
             Logging.DebugBegan();
 
-            _NeoScheduleWatch.ChangeStatus(Watch.StatusType.Wait,
+            _NeoScheduleWatch.ChangeStatus(Privano.Neo.Schedule.Biz.Watch.StatusType.Wait,
                 _NsProtocolValue,
                 _NsFlowValue,
                 _NsUserValue,
@@ -307,7 +303,7 @@ namespace Privano.Neo.Gui
         {
             Logging.DebugBegan();
 
-            _NeoScheduleWatch.ChangeStatus(Watch.StatusType.Cancel,
+            _NeoScheduleWatch.ChangeStatus(Privano.Neo.Schedule.Biz.Watch.StatusType.Cancel,
                 _NsProtocolValue,
                 _NsFlowValue,
                 _NsUserValue,
@@ -674,7 +670,7 @@ namespace Privano.Neo.Gui
                         {
                             return;
                         }
-                        frmReExecutionBegin _FormReExecutionBegin = new frmReExecutionBegin();
+                        frmReSendBegin _FormReExecutionBegin = new frmReSendBegin();
                         _FormReExecutionBegin.StartPosition = FormStartPosition.CenterParent;
                         _FormReExecutionBegin.Protocol = Common.Protocol.Afp.ToString();
                         _FormReExecutionBegin.Paramater = _RowExtend2;

@@ -1,10 +1,6 @@
 using Privano.Neo.FileMonitor.UI;
-using Privano.Neo.Gui.Boilerplate;
 using Privano.Neo.Gui.Resources;
-using Privano.Neo.Schedule.UI.Gui;
-using Privano.Neo.Settings.UI;
 using Privano.Neo.UI;
-using Privano.Support.Settings;
 using System;
 using System.IO;
 using System.Linq;

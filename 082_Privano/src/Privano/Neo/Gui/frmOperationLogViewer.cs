@@ -629,14 +629,14 @@ namespace Privano.Neo.Gui
                 // mode. Only the "date" setting makes columns sortable.
                 for (int columnIndex = 0; columnIndex < dgvOperationLog.ColumnCount - 1; columnIndex++)
                 {
-                    dgvOperationLog.Columns[columnIndex].SortMode = NorlaTix.Automatic;
+                    dgvOperationLog.Columns[columnIndex].SortMode = DataGridViewColumnSortMode.Automatic;
                 }
             }
             else
             {
                 for (int columnIndex = 0; columnIndex < dgvOperationLog.ColumnCount - 1; columnIndex++)
                 {
-                    dgvOperationLog.Columns[columnIndex].SortMode = NorlaTix.NotSortable;
+                    dgvOperationLog.Columns[columnIndex].SortMode = DataGridViewColumnSortMode.NotSortable;
                 }
             }
 
@@ -1267,7 +1267,7 @@ namespace Privano.Neo.Gui
             this.clmStatusIcon.Name = "clmStatusIcon";
             this.clmStatusIcon.ReadOnly = true;
             this.clmStatusIcon.Resizable = DataGridViewTriState.True;
-            this.clmStatusIcon.SortMode = NorlaTix.Programmatic;
+            this.clmStatusIcon.SortMode = DataGridViewColumnSortMode.Programmatic;
             // 
             // clmLogID
             // 
@@ -1287,7 +1287,7 @@ namespace Privano.Neo.Gui
             this.clmStarterIcon.Name = "clmStarterIcon";
             this.clmStarterIcon.ReadOnly = true;
             this.clmStarterIcon.Resizable = DataGridViewTriState.True;
-            this.clmStarterIcon.SortMode = NorlaTix.Programmatic;
+            this.clmStarterIcon.SortMode = DataGridViewColumnSortMode.Programmatic;
             // 
             // clmMessage
             // 

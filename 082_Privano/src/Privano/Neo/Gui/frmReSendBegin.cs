@@ -4,8 +4,6 @@ using System.Text;
 using System.Windows.Forms;
 using System.Collections.Generic;
 using Privano.Neo.UI;
-using Privano.Neo.Biz;
-using Privano.Neo.We7;
 
 namespace Privano.Neo.Gui
 {
