@@ -819,8 +819,8 @@ namespace Privano.Neo.ChkSettings
         // exit code.
         ReturnCode = -1;
 
-        // NeoAfpInfo起動用パス
-        string neoAfpInfoPath = string.Format("{0}\\{1}", Common.GetNeoRoot(), Index.NaiAssembly);
+        // NeoAfpInfo起動用パス（区切りは OS のもの：「\」で繋ぐと Mono では起動したプログラムのフォルダが一つ上になる）
+        string neoAfpInfoPath = Path.Combine(Common.GetNeoRoot(), Index.NaiAssembly);
 
         // NeoAfpInfo実行用コマンド出力
         var cmd = string.Format("-Mode operationlog -RelationId \"{0}\" -OperationFile \"{1}\"",

@@ -49,7 +49,7 @@ namespace Privano.Neo.Gui
             _NeoCommon.SelectedLogs = (_NeoCommon.SelectedLogs ?? XElement.EmptySequence).Concat(selected).ToList();
         }
 
-        /// <summary>SelectedLogs を新しい順（1次・2次の並び）に並べ、非表示のログIDを除いて、今の頁の分（表示件数）を TopLogs にします。
+        /// <summary>SelectedLogs を1次・2次の並びで、非表示のログIDを除いて、今の頁の分（表示件数）を TopLogs にします。
         /// 最後の頁（_PageIndexMax）が最も新しいログです。</summary>
         private void createTopLogs(string firstOrder, string secondOrder, ArrayList hiddenLogIDs, bool isHiddenLogID)
         {
@@ -64,7 +64,10 @@ namespace Privano.Neo.Gui
                               .ThenByDescending(log => (string)log.Element(secondOrder), StringComparer.Ordinal).ToList();
             int count = _DisplayCount > 0 ? _DisplayCount : ordered.Count;
             int page = Math.Max(0, _PageIndexMax - Math.Max(_PageIndex, 1));
-            _NeoCommon.TopLogs = ordered.Skip(page * count).Take(count).ToList();
+            // 頁の中は古い順（最も新しいログが一番下：showDgvOperation はそこへ送る）
+            var top = ordered.Skip(page * count).Take(count).ToList();
+            top.Reverse();
+            _NeoCommon.TopLogs = top;
         }
 
         /// <summary>操作ログの状態（Info / Warn / Error / Fatal）のアイコン。</summary>

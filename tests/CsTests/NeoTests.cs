@@ -1,0 +1,115 @@
+using System;
+using System.Collections;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using Privano.Neo;
+using Xunit;
+
+namespace CsTests
+{
+    // Neo.exe (082): Program.Main creates the folder tree and refuses to go on without System.settings (and, with one,
+    // without a licence key: that refusal is a message box, so the tests begin behind it); the command mode's checks
+    // (Program.DoParameters) and the main window's panes are tried in the sandbox domain of PrivanoNeoAfpDataAccessTests.
+    [Collection("Afp processes")]
+    public class NeoTests
+    {
+        [Fact]
+        public void NeoExe_CreatesTheFolderTree_AndEndsWithoutSystemSettings()
+        {
+            string root = AfpJobs.MakeRoot();
+            try
+            {
+                File.Delete(Path.Combine(root, "System.settings"));
+                var start = new ProcessStartInfo("mono", "Neo.exe") { WorkingDirectory = root, UseShellExecute = false };
+                start.EnvironmentVariables["MONO_IOMAP"] = "all";
+                using (Process p = Process.Start(start))
+                {
+                    Assert.True(p.WaitForExit(60000));
+                    Assert.Equal(0, p.ExitCode);
+                }
+                foreach (string dir in new[] { @"Log\any_log", @"Log\ZGN\Client", @"Settings\Afp", @"Settings\FileMonitor", @"Settings\JX",
+                    @"Settings\Schedule", @"Settings\ZGN", "Trace", @"Data\Afp\Status", @"Data\ZGN\Client\Cycle", @"Data\ZGN\Client\Status",
+                    @"Temp\Zip", @"History\Afp" })
+                    Assert.True(Directory.Exists(Path.Combine(new[] { root }.Concat(dir.Split('\\')).ToArray())), dir);
+            }
+            finally { try { Directory.Delete(root, true); } catch (IOException) { } }
+        }
+
+        [Fact]
+        public void CommandMode_ChecksEndWithTheirGuiExitCodes()
+        {
+            Assert.Equal(new[] {
+                    Common.GuiExitCodes.None,       // -? : the usage
+                    Common.GuiExitCodes.Invalid,    // an unknown option
+                    Common.GuiExitCodes.Invalid,    // -Mode without a value
+                    Common.GuiExitCodes.Tampering },// a whole command, refused by the licence (no key ships)
+                PrivanoNeoAfpDataAccessTests.Run(j => j.NeoCommandMode(
+                    new[] { "-?" },
+                    new[] { "-Bogus", "x" },
+                    new[] { "-Mode" },
+                    new[] { "-Mode", "jxc", "-User", "u1", "-EditMode", "New" })));
+        }
+
+        [Fact]
+        public void MainWindow_OperationLogPane_FillsFromTheDaysLog_NewestAtTheBottom()
+        {
+            Assert.Equal("2|NeoChkSettings を開始します。|NeoChkSettings の検査が正常終了しました。|Info", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainLogPane()));
+        }
+    }
+
+    public partial class AfpJobs
+    {
+        public Common.GuiExitCodes[] NeoCommandMode(params string[][] cases)
+        {
+            var doParameters = typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program")
+                .GetMethod("DoParameters", BindingFlags.NonPublic | BindingFlags.Static);
+            return cases.Select(args =>
+            {
+                try
+                {
+                    doParameters.Invoke(null, new object[] { Common.GetInstance(), args });
+                    return Common.GuiExitCodes.Unknown;
+                }
+                catch (TargetInvocationException e)
+                {
+                    var ce = e.InnerException as CommandException;
+                    if (ce == null) throw;
+                    return ce.ResultCode;
+                }
+            }).ToArray();
+        }
+
+        public string NeoMainLogPane()
+        {
+            var log = new Logging();
+            foreach (string id in new[] { "20203100", "20203110" })
+            {
+                log.OperationID = id;
+                log.OperationStatus = Logging.OperationStatusType.Info;
+                log.OperationAppend();
+                System.Threading.Thread.Sleep(20);
+            }
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            Func<string, FieldInfo> field = name => typeof(Privano.Neo.Gui.frmMain).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance);
+            string today = DateTime.Now.ToString("yyyy/MM/dd");
+            field("_BeginDateTime").SetValue(main, today + " 0:00:00.000");
+            field("_EndDateTime").SetValue(main, today + " 23:59:59.999");
+            field("_DisplayCount").SetValue(main, 50);
+            field("_FirstOrder").SetValue(main, "LogDateTime");
+            field("_SecondOrder").SetValue(main, "RelationID");
+            // the colours readSystemSettings takes from System.settings (the installer writes them)
+            field("_ColorRetryOk").SetValue(main, "FFA500");
+            field("_ColorRetryNg").SetValue(main, "FF0000");
+            field("_ColorSelectRow").SetValue(main, "3399FF");
+            main.ShowLog(true, true, true, true, true, true, true, new ArrayList(), false);
+            var grid = (DataGridView)field("dgvOperation").GetValue(main);
+            var rows = grid.Rows.Cast<DataGridViewRow>().ToArray();
+            return string.Join("|", new[] { rows.Length.ToString() }
+                .Concat(rows.Select(r => Convert.ToString(r.Cells["Message"].Value)))
+                .Concat(new[] { Convert.ToString(rows[0].Cells["StatusValue"].Value) }));
+        }
+    }
+}
