@@ -54,6 +54,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void MainWindow_Menus_FollowTheLicenceAnswers()
+        {
+            // no key: every function answers 7 (not registered; not 0 / 1), so only the invalidity table applies: view and help stay usable
+            Assert.Equal("7|7|7|7|False|False|False|True|True", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainMenus()));
+        }
+
+        [Fact]
         public void MainWindow_OperationLogPane_FillsFromTheDaysLog_NewestAtTheBottom()
         {
             Assert.Equal("2|NeoChkSettings を開始します。|NeoChkSettings の検査が正常終了しました。|Info", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainLogPane()));
@@ -62,6 +69,20 @@ namespace CsTests
 
     public partial class AfpJobs
     {
+        /// <summary>frmMain.getLicense then enableMenuAndTool: the licence answers pick the menu tables.</summary>
+        public string NeoMainMenus()
+        {
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            var type = typeof(Privano.Neo.Gui.frmMain);
+            Func<string, object> field = name => type.GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            type.GetMethod("getLicense", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, null);
+            type.GetMethod("enableMenuAndTool", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, null);
+            return string.Join("|", new[] { field("_LicenseBasic"), field("_LicenseJX"), field("_LicenseZgn"), field("_LicenseAny") }
+                .Concat(new[] { "newUserJXClentJToolStripMenuItem", "newFlowLToolStripMenuItem", "executeExecuteEToolStripMenuItem",
+                    "helpLicenseLToolStripMenuItem", "visibleToolBarTToolStripMenuItem" }
+                    .Select(name => (object)((ToolStripMenuItem)field(name)).Enabled)));
+        }
+
         public Common.GuiExitCodes[] NeoCommandMode(params string[][] cases)
         {
             var doParameters = typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program")

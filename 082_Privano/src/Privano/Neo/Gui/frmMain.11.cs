@@ -143,16 +143,20 @@ namespace Privano.Neo.Gui
                 if (strip == null) continue;
                 foreach (ToolStripItem item in strip.Items)
                 {
-                    var menu = item as ToolStripMenuItem;
-                    if (menu != null && strip == menuStrip)
-                    {
-                        foreach (ToolStripItem child in menu.DropDownItems) child.Enabled = false;
-                    }
-                    else
-                    {
-                        item.Enabled = false;
-                    }
+                    // メニューバーの見出し（ファイル・編集 ...）は残し、その下の項目をすべて無効にする
+                    if (strip == menuStrip) disableDropDownItems(item as ToolStripMenuItem);
+                    else item.Enabled = false;
                 }
+            }
+        }
+
+        private static void disableDropDownItems(ToolStripMenuItem menu)
+        {
+            if (menu == null) return;
+            foreach (ToolStripItem child in menu.DropDownItems)
+            {
+                child.Enabled = false;
+                disableDropDownItems(child as ToolStripMenuItem);
             }
         }
 
