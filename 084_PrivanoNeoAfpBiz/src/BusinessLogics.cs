@@ -29,8 +29,8 @@ namespace Privano.Neo.Afp.Biz
         {
             Send,
             Receive,
-            // BOX 受信のフロー（082 が数える：受信のフロー）
-            Box = Receive
+            // BOX 受信のフロー（082 が数える）
+            Box
         }
 
         #region Constructors
