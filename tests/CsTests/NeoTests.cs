@@ -61,6 +61,12 @@ namespace CsTests
         }
 
         [Fact]
+        public void MainWindow_StatePane_ListsTheFilesWaitingToBeTakenIn()
+        {
+            Assert.Equal("u1:r1.dat|u1:r2.dat", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainStatePane()));
+        }
+
+        [Fact]
         public void MainWindow_OperationLogPane_FillsFromTheDaysLog_NewestAtTheBottom()
         {
             Assert.Equal("2|NeoChkSettings を開始します。|NeoChkSettings の検査が正常終了しました。|Info", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainLogPane()));
@@ -69,6 +75,22 @@ namespace CsTests
 
     public partial class AfpJobs
     {
+        /// <summary>Two received files of u1 wait to be taken in: the send/receive state pane lists them.</summary>
+        public string NeoMainStatePane()
+        {
+            var ri = new Privano.Neo.Afp.DataAccess.ReceiveInformationDa("JX");
+            var ds = new System.Data.DataSet();
+            ri.Create(ds);
+            ri.SetReceived(ds, "u1", "F1", "Receive", "fmt", "type", string.Empty, "r1.dat");
+            ri.SetReceived(ds, "u1", "F1", "Receive", "fmt", "type", string.Empty, "r2.dat");
+            ri.Write(ds, "u1");
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.RepaintFileMaintenancePane();
+            var grid = (DataGridView)typeof(Privano.Neo.Gui.frmMain).GetField("dgvMaintenanse", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            return string.Join("|", grid.Rows.Cast<DataGridViewRow>()
+                .Select(r => Convert.ToString(r.Cells["fmUserName"].Value) + ":" + Convert.ToString(r.Cells["fmReceiveDataFileName"].Value)).OrderBy(x => x));
+        }
+
         /// <summary>frmMain.getLicense then enableMenuAndTool: the licence answers pick the menu tables.</summary>
         public string NeoMainMenus()
         {
