@@ -67,6 +67,12 @@ namespace CsTests
         }
 
         [Fact]
+        public void MainWindow_NextSchedulePane_ListsTheSavedSchedule()
+        {
+            Assert.Equal("|S1", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainSchedulePane()));
+        }
+
+        [Fact]
         public void MainWindow_OperationLogPane_FillsFromTheDaysLog_NewestAtTheBottom()
         {
             Assert.Equal("2|NeoChkSettings を開始します。|NeoChkSettings の検査が正常終了しました。|Info", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainLogPane()));
@@ -75,6 +81,27 @@ namespace CsTests
 
     public partial class AfpJobs
     {
+        /// <summary>A box-receive schedule saved with the scheduler on (as PrivanoNeoScheduleBizTests does): the next-schedule pane lists it.</summary>
+        public string NeoMainSchedulePane()
+        {
+            string root = Common.GetNeoRoot();
+            File.WriteAllText(Path.Combine(root, "NeoAutoOperation.exe.config"),
+                "<configuration><appSettings><add key=\"IsActiveScheduler\" value=\"true\"/></appSettings></configuration>");
+            Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
+            File.WriteAllText(Path.Combine(root, "Settings", "JX", "U1.xml"), "<x/>");
+            var setting = new Privano.Neo.Schedule.Biz.Setting();
+            var e = (Privano.Neo.Schedule.Biz.Entities.SettingEntities)setting.New("JX", "U1", "BOX", string.Empty);
+            e.Schedule = "S1";
+            e.PeriodEnd = DateTime.Parse("9000-12-31T00:00:00");
+            e.ErrorSettings = e.ErrorSettingsStart;
+            e.ExecutionTime.Rows.Add("09:00", "09:00");
+            string saved = string.Join(",", setting.Save(e).Cast<ErrorInfo>().Select(x => x.ErrorCode));
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.RepaintNextSchedulePane();
+            var grid = (DataGridView)typeof(Privano.Neo.Gui.frmMain).GetField("dgvScheduleList", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            return saved + "|" + string.Join(",", grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells["nsScheduleName"].Value)));
+        }
+
         /// <summary>Two received files of u1 wait to be taken in: the send/receive state pane lists them.</summary>
         public string NeoMainStatePane()
         {
