@@ -73,6 +73,14 @@ namespace CsTests
         }
 
         [Fact]
+        public void MainWindow_StartsToItsLicenceAnswer()
+        {
+            // Load: NeoChkConime.exe (stand-in) answers 0, the licence is read (no key: 10201900) and the menus follow it;
+            // Shown logs the start (10000011)
+            Assert.Equal("10201900,10000011|False", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainShow()));
+        }
+
+        [Fact]
         public void MainWindow_OperationLogPane_FillsFromTheDaysLog_NewestAtTheBottom()
         {
             Assert.Equal("2|NeoChkSettings を開始します。|NeoChkSettings の検査が正常終了しました。|Info", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainLogPane()));
@@ -81,6 +89,20 @@ namespace CsTests
 
     public partial class AfpJobs
     {
+        /// <summary>The main window opened as Application.Run does (Load, Shown), then closed.</summary>
+        public string NeoMainShow()
+        {
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.Show();
+            for (int i = 0; i < 20; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            var menu = (ToolStripMenuItem)typeof(Privano.Neo.Gui.frmMain).GetField("newFlowLToolStripMenuItem", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            bool newFlow = menu.Enabled;
+            main.Close();
+            var ids = Directory.GetFiles(Path.Combine(Common.GetNeoRoot(), "Log", "Operation"), "*.xml")
+                .SelectMany(f => System.Xml.Linq.XElement.Load(f).Elements("Log")).Select(l => (string)l.Element("LogID"));
+            return string.Join(",", ids.Distinct()) + "|" + newFlow;
+        }
+
         /// <summary>A box-receive schedule saved with the scheduler on (as PrivanoNeoScheduleBizTests does): the next-schedule pane lists it.</summary>
         public string NeoMainSchedulePane()
         {
