@@ -54,6 +54,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void CommandMode_OpensTheDialogOfItsModeAndKind()
+        {
+            Assert.Equal(new[] { "frmFileSend", "frmFileReceive", "frmFileBoxReceive", "frmUserJXClient", "frmUserSettings" },
+                PrivanoNeoAfpDataAccessTests.Run(j => j.NeoCommandModeForms("jxc|Send", "jxc|Receive", "jxc|BoxReceive", "jxc|undefine", "zgn|undefine")));
+        }
+
+        [Fact]
         public void MainWindow_Menus_FollowTheLicenceAnswers()
         {
             // no key: every function answers 7 (not registered; not 0 / 1), so only the invalidity table applies: view and help stay usable
@@ -89,6 +96,23 @@ namespace CsTests
 
     public partial class AfpJobs
     {
+        /// <summary>Program.getForm: the settings dialog the command mode opens for -Mode / -SendOrReceive (made, not shown).</summary>
+        public string[] NeoCommandModeForms(params string[] modeAndSendOrReceive)
+        {
+            var program = typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program");
+            Action<string, string> set = (name, value) => program.GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, value);
+            return modeAndSendOrReceive.Select(pair =>
+            {
+                set("_Mode", pair.Split('|')[0]);
+                set("_SendOrReceive", pair.Split('|')[1]);
+                set("_EditMode", "New");
+                set("_User", "u1");
+                set("_File", "f1");
+                using (var form = (Form)program.GetMethod("getForm", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null))
+                    return form == null ? "null" : form.GetType().Name;
+            }).ToArray();
+        }
+
         /// <summary>The main window opened as Application.Run does (Load, Shown), then closed.</summary>
         public string NeoMainShow()
         {

@@ -556,7 +556,7 @@ namespace Privano.Neo.Gui
             Form form = null;
 
             // AFP
-            if (_Mode.ToUpper().Equals(Common.Protocol.Afp.ToString()))
+            if (_Mode.ToUpper().Equals(Common.Protocol.JXC.ToString()))
             {
                 // The direction is compared without regard to case, while the mode is upper-cased
                 // and compared with the enum name as written.
@@ -591,7 +591,7 @@ namespace Privano.Neo.Gui
                 }
             }
             // 全銀協手順
-            else if (_Mode.ToUpper().Equals(Common.Protocol.Zgn.ToString()))
+            else if (_Mode.ToUpper().Equals(Common.Protocol.ZGN.ToString()))
             {
                 // NEO1.0 処理
                 Logging log = new Logging();
