@@ -1,5 +1,6 @@
 using System;
 using System.Collections;
+using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
@@ -61,6 +62,12 @@ namespace CsTests
         }
 
         [Fact]
+        public void MainWindow_FlowTreeExecute_StartsNeoAfp_WhichStopsAtItsLicence()
+        {
+            Assert.Equal("refused", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainRunFlow()));
+        }
+
+        [Fact]
         public void MainWindow_Menus_FollowTheLicenceAnswers()
         {
             // no key: every function answers 7 (not registered; not 0 / 1), so only the invalidity table applies: view and help stay usable
@@ -96,6 +103,29 @@ namespace CsTests
 
     public partial class AfpJobs
     {
+        /// <summary>The flow tree's "execute" on flow F1: frmMain starts NeoAfp.exe -Starter gui -Flow F1 -Mode state (hidden),
+        /// which ends at its own licence gate (before its options are read); the operation log shows NeoAfp's refusal (20201580).</summary>
+        public string NeoMainRunFlow()
+        {
+            WriteFlow("F1");
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            var common = Common.GetInstance();
+            common.NeoSelectedFlow = "F1";
+            common.NeoSelectedUser = string.Empty;
+            common.NeoSelectedFile = string.Empty;
+            typeof(Privano.Neo.Gui.frmMain).GetMethod("neoTreeAfp_MenuExecuteClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(main, new object[] { main, EventArgs.Empty });
+            string dir = Path.Combine(Common.GetNeoRoot(), "Log", "Operation");
+            for (int i = 0; i < 600; i++)
+            {
+                var logs = Directory.GetFiles(dir, "*.xml").SelectMany(f => { try { return System.Xml.Linq.XElement.Load(f).Elements("Log").ToList(); } catch (Exception) { return new List<System.Xml.Linq.XElement>(); } });
+                var refusal = logs.FirstOrDefault(l => (string)l.Element("LogID") == "20201580");
+                if (refusal != null) return "refused";
+                System.Threading.Thread.Sleep(100);
+            }
+            return "no run";
+        }
+
         /// <summary>Program.getForm: the settings dialog the command mode opens for -Mode / -SendOrReceive (made, not shown).</summary>
         public string[] NeoCommandModeForms(params string[] modeAndSendOrReceive)
         {
