@@ -9,9 +9,7 @@ using Privano.Neo.Afp.Biz;
 using Privano.Neo.Base.BusinessLogics;
 using Privano.Neo.ChkSettings.Resources;
 using static Privano.Neo.Common;
-using Privano.Neo.License.Biz;
 using Privano.Neo.Schedule.Biz;
-using Privano.Neo.Settings;
 using Privano.Neo.Zgn.Biz;
 
 namespace Privano.Neo.ChkSettings
@@ -388,10 +386,10 @@ namespace Privano.Neo.ChkSettings
         var id = "20203200";  // JXC(Jx)の検査を開始します
         CommonData.PutInfo(id);
 
-        var dsUsers = Privano.Neo.Settings.Settings.CreateUserList();
-        var dsFiles = Privano.Neo.Settings.Settings.CreateFileList();
+        var dsUsers = Privano.Neo.Settings.CreateUserList();
+        var dsFiles = Privano.Neo.Settings.CreateFileList();
 
-        var obj = new Settings.Settings();
+        var obj = new Privano.Neo.Settings();
         var Errors = new ErrorList();
         if (Parameters.User.Equals(string.Empty))
         {
@@ -821,8 +819,8 @@ namespace Privano.Neo.ChkSettings
         // exit code.
         ReturnCode = -1;
 
-        // NeoAfpInfo起動用パス
-        string neoAfpInfoPath = string.Format("{0}\\{1}", Common.GetNeoRoot(), Index.NaiAssembly);
+        // NeoAfpInfo起動用パス（区切りは OS のもの：「\」で繋ぐと Mono では起動したプログラムのフォルダが一つ上になる）
+        string neoAfpInfoPath = Path.Combine(Common.GetNeoRoot(), Index.NaiAssembly);
 
         // NeoAfpInfo実行用コマンド出力
         var cmd = string.Format("-Mode operationlog -RelationId \"{0}\" -OperationFile \"{1}\"",

@@ -1,0 +1,261 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using Privano.Neo;
+using Xunit;
+
+namespace CsTests
+{
+    // Neo.exe (082): Program.Main creates the folder tree and refuses to go on without System.settings (and, with one,
+    // without a licence key: that refusal is a message box, so the tests begin behind it); the command mode's checks
+    // (Program.DoParameters) and the main window's panes are tried in the sandbox domain of PrivanoNeoAfpDataAccessTests.
+    [Collection("Afp processes")]
+    public class NeoTests
+    {
+        [Fact]
+        public void NeoExe_CreatesTheFolderTree_AndEndsWithoutSystemSettings()
+        {
+            string root = AfpJobs.MakeRoot();
+            try
+            {
+                File.Delete(Path.Combine(root, "System.settings"));
+                var start = new ProcessStartInfo("mono", "Neo.exe") { WorkingDirectory = root, UseShellExecute = false };
+                start.EnvironmentVariables["MONO_IOMAP"] = "all";
+                using (Process p = Process.Start(start))
+                {
+                    Assert.True(p.WaitForExit(60000));
+                    Assert.Equal(0, p.ExitCode);
+                }
+                foreach (string dir in new[] { @"Log\any_log", @"Log\ZGN\Client", @"Settings\Afp", @"Settings\FileMonitor", @"Settings\JX",
+                    @"Settings\Schedule", @"Settings\ZGN", "Trace", @"Data\Afp\Status", @"Data\ZGN\Client\Cycle", @"Data\ZGN\Client\Status",
+                    @"Temp\Zip", @"History\Afp" })
+                    Assert.True(Directory.Exists(Path.Combine(new[] { root }.Concat(dir.Split('\\')).ToArray())), dir);
+            }
+            finally { try { Directory.Delete(root, true); } catch (IOException) { } }
+        }
+
+        [Fact]
+        public void CommandMode_ChecksEndWithTheirGuiExitCodes()
+        {
+            Assert.Equal(new[] {
+                    Common.GuiExitCodes.None,       // -? : the usage
+                    Common.GuiExitCodes.Invalid,    // an unknown option
+                    Common.GuiExitCodes.Invalid,    // -Mode without a value
+                    Common.GuiExitCodes.Tampering },// a whole command, refused by the licence (no key ships)
+                PrivanoNeoAfpDataAccessTests.Run(j => j.NeoCommandMode(
+                    new[] { "-?" },
+                    new[] { "-Bogus", "x" },
+                    new[] { "-Mode" },
+                    new[] { "-Mode", "jxc", "-User", "u1", "-EditMode", "New" })));
+        }
+
+        [Fact]
+        public void CommandMode_OpensTheDialogOfItsModeAndKind()
+        {
+            Assert.Equal(new[] { "frmFileSend", "frmFileReceive", "frmFileBoxReceive", "frmUserJXClient", "frmUserSettings" },
+                PrivanoNeoAfpDataAccessTests.Run(j => j.NeoCommandModeForms("jxc|Send", "jxc|Receive", "jxc|BoxReceive", "jxc|undefine", "zgn|undefine")));
+        }
+
+        [Fact]
+        public void MainWindow_FlowTreeExecute_StartsNeoAfp_WhichStopsAtItsLicence()
+        {
+            Assert.Equal("refused", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainRunFlow()));
+        }
+
+        [Fact]
+        public void MainWindow_Menus_FollowTheLicenceAnswers()
+        {
+            // no key: every function answers 7 (not registered; not 0 / 1), so only the invalidity table applies: view and help stay usable
+            Assert.Equal("7|7|7|7|False|False|False|True|True", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainMenus()));
+        }
+
+        [Fact]
+        public void MainWindow_StatePane_ListsTheFilesWaitingToBeTakenIn()
+        {
+            Assert.Equal("u1:r1.dat|u1:r2.dat", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainStatePane()));
+        }
+
+        [Fact]
+        public void MainWindow_NextSchedulePane_ListsTheSavedSchedule()
+        {
+            Assert.Equal("|S1", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainSchedulePane()));
+        }
+
+        [Fact]
+        public void MainWindow_StartsToItsLicenceAnswer()
+        {
+            // Load: NeoChkConime.exe (stand-in) answers 0, the licence is read (no key: 10201900) and the menus follow it;
+            // Shown logs the start (10000011)
+            Assert.Equal("10201900,10000011|False", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainShow()));
+        }
+
+        [Fact]
+        public void MainWindow_OperationLogPane_FillsFromTheDaysLog_NewestAtTheBottom()
+        {
+            Assert.Equal("2|NeoChkSettings を開始します。|NeoChkSettings の検査が正常終了しました。|Info", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainLogPane()));
+        }
+    }
+
+    public partial class AfpJobs
+    {
+        /// <summary>The flow tree's "execute" on flow F1: frmMain starts NeoAfp.exe -Starter gui -Flow F1 -Mode state (hidden),
+        /// which ends at its own licence gate (before its options are read); the operation log shows NeoAfp's refusal (20201580).</summary>
+        public string NeoMainRunFlow()
+        {
+            WriteFlow("F1");
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            var common = Common.GetInstance();
+            common.NeoSelectedFlow = "F1";
+            common.NeoSelectedUser = string.Empty;
+            common.NeoSelectedFile = string.Empty;
+            typeof(Privano.Neo.Gui.frmMain).GetMethod("neoTreeAfp_MenuExecuteClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(main, new object[] { main, EventArgs.Empty });
+            string dir = Path.Combine(Common.GetNeoRoot(), "Log", "Operation");
+            for (int i = 0; i < 600; i++)
+            {
+                var logs = Directory.GetFiles(dir, "*.xml").SelectMany(f => { try { return System.Xml.Linq.XElement.Load(f).Elements("Log").ToList(); } catch (Exception) { return new List<System.Xml.Linq.XElement>(); } });
+                var refusal = logs.FirstOrDefault(l => (string)l.Element("LogID") == "20201580");
+                if (refusal != null) return "refused";
+                System.Threading.Thread.Sleep(100);
+            }
+            return "no run";
+        }
+
+        /// <summary>Program.getForm: the settings dialog the command mode opens for -Mode / -SendOrReceive (made, not shown).</summary>
+        public string[] NeoCommandModeForms(params string[] modeAndSendOrReceive)
+        {
+            var program = typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program");
+            Action<string, string> set = (name, value) => program.GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, value);
+            return modeAndSendOrReceive.Select(pair =>
+            {
+                set("_Mode", pair.Split('|')[0]);
+                set("_SendOrReceive", pair.Split('|')[1]);
+                set("_EditMode", "New");
+                set("_User", "u1");
+                set("_File", "f1");
+                using (var form = (Form)program.GetMethod("getForm", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null))
+                    return form == null ? "null" : form.GetType().Name;
+            }).ToArray();
+        }
+
+        /// <summary>The main window opened as Application.Run does (Load, Shown), then closed.</summary>
+        public string NeoMainShow()
+        {
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.Show();
+            for (int i = 0; i < 20; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            var menu = (ToolStripMenuItem)typeof(Privano.Neo.Gui.frmMain).GetField("newFlowLToolStripMenuItem", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            bool newFlow = menu.Enabled;
+            main.Close();
+            var ids = Directory.GetFiles(Path.Combine(Common.GetNeoRoot(), "Log", "Operation"), "*.xml")
+                .SelectMany(f => System.Xml.Linq.XElement.Load(f).Elements("Log")).Select(l => (string)l.Element("LogID"));
+            return string.Join(",", ids.Distinct()) + "|" + newFlow;
+        }
+
+        /// <summary>A box-receive schedule saved with the scheduler on (as PrivanoNeoScheduleBizTests does): the next-schedule pane lists it.</summary>
+        public string NeoMainSchedulePane()
+        {
+            string root = Common.GetNeoRoot();
+            File.WriteAllText(Path.Combine(root, "NeoAutoOperation.exe.config"),
+                "<configuration><appSettings><add key=\"IsActiveScheduler\" value=\"true\"/></appSettings></configuration>");
+            Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
+            File.WriteAllText(Path.Combine(root, "Settings", "JX", "U1.xml"), "<x/>");
+            var setting = new Privano.Neo.Schedule.Biz.Setting();
+            var e = (Privano.Neo.Schedule.Biz.Entities.SettingEntities)setting.New("JX", "U1", "BOX", string.Empty);
+            e.Schedule = "S1";
+            e.PeriodEnd = DateTime.Parse("9000-12-31T00:00:00");
+            e.ErrorSettings = e.ErrorSettingsStart;
+            e.ExecutionTime.Rows.Add("09:00", "09:00");
+            string saved = string.Join(",", setting.Save(e).Cast<ErrorInfo>().Select(x => x.ErrorCode));
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.RepaintNextSchedulePane();
+            var grid = (DataGridView)typeof(Privano.Neo.Gui.frmMain).GetField("dgvScheduleList", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            return saved + "|" + string.Join(",", grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells["nsScheduleName"].Value)));
+        }
+
+        /// <summary>Two received files of u1 wait to be taken in: the send/receive state pane lists them.</summary>
+        public string NeoMainStatePane()
+        {
+            var ri = new Privano.Neo.Afp.DataAccess.ReceiveInformationDa("JX");
+            var ds = new System.Data.DataSet();
+            ri.Create(ds);
+            ri.SetReceived(ds, "u1", "F1", "Receive", "fmt", "type", string.Empty, "r1.dat");
+            ri.SetReceived(ds, "u1", "F1", "Receive", "fmt", "type", string.Empty, "r2.dat");
+            ri.Write(ds, "u1");
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.RepaintFileMaintenancePane();
+            var grid = (DataGridView)typeof(Privano.Neo.Gui.frmMain).GetField("dgvMaintenanse", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            return string.Join("|", grid.Rows.Cast<DataGridViewRow>()
+                .Select(r => Convert.ToString(r.Cells["fmUserName"].Value) + ":" + Convert.ToString(r.Cells["fmReceiveDataFileName"].Value)).OrderBy(x => x));
+        }
+
+        /// <summary>frmMain.getLicense then enableMenuAndTool: the licence answers pick the menu tables.</summary>
+        public string NeoMainMenus()
+        {
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            var type = typeof(Privano.Neo.Gui.frmMain);
+            Func<string, object> field = name => type.GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            type.GetMethod("getLicense", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, null);
+            type.GetMethod("enableMenuAndTool", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, null);
+            return string.Join("|", new[] { field("_LicenseBasic"), field("_LicenseJX"), field("_LicenseZgn"), field("_LicenseAny") }
+                .Concat(new[] { "newUserJXClentJToolStripMenuItem", "newFlowLToolStripMenuItem", "executeExecuteEToolStripMenuItem",
+                    "helpLicenseLToolStripMenuItem", "visibleToolBarTToolStripMenuItem" }
+                    .Select(name => (object)((ToolStripMenuItem)field(name)).Enabled)));
+        }
+
+        public Common.GuiExitCodes[] NeoCommandMode(params string[][] cases)
+        {
+            var doParameters = typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program")
+                .GetMethod("DoParameters", BindingFlags.NonPublic | BindingFlags.Static);
+            return cases.Select(args =>
+            {
+                try
+                {
+                    doParameters.Invoke(null, new object[] { Common.GetInstance(), args });
+                    return Common.GuiExitCodes.Unknown;
+                }
+                catch (TargetInvocationException e)
+                {
+                    var ce = e.InnerException as CommandException;
+                    if (ce == null) throw;
+                    return ce.ResultCode;
+                }
+            }).ToArray();
+        }
+
+        public string NeoMainLogPane()
+        {
+            var log = new Logging();
+            foreach (string id in new[] { "20203100", "20203110" })
+            {
+                log.OperationID = id;
+                log.OperationStatus = Logging.OperationStatusType.Info;
+                log.OperationAppend();
+                System.Threading.Thread.Sleep(20);
+            }
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            Func<string, FieldInfo> field = name => typeof(Privano.Neo.Gui.frmMain).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance);
+            string today = DateTime.Now.ToString("yyyy/MM/dd");
+            field("_BeginDateTime").SetValue(main, today + " 0:00:00.000");
+            field("_EndDateTime").SetValue(main, today + " 23:59:59.999");
+            field("_DisplayCount").SetValue(main, 50);
+            field("_FirstOrder").SetValue(main, "LogDateTime");
+            field("_SecondOrder").SetValue(main, "RelationID");
+            // the colours readSystemSettings takes from System.settings (the installer writes them)
+            field("_ColorRetryOk").SetValue(main, "FFA500");
+            field("_ColorRetryNg").SetValue(main, "FF0000");
+            field("_ColorSelectRow").SetValue(main, "3399FF");
+            main.ShowLog(true, true, true, true, true, true, true, new ArrayList(), false);
+            var grid = (DataGridView)field("dgvOperation").GetValue(main);
+            var rows = grid.Rows.Cast<DataGridViewRow>().ToArray();
+            return string.Join("|", new[] { rows.Length.ToString() }
+                .Concat(rows.Select(r => Convert.ToString(r.Cells["Message"].Value)))
+                .Concat(new[] { Convert.ToString(rows[0].Cells["StatusValue"].Value) }));
+        }
+    }
+}
