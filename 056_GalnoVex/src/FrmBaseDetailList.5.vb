@@ -42,8 +42,8 @@ Partial Public Class FrmBaseDetailList
             For i = 1 To 8
                 Coltxt = "txtColN" & CStr(i)
                 grpTempObj = scr.getGroupObject(grpList.Name, Coltxt)
-                ' An empty or non-numeric box makes CLng throw; the remaining slots are then left
-                ' unchanged.
+                ' 明細のない行（空欄）は飛ばす（8 行に満たない伝票で CLng("") が画面エラーになっていた）
+                If grpTempObj.text = "" Then Continue For
                 tmp_txtColN(i) = CLng(grpTempObj.text.Replace(",", ""))
             Next
 
@@ -61,6 +61,7 @@ Partial Public Class FrmBaseDetailList
             For i = 1 To 8
                 Coltxt = "txtColP" & CStr(i)
                 grpTempObj = scr.getGroupObject(grpList.Name, Coltxt)
+                If grpTempObj.text = "" Then Continue For   '明細のない行
                 tmp_txtColP(i) = CLng(grpTempObj.text.Replace(",", ""))
             Next
 

@@ -132,24 +132,19 @@ Public Class GalnoVexTests
         Return repo
     End Function
 
-    ' サンプルチェーン 9999 の受注・出荷定義（app/conf/9999, app/mdb）で一時フォルダに環境を作る
+    ' サンプルチェーン 9999 の定義（app/conf/9999 の sysconf.xml ほか, app/mdb）で一時フォルダに環境を作る
     Private Function ShipSystem() As IT2ShareInfo.clsShareInfo
         Dim repo As String = RepoDir()
         Dim conf As String = Path.Combine(dir, "conf", "9999")
         Dim mdb As String = Path.Combine(dir, "mdb")
         Directory.CreateDirectory(conf)
         Directory.CreateDirectory(mdb)
-        For Each f In New String() {"DISP_FrmOrderShipList.xml", "DISP_FrmOrderShipment.xml", "DISP_FrmShipTrans.xml", "SQL_SHIP.xml", "COMMUNICATION.xml"}
-            File.Copy(Path.Combine(repo, "app", "conf", "9999", f), Path.Combine(conf, f))
+        For Each f In Directory.GetFiles(Path.Combine(repo, "app", "conf", "9999"))
+            File.Copy(f, Path.Combine(conf, Path.GetFileName(f)))
         Next
         For Each f In New String() {"IT2history.sql", "CKORDER.sql"}
             File.Copy(Path.Combine(repo, "app", "mdb", f), Path.Combine(mdb, f))
         Next
-        File.WriteAllText(Path.Combine(conf, "sysconf.xml"), _
-            "<sysconf><DB_CONTROL><DB_KEY>SHIP</DB_KEY><MDB_FILE>CKORDER.mdb</MDB_FILE></DB_CONTROL>" & _
-            "<DB_ENGINE><ENGINE_NAME>SHIP</ENGINE_NAME><SQL_FILE_NAME>SQL_SHIP.xml</SQL_FILE_NAME><DB_KEY>SHIP</DB_KEY></DB_ENGINE>" & _
-            "<DB_ENGINE><ENGINE_NAME>HISTORY</ENGINE_NAME><SQL_FILE_NAME>SQL_SHIP.xml</SQL_FILE_NAME><DB_KEY>SHIP</DB_KEY></DB_ENGINE>" & _
-            "<DB_DEFAULT_WHERE><TABLE_KEY>CK_ORDER_LIST</TABLE_KEY><CHAIN_COLUMN>CKOL_CHAIN_CD</CHAIN_COLUMN><USER_COLUMN>CKOL_USER_CD</USER_COLUMN></DB_DEFAULT_WHERE></sysconf>")
         Dim info As New IT2ShareInfo.clsShareInfo()
         info.CHAIN_CODE = "9999"
         info.USER_CODE = "U01"
@@ -250,6 +245,115 @@ Public Class GalnoVexTests
             Assert.Equal("明細", Ctl(Of Button)(frm, "btnColA1").Text)
             Assert.False(Ctl(Of TextBox)(frm, "txtColB3").Visible)        '他チェーンは出ない
         End Using
+    End Sub
+
+    Private Shared Sub Click(ByVal bar As ToolBar, ByVal btn As ToolBarButton)
+        Dim m = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        m.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(btn)})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Detail(ByVal eng As ZenmeRa.clsBaseEngine, ByVal index As Integer) As DataRow
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "D", "SELECT * FROM CK_ORDER_DETAIL WHERE CKOD_INDEX = " & index))
+        Return ds.Tables(0).Rows(0)
+    End Function
+
+    '伝票明細（ケース）：変更ケース数 × 入数 = 変更ピース数、発注数より少ないなら変更理由が要る
+    <Fact>
+    Public Sub CaseSlipDetailSavesCasesTimesUnit()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_CHAIN_CD, CKOD_USER_CD, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_UNIT, CKOD_UNIT_QUANT, CKOD_SHIP_UNIT_QUANT, CKOD_QUANT, CKOD_SHIP_QUANT, CKOD_STOCKOUT_CD) VALUES (2, '9999', 'U01', '01', '商品A', '12', 5, 5, 60, 60, '0')"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00' WHERE CKOL_INDEX = 2"))
+        Using guard As New MsgBoxGuard, frm As New GalnoVex.FrmOrderCaseDetailList(info, "2")
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("ケース", Ctl(Of TextBox)(frm, "txtHeadColH1").Text)
+            Assert.Equal("商品A", Ctl(Of TextBox)(frm, "txtColC1").Text)
+            Assert.Equal("5", Ctl(Of TextBox)(frm, "txtColN1").Text)
+            Ctl(Of TextBox)(frm, "txtColN1").Text = "3"
+            Assert.Equal("36", Ctl(Of TextBox)(frm, "txtColP1").Text)
+            Click(Ctl(Of ToolBar)(frm, "toolbtnEdit"), Ctl(Of ToolBar)(frm, "toolbtnEdit").Buttons(0))
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("変更なし""以外"), String.Join("|", guard.Shown))
+            Ctl(Of ComboBox)(frm, "cboColR1").SelectedIndex = 4
+            Click(Ctl(Of ToolBar)(frm, "toolbtnEdit"), Ctl(Of ToolBar)(frm, "toolbtnEdit").Buttons(0))
+            Assert.True(guard.Shown.Count = 2 AndAlso guard.Shown(1).Contains("更新完了"), String.Join("|", guard.Shown))
+        End Using
+        Dim r As DataRow = Detail(eng, 2)
+        Assert.Equal(3L, CLng(r("CKOD_SHIP_UNIT_QUANT")))
+        Assert.Equal(36L, CLng(r("CKOD_SHIP_QUANT")))
+        Assert.Equal("4", CStr(r("CKOD_STOCKOUT_CD")))
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "H", "SELECT CKOL_SHIPFIX_DATE FROM CK_ORDER_LIST WHERE CKOL_INDEX = 2"))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(0)(0)))       '明細を直すと出荷確定は取り消し
+    End Sub
+
+    '伝票明細（ケース以外）：変更ピース数があるなら個口数が要る、ケース数 = ピース数 ÷ 入数（切上げ）
+    <Fact>
+    Public Sub OtherSlipDetailChecksParcelsAndRoundsCasesUp()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_CHAIN_CD, CKOD_USER_CD, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_UNIT, CKOD_UNIT_QUANT, CKOD_SHIP_UNIT_QUANT, CKOD_QUANT, CKOD_SHIP_QUANT, CKOD_STOCKOUT_CD) VALUES (1, '9999', 'U01', '01', '商品B', '12', 3, 3, 30, 30, '0')"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIP_PACKING_QUANT = 0 WHERE CKOL_INDEX = 1"))
+        Using guard As New MsgBoxGuard, frm As New GalnoVex.FrmOrderOtherDetailList(info, "1")
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("", Ctl(Of TextBox)(frm, "txtHeadColH1").Text)
+            Ctl(Of TextBox)(frm, "txtColP1").Text = "25"
+            Ctl(Of ComboBox)(frm, "cboColR1").SelectedIndex = 4
+            Assert.Equal("0", Ctl(Of TextBox)(frm, "txtHeadColI1").Text)
+            Click(Ctl(Of ToolBar)(frm, "toolbtnEdit"), Ctl(Of ToolBar)(frm, "toolbtnEdit").Buttons(0))
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("1以上を入力"), String.Join("|", guard.Shown))
+            Ctl(Of TextBox)(frm, "txtHeadColI1").Text = "2"
+            Click(Ctl(Of ToolBar)(frm, "toolbtnEdit"), Ctl(Of ToolBar)(frm, "toolbtnEdit").Buttons(0))
+            Assert.True(guard.Shown.Count = 2 AndAlso guard.Shown(1).Contains("更新完了"), String.Join("|", guard.Shown))
+        End Using
+        Dim r As DataRow = Detail(eng, 1)
+        Assert.Equal(25L, CLng(r("CKOD_SHIP_QUANT")))
+        Assert.Equal(3L, CLng(r("CKOD_SHIP_UNIT_QUANT")))
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "H", "SELECT CKOL_SHIP_PACKING_QUANT FROM CK_ORDER_LIST WHERE CKOL_INDEX = 1"))
+        Assert.Equal(2L, CLng(ds.Tables(0).Rows(0)(0)))
+    End Sub
+
+    '受注データ出力：条件に合う明細を ORD レイアウトの CSV に出し出力日を入れる、「未出力のみ」は出力済を除く
+    <Fact>
+    Public Sub OrderDataOutputWritesCsvAndSkipsOutputRows()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        For Each r As String In New String() {"1,'01','4901234567894','商品A',10,8", "1,'02','4901234567900','商品B',5,5", "2,'01','4901234567917','商品C',3,3"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_JAN_CD, CKOD_ITEM_NAME, CKOD_QUANT, CKOD_SHIP_QUANT) VALUES (" & r & ")"))
+        Next
+        Dim out1 As String = Path.Combine(dir, "ord1.csv")
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(569)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("受注データ出力", frm.Text)
+            Assert.False(Ctl(Of TextBox)(frm, "txtWhere11").Visible)
+            Assert.Contains("A001", Ctl(Of ComboBox)(frm, "cboWhere21").Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Ctl(Of ComboBox)(frm, "cboWhere21").Text = "A001"
+            Ctl(Of ComboBox)(frm, "cboWhere22").Text = "A001"
+            Ctl(Of RadioButton)(frm, "rdoNoOutput").Checked = True
+            Ctl(Of TextBox)(frm, "txtOutPath").Text = out1
+            Ctl(Of Button)(frm, "Button1").PerformClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
+            Ctl(Of TextBox)(frm, "txtOutPath").Text = Path.Combine(dir, "ord2.csv")
+            Ctl(Of Button)(frm, "Button1").PerformClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 2 AndAlso guard.Shown(1).Contains("該当データはありません"), String.Join("|", guard.Shown))
+        End Using
+        Dim lines() As String = File.ReadAllLines(out1, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(2, lines.Length)
+        Assert.Equal(New String() {"A001", "01", "", "", "4901234567894", "商品A", "10", "8"}, lines(0).Split(","c))
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "H", "SELECT CKOL_INDEX, CKOL_DATAOUT_DATE FROM CK_ORDER_LIST ORDER BY CKOL_INDEX"))
+        Assert.False(IsDBNull(ds.Tables(0).Rows(0)("CKOL_DATAOUT_DATE")))
+        Assert.True(IsDBNull(ds.Tables(0).Rows(1)("CKOL_DATAOUT_DATE")))
     End Sub
 
 End Class
