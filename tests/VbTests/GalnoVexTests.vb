@@ -356,4 +356,42 @@ Public Class GalnoVexTests
         Assert.True(IsDBNull(ds.Tables(0).Rows(1)("CKOL_DATAOUT_DATE")))
     End Sub
 
+    '検品受領：伝票ごとの一覧（不一致ありは赤）、状態で絞り込み、「詳細」でその伝票の明細を開く
+    <Fact>
+    Public Sub InspectListFiltersByStatusAndOpensSlipLines()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        For Each r As String In New String() {"'A001','正常','01',10,10,'正常'", "'A002','不一致あり','01',6,6,'正常'", "'A002','不一致あり','02',5,3,'不一致'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_INSPECT (CKIS_CHAIN_CD, CKIS_USER_CD, CKIS_RECV_DATE, CKIS_SHIP_PLACE, CKIS_DELV_DATE, CKIS_P_ASN_DATA, CKIS_P_DELV_RESULT, CKIS_ORDER_NO, CKIS_STATUS, CKIS_LINE_NO, CKIS_SHIP_QUANT, CKIS_RECV_QUANT, CKIS_LINE_STATUS) VALUES ('9999', 'U01', '2026-12-01 09:30:00', 'P1', '20261203', '1', '00', " & r & ")"))
+        Next
+        Dim detail As New List(Of String)
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d As Form = Application.OpenForms.OfType(Of GalnoVex.FrmInspectDetails).FirstOrDefault
+                                 If d Is Nothing Then Return
+                                 tmr.Stop()
+                                 detail.Add(Ctl(Of TextBox)(d, "txtListColC").Text)
+                                 detail.Add(Ctl(Of TextBox)(d, "txtDetailE2").Text)
+                                 detail.Add(Ctl(Of TextBox)(d, "txtDetailE2").ForeColor.Name)
+                                 detail.Add(Ctl(Of TextBox)(d, "txtDetailA3").Visible.ToString)
+                                 d.Close()
+                             End Sub
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(564)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("A002", Ctl(Of TextBox)(frm, "txtColD2").Text)
+            Assert.Equal(Color.Red, Ctl(Of TextBox)(frm, "txtColH2").ForeColor)
+            Ctl(Of ComboBox)(frm, "cboWhere5").SelectedItem = "不一致あり"
+            Application.DoEvents()
+            Assert.Equal("A002", Ctl(Of TextBox)(frm, "txtColD1").Text)
+            Assert.False(Ctl(Of TextBox)(frm, "txtColD2").Visible)
+            tmr.Start()
+            Ctl(Of Button)(frm, "btnColA1").PerformClick()
+            tmr.Dispose()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        End Using
+        Assert.Equal(New String() {"A002", "3", "Red", "False"}, detail.ToArray())
+    End Sub
+
 End Class
