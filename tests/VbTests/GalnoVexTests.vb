@@ -394,4 +394,61 @@ Public Class GalnoVexTests
         Assert.Equal(New String() {"A002", "3", "Red", "False"}, detail.ToArray())
     End Sub
 
+    ' データ出力画面をメニューから開き、条件を入れて「ファイル出力」を押す（出たメッセージを返す）
+    Private Function RunDataOutput(ByVal info As IT2ShareInfo.clsShareInfo, ByVal menuNo As Integer, ByVal outPath As String, ByVal setWhere As Action(Of Form)) As List(Of String)
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(menuNo)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            setWhere(frm)
+            Ctl(Of TextBox)(frm, "txtOutPath").Text = outPath
+            Ctl(Of Button)(frm, "Button1").PerformClick()
+            Application.DoEvents()
+            Return guard.Shown
+        End Using
+    End Function
+
+    '納品データ出力：出荷確定済の明細を DEL レイアウト（49 項目）で出す。ケース納品はケース側（31-49）だけを残す
+    <Fact>
+    Public Sub DeliveryDataOutputWritesConfirmedLines()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00', CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX IN (1, 2)"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX = 3"))
+        For Each r As String In New String() {"1,'01','4901234567894','商品A',10,100", "2,'01','4901234567917','商品C',3,50", "3,'01','4901234567924','商品D',1,1"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_JAN_CD, CKOD_ITEM_NAME, CKOD_SHIP_QUANT, CKOD_COST_PRICE) VALUES (" & r & ")"))
+        Next
+        Dim out As String = Path.Combine(dir, "del.csv")
+        Dim shown = RunDataOutput(info, 567, out, Sub(f)
+                                                       Assert.Equal(New String() {"20261203"}, Ctl(Of ComboBox)(f, "cboWhere11").Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray())
+                                                       Ctl(Of ComboBox)(f, "cboWhere11").Text = "20261203"
+                                                   End Sub)
+        Assert.True(shown.Count = 1 AndAlso shown(0).Contains("ファイル出力が完了しました"), String.Join("|", shown))
+        Dim lines() As String = File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(2, lines.Length)                               '未確定の A001、他チェーンは出ない
+        Dim piece() As String = lines(0).Split(","c), cs() As String = lines(1).Split(","c)
+        Assert.Equal(49, piece.Length)
+        Assert.Equal(New String() {"A001", "2", "商品A", "10", "0000001000", "", ""}, New String() {piece(0), piece(4), piece(8), piece(12), piece(25), piece(30), piece(45)})
+        Assert.Equal(New String() {"A002", "1", "", "商品C", "3", "0000000150"}, New String() {cs(0), cs(4), cs(8), cs(30), cs(34), cs(45)})
+    End Sub
+
+    '検品データ出力：条件コンボは SQL で作り、伝票番号の範囲で絞った検品明細を INS レイアウト（26 項目）で出す
+    <Fact>
+    Public Sub InspectDataOutputFiltersByOrderRange()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        For Each r As String In New String() {"'A001','2','01',10,10,'正常'", "'A002','2','01',5,3,'不一致'", "'A003','1','01',1,1,'正常'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_INSPECT (CKIS_CHAIN_CD, CKIS_USER_CD, CKIS_DELV_DATE, CKIS_ORDER_NO, CKIS_DATA_TYPE, CKIS_LINE_NO, CKIS_SHIP_QUANT, CKIS_RECV_QUANT, CKIS_LINE_STATUS) VALUES ('9999', 'U01', '20261203', " & r & ")"))
+        Next
+        Dim out As String = Path.Combine(dir, "ins.csv")
+        Dim shown = RunDataOutput(info, 568, out, Sub(f)
+                                                       Assert.Equal(4, Ctl(Of ComboBox)(f, "cboWhere21").Items.Count)
+                                                       Ctl(Of ComboBox)(f, "cboWhere21").Text = "A002"
+                                                       Ctl(Of ComboBox)(f, "cboWhere22").Text = "A003"
+                                                   End Sub)
+        Assert.True(shown.Count = 1 AndAlso shown(0).Contains("ファイル出力が完了しました"), String.Join("|", shown))
+        '区分 1 以外は 9-18、区分 1 は 19-26 に数量と状態
+        Assert.Equal(New String() {"A002,01,20261203,,,,,2,5,3,,,不一致,,,,,,,,,,,,,", "A003,01,20261203,,,,,1,,,,,,,,,,,1,1,正常,,,,,"}, File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS")))
+    End Sub
+
 End Class
