@@ -451,4 +451,56 @@ Public Class GalnoVexTests
         Assert.Equal(New String() {"A002,01,20261203,,,,,2,5,3,,,不一致,,,,,,,,,,,,,", "A003,01,20261203,,,,,1,,,,,,,,,,,1,1,正常,,,,,"}, File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
+    '売上計画一覧：受信ごとの一覧、チェックした受信の明細だけを 20 項目の CSV に出しファイル出力日を入れる
+    <Fact>
+    Public Sub SalePlanListExportsTickedReceipt()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("CKDATA2")
+        Assert.True(eng.engineStart())
+        For Each r As String In New String() {"'2026-12-01 09:30:00','12','4901234567894'", "'2026-12-01 09:30:00','12','4901234567900'", "'2026-12-02 08:00:00','13','4901234567917'"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO SALE_PLAN (SP_CHAIN_CD, SP_USER_CD, SP_RECV_DATE, SP_BIND_NO, SP_JAN_CD, SP_SELL_PRICE) VALUES ('9999', 'U01', " & r & ", 298)"))
+        Next
+        Dim out As String = Path.Combine(dir, "plan.csv")
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(572)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("12", Ctl(Of TextBox)(frm, "txtColC1").Text)
+            Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColD1").Text)
+            Assert.Equal(Color.Pink, Ctl(Of TextBox)(frm, "txtColD1").BackColor)
+            Assert.Equal("13", Ctl(Of TextBox)(frm, "txtColC2").Text)
+            Ctl(Of CheckBox)(frm, "chkSel1").Checked = True
+            Ctl(Of TextBox)(frm, "txtFilePath").Text = out
+            Ctl(Of Button)(frm, "Button1").PerformClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力処理が完了しました"), String.Join("|", guard.Shown))
+            Assert.Equal("済", Ctl(Of TextBox)(frm, "txtColE1").Text)
+            Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColE2").Text)
+        End Using
+        Dim lines() As String = File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(2, lines.Length)
+        Assert.Equal(20, lines(0).Split(","c).Length)
+        Assert.Equal("4901234567894", lines(0).Split(","c)(5))
+    End Sub
+
+    '売上計画（店別・集計）一覧：サンプルチェーンの定義で受信ごとの一覧を出す
+    <Fact>
+    Public Sub SaleStoreAndSummaryListsShowReceipts()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("CKDATA2")
+        Assert.True(eng.engineStart())
+        Assert.Equal(0, eng.executeSQL("INSERT INTO SALE_PLAN_STORE (ST_CHAIN_CD, ST_USER_CD, ST_RECV_DATE, ST_BIND_NO, ST_FILE_DATE) VALUES ('9999', 'U01', '2026-12-01 09:30:00', '21', '2026-12-01 10:00:00')"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO SALE_PLAN_SUMMARY (SS_CHAIN_CD, SS_USER_CD, SS_RECV_DATE, SS_BIND_NO) VALUES ('9999', 'U01', '2026-12-01 09:30:00', '31')"))
+        For Each m In New Object() {New Object() {573, "21", "済"}, New Object() {574, "31", "未"}}
+            Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(CInt(m(0)))
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+                Assert.Equal(CStr(m(1)), Ctl(Of TextBox)(frm, "txtColC1").Text)
+                Assert.Equal(CStr(m(2)), Ctl(Of TextBox)(frm, "txtColE1").Text)
+                Assert.False(Ctl(Of TextBox)(frm, "txtColC2").Visible)
+            End Using
+        Next
+    End Sub
+
 End Class
