@@ -503,4 +503,31 @@ Public Class GalnoVexTests
         Next
     End Sub
 
+    '受信一覧：受信ごとの一覧（明細数、未出力は「未」）、選択した受信の明細を REC レイアウトで出しファイル出力日を入れる
+    <Fact>
+    Public Sub ReceiveListExportsTickedReceipt()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        For Each r As String In New String() {"'2026/12/01 09:30:00','A001','01',5", "'2026/12/01 09:30:00','A001','02',7", "'2026/12/02 08:00:00','A002','01',1"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_RECEIVING (CKRC_CHAIN_CD, CKRC_USER_CD, CKRC_STATUS, CKRC_RECV_DATE, CKRC_ORDER_NO, CKRC_LINE_NO, CKRC_QUANT) VALUES ('9999', 'U01', '受信', " & r & ")"))
+        Next
+        Dim out As String = Path.Combine(dir, "rec.csv")
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(5)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("2", Ctl(Of TextBox)(frm, "txtColF1").Text)
+            Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColE1").Text)
+            Assert.Equal(Color.Pink, Ctl(Of TextBox)(frm, "txtColE1").BackColor)
+            Ctl(Of CheckBox)(frm, "chkColA1").Checked = True
+            Ctl(Of TextBox)(frm, "txtOutPath").Text = out
+            Ctl(Of Button)(frm, "btnFileOutput").PerformClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
+            Assert.NotEqual("未", Ctl(Of TextBox)(frm, "txtColE1").Text)
+            Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColE2").Text)
+        End Using
+        Assert.Equal(New String() {"A001,01,,,,,5", "A001,02,,,,,7"}, File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS")))
+    End Sub
+
 End Class
