@@ -530,4 +530,54 @@ Public Class GalnoVexTests
         Assert.Equal(New String() {"A001,01,,,,,5", "A001,02,,,,,7"}, File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
+    '納品明細書の印刷条件：納品日の期間・新規（未印刷）で出荷確定済の明細を引き、伝票ごとに空行で 15 行に揃えてプレビューする
+    <Fact>
+    Public Sub DeliveryListPrintPreviewsUnprintedConfirmedLines()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim repo As String = RepoDir()
+        For Each kind As String In New String() {"xsd", "rpt"}
+            Directory.CreateDirectory(Path.Combine(dir, kind))
+            For Each f In Directory.GetFiles(Path.Combine(repo, "app", kind, "9999"))
+                File.Copy(f, Path.Combine(dir, kind, Path.GetFileName(f)))
+            Next
+        Next
+        info.DIR_CHAIN_XSD = Path.Combine(dir, "xsd")
+        info.DIR_CHAIN_RPT = Path.Combine(dir, "rpt")
+        info.SYSCONF_FILE = "sysconf.xml"
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00', CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX IN (1, 2)"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_DELVPRINT_DATE = '2026-12-01 11:00:00' WHERE CKOL_INDEX = 2"))
+        For Each r As String In New String() {"1,'01','商品A',10", "1,'02','商品B',5", "2,'01','商品C',3"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_SHIP_QUANT) VALUES (" & r & ")"))
+        Next
+        Dim preview As String = Nothing
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.GetType.Name.Contains("MessageBox"))
+                                 If d Is Nothing Then Return
+                                 tmr.Stop()
+                                 preview = d.Text
+                                 d.Close()
+                             End Sub
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(570)
+            Dim screen As Object = frm
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Ctl(Of TextBox)(frm, "txtWhere1").Text = "20261201"
+            Ctl(Of TextBox)(frm, "txtWhere2").Text = "20261231"
+            Ctl(Of RadioButton)(frm, "rdoNew").Checked = True
+            tmr.Start()
+            screen.outPint(1)
+            tmr.Dispose()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("印刷プレビュー", preview)
+            Dim rows As DataTable = screen.ParentDs.Tables(0)
+            Assert.Equal(15, rows.Rows.Count)                     '印刷済の A002 は出ない。A001 の 2 行 + 空行 13
+            Assert.Equal(New Object() {"商品A", "商品B", DBNull.Value}, Enumerable.Range(0, 3).Select(Function(i) rows.Rows(i)("CKOD_ITEM_NAME")).ToArray())
+            Assert.Equal("A001", rows.Rows(14)("CKOL_ORDER_NO"))
+            Assert.Equal(0.0, CDbl(rows.Rows(14)("CKOD_SHIP_QUANT")))
+        End Using
+    End Sub
+
 End Class
