@@ -530,10 +530,8 @@ Public Class GalnoVexTests
         Assert.Equal(New String() {"A001,01,,,,,5", "A001,02,,,,,7"}, File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
-    '納品明細書の印刷条件：納品日の期間・新規（未印刷）で出荷確定済の明細を引き、伝票ごとに空行で 15 行に揃えてプレビューする
-    <Fact>
-    Public Sub DeliveryListPrintPreviewsUnprintedConfirmedLines()
-        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+    ' 印刷の xsd と rpt（app/xsd/9999, app/rpt/9999）を一時フォルダへ、印刷の設定を info へ
+    Private Sub UsePrintFiles(ByVal info As IT2ShareInfo.clsShareInfo)
         Dim repo As String = RepoDir()
         For Each kind As String In New String() {"xsd", "rpt"}
             Directory.CreateDirectory(Path.Combine(dir, kind))
@@ -544,12 +542,10 @@ Public Class GalnoVexTests
         info.DIR_CHAIN_XSD = Path.Combine(dir, "xsd")
         info.DIR_CHAIN_RPT = Path.Combine(dir, "rpt")
         info.SYSCONF_FILE = "sysconf.xml"
-        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
-        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00', CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX IN (1, 2)"))
-        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_DELVPRINT_DATE = '2026-12-01 11:00:00' WHERE CKOL_INDEX = 2"))
-        For Each r As String In New String() {"1,'01','商品A',10", "1,'02','商品B',5", "2,'01','商品C',3"}
-            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_SHIP_QUANT) VALUES (" & r & ")"))
-        Next
+    End Sub
+
+    ' 印刷条件画面をメニューから開き、期間を入れてプレビューする（印刷データを返す）
+    Private Function PreviewFromMenu(ByVal info As IT2ShareInfo.clsShareInfo, ByVal menuNo As Integer, ByVal onlyNew As Boolean) As DataTable
         Dim preview As String = Nothing
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
@@ -559,25 +555,56 @@ Public Class GalnoVexTests
                                  preview = d.Text
                                  d.Close()
                              End Sub
-        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(570)
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(menuNo)
             Dim screen As Object = frm
             frm.Show()
             Application.DoEvents()
             Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
             Ctl(Of TextBox)(frm, "txtWhere1").Text = "20261201"
             Ctl(Of TextBox)(frm, "txtWhere2").Text = "20261231"
-            Ctl(Of RadioButton)(frm, "rdoNew").Checked = True
+            Ctl(Of RadioButton)(frm, "rdoNew").Checked = onlyNew
             tmr.Start()
             screen.outPint(1)
             tmr.Dispose()
             Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
             Assert.Equal("印刷プレビュー", preview)
-            Dim rows As DataTable = screen.ParentDs.Tables(0)
-            Assert.Equal(15, rows.Rows.Count)                     '印刷済の A002 は出ない。A001 の 2 行 + 空行 13
-            Assert.Equal(New Object() {"商品A", "商品B", DBNull.Value}, Enumerable.Range(0, 3).Select(Function(i) rows.Rows(i)("CKOD_ITEM_NAME")).ToArray())
-            Assert.Equal("A001", rows.Rows(14)("CKOL_ORDER_NO"))
-            Assert.Equal(0.0, CDbl(rows.Rows(14)("CKOD_SHIP_QUANT")))
+            Return CType(screen.ParentDs, DataSet).Tables(0)
         End Using
+    End Function
+
+    '納品明細書の印刷条件：納品日の期間・新規（未印刷）で出荷確定済の明細を引き、伝票ごとに空行で 15 行に揃えてプレビューする
+    <Fact>
+    Public Sub DeliveryListPrintPreviewsUnprintedConfirmedLines()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        UsePrintFiles(info)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00', CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX IN (1, 2)"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_DELVPRINT_DATE = '2026-12-01 11:00:00' WHERE CKOL_INDEX = 2"))
+        For Each r As String In New String() {"1,'01','商品A',10", "1,'02','商品B',5", "2,'01','商品C',3"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_SHIP_QUANT) VALUES (" & r & ")"))
+        Next
+        Dim rows As DataTable = PreviewFromMenu(info, 570, True)
+        Assert.Equal(15, rows.Rows.Count)                     '印刷済の A002 は出ない。A001 の 2 行 + 空行 13
+        Assert.Equal(New Object() {"商品A", "商品B", DBNull.Value}, Enumerable.Range(0, 3).Select(Function(i) rows.Rows(i)("CKOD_ITEM_NAME")).ToArray())
+        Assert.Equal("A001", rows.Rows(14)("CKOL_ORDER_NO"))
+        Assert.Equal(0.0, CDbl(rows.Rows(14)("CKOD_SHIP_QUANT")))
+    End Sub
+
+    '発注明細書の印刷条件：納品日の期間の受注明細を伝票ごとに 15 行へ揃える（伝票が変われば新しいページ）
+    <Fact>
+    Public Sub OrderListPrintPadsEachSlipToAPage()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        UsePrintFiles(info)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX IN (1, 2)"))
+        For Each r As String In New String() {"1,'01','商品A',10", "1,'02','商品B',5", "2,'01','商品C',3"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_QUANT) VALUES (" & r & ")"))
+        Next
+        Dim rows As DataTable = PreviewFromMenu(info, 571, False)
+        Assert.Equal(30, rows.Rows.Count)
+        Assert.Equal(New Object() {"A001", "商品A"}, New Object() {rows.Rows(0)("CKOL_ORDER_NO"), rows.Rows(0)("CKOD_ITEM_NAME")})
+        Assert.Equal(New Object() {"A001", DBNull.Value}, New Object() {rows.Rows(14)("CKOL_ORDER_NO"), rows.Rows(14)("CKOD_ITEM_NAME")})
+        Assert.Equal(New Object() {"A002", "商品C"}, New Object() {rows.Rows(15)("CKOL_ORDER_NO"), rows.Rows(15)("CKOD_ITEM_NAME")})
     End Sub
 
 End Class
