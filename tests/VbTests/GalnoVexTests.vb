@@ -607,4 +607,39 @@ Public Class GalnoVexTests
         Assert.Equal(New Object() {"A002", "商品C"}, New Object() {rows.Rows(15)("CKOL_ORDER_NO"), rows.Rows(15)("CKOD_ITEM_NAME")})
     End Sub
 
+    '受信一覧の印刷：選択した受信の明細を引き、伝票ごとに 15 行へ揃えて売上一覧をプレビューする
+    <Fact>
+    Public Sub ReceiveListPrintPreviewsTickedReceipt()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        UsePrintFiles(info)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        For Each r As String In New String() {"'2026/12/01 09:30:00','A001','01',5", "'2026/12/02 08:00:00','A002','01',1", "'2026/12/02 08:00:00','A003','01',2"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_RECEIVING (CKRC_CHAIN_CD, CKRC_USER_CD, CKRC_STATUS, CKRC_RECV_DATE, CKRC_ORDER_NO, CKRC_LINE_NO, CKRC_QUANT) VALUES ('9999', 'U01', '受信', " & r & ")"))
+        Next
+        Dim preview As String = Nothing
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.GetType.Name.Contains("MessageBox"))
+                                 If d Is Nothing Then Return
+                                 tmr.Stop()
+                                 preview = d.Text
+                                 d.Close()
+                             End Sub
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(5)
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of CheckBox)(frm, "chkColA2").Checked = True
+            tmr.Start()
+            Click(Ctl(Of ToolBar)(frm, "ctlToolBer1"), Ctl(Of ToolBar)(frm, "ctlToolBer1").Buttons(1))
+            tmr.Dispose()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("印刷プレビュー", preview)
+            Dim ds As DataSet = CType(GetType(GalnoVex.FrmReceiveList).GetField("ParentDs", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), DataSet)
+            Dim rows As DataTable = ds.Tables(0)
+            Assert.Equal(30, rows.Rows.Count)                     '2 伝票 × 15 行
+            Assert.Equal(New Object() {"A002", "A002", "A003"}, New Object() {rows.Rows(0)("CKRC_ORDER_NO"), rows.Rows(14)("CKRC_ORDER_NO"), rows.Rows(15)("CKRC_ORDER_NO")})
+            Assert.Equal("", rows.Rows(14)("CKRC_LINE_NO").ToString)
+        End Using
+    End Sub
+
 End Class
