@@ -106,6 +106,7 @@ Public Class GalnoVexTests
     Private Class MsgBoxGuard
         Implements IDisposable
         Public ReadOnly Shown As New List(Of String)
+        Public AnswerYes As Boolean              '確認（はい / いいえ）に「はい」で答える
         Private WithEvents tmr As New Timer With {.Interval = 50}
         Public Sub New()
             tmr.Start()
@@ -115,7 +116,12 @@ Public Class GalnoVexTests
                 If f.GetType.Name.Contains("MessageBox") Then
                     Shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
                         .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
-                    f.Close()
+                    Dim yes As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.Text.Replace("&", "") = "Yes")
+                    If AnswerYes AndAlso yes IsNot Nothing Then
+                        yes.PerformClick()
+                    Else
+                        f.Close()
+                    End If
                 End If
             Next
         End Sub
@@ -640,6 +646,62 @@ Public Class GalnoVexTests
             Assert.Equal(New Object() {"A002", "A002", "A003"}, New Object() {rows.Rows(0)("CKRC_ORDER_NO"), rows.Rows(14)("CKRC_ORDER_NO"), rows.Rows(15)("CKRC_ORDER_NO")})
             Assert.Equal("", rows.Rows(14)("CKRC_LINE_NO").ToString)
         End Using
+    End Sub
+
+    '発注データ送信：送信結果（CK_OBMEBEX_RESULT.xml）を新しい順に一覧に出す
+    <Fact>
+    Public Sub OrderUploadListsLastResultsNewestFirst()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim res As New DataSet("NewDataSet")
+        Dim t As New DataTable("Table1")
+        t.Columns.Add("CKOL_SHIPSEND_DATE")
+        t.Columns.Add("CKOL_EXTRA_NUM3")
+        t.Rows.Add("2026-12-01 09:00:00", "1280")
+        t.Rows.Add("2026-12-02 09:00:00", "256")
+        res.Tables.Add(t)
+        res.WriteXml(Path.Combine(info.DIR_MDB, "CK_OBMEBEX_RESULT.xml"))
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(566)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("発注データ送信", frm.Text)
+            Assert.Equal(New String() {"2026-12-02 09:00:00", "256", "2026-12-01 09:00:00"}, New String() {Ctl(Of TextBox)(frm, "txtColB1").Text, Ctl(Of TextBox)(frm, "txtColC1").Text, Ctl(Of TextBox)(frm, "txtColB2").Text})
+            Assert.False(Ctl(Of TextBox)(frm, "txtColB3").Visible)
+        End Using
+    End Sub
+
+    '発注データ送信：出荷ファイル（出荷送信と同じ B / C / D レコード、仕入先・配送事業所は出荷送信の固定値）を取り込んで出荷数量・確定日を戻し、FILE 手順で送って結果を残す
+    <Fact>
+    Public Sub OrderUploadImportsShipmentFileAndSends()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim cx As New DranoVel.clsCommXml(info.DIR_CHAIN_XML, info.USER_CODE)
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("FILE"))
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = '2026-12-01 10:00:00', CKOL_STORE_DELV_DATE = '20261203', CKOL_DELV_DATE = '20261203', CKOL_BUYER_CD = '4902345000003', CKOL_SELLER_CD = 'U01', CKOL_DELV_JIGYO_CD = '1610', CKOL_BUYER_JIGYO_CD = 'K1' WHERE CKOL_INDEX = 1"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_NO, CKOD_ORDER_LINE_NO, CKOD_JAN_CD, CKOD_QUANT, CKOD_SHIP_QUANT) VALUES (1, 'A001', '01', '4901234567894', 10, 7)"))
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "CK_ORDER_LIST", "SELECT * FROM CK_ORDER_LIST INNER JOIN CK_ORDER_DETAIL ON CKOD_INDEX = CKOL_INDEX WHERE CKOL_INDEX = 1"))
+        Dim upload As String = Path.Combine(dir, "CKShip.dat")
+        Using frm As New GalnoVex.FrmShipTrans(info)
+            Assert.True(frm.OutputDS2FIX_Shipment(ds, upload))
+        End Using
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_SHIPFIX_DATE = NULL WHERE CKOL_INDEX = 1"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_DETAIL SET CKOD_SHIP_QUANT = 10"))
+        Using guard As New MsgBoxGuard With {.AnswerYes = True}, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(566)
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of TextBox)(frm, "txtFilePath").Text = upload
+            Ctl(Of Button)(frm, "Button1").PerformClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 2 AndAlso guard.Shown(1).Contains("ファイル送信処理が完了しました"), String.Join("|", guard.Shown))
+            Assert.Equal(CStr(New FileInfo(upload).Length), Ctl(Of TextBox)(frm, "txtColC1").Text)
+        End Using
+        Dim r As New DataSet
+        Assert.True(eng.getDataDataSet(r, "R", "SELECT CKOL_SHIPFIX_DATE, CKOD_SHIP_QUANT FROM CK_ORDER_LIST INNER JOIN CK_ORDER_DETAIL ON CKOD_INDEX = CKOL_INDEX WHERE CKOL_INDEX = 1"))
+        Assert.False(IsDBNull(r.Tables(0).Rows(0)("CKOL_SHIPFIX_DATE")))
+        Assert.Equal(7L, CLng(r.Tables(0).Rows(0)("CKOD_SHIP_QUANT")))
     End Sub
 
 End Class
