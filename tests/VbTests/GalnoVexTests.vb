@@ -704,4 +704,36 @@ Public Class GalnoVexTests
         Assert.Equal(7L, CLng(r.Tables(0).Rows(0)("CKOD_SHIP_QUANT")))
     End Sub
 
+    '発注一覧：受信・出荷場所・納品日ごとの一覧から、チェックした行の明細だけを固定長の CSV（ケース納品はケース数、他はピース数）に出し出力日を入れる
+    <Fact>
+    Public Sub OrderListCsvExportsTickedRowsFixedWidth()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_RECV_DATE = '2026/12/01 09:30:00', CKOL_SHIP_PLACE = 'P1', CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX = 1"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_RECV_DATE = '2026/12/02 08:00:00', CKOL_SHIP_PLACE = 'P2', CKOL_STORE_DELV_DATE = '20261204' WHERE CKOL_INDEX = 2"))
+        For Each r As String In New String() {"1,'01','4901234567894',12", "1,'02','4901234567900',5", "2,'01','4901234567917',3"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_JAN_CD, CKOD_QUANT) VALUES (" & r & ")"))
+        Next
+        Dim out As String = Path.Combine(dir, "obmebex.csv")
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(565)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal(New String() {"2026-12-01 09:30:00", "P1", "未"}, New String() {Ctl(Of TextBox)(frm, "txtColB1").Text, Ctl(Of TextBox)(frm, "txtColC1").Text, Ctl(Of TextBox)(frm, "txtColE1").Text})
+            Ctl(Of CheckBox)(frm, "chkSel1").Checked = True
+            Ctl(Of TextBox)(frm, "txtFilePath").Text = out
+            Ctl(Of Button)(frm, "Button1").PerformClick()
+            Application.DoEvents()
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力処理が完了しました"), String.Join("|", guard.Shown))
+            Assert.Equal("済", Ctl(Of TextBox)(frm, "txtColE1").Text)
+            Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColE2").Text)
+        End Using
+        Dim lines() As String = File.ReadAllLines(out, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal(2, lines.Length)                                 'A001 の 2 行だけ
+        Assert.Equal(lines(0).Length, lines(1).Length)
+        Assert.StartsWith("10110000", lines(0))
+        Assert.Contains("4901234567894", lines(0))
+        Assert.Contains("000012", lines(0))                           'ケース以外（納品形態 2）はピースの発注数
+    End Sub
+
 End Class
