@@ -736,4 +736,34 @@ Public Class GalnoVexTests
         Assert.Contains("000012", lines(0))                           'ケース以外（納品形態 2）はピースの発注数
     End Sub
 
+    '発注一覧の印刷：チェックした行の明細で発注集計表をプレビューする（プレビューだけなら印刷日は入らない）
+    <Fact>
+    Public Sub OrderListPreviewShowsTickedRowsReport()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        UsePrintFiles(info)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_RECV_DATE = '2026/12/01 09:30:00', CKOL_SHIP_PLACE = 'P1' WHERE CKOL_INDEX = 1"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_QUANT) VALUES (1, '01', '商品A', 12)"))
+        Dim preview As String = Nothing
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.GetType.Name.Contains("MessageBox"))
+                                 If d Is Nothing Then Return
+                                 tmr.Stop()
+                                 preview = d.Text
+                                 d.Close()
+                             End Sub
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(565)
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of CheckBox)(frm, "chkSel1").Checked = True
+            tmr.Start()
+            Click(Ctl(Of ToolBar)(frm, "ToolBar1"), Ctl(Of ToolBar)(frm, "ToolBar1").Buttons(1))
+            tmr.Dispose()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.Equal("印刷プレビュー", preview)
+            Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColD1").Text)
+        End Using
+    End Sub
+
 End Class
