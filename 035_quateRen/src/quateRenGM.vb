@@ -176,9 +176,11 @@ Public Class quateRenGM
         Return True
     End Function
 
-    ''' <summary>出力用のセッション: ITZ99Z の設定を写す（045 ReportLauncher と同じ項目）</summary>
+    ''' <summary>出力用のセッション: ITZ99Z の設定を写し（045 ReportLauncher と同じ項目）、出力用DB（OUT_DBPATH）を開く</summary>
     Private Function GetITO99Z() As ITOP.ClsITO99Z
-        If ITO99Z Is Nothing Then ITO99Z = New ITOP.ClsITO99Z(False)
+        ' 部品を開くたびに作り直す (チェーンが替わると OUT_DBPATH も替わる)
+        If ITO99Z IsNot Nothing AndAlso ITO99Z.p_ITZ09D.p_oleCon IsNot Nothing Then ITO99Z.p_ITZ09D.p_oleCon.Close()
+        ITO99Z = New ITOP.ClsITO99Z(False)
         ITO99Z.p_ITZ09A = ITZ99Z.p_ITZ09A
         ITO99Z.p_ITZ09B = ITZ99Z.p_ITZ09B
         ITO99Z.p_ITZ09C = ITZ99Z.p_ITZ09C
@@ -201,6 +203,13 @@ Public Class quateRenGM
         ITO99Z.p_strVersion = ITZ99Z.p_strVersion
         ITO99Z.REPORTFLD = ITZ99Z.REPORTFLD
         ITO99Z.SHO_UNIQUE_KEY = ITZ99Z.SHO_UNIQUE_KEY
+        ' 出力用DBはチェーンの sysconf の OUT_DBPATH (部品の sche_dateGet と同じ)。無ければ ITZ99Z と同じ DBPATH のまま
+        Dim drRows As DataRow() = Nothing
+        If ITZ99Z.p_ITZ09E.GetConfInfo("OUT_DBPATH", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drRows) AndAlso Trim(CStr(drRows(0)("VALUE"))) <> String.Empty Then
+            ITO99Z.p_ITZ09D.p_oleCon.Close()
+            ITO99Z.p_strDBPath = CStr(drRows(0)("VALUE"))
+            ITO99Z.p_ITZ09D = New ITOP.ClsITO09D(ITO99Z.p_strDBPath, False)
+        End If
         ITO99Z.p_ITZ09G = New ITZP.ClsITZ09G(ITO99Z.p_ITZ09D, ITO99Z.p_strChainCD, ITO99Z.p_strVenderCD)
         Return ITO99Z
     End Function

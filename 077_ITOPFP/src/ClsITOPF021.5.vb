@@ -142,7 +142,7 @@ Partial Public Class ClsITOPF021
         Me.txtDenKbn1 = New ITYP.ClsITY011
         Me.txtDenNO1 = New ITYP.ClsITY011
         Me.ChkPrint1 = New System.Windows.Forms.CheckBox
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.lblDenNO = New System.Windows.Forms.Label
         Me.lblSeiKbn = New System.Windows.Forms.Label
         Me.lblKingaku = New System.Windows.Forms.Label

@@ -156,7 +156,7 @@ Partial Public Class ClsITOPF021
 
 
     '~~~*****  既知配列  *****
-    Dim clcDetail As Collection                     '~~~***** 明細部配列
+    Dim clcDetail As New Collection                     '~~~***** 明細部配列
 
 
     ' 画面状態

@@ -188,7 +188,7 @@ Partial Public Class ClsITOPF121
 		txtMse1 = New ITYP.ClsITY011
 		lblShrKbn = New System.Windows.Forms.Label
 		lblShrKin = New System.Windows.Forms.Label
-		ctlVScrollBar = New System.Windows.Forms.VScrollBar
+		ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
 		lblTokuKbn = New System.Windows.Forms.Label
 		lblSeiTax = New System.Windows.Forms.Label
 		lblKenDT = New System.Windows.Forms.Label

@@ -180,7 +180,7 @@ Partial Public Class ClsITOPIP011
         Me.txtJANCD1 = New ITYP.ClsITY011
         Me.txtGyoNo1 = New ITYP.ClsITY011
         Me.txtDenNO1 = New ITYP.ClsITY011
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.lblDenNO = New System.Windows.Forms.Label
         Me.lblGenTan = New System.Windows.Forms.Label
         Me.lblHtnSU = New System.Windows.Forms.Label

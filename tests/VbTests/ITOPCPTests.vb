@@ -92,7 +92,7 @@ Public Class ITOPCPTests
     Private Shared Sub JobReceive()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPCP.ClsITOPCP011), ito)
                                s.p_ITZ09E.GetConfFile("ITOPCP")
                                s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
                                Dim seen As New List(Of String)
@@ -127,6 +127,7 @@ Public Class ITOPCPTests
         Next
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
+        ITOPTestApp.OutDb(root)
         ' 確認に「はい」: 受信の履歴にレコード 5 件。ファイルヘッダ (取引先・計上月・件数) と伝票 1 件・明細 2 行が出力用 DB に入り、
         ' 伝票は取引先と計上月をファイルヘッダから受け、受信日時も同じ
         Assert.Equal({"1/5", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/10/120", "D0000001/2/3/120", "仕入計上受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},

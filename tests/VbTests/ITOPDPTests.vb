@@ -83,7 +83,7 @@ Public Class ITOPDPTests
     Private Shared Sub JobSend()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPDP.ClsITOPD000), ito)
                                For Each den As String In {"D0001", "D0002"}
                                    s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
                                                       "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & If(den = "D0001", "'2026/12/09 10:00:00'", "NULL") & ",0)")
@@ -115,6 +115,7 @@ Public Class ITOPDPTests
         ITOPTestApp.Jca(root, "TNYFMT", "TNYSND")
         ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPD02.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
         ITOPTestApp.Layout(root, "TNYFMT", "TNYRLDM", 40, {({"DNH_DEN_NO", "X", "3", "8"}), ({"DNM_JAN_CD", "X", "11", "13"}), ({"DNM_SU", "9", "24", "5"}), ({"DNM_GEN_GAK", "9", "29", "8"})})
+        ITOPTestApp.OutDb(root)
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSend)
         ' 送るのは出荷確定済の D0001 だけ: 送信履歴の件数 1、送信日時、入荷予定 1 伝票 1 行 (残数 = 数量)
         Assert.Equal({"DMD0001   49012345678900001000001200    /", "2/1", "D0001/19", "D0002/", "D0001/20261210/20261210",

@@ -68,9 +68,8 @@ Friend Class ITOPTestApp
         Return CStr(AppDomain.CurrentDomain.GetData("root"))
     End Function
 
-    ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z
-    ' outDb: 出力用 DB を別のファイルにする (011 の sche_dateGet が sysconf の OUT_DBPATH で作るのと同じ)
-    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z, Optional ByVal outDb As String = Nothing) As ITZP.ClsITZ99Z
+    ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z (出力用 DB も本体の DBPATH: OUT_DBPATH の無いチェーン)
+    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
         s.p_strChainCD = "C1"
         s.p_strVenderCD = "V1"
@@ -80,12 +79,41 @@ Friend Class ITOPTestApp
         ito = New ITOP.ClsITO99Z(False)
         ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
         ito.p_strChainCD = "C1" : ito.p_strVenderCD = "V1"
-        If outDb IsNot Nothing Then
-            File.Copy(Path.ChangeExtension(s.p_strDBPath, ".sql"), Path.ChangeExtension(outDb, ".sql"))
-            ito.p_ITZ09D = New ITOP.ClsITO09D(outDb, True)
-        End If
         ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "C1", "V1")
         Return s
+    End Function
+
+    ' 出力用 DB を別のファイルにする: チェーン C1 の sysconf に OUT_DBPATH (mdb/out.mdb、スキーマは本体と同じ) を足し、
+    ' quateRenGM (IT1iteran.exe) を bin に置く
+    Friend Shared Sub OutDb(ByVal root As String)
+        Dim outDb As String = Path.Combine(root, "mdb", "out.mdb")
+        File.Copy(Directory.GetFiles(Path.Combine(root, "mdb"), "*.sql")(0), Path.ChangeExtension(outDb, ".sql"))
+        Dim conf As String = Path.Combine(root, "conf", "C1", "sysconf.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Add(XElement.Parse(Row("OUT_DBPATH", "", "", outDb)))
+        x.Save(conf)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
+    End Sub
+
+    ' quateRenGM が部品を開くときと同じ: チェーン C1・取引先 V1 を選び (SetChain)、部品 part のコンストラクタに渡す
+    ' (ITZ99Z, ITO99Z) を作る (PartArgs: 出力用 DB は sysconf の OUT_DBPATH)
+    Friend Shared Function MenuSession(ByVal part As Type, ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
+        Dim gmType As Type = GetType(Global.quateRen.quateRenGM)
+        gmType.Assembly.GetType("quateRen.quateRen").GetField("ITZ99Z").SetValue(Nothing, New ITZP.ClsITZ99Z())
+        Dim f As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim args As Object()
+        Using gm As New Global.quateRen.quateRenGM()
+            For Each c As String() In {New String() {"cboChain", "C1:チェーン"}, New String() {"cboVender", "V1:取引先"}}
+                With CType(gm.Controls.Find(c(0), False)(0), ComboBox)
+                    .Items.Add(c(1))
+                    .SelectedIndex = 0
+                End With
+            Next
+            If Not CBool(gmType.GetMethod("SetChain", f).Invoke(gm, Nothing)) Then Throw New InvalidOperationException("SetChain")
+            args = CType(gmType.GetMethod("PartArgs", f).Invoke(gm, New Object() {part}), Object())
+        End Using
+        ito = CType(args(1), ITOP.ClsITO99Z)
+        Return CType(args(0), ITZP.ClsITZ99Z)
     End Function
 
     ' 開いたモーダル画面の名前を集めて閉じる (画面以外のモーダル = メッセージは "MSG 題名")
@@ -277,7 +305,7 @@ Public Class ITOPEPTests
         ITOPTestApp.Answer(Function()
                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, IO.Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPEP.ClsITOPEP000), ito)
                                s.p_ITZ09E.GetConfFile("ITOPEP")
                                s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
                                Dim seen As New List(Of String)
@@ -310,6 +338,7 @@ Public Class ITOPEPTests
         Next
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TSJRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
+        ITOPTestApp.OutDb(root)
         ' 確認に「はい」: 受信の履歴にレコード 3 件、新規 (訂正フラグ 00) の伝票 1 件 (チェーンは取り込み側で補う)・明細 2 行が出力用 DB に入る。
         ' 明細の原価金額 = 原単価 x 数量
         Assert.Equal({"1/3", "C1/V1/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},

@@ -4,7 +4,6 @@ Imports Xunit
 ' 077 ITOPFP: 起動クラス ClsITOPFP099 が画面 0 で拡張メニュー ClsITOPF000 を開き、メニューから各画面
 ' (021 EDI外請求データ作成 / 031 請求データ送信 / 041 請求リスト / 051 請求データ出力 / 111 支払データ受信 / 121 支払データ照会 /
 ' 141 支払リスト / 151 支払データ出力) が開く。ほかの番号は「提供されていません」。
-' 021 / 121 は Mono ではデザイナの ScrollBar.Minimum 設定で ValueChanged が起き、明細の準備前に処理が走って開けない (README)。
 Public Class ITOPFPTests
     Inherits IT1AppTest
 
@@ -28,14 +27,14 @@ Public Class ITOPFPTests
                                launcher.MyClsFormShow(999)
                                tmr.Stop()
                                Using m As New ITOPFP.ClsITOPF000(s, ito)
-                                   Return ITOPTestApp.PressAll(m, {"Button2", "Button3", "Button4", "Button5", "Button7", "Button8"}, seen)
+                                   Return ITOPTestApp.PressAll(m, {"Button1", "Button2", "Button3", "Button4", "Button5", "Button6", "Button7", "Button8"}, seen)
                                End Using
                            End Function)
     End Sub
 
     <Fact>
     Public Sub LauncherOpensMenuAndMenuOpensEachScreen()
-        Assert.Equal("ClsITOPF000,ClsITOPFP999,ClsITOPF031,ClsITOPF041,ClsITOPF051,ClsITOPF111,ClsITOPF141,ClsITOPF151",
+        Assert.Equal("ClsITOPF000,ClsITOPFP999,ClsITOPF021,ClsITOPF031,ClsITOPF041,ClsITOPF051,ClsITOPF111,ClsITOPF121,ClsITOPF141,ClsITOPF151",
                      ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobLauncherAndMenu))
     End Sub
 
@@ -296,14 +295,13 @@ Public Class ITOPFPTests
     End Sub
 
     ' 請求データ送信 (031 → 032、TSKFMT): 締年月日を選んで「送信」すると、未送信の請求データの合計を ITTSKT に作り、明細とトレーラを固定長で書き、
-    ' 全銀TCP (Z_TCP.EXE の代わり) で送る。送信日時 (SKH_SKS_DT) はセッションの DB の書込みトランザクションの中で出力用 DB に書くので、
-    ' 両者が同じファイルだと OleDb の代わり (SQLite) ではロックされて入らない (README)
+    ' 全銀TCP (Z_TCP.EXE の代わり) で送り、送った請求に送信日時 (SKH_SKS_DT) を入れる。quateRenGM のセッションで、出力用 DB は OUT_DBPATH
     Private Shared Sub JobSend()
         ITOPTestApp.Answer(Function()
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPFP.ClsITOPF031), ito)
                                For Each r As String() In {New String() {"D0001", "5000", "NULL"}, New String() {"D0002", "700", "NULL"}, New String() {"D0003", "80", "'2026/12/01 10:00:00'"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SHO_GAK, SKH_SHR_GAK, SKH_SIME_DT, " &
                                                         "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('C1', 'V1', 'M01', '店', '" & r(0) & "', " & r(1) &
@@ -325,6 +323,7 @@ Public Class ITOPFPTests
                                    End While
                                    .p_oleRdr.Close()
                                End With
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_DEN_NO, SKH_SKS_DT > '2026/12/01 10:00:00' FROM ITTSKH ORDER BY SKH_DEN_NO"))
                                Return String.Join(vbLf, out)
                            End Function)
     End Sub
@@ -356,7 +355,9 @@ Public Class ITOPFPTests
             File.WriteAllText(Path.Combine(root, "conf", "C1", "TSKRL" & rl(0)(0) & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
         Next
         ' 未送信の 2 件 (送信済みの D0003 は除く) の合計がトレーラになり、明細とともに相手先の SEND に届く
-        Assert.Equal("20261201/20261231/2/5700", ITBPTests.RunInApp(root, AddressOf JobSend))
+        ITOPTestApp.OutDb(root)
+        ' 送った 2 件に送信日時が入り、前に送った D0003 はそのまま
+        Assert.Equal({"20261201/20261231/2/5700", "D0001/1", "D0002/1", "D0003/0"}, ITBPTests.RunInApp(root, AddressOf JobSend).Split(CChar(vbLf)))
         Assert.Equal("DMM01 D0001   00005000" & Space(18) & vbCrLf & "DMM01 D0002   00000700" & Space(18) & vbCrLf & "FT00020000005700" & Space(24) & vbCrLf,
                      File.ReadAllText(Path.Combine(host, "SEND/TSKSND.dt0")))
     End Sub

@@ -3,7 +3,7 @@ Imports Xunit
 
 ' 079 ITOPIP: メニュー ClsITOPIP000 から各画面 (011 ASN データ作成 / 021 出荷報告送信 / 031 送信プルーフリスト /
 ' 041 納品明細・個口リスト / 051 請求区分別内訳票 / 061 外部データ連携) が開く。
-' 011 は Mono ではデザイナの ScrollBar.Minimum 設定で ValueChanged が起き、明細の準備前に表示が走って開けない (README)。
+' 011 は Mono では Load が出荷日の DateTimePicker.Text に Now の文字列を入れるところで止まる (Mono はその書式 yyyy/MM/dd でしか読まない: README)。
 Public Class ITOPIPTests
     Inherits IT1AppTest
 

@@ -109,7 +109,7 @@ Public Class ITOPJPTests
     Private Shared Sub JobSendTwice()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, Path.Combine(ITOPTestApp.Root, "mdb/out.mdb"))
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPJP.ClsITOPJP041), ito)
                                ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
                                                   "VALUES ('C1','B1','M1','S1','V1',20261201,'D0001','0',202612,0,'N1','2026/12/10 09:00:00',0)")
                                ito.p_ITZ09D.Execute("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
@@ -143,6 +143,7 @@ Public Class ITOPJPTests
         ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
         ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP04.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
         ITOPTestApp.Layout(root, "TSKFMT", "TSKRLDM", 40, {({"SKH_DEN_NO", "X", "3", "8"}), ({"SKM_SHO_CD", "X", "11", "13"}), ({"SKM_SKY_SU", "9", "24", "5"}), ({"SKM_SKY_GAK", "9", "29", "8"})})
+        ITOPTestApp.OutDb(root)
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSendTwice)
         ' 2 回とも同じ固定長の 1 レコードを送り、通信履歴 (送信) に件数 1。請求は送信済 (1) と送信日時、元の伝票も送信済
         Assert.Equal({"DMD0001   49012345678940001000001200    /", "DMD0001   49012345678940001000001200    /", "2/0000/1", "2/0000/1",
