@@ -1,4 +1,7 @@
-using Configuration;
+using AppSettings = ITZP.ClsITZ99Z;
+using OutputSettings = ITOP.ClsITO99Z;
+using OutputDatabase = ITOP.ClsITO09D;
+using ChainWriter = ITOP.ClsITO09G;
 using ITOP;
 using ITOPAP;
 using PageB;
