@@ -243,6 +243,8 @@ Public MustInherit Class IT1AppTest
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' 部品が移したカレントフォルダ (プロセスに一つ) を消すフォルダの外へ
+        Directory.SetCurrentDirectory(Path.GetTempPath())
         For Each root As String In roots
             Try
                 Directory.Delete(root, True)
