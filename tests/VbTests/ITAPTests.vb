@@ -487,3 +487,77 @@ Public Class ITAPCorrectionTests
     End Sub
 
 End Class
+
+' 電話注文の伝票入力 (ClsITA061, メニューのボタン 5): 新規で採番した番号の伝票を店・伝票区分・商品・数量で作り、
+' 確定で ITTDNH / ITTDNM に書き、採番マスタ ITMSAI を進める
+Public Class ITAPPhoneOrderTests
+
+    Private Shared Sub JobEntry()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               ' 業務の設定: 明細行数、伝票区分・分類・便の一覧
+                               File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "6") &
+                                   ITOPTestApp.Row("ITTDNH", "DEN_KBN", "01", "通常") & ITOPTestApp.Row("ITTDNH", "BUN_CD", "0001", "食品") &
+                                   ITOPTestApp.Row("ITTDNH", "BIN", "1", "1便") & "</ITAPConfiguration>")
+                               ' 機能の設定: 商品は JAN で選ぶ
+                               File.WriteAllText(Path.Combine(c, "ITA06.xml"), "<ITA06Configuration>" &
+                                   ITOPTestApp.Row("CONTROL", "ClsITA061", "cboShoCD", "BINDMST", "SHO_JAN_CD") & "</ITA06Configuration>")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strChainNM = "チェーン"
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.No
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA061(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   Dim cbo As Func(Of String, ComboBox) = Function(n) CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                   press(1)                ' 新規 (番号は空欄: 自動採番)
+                                   Application.DoEvents()
+                                   r.Add(cbo("cboDen").Text)
+                                   ' 一覧: 店 (ITMMSE)、伝票区分・分類・便 (業務の設定)、商品 (ITMSHO)。先頭は空欄
+                                   r.Add(String.Join(",", {"cboMise", "cboDenKbn", "cboBunCD", "cboBin", "cboShoCD1"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   For Each n As String In {"cboMise", "cboDenKbn", "cboBunCD", "cboBin", "cboShoCD1"}
+                                       cbo(n).SelectedIndex = 1
+                                   Next
+                                   CType(ITOPTestApp.Ctl(f, "numSuryo1"), ITYP.ClsITY012).ValueText = 5
+                                   Application.DoEvents()
+                                   press(4)                ' 作成
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_MSE_CD, DNH_DEN_NO, DNH_DEN_KBN, DNH_MSE_NM, DNH_SYA_NM, DNH_ADD_KBN, DNH_DEL_F FROM ITTDNH"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNM_MSE_CD, DNM_DEN_NO, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK FROM ITTDNM"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT SAI_DEN_NO FROM ITMSAI"))
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PhoneOrderSlipIsWrittenWithTheNextNumber()
+        Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM, MSE_MSE_KANA, MSE_DEL_F) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店', 'ｴｷﾏｴ', 0);" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, 0);"
+        ' 41 の次の 0000042: 店名はマスタ、金額は数量 × 単価、ITMSAI は 42 へ。作成の後に印刷を尋ねる (いいえ)
+        Assert.Equal("0000042|/0001:駅前店,/01:通常,/0001:食品,/1:1便,/4900000000011:りんご|0001/0000042/01/駅前店/チェーン/1/0|" &
+                     "0001/0000042/1/4900000000011/りんご/5/500/750|42|伝票を印刷しますか？",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobEntry))
+    End Sub
+
+End Class
