@@ -488,11 +488,20 @@ Public Class ITAPCorrectionTests
 
 End Class
 
-' 電話注文の伝票入力 (ClsITA061, メニューのボタン 5): 新規で採番した番号の伝票を店・伝票区分・商品・数量で作り、
+' 電話注文の伝票入力 (メニューのボタン 5: ClsITA061、チェーンモード 8 は CLSITA064): 新規で採番した番号の伝票を店・伝票区分・商品・数量で作り、
 ' 確定で ITTDNH / ITTDNM に書き、採番マスタ ITMSAI を進める
 Public Class ITAPPhoneOrderTests
 
     Private Shared Sub JobEntry()
+        Entry(0)
+    End Sub
+
+    ' チェーンモード 8 のメニューが開く CLSITA064 (同じ一覧とボタンの並び)
+    Private Shared Sub JobEntry64()
+        Entry(8)
+    End Sub
+
+    Private Shared Sub Entry(ByVal mode As Integer)
         ITOPTestApp.Answer(Function()
                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
@@ -506,6 +515,7 @@ Public Class ITAPPhoneOrderTests
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                s.p_strChainNM = "チェーン"
+                               s.p_intChainMod = mode
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
                                Dim msgs As New List(Of String)
                                Dim tmr As New Timer With {.Interval = 100}
@@ -521,7 +531,7 @@ Public Class ITAPPhoneOrderTests
                                                     End Sub
                                tmr.Start()
                                Dim r As New List(Of String)
-                               Using f As New ITAP.ClsITA061(s, New ITAP.ClsITA099)
+                               Using f As Form = If(mode = 8, CType(New ITAP.CLSITA064(s, New ITAP.ClsITA099), Form), New ITAP.ClsITA061(s, New ITAP.ClsITA099))
                                    f.Show()
                                    Application.DoEvents()
                                    Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
@@ -541,7 +551,7 @@ Public Class ITAPPhoneOrderTests
                                    Application.DoEvents()
                                End Using
                                tmr.Stop()
-                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_MSE_CD, DNH_DEN_NO, DNH_DEN_KBN, DNH_MSE_NM, DNH_SYA_NM, DNH_ADD_KBN, DNH_DEL_F FROM ITTDNH"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_MSE_CD, DNH_DEN_NO, DNH_DEN_KBN, DNH_URI_KBN, DNH_MSE_NM, DNH_SYA_NM, DNH_ADD_KBN, DNH_DEL_F FROM ITTDNH"))
                                r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNM_MSE_CD, DNM_DEN_NO, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK FROM ITTDNM"))
                                r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT SAI_DEN_NO FROM ITMSAI"))
                                r.Add(String.Join(";", msgs))
@@ -549,15 +559,25 @@ Public Class ITAPPhoneOrderTests
                            End Function)
     End Sub
 
-    <Fact>
-    Public Sub PhoneOrderSlipIsWrittenWithTheNextNumber()
-        Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+    Private Shared ReadOnly Sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM, BST_KANA_NM) VALUES ('C1', 'V1', '', '0', '本社', 'ﾎﾝｼｬ');" & vbLf &
             "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM, MSE_MSE_KANA, MSE_DEL_F) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店', 'ｴｷﾏｴ', 0);" & vbLf &
             "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, 0);"
+
+    <Fact>
+    Public Sub PhoneOrderSlipIsWrittenWithTheNextNumber()
         ' 41 の次の 0000042: 店名はマスタ、金額は数量 × 単価、ITMSAI は 42 へ。作成の後に印刷を尋ねる (いいえ)
-        Assert.Equal("0000042|/0001:駅前店,/01:通常,/0001:食品,/1:1便,/4900000000011:りんご|0001/0000042/01/駅前店/チェーン/1/0|" &
+        Assert.Equal("0000042|/0001:駅前店,/01:通常,/0001:食品,/1:1便,/4900000000011:りんご|0001/0000042/01//駅前店/チェーン/1/0|" &
                      "0001/0000042/1/4900000000011/りんご/5/500/750|42|伝票を印刷しますか？",
-                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobEntry))
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(Sql), AddressOf JobEntry))
+    End Sub
+
+    <Fact>
+    Public Sub PhoneOrderSlipOfChainMode8IsWrittenWithTheNextNumber()
+        ' 店はカナ名で並び、伝票区分は売上区分 (DNH_URI_KBN) へ、事業所名はチェーンのカナ名 (ITMBST)
+        Assert.Equal("0000042|/0001:ｴｷﾏｴ,/01:通常,/0001:食品,/1:1便,/4900000000011:りんご|0001/0000042/  /01/ｴｷﾏｴ/ﾎﾝｼｬ/1/0|" &
+                     "0001/0000042/1/4900000000011/りんご/5/500/750|42|伝票を印刷しますか？",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(Sql), AddressOf JobEntry64))
     End Sub
 
 End Class
