@@ -581,3 +581,72 @@ Public Class ITAPPhoneOrderTests
     End Sub
 
 End Class
+
+' 伝票訂正 (ClsITA022, メニューのボタン 4): 納品日・伝票番号・店で読んだ伝票の数量を直し、確定で ITTDNM へ
+Public Class ITAPSlipCorrectionTests
+
+    Private Shared Sub JobCorrect()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               For Each id As String In ("ITAP ITA02 CLSITA022").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.OK
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA022(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   Dim cbo As Func(Of String, ComboBox) = Function(n) CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                   Dim num As Func(Of String, ITYP.ClsITY012) = Function(n) CType(ITOPTestApp.Ctl(f, n), ITYP.ClsITY012)
+                                   r.Add(String.Join(",", {"cboNouhin", "cboDen", "cboMse"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   cbo("cboDen").Text = "0000101"
+                                   Application.DoEvents()
+                                   r.Add(String.Join(",", {"cboNouhin", "cboDen", "cboMse"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   cbo("cboMse").SelectedIndex = cbo("cboMse").Items.Count - 1
+                                   press(1)                ' 検索
+                                   Application.DoEvents()
+                                   r.Add(num("numSuryo1").ValueText & "/" & num("numGenkin1").ValueText)
+                                   num("numSuryo1").ValueText = 4
+                                   Application.DoEvents()
+                                   r.Add(num("numGenkin1").ValueText & "/" & num("numBaikin1").ValueText)
+                                   press(2)                ' 確定
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN FROM ITTDNM"))
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SlipCorrectionRecomputesAmountsAndSaves()
+        Dim sql As String =
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1, DNH_HAT_DT, DNH_GRP_NM, DNH_BST_NM) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '駅前店', 0, 20240104, '東地区', '本部');" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
+            "VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);"
+        ' 納品日と伝票番号の一覧は未出荷の伝票から、店は伝票番号を選んでから。10 個 → 4 個: 原価 100 × 4、売価 150 × 4、
+        ' 更新区分 2 (訂正)、確認の画面なし
+        Assert.Equal("2024/01/05,/0000101,|2024/01/05,/0000101,/M:駅前店|10/1000|400/600|4/400/600/2|",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect))
+    End Sub
+
+End Class
