@@ -650,3 +650,69 @@ Public Class ITAPSlipCorrectionTests
     End Sub
 
 End Class
+
+' 商品別の訂正 (ClsITA023, メニューのボタン 3): 納品日の伝票を商品ごとに店を並べて読み、店の数量を直して更新で ITTDNM へ
+Public Class ITAPProductCorrectionTests
+
+    Private Shared Sub JobCorrect()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               For Each id As String In ("ITAP ClsITA023").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.OK
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA023(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   Dim cbo As Func(Of String, ComboBox) = Function(n) CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                   Dim num As Func(Of String, ITYP.ClsITY012) = Function(n) CType(ITOPTestApp.Ctl(f, n), ITYP.ClsITY012)
+                                   r.Add(String.Join(",", {"cboNouhin", "cboShohin"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   press(1)                ' 表示
+                                   Application.DoEvents()
+                                   r.Add(ITOPTestApp.Ctl(f, "txtMiseCD11").Text & "/" & ITOPTestApp.Ctl(f, "txtMiseCD21").Text & "/" & num("numSuryoAF11").ValueText & "/" & num("numSuryoAF21").ValueText)
+                                   num("numSuryoAF21").ValueText = 4
+                                   Application.DoEvents()
+                                   r.Add(num("numGenkin21").ValueText & "/" & num("numBaikin21").ValueText)
+                                   press(2)                ' 更新
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNM_MSE_CD, DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN FROM ITTDNM ORDER BY DNM_MSE_CD"))
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ProductCorrectionRecomputesAmountsAndSaves()
+        Dim sql As String = ""
+        For Each m As String In {"M1", "M2"}
+            sql &= "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('C1', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '店" & m & "', 0);" & vbLf &
+                "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_CD, DNM_SHO_KKK, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
+                "VALUES ('C1', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 1, '4900000000011', 'S1', 'K1', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);" & vbLf
+        Next
+        ' 同じ商品の 2 店が 1 行に並ぶ。2 店目を 10 個 → 4 個: 原価 100 × 4、売価 150 × 4、その店だけ更新区分 2 (訂正)
+        Assert.Equal("2024/01/05,S1|M1/M2/10/10|400/600|M1/10/1000/1500/1|M2/4/400/600/2|",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect))
+    End Sub
+
+End Class
