@@ -716,3 +716,58 @@ Public Class ITAPProductCorrectionTests
     End Sub
 
 End Class
+
+' NSK の伝票入力・訂正 (ClsITA062, NSK のメニューのボタン 4): 新規に採番した番号で出荷伝票を作り、確定で ITTDSH / ITTDSM へ
+Public Class ITAPNskSlipTests
+
+    Private Shared Sub JobEntry()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               For Each id As String In ("ITAP ITA06 CLSITA062").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strVersion = "NSK"
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.OK
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA062(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   press(2)                ' 新規
+                                   Application.DoEvents()
+                                   r.Add(ITOPTestApp.Ctl(f, "cboDen").Text)
+                                   r.Add(String.Join("/", CType(ITOPTestApp.Ctl(f, "cboTriCD"), ComboBox).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))
+                               End Using
+                               tmr.Stop()
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskSlipEntryOpensANewSlipWithTheNextNumber()
+        Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_KANA, TRI_FIL_CHR1, TRI_DEL_F) VALUES ('C1', 'V1', 'ﾔﾏﾀﾞ', 'N01', 0);" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, 0);"
+        ' 41 の次の 42 → 00042 + 検査数字 0
+        Assert.Equal("000000420|/V1|", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobEntry))
+    End Sub
+
+End Class
