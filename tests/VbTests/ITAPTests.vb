@@ -724,7 +724,8 @@ Public Class ITAPNskSlipTests
         ITOPTestApp.Answer(Function()
                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
-                               For Each id As String In ("ITAP ITA06 CLSITA062").Split(" "c)
+                               File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("COMBSET", "NDENKBN", "01", "通常") & "</ITAPConfiguration>")
+                               For Each id As String In ("ITA06 CLSITA062").Split(" "c)
                                    File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
                                Next
                                Dim ito As ITOP.ClsITO99Z = Nothing
@@ -750,24 +751,49 @@ Public Class ITAPNskSlipTests
                                    Application.DoEvents()
                                    Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
                                    Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
-                                   press(2)                ' 新規
+                                   press(2)                ' 新規 (番号は空欄: 自動採番)
                                    Application.DoEvents()
                                    r.Add(ITOPTestApp.Ctl(f, "cboDen").Text)
                                    r.Add(String.Join("/", CType(ITOPTestApp.Ctl(f, "cboTriCD"), ComboBox).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))
+                                   For Each n As String In {"cboKSeikyoCD", "cboNDenKbn", "cboBstKbn", "cboNShoCD1"}
+                                       Dim cb As ComboBox = CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                       r.Add(n & "=" & String.Join("/", cb.Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))
+                                       If cb.Items.Count > 1 Then cb.SelectedIndex = 1
+                                   Next
+                                   ITOPTestApp.Ctl(f, "txtRenNo").Text = "1"
+                                   For Each n As String In {"txtNouhinbi", "txtHattyubi", "txtSyukabi"}
+                                       ITOPTestApp.Ctl(f, n).Text = "20240106"
+                                   Next
+                                   ITOPTestApp.Ctl(f, "txtNounyuKANA").Text = "ﾉｳﾆｭｳ"
+                                   CType(ITOPTestApp.Ctl(f, "numTani1"), ITYP.ClsITY012).ValueText = 1
+                                   CType(ITOPTestApp.Ctl(f, "numTanisu1"), ITYP.ClsITY012).ValueText = 5
+                                   r.Add(ITOPTestApp.Ctl(f, "txtNouhinbi").Text & "/" & ITOPTestApp.Ctl(f, "txtJanCD1").Text & "/" & ITOPTestApp.Ctl(f, "txtShoNM1").Text)
+                                   Application.DoEvents()
+                                   press(0)                ' 確定
+                                   Application.DoEvents()
                                End Using
                                tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSH_DEN_NO, DSH_TRI_CD, DSH_BST_CD, DSH_NOU_DT FROM ITTDSH"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT SAI_DEN_NO FROM ITMSAI"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSM_DEN_NO, DSM_GYO_NO, DSM_JAN_CD, DSM_SHO_KANA, DSM_HTN_KBN, DSM_SU, DSM_GEN_GAK, DSM_BAI_GAK FROM ITTDSM"))
                                r.Add(String.Join(";", msgs))
                                Return String.Join("|", r)
                            End Function)
     End Sub
 
     <Fact>
-    Public Sub NskSlipEntryOpensANewSlipWithTheNextNumber()
+    Public Sub NskSlipIsWrittenWithTheNextNumber()
         Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
             "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_KANA, TRI_FIL_CHR1, TRI_DEL_F) VALUES ('C1', 'V1', 'ﾔﾏﾀﾞ', 'N01', 0);" & vbLf &
-            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, 0);"
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_TANI, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, '1', 0);"
         ' 41 の次の 42 → 00042 + 検査数字 0
-        Assert.Equal("000000420|/V1|", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobEntry))
+        sql &= vbLf & "INSERT INTO ITMCOP (COP_SYA_CD, COP_TRI_CD, COP_COP_CD, COP_MSE_KAN, COP_DEL_F) VALUES ('C1', 'V1', 'P1', 'ｾｲｷｮｳ', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_KANA_NM, BST_DEL_F) VALUES ('C1', 'V1', '83', '1', 'ﾌﾞｼｮ', 0);"
+        ' 41 の次の 42 → 00042 + 検査数字 0。一覧は生協・部署 (ITMCOP / ITMBST)、納品伝票区分 (設定)、商品 (ITMSHO: 名称と単位を明細へ)。
+        ' 確定で ITTDSH / ITTDSM に書き (商品名はカナの列へ、金額は単位数 × 単価)、ITMSAI は 42 へ
+        Assert.Equal("000000420|/V1|cboKSeikyoCD=/P1:ｾｲｷｮｳ|cboNDenKbn=/01:通常|cboBstKbn=/83|cboNShoCD1=/S1|20240106/4900000000011/りんご|" &
+                     "000000420/V1/83/20240106|42|000000420/1/4900000000011/りんご/1/5/500/750|確定しました。",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobEntry))
     End Sub
 
 End Class
