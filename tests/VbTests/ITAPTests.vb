@@ -490,3 +490,313 @@ Public Class ITAPCorrectionTests
     End Sub
 
 End Class
+
+' 電話注文の伝票入力 (メニューのボタン 5: ClsITA061、チェーンモード 8 は CLSITA064): 新規で採番した番号の伝票を店・伝票区分・商品・数量で作り、
+' 確定で ITTDNH / ITTDNM に書き、採番マスタ ITMSAI を進める
+Public Class ITAPPhoneOrderTests
+
+    Private Shared Sub JobEntry()
+        Entry(0)
+    End Sub
+
+    ' チェーンモード 8 のメニューが開く CLSITA064 (同じ一覧とボタンの並び)
+    Private Shared Sub JobEntry64()
+        Entry(8)
+    End Sub
+
+    Private Shared Sub Entry(ByVal mode As Integer)
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               ' 業務の設定: 明細行数、伝票区分・分類・便の一覧
+                               File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "6") &
+                                   ITOPTestApp.Row("ITTDNH", "DEN_KBN", "01", "通常") & ITOPTestApp.Row("ITTDNH", "BUN_CD", "0001", "食品") &
+                                   ITOPTestApp.Row("ITTDNH", "BIN", "1", "1便") & "</ITAPConfiguration>")
+                               ' 機能の設定: 商品は JAN で選ぶ
+                               File.WriteAllText(Path.Combine(c, "ITA06.xml"), "<ITA06Configuration>" &
+                                   ITOPTestApp.Row("CONTROL", "ClsITA061", "cboShoCD", "BINDMST", "SHO_JAN_CD") & "</ITA06Configuration>")
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strChainNM = "チェーン"
+                               s.p_intChainMod = mode
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.No
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As Form = If(mode = 8, CType(New ITAP.CLSITA064(s, New ITAP.ClsITA099), Form), New ITAP.ClsITA061(s, New ITAP.ClsITA099))
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   Dim cbo As Func(Of String, ComboBox) = Function(n) CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                   press(1)                ' 新規 (番号は空欄: 自動採番)
+                                   Application.DoEvents()
+                                   r.Add(cbo("cboDen").Text)
+                                   ' 一覧: 店 (ITMMSE)、伝票区分・分類・便 (業務の設定)、商品 (ITMSHO)。先頭は空欄
+                                   r.Add(String.Join(",", {"cboMise", "cboDenKbn", "cboBunCD", "cboBin", "cboShoCD1"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   For Each n As String In {"cboMise", "cboDenKbn", "cboBunCD", "cboBin", "cboShoCD1"}
+                                       cbo(n).SelectedIndex = 1
+                                   Next
+                                   CType(ITOPTestApp.Ctl(f, "numSuryo1"), ITYP.ClsITY012).ValueText = 5
+                                   Application.DoEvents()
+                                   press(4)                ' 作成
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNH_MSE_CD, DNH_DEN_NO, DNH_DEN_KBN, DNH_URI_KBN, DNH_MSE_NM, DNH_SYA_NM, DNH_ADD_KBN, DNH_DEL_F FROM ITTDNH"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNM_MSE_CD, DNM_DEN_NO, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK FROM ITTDNM"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT SAI_DEN_NO FROM ITMSAI"))
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    Private Shared ReadOnly Sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM, BST_KANA_NM) VALUES ('C1', 'V1', '', '0', '本社', 'ﾎﾝｼｬ');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM, MSE_MSE_KANA, MSE_DEL_F) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店', 'ｴｷﾏｴ', 0);" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, 0);"
+
+    <Fact>
+    Public Sub PhoneOrderSlipIsWrittenWithTheNextNumber()
+        ' 41 の次の 0000042: 店名はマスタ、金額は数量 × 単価、ITMSAI は 42 へ。作成の後に印刷を尋ねる (いいえ)
+        Assert.Equal("0000042|/0001:駅前店,/01:通常,/0001:食品,/1:1便,/4900000000011:りんご|0001/0000042/01//駅前店/チェーン/1/0|" &
+                     "0001/0000042/1/4900000000011/りんご/5/500/750|42|伝票を印刷しますか？",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(Sql), AddressOf JobEntry))
+    End Sub
+
+    <Fact>
+    Public Sub PhoneOrderSlipOfChainMode8IsWrittenWithTheNextNumber()
+        ' 店はカナ名で並び、伝票区分は売上区分 (DNH_URI_KBN) へ、事業所名はチェーンのカナ名 (ITMBST)
+        Assert.Equal("0000042|/0001:ｴｷﾏｴ,/01:通常,/0001:食品,/1:1便,/4900000000011:りんご|0001/0000042/  /01/ｴｷﾏｴ/ﾎﾝｼｬ/1/0|" &
+                     "0001/0000042/1/4900000000011/りんご/5/500/750|42|伝票を印刷しますか？",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(Sql), AddressOf JobEntry64))
+    End Sub
+
+End Class
+
+' 伝票訂正 (ClsITA022, メニューのボタン 4): 納品日・伝票番号・店で読んだ伝票の数量を直し、確定で ITTDNM へ
+Public Class ITAPSlipCorrectionTests
+
+    Private Shared Sub JobCorrect()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               For Each id As String In ("ITAP ITA02 CLSITA022").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.OK
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA022(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   Dim cbo As Func(Of String, ComboBox) = Function(n) CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                   Dim num As Func(Of String, ITYP.ClsITY012) = Function(n) CType(ITOPTestApp.Ctl(f, n), ITYP.ClsITY012)
+                                   r.Add(String.Join(",", {"cboNouhin", "cboDen", "cboMse"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   cbo("cboDen").Text = "0000101"
+                                   Application.DoEvents()
+                                   r.Add(String.Join(",", {"cboNouhin", "cboDen", "cboMse"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   cbo("cboMse").SelectedIndex = cbo("cboMse").Items.Count - 1
+                                   press(1)                ' 検索
+                                   Application.DoEvents()
+                                   r.Add(num("numSuryo1").ValueText & "/" & num("numGenkin1").ValueText)
+                                   num("numSuryo1").ValueText = 4
+                                   Application.DoEvents()
+                                   r.Add(num("numGenkin1").ValueText & "/" & num("numBaikin1").ValueText)
+                                   press(2)                ' 確定
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN FROM ITTDNM"))
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SlipCorrectionRecomputesAmountsAndSaves()
+        Dim sql As String =
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1, DNH_HAT_DT, DNH_GRP_NM, DNH_BST_NM) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '駅前店', 0, 20240104, '東地区', '本部');" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
+            "VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);"
+        ' 納品日と伝票番号の一覧は未出荷の伝票から、店は伝票番号を選んでから。10 個 → 4 個: 原価 100 × 4、売価 150 × 4、
+        ' 更新区分 2 (訂正)、確認の画面なし
+        Assert.Equal("2024/01/05,/0000101,|2024/01/05,/0000101,/M:駅前店|10/1000|400/600|4/400/600/2|",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect))
+    End Sub
+
+End Class
+
+' 商品別の訂正 (ClsITA023, メニューのボタン 3): 納品日の伝票を商品ごとに店を並べて読み、店の数量を直して更新で ITTDNM へ
+Public Class ITAPProductCorrectionTests
+
+    Private Shared Sub JobCorrect()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               For Each id As String In ("ITAP ClsITA023").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.OK
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA023(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   Dim cbo As Func(Of String, ComboBox) = Function(n) CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                   Dim num As Func(Of String, ITYP.ClsITY012) = Function(n) CType(ITOPTestApp.Ctl(f, n), ITYP.ClsITY012)
+                                   r.Add(String.Join(",", {"cboNouhin", "cboShohin"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   press(1)                ' 表示
+                                   Application.DoEvents()
+                                   r.Add(ITOPTestApp.Ctl(f, "txtMiseCD11").Text & "/" & ITOPTestApp.Ctl(f, "txtMiseCD21").Text & "/" & num("numSuryoAF11").ValueText & "/" & num("numSuryoAF21").ValueText)
+                                   num("numSuryoAF21").ValueText = 4
+                                   Application.DoEvents()
+                                   r.Add(num("numGenkin21").ValueText & "/" & num("numBaikin21").ValueText)
+                                   press(2)                ' 更新
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DNM_MSE_CD, DNM_SU, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN FROM ITTDNM ORDER BY DNM_MSE_CD"))
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ProductCorrectionRecomputesAmountsAndSaves()
+        Dim sql As String = ""
+        For Each m As String In {"M1", "M2"}
+            sql &= "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('C1', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '店" & m & "', 0);" & vbLf &
+                "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_CD, DNM_SHO_KKK, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
+                "VALUES ('C1', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 1, '4900000000011', 'S1', 'K1', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);" & vbLf
+        Next
+        ' 同じ商品の 2 店が 1 行に並ぶ。2 店目を 10 個 → 4 個: 原価 100 × 4、売価 150 × 4、その店だけ更新区分 2 (訂正)
+        Assert.Equal("2024/01/05,S1|M1/M2/10/10|400/600|M1/10/1000/1500/1|M2/4/400/600/2|",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect))
+    End Sub
+
+End Class
+
+' NSK の伝票入力・訂正 (ClsITA062, NSK のメニューのボタン 4): 新規に採番した番号で出荷伝票を作り、確定で ITTDSH / ITTDSM へ
+Public Class ITAPNskSlipTests
+
+    Private Shared Sub JobEntry()
+        ITOPTestApp.Answer(Function()
+                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("COMBSET", "NDENKBN", "01", "通常") & "</ITAPConfiguration>")
+                               For Each id As String In ("ITA06 CLSITA062").Split(" "c)
+                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strVersion = "NSK"
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim msgs As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 100}
+                               AddHandler tmr.Tick, Sub()
+                                                        For Each m As Form In Application.OpenForms
+                                                            If m.GetType().Name = "MessageBoxForm" Then
+                                                                Dim fld As Reflection.FieldInfo = m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                                msgs.Add(CStr(fld.GetValue(m)).Replace(vbCrLf, " ").Replace(vbLf, " "))
+                                                                m.DialogResult = DialogResult.OK
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA062(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
+                                   press(2)                ' 新規 (番号は空欄: 自動採番)
+                                   Application.DoEvents()
+                                   r.Add(ITOPTestApp.Ctl(f, "cboDen").Text)
+                                   r.Add(String.Join("/", CType(ITOPTestApp.Ctl(f, "cboTriCD"), ComboBox).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))
+                                   For Each n As String In {"cboKSeikyoCD", "cboNDenKbn", "cboBstKbn", "cboNShoCD1"}
+                                       Dim cb As ComboBox = CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                       r.Add(n & "=" & String.Join("/", cb.Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))
+                                       If cb.Items.Count > 1 Then cb.SelectedIndex = 1
+                                   Next
+                                   ITOPTestApp.Ctl(f, "txtRenNo").Text = "1"
+                                   For Each n As String In {"txtNouhinbi", "txtHattyubi", "txtSyukabi"}
+                                       ITOPTestApp.Ctl(f, n).Text = "20240106"
+                                   Next
+                                   ITOPTestApp.Ctl(f, "txtNounyuKANA").Text = "ﾉｳﾆｭｳ"
+                                   CType(ITOPTestApp.Ctl(f, "numTani1"), ITYP.ClsITY012).ValueText = 1
+                                   CType(ITOPTestApp.Ctl(f, "numTanisu1"), ITYP.ClsITY012).ValueText = 5
+                                   r.Add(ITOPTestApp.Ctl(f, "txtNouhinbi").Text & "/" & ITOPTestApp.Ctl(f, "txtJanCD1").Text & "/" & ITOPTestApp.Ctl(f, "txtShoNM1").Text)
+                                   Application.DoEvents()
+                                   press(0)                ' 確定
+                                   Application.DoEvents()
+                               End Using
+                               tmr.Stop()
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSH_DEN_NO, DSH_TRI_CD, DSH_BST_CD, DSH_NOU_DT FROM ITTDSH"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT SAI_DEN_NO FROM ITMSAI"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSM_DEN_NO, DSM_GYO_NO, DSM_JAN_CD, DSM_SHO_KANA, DSM_HTN_KBN, DSM_SU, DSM_GEN_GAK, DSM_BAI_GAK FROM ITTDSM"))
+                               r.Add(String.Join(";", msgs))
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskSlipIsWrittenWithTheNextNumber()
+        Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_KANA, TRI_FIL_CHR1, TRI_DEL_F) VALUES ('C1', 'V1', 'ﾔﾏﾀﾞ', 'N01', 0);" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_TANI, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, '1', 0);"
+        ' 41 の次の 42 → 00042 + 検査数字 0
+        sql &= vbLf & "INSERT INTO ITMCOP (COP_SYA_CD, COP_TRI_CD, COP_COP_CD, COP_MSE_KAN, COP_DEL_F) VALUES ('C1', 'V1', 'P1', 'ｾｲｷｮｳ', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_KANA_NM, BST_DEL_F) VALUES ('C1', 'V1', '83', '1', 'ﾌﾞｼｮ', 0);"
+        ' 41 の次の 42 → 00042 + 検査数字 0。一覧は生協・部署 (ITMCOP / ITMBST)、納品伝票区分 (設定)、商品 (ITMSHO: 名称と単位を明細へ)。
+        ' 確定で ITTDSH / ITTDSM に書き (商品名はカナの列へ、金額は単位数 × 単価)、ITMSAI は 42 へ
+        Assert.Equal("000000420|/V1|cboKSeikyoCD=/P1:ｾｲｷｮｳ|cboNDenKbn=/01:通常|cboBstKbn=/83|cboNShoCD1=/S1|20240106/4900000000011/りんご|" &
+                     "000000420/V1/83/20240106|42|000000420/1/4900000000011/りんご/1/5/500/750|確定しました。",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobEntry))
+    End Sub
+
+End Class
