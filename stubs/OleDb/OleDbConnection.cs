@@ -3,6 +3,10 @@
 // Each .mdb path is one SQLite database file; a database without tables gets the schema file
 // <name>.sql that lies beside it. "Provider=SQLOLEDB..." opens the file named by the
 // OLEDB_SQLSERVER_FILE environment variable.
+// Jet lets the connections of one program write one .mdb side by side (the IT1 parts write through two
+// sessions on one file inside a transaction); SQLite has one writer per file. So the connections to one
+// file in a process share one SQLite connection, and a transaction begun while another connection's is
+// open is a savepoint inside it.
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -19,6 +23,10 @@ public class OleDbConnection : DbConnection
     internal SqliteConnection Inner;
     internal OleDbTransaction CurrentTransaction;
     private string _file = "";
+    private sealed class SharedFile { public SqliteConnection Con; public int Refs; public int Open; }
+    private static readonly Dictionary<string, SharedFile> Files = new Dictionary<string, SharedFile>();
+    private static int _savepoints;
+    private SharedFile _shared;
 
     static OleDbConnection() { JetFunctions.Register(); }
 
@@ -75,6 +83,16 @@ public class OleDbConnection : DbConnection
         bool hasSchema = File.Exists(schema);
         if (!File.Exists(_file) && !hasSchema)
             throw new OleDb.OleDbException("Could not find file '" + _file + "'.", null);
+        lock (Files)
+        {
+            if (Files.TryGetValue(_file, out _shared))
+            {
+                _shared.Refs++;
+                Inner = _shared.Con;
+                OnStateChange(new StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open));
+                return;
+            }
+        }
         try
         {
             var con = new SqliteConnection("Data Source=" + _file + ";Version=3;Default Timeout=5;Journal Mode=WAL");
@@ -90,6 +108,7 @@ public class OleDbConnection : DbConnection
                 }
             }
             AddDateTriggers(con);
+            lock (Files) Files[_file] = _shared = new SharedFile { Con = con, Refs = 1 };
         }
         catch (SqliteException ex)
         {
@@ -155,7 +174,15 @@ public class OleDbConnection : DbConnection
     public override void Close()
     {
         if (Inner == null) return;
-        Inner.Dispose();
+        if (CurrentTransaction != null) CurrentTransaction.Rollback();
+        lock (Files)
+        {
+            if (--_shared.Refs == 0)
+            {
+                Files.Remove(_file);
+                Inner.Dispose();
+            }
+        }
         Inner = null;
         CurrentTransaction = null;
         OnStateChange(new StateChangeEventArgs(ConnectionState.Open, ConnectionState.Closed));
@@ -174,8 +201,39 @@ public class OleDbConnection : DbConnection
         if (Inner == null) throw new InvalidOperationException("The connection is closed.");
         if (CurrentTransaction != null) throw new InvalidOperationException("OleDbConnection does not support parallel transactions.");
         // Jet のように、書くまでは他の接続の書き込みを止めない (BEGIN DEFERRED)
-        CurrentTransaction = new OleDb.OleDbTransaction(this, Inner.BeginTransaction(true));
+        if (_shared.Open == 0)
+            CurrentTransaction = new OleDb.OleDbTransaction(this, Inner.BeginTransaction(true), null);
+        else
+        {
+            string savepoint = "jet" + System.Threading.Interlocked.Increment(ref _savepoints);
+            Exec("SAVEPOINT " + savepoint);
+            CurrentTransaction = new OleDb.OleDbTransaction(this, null, savepoint);
+        }
+        _shared.Open++;
         return CurrentTransaction;
+    }
+
+    // The end of a transaction of this connection (the whole transaction, or its savepoint inside another's).
+    internal void EndTransaction(OleDbTransaction t, bool commit)
+    {
+        if (CurrentTransaction == t) CurrentTransaction = null;
+        if (_shared.Open > 0) _shared.Open--;
+        if (t.Savepoint == null)
+        {
+            if (commit) t.Inner.Commit(); else t.Inner.Rollback();
+            _shared.Open = 0;
+        }
+        else
+        {
+            // A savepoint ended after the transaction it sat in (Jet commits them apart) is gone already.
+            try { Exec(commit ? "RELEASE " + t.Savepoint : "ROLLBACK TO " + t.Savepoint + "; RELEASE " + t.Savepoint); }
+            catch (SqliteException) { }
+        }
+    }
+
+    private void Exec(string sql)
+    {
+        using (var cmd = Inner.CreateCommand()) { cmd.CommandText = sql; cmd.ExecuteNonQuery(); }
     }
 
     public new OleDbCommand CreateCommand() { return new OleDb.OleDbCommand("", this); }

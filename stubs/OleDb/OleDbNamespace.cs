@@ -25,7 +25,7 @@ namespace OleDb
 
     public class OleDbTransaction : global::OleDbTransaction
     {
-        internal OleDbTransaction(global::OleDbConnection connection, Mono.Data.Sqlite.SqliteTransaction inner) : base(connection, inner) { }
+        internal OleDbTransaction(global::OleDbConnection connection, Mono.Data.Sqlite.SqliteTransaction inner, string savepoint) : base(connection, inner, savepoint) { }
     }
 
     public class OleDbDataAdapter : global::OleDbDataAdapter

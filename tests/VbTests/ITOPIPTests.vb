@@ -78,15 +78,15 @@ Public Class ITOPIPTests
     End Sub
 
     ' 出荷報告送信 (021 → 022、TSYFMT): 未送信の ASN データを固定長で書き、全銀TCP (Z_TCP.EXE の代わり) で送り、
-    ' 納品伝票の送信日時 (DNH_SHS_DT) を入れる。ASN の送信日時 (NHH_ASNS_DT) は同じ DB への二つ目の書込みトランザクションで、
-    ' OleDb の代わり (SQLite) ではロックされて入らない (README)
+    ' ASN と納品伝票に送信日時 (NHH_ASNS_DT、DNH_SHS_DT) を入れる。079 は ASN を出力用のセッションで書き、本体のセッションで読むので、
+    ' quateRenGM の二つのセッションは一つの DB (チェーンの sysconf に OUT_DBPATH が無い) で、送信は両方に書込みトランザクションを開く
     Private Shared Sub JobSend()
         ITOPTestApp.Answer(Function()
                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPIP.ClsITOPIP021), ito)
                                AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}})
                                AddAsn(ito.p_ITZ09D, "M02", "2026/12/04 10:00:00", "2026/12/04 11:00:00", {New String() {"D009", "01", "4901234567899", "1"}})
                                s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_BUN_CD, DNH_TNH_DT, DNH_DEN_NO, DNH_SHK_DT, DNH_DEL_F) " &
@@ -99,13 +99,14 @@ Public Class ITOPIPTests
                                End Using
                                tmr.Stop()
                                Dim out As New List(Of String)
-                               With ito.p_ITZ09D
+                               With s.p_ITZ09D
                                    .OpenReader(.p_oleRdr, "SELECT DNH_SHS_DT FROM ITTDNH")
                                    While .p_oleRdr.Read()
                                        out.Add("DNH " & If(.GetString(.p_oleRdr, 0) = "", "unsent", "sent"))
                                    End While
                                    .p_oleRdr.Close()
                                End With
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT NHH_MSE_CD, NHH_ASNS_DT > '2026/12/04 11:00:00' FROM ITTNHH ORDER BY NHH_MSE_CD"))
                                Return String.Join(vbLf, out)
                            End Function)
     End Sub
@@ -132,8 +133,9 @@ Public Class ITOPIPTests
             rows.Add(k("COL", c(0), "DATATYPE", c(4))) : rows.Add(k("COL", c(0), "BINDCOL", c(1)))
         Next
         File.WriteAllText(Path.Combine(root, "conf", "C1", "TSYRLDM.xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
-        ' 未送信の店 M01 の 1 行だけが送られ (相手先の SEND に届く)、納品伝票に送信日時が入る
-        Assert.Equal("DNH sent", ITBPTests.RunInApp(root, AddressOf JobSend, root))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
+        ' 未送信の店 M01 の 1 行だけが送られ (相手先の SEND に届く)、納品伝票と M01 の ASN に送信日時が入る (M02 は前のまま)
+        Assert.Equal({"DNH sent", "M01/1", "M02/0"}, ITBPTests.RunInApp(root, AddressOf JobSend, root).Split(CChar(vbLf)))
         Assert.Equal("DMM01 D001    490123456789000012" & Space(8) & vbCrLf, File.ReadAllText(Path.Combine(host, "SEND/TSYSND.dt0")))
     End Sub
 
