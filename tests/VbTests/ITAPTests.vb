@@ -35,8 +35,6 @@ Public Class ITAPTests
     Private Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
         Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
         Dim dom As AppDomain = AppDomain.CreateDomain("itap", Nothing, setup)
-        ' 部品がカレントフォルダを移すことがある (プロセスに一つ): 消す前に戻す
-        Dim cwd As String = Directory.GetCurrentDirectory()
         Try
             dom.SetData("root", root)
             Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
@@ -44,7 +42,8 @@ Public Class ITAPTests
             Assert.True(th.Join(60000), "job did not finish (a message box?)")
             Return CStr(dom.GetData("result"))
         Finally
-            Directory.SetCurrentDirectory(cwd)
+            ' 部品が移したカレントフォルダ (プロセスに一つ) を消すフォルダの外へ
+            Directory.SetCurrentDirectory(Path.GetTempPath())
             Try : Directory.Delete(root, True) : Catch : End Try
         End Try
     End Function

@@ -45,8 +45,6 @@ Friend Class ITOPTestApp
     Friend Shared Function RunInApp(ByVal root As String, ByVal job As CrossAppDomainDelegate) As String
         Dim setup As New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")}
         Dim dom As AppDomain = AppDomain.CreateDomain("itop", Nothing, setup)
-        ' 部品がカレントフォルダを移すことがある (プロセスに一つ): 消す前に戻す
-        Dim cwd As String = Directory.GetCurrentDirectory()
         Try
             dom.SetData("root", root)
             Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
@@ -54,7 +52,8 @@ Friend Class ITOPTestApp
             Assert.True(th.Join(40000), "job did not finish (a message box?)")
             Return CStr(dom.GetData("result"))
         Finally
-            Directory.SetCurrentDirectory(cwd)
+            ' 部品が移したカレントフォルダ (プロセスに一つ) を消すフォルダの外へ
+            Directory.SetCurrentDirectory(Path.GetTempPath())
             Try : Directory.Delete(root, True) : Catch : End Try
         End Try
     End Function

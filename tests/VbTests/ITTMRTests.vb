@@ -16,7 +16,6 @@ Public Class ITTMRTests
             Dim t As Type = asm.GetType("ITTMR.ClsITTMR000")
             Using f As Form = CType(Activator.CreateInstance(t), Form)
                 Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-                Dim cwd As String = Environment.CurrentDirectory
                 Try
                     ' 起動時の処理 (カレントを exe のフォルダに、設定と DB の場所、タイマー開始)
                     t.GetMethod("ClsITTMR000_Load", flags).Invoke(f, New Object() {f, EventArgs.Empty})
@@ -27,7 +26,7 @@ Public Class ITTMRTests
                     t.GetMethod("ctlTimer_Elapsed", flags).Invoke(f, New Object() {Nothing, Nothing})
                     tm.Stop()
                 Finally
-                    Environment.CurrentDirectory = cwd
+                    Environment.CurrentDirectory = Path.GetTempPath()
                 End Try
             End Using
             AppDomain.CurrentDomain.SetData("result", "done")

@@ -40,7 +40,6 @@ Public Class ITXPTests
                               Dim s As ITZP.ClsITZ99Z = ITFPTests.Session()
                               s.p_strChainCD = "" : s.p_strVenderCD = ""
                               s.blnDebug = False
-                              Dim cwd As String = Directory.GetCurrentDirectory()
                               Directory.SetCurrentDirectory(Path.Combine(root, "bin"))
                               Dim seen As New List(Of String)
                               Dim tmr As Timer = Answerer(setup, seen)
@@ -61,7 +60,7 @@ Public Class ITXPTests
                                       File.Exists(Path.Combine(root, "rpt", chain, "RptITA10A.rpt")) & "|" &
                                       (Registry.LocalMachine.OpenSubKey("SOFTWARE\EVRIFEN\QUATEREN\" & chain) IsNot Nothing)
                               Finally
-                                  Directory.SetCurrentDirectory(cwd)
+                                  Directory.SetCurrentDirectory(Path.GetTempPath())
                                   Try : Registry.LocalMachine.DeleteSubKey("SOFTWARE\EVRIFEN\QUATEREN\" & chain, False) : Catch : End Try
                               End Try
                           End Function)
