@@ -88,11 +88,15 @@ internal static class JetSql
             }
             else if (char.IsDigit(c) || (c == '.' && i + 1 < n && char.IsDigit(sql[i + 1])))
             {
-                while (i < n && (char.IsLetterOrDigit(sql[i]) || sql[i] == '.')) i++;
+                while (i < n && (char.IsDigit(sql[i]) || sql[i] == '.')) i++;
+                if (i + 1 < n && (sql[i] == 'E' || sql[i] == 'e') && (char.IsDigit(sql[i + 1]) || (i + 2 < n && (sql[i + 1] == '+' || sql[i + 1] == '-') && char.IsDigit(sql[i + 2]))))
+                    for (i += 2; i < n && char.IsDigit(sql[i]); ) i++;
                 string num = sql.Substring(start, i - start);
                 // An integer too long for SQLite's 64 bits is a Jet Decimal: kept as its digits (JETADD adds them).
                 if (num.Length > 18 && num.All(char.IsDigit)) num = "'" + num + "'";
                 list.Add(new Node { Kind = 'n', Text = num });
+                // Jet ends a number at a letter ("20240106AND" is 20240106 AND); SQLite needs the space.
+                if (i < n && (char.IsLetter(sql[i]) || sql[i] == '_')) list.Add(new Node { Kind = 'w', Text = " " });
             }
             else if (c == '?' || (c == '@' && i + 1 < n && (char.IsLetter(sql[i + 1]) || sql[i + 1] == '_')))
             {

@@ -253,4 +253,63 @@ Public Class ITCPTests
         Assert.Equal("""0000601"",1500/""01"",""A001"",12/""02"",""A002"",3/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
     End Sub
 
+    ' --- 出荷報告の受信と取込 (025 の受信開始: 026.BiginDownload → 027.ImportData): 受けた固定長を出荷確定 (ITTDS*) に戻し、送信台帳 (ITTSS*) へ ---
+    Private Shared Sub JobImport()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   FileLayout(c, "TSYFMT", 40, "DH:H", "DM:D")
+                   RecordLayout(c, "TSYRLDH", "H", 40, "SSH_DEN_NO:7:X", "SSH_BST_CD:1:X", "SSH_MSE_CD:1:X", "SSH_TRI_CD:2:X", "SSH_SEI_CD:1:X",
+                                "SSH_NOU_DT:8:9", "SSH_REN_NO:1:X", "SSH_DAT_KBN:2:X", "SSH_ROT_KBN:1:X", "SSH_NOS_CD:2:X", "SSH_NOS_NM:4:X")
+                   RecordLayout(c, "TSYRLDM", "D", 40, "SSM_GYO_NO:2:X", "SSM_SHO_CD:4:X", "SSM_SU:5:9", "SSM_GEN_TAN:4:9", "SSM_BAI_TAN:4:9",
+                                "SSM_BAN_SU:1:9", "SSM_SEI_GYO:1:9", "SSM_SU_FU:1:X", "SSM_KIN_FU:1:X")
+                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   Dim h As New ITCP.ClsPRISATRO099(s)
+                   Dim shown As New List(Of String)
+                   Dim tmr As New Timer With {.Interval = 50}
+                   AddHandler tmr.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                                If f.GetType.Name.Contains("MessageBox") Then
+                                                    shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                                                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                                                    f.Close()
+                                                End If
+                                            Next
+                                        End Sub
+                   tmr.Start()
+                   Dim d As New ITCP.ClsPRISATRO026(s, h) With {.strFileID = "TSYFMT", .p_blnSaiJyushin = False}
+                   Dim r As New List(Of String) From {d.BiginDownload().ToString}
+                   Dim imp As New ITCP.ClsPRISATRO027(s, h) With {.p_strFileID = "TSYFMT", .p_strFormat = "FIXED", .p_strFilePath = d.strOutfileName, .p_intCMHNO = CInt(d.lngCMHNO)}
+                   r.Add(imp.ImportData() & "/" & imp.p_blnContainsData & "/" & imp.p_blnContainError)
+                   tmr.Stop()
+                   r.Add(String.Join(";", shown))
+                   r.Add(Query(s, "SELECT DSH_DEN_NO, DSH_UPD_KBN, DSH_JYO_FLG, CASE WHEN DSH_SHK_DT IS NULL THEN '' ELSE 'shk' END FROM ITTDSH ORDER BY DSH_DEN_NO"))
+                   r.Add(Query(s, "SELECT DSM_DEN_NO, DSM_GYO_NO, DSM_SU, DSM_GEN_GAK, DSM_BAI_GAK FROM ITTDSM ORDER BY DSM_DEN_NO, DSM_GYO_NO"))
+                   r.Add(Query(s, "SELECT SSH_DEN_NO, SSH_DAT_KBN FROM ITTSSH ORDER BY SSH_DEN_NO"))
+                   r.Add(Query(s, "SELECT SSM_DEN_NO, SSM_GYO_NO, SSM_SU, SSM_BAI_GAK FROM ITTSSM ORDER BY SSM_DEN_NO, SSM_GYO_NO"))
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedShipmentReportIsImportedIntoTheShipmentTables()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        Dim recv() As String = {"H0000301BMT1S202401061511N1店舗", "D01A001000120010001511", "D02A002000030020003011"}
+        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(40 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
+        Dim key As String = "'C1', 'T1', 'B', 'S', 'M', 20240106, '0000301', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T1', '取引', 0);" & vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 10, '0', '0', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 2, 3, '0', '0', 0);")
+        ' 区分 51 の伝票: 出荷確定の明細は受けた数量と金額 (数量 x 単価) に、見出しは更新区分 2・状況 1・出荷日あり、送信台帳へ写す。メッセージボックスは出ない
+        Assert.Equal("True|True/True/False||0000301,2,1,shk|0000301,1,12,120,180/0000301,2,3,60,90|0000301,51|0000301,1,12,180/0000301,2,3,90",
+                     ITBPTests.RunInApp(root, AddressOf JobImport, root))
+    End Sub
+
 End Class
