@@ -272,7 +272,7 @@ Public Class ITCPTests
                                             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                                 If f.GetType.Name.Contains("MessageBox") Then
                                                     shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
-                                                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                                                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))).Replace(vbCrLf, " ").Replace(vbLf, " ").Trim)
                                                     f.Close()
                                                 End If
                                             Next
@@ -292,8 +292,8 @@ Public Class ITCPTests
                End Function)
     End Sub
 
-    <Fact>
-    Public Sub ReceivedShipmentReportIsImportedIntoTheShipmentTables()
+    ' 受信ファイル (伝票 301: 区分 51、2 行) と出荷確定 (ITTDSH / DSM)。trade: 取引先 T1 を ITMTRI に置くか
+    Private Function ImportApp(ByVal trade As Boolean) As String
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
@@ -303,13 +303,65 @@ Public Class ITCPTests
         File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(40 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
         Dim key As String = "'C1', 'T1', 'B', 'S', 'M', 20240106, '0000301', '1'"
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
-            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T1', '取引', 0);" & vbLf &
+            If(trade, "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T1', '取引', 0);" & vbLf, "") &
             "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
             "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 10, '0', '0', 0);" & vbLf &
             "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 2, 3, '0', '0', 0);")
+        Return root
+    End Function
+
+    <Fact>
+    Public Sub ReceivedShipmentReportIsImportedIntoTheShipmentTables()
+        Dim root As String = ImportApp(True)
         ' 区分 51 の伝票: 出荷確定の明細は受けた数量と金額 (数量 x 単価) に、見出しは更新区分 2・状況 1・出荷日あり、送信台帳へ写す。メッセージボックスは出ない
         Assert.Equal("True|True/True/False||0000301,2,1,shk|0000301,1,12,120,180/0000301,2,3,60,90|0000301,51|0000301,1,12,180/0000301,2,3,90",
                      ITBPTests.RunInApp(root, AddressOf JobImport, root))
+    End Sub
+
+    <Fact>
+    Public Sub SlipOfAnUnknownTradeCodeIsNotImported()
+        Dim root As String = ImportApp(False)
+        ' 取引先が ITMTRI に無い伝票 (905) は取り込まない: 矛盾のメッセージ (91: ITTMR でも出る)、出荷確定も送信台帳もそのまま。
+        ' 矛盾があるとプルーフリストを刷るが、帳票の設定 (REPORT / SCHEMA) が無いのでメッセージ 4 で False
+        Assert.Equal("True|False/True/True|データの整合性に矛盾がありました。;帳票項目定義ファイルの読込に失敗しました。 処理を終了します。|0000301,,,|0000301,1,10,,/0000301,2,3,,||",
+                     ITBPTests.RunInApp(root, AddressOf JobImport, root))
+    End Sub
+
+    ' --- 製造日の照会 (071): 画面を開くと送信台帳 (ITTSSH / SSM) の出荷済みの値で条件の一覧、状況は設定 COMBSET / JYOUKYO ---
+    Private Shared Sub JobInquiry()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("COMBSET", "JYOUKYO", "0", "", "未入力"), K("COMBSET", "JYOUKYO", "1", "", "入力済"))
+                   ITBPTests.Conf(Path.Combine(c, "ClsPRISATRO071.xml"), K("CTL", "ClsPRISATRO071", "x", "", ""))
+                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   s.p_ITZ09E.GetConfFile("ITCP")
+                   Dim r As New List(Of String)
+                   Using f As New ITCP.ClsPRISATRO071(s, New ITCP.ClsPRISATRO099(s))
+                       f.Show()
+                       Application.DoEvents()
+                       For Each n As String In {"cboJanCDJ", "cboShoCDJ", "cboKJigyou", "cboNouhin", "cboKSeikyo", "cboSyukabiJ", "cboJyoukyo"}
+                           r.Add(String.Join(",", Ctl(Of ComboBox)(f, n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim)))
+                       Next
+                       Dim top As Func(Of Integer, Integer) = Function(n) Ctl(Of Control)(f, "txtShoCD" & n).Top
+                       r.Add(Ctl(Of GroupBox)(f, "grpDetail").Enabled & "/" & (top(4) < top(5) AndAlso top(5) < top(6)))
+                       f.Close()
+                   End Using
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub InquiryScreenOpensWithListsFromTheShipmentLedger()
+        Dim root As String = MakeApp("3")
+        Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '0000701', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_TNH_DT, SSH_HSI_CD, SSH_SEI_NM, SSH_DEL_F) VALUES (" & key & ", 20240107, 20240108, 'K1', '生協', 0);" & vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_DEL_F) VALUES ('C1', 'V1', 'B', 'S2', 'M', 20240106, '0000702', '1', 0, 0);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU) VALUES (" & key & ", '01', 'A001', 'J001', 12);")
+        ' 出荷日の無い伝票 702 (請求先 S2) は一覧に出ない。照会モードでは明細は入力できない
+        ' 状況は表示順 (Sorted)、StatusList は KEY2 順。明細 5 行目 (Part4 が置く) は 4 行目と 6 行目の間
+        Assert.Equal(",J001|,A001|,S|,20240108|,K1:生協|,20240107|,入力済,未入力|False/True", ITBPTests.RunInApp(root, AddressOf JobInquiry, root))
     End Sub
 
 End Class
