@@ -134,7 +134,6 @@ Public Class ITAPTests
 
     Private Shared Sub JobExport()
         Answer(Function()
-                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                    Dim s As ITZP.ClsITZ99Z = Session()
                    s.blnITTMR = True
                    Dim c As String = Path.Combine(Root(), "conf", "C1")
@@ -183,7 +182,6 @@ Public Class ITAPTests
     ' --- 受注データの取り込み (ClsITA013.ImportData): 固定長の明細行 (DM) を伝票にまとめ、名称をマスタから引いて ITTDNH / ITTDNM へ ---
     Private Shared Sub JobImport()
         Answer(Function()
-                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                    Dim c As String = Path.Combine(Root(), "conf", "C1")
                    File.WriteAllText(Path.Combine(c, "sysconf.xml"), "<SYSCONFiguration>" & Row("ITMSHO", "UNIQUE", "", "JAN_CD") & "</SYSCONFiguration>")
                    File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & Row("OPTION", "MAXROWS", "", "6") & "</ITAPConfiguration>")
@@ -434,7 +432,6 @@ Public Class ITAPCorrectionTests
 
     Private Shared Sub JobCorrect()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
                                For Each id As String In ("ITAP ITA02 CLSITA021").Split(" "c)
                                    File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
@@ -505,7 +502,6 @@ Public Class ITAPPhoneOrderTests
 
     Private Shared Sub Entry(ByVal mode As Integer)
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
                                ' 業務の設定: 明細行数、伝票区分・分類・便の一覧
                                File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "6") &
@@ -589,7 +585,6 @@ Public Class ITAPSlipCorrectionTests
 
     Private Shared Sub JobCorrect()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
                                For Each id As String In ("ITAP ITA02 CLSITA022").Split(" "c)
                                    File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
@@ -658,7 +653,6 @@ Public Class ITAPProductCorrectionTests
 
     Private Shared Sub JobCorrect()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
                                For Each id As String In ("ITAP ClsITA023").Split(" "c)
                                    File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
@@ -724,7 +718,6 @@ Public Class ITAPNskSlipTests
 
     Private Shared Sub JobEntry()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
                                File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("COMBSET", "NDENKBN", "01", "通常") & "</ITAPConfiguration>")
                                For Each id As String In ("ITA06 CLSITA062").Split(" "c)

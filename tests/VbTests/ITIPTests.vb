@@ -46,7 +46,6 @@ Public Class ITIPTests
         Dim seen As New List(Of String)
         Dim tm As Windows.Forms.Timer = DismissMessages(seen)
         ' 日付の検査(IsDate)は日本語 Windows の書式(yy/MM/dd)で
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
         Try
             Dim s As New ITZP.ClsITZ99Z()
             s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"

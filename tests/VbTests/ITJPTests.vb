@@ -62,7 +62,6 @@ Public Class ITJPTests
                    ITBPTests.Conf(Path.Combine(c, "ITAP.xml"), ITCPTests.K("OPTION", "MAXROWS", "", "", "6"))
                    ITCPTests.FileLayout(c, "TJYFMT", 38, "DM:D")
                    ITCPTests.RecordLayout(c, "TJYRLDM", "D", 38, "DNH_MSE_CD:4:X", "DNH_DEN_NO:7:X", "DNH_NOU_DT:6:9", "DNM_GYO_NO:2:9", "DNM_JAN_CD:13:X", "DNM_SU:5:9")
-                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")   ' 取込の日付チェックは日本の書式 (ITAPTests と同じ)
                    Dim s As ITZP.ClsITZ99Z = Session("C0")
                    Using f As New ITJP.ClsITJ012(s, New ITJP.ClsITJ099)
                        Press(f)

@@ -137,7 +137,6 @@ Public Class ITOPCPTests
     ' 仕入データ作成 (051 の CIYFMT): 受信日時を選び、その受信の伝票明細を設定のレイアウトの CSV に書く
     Private Shared Sub JobExport()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Dim seen As New List(Of String)

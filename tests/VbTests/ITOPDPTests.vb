@@ -24,7 +24,6 @@ Public Class ITOPDPTests
     ' データ作成 (051 → 022 の CNYFMT): 出荷確定済の伝票を、選んだ納品日について設定のレイアウトの CSV に書く
     Private Shared Sub JobExport()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Dim seen As New List(Of String)
@@ -125,7 +124,6 @@ Public Class ITOPDPTests
     ' 出荷確定 (011): メーカー・納品日・店・時刻・出荷日・荷降場所を順に選んで一覧を出し、選んだ伝票に出荷確定日時と箱数・原価合計を入れる
     Private Shared Sub JobConfirm()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Dim seen As New List(Of String)

@@ -238,7 +238,6 @@ Public Class ITOPEPTests
     ' 受信データ作成 (031): 検収日の範囲の仕入実績 (ITTSJH/ITTSJM) を設定のレイアウトの CSV に書く
     Private Shared Sub JobExport()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Dim seen As New List(Of String)
@@ -305,7 +304,6 @@ Public Class ITOPEPTests
     ' 仕入実績受信 (011 の開始): 全銀TCP で受け (012)、分けて (ClsITOPEP012.SplitData)、固定長の伝票ヘッダ / 明細を設定のレイアウトで取り込む (013)
     Private Shared Sub JobReceive()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPEP.ClsITOPEP000), ito)
                                s.p_ITZ09E.GetConfFile("ITOPEP")
@@ -350,7 +348,6 @@ Public Class ITOPEPTests
     ' 検収・納品比較 (021): 検収日の範囲の仕入実績 (ITTSJH/SJM) を入荷予定 (ITTNYH/NYM) と比べ、伝票ごとに状況を出す
     Private Shared Sub JobCompare()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                s.p_ITZ09E.GetConfFile("ITOPEP")

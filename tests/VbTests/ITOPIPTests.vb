@@ -46,7 +46,6 @@ Public Class ITOPIPTests
     Private Shared Sub JobExport()
         ITOPTestApp.Answer(Function()
                                ' 日付の文字列は日本語 Windows の書式 (yyyy/MM/dd)
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}, New String() {"D001", "02", "4901234567891", "3"}})
@@ -82,7 +81,6 @@ Public Class ITOPIPTests
     ' quateRenGM の二つのセッションは一つの DB (チェーンの sysconf に OUT_DBPATH が無い) で、送信は両方に書込みトランザクションを開く
     Private Shared Sub JobSend()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                Dim ito As ITOP.ClsITO99Z = Nothing

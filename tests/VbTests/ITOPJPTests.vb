@@ -154,7 +154,6 @@ Public Class ITOPJPTests
     ' メッセージは 1 回だけ。直した数量を登録すると ITTKSM に入る
     Private Shared Sub JobCorrect()
         ITOPTestApp.Answer(Function()
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Dim seen As New List(Of String)
