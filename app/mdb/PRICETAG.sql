@@ -1,0 +1,26 @@
+-- PRICETAG.mdb の表（値札）。004_PrivoLia の値札取込 clsInputPriceTag が書き、値札データ出力（013 メニュー 71 / 72）が読む。
+-- 値札 1 枚が PRICETAG_BASIS の 1 行、そのバーコード（PTL_LOOP_TYPE 0）と印字情報（1）が PRICETAG_LOOP の行。中身は空。
+CREATE TABLE PRICETAG_BASIS (
+  PTB_INDEX TEXT(20) PRIMARY KEY, -- インデックス（20 桁の連番）
+  PTB_CHAIN_CD TEXT(13), -- チェーンコード
+  PTB_CLAIM_CD TEXT(13), -- 利用会社コード（送り先コードを写す）
+  PTB_DESTINA_CD TEXT(13), -- 送り先コード
+  PTB_ITEM_CD TEXT(14), -- 商品コード
+  PTB_ITEM_NAME TEXT(40), -- 商品名
+  PTB_PRICE INTEGER, -- 売価
+  PTB_RCV_DATE DATETIME, -- 受信日時
+  PTB_ADD_DATE DATETIME -- 登録日時
+);
+CREATE TABLE PRICETAG_LOOP (
+  PTL_INDEX TEXT(20), -- 値札のインデックス
+  PTL_LOOP_NO TEXT(4), -- 繰返し番号
+  PTL_CHAIN_CD TEXT(13),
+  PTL_CLAIM_CD TEXT(13),
+  PTL_LOOP_TYPE TEXT(1), -- 0 バーコード、1 印字情報
+  PTL_BARCODE_NO TEXT(20),
+  PTL_BARCODE_INFO TEXT(40),
+  PTL_PRINT_NO TEXT(20),
+  PTL_PRINT_INFO TEXT(40),
+  PTL_ADD_DATE DATETIME,
+  PRIMARY KEY (PTL_INDEX, PTL_LOOP_NO)
+);
