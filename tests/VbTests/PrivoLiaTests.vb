@@ -179,7 +179,7 @@ Public Class PrivoLiaTests
             "CREATE TABLE ITEM_LIST (" & vbLf & "IL_SEQ TEXT(16) PRIMARY KEY," & vbLf & "IL_CHAIN_CD TEXT(13)," & vbLf & "IL_USER_CD TEXT(10)," & vbLf &
             "IL_ITEM_CD TEXT(8)," & vbLf & "IL_QTY INTEGER," & vbLf & "IL_DLV_DATE TEXT(8)," & vbLf & "IL_NAME TEXT(20)," & vbLf & "IL_ADD_DATE DATETIME" & vbLf & ");" & vbLf &
             "CREATE TABLE PRICETAG_BASIS (" & vbLf & "PTB_INDEX TEXT(21) PRIMARY KEY," & vbLf & "PTB_CHAIN_CD TEXT(13)," & vbLf & "PTB_USER_CD TEXT(10)," & vbLf &
-            "PTB_ITEM_NAME TEXT(20)," & vbLf & "PTB_PRICE INTEGER," & vbLf & "PTB_RECV_DATE DATETIME" & vbLf & ");" & vbLf &
+            "PTB_ITEM_CD TEXT(14)," & vbLf & "PTB_ITEM_NAME TEXT(20)," & vbLf & "PTB_PRICE INTEGER," & vbLf & "PTB_RECV_DATE DATETIME" & vbLf & ");" & vbLf &
             "CREATE TABLE PRICETAG_LOOP (" & vbLf & "PTL_INDEX TEXT(21)," & vbLf & "PTL_LOOP_NO INTEGER," & vbLf & "PTL_LOOP_TYPE TEXT(1)," & vbLf &
             "PTL_BARCODE_NO TEXT(20)," & vbLf & "PTL_BARCODE_INFO TEXT(20)," & vbLf & "PTL_PRINT_NO TEXT(20)," & vbLf & "PTL_PRINT_INFO TEXT(20)" & vbLf & ");" & vbLf &
             "CREATE TABLE ORDER_LIST (" & vbLf & "OL_SEQ TEXT(21) PRIMARY KEY," & vbLf & "OL_CHAIN_CD TEXT(13)," & vbLf & "OL_USER_CD TEXT(10)," & vbLf &
@@ -423,15 +423,11 @@ Public Class PrivoLiaTests
         Assert.Equal(1, usr.getUserUsed(dr))
     End Sub
 
-    ' 値札の出力定義: 品名・売価とバーコード 2 回・印字 1 回の繰返し
+    ' 値札の出力定義（出荷する app/conf/9999 の OUT_PTB_DEF.xml: 商品コード・品名・売価とバーコード 2 回・印字 1 回の繰返し）と値札レイアウト設定の画面定義
     Private Shared Sub WritePriceTagDefinition(ByVal xmlDir As String)
-        File.WriteAllText(Path.Combine(xmlDir, "OUT_PTB_DEF.xml"),
-            "<OUTPUT_DEFINE><CSV_INFO><CSV_TITLE>0</CSV_TITLE><CSV_SPLIT>,</CSV_SPLIT><CSV_CRLF>CRLF</CSV_CRLF><CSV_LENGTH>8</CSV_LENGTH></CSV_INFO>" &
-            OutColumn("001", "品名", 0, "PTB_ITEM_NAME") & OutColumn("002", "売価", 1, "PTB_PRICE") &
-            OutColumn("003", "バーコード1", 0, "BN01") & OutColumn("004", "バーコード情報1", 0, "BI01") &
-            OutColumn("005", "バーコード2", 0, "BN02") & OutColumn("006", "バーコード情報2", 0, "BI02") &
-            OutColumn("007", "印字1", 0, "PN01") & OutColumn("008", "印字情報1", 0, "PI01") &
-            "<LOOP_INFO><BARCODE_LOOP>2</BARCODE_LOOP><PRINT_LOOP>1</PRINT_LOOP></LOOP_INFO></OUTPUT_DEFINE>")
+        For Each f As String In {"OUT_PTB_DEF.xml", "DISP_FrmV7PriceTagNum.xml"}
+            File.Copy(Path.Combine(AppMdbDir(), "..", "conf", "9999", f), Path.Combine(xmlDir, f))
+        Next
     End Sub
 
     ' 値札の出力: 基本と繰返し (バーコード・印字) を一行にまとめ、繰返し回数まで空欄で埋める
@@ -443,9 +439,9 @@ Public Class PrivoLiaTests
         Assert.True(eng.engineStart(True))
         Dim today As String = Now.ToString("yyyy/MM/dd HH:mm:ss")
         For Each sql As String In {
-            "INSERT INTO PRICETAG_BASIS VALUES ('P1','" & CHAIN & "','0001','商品１',100,'" & today & "')",
-            "INSERT INTO PRICETAG_BASIS VALUES ('P2','" & CHAIN & "','0001','商品２',200,'" & today & "')",
-            "INSERT INTO PRICETAG_BASIS VALUES ('P3','" & CHAIN & "','0002','他の利用者',300,'" & today & "')",
+            "INSERT INTO PRICETAG_BASIS VALUES ('P1','" & CHAIN & "','0001','C1','商品１',100,'" & today & "')",
+            "INSERT INTO PRICETAG_BASIS VALUES ('P2','" & CHAIN & "','0001','C2','商品２',200,'" & today & "')",
+            "INSERT INTO PRICETAG_BASIS VALUES ('P3','" & CHAIN & "','0002','C3','他の利用者',300,'" & today & "')",
             "INSERT INTO PRICETAG_LOOP VALUES ('P1',1,'0','4901','JAN1',NULL,NULL)",
             "INSERT INTO PRICETAG_LOOP VALUES ('P1',2,'0','4902','JAN2',NULL,NULL)",
             "INSERT INTO PRICETAG_LOOP VALUES ('P1',3,'0','4909','JAN9',NULL,NULL)",
@@ -471,8 +467,8 @@ Public Class PrivoLiaTests
             ' P1 のバーコードは 3 件で繰返し 2 回を超える
             Assert.Equal(New String() {"値札データ出力:繰返し回数を超えるデータが存在しました"}, answer.Titles.ToArray)
         End Using
-        Assert.Equal(New String() {"""商品１"",100,""4901"",""JAN1"",""4902"",""JAN2"",""PR1"",""印字1""",
-                                   """商品２"",200,""4903"",""JAN3"","""","""","""","""""},
+        Assert.Equal(New String() {"""C1"",""商品１"",100,""4901"",""JAN1"",""4902"",""JAN2"",""PR1"",""印字1""",
+                                   """C2"",""商品２"",200,""4903"",""JAN3"","""","""","""","""""},
                      File.ReadAllLines(outFile, SJIS))
     End Sub
 
@@ -580,7 +576,6 @@ Public Class PrivoLiaTests
         Dim dir As String = NewDir()
         Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
         WritePriceTagDefinition(info.DIR_CHAIN_XML)
-        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_FrmV7PriceTagNum.xml"), "<DISP><TITLE><TITLE_NAME>値札レイアウト設定</TITLE_NAME></TITLE></DISP>")
         File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_mapV7SetCSV.xml"), "<DISP><TITLE><TITLE_NAME>CSVレイアウト設定</TITLE_NAME></TITLE></DISP>")
         answer.CloseForms.Add("FrmV7MapSetCSVOut")
         Using frm As New FrmV7PriceTagNum(info, 0)
@@ -605,7 +600,7 @@ Public Class PrivoLiaTests
         For Each dr As DataRow In rows
             If usr.getUserUsed(dr) = 1 Then used.Add(usr.getOutputDBColumn(dr))
         Next
-        Assert.Equal(New String() {"PTB_ITEM_NAME", "PTB_PRICE", "BN01", "BI01", "PN01", "PI01"}, used.ToArray)
+        Assert.Equal(New String() {"PTB_ITEM_CD", "PTB_ITEM_NAME", "PTB_PRICE", "BN01", "BI01", "PN01", "PI01"}, used.ToArray)
     End Sub
 
 End Class
