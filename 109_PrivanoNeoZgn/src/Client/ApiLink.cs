@@ -406,7 +406,7 @@ namespace Privano.Neo.Zgn.Client
                         }
                         //
                         // Target must be a window process.
-                        if (!s.Responding)
+                        if (!Common.IsResponding(s))
                         {
                             Logging.Debug("Remove", "by no response", n.Element(Index.XXDateTime).Value, n.Element(Index.XXId).Value);
                             //

@@ -788,6 +788,7 @@ namespace Privano.Neo.Zgn.DataAccess
                     new XElement(Settings.XE_CYCLE, file.Elements(Settings.XE_CYCLE).First().Value),
                     new XElement(Settings.XE_RECCOUNT, file.Elements(Settings.XE_RECCOUNT).First().Value),
                     new XElement(Settings.XE_TEXTLEN, file.Elements(Settings.XE_TEXTLEN).First().Value),
+                    new XElement(Settings.XE_ISDELETESENDFILE, file.Elements(Settings.XE_ISDELETESENDFILE).First().Value),
                     new XElement(Settings.XE_ISNORECEIVEFILE, file.Elements(Settings.XE_ISNORECEIVEFILE).First().Value),
                     new XElement("SendDataFile", file.Elements("SendDataFile").First().Value),
                     new XElement("ReceiveDataFile", file.Elements("ReceiveDataFile").First().Value),
