@@ -593,7 +593,6 @@ namespace Privano.Neo
             return !string.IsNullOrEmpty(user) && File.Exists(Path.Combine(Path.Combine(Path.Combine(GetNeoRoot(), "Settings"), "JX"), user + ".xml"));
         }
 
-        /// <summary>ファイル名に使えない文字が無いとき true。</summary>
         /// <summary>プロセスが応答しているか。Mono は Process.Responding にいつも false を答えるため、Windows 以外では動いていれば応答とみなします。</summary>
         public static bool IsResponding(System.Diagnostics.Process process)
         {
@@ -601,9 +600,15 @@ namespace Privano.Neo
             return !process.HasExited;
         }
 
+        /// <summary>ファイル名（フォルダーを含むパスでもよい：呼び出し元は送受信データファイルのパスを渡します）に使えない文字が無いとき true。</summary>
         public static bool IsFileNameCorrect(string name)
         {
-            return !string.IsNullOrEmpty(name) && name.IndexOfAny(Path.GetInvalidFileNameChars().Concat("\\/:*?\"<>|".ToCharArray()).ToArray()) < 0;
+            if (string.IsNullOrEmpty(name)) return false;
+            int last = name.LastIndexOfAny(new[] { '\\', '/' });
+            string folder = name.Substring(0, last + 1), file = name.Substring(last + 1);
+            return file.Length > 0
+                && folder.IndexOfAny(Path.GetInvalidPathChars().Concat("*?\"<>|".ToCharArray()).ToArray()) < 0
+                && file.IndexOfAny(Path.GetInvalidFileNameChars().Concat("\\/:*?\"<>|".ToCharArray()).ToArray()) < 0;
         }
 
         /// <summary>プログラムやデータのファイルを絶対パスで指定しているかを確かめます。</summary>

@@ -1,9 +1,12 @@
 using System;
 using System.IO;
 using System.IO.Compression;
+using System.Data;
 using System.Linq;
+using System.Reflection;
 using System.Text;
 using System.Threading;
+using System.Xml.Linq;
 using JxServerStandIn;
 using Privano.Neo;
 using Privano.Neo.JxClient;
@@ -38,6 +41,7 @@ namespace CsTests
                 "  <setting name=\"IsOutputOperationLogToEventLog\">false</setting>\n" +
                 "  <setting name=\"IsOutputExecuteLogToEventLog\">false</setting>\n" +
                 "  <setting name=\"IsOutPutDebugLog\">false</setting>\n  <setting name=\"JXDelimiter\">,</setting>\n" +
+                "  <setting name=\"JXWatchTimerForNoReply\">60</setting>\n" +
                 "  <setting name=\"JXReceiveFileListItem4\">false</setting>\n" +
                 "  <setting name=\"SerialNo\"></setting>\n  <setting name=\"LicenseKey\"></setting>\n" +
                 "  <setting name=\"InstallDate\">2020/01/01</setting>\n</settings>\n");
@@ -128,6 +132,81 @@ namespace CsTests
             send.SucceedingLog = log;
             engine.Execute();
             return (int)engine.ReturnCode + (File.Exists(Path.Combine(Common.GetNeoRoot(), "~JxProcessExclusion")) ? 100 : 0);
+        }
+
+        private static XElement[] elements(params string[] nameValues)
+        {
+            return Enumerable.Range(0, nameValues.Length / 2).Select(i => new XElement(nameValues[2 * i], nameValues[2 * i + 1])).ToArray();
+        }
+
+        /// <summary>
+        /// 利用者 MAKER の設定ファイル Settings\JX\MAKER.xml（Settings.ReadUserData / ReadUserFileData が読む形）：自分は SHOP、
+        /// 送信 S1（送信データファイル sendData）、受信 R1（受信データファイル receiveData、受信情報ファイル information）。
+        /// </summary>
+        public void MakeUser(string url, string sendData, string receiveData, string information)
+        {
+            string folder = Path.Combine(Common.GetNeoRoot(), "Settings", "JX");
+            Directory.CreateDirectory(folder);
+            new XDocument(new XElement("Config", new XElement("Version", "1.0"),
+                new XElement("UserType", new XElement("Protcol", "JXC"), new XElement("User", "MAKER"),
+                    new XElement("JXClientType",
+                        elements("HostURL", url, "UserURI", "urn:MAKER", "UserSpecification", "MAKER", "SelfURI", "urn:SHOP", "SelfSpecification", "SHOP",
+                            "NoFileRetryInterval", "0", "NoFileRetryCount", "0", "ErrorRetryInterval", "0", "ErrorRetryCount", "0",
+                            "IsCheckCertificateRevocationList", "false", "IsCompareCommonName", "false"),
+                        new XElement("HttpBasicCertificationType", elements("IsHttpBasicCertification", "false", "HttpUser", "", "HttpPassword", "")),
+                        new XElement("ProxyType", elements("ProxyMode", "None", "ProxyServer", "", "ProxyUser", "", "ProxyPassword", "")),
+                        new XElement("SSLCertificationType", elements("IsSSLCertification", "false", "ClientCertificateType", "",
+                            "SSLCertificationFileName", "", "SSLCertificationPassword", ""))),
+                    new XElement("Comment", "")),
+                new XElement("FileType",
+                    new XElement("JXCFileTypeSend", elements("File", "S1", "SendOrReceive", "Send", "FormatType", "SJIS", "DocumentType", "ORDERS",
+                        "DataFileName", sendData, "CompressType", "", "IsRetryConnectionError", "false", "IsDeleteSendFile", "false", "Comment", ""),
+                        new XElement("BackupType", new XElement("IsDataBackup", "false"))),
+                    new XElement("JXCFileTypeReceive", elements("File", "R1", "SendOrReceive", "Receive", "FormatType", "SJIS", "DocumentType", "ORDERS",
+                        "DataFileName", receiveData, "ReceiveInformationFileName", information, "ReceiveCount", "10", "IsConnectionErrorRetry", "false",
+                        "IsDeleteDuplicated", "false", "IsPreprocessing", "false", "MakeReceiveFileMode", "SequentialNumberGiving", "Comment", ""),
+                        new XElement("NoReceiveFileType", elements("IsRetry", "false", "IsNoReceiveFile", "false", "IsMakeZeroByteFile", "false", "ZeroByteFileName", "")),
+                        new XElement("BackupType", new XElement("IsDataBackup", "false"))))))
+                .Save(Path.Combine(folder, "MAKER.xml"));
+        }
+
+        /// <summary>
+        /// Program.SubMain の手順をライセンスの関門の後ろから：Parameters.Get（利用者の設定ファイルは Settings.ReadFileEx が
+        /// ライセンスの検査の後ろでするとおり、スキーマの検査と ReadUserData / ReadUserFileData で読みます）、Engine.Execute。
+        /// 戻りコード|操作ログの ID（起動パラメータの誤りのとき）。
+        /// </summary>
+        public string RunFromSettings(params string[] args)
+        {
+            const BindingFlags hidden = BindingFlags.Instance | BindingFlags.NonPublic;
+            Func<object, string, object[], object> call = (o, name, a) => o.GetType().GetMethod(name, hidden).Invoke(o, a);
+            Logging log = new Logging { ProtcolOrFunction = "JXC", User = "MAKER", RelationID = "2024/01/01 00:00:00.000-MAKER-JXC" };
+            Parameters parameters = new Parameters { LogInstance = log };
+            if ((Parameters.ParseResult)call(parameters, "parse", new object[] { args }) != Parameters.ParseResult.Success
+                || !(bool)call(parameters, "validateSendOrReceive", null))
+                return "3|" + log.OperationID;
+            var options = (System.Collections.Generic.Dictionary<string, string>)typeof(Parameters).GetField("parseResult", hidden).GetValue(parameters);
+            string user = options["User"], file = options["File"], sendOrReceive = options["SendOrReceive"];
+            string path = Path.Combine(Common.GetNeoRoot(), "Settings", "JX", user + ".xml");
+            var settings = new Privano.Neo.Settings();
+            DataSet users = Privano.Neo.Settings.CreateUserList(), files = Privano.Neo.Settings.CreateFileList();
+            ErrorList errors = new ErrorList();
+            if (!settings.CheckXmlSchema(user, ref errors) || !(bool)call(settings, "ReadUserData", new object[] { path, users, errors })
+                || !(bool)call(settings, "ReadUserFileData", new object[] { path, file, files, errors, sendOrReceive }))
+                return "settings|" + errors[0].ErrorMessage;
+            if (!(bool)(sendOrReceive == "Send" ? call(parameters, "setSendProperties", new object[] { user, file, users, files })
+                : call(parameters, "setContinuousReceiveProperties", new object[] { user, file, users, files, sendOrReceive })))
+                return "3|" + log.OperationID;
+
+            Engine engine = new Engine(log)
+            {
+                Starter = parameters.Starter, ExclusiveControl = parameters.ExclusiveControl, SucceedingLog = log,
+                Verbose = new Privano.Neo.JxClient.Components.CI.VerboseControl(parameters.Verbose, log, parameters.JxMethodInstance),
+                IsDuplicateExitCode = parameters.IsDuplicateExitCode, JxMethodInstance = parameters.JxMethodInstance,
+                MutexProcessName = parameters.getSystemSettings("LicenseKey")
+            };
+            parameters.JxMethodInstance.SucceedingLog = log;
+            engine.Execute();
+            return (int)engine.ReturnCode + "|";
         }
 
         /// <summary>起動パラメータの解析結果と、そのときの文。</summary>
@@ -349,6 +428,36 @@ namespace CsTests
                     starter.Join();
                     if (late != null) late.Dispose();
                 }
+            }
+        }
+
+        // 利用者の設定から（Program.SubMain の手順、関門の後ろ）：パスで示した送信データファイル（設定のもの、-SendDataFileName のもの）を
+        // 送り、-ReceiveDataFileName のパスに受け、受信情報ファイルには文書ごとに一行。
+        [Fact]
+        public void TheUsersSettingsSendFromAPathAndReceiveOneInformationLineADocument()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                string order = box.PathOf("order.txt"), other = Path.Combine(box.Root, "out", "other.txt");
+                string received = Path.Combine(box.Root, "in", "recv.txt"), information = Path.Combine(box.Root, "in", "info.csv");
+                Directory.CreateDirectory(Path.GetDirectoryName(other));
+                File.WriteAllText(order, "ORDER 1");
+                File.WriteAllText(other, "ORDER 2");
+                box.Jobs.MakeUser(server.Url, order, box.PathOf("r1.txt"), information);
+                Assert.Equal("0|", box.Jobs.RunFromSettings("-User", "MAKER", "-File", "S1", "-SendOrReceive", "Send"));
+                Assert.Equal("0|", box.Jobs.RunFromSettings("-User", "MAKER", "-File", "S1", "-SendOrReceive", "Send", "-SendDataFileName", other));
+                Assert.Equal(new[] { "ORDER 1", "ORDER 2" }, server.Box("MAKER").Select(d => Encoding.ASCII.GetString(Convert.FromBase64String(d.Data))).ToArray());
+
+                foreach (string n in new[] { "A", "B" })
+                {
+                    File.WriteAllText(box.PathOf("s.txt"), n);
+                    Assert.Equal(0, box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("s.txt"), "SJIS", "", false, null, false));
+                }
+                Assert.Equal("0|", box.Jobs.RunFromSettings("-User", "MAKER", "-File", "R1", "-SendOrReceive", "Receive", "-ReceiveDataFileName", received));
+                Assert.Equal("A", File.ReadAllText(received));
+                Assert.Equal("B", File.ReadAllText(received + ".001"));
+                Assert.Equal(2, File.ReadAllLines(information).Length);
             }
         }
 

@@ -1554,8 +1554,10 @@ namespace Privano.Neo.JxClient {
 			// cleared.
 			output.Remove(output.Length - 1, 1);
 			// The per-parameter information file is written only in Receive mode; the session-wide
-			// file below is written in every mode.
-			if (this.sendOrReceive == Common.SendOrReceive.Receive && !this.currentParameter.ReceiveInformationFileName.Equals(String.Empty)) {
+			// file below is written in every mode, except in Receive mode when it is the file just
+			// written (Settings reads both names from the same receive element).
+			bool isWrittenPerParameter = this.sendOrReceive == Common.SendOrReceive.Receive && !this.currentParameter.ReceiveInformationFileName.Equals(String.Empty);
+			if (isWrittenPerParameter) {
 				try {
 					FileInfo file = new FileInfo(this.currentParameter.ReceiveInformationFileName);
 					if (!file.Directory.Exists) {file.Directory.Create();}
@@ -1569,7 +1571,8 @@ namespace Privano.Neo.JxClient {
 					return;
 				}
 			}
-			if (!this.ReceiveInformationFileName.Equals(String.Empty)) {
+			if (!this.ReceiveInformationFileName.Equals(String.Empty)
+				&& !(isWrittenPerParameter && this.ReceiveInformationFileName.Equals(this.currentParameter.ReceiveInformationFileName))) {
 				try {
 					FileInfo file = new FileInfo(this.ReceiveInformationFileName);
 					if (!file.Directory.Exists) {file.Directory.Create();}
