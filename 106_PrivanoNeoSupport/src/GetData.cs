@@ -370,6 +370,20 @@ namespace Privano.Neo.Support{
             }
         }
         /// <summary>
+        /// OS 名（kernel32 の GetVersionEx が無い環境（Mono）では Environment.OSVersion）
+        /// </summary>
+        private static string getPlatform()
+        {
+            try
+            {
+                return Neo.LicenseUtility.Utility.GetPlatform();
+            }
+            catch (Exception ex) when (ex is DllNotFoundException || ex is EntryPointNotFoundException)
+            {
+                return Environment.OSVersion.VersionString;
+            }
+        }
+        /// <summary>
         /// マシン情報を取得
         /// </summary>
         /// <param name="filename"></param>
@@ -397,24 +411,42 @@ namespace Privano.Neo.Support{
                 if (flg)
                 {
                     StreamWriter log = new StreamWriter(path);
-                    string text = String.Format("OS：          {0} {1}\r\n", Neo.LicenseUtility.Utility.GetPlatform(), Environment.OSVersion.ServicePack);
+                    string text = String.Format("OS：          {0} {1}\r\n", getPlatform(), Environment.OSVersion.ServicePack);
                     log.Write(text);
                     log.Flush();
-                    ManagementObjectSearcher searcher = new ManagementObjectSearcher("select * from Win32_Processor");
                     string hardware = null;
-                    // On a machine with several processor entries, only the last name is kept.
-                    foreach (ManagementObject process in searcher.Get())
+                    try
                     {
-                        hardware = (string)process["Name"];
+                        ManagementObjectSearcher searcher = new ManagementObjectSearcher("select * from Win32_Processor");
+                        // On a machine with several processor entries, only the last name is kept.
+                        foreach (ManagementObject process in searcher.Get())
+                        {
+                            hardware = (string)process["Name"];
+                        }
+                    }
+                    catch (NotImplementedException)
+                    {
+                        // WMI の無い環境（Mono）では .NET が与えるプロセッサ数
+                        hardware = String.Format("{0} CPU", Environment.ProcessorCount);
                     }
                     hardware = String.Format("プロセッサ：  {0}\r\n", hardware);
                     log.Write(hardware);
                     log.Flush();
-                    ManagementClass os = new ManagementClass("Win32_OperatingSystem");
-                    foreach (ManagementObject o in os.GetInstances())
+                    try
                     {
-                        // TotalVisibleMemorySize is reported by WMI in kilobytes, hence the label.
-                        text = String.Format("メモリ[KB]：  {0}\r\n", o["TotalVisibleMemorySize"]);
+                        ManagementClass os = new ManagementClass("Win32_OperatingSystem");
+                        foreach (ManagementObject o in os.GetInstances())
+                        {
+                            // TotalVisibleMemorySize is reported by WMI in kilobytes, hence the label.
+                            text = String.Format("メモリ[KB]：  {0}\r\n", o["TotalVisibleMemorySize"]);
+                            log.Write(text);
+                            log.Flush();
+                        }
+                    }
+                    catch (NotImplementedException)
+                    {
+                        // WMI の無い環境（Mono）では .NET が与える物理メモリ（バイト）を KB で
+                        text = String.Format("メモリ[KB]：  {0}\r\n", new Microsoft.VisualBasic.Devices.ComputerInfo().TotalPhysicalMemory / 1024);
                         log.Write(text);
                         log.Flush();
                     }

@@ -44,14 +44,16 @@ namespace CsTests
         }
 
         [Fact]
-        public void SupportZip_UnderMono_FailsAtTheSystemInformationAndRemovesThePartialZip()
+        public void SupportZip_WritesTheZipWithTheMachineInformation()
         {
-            // 106 GetData adds Log, Settings, Data\JX, System.settings, Data\ZGN, then the machine information
-            // (kernel32 GetVersionEx and WMI), which Mono cannot answer: the run fails and, as the code does on a
-            // failure, the partial zip is deleted.
+            // 106 GetData adds Log, Settings, Data\JX, System.settings, Data\ZGN, the machine information (where kernel32
+            // GetVersionEx and WMI are missing, what .NET gives), the user information, the event logs and its own list.
             string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.SupportZip());
-            Assert.Equal("7", r[0]);
-            Assert.Equal("no zip", r[1]);
+            Assert.Equal("0", r[0]);
+            Assert.Contains("System.settings", r[1].Split('|'));
+            Assert.Contains("machine_info.txt", r[1].Split('|'));
+            Assert.Contains("log.txt", r[1].Split('|'));
+            Assert.Contains("メモリ[KB]：", r[2]);
         }
 
         [Fact]
@@ -125,7 +127,8 @@ namespace CsTests
             string zip = Path.Combine(folder, "acmsliteneo_support.zip");
             if (!File.Exists(zip)) return new[] { info[0], "no zip" };
             using (ZipArchive archive = ZipFile.OpenRead(zip))
-                return new[] { info[0], string.Join("|", archive.Entries.Select(e => e.FullName)) };
+            using (StreamReader machine = new StreamReader(archive.GetEntry("machine_info.txt").Open()))
+                return new[] { info[0], string.Join("|", archive.Entries.Select(e => e.FullName)), machine.ReadToEnd() };
         }
     }
 }
