@@ -107,6 +107,11 @@ namespace Privano.Neo.Afp.UI
 		/// </summary>
 		private UnloadCallback _unloadCallback;
 
+		/// <summary>
+		/// 実行の開始日時（RecentResult.xml の Execution の StartDateTime）
+		/// </summary>
+		private DateTime _startDateTime;
+
 		#endregion
 
 		#region Properties
@@ -1512,6 +1517,7 @@ namespace Privano.Neo.Afp.UI
 						}
 
 						// Use free space to perform Application flow execution process
+						this._startDateTime = DateTime.Now;
 						this._afc.Execute();
 					}
 					else 
@@ -1683,6 +1689,7 @@ namespace Privano.Neo.Afp.UI
 						Privano.Neo.ResultExecution.ErrorApplicationUnitType = Privano.Neo.Result.UnitType.Unknown;
 					}
 					Privano.Neo.ResultExecution.EndDateTime = Common.FormatDateTime(Common.StatementsType.ResultWriting, StaticData.Log.ExecuteDateTime);
+					this.setResultExecution();
 
 					// Recent information file (.sts)
 					using (RecentResult recent = new RecentResult())
@@ -1782,6 +1789,22 @@ namespace Privano.Neo.Afp.UI
 		#endregion
 
 		#region Application Flow Execution Event
+
+		/// <summary>
+		/// 実行の見出し（RecentResult.xml の Execution）に実行の値を入れます：開始日時、実行の種類、箱の実行か、名前、入出力データファイル
+		/// </summary>
+		private void setResultExecution()
+		{
+			Privano.Neo.ResultExecution.StartDateTime = Common.FormatDateTime(Common.StatementsType.ResultWriting, this._startDateTime);
+			Privano.Neo.ResultExecution.Type = StaticData.ExecutionType.ToString();
+			Privano.Neo.ResultExecution.Box = StaticData.ExecutionType == ApplicationFlowExecutionTypes.Batch;
+			Privano.Neo.ResultExecution.Name = StaticData.ApplicationFlowName;
+			if (this._af != null)
+			{
+				Privano.Neo.ResultExecution.InputDataFileName = Common.Nz(this._af.Sequence.InputDataFileName, string.Empty);
+				Privano.Neo.ResultExecution.OutputDataFileName = Common.Nz(this._af.Sequence.OutputDataFileName, string.Empty);
+			}
+		}
 
 		/// <summary>
 		/// Starting of flow
@@ -2021,6 +2044,7 @@ namespace Privano.Neo.Afp.UI
 					{
 						// Use free space to perform Application flow execution process
 						// I want to align with the console application processing please put out screen
+						this._startDateTime = DateTime.Now;
 						this._afc.Execute();
 					}
 					else
@@ -2186,6 +2210,7 @@ namespace Privano.Neo.Afp.UI
 						Privano.Neo.ResultExecution.ErrorApplicationUnitType = Privano.Neo.Result.UnitType.Unknown;
 					}
 					Privano.Neo.ResultExecution.EndDateTime = Common.FormatDateTime(Common.StatementsType.ResultWriting, StaticData.Log.ExecuteDateTime);
+					this.setResultExecution();
 
 					// Recent information file (.sts)
 					using (RecentResult recent = new RecentResult())

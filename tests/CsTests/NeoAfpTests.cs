@@ -2,6 +2,7 @@ using System;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Xml.Linq;
 using Privano.Neo;
 using Privano.Neo.Afp;
 using Privano.Neo.Afp.DataAccess;
@@ -87,6 +88,28 @@ namespace CsTests
             Assert.Equal("HEllo\r\n", r[1]);        // the user program's output converted by AnyTran
             Assert.Equal("False", r[2]);            // Exclusive's list is gone once the run unloaded
             Assert.Equal("F1", r[3]);               // Data\Afp\RecentResult.xml names the flow
+        }
+
+        // Three runs with -InFile / -OutFile / -InfoFile / -IsOutputHistory On: RecentResult.xml's Execution header holds the
+        // run's values (the -InfoFile copy too), and each run adds its Execution to History\Afp\ResultHistory.xml.
+        [Fact]
+        public void ThreeRuns_FillTheRecentResultHeader_AndAddOneHistoryEntryEach()
+        {
+            string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.NeoAfpRunsWithHistory(3));
+            Assert.Equal("0,0,0", r[0]);
+            XElement recent = XElement.Parse(r[1]);
+            Assert.Equal("F1", (string)recent.Attribute("Name"));
+            Assert.Equal(r[4], (string)recent.Attribute("InputDataFileName"));
+            Assert.Equal(r[5], (string)recent.Attribute("OutputDataFileName"));
+            Assert.NotEqual(string.Empty, (string)recent.Attribute("Type"));
+            Assert.True(string.CompareOrdinal((string)recent.Attribute("StartDateTime"), (string)recent.Attribute("EndDateTime")) <= 0);
+            Assert.NotEqual(string.Empty, (string)recent.Attribute("StartDateTime"));
+            Assert.Equal(r[1], r[2]);
+            Assert.Equal(2, recent.Element("ApplicationFlow").Elements("ApplicationUnit").Count());
+            XElement[] history = XElement.Parse(r[3]).Elements("Execution").ToArray();
+            Assert.Equal(3, history.Length);
+            Assert.Equal(3, history.Select(e => (string)e.Attribute("RelationID")).Distinct().Count());
+            Assert.Equal((string)recent.Attribute("RelationID"), (string)history[2].Attribute("RelationID"));
         }
 
         [Fact]
@@ -246,10 +269,26 @@ namespace CsTests
             }
         }
 
+        /// <summary>Flow F1 run count times with -InFile, -OutFile, -InfoFile and -IsOutputHistory On, in a Neo root whose
+        /// History\Afp exists (Neo.exe makes the folder tree at its start): exit codes, RecentResult.xml, the -InfoFile copy,
+        /// ResultHistory.xml, the input and output data files.</summary>
+        public string[] NeoAfpRunsWithHistory(int count)
+        {
+            string root = Common.GetNeoRoot();
+            Directory.CreateDirectory(Path.Combine(root, "History", "Afp"));
+            string input = Path.Combine(root, "in2.txt"), output = Path.Combine(root, "out.txt"), info = Path.Combine(root, "info.xml");
+            File.WriteAllText(input, "hello\n");
+            string codes = string.Join(",", Enumerable.Range(0, count).Select(i => NeoAfpRun("-Flow", "F1", "-Starter", "command",
+                "-InFile", input, "-OutFile", output, "-InfoFile", info, "-IsOutputHistory", "On").Split('|')[0]));
+            return new[] { codes, File.ReadAllText(Path.Combine(root, "Data", "Afp", "RecentResult.xml")), File.ReadAllText(info),
+                File.ReadAllText(Path.Combine(root, "History", "Afp", "ResultHistory.xml")), input, output };
+        }
+
         /// <summary>Processor.Main up to the run: flow F1 in place, options, file system, settings checks, defaults. Null when ready.</summary>
         public static string PrepareRun(params string[] args)
         {
             if (!File.Exists(Path.Combine(Common.GetNeoRoot(), "Settings", "Afp", "F1.xml"))) WriteFlow("F1");
+            ResultExecution.Clear();   // each NeoAfp process starts with no results
             clearOptions();
             StaticData.SetRelationId();
             var param = new Parameters(args);
