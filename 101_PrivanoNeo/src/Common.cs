@@ -409,7 +409,7 @@ namespace Privano.Neo
                 case StatementsType.Date:
                 case StatementsType.date: return value.ToString("yyyy/MM/dd");
                 case StatementsType.HyphenYMD: return value.ToString("yyyy-MM-dd HH:mm:ss");   // 102 の予定一覧の実行日時（同じ日の回を分ける）
-                case StatementsType.YyyyMM: return value.ToString("yyyyMM");
+                case StatementsType.YyyyMM: return value.ToString("yyyy/MM");   // 104 の月一覧（項目は TryParseDateTime で月初めに戻る）
                 case StatementsType.YMDHMS: return value.ToString("yyyyMMddHHmmss");
                 case StatementsType.YMDHmsSSSDIGIT: return value.ToString("yyyyMMddHHmmssfff");
                 default: return value.ToString("yyyy/MM/dd HH:mm:ss");
