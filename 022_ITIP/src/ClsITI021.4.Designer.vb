@@ -227,7 +227,7 @@ Partial Public Class ClsITI021
         Me.lblKaiinJigCD = New System.Windows.Forms.Label
         Me.lblMShounin = New System.Windows.Forms.Label
         Me.lblJokyo = New System.Windows.Forms.Label
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.lblDenNO = New System.Windows.Forms.Label
         Me.lblFree = New System.Windows.Forms.Label
         Me.lblHachuJigCD = New System.Windows.Forms.Label

@@ -110,7 +110,7 @@ Partial Public Class ClsITOPEP022
         Me.lblKGenka = New System.Windows.Forms.Label
         Me.lblKSuryo = New System.Windows.Forms.Label
         Me.lblKTanisu = New System.Windows.Forms.Label
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.txtShoNM1 = New ITYP.ClsITY011
         Me.txtNShoCD1 = New ITYP.ClsITY011
         Me.lblSGenka = New System.Windows.Forms.Label

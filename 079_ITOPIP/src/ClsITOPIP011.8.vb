@@ -181,7 +181,7 @@ Partial Public Class ClsITOPIP011 : Inherits System.Windows.Forms.Form
         txtNOU_TIME.Text = "0"
 
         '出荷日以降初期値挿入
-        dtpSyukkabi.Text = Now
+        dtpSyukkabi.Value = Now
         numCase_SU.ValueText = 0
         txtSyukkaTime.Text = "0"
         numHako_SU.ValueText = 0
