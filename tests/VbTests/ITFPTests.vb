@@ -23,10 +23,8 @@ Public Class ITFPTests
         Return If(fld Is Nothing, f.Text, CStr(fld.GetValue(f)))
     End Function
 
-    ' IT1 のチェーン設定 (KUBUN の行) で 9999 の sysconf.xml を置き換えたセッション
-    Friend Shared Function Session(ByVal ParamArray rows() As String) As ITZP.ClsITZ99Z
-        Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
-        File.WriteAllText(Path.Combine(root, "conf", "9999", "sysconf.xml"), "<SYSCONFiguration>" & IT1PartApp.Row("WKPATH", root) & String.Join("", rows) & "</SYSCONFiguration>")
+    ' 出荷するサンプルチェーン 8888 の設定 (sysconf.xml ほか) のセッション
+    Friend Shared Function Session() As ITZP.ClsITZ99Z
         Return IT1PartApp.Session()
     End Function
 
@@ -34,10 +32,6 @@ Public Class ITFPTests
     Private Shared Sub JobMenu()
         IT1PartApp.Answer(Function()
                               Dim s As ITZP.ClsITZ99Z = Session()
-                              ' 通信起動 (060) が並べる送受信ファイル
-                              File.WriteAllText(Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "conf", "9999", "CFSNDRCV.xml"),
-                                  "<CFSNDRCVConfiguration><CFSNDRCV><CF019_SYA_CD>9999</CF019_SYA_CD><CF019_TRI_CD>111111</CF019_TRI_CD><CF019_PRT_NO>1</CF019_PRT_NO>" &
-                                  "<CF019_SR_KBN>1</CF019_SR_KBN><CF019_FILE_ID>TJYFMT</CF019_FILE_ID><CF019_DATA_NM>受注データ</CF019_DATA_NM></CFSNDRCV></CFSNDRCVConfiguration>")
                               Dim seen As New List(Of String)
                               AddHandler Application.ThreadException, Sub(o, ev) seen.Add("ERR " & ev.Exception.ToString)
                               Dim tmr As Timer = Closer(seen)
@@ -66,10 +60,10 @@ Public Class ITFPTests
     End Sub
 
     Private Const Slips As String =
-        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 0);" & vbLf &
-        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 0);" & vbLf &
-        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 1, '4901234567894', 12, 0);" & vbLf &
-        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('9999', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 1, '4900000000000', 1, 0);" & vbLf
+        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('8888', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 0);" & vbLf &
+        "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('8888', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 0);" & vbLf &
+        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('8888', '111111', 'B', 'G', 'M', 20260110, 'DEN00001', 0, 1, '4901234567894', 12, 0);" & vbLf &
+        "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_DEL_F) VALUES ('8888', '111111', 'B', 'G', 'M', 20260111, 'DEN00009', 0, 1, '4900000000000', 1, 0);" & vbLf
 
     Private Shared Function Rows(ByVal s As ITZP.ClsITZ99Z, ByVal sql As String) As String
         Dim ds As DataSet = Nothing
@@ -165,7 +159,7 @@ Public Class ITFPTests
                               IT1PartApp.Invoke(f010, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
                               tmr.Stop()
                               Dim ds As New DataSet
-                              ds.ReadXml(Path.Combine(root, "conf", "9999", "CFTRN.xml"))
+                              ds.ReadXml(Path.Combine(root, "conf", "8888", "CFTRN.xml"))
                               Return shown & "|" & String.Join(",", seen) & "|" & f010.IsDisposed & "|" &
                                   String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("CF010_TRI_CD") & "/" & r("CF010_PRT_NO")))
                           End Function)
@@ -200,7 +194,7 @@ Public Class ITFPTests
                               line.SelectedIndex = 1
                               IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(3)))
                               tmr.Stop()
-                              Dim saved As String() = Directory.GetFiles(Path.Combine(root, "conf", "9999"), "C*FMT.xml")
+                              Dim saved As String() = Directory.GetFiles(Path.Combine(root, "conf", "8888"), "C*FMT.xml")
                               Dim ds As New DataSet
                               ds.ReadXml(saved(0))
                               Return String.Join(",", seen).Replace(root, "<root>") & "|" & Path.GetFileName(saved(0)) & "|" &
@@ -211,7 +205,7 @@ Public Class ITFPTests
     <Fact>
     Public Sub LayoutSettingsSaveTheFileLayout()
         ' 新しいレイアウトの保存では、まだ無いファイルを読もうとした知らせが出る (書かれたとおり)
-        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか,Could not find file ""<root>/conf/9999/CJYFMT.xml""|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか,Could not find file ""<root>/conf/8888/CJYFMT.xml""|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
     End Sub
 
@@ -250,7 +244,7 @@ Public Class ITFPTests
     <Fact>
     Public Sub SystemSettingsSaveSlipNumberingAndRetention()
         ' 採番は最後に採った番号 (次の番号 - 1) で持つ。お知らせ表示「しない」は行が無ければ足される
-        Assert.Equal("画面内容を保存します。宜しいですか|9999/111111/4/1/999/000|INFODISP=FALSE", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobSystemSettings))
+        Assert.Equal("画面内容を保存します。宜しいですか|8888/111111/4/1/999/000|INFODISP=FALSE", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobSystemSettings))
     End Sub
 
 End Class

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' IT1 の小さい部品 (ITGP / ITHP / ITJP / ITXP ...) の画面を、一時フォルダの bin\ conf\ mdb\ (出荷する
-' app/mdb/quateRen.sql と app/conf/9999 の設定) で、セッション ClsITZ99Z を渡して別 AppDomain で動かす。
+' app/mdb/quateRen.sql と app/conf/8888 の設定) で、セッション ClsITZ99Z を渡して別 AppDomain で動かす。
 Public Class IT1PartApp
 
     Public Shared Function Repo() As String
@@ -69,12 +69,12 @@ Public Class IT1PartApp
         End Try
     End Sub
 
-    ' メニュー (035 quateRenGM) が部品を開くときのセッション: サンプルチェーン 9999 と取引先
+    ' メニュー (035 quateRenGM) が部品を開くときのセッション: サンプルチェーン 8888 と取引先
     Public Shared Function Session() As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "9999" : s.p_strChainNM = "チェーン"
+        s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン"
         s.p_strVenderCD = "111111" : s.p_strVenderNM = "取引先"
-        s.p_ITZ09E.p_strChainID = "9999"
+        s.p_ITZ09E.p_strChainID = "8888"
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         Return s
@@ -125,10 +125,10 @@ Public Class ITGPTests
     <Fact>
     Public Sub SearchListsHistoriesOfThePeriod()
         Dim root As String = IT1PartApp.Make(
-            "INSERT INTO ITCOPH VALUES ('2026/01/05 10:20:30', '9999', 'チェーン', '111111', '取引先', '受注データ受信', '完了');" & vbLf &
-            "INSERT INTO ITCOPH VALUES ('2026/02/05 10:20:30', '9999', 'チェーン', '111111', '取引先', '期間外', '');" & vbLf &
-            "INSERT INTO ITCCMH VALUES ('2026/01/06 09:00:00', '2026/01/06 09:00:01', '2026/01/06 09:05:00', 7, 'ID', 'センター', '9999', 'チェーン', '111111', '取引先', '1', '00', 3, '1');" & vbLf &
-            "INSERT INTO ITCCMH VALUES ('2026/01/07 09:00:00', '2026/01/07 09:00:01', '2026/01/07 09:05:00', 8, 'ID', 'センター', '9999', 'チェーン', '111111', '取引先', '2', '00', 1, '0');" & vbLf)
+            "INSERT INTO ITCOPH VALUES ('2026/01/05 10:20:30', '8888', 'チェーン', '111111', '取引先', '受注データ受信', '完了');" & vbLf &
+            "INSERT INTO ITCOPH VALUES ('2026/02/05 10:20:30', '8888', 'チェーン', '111111', '取引先', '期間外', '');" & vbLf &
+            "INSERT INTO ITCCMH VALUES ('2026/01/06 09:00:00', '2026/01/06 09:00:01', '2026/01/06 09:05:00', 7, 'ID', 'センター', '8888', 'チェーン', '111111', '取引先', '1', '00', 3, '1');" & vbLf &
+            "INSERT INTO ITCCMH VALUES ('2026/01/07 09:00:00', '2026/01/07 09:00:01', '2026/01/07 09:05:00', 8, 'ID', 'センター', '8888', 'チェーン', '111111', '取引先', '2', '00', 1, '0');" & vbLf)
         Assert.Equal("処理履歴照会(チェーン) 取引先|1,2026/01/05,10:20:30,チェーン,取引先,受注データ受信,完了|" &
                      "1,7,2026/01/06,09:00:01,09:05:00,チェーン,取引先,00,3,再受|2,8,2026/01/07,09:00:01,09:05:00,チェーン,取引先,00,1,送信",
                      IT1PartApp.Run(root, AddressOf JobSearch))

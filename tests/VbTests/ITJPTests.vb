@@ -38,10 +38,10 @@ Public Class ITJPTests
         Return s
     End Function
 
-    ' 出荷される画面設定 (サンプルチェーン 9999) をチェーンのフォルダへ
+    ' 出荷される画面設定 (サンプルチェーン 8888) をチェーンのフォルダへ
     Private Shared Sub ShipConf(ByVal root As String, ByVal chain As String)
         For Each f As String In {"ITJP.xml", "CLSITJ012.xml", "ClsITJ016.xml"}
-            File.Copy(Path.Combine(ITBPTests.RepoRoot, "app/conf/9999", f), Path.Combine(root, "conf", chain, f))
+            File.Copy(Path.Combine(ITBPTests.RepoRoot, "app/conf/8888", f), Path.Combine(root, "conf", chain, f))
         Next
     End Sub
 

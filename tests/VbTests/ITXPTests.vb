@@ -123,7 +123,7 @@ Public Class ITXPTests
 
     <Fact>
     Public Sub NewsViewOpensTheAddressWithTheSessionQuery()
-        Assert.Equal("お知らせ・アップデート情報(チェーン) 取引先|http://127.0.0.1/quateren/info.aspx?SYA_CODE=9999&TORI_CODE=111111&INFO_DATE=20261214&VERSION=310",
+        Assert.Equal("お知らせ・アップデート情報(チェーン) 取引先|http://127.0.0.1/quateren/info.aspx?SYA_CODE=8888&TORI_CODE=111111&INFO_DATE=20261214&VERSION=310",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobNews))
     End Sub
 
