@@ -18,9 +18,8 @@ Public Class IT1ScheBTests
             Dim dst As String = Path.Combine(root, "bin", Path.GetFileName(f))
             If (f.EndsWith(".dll") OrElse f.EndsWith(".exe")) AndAlso Not File.Exists(dst) Then File.Copy(f, dst)
         Next
-        Dim c As String = Path.Combine(root, "conf", "C1")
+        Dim c As String = Path.Combine(root, "conf", "8888")
         ITBPTests.Conf(Path.Combine(c, "sysconf.xml"), ITCPTests.K("WKPATH", "", "", "", Path.Combine(root, "wk")), ITCPTests.K("CHAIN_MOD_FLG", "", "", "", "1"))
-        ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), ITCPTests.K("OPTION", "", "", "", ""))
         ITCPTests.FileLayout(c, "TSYFMT", 12, "DH:H", "DM:D")
         ITCPTests.RecordLayout(c, "TSYRLDH", "H", 12, "DNH_DEN_NO:7:X", "DNH_SEQ_CNT:3:9")
         ITCPTests.RecordLayout(c, "TSYRLDM", "D", 12, "DNM_SEQ_CNT:3:9", "DNM_SU:5:9")
@@ -28,12 +27,12 @@ Public Class IT1ScheBTests
         ITBPTests.ZtcpConf(root, host)
         ITBPTests.Conf(Path.Combine(c, "CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
-            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000301', 0, '2024/01/05 10:00:00');" & vbLf &
-            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES ('C1', 'B', 'G', 'M', 'V1', 20240106, '0000301', 0, '01', 5);")
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000301', 0, '2024/01/05 10:00:00');" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES ('8888', 'B', 'G', 'M', 'V1', 20240106, '0000301', 0, '01', 5);")
 
         Dim jobq As String = Path.Combine(root, "conf", "SCHEDULE_JOBQ.xml")
         ' 067 の引数 (システム区分 0: ファイル種別なしの 12 個)。空の値は DUMMY
-        Dim args As String = "True ""C1"" ""チェーン"" ""V1"" ""取引先"" 09 05 ""TSYFMT"" ""出荷"" ""DUMMY"" ""DUMMY"" """ & jobq & """"
+        Dim args As String = "True ""8888"" ""チェーン"" ""V1"" ""取引先"" 09 05 ""TSYFMT"" ""出荷"" ""DUMMY"" ""DUMMY"" """ & jobq & """"
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(root, "bin", "IT1ScheB.exe") & """ " & args)
         psi.UseShellExecute = False
         psi.EnvironmentVariables("MONO_IOMAP") = "all"

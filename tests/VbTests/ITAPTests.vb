@@ -11,8 +11,9 @@ Public Class ITAPTests
     Private Shared Function MakeApp(ByVal sql As String) As String
         Dim root As String = Path.Combine(Path.GetTempPath(), "itap_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(root, "bin"))
-        Directory.CreateDirectory(Path.Combine(root, "conf", "C1"))
+        Directory.CreateDirectory(Path.Combine(root, "conf", "8888"))
         Directory.CreateDirectory(Path.Combine(root, "mdb"))
+        Directory.CreateDirectory(Path.Combine(root, "wk"))
         For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
             File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
         Next
@@ -21,8 +22,14 @@ Public Class ITAPTests
             "<iTeranConfiguration>" & Row("SYSTEM", "", "", "0") & Row("VERSION", "", "", "1.0") &
             Row("DBPATH", "", "", db) & "</iTeranConfiguration>")
         File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
-        File.WriteAllText(Path.Combine(root, "conf", "C1", "sysconf.xml"),
-            "<SYSCONFiguration>" & Row("RECPATH", "", "", Path.Combine(root, "double.dat")) & "</SYSCONFiguration>")
+        ' 出荷するサンプルチェーン 8888 の設定に、二重配信の行を書くファイル (RECPATH) を足す
+        For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), "conf", "8888"))
+            File.Copy(f, Path.Combine(root, "conf", "8888", Path.GetFileName(f)))
+        Next
+        Dim conf As String = Path.Combine(root, "conf", "8888", "sysconf.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Add(XElement.Parse(Row("RECPATH", "", "", Path.Combine(root, "double.dat"))))
+        x.Save(conf)
         File.WriteAllText(Path.Combine(root, "mdb", "it1.sql"), sql)
         Return root
     End Function
@@ -37,6 +44,8 @@ Public Class ITAPTests
         Dim dom As AppDomain = AppDomain.CreateDomain("itap", Nothing, setup)
         Try
             dom.SetData("root", root)
+            ' プログラムと同じく bin から動かす (サンプルチェーンの WKPATH は ..\wk)
+            Directory.SetCurrentDirectory(Path.Combine(root, "bin"))
             Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
             th.Start()
             Assert.True(th.Join(60000), "job did not finish (a message box?)")
@@ -62,9 +71,9 @@ Public Class ITAPTests
 
     Private Shared Function Session() As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "C1"
+        s.p_strChainCD = "8888"
         s.p_strVenderCD = "V1"
-        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_ITZ09E.p_strChainID = "8888"
         s.p_ITZ09E.GetConfFile()
         ' メニュー (quateRenGM) がチェーン選択後に作るコード変換
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
@@ -75,7 +84,7 @@ Public Class ITAPTests
     Private Shared Sub JobSplit()
         Answer(Function()
                    Dim s As ITZP.ClsITZ99Z = Session()
-                   File.WriteAllText(Path.Combine(Root(), "conf", "C1", "FJ01.xml"),
+                   File.WriteAllText(Path.Combine(Root(), "conf", "8888", "FJ01.xml"),
                        "<FJ01Configuration>" & Row("LAYOUT", "FILE", "BASELEN", "", "10") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") &
                        Row("LAYOUT", "FILE", "IDTLEN", "", "1") & Row("LAYOUT", "FILE", "IDTLINE", "", "CRLF") &
                        Row("LAYOUT", "RECORD", "R1", "IDENT", "A") & Row("LAYOUT", "RECORD", "R1", "USAGE", "YES") & Row("LAYOUT", "RECORD", "R1", "RECLEN", "10") &
@@ -99,8 +108,8 @@ Public Class ITAPTests
     <Fact>
     Public Sub ReceivedFileIsSplitByRecordIdentAndCountedInHistory()
         Dim sql As String = "CREATE TABLE ITCCMH (CMH_SYA_CD TEXT, CMH_TRI_CD TEXT, CMH_SR_KBN TEXT, CMH_ADD_DT TEXT, CMH_SR_CNT INTEGER);" & vbLf &
-                            "INSERT INTO ITCCMH VALUES ('C1', 'V1', '1', '20240101', 0);" & vbLf &
-                            "INSERT INTO ITCCMH VALUES ('C1', 'V1', '1', '20240102', 0);"
+                            "INSERT INTO ITCCMH VALUES ('8888', 'V1', '1', '20240101', 0);" & vbLf &
+                            "INSERT INTO ITCCMH VALUES ('8888', 'V1', '1', '20240102', 0);"
         Assert.Equal("True|recv.dt1|A商品0001/A000000003/|B000000002/|3", RunInApp(MakeApp(sql), AddressOf JobSplit))
     End Sub
 
@@ -113,7 +122,7 @@ Public Class ITAPTests
                        h.Round(12.345D, 2).ToString(), h.Round(-12.345D, 2).ToString(), h.RoundUp(12.35D, 1).ToString(),
                        h.RoundUp(-12.301D, 1).ToString(), h.RoundDown(12.399D, 2).ToString(), h.RoundDown(-12.399D, 2).ToString(),
                        h.IsExistDecimal(3D).ToString(), h.IsExistDecimal(3.5D).ToString(),
-                       h.GetTblVal(s.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", "SHO_SYA_CD = 'C1'", "SHO_SHO_CD = '002'"),
+                       h.GetTblVal(s.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", "SHO_SYA_CD = '8888'", "SHO_SHO_CD = '002'"),
                        "[" & h.GetTblVal(s.p_ITZ09D, "ITMSHO", "SHO_SHO_NM", "SHO_SHO_CD = '009'") & "]"}
                    Return String.Join("|", r)
                End Function)
@@ -122,8 +131,8 @@ Public Class ITAPTests
     <Fact>
     Public Sub AmountsAreRoundedPerModeAndMasterValuesAreLookedUp()
         Dim sql As String = "CREATE TABLE ITMSHO (SHO_SYA_CD TEXT, SHO_SHO_CD TEXT, SHO_SHO_NM TEXT);" & vbLf &
-                            "INSERT INTO ITMSHO VALUES ('C1', '001', 'りんご');" & vbLf &
-                            "INSERT INTO ITMSHO VALUES ('C1', '002', 'みかん');"
+                            "INSERT INTO ITMSHO VALUES ('8888', '001', 'りんご');" & vbLf &
+                            "INSERT INTO ITMSHO VALUES ('8888', '002', 'みかん');"
         Assert.Equal("12.35|-12.34|12.4|-12.3|12.39|-12.4|False|True|みかん|[]", RunInApp(MakeApp(sql), AddressOf JobHelper))
     End Sub
 
@@ -136,9 +145,7 @@ Public Class ITAPTests
         Answer(Function()
                    Dim s As ITZP.ClsITZ99Z = Session()
                    s.blnITTMR = True
-                   Dim c As String = Path.Combine(Root(), "conf", "C1")
-                   File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & Row("OPTION", "", "", "") & "</ITAPConfiguration>")
-                   File.WriteAllText(Path.Combine(c, "ClsITA072.xml"), "<ClsITA072Configuration>" & Row("CTL", "ClsITA072", "x", "", "") & "</ClsITA072Configuration>")
+                   Dim c As String = Path.Combine(Root(), "conf", "8888")
                    Dim recs As String = ""
                    For Each r As String In {"FH", "DH", "HO", "MO", "DT", "FT"}
                        recs &= Row("LAYOUT", "RECORD", r, "USAGE", "NO") & Row("LAYOUT", "RECORD", r, "IDENT", r)
@@ -170,10 +177,10 @@ Public Class ITAPTests
     <Fact>
     Public Sub OrdersOfTheChosenDateAreExportedAsShiftJisCsv()
         Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
-            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, 0);" & vbLf &
-            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240107, '0000102', 0, 20240104, 0);" & vbLf &
-            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 2, 'みかん', 3);" & vbLf &
-            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, 'りんご', 12);"
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, 0);" & vbLf &
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240107, '0000102', 0, 20240104, 0);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 2, 'みかん', 3);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, 'りんご', 12);"
         ' 作成対象日の一覧 (先頭は空欄、新しい日から) と、その日の伝票だけを行番号順に
         Assert.Equal(",2024/01/05,2024/01/04|""D"",""0000101"",""りんご"",12/""D"",""0000101"",""みかん"",3/",
                      RunInApp(MakeApp(sql), AddressOf JobExport))
@@ -182,9 +189,7 @@ Public Class ITAPTests
     ' --- 受注データの取り込み (ClsITA013.ImportData): 固定長の明細行 (DM) を伝票にまとめ、名称をマスタから引いて ITTDNH / ITTDNM へ ---
     Private Shared Sub JobImport()
         Answer(Function()
-                   Dim c As String = Path.Combine(Root(), "conf", "C1")
-                   File.WriteAllText(Path.Combine(c, "sysconf.xml"), "<SYSCONFiguration>" & Row("ITMSHO", "UNIQUE", "", "JAN_CD") & "</SYSCONFiguration>")
-                   File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & Row("OPTION", "MAXROWS", "", "6") & "</ITAPConfiguration>")
+                   Dim c As String = Path.Combine(Root(), "conf", "8888")
                    Dim recs As String = Row("LAYOUT", "FILE", "BASELEN", "", "38") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") & Row("LAYOUT", "FILE", "IDTLEN", "", "1")
                    For Each rc As String In {"FH", "DH", "HO", "MO", "DT", "FT"}
                        recs &= Row("LAYOUT", "RECORD", rc, "IDENT", rc.Substring(0, 1).ToLower) & Row("LAYOUT", "RECORD", rc, "USAGE", "NO")
@@ -229,14 +234,14 @@ Public Class ITAPTests
     <Fact>
     Public Sub ReceivedOrdersAreImportedAsSlipsWithMasterNames()
         Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM) VALUES ('C1', 'V1', '', '0', 'チェーン');" & vbLf &
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM) VALUES ('C1', 'V1', 'C1', '1', '本部');" & vbLf &
-            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '', '0', '東地区');" & vbLf &
-            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店');" & vbLf &
-            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_NM1) VALUES ('C1', 'V1', '取引先', '山田商店');" & vbLf &
-            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_JAN_CD, SHO_SHO_NM) VALUES ('C1', 'V1', '4900000000011', 'りんご');"
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM) VALUES ('8888', 'V1', '', '0', 'チェーン');" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM) VALUES ('8888', 'V1', '8888', '1', '本部');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('8888', 'V1', '0001', '', '0', '東地区');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('8888', 'V1', '0001', '0001', '1', '駅前店');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_NM1) VALUES ('8888', 'V1', '取引先', '山田商店');" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_JAN_CD, SHO_SHO_NM) VALUES ('8888', 'V1', '4900000000011', 'りんご');"
         ' 2 行が 1 枚の伝票 (チェーン・部署は会社コード、グループは店) になり、名称はマスタから (無い商品は空)
-        Assert.Equal("True/True/False|C1,V1,C1,0001,0001,20240106,0000101,チェーン,本部,東地区,駅前店,山田商店|" &
+        Assert.Equal("True/True/False|8888,V1,8888,0001,0001,20240106,0000101,チェーン,本部,東地区,駅前店,山田商店|" &
                      "0001,0000101,01,4900000000011,りんご,12|0001,0000101,02,4900000000028,,3",
                      RunInApp(MakeApp(sql), AddressOf JobImport))
     End Sub
@@ -246,11 +251,10 @@ Public Class ITAPTests
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
                    Dim s As New ITZP.ClsITZ99Z()
-                   s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
-                   s.p_ITZ09E.p_strChainID = "C1"
+                   s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+                   s.p_ITZ09E.p_strChainID = "8888"
                    s.p_ITZ09E.GetConfFile()
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & Row("OPTION", "", "", "") & "</ITAPConfiguration>")
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    File.WriteAllText(Path.Combine(c, "TJYFMT.xml"),
                        "<TJYFMTConfiguration>" & Row("LAYOUT", "FILE", "BASELEN", "", "10") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") &
                        Row("LAYOUT", "FILE", "IDTLEN", "", "1") & Row("LAYOUT", "FILE", "IDTLINE", "", "CRLF") &
@@ -278,7 +282,7 @@ Public Class ITAPTests
         Try
             Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
             ITBPTests.ZtcpConf(root, host)
-            ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
+            ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
             Directory.CreateDirectory(Path.Combine(host, "RECV"))
             File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), "A000000001B000000002" & vbCrLf & "A000000003" & vbCrLf, SJIS)
             ' 受信して (通信管理番号 1) 使う行 (A) だけを出力へ、完了コードと件数を通信履歴へ
@@ -346,12 +350,7 @@ Public Class ITAPMenuTests
 
     Private Shared Sub JobMenus()
         ITOPTestApp.Answer(Function()
-                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
-                               ' 業務・機能・画面の設定: 行一つだけの最小のもの
-                               ' 画面ごとの設定 (CLSITA021 が無いと訂正画面は開く途中で落ち、メニューの後のボタンも押せない)
-                               For Each id As String In ("ITAP ITA01 ITA02 ITA03 ITA04 ITA05 ITA06 ITA07 ITA08 ITA09 ITA039 CLSITA021 CLSITA022 ClsITA023 CLSITA024 ClsITA025 ClsITA026 CLSITA062 ClsITA072 ClsITA073").Split(" "c)
-                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
-                               Next
+                               ' 画面ごとの設定は出荷するサンプルチェーンのもの (CLSITA021 が無いと訂正画面は開く途中で落ち、メニューの後のボタンも押せない)
                                Dim r As New List(Of String)
                                Using m As New ITAP.ClsITA001(Session(""))
                                    r.Add(PressAll(m, Enumerable.Range(1, 10).Select(Function(i) "Button" & i).ToArray()))
@@ -419,8 +418,8 @@ Public Class ITAPSlipNumberTests
     <Fact>
     Public Sub AutoNumberAddsTheCheckDigitAndWrapsAtTheMaximum()
         ' ITMSAI は app/mdb/quateRen.sql のもの
-        Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
-                            "INSERT INTO ITMSAI VALUES ('C1', 'V2', 100, 1, 100, '000000');"
+        Dim sql As String = "INSERT INTO ITMSAI VALUES ('8888', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+                            "INSERT INTO ITMSAI VALUES ('8888', 'V2', 100, 1, 100, '000000');"
         ' 42 → 000042 + 検査数字 2 (右から 2,1,2… の重み: 2×2 + 4×1 = 8 → 10 - 8)。V2 は 101 が最大を越え 1 へ
         Assert.Equal("0000422|000001", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobNumbers))
     End Sub
@@ -432,10 +431,6 @@ Public Class ITAPCorrectionTests
 
     Private Shared Sub JobCorrect()
         ITOPTestApp.Answer(Function()
-                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
-                               For Each id As String In ("ITAP ITA02 CLSITA021").Split(" "c)
-                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
-                               Next
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
@@ -478,9 +473,9 @@ Public Class ITAPCorrectionTests
     <Fact>
     Public Sub OrderCorrectionRecomputesAmountsAndSaves()
         Dim sql As String =
-            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '駅前店', 0);" & vbLf &
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '駅前店', 0);" & vbLf &
             "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
-            "VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);"
+            "VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);"
         ' 10 個 → 4 個: 原価 100 × 4、売価 150 × 4、更新区分 2 (訂正)、確認の画面なし
         Assert.Equal("10/0000101|400/600|4,400,600,2|0", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect))
     End Sub
@@ -502,14 +497,7 @@ Public Class ITAPPhoneOrderTests
 
     Private Shared Sub Entry(ByVal mode As Integer)
         ITOPTestApp.Answer(Function()
-                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
-                               ' 業務の設定: 明細行数、伝票区分・分類・便の一覧
-                               File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "6") &
-                                   ITOPTestApp.Row("ITTDNH", "DEN_KBN", "01", "通常") & ITOPTestApp.Row("ITTDNH", "BUN_CD", "0001", "食品") &
-                                   ITOPTestApp.Row("ITTDNH", "BIN", "1", "1便") & "</ITAPConfiguration>")
-                               ' 機能の設定: 商品は JAN で選ぶ
-                               File.WriteAllText(Path.Combine(c, "ITA06.xml"), "<ITA06Configuration>" &
-                                   ITOPTestApp.Row("CONTROL", "ClsITA061", "cboShoCD", "BINDMST", "SHO_JAN_CD") & "</ITA06Configuration>")
+                               ' 業務の設定 (明細行数、伝票区分・分類・便の一覧) と機能の設定 (商品は JAN で選ぶ) はサンプルチェーンのもの
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                s.p_strChainNM = "チェーン"
@@ -557,10 +545,10 @@ Public Class ITAPPhoneOrderTests
                            End Function)
     End Sub
 
-    Private Shared ReadOnly Sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM, BST_KANA_NM) VALUES ('C1', 'V1', '', '0', '本社', 'ﾎﾝｼｬ');" & vbLf &
-            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM, MSE_MSE_KANA, MSE_DEL_F) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店', 'ｴｷﾏｴ', 0);" & vbLf &
-            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, 0);"
+    Private Shared ReadOnly Sql As String = "INSERT INTO ITMSAI VALUES ('8888', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM, BST_KANA_NM) VALUES ('8888', 'V1', '', '0', '本社', 'ﾎﾝｼｬ');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM, MSE_MSE_KANA, MSE_DEL_F) VALUES ('8888', 'V1', '0001', '0001', '1', '駅前店', 'ｴｷﾏｴ', 0);" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_DEL_F) VALUES ('8888', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, 0);"
 
     <Fact>
     Public Sub PhoneOrderSlipIsWrittenWithTheNextNumber()
@@ -585,10 +573,6 @@ Public Class ITAPSlipCorrectionTests
 
     Private Shared Sub JobCorrect()
         ITOPTestApp.Answer(Function()
-                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
-                               For Each id As String In ("ITAP ITA02 CLSITA022").Split(" "c)
-                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
-                               Next
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
@@ -637,9 +621,9 @@ Public Class ITAPSlipCorrectionTests
     <Fact>
     Public Sub SlipCorrectionRecomputesAmountsAndSaves()
         Dim sql As String =
-            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1, DNH_HAT_DT, DNH_GRP_NM, DNH_BST_NM) VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '駅前店', 0, 20240104, '東地区', '本部');" & vbLf &
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1, DNH_HAT_DT, DNH_GRP_NM, DNH_BST_NM) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '駅前店', 0, 20240104, '東地区', '本部');" & vbLf &
             "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
-            "VALUES ('C1', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);"
+            "VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);"
         ' 納品日と伝票番号の一覧は未出荷の伝票から、店は伝票番号を選んでから。10 個 → 4 個: 原価 100 × 4、売価 150 × 4、
         ' 更新区分 2 (訂正)、確認の画面なし
         Assert.Equal("2024/01/05,/0000101,|2024/01/05,/0000101,/M:駅前店|10/1000|400/600|4/400/600/2|",
@@ -653,10 +637,6 @@ Public Class ITAPProductCorrectionTests
 
     Private Shared Sub JobCorrect()
         ITOPTestApp.Answer(Function()
-                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
-                               For Each id As String In ("ITAP ClsITA023").Split(" "c)
-                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
-                               Next
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
@@ -702,9 +682,9 @@ Public Class ITAPProductCorrectionTests
     Public Sub ProductCorrectionRecomputesAmountsAndSaves()
         Dim sql As String = ""
         For Each m As String In {"M1", "M2"}
-            sql &= "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('C1', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '店" & m & "', 0);" & vbLf &
+            sql &= "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('8888', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '店" & m & "', 0);" & vbLf &
                 "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_CD, DNM_SHO_KKK, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
-                "VALUES ('C1', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 1, '4900000000011', 'S1', 'K1', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);" & vbLf
+                "VALUES ('8888', 'V1', 'B', 'G', '" & m & "', 20240106, '0000101', 0, 1, '4900000000011', 'S1', 'K1', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);" & vbLf
         Next
         ' 同じ商品の 2 店が 1 行に並ぶ。2 店目を 10 個 → 4 個: 原価 100 × 4、売価 150 × 4、その店だけ更新区分 2 (訂正)
         Assert.Equal("2024/01/05,S1|M1/M2/10/10|400/600|M1/10/1000/1500/1|M2/4/400/600/2|",
@@ -718,7 +698,7 @@ Public Class ITAPNskSlipTests
 
     Private Shared Sub JobEntry()
         ITOPTestApp.Answer(Function()
-                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "C1")
+                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "8888")
                                File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("COMBSET", "NDENKBN", "01", "通常") & "</ITAPConfiguration>")
                                For Each id As String In ("ITA06 CLSITA062").Split(" "c)
                                    File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
@@ -778,12 +758,12 @@ Public Class ITAPNskSlipTests
 
     <Fact>
     Public Sub NskSlipIsWrittenWithTheNextNumber()
-        Dim sql As String = "INSERT INTO ITMSAI VALUES ('C1', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
-            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_KANA, TRI_FIL_CHR1, TRI_DEL_F) VALUES ('C1', 'V1', 'ﾔﾏﾀﾞ', 'N01', 0);" & vbLf &
-            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_TANI, SHO_DEL_F) VALUES ('C1', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, '1', 0);"
+        Dim sql As String = "INSERT INTO ITMSAI VALUES ('8888', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_KANA, TRI_FIL_CHR1, TRI_DEL_F) VALUES ('8888', 'V1', 'ﾔﾏﾀﾞ', 'N01', 0);" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_TANI, SHO_DEL_F) VALUES ('8888', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, '1', 0);"
         ' 41 の次の 42 → 00042 + 検査数字 0
-        sql &= vbLf & "INSERT INTO ITMCOP (COP_SYA_CD, COP_TRI_CD, COP_COP_CD, COP_MSE_KAN, COP_DEL_F) VALUES ('C1', 'V1', 'P1', 'ｾｲｷｮｳ', 0);" & vbLf &
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_KANA_NM, BST_DEL_F) VALUES ('C1', 'V1', '83', '1', 'ﾌﾞｼｮ', 0);"
+        sql &= vbLf & "INSERT INTO ITMCOP (COP_SYA_CD, COP_TRI_CD, COP_COP_CD, COP_MSE_KAN, COP_DEL_F) VALUES ('8888', 'V1', 'P1', 'ｾｲｷｮｳ', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_KANA_NM, BST_DEL_F) VALUES ('8888', 'V1', '83', '1', 'ﾌﾞｼｮ', 0);"
         ' 41 の次の 42 → 00042 + 検査数字 0。一覧は生協・部署 (ITMCOP / ITMBST)、納品伝票区分 (設定)、商品 (ITMSHO: 名称と単位を明細へ)。
         ' 確定で ITTDSH / ITTDSM に書き (商品名はカナの列へ、金額は単位数 × 単価)、ITMSAI は 42 へ
         Assert.Equal("000000420|/V1|cboKSeikyoCD=/P1:ｾｲｷｮｳ|cboNDenKbn=/01:通常|cboBstKbn=/83|cboNShoCD1=/S1|20240106/4900000000011/りんご|" &

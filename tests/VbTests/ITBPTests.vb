@@ -32,8 +32,12 @@ Public Class ITBPTests
     ' 短いパス(送受信管理ファイルの DOS ファイル名は 50 バイト)に IT1 の配置を作る
     Friend Shared Function NewApp(ByVal prtNo As String) As String
         Dim root As String = Path.Combine(Path.GetTempPath(), "b" & Guid.NewGuid.ToString("N").Substring(0, 8))
-        For Each d As String In {"bin", "conf/C1", "mdb", "wk"}
+        For Each d As String In {"bin", "conf/8888", "mdb", "wk"}
             Directory.CreateDirectory(Path.Combine(root, d))
+        Next
+        ' 出荷するサンプルチェーン 8888 の設定 (送受信先 CFTRN は試験の手順で置き換える)
+        For Each f As String In Directory.GetFiles(Path.Combine(RepoRoot, "app/conf/8888"))
+            File.Copy(f, Path.Combine(root, "conf/8888", Path.GetFileName(f)))
         Next
         For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
             File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
@@ -43,15 +47,14 @@ Public Class ITBPTests
         Conf(Path.Combine(root, "conf/quateren.xml"), k("SYSTEM", "0"), k("VERSION", "1.0"), k("DBPATH", Path.Combine(root, "mdb/quateRen.mdb")),
              Row("Conf", "KUBUN", "OPTION", "KEY1", "HISTORY", "KEY2", "LEVEL", "KEY3", "", "VALUE", "1"))
         Conf(Path.Combine(root, "conf/VERUP.xml"), k("VERSION", "1.0"))
-        Conf(Path.Combine(root, "conf/C1/sysconf.xml"), k("WKPATH", Path.Combine(root, "wk")))
-        Conf(Path.Combine(root, "conf/C1/CFTRN.xml"),
-             Row("CFTRN", "CF010_SYA_CD", "C1", "CF010_TRI_CD", "V1", "CF010_PRT_NO", prtNo,
+        Conf(Path.Combine(root, "conf/8888/CFTRN.xml"),
+             Row("CFTRN", "CF010_SYA_CD", "8888", "CF010_TRI_CD", "V1", "CF010_PRT_NO", prtNo,
                  "CF010_SND_KANA", "ｿｳｼﾝ", "CF010_SND_TEL1", "0311112222", "CF010_RCV_KANA", "ｼﾞｭｼﾝ", "CF010_RCV_TEL1", "0311113333"))
         Return root
     End Function
 
     Friend Shared Function SndRcv(ByVal prtNo As String, ByVal srKbn As String, ByVal fileID As String, ByVal pcFile As String) As String
-        Return Row("CFSNDRCV", "CF019_SYA_CD", "C1", "CF019_TRI_CD", "V1", "CF019_SR_KBN", srKbn, "CF019_PRT_NO", prtNo,
+        Return Row("CFSNDRCV", "CF019_SYA_CD", "8888", "CF019_TRI_CD", "V1", "CF019_SR_KBN", srKbn, "CF019_PRT_NO", prtNo,
                    "CF019_FILE_ID", fileID, "CF019_DATA_NM", "DATA", "CF019_DATA_TYPE", "01", "CF019_REC_SIZE", "00128", "CF019_DB_SIZE", "02048",
                    "CF019_PC_FILE_NM", pcFile, "CF019_CT_FILE_NM", pcFile, "CF019_SJIS", "0", "CF019_ORG_TBL", "0", "CF019_ZFA_KEY", "KEY001",
                    "CF019_LOCAL_NO", "1")
@@ -62,12 +65,15 @@ Public Class ITBPTests
         Dim dom As AppDomain = AppDomain.CreateDomain("itbp", Nothing, setup)
         Try
             dom.SetData("file", file)
+            ' プログラムと同じく bin から動かす (サンプルチェーンの WKPATH は ..\wk)
+            Directory.SetCurrentDirectory(Path.Combine(root, "bin"))
             Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
             th.Start()
             Assert.True(th.Join(60000), "job did not finish (a message box?)")
             Return CStr(dom.GetData("result"))
         Finally
             AppDomain.Unload(dom)
+            Directory.SetCurrentDirectory(Path.GetTempPath())
         End Try
     End Function
 
@@ -76,8 +82,8 @@ Public Class ITBPTests
         Dim out As New List(Of String)
         Try
             Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
-            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+            s.p_ITZ09E.p_strChainID = "8888"
             s.p_ITZ09E.GetConfFile()
             For Each m As String In modes
                 Dim b As New ITBP.ClsITB011(s)
@@ -119,8 +125,8 @@ Public Class ITBPTests
     End Function
 
     Friend Shared Sub ZtcpConf(ByVal root As String, ByVal host As String)
-        Conf(Path.Combine(root, "conf/C1/CFZTCP.xml"),
-             Row("CFZTCP", "CF013_SYA_CD", "C1", "CF013_TRI_CD", "V1", "CF013_APP_PATH", host, "CF013_LOCAL_NO", "1",
+        Conf(Path.Combine(root, "conf/8888/CFZTCP.xml"),
+             Row("CFZTCP", "CF013_SYA_CD", "8888", "CF013_TRI_CD", "V1", "CF013_APP_PATH", host, "CF013_LOCAL_NO", "1",
                  "CF013_LINE_TYPE", "1", "CF013_YOUR_ID", "0102030405060A", "CF013_MY_ID", "0A0B0C0D0E0F10", "CF013_PASS_CODE", "E",
                  "CF013_ZG_PASS", "PASS01", "CF013_CONNECT", "0", "CF013_TOUT_CNT", "3", "CF013_PPP_NAME", "PPP", "CF013_IP_ADRS", "127.0.0.1",
                  "CF013_NINSHO", "ID", "CF013_NINSHO_PASS", "PW", "CF013_CHK_HOST_NAME", "0", "CF013_HOST_NAME", "localhost", "CF013_PULSEDIAL", "0"))
@@ -131,7 +137,7 @@ Public Class ITBPTests
         Dim root As String = MakeApp("3")
         Dim host As String = PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ZtcpConf(root, host)
-        Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("3", "2", "TSYFMT", "TSYRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), "ZTCP DATA" & vbCrLf)
 
@@ -148,12 +154,12 @@ Public Class ITBPTests
     Public Sub JcaSendsThroughJModule()
         Dim root As String = MakeApp("2")
         Dim host As String = PlaceHost(root, "JCA", "J_MODULE.EXE")
-        Conf(Path.Combine(root, "conf/C1/CFJCA.xml"),
-             Row("CFJCA", "CF012_SYA_CD", "C1", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
+        Conf(Path.Combine(root, "conf/8888/CFJCA.xml"),
+             Row("CFJCA", "CF012_SYA_CD", "8888", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
                  "CF012_LINE_TYPE", "1", "CF012_AUTO_DIAL", "0", "CF012_CENTERCODE_SND", "CEN001", "CF012_CUSTOMERCODE_SND", "CUST0001",
                  "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
                  "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
-        Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("2", "1", "TNYFMT", "TNYSND"))
+        Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("2", "1", "TNYFMT", "TNYSND"))
         File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "JCA DATA")
 
         Dim r() As String = RunInApp(root, AddressOf JobSendTNY).Split(CChar(vbLf))
@@ -175,7 +181,7 @@ Public Class ITBPTests
                                      If(msg = "0301", ":" & sent, ""))
                         End SyncLock
                         Dim body() As Byte = Encoding.GetEncoding("Shift_JIS").GetBytes(
-                            If(msg = "0106", "0106,C1,V1,01,1,1," & Encoding.GetEncoding("Shift_JIS").GetByteCount(data) & "," & data & vbLf, "OK"))
+                            If(msg = "0106", "0106,8888,V1,01,1,1," & Encoding.GetEncoding("Shift_JIS").GetByteCount(data) & "," & data & vbLf, "OK"))
                         ctx.Response.AddHeader("X-HTTP-Status", "200")
                         ctx.Response.AddHeader("X-HTTP-MsgSeq", "0000000001")
                         ctx.Response.AddHeader("X-HTTP-Extn", "")
@@ -203,16 +209,16 @@ Public Class ITBPTests
         Serve(listener, "価格データ,1", seen)
         Try
             Dim root As String = MakeApp("1")
-            Conf(Path.Combine(root, "conf/C1/CFHTTPS.xml"),
-                 Row("CFHTTPS", "CF011_DAT_KBN", "0", "CF011_SYA_CD", "C1", "CF011_TRI_CD", "", "CF011_CON_IP", url, "CF011_PRX_FLG", "FALSE",
+            Conf(Path.Combine(root, "conf/8888/CFHTTPS.xml"),
+                 Row("CFHTTPS", "CF011_DAT_KBN", "0", "CF011_SYA_CD", "8888", "CF011_TRI_CD", "", "CF011_CON_IP", url, "CF011_PRX_FLG", "FALSE",
                      "CF011_PRX_IP", "", "CF011_PRX_PRT", "", "CF011_LOG_LVL", "0", "CF011_LOG_FILE", ""),
-                 Row("CFHTTPS", "CF011_DAT_KBN", "2", "CF011_SYA_CD", "C1", "CF011_TRI_CD", "V1", "CF011_UID", "U1", "CF011_YID", "Y1",
+                 Row("CFHTTPS", "CF011_DAT_KBN", "2", "CF011_SYA_CD", "8888", "CF011_TRI_CD", "V1", "CF011_UID", "U1", "CF011_YID", "Y1",
                      "CF011_MID", "M1", "CF011_PSWD", "P1", "CF011_ENCOD", "932", "CF011_DELIMIT", "CRLF", "CF011_CA_PATH", Path.Combine(root, "ca"),
                      "CF011_BAS_FLG", "FALSE", "CF011_BAS_UID", "", "CF011_BAS_PWD", ""))
-            Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), SndRcv("1", "2", "TIYFMT", "TIYRCV"), SndRcv("1", "1", "TNYFMT", "TNYSND"))
+            Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("1", "2", "TIYFMT", "TIYRCV"), SndRcv("1", "1", "TNYFMT", "TNYSND"))
             File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "納品データ", Encoding.GetEncoding("Shift_JIS"))
-            Conf(Path.Combine(root, "conf/C1/ClsITB041.xml"),
-                 Row("ClsITB041", "CB041_SYA_CD", "C1", "CB041_TRI_CD", "V1", "CB041_CMD_NO", "-1", "CB041_STATUS", "NG", "CB041_FILE_ID", "TJYFMT"))
+            Conf(Path.Combine(root, "conf/8888/ClsITB041.xml"),
+                 Row("ClsITB041", "CB041_SYA_CD", "8888", "CB041_TRI_CD", "V1", "CB041_CMD_NO", "-1", "CB041_STATUS", "NG", "CB041_FILE_ID", "TJYFMT"))
 
             Dim r() As String = RunInApp(root, AddressOf JobReceiveTIYSendTNY).Split(CChar(vbLf))
             ' 受信したファイルは .dt1 (コード変換後)、送信は .dt0 を変換した .dt1 を送る。通信履歴は 200 + 0 と接続先 URL
@@ -221,7 +227,7 @@ Public Class ITBPTests
             Assert.Equal({"0106:TIYRCV:10", "0110:TIYRCV:10", "0311:TNYSND:10", "0301:TNYSND:10:納品データ"}, seen.ToArray)
             ' 受信した一括取得のコマンド番号が TIYFMT の OK として残る(再受信用)
             Dim cmd As New DataSet
-            cmd.ReadXml(Path.Combine(root, "conf/C1/ClsITB041.xml"))
+            cmd.ReadXml(Path.Combine(root, "conf/8888/ClsITB041.xml"))
             Dim ok() As DataRow = cmd.Tables(0).Select("CB041_FILE_ID = 'TIYFMT' AND CB041_STATUS = 'OK'")
             Assert.Single(ok)
             Assert.Equal(10, CStr(ok(0)("CB041_CMD_NO")).Length)

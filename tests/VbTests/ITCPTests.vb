@@ -43,10 +43,10 @@ Public Class ITCPTests
 
     Private Shared Function Session(ByVal chainMod As Integer) As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+        s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
         s.p_intChainMod = chainMod
         s.blnITTMR = True
-        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_ITZ09E.p_strChainID = "8888"
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         Return s
@@ -76,8 +76,7 @@ Public Class ITCPTests
     Private Shared Sub JobSendStd()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
                    RecordLayout(c, "TSYRLDH", "H", 14, "DNH_DEN_NO:7:X", "DNH_SEQ_CNT:3:9", "DNH_RCD_CNT:3:9")
                    RecordLayout(c, "TSYRLDM", "D", 14, "DNM_GYO_NO:2:X", "DNM_SEQ_CNT:3:9", "DNM_SU:5:9")
@@ -101,17 +100,17 @@ Public Class ITCPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
         Dim ins As New StringBuilder
         For Each d In {"0000101:1:2024/01/05 10:00:00", "0000102:1:2024/01/05 10:00:00", "0000103:1:"}
             Dim a() As String = d.Split(":"c)
             ins.AppendLine("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES " &
-                           "('C1', 'V1', 'B', 'G', 'M', 20240106, '" & a(0) & "', 0, " & If(d.EndsWith(":"), "NULL", "'" & d.Substring(10) & "'") & ");")
+                           "('8888', 'V1', 'B', 'G', 'M', 20240106, '" & a(0) & "', 0, " & If(d.EndsWith(":"), "NULL", "'" & d.Substring(10) & "'") & ");")
         Next
         For Each d In {"0000101:01:12", "0000101:02:3", "0000102:01:7", "0000103:01:1"}
             Dim a() As String = d.Split(":"c)
             ins.AppendLine("INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES " &
-                           "('C1', 'B', 'G', 'M', 'V1', 20240106, '" & a(0) & "', 0, '" & a(1) & "', " & a(2) & ");")
+                           "('8888', 'B', 'G', 'M', 'V1', 20240106, '" & a(0) & "', 0, '" & a(1) & "', " & a(2) & ");")
         Next
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
         ' 出荷済み (DNH_SHK_DT あり) で未送信の 2 伝票だけ。チェーン区分 1 の通番はファイル通し (見出し 1, 明細 2, 3, 見出し 4, 明細 5; 総数 6)
@@ -125,8 +124,7 @@ Public Class ITCPTests
     Private Shared Sub JobReceive()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    FileLayout(c, "TSYFMT", 10, "DH:H", "DM:D")
                    Dim s As ITZP.ClsITZ99Z = Session(1)
                    Dim d As New ITCP.ClsPRISATRO026(s, New ITCP.ClsPRISATRO099(s)) With {.strFileID = "TSYFMT", .p_blnSaiJyushin = False}
@@ -142,7 +140,7 @@ Public Class ITCPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), "H000000101D000000012" & vbCrLf & "x000000000" & vbCrLf, SJIS)
         ' 使うレコード (H / D) だけが出力 (.dt1) に、件数は通信履歴へ。ITAP の設定 (ITAP.xml) は無くても受けられる
@@ -154,8 +152,7 @@ Public Class ITCPTests
     Private Shared Sub JobSendNsk()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
                    RecordLayout(c, "TSYRLDH", "H", 14, "SSH_DEN_NO:7:X")
                    RecordLayout(c, "TSYRLDM", "D", 14, "SSM_GYO_NO:2:9", "SSM_SU:5:9")
@@ -184,12 +181,12 @@ Public Class ITCPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
         ' 伝票 201 は仕入計上 (ITTKSH / KSM) と一致、202 は 2 行目の数量が違う (計上 2、出荷 3)
         Dim ins As New StringBuilder
         For Each den In {"0000201:12,3:12,3", "0000202:7,3:7,2"}
             Dim a() As String = den.Split(":"c)
-            Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
+            Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
             Dim su() As String = a(1).Split(","c), ksu() As String = a(2).Split(","c)
             Dim total As Integer = su.Sum(Function(x) CInt(x) * 100)
             ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" & key & ", 20240106, '2024/01/05 10:00:00', '3', 0);")
@@ -220,8 +217,7 @@ Public Class ITCPTests
     Private Shared Sub JobExport()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    ITBPTests.Conf(Path.Combine(c, "CLSITC052.xml"), K("CTL", "ClsPRISATRO052", "x", "", ""))
                    FileLayout(c, "CSYFMT", 20, "DH:H", "DM:D")
                    RecordLayout(c, "CSYRLDH", "H", 20, "SSH_DEN_NO:7:X", "SSH_NGK_GOU:6:9")
@@ -243,10 +239,10 @@ Public Class ITCPTests
     <Fact>
     Public Sub SentShipmentReportsAreExportedAsShiftJisCsv()
         Dim root As String = MakeApp("3")
-        Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '0000601', '1'"
+        Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '0000601', '1'"
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
             "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES (" & key & ", '2024/01/07 10:00:00', 20240107, 1500, 0);" & vbLf &
-            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES ('C1', 'V1', 'B', 'S', 'M', 20240106, '0000602', '1', 20240107, 900, 0);" & vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES ('8888', 'V1', 'B', 'S', 'M', 20240106, '0000602', '1', 20240107, 900, 0);" & vbLf &
             "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU) VALUES (" & key & ", '01', 'A001', 'J001', 12);" & vbLf &
             "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU) VALUES (" & key & ", '02', 'A002', 'J002', 3);")
         ' 送信済み (SSH_SHS_DT あり) の伝票 601 だけ: 見出し 1 行と明細 2 行
@@ -257,8 +253,7 @@ Public Class ITCPTests
     Private Shared Sub JobImport()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("OPTION", "", "", "", ""))
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    FileLayout(c, "TSYFMT", 40, "DH:H", "DM:D")
                    RecordLayout(c, "TSYRLDH", "H", 40, "SSH_DEN_NO:7:X", "SSH_BST_CD:1:X", "SSH_MSE_CD:1:X", "SSH_TRI_CD:2:X", "SSH_SEI_CD:1:X",
                                 "SSH_NOU_DT:8:9", "SSH_REN_NO:1:X", "SSH_DAT_KBN:2:X", "SSH_ROT_KBN:1:X", "SSH_NOS_CD:2:X", "SSH_NOS_NM:4:X")
@@ -297,13 +292,13 @@ Public Class ITCPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         Dim recv() As String = {"H0000301BMT1S202401061511N1店舗", "D01A001000120010001511", "D02A002000030020003011"}
         File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(40 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
-        Dim key As String = "'C1', 'T1', 'B', 'S', 'M', 20240106, '0000301', '1'"
+        Dim key As String = "'8888', 'T1', 'B', 'S', 'M', 20240106, '0000301', '1'"
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
-            If(trade, "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T1', '取引', 0);" & vbLf, "") &
+            If(trade, "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T1', '取引', 0);" & vbLf, "") &
             "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
             "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 10, '0', '0', 0);" & vbLf &
             "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 2, 3, '0', '0', 0);")
@@ -330,10 +325,6 @@ Public Class ITCPTests
     ' --- 製造日の照会 (071): 画面を開くと送信台帳 (ITTSSH / SSM) の出荷済みの値で条件の一覧、状況は設定 COMBSET / JYOUKYO ---
     Private Shared Sub JobInquiry()
         Answer(Function()
-                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), K("COMBSET", "JYOUKYO", "0", "", "未入力"), K("COMBSET", "JYOUKYO", "1", "", "入力済"))
-                   ITBPTests.Conf(Path.Combine(c, "ClsPRISATRO071.xml"), K("CTL", "ClsPRISATRO071", "x", "", ""))
                    Dim s As ITZP.ClsITZ99Z = Session(3)
                    s.p_ITZ09E.GetConfFile("ITCP")
                    Dim r As New List(Of String)
@@ -354,10 +345,10 @@ Public Class ITCPTests
     <Fact>
     Public Sub InquiryScreenOpensWithListsFromTheShipmentLedger()
         Dim root As String = MakeApp("3")
-        Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '0000701', '1'"
+        Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '0000701', '1'"
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
             "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_TNH_DT, SSH_HSI_CD, SSH_SEI_NM, SSH_DEL_F) VALUES (" & key & ", 20240107, 20240108, 'K1', '生協', 0);" & vbLf &
-            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_DEL_F) VALUES ('C1', 'V1', 'B', 'S2', 'M', 20240106, '0000702', '1', 0, 0);" & vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_DEL_F) VALUES ('8888', 'V1', 'B', 'S2', 'M', 20240106, '0000702', '1', 0, 0);" & vbLf &
             "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU) VALUES (" & key & ", '01', 'A001', 'J001', 12);")
         ' 出荷日の無い伝票 702 (請求先 S2) は一覧に出ない。照会モードでは明細は入力できない
         ' 状況は表示順 (Sorted)、StatusList は KEY2 順。明細 5 行目 (Part4 が置く) は 4 行目と 6 行目の間

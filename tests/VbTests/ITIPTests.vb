@@ -27,8 +27,8 @@ Public Class ITIPTests
         Dim out As String
         Try
             Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "8888"
             s.p_ITZ09E.GetConfFile()
             Dim d As New ITIP.ClsITI012(s, New ITIP.ClsITI099)
             d.strFileID = "TIYFMT"
@@ -48,11 +48,11 @@ Public Class ITIPTests
         ' 日付の検査(IsDate)は日本語 Windows の書式(yy/MM/dd)で
         Try
             Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "8888"
             s.p_ITZ09E.GetConfFile()
             s.p_ITZ09E.GetConfFile("ITIP")
-            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T00001', '取引先', 0)")
+            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
             Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099)
             imp.p_strFileID = "TIYFMT"
             imp.p_strFormat = "FIXED"
@@ -93,7 +93,7 @@ Public Class ITIPTests
             vbLf & "CREATE TABLE IF NOT EXISTS ITMTRI (TRI_SYA_CD TEXT, TRI_TRI_CD TEXT, TRI_TRI_NM TEXT, TRI_DEL_F INTEGER);" & vbLf)
         Dim k As Func(Of String, String, String, String, String) =
             Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITIP.xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "MAXROWS", "KEY2", "", "KEY3", "", "VALUE", "100"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/ITIP.xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "MAXROWS", "KEY2", "", "KEY3", "", "VALUE", "100"))
         Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2")}
         For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
             Dim used As Boolean = (r = "DH" Or r = "DM")
@@ -101,7 +101,7 @@ Public Class ITIPTests
             recs.Add(k("RECORD", r, "IDENT", If(used, r, "")))
             recs.Add(k("RECORD", r, "RECLEN", "60"))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYFMT.xml"), recs.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYFMT.xml"), recs.ToArray)
         ' 伝票ヘッダ / 明細のレイアウト(ClsITZ09H): 列ごとに名前・開始位置・長さ・型・取り込む列
         Dim lay = Function(cols()() As String) As String()
                       Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "R"), k("RECORD", "LENGTH", "", "60"),
@@ -114,11 +114,11 @@ Public Class ITIPTests
                       Next
                       Return rows.ToArray
                   End Function
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYRLDH.xml"), lay({
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYRLDH.xml"), lay({
             ({"KSH_BST_CD", "3", "4", "X"}), ({"KSH_TRI_CD", "7", "6", "X"}), ({"KSH_SEI_CD", "13", "4", "X"}), ({"KSH_NOU_DT", "17", "6", "9"}),
             ({"KSH_DEN_NO", "23", "8", "X"}), ({"KSH_DAT_KBN", "31", "2", "X"}), ({"KSH_NNS_CD", "33", "4", "X"}), ({"KSH_NGK_GOU", "37", "4", "9"}),
             ({"KSH_NOS_NM", "41", "10", "X"}), ({"KSH_TEI_KBN", "51", "1", "X"})}))
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYRLDM.xml"), lay({
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYRLDM.xml"), lay({
             ({"KSM_GYO_NO", "3", "2", "X"}), ({"KSM_SHO_CD", "5", "13", "X"}), ({"KSM_SU", "18", "5", "9"}), ({"KSM_NSK_GAK", "23", "8", "9"}),
             ({"KSM_JTN_SU", "31", "5", "9"}), ({"KSM_DAT_KBN", "36", "2", "X"})}))
         Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
@@ -128,7 +128,7 @@ Public Class ITIPTests
             "DM02490123456789100002000000000000271                       " & vbCrLf)
 
         ' 伝票 1 件(明細 2 行)が仕入計上(ITTKSH/KSM、通信管理番号 7)に入り、仕入(ITTSSH/SSM)にも無かったので入る
-        Assert.Equal({"True|True|False", "C1/T00001/261201/DEN00001/7/0", "1/4901234567890/10/1200", "2/4901234567891/2/0",
+        Assert.Equal({"True|True|False", "8888/T00001/261201/DEN00001/7/0", "1/4901234567890/10/1200", "2/4901234567891/2/0",
                       "SSM 1/10/1200", "SSM 2/2/0", "SSH DEN00001/7", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITBPTests.RunInApp(root, AddressOf JobImport, data).Split(CChar(vbLf)))
     End Sub
@@ -140,10 +140,10 @@ Public Class ITIPTests
         Dim tm As Windows.Forms.Timer = DismissMessages(seen)
         Try
             Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "8888"
             s.p_ITZ09E.GetConfFile()
-            Dim key As String = "'C1','B001','M1','S001','T00001',20261201,'DEN00001','0'"
+            Dim key As String = "'8888','B001','M1','S001','T00001',20261201,'DEN00001','0'"
             With s.p_ITZ09D
                 .BeginTrans()
                 .Execute("INSERT INTO ITTSSH (SSH_SYA_CD,SSH_BST_CD,SSH_MSE_CD,SSH_SEI_CD,SSH_TRI_CD,SSH_NOU_DT,SSH_DEN_NO,SSH_REN_NO,SSH_DEL_F," &
@@ -168,7 +168,7 @@ Public Class ITIPTests
             For Each c As String In {"SSH_SYA_CD", "SSH_BST_CD", "SSH_MSE_CD", "SSH_SEI_CD", "SSH_TRI_CD", "SSH_NOU_DT", "SSH_DEN_NO", "SSH_REN_NO"}
                 dt.Columns.Add(c)
             Next
-            Dim dr As DataRow = dt.Rows.Add("C1", "B001", "M1", "S001", "T00001", "20261201", "DEN00001", "0")
+            Dim dr As DataRow = dt.Rows.Add("8888", "B001", "M1", "S001", "T00001", "20261201", "DEN00001", "0")
             Using frm As New ITIP.ClsITI022(s, New ITIP.ClsITI099, dr)
                 frm.Show()
                 For Each n As String In {"txtDenpyoNO", "txtKaiinJigyoCD", "txtSiteiNouhinbi", "txtJANCD1", "txtShoNM1", "lblSSuryo1", "lblSGenka1",
@@ -188,7 +188,7 @@ Public Class ITIPTests
     <Fact>
     Public Sub SlipDetailShowsThePurchaseLines()
         Dim root As String = MakeApp("3")
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ClsITI022.xml"),
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/ClsITI022.xml"),
                        ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI022", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連絡"))
         Assert.Equal({"txtDenpyoNO=DEN00001", "txtKaiinJigyoCD=S001", "txtSiteiNouhinbi=20261201", "txtJANCD1=4901234567890", "txtShoNM1=ｼｮｳﾋﾝA",
                       "lblSSuryo1=10", "lblSGenka1=1,200", "txtJANCD2=4901234567891", "lblSSuryo2=3", "txtJANCD3="},
@@ -202,16 +202,16 @@ Public Class ITIPTests
         Dim tm As Windows.Forms.Timer = DismissMessages(seen)
         Try
             Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "8888"
             s.p_ITZ09E.GetConfFile()
             With s.p_ITZ09D
                 .BeginTrans()
                 .Execute("INSERT INTO ITTKSH (KSH_SYA_CD,KSH_BST_CD,KSH_MSE_CD,KSH_SEI_CD,KSH_TRI_CD,KSH_NOU_DT,KSH_DEN_NO,KSH_REN_NO,KSH_DAT_KBN,KSH_SIM_DT,KSH_DEL_F,KSH_ADD_DT)" &
-                         " VALUES ('C1','B001','M1','S001','V1',261201,'DEN00001','0','71',261231,0,'2026/12/10 09:00:00')")
+                         " VALUES ('8888','B001','M1','S001','V1',261201,'DEN00001','0','71',261231,0,'2026/12/10 09:00:00')")
                 For Each ln As String() In {New String() {"01", "4901234567890", "10", "1200"}, New String() {"02", "4901234567891", "3", "360"}}
                     .Execute("INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DAT_KBN,KSM_JAN_CD,KSM_SU,KSM_NSK_GAK,KSM_DEL_F)" &
-                             " VALUES ('C1','B001','M1','S001','V1',261201,'DEN00001','0','" & ln(0) & "','71','" & ln(1) & "'," & ln(2) & "," & ln(3) & ",0)")
+                             " VALUES ('8888','B001','M1','S001','V1',261201,'DEN00001','0','" & ln(0) & "','71','" & ln(1) & "'," & ln(2) & "," & ln(3) & ",0)")
                 Next
                 .CommitTrans()
             End With
@@ -235,14 +235,14 @@ Public Class ITIPTests
         Dim root As String = MakeApp("3")
         Dim k As Func(Of String, String, String, String, String) =
             Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ClsITI031.xml"), ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI031", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連携"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/ClsITI031.xml"), ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI031", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連携"))
         Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
         For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
             recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
             recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
             recs.Add(k("RECORD", r, "RECLEN", "60"))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CIYFMT.xml"), recs.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CIYFMT.xml"), recs.ToArray)
         Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
                                               k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
         Dim cols()() As String = {({"KSH_DEN_NO", "X"}), ({"KSM_GYO_NO", "X"}), ({"KSM_JAN_CD", "X"}), ({"KSM_SU", "9"}), ({"KSM_NSK_GAK", "9"})}
@@ -251,7 +251,7 @@ Public Class ITIPTests
             rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
             rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CIYRLDM.xml"), rows.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CIYRLDM.xml"), rows.ToArray)
         ' 明細 1 行が 1 行: レコード識別子、伝票番号、行番号、JAN、数量、金額
         Assert.Equal({"""DM"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
@@ -262,8 +262,8 @@ Public Class ITIPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYFMT.xml"),
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYFMT.xml"),
                        ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", "FILE", "KEY2", "BASELEN", "KEY3", "", "VALUE", "8"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), "D1仕入01D2仕入02T1", Text.Encoding.GetEncoding("Shift_JIS"))

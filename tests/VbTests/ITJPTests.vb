@@ -41,7 +41,7 @@ Public Class ITJPTests
     ' 出荷される画面設定 (サンプルチェーン 8888) をチェーンのフォルダへ
     Private Shared Sub ShipConf(ByVal root As String, ByVal chain As String)
         For Each f As String In {"ITJP.xml", "CLSITJ012.xml", "ClsITJ016.xml"}
-            File.Copy(Path.Combine(ITBPTests.RepoRoot, "app/conf/8888", f), Path.Combine(root, "conf", chain, f))
+            File.Copy(Path.Combine(ITBPTests.RepoRoot, "app/conf/8888", f), Path.Combine(root, "conf", chain, f), True)
         Next
     End Sub
 
@@ -58,7 +58,7 @@ Public Class ITJPTests
     Private Shared Sub JobReceive()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    ITBPTests.Conf(Path.Combine(c, "ITAP.xml"), ITCPTests.K("OPTION", "MAXROWS", "", "", "6"))
                    ITCPTests.FileLayout(c, "TJYFMT", 38, "DM:D")
                    ITCPTests.RecordLayout(c, "TJYRLDM", "D", 38, "DNH_MSE_CD:4:X", "DNH_DEN_NO:7:X", "DNH_NOU_DT:6:9", "DNM_GYO_NO:2:9", "DNM_JAN_CD:13:X", "DNM_SU:5:9")
@@ -78,23 +78,22 @@ Public Class ITJPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
         Directory.CreateDirectory(Path.Combine(root, "conf/C0"))
-        File.Copy(Path.Combine(root, "conf/C1/sysconf.xml"), Path.Combine(root, "conf/C0/sysconf.xml"))
-        ShipConf(root, "C0") : ShipConf(root, "C1")
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/sysconf.xml"), ITCPTests.K("WKPATH", "", "", "", Path.Combine(root, "wk")), ITCPTests.K("ITMSHO", "UNIQUE", "", "", "JAN_CD"))
+        File.Copy(Path.Combine(root, "conf/8888/sysconf.xml"), Path.Combine(root, "conf/C0/sysconf.xml"))
+        ShipConf(root, "C0") : ShipConf(root, "8888")
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), "D0001000010124010601490000000001100012" & vbCrLf & "D0001000010124010602490000000002800003" & vbCrLf, SJIS)
-        ' 会員生協は会社の行 (区分 0) で削除されていないものだけ: C1 (C9 は削除済み、C1 の部署行は区分 1)
+        ' 会員生協は会社の行 (区分 0) で削除されていないものだけ: 8888 (C9 は削除済み、8888 の部署行は区分 1)
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('C1', 'V1', '', '0', 0);" & vbLf &
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('C1', 'V1', 'C1', '1', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'V1', '', '0', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'V1', '8888', '1', 0);" & vbLf &
             "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('C9', 'V1', '', '0', 1);" & vbLf &
-            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '', '0', '東地区');" & vbLf &
-            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('C1', 'V1', '0001', '0001', '1', '駅前店');" & vbLf &
-            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM) VALUES ('C1', 'V1', '取引先');" & vbLf)
-        ' C1 で受信 (通信管理番号 1) して 1 伝票 2 行を取り込み、画面のチェーンは C0 に戻る
-        Assert.Equal("C0|C1,0000101,20240106|01,4900000000011,12/02,4900000000028,3|1,C1,1,0000,2",
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('8888', 'V1', '0001', '', '0', '東地区');" & vbLf &
+            "INSERT INTO ITMMSE (MSE_SYA_CD, MSE_TRI_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_DATA_KBN, MSE_MSE_NM) VALUES ('8888', 'V1', '0001', '0001', '1', '駅前店');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM) VALUES ('8888', 'V1', '取引先');" & vbLf)
+        ' 8888 で受信 (通信管理番号 1) して 1 伝票 2 行を取り込み、画面のチェーンは C0 に戻る
+        Assert.Equal("C0|8888,0000101,20240106|01,4900000000011,12/02,4900000000028,3|1,8888,1,0000,2",
                      ITBPTests.RunInApp(root, AddressOf JobReceive, root))
     End Sub
 
@@ -102,12 +101,11 @@ Public Class ITJPTests
     Private Shared Sub JobSend()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "C1")
-                   ITBPTests.Conf(Path.Combine(c, "ITCP.xml"), ITCPTests.K("OPTION", "", "", "", ""))
+                   Dim c As String = Path.Combine(root, "conf", "8888")
                    ITCPTests.FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
                    ITCPTests.RecordLayout(c, "TSYRLDH", "H", 14, "SSH_DEN_NO:7:X")
                    ITCPTests.RecordLayout(c, "TSYRLDM", "D", 14, "SSM_GYO_NO:2:9", "SSM_SU:5:9")
-                   Dim s As ITZP.ClsITZ99Z = Session("C1")
+                   Dim s As ITZP.ClsITZ99Z = Session("8888")
                    s.p_strVenderCD = "V0"
                    Using f As New ITJP.ClsITJ016(s, New ITJP.ClsITJ099)
                        Press(f, "chkProofList")
@@ -124,15 +122,15 @@ Public Class ITJPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
-        ShipConf(root, "C1")
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        ShipConf(root, "8888")
         Dim ins As New StringBuilder
-        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0);")
-        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V2', 'データなし', 0);")
+        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);")
+        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V2', 'データなし', 0);")
         ' 伝票 201 は出荷確定で未送信、202 は送信済み (送らない)
         For Each den In {"0000201:NULL", "0000202:'2024/01/05 12:00:00'"}
             Dim a() As String = den.Split(":"c)
-            Dim key As String = "'C1', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
+            Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
             ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_SHS_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" &
                            key & ", 20240106, '2024/01/05 10:00:00', " & den.Substring(8) & ", '3', 0);")
             ins.AppendLine("INSERT INTO ITTKSH (KSH_SYA_CD, KSH_TRI_CD, KSH_BST_CD, KSH_SEI_CD, KSH_MSE_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_REN_NO, KSH_JUR_DT, KSH_NGK_GOU) VALUES (" & key & ", 20240106, 1200);")

@@ -2,20 +2,20 @@ Imports System.IO
 Imports Xunit
 
 ' IT1 出力系画面 (I8: 019 ITOPZP, 030 ITOPGP, 037 ITOPKP, 050 ITOPBP, 078 ITOPHP) の試験に共通の手順。
-' 配置は ITBPTests.NewApp (bin / conf/C1 / mdb / wk)、ジョブは別 AppDomain で ITBPTests.RunInApp が動かす。
+' 配置は ITBPTests.NewApp (bin / conf/8888 / mdb / wk)、ジョブは別 AppDomain で ITBPTests.RunInApp が動かす。
 Friend Class ITOP8
 
     ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z (どちらも DBPATH の同じ DB)
     Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
-        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+        s.p_ITZ09E.p_strChainID = "8888"
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         ito = New ITOP.ClsITO99Z(False)
         ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
-        ito.p_strChainCD = "C1" : ito.p_strChainNM = "チェーン" : ito.p_strVenderCD = "V1" : ito.p_strVenderNM = "取引先"
-        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "C1", "V1")
+        ito.p_strChainCD = "8888" : ito.p_strChainNM = "チェーン" : ito.p_strVenderCD = "V1" : ito.p_strVenderNM = "取引先"
+        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "8888", "V1")
         Return s
     End Function
 
@@ -49,7 +49,7 @@ Friend Class ITOP8
             recs.Add(K("RECORD", r, "IDENT", If(u Is Nothing, "", u.Split("="c).Last)))
             recs.Add(K("RECORD", r, "RECLEN", CStr(baseLen)))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & fileID & ".xml"), recs.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/" & fileID & ".xml"), recs.ToArray)
     End Sub
 
     ' レコードレイアウト <name>.xml: 項目 {名前, 型 (X / 9), 長さ} を順に並べる (先頭は識別子)
@@ -64,13 +64,13 @@ Friend Class ITOP8
             rows.Add(K("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(K("COL", n, "BINDCOL", cols(i)(0)))
             pos += CInt(cols(i)(2))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & name & ".xml"), rows.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/" & name & ".xml"), rows.ToArray)
     End Sub
 
     ' 画面の設定ファイル (業務・機能): 行一つだけの最小のもの
     Friend Shared Sub Screens(ByVal root As String, ByVal ParamArray ids() As String)
         For Each c As String In ids
-            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", ""))
+            ITBPTests.Conf(Path.Combine(root, "conf/8888/" & c & ".xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", ""))
         Next
     End Sub
 
@@ -97,7 +97,7 @@ Friend Class ITOP8
     End Function
 
     Friend Shared Sub SysConf(ByVal root As String, ByVal ParamArray rows() As String)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/sysconf.xml"),
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/sysconf.xml"),
                        {ITBPTests.Row("Conf", "KUBUN", "WKPATH", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", Path.Combine(root, "wk"))}.Concat(rows).ToArray)
     End Sub
 
@@ -172,10 +172,10 @@ Public Class ITOPBPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         ITOP8.Exec(s, JRH & "('01','C1','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
-                                    JRH & "('01','C1','M2','V1',20261205,'D0002','店2','取引先',300,0)",
-                                    JRH & "('01','C1','M2','V1',20261206,'D0003','店2','取引先',999,1)",
-                                    JRH & "('01','C1','M2','V1',20261231,'D0004','店2','取引先',500,0)")
+                         ITOP8.Exec(s, JRH & "('01','8888','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
+                                    JRH & "('01','8888','M2','V1',20261205,'D0002','店2','取引先',300,0)",
+                                    JRH & "('01','8888','M2','V1',20261206,'D0003','店2','取引先',999,1)",
+                                    JRH & "('01','8888','M2','V1',20261231,'D0004','店2','取引先',500,0)")
                          Dim file As String = Path.Combine(ITOP8.Root(), "wk", "jr.csv")
                          Using frm As New ITOPBP.ClsITOPBP021(s, ito)
                              frm.Show()
@@ -207,8 +207,8 @@ Public Class ITOPBPTests
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
                          s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
-                         ITOP8.Exec(s, JRH & "('01','C1','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
-                                    JRH & "('01','C1','M1','V1',20261220,'D0002','店1','取引先',300,0)")
+                         ITOP8.Exec(s, JRH & "('01','8888','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
+                                    JRH & "('01','8888','M1','V1',20261220,'D0002','店1','取引先',300,0)")
                          Using frm As New ITOPBP.CLSITOPBP011(s, ito, 11)
                              frm.Show()
                              CType(frm.Controls.Find("rbo_Jyuryo", True)(0), RadioButton).Checked = True

@@ -34,8 +34,8 @@ Public Class ITOPCPTests
         Dim out As String
         Try
             Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "C1" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "C1"
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "8888"
             s.p_ITZ09E.GetConfFile()
             Dim d As New ITOPCP.ClsITOPCP012(s, New ITOPCP.ClsITOPCP098)
             d.strFileID = "TIYFMT"
@@ -55,18 +55,20 @@ Public Class ITOPCPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
         Dim k As Func(Of String, String, String, String, String) =
             Function(kubun, k1, k2, v) ITBPTests.Row("Conf", "KUBUN", kubun, "KEY1", k1, "KEY2", k2, "KEY3", "", "VALUE", v)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/sysconf.xml"), k("WKPATH", "", "", Path.Combine(root, "wk")), k("RECPATH", "", "", Path.Combine(root, "wk/rec.dat")))
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPCP.xml"), k("OPTION", "", "", ""))
+        Dim conf As String = Path.Combine(root, "conf/8888/sysconf.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Add(XElement.Parse(ITOPTestApp.Row("RECPATH", "", "", Path.Combine(root, "wk/rec.dat"))))
+        x.Save(conf)
         Dim recs As New List(Of String) From {k("FMT", "FILE", "BASELEN", "10"), k("FMT", "FILE", "IDTPOS", "1"), k("FMT", "FILE", "IDTLEN", "2")}
         For Each r As String In {"FH", "DH", "DM"}
             For Each kv As String() In {({"IDENT", r}), ({"USAGE", If(r = "FH", "NO", "YES")}), ({"RECLEN", "10"}), ({"MULTIREC", "NO"}), ({"MIXEDREC", "NO"})}
                 recs.Add(ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", "RECORD", "KEY2", r, "KEY3", kv(0), "VALUE", kv(1)))
             Next
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/TIYFMT.xml"), recs.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYFMT.xml"), recs.ToArray)
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), "FH20261201DH仕入0001DM明細0001", Text.Encoding.GetEncoding("Shift_JIS"))
 
@@ -94,7 +96,7 @@ Public Class ITOPCPTests
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPCP.ClsITOPCP011), ito)
                                s.p_ITZ09E.GetConfFile("ITOPCP")
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0)")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
                                Using frm As New ITOPCP.ClsITOPCP011(s, ito)
@@ -121,10 +123,7 @@ Public Class ITOPCPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
-        For Each c As String In {"ITOPCP", "ITOPCP01"}
-            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITOPTestApp.Row("OPTION", "", "", ""))
-        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
         ITOPTestApp.OutDb(root)

@@ -49,10 +49,10 @@ Public Class ITOPDPTests
     Public Sub ExportWritesTheShippedSlipsAsCsv()
         Dim dnh As Func(Of String, String, String) =
             Function(den, shk) "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
-                               "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & shk & ",0);" & vbLf
+                               "VALUES ('8888','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & shk & ",0);" & vbLf
         Dim dnm As Func(Of String, Integer, String, Integer, Integer, String) =
             Function(den, gyo, jan, su, gak) "INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_GAK,DNM_DEL_F) " &
-                                             "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
+                                             "VALUES ('8888','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
         Dim root As String = ITOPTestApp.MakeApp(dnh("D0001", "'2026/12/09 10:00:00'") & dnm("D0001", 1, "4901234567890", 10, 1200) & dnm("D0001", 2, "4901234567891", 3, 360) &
                                                  dnh("D0002", "NULL") & dnm("D0002", 1, "4901234567892", 5, 500))
         Dim k As Func(Of String, String, String, String, String) =
@@ -63,7 +63,7 @@ Public Class ITOPDPTests
             recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
             recs.Add(k("RECORD", r, "RECLEN", "60"))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CNYFMT.xml"), recs.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CNYFMT.xml"), recs.ToArray)
         Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
                                               k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
         Dim cols()() As String = {({"DNH_DEN_NO", "X"}), ({"DNM_GYO_NO", "X"}), ({"DNM_JAN_CD", "X"}), ({"DNM_SU", "9"}), ({"DNM_GEN_GAK", "9"})}
@@ -72,7 +72,7 @@ Public Class ITOPDPTests
             rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
             rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CNYRLDM.xml"), rows.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CNYRLDM.xml"), rows.ToArray)
         ' 納品日の一覧は出荷確定済の伝票のもの。未確定の D0002 は書かない
         Assert.Equal({"         ,2026/12/10", """DM"",""D0001"",""1"",""4901234567890"",10,1200", """DM"",""D0001"",""2"",""4901234567891"",3,360", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
@@ -85,9 +85,9 @@ Public Class ITOPDPTests
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPDP.ClsITOPD000), ito)
                                For Each den As String In {"D0001", "D0002"}
                                    s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
-                                                      "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & If(den = "D0001", "'2026/12/09 10:00:00'", "NULL") & ",0)")
+                                                      "VALUES ('8888','B1','G1','M1','V1',20261210,'" & den & "',0,20261210," & If(den = "D0001", "'2026/12/09 10:00:00'", "NULL") & ",0)")
                                    s.p_ITZ09D.Execute("INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_TAN,DNM_GEN_GAK,DNM_DEL_F) " &
-                                                      "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0,1,'4901234567890',10,120,1200,0)")
+                                                      "VALUES ('8888','B1','G1','M1','V1',20261210,'" & den & "',0,1,'4901234567890',10,120,1200,0)")
                                Next
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
@@ -112,7 +112,6 @@ Public Class ITOPDPTests
     Public Sub SendReportsTheShippedSlipsAndMakesArrivalPlans()
         Dim root As String = MakeApp("2")
         ITOPTestApp.Jca(root, "TNYFMT", "TNYSND")
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPD02.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
         ITOPTestApp.Layout(root, "TNYFMT", "TNYRLDM", 40, {({"DNH_DEN_NO", "X", "3", "8"}), ({"DNM_JAN_CD", "X", "11", "13"}), ({"DNM_SU", "9", "24", "5"}), ({"DNM_GEN_GAK", "9", "29", "8"})})
         ITOPTestApp.OutDb(root)
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSend)
@@ -157,16 +156,16 @@ Public Class ITOPDPTests
         Dim sql As New Text.StringBuilder
         For Each den As String In {"D0001", "D0002"}
             sql.Append("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_MSE_NM,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_FIL_CHR2,DNH_FIL_NUM1,DNH_FIL_NUM4,DNH_DEL_F) " &
-                       "VALUES ('C1','B1','G1','M1','ミセ','V1',20261210,'" & den & "',0,20261210,'',0,0,0);" & vbLf)
+                       "VALUES ('8888','B1','G1','M1','ミセ','V1',20261210,'" & den & "',0,20261210,'',0,0,0);" & vbLf)
             For Each gyo As Integer In {1, 2}
                 sql.Append("INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_SU,DNM_GEN_GAK,DNM_BAI_GAK,DNM_DEL_F) " &
-                           "VALUES ('C1','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",10,1200," & gyo * 100 & ",0);" & vbLf)
+                           "VALUES ('8888','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",10,1200," & gyo * 100 & ",0);" & vbLf)
             Next
         Next
         Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
         ' 一覧の列 (KOUMOKU1-4, 6, 7) は問い合わせの列名
         Dim cols() As String = {"NOU_DT", "DEN_NO", "MSE_CD", "MSE_NM", "", "GRP_CD", "BIN"}
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPD01.xml"),
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/ITOPD01.xml"),
                        Enumerable.Range(1, 7).Where(Function(i) cols(i - 1) <> "").Select(Function(i) ITOPTestApp.Row("KOUMOKU", "KOUMOKU" & i, "", cols(i - 1))).ToArray)
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobConfirm)
         ' 2 伝票が並び、選んだ D0001 だけに確定日時、箱数 3、運送 0、原価合計 2400 (2 行分)

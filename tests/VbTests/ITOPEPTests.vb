@@ -5,11 +5,13 @@ Imports Xunit
 ' ClsITZ09E は自分の DLL の場所から ..\conf\ を探すので、DLL の写しを置いた別 AppDomain で動かす。
 Friend Class ITOPTestApp
 
+    ' 出荷するサンプルチェーン 8888 の設定 (app/conf/8888) と IT1 のスキーマ (app/mdb/quateRen.sql) に試験のデータを足した一時アプリ
     Friend Shared Function MakeApp(ByVal sql As String) As String
         Dim root As String = Path.Combine(Path.GetTempPath(), "itop_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(root, "bin"))
-        Directory.CreateDirectory(Path.Combine(root, "conf", "C1"))
+        Directory.CreateDirectory(Path.Combine(root, "conf", "8888"))
         Directory.CreateDirectory(Path.Combine(root, "mdb"))
+        Directory.CreateDirectory(Path.Combine(root, "wk"))
         For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
             File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))
         Next
@@ -18,21 +20,10 @@ Friend Class ITOPTestApp
             "<iTeranConfiguration>" & Row("SYSTEM", "", "", "0") & Row("VERSION", "", "", "1.0") &
             Row("DBPATH", "", "", db) & "</iTeranConfiguration>")
         File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
-        File.WriteAllText(Path.Combine(root, "conf", "C1", "sysconf.xml"),
-            "<SYSCONFiguration>" & Row("WKPATH", "", "", root) & "</SYSCONFiguration>")
-        ' 画面の設定 (業務・機能・モジュール): 行一つだけの最小のもの
-        For Each c As String In ("ITOPEP ITOPEP01 ITOPEP021 ITOPEP022 ITOPEP03 ITOPEP04 ITOPEP05 ITOPJP ITOPJP01 ITOPJP011 ITOPJP02 ITOPJP03 ITOPJP04 ITOPJP05 ITOPJP06 " &
-                                 "ITOPD ITOPD01 ITOPD02 ITOPD03 ITOPD04 ITOPD05 ITOPD06 ITOPCP ITOPCP01 ITOPCP03 ITOPCP04 ITOPCP05").Split(" "c)
-            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<" & c & "Configuration>" & Row("OPTION", "", "", "") & "</" & c & "Configuration>")
+        Dim d As String = IT1PartApp.Repo()
+        For Each f As String In Directory.GetFiles(Path.Combine(d, "app", "conf", "8888"))
+            File.Copy(f, Path.Combine(root, "conf", "8888", Path.GetFileName(f)))
         Next
-        ' 通信の接続先 (ITBP の CFTRN: プロトコル 1)
-        File.WriteAllText(Path.Combine(root, "conf", "C1", "CFTRN.xml"), "<CFTRNConfiguration><CFTRN><CF010_SYA_CD>C1</CF010_SYA_CD>" &
-                          "<CF010_TRI_CD>V1</CF010_TRI_CD><CF010_PRT_NO>1</CF010_PRT_NO></CFTRN></CFTRNConfiguration>")
-        ' IT1 のスキーマ (app/mdb/quateRen.sql) に試験のデータを足す
-        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(d, "app", "mdb"))
-            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
         File.WriteAllText(Path.Combine(root, "mdb", "it1.sql"), File.ReadAllText(Path.Combine(d, "app", "mdb", "quateRen.sql")) & vbLf & sql)
         Return root
     End Function
@@ -47,6 +38,8 @@ Friend Class ITOPTestApp
         Dim dom As AppDomain = AppDomain.CreateDomain("itop", Nothing, setup)
         Try
             dom.SetData("root", root)
+            ' プログラムと同じく bin から動かす (サンプルチェーンの WKPATH は ..\wk)
+            Directory.SetCurrentDirectory(Path.Combine(root, "bin"))
             Dim th As New Threading.Thread(Sub() dom.DoCallBack(job)) With {.IsBackground = True}
                         th.Start()
             Assert.True(th.Join(40000), "job did not finish (a message box?)")
@@ -73,31 +66,31 @@ Friend Class ITOPTestApp
     ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z (出力用 DB も本体の DBPATH: OUT_DBPATH の無いチェーン)
     Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "C1"
+        s.p_strChainCD = "8888"
         s.p_strVenderCD = "V1"
-        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_ITZ09E.p_strChainID = "8888"
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         ito = New ITOP.ClsITO99Z(False)
         ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
-        ito.p_strChainCD = "C1" : ito.p_strVenderCD = "V1"
-        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "C1", "V1")
+        ito.p_strChainCD = "8888" : ito.p_strVenderCD = "V1"
+        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "8888", "V1")
         Return s
     End Function
 
-    ' 出力用 DB を別のファイルにする: チェーン C1 の sysconf に OUT_DBPATH (mdb/out.mdb、スキーマは本体と同じ) を足し、
+    ' 出力用 DB を別のファイルにする: チェーン 8888 の sysconf に OUT_DBPATH (mdb/out.mdb、スキーマは本体と同じ) を足し、
     ' quateRenGM (IT1iteran.exe) を bin に置く
     Friend Shared Sub OutDb(ByVal root As String)
         Dim outDb As String = Path.Combine(root, "mdb", "out.mdb")
         File.Copy(Directory.GetFiles(Path.Combine(root, "mdb"), "*.sql")(0), Path.ChangeExtension(outDb, ".sql"))
-        Dim conf As String = Path.Combine(root, "conf", "C1", "sysconf.xml")
+        Dim conf As String = Path.Combine(root, "conf", "8888", "sysconf.xml")
         Dim x As XDocument = XDocument.Load(conf)
         x.Root.Add(XElement.Parse(Row("OUT_DBPATH", "", "", outDb)))
         x.Save(conf)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
     End Sub
 
-    ' quateRenGM が部品を開くときと同じ: チェーン C1・取引先 V1 を選び (SetChain)、部品 part のコンストラクタに渡す
+    ' quateRenGM が部品を開くときと同じ: チェーン 8888・取引先 V1 を選び (SetChain)、部品 part のコンストラクタに渡す
     ' (ITZ99Z, ITO99Z) を作る (PartArgs: 出力用 DB は sysconf の OUT_DBPATH)
     Friend Shared Function MenuSession(ByVal part As Type, ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
         Dim gmType As Type = GetType(Global.quateRen.quateRenGM)
@@ -105,7 +98,7 @@ Friend Class ITOPTestApp
         Dim f As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Dim args As Object()
         Using gm As New Global.quateRen.quateRenGM()
-            For Each c As String() In {New String() {"cboChain", "C1:チェーン"}, New String() {"cboVender", "V1:取引先"}}
+            For Each c As String() In {New String() {"cboChain", "8888:チェーン"}, New String() {"cboVender", "V1:取引先"}}
                 With CType(gm.Controls.Find(c(0), False)(0), ComboBox)
                     .Items.Add(c(1))
                     .SelectedIndex = 0
@@ -169,12 +162,12 @@ Friend Class ITOPTestApp
     ' 送信先を JCA 手順 (stubs の J_MODULE.EXE) にする。送ったファイルは <root>\JCA\SEND\<pcFile>.dt0
     Friend Shared Sub Jca(ByVal root As String, ByVal fileID As String, ByVal pcFile As String)
         Dim host As String = ITBPTests.PlaceHost(root, "JCA", "J_MODULE.EXE")
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFJCA.xml"),
-             ITBPTests.Row("CFJCA", "CF012_SYA_CD", "C1", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFJCA.xml"),
+             ITBPTests.Row("CFJCA", "CF012_SYA_CD", "8888", "CF012_TRI_CD", "V1", "CF012_APP_PATH", host, "CF012_LOCAL_NO", "1",
                  "CF012_LINE_TYPE", "1", "CF012_AUTO_DIAL", "0", "CF012_CENTERCODE_SND", "CEN001", "CF012_CUSTOMERCODE_SND", "CUST0001",
                  "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
                  "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", fileID, pcFile))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", fileID, pcFile))
     End Sub
 
     ' ファイル構成 (<fmt>.xml: used のレコードを使う。fmt が Nothing なら書かない) とレコード <rl> (名前の末尾 2 文字) のレイアウト。cols は 名前, 型, 開始, 長さ
@@ -187,7 +180,7 @@ Friend Class ITOPTestApp
             recs.Add(k("RECORD", r, "IDENT", r))
             recs.Add(k("RECORD", r, "RECLEN", CStr(baseLen)))
         Next
-        If fmt IsNot Nothing Then ITBPTests.Conf(Path.Combine(root, "conf/C1/" & fmt & ".xml"), recs.ToArray)
+        If fmt IsNot Nothing Then ITBPTests.Conf(Path.Combine(root, "conf/8888/" & fmt & ".xml"), recs.ToArray)
         Dim rec As String = rl.Substring(rl.Length - 2)
         Dim rows As New List(Of String) From {k("RECORD", "NAME", "", rec), k("RECORD", "LENGTH", "", CStr(baseLen)), k("RECORD", "IDENT", "", rec),
                                               k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
@@ -196,7 +189,7 @@ Friend Class ITOPTestApp
             rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(2))) : rows.Add(k("COL", n, "LENGTH", cols(i)(3)))
             rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & rl & ".xml"), rows.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/" & rl & ".xml"), rows.ToArray)
     End Sub
 
     ' メニューを開き、ボタンを順に押す
@@ -262,10 +255,10 @@ Public Class ITOPEPTests
     <Fact>
     Public Sub ExportWritesTheReceivedSlipsOfTheInspectionDates()
         Dim sjh As Func(Of String, Integer, String) =
-            Function(den, ken) "INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_DEL_F,SJH_ADD_DT) VALUES ('C1','M1','V1','" & den & "'," & ken & ",0,'2026/12/20 09:00:00');" & vbLf
+            Function(den, ken) "INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_DEL_F,SJH_ADD_DT) VALUES ('8888','M1','V1','" & den & "'," & ken & ",0,'2026/12/20 09:00:00');" & vbLf
         Dim sjm As Func(Of String, Integer, String, Integer, Integer, String) =
             Function(den, gyo, jan, su, gak) "INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_JAN_CD,SJM_SU,SJM_GEN_GAK,SJM_DEL_F) " &
-                                             "VALUES ('C1','M1','V1','" & den & "'," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
+                                             "VALUES ('8888','M1','V1','" & den & "'," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
         Dim root As String = ITOPTestApp.MakeApp(sjh("D0001", 20261205) & sjm("D0001", 1, "4901234567890", 10, 1200) & sjm("D0001", 2, "4901234567891", 3, 360) &
                                                  sjh("D0002", 20261105) & sjm("D0002", 1, "4901234567892", 5, 500))
         Dim k As Func(Of String, String, String, String, String) =
@@ -276,7 +269,7 @@ Public Class ITOPEPTests
             recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
             recs.Add(k("RECORD", r, "RECLEN", "60"))
         Next
-        ITBPTests.Conf(IO.Path.Combine(root, "conf/C1/CSJFMT.xml"), recs.ToArray)
+        ITBPTests.Conf(IO.Path.Combine(root, "conf/8888/CSJFMT.xml"), recs.ToArray)
         Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
                                               k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
         Dim cols()() As String = {({"SJH_DEN_NO", "X"}), ({"SJM_JAN_CD", "X"}), ({"SJM_SU", "9"}), ({"SJM_GEN_GAK", "9"})}
@@ -285,7 +278,7 @@ Public Class ITOPEPTests
             rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
             rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
         Next
-        ITBPTests.Conf(IO.Path.Combine(root, "conf/C1/CSJRLDM.xml"), rows.ToArray)
+        ITBPTests.Conf(IO.Path.Combine(root, "conf/8888/CSJRLDM.xml"), rows.ToArray)
         ' 12 月の検収の 1 伝票 (明細 2 行) だけ。11 月の D0002 は書かない
         Assert.Equal({"""DM"",""D0001"",""4901234567890"",10,1200", """DM"",""D0001"",""4901234567891"",3,360", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
@@ -307,7 +300,7 @@ Public Class ITOPEPTests
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPEP.ClsITOPEP000), ito)
                                s.p_ITZ09E.GetConfFile("ITOPEP")
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0)")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0)")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
                                Using frm As New ITOPEP.ClsITOPEP011(s, ito)
@@ -332,16 +325,13 @@ Public Class ITOPEPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSJFMT", "TSJRCV"))
-        For Each c As String In {"ITOPEP", "ITOPEP01"}
-            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITOPTestApp.Row("OPTION", "", "", ""))
-        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSJFMT", "TSJRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TSJRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
         ITOPTestApp.OutDb(root)
         ' 確認に「はい」: 受信の履歴にレコード 3 件、新規 (訂正フラグ 00) の伝票 1 件 (チェーンは取り込み側で補う)・明細 2 行が出力用 DB に入る。
         ' 明細の原価金額 = 原単価 x 数量
-        Assert.Equal({"1/3", "C1/V1/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+        Assert.Equal({"1/3", "8888/V1/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
     End Sub
 
@@ -380,11 +370,11 @@ Public Class ITOPEPTests
         Dim sql As New Text.StringBuilder
         ' D0001 は入荷予定と同じ、D0002 は数量が違う、D0003 は入荷予定が無い
         For Each d As String() In {({"D0001", "10", "10"}), ({"D0002", "10", "8"}), ({"D0003", "5", ""})}
-            sql.Append("INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_MSE_NM,SJH_TEI_FLG,SJH_ADD_DT,SJH_FIL_CHR1,SJH_GEN_KEI,SJH_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "',20261205,'ミセ','00','2026/12/06 10:00:00','S001'," & CInt(d(1)) * 120 & ",0);" & vbLf)
-            sql.Append("INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_KEN_DT,SJM_SU,SJM_GEN_TAN,SJM_GEN_GAK,SJM_FIL_CHR1,SJM_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "','01',20261205," & d(1) & ",120," & CInt(d(1)) * 120 & ",'S001',0);" & vbLf)
+            sql.Append("INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_MSE_NM,SJH_TEI_FLG,SJH_ADD_DT,SJH_FIL_CHR1,SJH_GEN_KEI,SJH_DEL_F) VALUES ('8888','M1','V1','" & d(0) & "',20261205,'ミセ','00','2026/12/06 10:00:00','S001'," & CInt(d(1)) * 120 & ",0);" & vbLf)
+            sql.Append("INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_KEN_DT,SJM_SU,SJM_GEN_TAN,SJM_GEN_GAK,SJM_FIL_CHR1,SJM_DEL_F) VALUES ('8888','M1','V1','" & d(0) & "','01',20261205," & d(1) & ",120," & CInt(d(1)) * 120 & ",'S001',0);" & vbLf)
             If d(2) <> "" Then
-                sql.Append("INSERT INTO ITTNYH (NYH_SYA_CD,NYH_MSE_CD,NYH_TRI_CD,NYH_DEN_NO,NYH_NYT_DT,NYH_FIL_CHR1,NYH_GEN_KEI,NYH_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "',20261205,'S001'," & CInt(d(2)) * 120 & ",0);" & vbLf)
-                sql.Append("INSERT INTO ITTNYM (NYM_SYA_CD,NYM_MSE_CD,NYM_TRI_CD,NYM_DEN_NO,NYM_GYO_NO,NYM_NYT_DT,NYM_SU,NYM_GEN_TAN,NYM_GEN_GAK,NYM_FIL_CHR1,NYM_DEL_F) VALUES ('C1','M1','V1','" & d(0) & "','01',20261205," & d(2) & ",120," & CInt(d(2)) * 120 & ",'S001',0);" & vbLf)
+                sql.Append("INSERT INTO ITTNYH (NYH_SYA_CD,NYH_MSE_CD,NYH_TRI_CD,NYH_DEN_NO,NYH_NYT_DT,NYH_FIL_CHR1,NYH_GEN_KEI,NYH_DEL_F) VALUES ('8888','M1','V1','" & d(0) & "',20261205,'S001'," & CInt(d(2)) * 120 & ",0);" & vbLf)
+                sql.Append("INSERT INTO ITTNYM (NYM_SYA_CD,NYM_MSE_CD,NYM_TRI_CD,NYM_DEN_NO,NYM_GYO_NO,NYM_NYT_DT,NYM_SU,NYM_GEN_TAN,NYM_GEN_GAK,NYM_FIL_CHR1,NYM_DEL_F) VALUES ('8888','M1','V1','" & d(0) & "','01',20261205," & d(2) & ",120," & CInt(d(2)) * 120 & ",'S001',0);" & vbLf)
             End If
         Next
         ' 状況と検収 / 納品の原価計。4 行目は空

@@ -7,13 +7,9 @@ Imports Xunit
 Public Class ITOPFPTests
     Inherits IT1AppTest
 
-    ' 画面の設定 (業務 ITOPF と各機能): 行一つだけの最小のもの
+    ' 画面の設定 (業務 ITOPF と各機能) は出荷するサンプルチェーンのもの
     Friend Shared Function MakeScreenApp() As String
-        Dim root As String = ITOPTestApp.MakeApp("")
-        For Each c As String In "ITOPF ITOPF02 ITOPF021 ITOPF03 ITOPF04 ITOPF05 ITOPF11 ITOPF121 ITOPF14 ITOPF15".Split(" "c)
-            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<" & c & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & c & "Configuration>")
-        Next
-        Return root
+        Return ITOPTestApp.MakeApp("")
     End Function
 
     Private Shared Sub JobLauncherAndMenu()
@@ -47,7 +43,7 @@ Public Class ITOPFPTests
             recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
             recs.Add(k("RECORD", r, "RECLEN", "60"))
         Next
-        File.WriteAllText(Path.Combine(root, "conf", "C1", fmt & ".xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        File.WriteAllText(Path.Combine(root, "conf", "8888", fmt & ".xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
         Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
                                               k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
         For i As Integer = 0 To cols.Length - 1
@@ -55,7 +51,7 @@ Public Class ITOPFPTests
             rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
             rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
         Next
-        File.WriteAllText(Path.Combine(root, "conf", "C1", rl & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+        File.WriteAllText(Path.Combine(root, "conf", "8888", rl & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
     End Sub
 
     ' 出力画面 (051 / 151) で店舗は全店、対象期間は一覧の最後 (先頭は空白)、書式 CSV と保存先を指定して実行し、書いたファイルを返す
@@ -81,7 +77,7 @@ Public Class ITOPFPTests
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                For Each r As String() In {New String() {"M01", "店一", "D0001", "12000"}, New String() {"M02", "店二", "D0002", "3400"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSHH (SHH_SYA_CD, SHH_TRI_CD, SHH_MSE_CD, SHH_MSE_NM, SHH_DEN_NO, SHH_SHR_GAK, SHH_SIME_DT, " &
-                                                        "SHH_KIKAN_ST, SHH_KIKAN_ED, SHH_DEL_F) VALUES ('C1', 'V1', '" & r(0) & "', '" & r(1) & "', '" & r(2) & "', " & r(3) &
+                                                        "SHH_KIKAN_ST, SHH_KIKAN_ED, SHH_DEL_F) VALUES ('8888', 'V1', '" & r(0) & "', '" & r(1) & "', '" & r(2) & "', " & r(3) &
                                                         ", 20261231, 20261201, 20261231, 0)")
                                Next
                                Dim seen As New List(Of String)
@@ -106,7 +102,7 @@ Public Class ITOPFPTests
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                For Each r As String() In {New String() {"M01", "D0001", "5000"}, New String() {"M01", "D0002", "700"}, New String() {"M02", "D0003", "80"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SIME_DT, " &
-                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_DEL_F) VALUES ('C1', 'V1', '" & r(0) & "', '店', '" & r(1) & "', " & r(2) &
+                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_DEL_F) VALUES ('8888', 'V1', '" & r(0) & "', '店', '" & r(1) & "', " & r(2) &
                                                         ", 20261231, 20261201, 20261231, 0)")
                                Next
                                Dim seen As New List(Of String)
@@ -143,15 +139,15 @@ Public Class ITOPFPTests
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                For Each r As String() In {New String() {"M01", "OLD1"}, New String() {"M02", "KEEP"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_DEN_NO, SKH_SK_GAK, SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_DEL_F) " &
-                                                        "VALUES ('C1', 'V1', '" & r(0) & "', '" & r(1) & "', 1, 20261201, 20261231, 0)")
+                                                        "VALUES ('8888', 'V1', '" & r(0) & "', '" & r(1) & "', 1, 20261201, 20261231, 0)")
                                Next
                                Dim dt As New DataTable
                                For Each c As String In ("SKH_SYA_CD SKH_MSE_CD SKH_TRI_CD SKH_KIKAN_ST SKH_KIKAN_ED SKH_DEN_NO SKH_SEQ_NO SKH_DAT_KBN SKH_DEN_KBN SKH_URI_KBN " &
                                                         "SKH_SYA_NM SKH_MSE_NM SKH_SIME_DT SKH_KEN_DT SKH_HAT_DT SKH_BUMON_CD SKH_KOU_CD SKH_SK_GAK SKH_SHO_GAK SKH_SK_KBN").Split(" "c)
                                    dt.Columns.Add(c)
                                Next
-                               dt.Rows.Add("C1", "M01", "V1", "20261201", "20261231", "D0001", "0", "1", "01", "1", "社", "店一", "20261231", "20261210", "20261205", "B1", "K1", "5000", "400", "00")
-                               dt.Rows.Add("C1", "M01", "V1", "20261201", "20261231", "D0002", "0", "1", "01", "1", "社", "店一", "20261231", "20261211", "20261206", "B1", "K1", "700", "56", "00")
+                               dt.Rows.Add("8888", "M01", "V1", "20261201", "20261231", "D0001", "0", "1", "01", "1", "社", "店一", "20261231", "20261210", "20261205", "B1", "K1", "5000", "400", "00")
+                               dt.Rows.Add("8888", "M01", "V1", "20261201", "20261231", "D0002", "0", "1", "01", "1", "社", "店一", "20261231", "20261211", "20261206", "B1", "K1", "700", "56", "00")
                                Dim w As New ITOPFP.ClsITOPF023(s, ito)
                                Dim out As String = w.SetDRC2DR(dt.Rows) & " " & w.InsertWork2DB() & " " & SkhRows(ito.p_ITZ09D)
                                out &= " | " & New ITOPFP.ClsITOPF023(s, ito).DeleteDB("M01", "20261201", "20261231") & " " & SkhRows(ito.p_ITZ09D)
@@ -174,18 +170,18 @@ Public Class ITOPFPTests
             rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(1))) : rows.Add(k("COL", n, "LENGTH", cols(i)(2)))
             rows.Add(k("COL", n, "DATATYPE", cols(i)(3))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
         Next
-        File.WriteAllText(Path.Combine(root, "conf", "C1", id & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+        File.WriteAllText(Path.Combine(root, "conf", "8888", id & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
     End Sub
 
     ' 支払データ (TSHFMT) の業務設定・ファイル形式・レコードレイアウト (ヘッダ DH、明細 DM、トレーラ FT)
     Friend Shared Sub PaymentLayouts(ByVal root As String)
-        File.WriteAllText(Path.Combine(root, "conf", "C1", "ITOPF11.xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "", "100") & "</CONF>")
+        File.WriteAllText(Path.Combine(root, "conf", "8888", "ITOPF11.xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "", "100") & "</CONF>")
         Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
         Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
         For Each r As String In {"FH", "DH", "DM", "FT"}
             recs.Add(k("RECORD", r, "USAGE", If(r = "FH", "NO", "YES"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "60"))
         Next
-        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSHFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        File.WriteAllText(Path.Combine(root, "conf", "8888", "TSHFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
         RecordLayout(root, "TSHRLFH", {({"SHH_FIL_CHR1", "3", "4", "X"})})
         RecordLayout(root, "TSHRLDH", {({"SHH_MSE_CD", "3", "4", "X"}), ({"SHH_TRI_CD", "7", "6", "X"}), ({"SHH_KIKAN_ST", "13", "8", "9"}),
                                        ({"SHH_KIKAN_ED", "21", "8", "9"}), ({"SHH_SIME_DT", "29", "8", "9"})})
@@ -230,16 +226,16 @@ Public Class ITOPFPTests
                                Next
                                Dim xsd As String = Path.Combine(ITOPTestApp.Root(), "RPTOPF.xsd")
                                schema.WriteXmlSchema(xsd)
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_KANA, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 'ﾄﾘﾋｷｻｷ', 0)")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_KANA, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 'ﾄﾘﾋｷｻｷ', 0)")
                                ' 送信済みの請求 (SKS_DT あり) 1 件と未送信 1 件、支払 1 件と別の期間 1 件
                                For Each r As String() In {New String() {"D0001", "20261210"}, New String() {"D0002", "NULL"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_DEN_NO, SKH_SK_GAK, SKH_SIME_DT, SKH_KIKAN_ST, SKH_KIKAN_ED, " &
-                                                        "SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('C1', 'V1', 'M01', '" & r(0) & "', 5000, 20261231, 20261201, 20261231, " &
+                                                        "SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('8888', 'V1', 'M01', '" & r(0) & "', 5000, 20261231, 20261201, 20261231, " &
                                                         "'2026/12/05 09:00:00', " & r(1) & ", 0)")
                                Next
                                For Each r As String() In {New String() {"P0001", "20261201"}, New String() {"P0002", "20261101"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSHH (SHH_SYA_CD, SHH_TRI_CD, SHH_MSE_CD, SHH_DEN_NO, SHH_SHR_GAK, SHH_SIME_DT, SHH_KIKAN_ST, SHH_KIKAN_ED, " &
-                                                        "SHH_ADD_DT, SHH_DEL_F) VALUES ('C1', 'V1', 'M01', '" & r(0) & "', 1200, 20261231, " & r(1) & ", 20261231, '2026/12/06 09:00:00', 0)")
+                                                        "SHH_ADD_DT, SHH_DEL_F) VALUES ('8888', 'V1', 'M01', '" & r(0) & "', 1200, 20261231, " & r(1) & ", 20261231, '2026/12/06 09:00:00', 0)")
                                Next
                                Dim bill As New ITOPFP.ClsITOPF042(s, ito)
                                Dim pay As New ITOPFP.ClsITOPF142(s, ito)
@@ -269,7 +265,7 @@ Public Class ITOPFPTests
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'T00001', '取引先', 0)")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
                                Using frm As New ITOPFP.ClsITOPF111(s, ito)
                                    frm.Show()
                                    Application.DoEvents()
@@ -287,7 +283,7 @@ Public Class ITOPFPTests
         PaymentLayouts(root)
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSHFMT", "TSHRCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSHFMT", "TSHRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TSHRCV.dt0"), PaymentData)
         Assert.Equal({"M001/T00001/20261201/D0000001/12000/0", "M001/T00001/20261201/D0000002/3400/0", "SHT T00001/20261201/15400"},
@@ -304,7 +300,7 @@ Public Class ITOPFPTests
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPFP.ClsITOPF031), ito)
                                For Each r As String() In {New String() {"D0001", "5000", "NULL"}, New String() {"D0002", "700", "NULL"}, New String() {"D0003", "80", "'2026/12/01 10:00:00'"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SHO_GAK, SKH_SHR_GAK, SKH_SIME_DT, " &
-                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('C1', 'V1', 'M01', '店', '" & r(0) & "', " & r(1) &
+                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('8888', 'V1', 'M01', '店', '" & r(0) & "', " & r(1) &
                                                         ", 0, 0, 20261231, 20261201, 20261231, '2026/12/05 09:00:00', " & r(2) & ", 0)")
                                Next
                                Using frm As New ITOPFP.ClsITOPF031(s, ito)
@@ -331,18 +327,15 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub SendWritesAndSendsTheUnsentBillingWithItsTrailer()
         Dim root As String = MakeApp("3")
-        For Each c As String In "ITOPF ITOPF03".Split(" "c)
-            File.WriteAllText(Path.Combine(root, "conf", "C1", c & ".xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "", "", "") & "</CONF>")
-        Next
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSKFMT", "TSKSND"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSKFMT", "TSKSND"))
         Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
         Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
         For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
             recs.Add(k("RECORD", r, "USAGE", If(r = "DM" Or r = "FT", "YES", "NO"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "40"))
         Next
-        File.WriteAllText(Path.Combine(root, "conf", "C1", "TSKFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
+        File.WriteAllText(Path.Combine(root, "conf", "8888", "TSKFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
         ' 明細 DM は請求データの行、トレーラ FT は 032 が ITTSKT に作る合計 (伝票数と請求額)
         For Each rl As String()() In {New String()() {({"DM"}), ({"01", "SKH_MSE_CD", "3", "4", "X"}), ({"02", "SKH_DEN_NO", "7", "8", "X"}), ({"03", "SKH_SK_GAK", "15", "8", "9"})},
                                       New String()() {({"FT"}), ({"01", "SKT_DEN_SU", "3", "4", "9"}), ({"02", "SKT_SK_KEI", "7", "10", "9"})}}
@@ -352,7 +345,7 @@ Public Class ITOPFPTests
                 rows.Add(k("COL", c(0), "NAME", c(1))) : rows.Add(k("COL", c(0), "START", c(2))) : rows.Add(k("COL", c(0), "LENGTH", c(3)))
                 rows.Add(k("COL", c(0), "DATATYPE", c(4))) : rows.Add(k("COL", c(0), "BINDCOL", c(1)))
             Next
-            File.WriteAllText(Path.Combine(root, "conf", "C1", "TSKRL" & rl(0)(0) & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+            File.WriteAllText(Path.Combine(root, "conf", "8888", "TSKRL" & rl(0)(0) & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
         Next
         ' 未送信の 2 件 (送信済みの D0003 は除く) の合計がトレーラになり、明細とともに相手先の SEND に届く
         ITOPTestApp.OutDb(root)

@@ -10,9 +10,9 @@ Public Class ITOPGPTests
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
                          Dim ins As String = "INSERT INTO ITTJRH (JRH_DAT_KBN,JRH_SYA_CD,JRH_MSE_CD,JRH_TRI_CD,JRH_NOU_DT,JRH_DEN_NO,JRH_MSE_NM,JRH_BUN_CD,JRH_DEN_KBN,JRH_DEN_SYU,JRH_TRI_NM,JRH_GEN_KEI,JRH_DEL_F) VALUES "
-                         ITOP8.Exec(s, ins & "('1','C1','12','V1',20261201,'4567','SHOP1','7','1','A','VENDOR',1200,0)",
-                                    ins & "('1','C1','12','V1',20261202,'4568','SHOP1','7','1','A','VENDOR',50,1)",
-                                    ins & "('1','C1','12','V1',20261215,'4569','SHOP1','7','1','A','VENDOR',70,0)")
+                         ITOP8.Exec(s, ins & "('1','8888','12','V1',20261201,'4567','SHOP1','7','1','A','VENDOR',1200,0)",
+                                    ins & "('1','8888','12','V1',20261202,'4568','SHOP1','7','1','A','VENDOR',50,1)",
+                                    ins & "('1','8888','12','V1',20261215,'4569','SHOP1','7','1','A','VENDOR',70,0)")
                          Dim file As String = Path.Combine(ITOP8.Root(), "wk", "gp.txt")
                          Using frm As New ITOPGP.ClsITOPGP021(s, ito)
                              frm.Show()
@@ -35,7 +35,7 @@ Public Class ITOPGPTests
         ITOP8.Screens(root, "ITOPGP", "ITOPGP021")
         ' 区分 N、データ区分、No、伝票番号、社・店・部門・伝票区分 (0 詰め)、伝票種別、納品日、取引先、名称、原価計 (8 桁)
         Assert.Equal({"MSG データ出力しました",
-                      "N 1*0000100000456700C100012000701A 2026120100000000000000V1VENDOR              SHOP1          00001200             "},
+                      "N 1*00001000004567888800012000701A 2026120100000000000000V1VENDOR              SHOP1          00001200             "},
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
     End Sub
 

@@ -13,12 +13,12 @@ Public Class ITOPHPTests
                          s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
                          Dim dnh As String = "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_TRI_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_MSE_NM,DNH_URI_KBN,DNH_DEL_F) VALUES "
                          Dim dnm As String = "INSERT INTO ITTDNM (DNM_SYA_CD,DNM_TRI_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SHO_NM,DNM_SU) VALUES "
-                         ITOP8.Exec(s, dnh & "('C1','V1','G1','M1',20261205,'D1',0,20261205,'店1','',0)",
-                                    dnh & "('C1','V1','G1','M2',20261205,'D2',0,20261205,'店2','',1)",
-                                    dnh & "('C1','V1','G1','M3',20261206,'D3',0,20261206,'店3','',0)",
-                                    dnm & "('C1','V1','G1','M1',20261205,'D1',0,'01','4901234567890','品A',6)",
-                                    dnm & "('C1','V1','G1','M1',20261205,'D1',0,'02','4901234567891','品B',2)",
-                                    dnm & "('C1','V1','G1','M2',20261205,'D2',0,'01','4901234567890','品A',9)")
+                         ITOP8.Exec(s, dnh & "('8888','V1','G1','M1',20261205,'D1',0,20261205,'店1','',0)",
+                                    dnh & "('8888','V1','G1','M2',20261205,'D2',0,20261205,'店2','',1)",
+                                    dnh & "('8888','V1','G1','M3',20261206,'D3',0,20261206,'店3','',0)",
+                                    dnm & "('8888','V1','G1','M1',20261205,'D1',0,'01','4901234567890','品A',6)",
+                                    dnm & "('8888','V1','G1','M1',20261205,'D1',0,'02','4901234567891','品B',2)",
+                                    dnm & "('8888','V1','G1','M2',20261205,'D2',0,'01','4901234567890','品A',9)")
                          Dim out As New List(Of String)
                          For Each center As Boolean In {False, True}
                              If center Then IO.File.WriteAllText(Path.Combine(ITOP8.Root(), "conf", "CenterCorrespond.xml"), "<CONF/>")

@@ -30,11 +30,11 @@ Public Class ITOPJPTests
 
     Private Const KSH As String = "INSERT INTO ITTKSH (KSH_SYA_CD,KSH_BST_CD,KSH_MSE_CD,KSH_SEI_CD,KSH_TRI_CD,KSH_NOU_DT,KSH_DEN_NO,KSH_REN_NO,KSH_DEL_F," &
         "KSH_FIL_NUM1,KSH_JUR_DT,KSH_HSI_CD,KSH_JKN_KANA,KSH_SEI_KANA,KSH_MSE_KANA,KSH_FIL_NUM2,KSH_ROT_KBN,KSH_NTS_CD) VALUES " &
-        "('C1','B1','M1','S1','V1',20261201,'D0001','0',0,0,20261205,'H1','ｶｲｲﾝ','ｾｲｷｭｳ','ﾐｾ',20261210,'1','N1');" & vbLf
+        "('8888','B1','M1','S1','V1',20261201,'D0001','0',0,0,20261205,'H1','ｶｲｲﾝ','ｾｲｷｭｳ','ﾐｾ',20261210,'1','N1');" & vbLf
     Private Shared Function KSM(ByVal gyo As Integer, ByVal sho As String, ByVal su As Integer, ByVal tan As Integer, ByVal gak As String) As String
         Return "INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DEL_F," &
                "KSM_SHO_CD,KSM_JAN_CD,KSM_SHO_KANA,KSM_FIL_NUM2,KSM_FIL_NUM3,KSM_FIL_NUM4,KSM_FIL_NUM5,KSM_IRISU,KSM_HTN_KBN,KSM_ZEI_KBN,KSM_ZEI_RIT) VALUES " &
-               "('C1','B1','M1','S1','V1',20261201,'D0001','0'," & gyo & ",0,'" & sho & "','" & sho & "','ｼｮｳﾋﾝ'," & "20261210," & su & "," & tan & "," & gak & ",5,'1','1',10);" & vbLf
+               "('8888','B1','M1','S1','V1',20261201,'D0001','0'," & gyo & ",0,'" & sho & "','" & sho & "','ｼｮｳﾋﾝ'," & "20261210," & su & "," & tan & "," & gak & ",5,'1','1',10);" & vbLf
     End Function
 
     ' 請求データ作成 (021): 年月度までに受領した未確定の伝票 (ITTKSH/KSM) を請求 (ITTSKH/SKM) に写し、月の合計を入れる
@@ -95,7 +95,7 @@ Public Class ITOPJPTests
     Public Sub ConfirmFixesTheSentBillingData()
         Dim skh As Func(Of String, Integer, Integer, String) =
             Function(den, flg, gak) "INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_DEN_GAK,SKH_DEL_F) " &
-                                    "VALUES ('C1','B1','M1','S1','V1',20261201,'" & den & "','0',202612," & flg & "," & gak & ",0);" & vbLf
+                                    "VALUES ('8888','B1','M1','S1','V1',20261201,'" & den & "','0',202612," & flg & "," & gak & ",0);" & vbLf
         Dim sql As String = skh("D0001", 1, 1000) & skh("D0002", 1, 500) & skh("D0003", 0, 70) &
             KSH & KSH.Replace("'D0001'", "'D0002'").Replace(",0,0,20261205", ",0,1,20261205")
         ' 送信済の 2 件が確定し、確定分の合計 (1500) と件数が入る。未送信の 1 件と未送信の伝票はそのまま
@@ -111,9 +111,9 @@ Public Class ITOPJPTests
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPJP.ClsITOPJP041), ito)
                                ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
-                                                  "VALUES ('C1','B1','M1','S1','V1',20261201,'D0001','0',202612,0,'N1','2026/12/10 09:00:00',0)")
+                                                  "VALUES ('8888','B1','M1','S1','V1',20261201,'D0001','0',202612,0,'N1','2026/12/10 09:00:00',0)")
                                ito.p_ITZ09D.Execute("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
-                                                  "VALUES ('C1','B1','M1','S1','V1',20261201,'D0001','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0)")
+                                                  "VALUES ('8888','B1','M1','S1','V1',20261201,'D0001','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0)")
                                s.p_ITZ09D.Execute(KSH.TrimEnd(";"c, CChar(vbLf)))
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
@@ -140,8 +140,6 @@ Public Class ITOPJPTests
     Public Sub SendTransmitsTheBillingDataTwiceInOneSession()
         Dim root As String = MakeApp("2")
         ITOPTestApp.Jca(root, "TSKFMT", "TSKSND")
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/ITOPJP04.xml"), ITOPTestApp.Row("OPTION", "", "", ""))
         ITOPTestApp.Layout(root, "TSKFMT", "TSKRLDM", 40, {({"SKH_DEN_NO", "X", "3", "8"}), ({"SKM_SHO_CD", "X", "11", "13"}), ({"SKM_SKY_SU", "9", "24", "5"}), ({"SKM_SKY_GAK", "9", "29", "8"})})
         ITOPTestApp.OutDb(root)
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSendTwice)
@@ -228,9 +226,9 @@ Public Class ITOPJPTests
         Dim sql As New Text.StringBuilder
         For Each d As String() In {({"D0001", "2"}), ({"D0002", "0"})}
             sql.Append("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_TNH_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
-                       "VALUES ('C1','B1','M1','S1','V1',20261201,'" & d(0) & "','0',202612,20261210," & d(1) & ",'N1','2026/12/10 09:00:00',0);" & vbLf)
+                       "VALUES ('8888','B1','M1','S1','V1',20261201,'" & d(0) & "','0',202612,20261210," & d(1) & ",'N1','2026/12/10 09:00:00',0);" & vbLf)
             sql.Append("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
-                       "VALUES ('C1','B1','M1','S1','V1',20261201,'" & d(0) & "','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0);" & vbLf)
+                       "VALUES ('8888','B1','M1','S1','V1',20261201,'" & d(0) & "','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0);" & vbLf)
         Next
         Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
         ITOPTestApp.Layout(root, "CSKFMT", "CSKRLDM", 60, {({"SKH_DEN_NO", "X", "1", "8"}), ({"SKM_SHO_CD", "X", "2", "13"}), ({"SKM_SKY_SU", "9", "3", "5"}), ({"SKM_SKY_GAK", "9", "4", "8"})})

@@ -34,7 +34,7 @@ Public Class ITOPKPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('C1','V1','取引先',0)")
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('8888','V1','取引先',0)")
                          Dim out As New List(Of String)
                          For Each tri As String In {"V9      ", "V1      "}
                              Dim file As String = Path.Combine(ITOP8.Root(), "wk", "tpa.dt2")
@@ -68,7 +68,7 @@ Public Class ITOPKPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('C1','V1','取引先',0)")
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('8888','V1','取引先',0)")
                          Using frm As New ITOPKP.ClsITOPKP011(s, ito)
                              frm.Show()
                              CType(frm.Controls.Find("btnStart", True)(0), Button).PerformClick()
@@ -86,7 +86,7 @@ Public Class ITOPKPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TPAFMT", "TPARCV"))
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TPAFMT", "TPARCV"))
         ITOP8.Screens(root, "ITOPKP", "ITOPKP01")
         Layouts(root)
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
@@ -103,8 +103,8 @@ Public Class ITOPKPTests
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
                          s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
-                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_PST_CD,TRI_ADD,TRI_TEL,TRI_DEL_F) VALUES ('C1','V1','取引先','100-0001','東京都','03-0000-0000',0)",
-                                    "INSERT INTO ITMMSE (MSE_SYA_CD,MSE_TRI_CD,MSE_MSE_CD,MSE_MSE_NM) VALUES ('C1','V1','12345','店12345')")
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_PST_CD,TRI_ADD,TRI_TEL,TRI_DEL_F) VALUES ('8888','V1','取引先','100-0001','東京都','03-0000-0000',0)",
+                                    "INSERT INTO ITMMSE (MSE_SYA_CD,MSE_TRI_CD,MSE_MSE_CD,MSE_MSE_NM) VALUES ('8888','V1','12345','店12345')")
                          Dim file As String = Path.Combine(ITOP8.Root(), "wk", "tpa.dt2")
                          IO.File.WriteAllLines(file, {"DV1      1" & "20261101" & "20261130" & "0000001800", "M0001" & Blocks}, Text.Encoding.GetEncoding("Shift_JIS"))
                          Dim imp As New ITOPKP.ClsITOPKP013(s, ito) With {.p_strFileID = "TPAFMT", .p_strFormat = "FIXED", .p_strFilePath = file}

@@ -11,7 +11,7 @@ Public Class ITOPZPTests
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
                          ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM) VALUES ('8080','T1','本社取引先')",
-                                    "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM) VALUES ('C1','T2','他社')",
+                                    "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM) VALUES ('8888','T2','他社')",
                                     "INSERT INTO ITMTRI2 (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM) VALUES ('8080','T9','出力側取引先')")
                          Call New ITOPZP.ClsITOPZP099(s, ito).MyClsFormShow(999)
                          Dim out As New List(Of String) From {String.Join(",", seen)}
@@ -36,7 +36,7 @@ Public Class ITOPZPTests
     Public Sub LauncherOpensTheOptionScreenThatComparesBothSides()
         Dim root As String = MakeApp("1")
         ITOP8.SysConf(root, ITBPTests.Row("Conf", "KUBUN", "CONIP", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", "127.0.0.1"))
-        Assert.Equal({"ClsITOPZP999", "txtZ1=C1:チェーン", "cmbZ=/T1:本社取引先", "TxtZ2=127.0.0.1", "TxtO1=C1:チェーン", "cmbO=/T9:出力側取引先", "TxtO2=127.0.0.1",
+        Assert.Equal({"ClsITOPZP999", "txtZ1=8888:チェーン", "cmbZ=/T1:本社取引先", "TxtZ2=127.0.0.1", "TxtO1=8888:チェーン", "cmbO=/T9:出力側取引先", "TxtO2=127.0.0.1",
                       "db=True", "オプション１|オプション機能開始;オプション１|オプション機能開始"},
                      ITBPTests.RunInApp(root, AddressOf JobScreen, root).Split(CChar(vbLf)))
     End Sub
