@@ -145,19 +145,7 @@ Public Class ITAPTests
         Answer(Function()
                    Dim s As ITZP.ClsITZ99Z = Session()
                    s.blnITTMR = True
-                   Dim c As String = Path.Combine(Root(), "conf", "8888")
-                   Dim recs As String = ""
-                   For Each r As String In {"FH", "DH", "HO", "MO", "DT", "FT"}
-                       recs &= Row("LAYOUT", "RECORD", r, "USAGE", "NO") & Row("LAYOUT", "RECORD", r, "IDENT", r)
-                   Next
-                   File.WriteAllText(Path.Combine(c, "CJYFMT.xml"), "<CJYFMTConfiguration>" & Row("LAYOUT", "FILE", "IDTPOS", "", "1") &
-                       Row("LAYOUT", "FILE", "IDTLINE", "", "CRLF") & recs & Row("LAYOUT", "RECORD", "DM", "USAGE", "YES") &
-                       Row("LAYOUT", "RECORD", "DM", "IDENT", "D") & "</CJYFMTConfiguration>")
-                   File.WriteAllText(Path.Combine(c, "CJYRLDM.xml"), "<CJYRLDMConfiguration>" & Row("LAYOUT", "RECORD", "NAME", "", "CJYRLDM") &
-                       Row("LAYOUT", "RECORD", "LENGTH", "", "22") & Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "1") & Row("LAYOUT", "RECORD", "IDTLEN", "", "1") &
-                       Row("LAYOUT", "COL", "C01", "START", "1") & Row("LAYOUT", "COL", "C01", "LENGTH", "7") & Row("LAYOUT", "COL", "C01", "DATATYPE", "X") & Row("LAYOUT", "COL", "C01", "BINDCOL", "DNH_DEN_NO") &
-                       Row("LAYOUT", "COL", "C02", "START", "8") & Row("LAYOUT", "COL", "C02", "LENGTH", "10") & Row("LAYOUT", "COL", "C02", "DATATYPE", "X") & Row("LAYOUT", "COL", "C02", "BINDCOL", "DNM_SHO_NM") &
-                       Row("LAYOUT", "COL", "C03", "START", "18") & Row("LAYOUT", "COL", "C03", "LENGTH", "5") & Row("LAYOUT", "COL", "C03", "DATATYPE", "9") & Row("LAYOUT", "COL", "C03", "BINDCOL", "DNM_SU") & "</CJYRLDMConfiguration>")
+                   ' CSV のレイアウト (CJYFMT / CJYRLDM) はサンプルチェーンのもの
                    Dim outFile As String = Path.Combine(Root(), "order.csv")
                    Using f As New ITAP.ClsITA072(s, New ITAP.ClsITA099)
                        f.Show()
@@ -189,25 +177,7 @@ Public Class ITAPTests
     ' --- 受注データの取り込み (ClsITA013.ImportData): 固定長の明細行 (DM) を伝票にまとめ、名称をマスタから引いて ITTDNH / ITTDNM へ ---
     Private Shared Sub JobImport()
         Answer(Function()
-                   Dim c As String = Path.Combine(Root(), "conf", "8888")
-                   Dim recs As String = Row("LAYOUT", "FILE", "BASELEN", "", "38") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") & Row("LAYOUT", "FILE", "IDTLEN", "", "1")
-                   For Each rc As String In {"FH", "DH", "HO", "MO", "DT", "FT"}
-                       recs &= Row("LAYOUT", "RECORD", rc, "IDENT", rc.Substring(0, 1).ToLower) & Row("LAYOUT", "RECORD", rc, "USAGE", "NO")
-                   Next
-                   File.WriteAllText(Path.Combine(c, "TJYFMT.xml"), "<TJYFMTConfiguration>" & recs & Row("LAYOUT", "RECORD", "DM", "IDENT", "D") &
-                       Row("LAYOUT", "RECORD", "DM", "USAGE", "YES") & Row("LAYOUT", "RECORD", "DM", "RECLEN", "38") & "</TJYFMTConfiguration>")
-                   Dim cols As String = ""
-                   Dim n As Integer = 0, pos As Integer = 2
-                   For Each col As String In {"DNH_MSE_CD:4:X", "DNH_DEN_NO:7:X", "DNH_NOU_DT:6:9", "DNM_GYO_NO:2:9", "DNM_JAN_CD:13:X", "DNM_SU:5:9"}
-                       Dim a() As String = col.Split(":"c)
-                       n += 1
-                       Dim k As String = "C" & n.ToString("00")
-                       cols &= Row("LAYOUT", "COL", k, "START", pos.ToString) & Row("LAYOUT", "COL", k, "LENGTH", a(1)) & Row("LAYOUT", "COL", k, "DATATYPE", a(2)) & Row("LAYOUT", "COL", k, "BINDCOL", a(0))
-                       pos += CInt(a(1))
-                   Next
-                   File.WriteAllText(Path.Combine(c, "TJYRLDM.xml"), "<TJYRLDMConfiguration>" & Row("LAYOUT", "RECORD", "NAME", "", "TJYRLDM") &
-                       Row("LAYOUT", "RECORD", "LENGTH", "", "38") & Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "1") &
-                       Row("LAYOUT", "RECORD", "IDTLEN", "", "1") & cols & "</TJYRLDMConfiguration>")
+                   ' 受注データのレイアウト (TJYFMT / TJYRLDM) はサンプルチェーンのもの
                    Dim inFile As String = Path.Combine(Root(), "recv.dt1")
                    File.WriteAllText(inFile, "D0001000010124010601490000000001100012" & vbCrLf & "D0001000010124010602490000000002800003" & vbCrLf, SJIS)
                    Dim s As ITZP.ClsITZ99Z = Session()
@@ -254,13 +224,7 @@ Public Class ITAPTests
                    s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
                    s.p_ITZ09E.p_strChainID = "8888"
                    s.p_ITZ09E.GetConfFile()
-                   Dim c As String = Path.Combine(root, "conf", "8888")
-                   File.WriteAllText(Path.Combine(c, "TJYFMT.xml"),
-                       "<TJYFMTConfiguration>" & Row("LAYOUT", "FILE", "BASELEN", "", "10") & Row("LAYOUT", "FILE", "IDTPOS", "", "1") &
-                       Row("LAYOUT", "FILE", "IDTLEN", "", "1") & Row("LAYOUT", "FILE", "IDTLINE", "", "CRLF") &
-                       Row("LAYOUT", "RECORD", "R1", "IDENT", "A") & Row("LAYOUT", "RECORD", "R1", "USAGE", "YES") & Row("LAYOUT", "RECORD", "R1", "RECLEN", "10") &
-                       Row("LAYOUT", "RECORD", "R2", "IDENT", "B") & Row("LAYOUT", "RECORD", "R2", "USAGE", "NO") & Row("LAYOUT", "RECORD", "R2", "RECLEN", "10") &
-                       "</TJYFMTConfiguration>")
+                   ' 受注データのファイル構成 (TJYFMT: 38 桁の明細 D) はサンプルチェーンのもの
                    Dim r As New List(Of String)
                    Dim d As New ITAP.ClsITA012(s, New ITAP.ClsITA099) With {.strFileID = "TJYFMT"}
                    r.Add(d.BiginDownload() & "/" & d.lngCMHNO & "/" & Path.GetFileName(d.strOutfileName.Replace("\", "/")))
@@ -284,9 +248,10 @@ Public Class ITAPTests
             ITBPTests.ZtcpConf(root, host)
             ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
             Directory.CreateDirectory(Path.Combine(host, "RECV"))
-            File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), "A000000001B000000002" & vbCrLf & "A000000003" & vbCrLf, SJIS)
-            ' 受信して (通信管理番号 1) 使う行 (A) だけを出力へ、完了コードと件数を通信履歴へ
-            Assert.Equal("True/1/TJYRCV.dt1|A000000001/A000000003/|1/0000/2", ITBPTests.RunInApp(root, AddressOf JobOnline, root))
+            Dim d1 As String = "D0001000010124010601490000000001100012", d2 As String = "D0001000010124010602490000000002800003", d3 As String = "D0002000010224010601490000000001100001"
+            File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), d1 & d2 & vbCrLf & d3 & vbCrLf, SJIS)
+            ' 受信して (通信管理番号 1) 1 行に続いた明細も 38 桁ずつ分けて出力へ、完了コードと件数を通信履歴へ
+            Assert.Equal("True/1/TJYRCV.dt1|" & d1 & "/" & d2 & "/" & d3 & "/|1/0000/2", ITBPTests.RunInApp(root, AddressOf JobOnline, root))
         Finally
             Try : Directory.Delete(root, True) : Catch : End Try
         End Try

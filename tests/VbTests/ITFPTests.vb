@@ -194,7 +194,7 @@ Public Class ITFPTests
                               line.SelectedIndex = 1
                               IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(3)))
                               tmr.Stop()
-                              Dim saved As String() = Directory.GetFiles(Path.Combine(root, "conf", "8888"), "C*FMT.xml")
+                              Dim saved As String() = {Path.Combine(root, "conf", "8888", "CJYFMT.xml")}
                               Dim ds As New DataSet
                               ds.ReadXml(saved(0))
                               Return String.Join(",", seen).Replace(root, "<root>") & "|" & Path.GetFileName(saved(0)) & "|" &
@@ -204,8 +204,8 @@ Public Class ITFPTests
 
     <Fact>
     Public Sub LayoutSettingsSaveTheFileLayout()
-        ' 新しいレイアウトの保存では、まだ無いファイルを読もうとした知らせが出る (書かれたとおり)
-        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか,Could not find file ""<root>/conf/8888/CJYFMT.xml""|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
+        ' サンプルチェーンの受注データ出力のレイアウト (CJYFMT) を読み、CSV のファイル設定で保存する
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
     End Sub
 

@@ -91,36 +91,7 @@ Public Class ITIPTests
         Dim root As String = MakeApp("3")
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"),
             vbLf & "CREATE TABLE IF NOT EXISTS ITMTRI (TRI_SYA_CD TEXT, TRI_TRI_CD TEXT, TRI_TRI_NM TEXT, TRI_DEL_F INTEGER);" & vbLf)
-        Dim k As Func(Of String, String, String, String, String) =
-            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/ITIP.xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "MAXROWS", "KEY2", "", "KEY3", "", "VALUE", "100"))
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            Dim used As Boolean = (r = "DH" Or r = "DM")
-            recs.Add(k("RECORD", r, "USAGE", If(used, "YES", "NO")))
-            recs.Add(k("RECORD", r, "IDENT", If(used, r, "")))
-            recs.Add(k("RECORD", r, "RECLEN", "60"))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYFMT.xml"), recs.ToArray)
-        ' 伝票ヘッダ / 明細のレイアウト(ClsITZ09H): 列ごとに名前・開始位置・長さ・型・取り込む列
-        Dim lay = Function(cols()() As String) As String()
-                      Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "R"), k("RECORD", "LENGTH", "", "60"),
-                                                            k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-                      For i As Integer = 0 To cols.Length - 1
-                          Dim n As String = (i + 1).ToString("00")
-                          rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(1)))
-                          rows.Add(k("COL", n, "LENGTH", cols(i)(2))) : rows.Add(k("COL", n, "DATATYPE", cols(i)(3)))
-                          rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-                      Next
-                      Return rows.ToArray
-                  End Function
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYRLDH.xml"), lay({
-            ({"KSH_BST_CD", "3", "4", "X"}), ({"KSH_TRI_CD", "7", "6", "X"}), ({"KSH_SEI_CD", "13", "4", "X"}), ({"KSH_NOU_DT", "17", "6", "9"}),
-            ({"KSH_DEN_NO", "23", "8", "X"}), ({"KSH_DAT_KBN", "31", "2", "X"}), ({"KSH_NNS_CD", "33", "4", "X"}), ({"KSH_NGK_GOU", "37", "4", "9"}),
-            ({"KSH_NOS_NM", "41", "10", "X"}), ({"KSH_TEI_KBN", "51", "1", "X"})}))
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYRLDM.xml"), lay({
-            ({"KSM_GYO_NO", "3", "2", "X"}), ({"KSM_SHO_CD", "5", "13", "X"}), ({"KSM_SU", "18", "5", "9"}), ({"KSM_NSK_GAK", "23", "8", "9"}),
-            ({"KSM_JTN_SU", "31", "5", "9"}), ({"KSM_DAT_KBN", "36", "2", "X"})}))
+        ' 伝票ヘッダ / 明細のレイアウト (TIYFMT / TIYRLDH / TIYRLDM) はサンプルチェーンのもの
         Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
         File.WriteAllText(data,
             "DHB001T00001S001261201DEN0000171N0011200NOUNYU    0         " & vbCrLf &
@@ -188,8 +159,6 @@ Public Class ITIPTests
     <Fact>
     Public Sub SlipDetailShowsThePurchaseLines()
         Dim root As String = MakeApp("3")
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/ClsITI022.xml"),
-                       ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI022", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連絡"))
         Assert.Equal({"txtDenpyoNO=DEN00001", "txtKaiinJigyoCD=S001", "txtSiteiNouhinbi=20261201", "txtJANCD1=4901234567890", "txtShoNM1=ｼｮｳﾋﾝA",
                       "lblSSuryo1=10", "lblSGenka1=1,200", "txtJANCD2=4901234567891", "lblSSuryo2=3", "txtJANCD3="},
                      ITBPTests.RunInApp(root, AddressOf JobSlipDetail).Split(CChar(vbLf)))
@@ -233,25 +202,7 @@ Public Class ITIPTests
     <Fact>
     Public Sub ExportWritesTheLinkDataAsCsv()
         Dim root As String = MakeApp("3")
-        Dim k As Func(Of String, String, String, String, String) =
-            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/ClsITI031.xml"), ITBPTests.Row("Conf", "KUBUN", "CTL", "KEY1", "ClsITI031", "KEY2", "lblMsg", "KEY3", "TEXT", "VALUE", "連携"))
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
-            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
-            recs.Add(k("RECORD", r, "RECLEN", "60"))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CIYFMT.xml"), recs.ToArray)
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
-                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        Dim cols()() As String = {({"KSH_DEN_NO", "X"}), ({"KSM_GYO_NO", "X"}), ({"KSM_JAN_CD", "X"}), ({"KSM_SU", "9"}), ({"KSM_NSK_GAK", "9"})}
-        For i As Integer = 0 To cols.Length - 1
-            Dim n As String = (i + 1).ToString("00")
-            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
-            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CIYRLDM.xml"), rows.ToArray)
+        ' CSV のレイアウト (CIYFMT / CIYRLDM) はサンプルチェーンのもの
         ' 明細 1 行が 1 行: レコード識別子、伝票番号、行番号、JAN、数量、金額
         Assert.Equal({"""DM"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
@@ -263,11 +214,11 @@ Public Class ITIPTests
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
         ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYFMT.xml"),
-                       ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", "FILE", "KEY2", "BASELEN", "KEY3", "", "VALUE", "8"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
-        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), "D1仕入01D2仕入02T1", Text.Encoding.GetEncoding("Shift_JIS"))
+        ' サンプルチェーンの TIYFMT (60 桁): 改行の無い受信データを 60 桁ずつに分ける
+        Dim dh As String = "DHB001T00001S001261201DEN0000171N0011200NOUNYU    0".PadRight(60), dm As String = "DM01490123456789000010000012000001071".PadRight(60)
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), dh & dm, Text.Encoding.GetEncoding("Shift_JIS"))
 
-        Assert.Equal("True|TIYRCV.dt1|1|D1仕入01/D2仕入02/T1/", ITBPTests.RunInApp(root, AddressOf JobDownload))
+        Assert.Equal("True|TIYRCV.dt1|1|" & dh & "/" & dm & "/", ITBPTests.RunInApp(root, AddressOf JobDownload))
     End Sub
 End Class

@@ -57,11 +57,7 @@ Public Class ITJPTests
     ' --- 一括受信: 取引先の会員生協 (ITMBST) ごとにチェーンを切り替え、TJYFMT を Z_TCP で受けて取り込み、元のチェーンに戻す ---
     Private Shared Sub JobReceive()
         Answer(Function()
-                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "8888")
-                   ITBPTests.Conf(Path.Combine(c, "ITAP.xml"), ITCPTests.K("OPTION", "MAXROWS", "", "", "6"))
-                   ITCPTests.FileLayout(c, "TJYFMT", 38, "DM:D")
-                   ITCPTests.RecordLayout(c, "TJYRLDM", "D", 38, "DNH_MSE_CD:4:X", "DNH_DEN_NO:7:X", "DNH_NOU_DT:6:9", "DNM_GYO_NO:2:9", "DNM_JAN_CD:13:X", "DNM_SU:5:9")
+                   ' 会員生協 8888 の受注データのレイアウト (TJYFMT / TJYRLDM) と業務設定 (ITAP) はサンプルチェーンのもの
                    Dim s As ITZP.ClsITZ99Z = Session("C0")
                    Using f As New ITJP.ClsITJ012(s, New ITJP.ClsITJ099)
                        Press(f)
@@ -100,11 +96,7 @@ Public Class ITJPTests
     ' --- 一括送信: チェーンの取引先 (ITMTRI) ごとに出荷確定を送信台帳に写し、Z_TCP で送り、送信日時と通信件数を記録 ---
     Private Shared Sub JobSend()
         Answer(Function()
-                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "8888")
-                   ITCPTests.FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
-                   ITCPTests.RecordLayout(c, "TSYRLDH", "H", 14, "SSH_DEN_NO:7:X")
-                   ITCPTests.RecordLayout(c, "TSYRLDM", "D", 14, "SSM_GYO_NO:2:9", "SSM_SU:5:9")
+                   ' 出荷報告のレイアウト (TSYFMT / TSYRLDH / TSYRLDM) はサンプルチェーンのもの
                    Dim s As ITZP.ClsITZ99Z = Session("8888")
                    s.p_strVenderCD = "V0"
                    Using f As New ITJP.ClsITJ016(s, New ITJP.ClsITJ099)

@@ -96,9 +96,16 @@ Friend Class ITOP8
                ITBPTests.Row("Conf", "KUBUN", "SCHEMA", "KEY1", "REPORT", "KEY2", id, "KEY3", "", "VALUE", id & ".xsd")
     End Function
 
+    ' サンプルチェーンの sysconf に行を足す
     Friend Shared Sub SysConf(ByVal root As String, ByVal ParamArray rows() As String)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/sysconf.xml"),
-                       {ITBPTests.Row("Conf", "KUBUN", "WKPATH", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", Path.Combine(root, "wk"))}.Concat(rows).ToArray)
+        Dim conf As String = Path.Combine(root, "conf/8888/sysconf.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        For Each r As String In rows
+            For Each e As XElement In XElement.Parse("<r>" & r & "</r>").Elements()
+                x.Root.Add(e)
+            Next
+        Next
+        x.Save(conf)
     End Sub
 
     Friend Shared Sub Exec(ByVal s As ITZP.ClsITZ99Z, ByVal ParamArray sql() As String)
@@ -163,7 +170,6 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub LauncherOpensEachScreen()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPBP", "ITOPBP01", "ITOPBP02")
         Assert.Equal("CLSITOPBP011,ClsITOPBP021", ITBPTests.RunInApp(root, AddressOf JobLauncher, root))
     End Sub
 
@@ -194,9 +200,6 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub ExportWritesTheReceiptsAsCsv()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPBP", "ITOPBP02")
-        ITOP8.Fmt(root, "CJRFMT", 60, {"DM"})
-        ITOP8.Layout(root, "CJRRLDM", "DM", {({"JRH_DEN_NO", "X", "10"}), ({"JRH_MSE_NM", "X", "10"}), ({"JRH_GEN_KEI", "9", "10"})})
         Assert.Equal({"MSG データ出力完了しました。", """D0001"",""店1"",1200", """D0002"",""店2"",300"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
     End Sub
@@ -228,7 +231,7 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub ReceiptListPreviewsTheSlipsInRange()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPBP", "ITOPBP01", "RptITOPBP003")
+        ITOP8.Screens(root, "RptITOPBP003")
         ITOP8.SysConf(root, ITOP8.Report(root, "RptITOPBP003", "RBP003",
                                          {"RBP003_NOU_DT", "RBP003_DEN_NO", "RBP003_MSE_CD", "RBP003_MSE_NM", "RBP003_SYA_CD", "RBP003_BUN_CD", "RBP003_TRI_CD",
                                           "RBP003_DEN_KBN", "RBP003_DEN_SYU", "RBP003_TRI_NM", "RBP003_GEN_KEI", "RBP003_START_DT", "RBP003_END_DT"}))

@@ -55,24 +55,7 @@ Public Class ITOPDPTests
                                              "VALUES ('8888','B1','G1','M1','V1',20261210,'" & den & "',0," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
         Dim root As String = ITOPTestApp.MakeApp(dnh("D0001", "'2026/12/09 10:00:00'") & dnm("D0001", 1, "4901234567890", 10, 1200) & dnm("D0001", 2, "4901234567891", 3, 360) &
                                                  dnh("D0002", "NULL") & dnm("D0002", 1, "4901234567892", 5, 500))
-        Dim k As Func(Of String, String, String, String, String) =
-            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
-            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
-            recs.Add(k("RECORD", r, "RECLEN", "60"))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CNYFMT.xml"), recs.ToArray)
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
-                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        Dim cols()() As String = {({"DNH_DEN_NO", "X"}), ({"DNM_GYO_NO", "X"}), ({"DNM_JAN_CD", "X"}), ({"DNM_SU", "9"}), ({"DNM_GEN_GAK", "9"})}
-        For i As Integer = 0 To cols.Length - 1
-            Dim n As String = (i + 1).ToString("00")
-            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
-            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CNYRLDM.xml"), rows.ToArray)
+        ' CSV のレイアウト (CNYFMT / CNYRLDM) はサンプルチェーンのもの
         ' 納品日の一覧は出荷確定済の伝票のもの。未確定の D0002 は書かない
         Assert.Equal({"         ,2026/12/10", """DM"",""D0001"",""1"",""4901234567890"",10,1200", """DM"",""D0001"",""2"",""4901234567891"",3,360", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
@@ -112,7 +95,6 @@ Public Class ITOPDPTests
     Public Sub SendReportsTheShippedSlipsAndMakesArrivalPlans()
         Dim root As String = MakeApp("2")
         ITOPTestApp.Jca(root, "TNYFMT", "TNYSND")
-        ITOPTestApp.Layout(root, "TNYFMT", "TNYRLDM", 40, {({"DNH_DEN_NO", "X", "3", "8"}), ({"DNM_JAN_CD", "X", "11", "13"}), ({"DNM_SU", "9", "24", "5"}), ({"DNM_GEN_GAK", "9", "29", "8"})})
         ITOPTestApp.OutDb(root)
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSend)
         ' 送るのは出荷確定済の D0001 だけ: 送信履歴の件数 1、送信日時、入荷予定 1 伝票 1 行 (残数 = 数量)
@@ -163,10 +145,7 @@ Public Class ITOPDPTests
             Next
         Next
         Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
-        ' 一覧の列 (KOUMOKU1-4, 6, 7) は問い合わせの列名
-        Dim cols() As String = {"NOU_DT", "DEN_NO", "MSE_CD", "MSE_NM", "", "GRP_CD", "BIN"}
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/ITOPD01.xml"),
-                       Enumerable.Range(1, 7).Where(Function(i) cols(i - 1) <> "").Select(Function(i) ITOPTestApp.Row("KOUMOKU", "KOUMOKU" & i, "", cols(i - 1))).ToArray)
+        ' 一覧の列 (KOUMOKU1-4, 6, 7) はサンプルチェーンの ITOPD01 のもの
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobConfirm)
         ' 2 伝票が並び、選んだ D0001 だけに確定日時、箱数 3、運送 0、原価合計 2400 (2 行分)
         Assert.Equal({"cboNohinDate=2026/12/10", "cboMse=M1:ミセ", "CboNouTM=設定なし", "cboSyuDt=設定なし", "cboNioro=設定なし", "D0001/D0002/2,400",

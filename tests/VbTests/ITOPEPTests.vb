@@ -261,34 +261,14 @@ Public Class ITOPEPTests
                                              "VALUES ('8888','M1','V1','" & den & "'," & gyo & ",'" & jan & "'," & su & "," & gak & ",0);" & vbLf
         Dim root As String = ITOPTestApp.MakeApp(sjh("D0001", 20261205) & sjm("D0001", 1, "4901234567890", 10, 1200) & sjm("D0001", 2, "4901234567891", 3, 360) &
                                                  sjh("D0002", 20261105) & sjm("D0002", 1, "4901234567892", 5, 500))
-        Dim k As Func(Of String, String, String, String, String) =
-            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
-            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
-            recs.Add(k("RECORD", r, "RECLEN", "60"))
-        Next
-        ITBPTests.Conf(IO.Path.Combine(root, "conf/8888/CSJFMT.xml"), recs.ToArray)
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
-                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        Dim cols()() As String = {({"SJH_DEN_NO", "X"}), ({"SJM_JAN_CD", "X"}), ({"SJM_SU", "9"}), ({"SJM_GEN_GAK", "9"})}
-        For i As Integer = 0 To cols.Length - 1
-            Dim n As String = (i + 1).ToString("00")
-            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
-            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-        Next
-        ITBPTests.Conf(IO.Path.Combine(root, "conf/8888/CSJRLDM.xml"), rows.ToArray)
+        ' CSV のレイアウト (CSJFMT / CSJRLDM) はサンプルチェーンのもの
         ' 12 月の検収の 1 伝票 (明細 2 行) だけ。11 月の D0002 は書かない
         Assert.Equal({"""DM"",""D0001"",""4901234567890"",10,1200", """DM"",""D0001"",""4901234567891"",3,360", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
-    ' 仕入実績ファイル (TSJFMT): 伝票ヘッダ DH と明細 DM を使う設定と、伝票 1 件・明細 2 行の中身
+    ' 仕入実績ファイル (サンプルチェーンの TSJFMT: 伝票ヘッダ DH と明細 DM) の、伝票 1 件・明細 2 行の中身
     Private Shared Function Received(ByVal root As String) As String
-        ITOPTestApp.Layout(root, "TSJFMT", "TSJRLDM", 60, {({"SJM_GYO_NO", "X", "3", "2"}), ({"SJM_JAN_CD", "X", "5", "13"}), ({"SJM_SU", "9", "18", "5"}), ({"SJM_GEN_TAN", "9", "23", "8"})}, "DH DM")
-        ITOPTestApp.Layout(root, Nothing, "TSJRLDH", 60, {({"SJH_TRI_CD", "X", "3", "2"}), ({"SJH_MSE_CD", "X", "5", "2"}), ({"SJH_KEN_DT", "9", "7", "8"}), ({"SJH_DEN_NO", "X", "15", "8"}),
-                                                          ({"SJH_FIL_CHR1", "X", "23", "4"}), ({"SJH_TEI_FLG", "X", "27", "2"}), ({"SJH_FIL_NUM5", "9", "29", "8"})})
         Return "DHV1M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
                "DM0149012345678900001000000120".PadRight(60) & vbCrLf &
                "DM0249012345678910000300000120".PadRight(60) & vbCrLf

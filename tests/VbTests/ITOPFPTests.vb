@@ -90,7 +90,6 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub PaymentExportWritesThePaymentRows()
         Dim root As String = MakeScreenApp()
-        Layout(root, "CSHFMT", "CSHRLDM", {({"SHH_MSE_CD", "X"}), ({"SHH_DEN_NO", "X"}), ({"SHH_SHR_GAK", "9"})})
         Assert.Equal("""DM"",""M01"",""D0001"",12000" & vbLf & """DM"",""M02"",""D0002"",3400",
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
     End Sub
@@ -161,34 +160,7 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobBillingWriter))
     End Sub
 
-    ' 固定長の受信レイアウト (ClsITZ09H): 列は {名前, 開始, 長さ, 型}
-    Friend Shared Sub RecordLayout(ByVal root As String, ByVal id As String, ByVal cols()() As String)
-        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "R"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        For i As Integer = 0 To cols.Length - 1
-            Dim n As String = (i + 1).ToString("00")
-            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(1))) : rows.Add(k("COL", n, "LENGTH", cols(i)(2)))
-            rows.Add(k("COL", n, "DATATYPE", cols(i)(3))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-        Next
-        File.WriteAllText(Path.Combine(root, "conf", "8888", id & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
-    End Sub
-
-    ' 支払データ (TSHFMT) の業務設定・ファイル形式・レコードレイアウト (ヘッダ DH、明細 DM、トレーラ FT)
-    Friend Shared Sub PaymentLayouts(ByVal root As String)
-        File.WriteAllText(Path.Combine(root, "conf", "8888", "ITOPF11.xml"), "<CONF>" & ITOPTestApp.Row("OPTION", "MAXROWS", "", "", "100") & "</CONF>")
-        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "DM", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "FH", "NO", "YES"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "60"))
-        Next
-        File.WriteAllText(Path.Combine(root, "conf", "8888", "TSHFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
-        RecordLayout(root, "TSHRLFH", {({"SHH_FIL_CHR1", "3", "4", "X"})})
-        RecordLayout(root, "TSHRLDH", {({"SHH_MSE_CD", "3", "4", "X"}), ({"SHH_TRI_CD", "7", "6", "X"}), ({"SHH_KIKAN_ST", "13", "8", "9"}),
-                                       ({"SHH_KIKAN_ED", "21", "8", "9"}), ({"SHH_SIME_DT", "29", "8", "9"})})
-        RecordLayout(root, "TSHRLDM", {({"SHH_DEN_NO", "3", "8", "X"}), ({"SHH_DEN_KBN", "11", "2", "X"}), ({"SHH_SHR_GAK", "13", "8", "9"})})
-        RecordLayout(root, "TSHRLFT", {({"SHT_SHR_KEI", "3", "10", "9"})})
-    End Sub
-
+    ' サンプルチェーンの支払データ (TSHFMT: ヘッダ DH、明細 DM、トレーラ FT)
     Friend Shared ReadOnly PaymentData As String =
         "DHM001T000012026120120261231" & "20261231".PadRight(32) & vbCrLf &
         "DMD000000101" & "00012000".PadRight(48) & vbCrLf &
@@ -280,7 +252,6 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub ReceiveDownloadsSplitsAndImportsThePaymentData()
         Dim root As String = MakeApp("3")
-        PaymentLayouts(root)
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
         ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSHFMT", "TSHRCV"))

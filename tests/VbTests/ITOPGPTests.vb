@@ -32,7 +32,6 @@ Public Class ITOPGPTests
     <Fact>
     Public Sub ExportWritesReceiptsAsFixedRecords()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPGP", "ITOPGP021")
         ' 区分 N、データ区分、No、伝票番号、社・店・部門・伝票区分 (0 詰め)、伝票種別、納品日、取引先、名称、原価計 (8 桁)
         Assert.Equal({"MSG データ出力しました",
                       "N 1*00001000004567888800012000701A 2026120100000000000000V1VENDOR              SHOP1          00001200             "},

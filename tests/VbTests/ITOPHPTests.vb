@@ -41,7 +41,7 @@ Public Class ITOPHPTests
     <Fact>
     Public Sub PickingListPreviewsTheDaysLines()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPH", "ITOPH041", "RptITA042")
+        ITOP8.Screens(root, "RptITA042")
         ITOP8.SysConf(root, ITOP8.Report(root, "RptITA042", "RA042",
                                          {"RA042_BAI_GAK", "RA042_BAI_TAN", "RA042_BUN_CD", "RA042_DEN_KBN", "RA042_DEN_NO", "RA042_GEN_GAK", "RA042_GEN_TAN", "RA042_GRP_CD", "RA042_GRP_NM",
                                           "RA042_GYO_NO", "RA042_HAT_DT", "RA042_HSH_CD", "RA042_HTN_SU", "RA042_IRISU", "RA042_JAN_CD", "RA042_MSE_CD", "RA042_MSE_NM", "RA042_NOU_DT",

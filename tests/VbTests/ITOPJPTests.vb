@@ -140,7 +140,6 @@ Public Class ITOPJPTests
     Public Sub SendTransmitsTheBillingDataTwiceInOneSession()
         Dim root As String = MakeApp("2")
         ITOPTestApp.Jca(root, "TSKFMT", "TSKSND")
-        ITOPTestApp.Layout(root, "TSKFMT", "TSKRLDM", 40, {({"SKH_DEN_NO", "X", "3", "8"}), ({"SKM_SHO_CD", "X", "11", "13"}), ({"SKM_SKY_SU", "9", "24", "5"}), ({"SKM_SKY_GAK", "9", "29", "8"})})
         ITOPTestApp.OutDb(root)
         Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSendTwice)
         ' 2 回とも同じ固定長の 1 レコードを送り、通信履歴 (送信) に件数 1。請求は送信済 (1) と送信日時、元の伝票も送信済
@@ -231,7 +230,6 @@ Public Class ITOPJPTests
                        "VALUES ('8888','B1','M1','S1','V1',20261201,'" & d(0) & "','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0);" & vbLf)
         Next
         Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
-        ITOPTestApp.Layout(root, "CSKFMT", "CSKRLDM", 60, {({"SKH_DEN_NO", "X", "1", "8"}), ({"SKM_SHO_CD", "X", "2", "13"}), ({"SKM_SKY_SU", "9", "3", "5"}), ({"SKM_SKY_GAK", "9", "4", "8"})})
         ' 12 月度の確定済 (D0001) だけ。未確定の D0002 は書かない
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub

@@ -24,7 +24,6 @@ Public Class ITOPKPTests
     <Fact>
     Public Sub MenuOpensEachScreen()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPKP", "ITOPKP01", "ITOPKP021")
         Assert.Equal("ClsITOPKP011,ClsITOPKP021", ITBPTests.RunInApp(root, AddressOf JobMenu, root))
     End Sub
 
@@ -52,14 +51,6 @@ Public Class ITOPKPTests
     End Sub
 
     ' 買掛データのファイル構成と、伝票ヘッダ (D) / 明細 (M) のレイアウト
-    Private Shared Sub Layouts(ByVal root As String)
-        ITOP8.Fmt(root, "TPAFMT", 250, {"DH=D", "DM=M"}, 1)
-        ITOP8.Layout(root, "TPARLDH", "D", {({"TWL_TRI_CD", "X", "8"}), ({"TWL_HOUJIN_KBN", "X", "1"}), ({"TWL_PAY_BEGI_DATE", "X", "8"}),
-                                          ({"TWL_PAY_END_DATE", "X", "8"}), ({"TWL_CUR_PAY_FIX_AMT", "9", "10"})})
-        ITOP8.Layout(root, "TPARLDM", "M", {({"TWD1_REC_AREA_CD", "X", "4"}), ({"TWD1_DEN_NO", "X", "12"}), ({"TWD1_TENPO_CD", "X", "5"}),
-                                          ({"TWD1_DEN_DATE", "X", "8"}), ({"TWD1_SIIRE_AMT", "9", "10"})})
-    End Sub
-
     Private Shared ReadOnly Blocks As String = "000000000001" & "12345" & "20261201" & "0000001500" &
                                                "000000000002" & "12345" & "20261202" & "0000000300" & New String("0"c, 35 * 5)
 
@@ -87,8 +78,6 @@ Public Class ITOPKPTests
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
         ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TPAFMT", "TPARCV"))
-        ITOP8.Screens(root, "ITOPKP", "ITOPKP01")
-        Layouts(root)
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TPARCV.dt0"), "DV1      12026110120261130000000180" & "0" & vbCrLf & "M0001" & Blocks & vbCrLf,
                           Text.Encoding.GetEncoding("Shift_JIS"))
@@ -127,8 +116,7 @@ Public Class ITOPKPTests
     <Fact>
     Public Sub StatementPreviewsTheDaysPayments()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPKP", "ITOPKP021", "RPTOPK001")
-        Layouts(root)
+        ITOP8.Screens(root, "RPTOPK001")
         ' 帳票のスキーマ: 画面が書く PK001_ の列すべて
         Dim cols As New List(Of String)
         For Each line As String In File.ReadAllLines(Path.Combine(ITBPTests.RepoRoot, "037_ITOPKP/src/CLSITOPKP021.vb"))
@@ -143,7 +131,6 @@ Public Class ITOPKPTests
     <Fact>
     Public Sub ImportStoresThePaymentListAfterTheCheck()
         Dim root As String = MakeApp("1")
-        Layouts(root)
         Assert.Equal({"MSG データの整合性に矛盾がありました。 データの取込処理を中止しました。,MSG データの取り込みが完了しました。 伝票件数 = 2",
                       "False::",
                       "True:V1|20261101|1800:000000000001|12345|1500;000000000002|12345|300"},
