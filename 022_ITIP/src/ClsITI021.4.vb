@@ -40,6 +40,9 @@ Partial Public Class ClsITI021
 
         With ITZ99Z.p_ITZ09E
 
+            '業務設定 (状況・承認・ルートの一覧) の読込み
+            .GetConfFile(c_STRITIP)
+
             '画面構成ファイル 存在チェック
             If .GetConfFile(c_STRITIP, c_STRMODCONF, c_STRMODCONF) = True Then
 

@@ -337,9 +337,15 @@ Public Class ITOPEPTests
                                    For i As Integer = 1 To 4
                                        out.Add(ITOPTestApp.Ctl(frm, "txtDenNO" & i).Text & "|" & ITOPTestApp.Ctl(frm, "txtJokyo" & i).Text & "|" & ITOPTestApp.Ctl(frm, "lblKDenTotal" & i).Text & "|" & ITOPTestApp.Ctl(frm, "lblSDenTotal" & i).Text)
                                    Next
+                                   ' 2 行目の明細ボタンで伝票明細 (022) が開く
+                                   tmr.Stop()
+                                   Dim opened As New List(Of String)
+                                   Dim closer As Timer = ITOPTestApp.Closer(opened)
+                                   CType(ITOPTestApp.Ctl(frm, "btnMeisai2"), Button).PerformClick()
+                                   closer.Stop()
+                                   out.AddRange(opened)
                                    frm.Close()
                                End Using
-                               tmr.Stop()
                                out.AddRange(seen)
                                Return String.Join(vbLf, out)
                            End Function)
@@ -357,8 +363,8 @@ Public Class ITOPEPTests
                 sql.Append("INSERT INTO ITTNYM (NYM_SYA_CD,NYM_MSE_CD,NYM_TRI_CD,NYM_DEN_NO,NYM_GYO_NO,NYM_NYT_DT,NYM_SU,NYM_GEN_TAN,NYM_GEN_GAK,NYM_FIL_CHR1,NYM_DEL_F) VALUES ('8888','M1','V1','" & d(0) & "','01',20261205," & d(2) & ",120," & CInt(d(2)) * 120 & ",'S001',0);" & vbLf)
             End If
         Next
-        ' 状況と検収 / 納品の原価計。4 行目は空
-        Assert.Equal({"cboSimeDT=2026/12/05", "cboSimeDT_TO=2026/12/05", "D0001|一致|1,200|1,200", "D0002|差異有り|1,200|960", "D0003|比較対象無し|600|", "|||"},
+        ' 状況と検収 / 納品の原価計。4 行目は空。明細ボタンが伝票明細 (022) を開く
+        Assert.Equal({"cboSimeDT=2026/12/05", "cboSimeDT_TO=2026/12/05", "D0001|一致|1,200|1,200", "D0002|差異有り|1,200|960", "D0003|比較対象無し|600|", "|||", "ClsITOPEP022"},
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql.ToString), AddressOf JobCompare).Split(CChar(vbLf)))
     End Sub
 

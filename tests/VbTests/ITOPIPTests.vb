@@ -3,7 +3,6 @@ Imports Xunit
 
 ' 079 ITOPIP: メニュー ClsITOPIP000 から各画面 (011 ASN データ作成 / 021 出荷報告送信 / 031 送信プルーフリスト /
 ' 041 納品明細・個口リスト / 051 請求区分別内訳票 / 061 外部データ連携) が開く。
-' 011 は Mono では Load が出荷日の DateTimePicker.Text に Now の文字列を入れるところで止まる (Mono はその書式 yyyy/MM/dd でしか読まない: README)。
 Public Class ITOPIPTests
     Inherits IT1AppTest
 
@@ -17,14 +16,14 @@ Public Class ITOPIPTests
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Using m As New ITOPIP.ClsITOPIP000(s, ito)
-                                   Return ITOPTestApp.PressAll(m, {"Button2", "Button6", "Button7", "Button8", "Button10"})
+                                   Return ITOPTestApp.PressAll(m, {"Button1", "Button2", "Button6", "Button7", "Button8", "Button10"})
                                End Using
                            End Function)
     End Sub
 
     <Fact>
     Public Sub MenuOpensEachScreen()
-        Assert.Equal("ClsITOPIP021,CLSITOPIP031,CLSITOPIP041,ClsITOPIP051,ClsITOPIP061",
+        Assert.Equal("ClsITOPIP011,ClsITOPIP021,CLSITOPIP031,CLSITOPIP041,ClsITOPIP051,ClsITOPIP061",
                      ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobMenu))
     End Sub
 

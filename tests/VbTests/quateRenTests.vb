@@ -134,4 +134,50 @@ Public Class quateRenTests
         End Try
     End Sub
 
+    ' 出荷するサンプルチェーン 8888 (app/conf/8888、ITMBST / ITMTRI の行は実行が足す): メニューの「仕入計上承認」が
+    ' ClsITI021 をチェーンの設定の題名で開く (エラーの箱が出ればそれも記録される)
+    Private Shared Sub JobSampleChain()
+        IT1PartApp.Answer(Function()
+                              Directory.SetCurrentDirectory(Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "bin"))
+                              Dim gmType As Type = GetType(Global.quateRen.quateRenGM)
+                              gmType.Assembly.GetType("quateRen.quateRen").GetField("ITZ99Z").SetValue(Nothing, New ITZP.ClsITZ99Z())
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              ' 開いた画面は次の刻みで閉じる (Load の途中で閉じない)
+                              Dim shown As Form = Nothing
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       If top IsNot shown Then
+                                                           shown = top
+                                                           ' 状況の一覧はチェーンの業務設定 (ITIP) から
+                                                           Dim st As Control() = top.Controls.Find("cboJoukyo", True)
+                                                           seen.Add(top.Name & "|" & top.Text & If(st.Length = 0, "", "|" & String.Join(",", CType(st(0), ComboBox).Items.Cast(Of Object))))
+                                                       Else
+                                                           top.DialogResult = DialogResult.Cancel
+                                                       End If
+                                                   End Sub
+                              Using gm As New Global.quateRen.quateRenGM("8888")
+                                  gm.Show()
+                                  Application.DoEvents()
+                                  seen.Add(gm.Controls.Find("cboChain", False)(0).Text)
+                                  tmr.Start()
+                                  CType(gm.Controls.Find("pnlMenu", False)(0).Controls.Cast(Of Control).First(Function(b) b.Text = "仕入計上承認"), Button).PerformClick()
+                                  tmr.Stop()
+                              End Using
+                              Directory.SetCurrentDirectory(Path.GetTempPath())
+                              Return String.Join(";", seen)
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensAPartOnTheShippedSampleChain()
+        Dim root As String = IT1PartApp.Make(
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'サンプルチェーン', '0', 0);" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', '111111', '取引先', 0);" & vbLf)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
+        Directory.CreateDirectory(Path.Combine(root, "wk"))
+        Assert.Equal("8888:サンプルチェーン;ClsITI021|仕入計上承認(サンプルチェーン) 取引先|       ,違算有,差異有,諸伝票分,仕入計上無,一致", IT1PartApp.Run(root, AddressOf JobSampleChain))
+    End Sub
+
 End Class
