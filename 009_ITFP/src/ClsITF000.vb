@@ -58,11 +58,11 @@ Public Class ClsITF000
             .SetCtlProp(Me.Name, Button2, .p_dsSubConf.Tables(0))
             Call .SetCtlProp(Me.Name, Button3, .p_dsSubConf.Tables(0))
             Call .SetCtlProp(Me.Name, Button4, .p_dsSubConf.Tables(0))
+            Call .SetCtlProp(Me.Name, Button5, .p_dsSubConf.Tables(0))
             Call .SetCtlProp(Me.Name, Button6, .p_dsSubConf.Tables(0))
             Call .SetCtlProp(Me.Name, Button7, .p_dsSubConf.Tables(0))
-            ' Buttons 5, 8, 9 and 10 share the "DummyButton" settings. Button8 is wired to
+            ' Buttons 8, 9 and 10 share the "DummyButton" settings. Button8 is wired to
             ' Button_Click but matches no case below, so clicking it does nothing.
-            ColForCtlProp.Add(Button5)
             ColForCtlProp.Add(Button8)
             ColForCtlProp.Add(Button9)
             ColForCtlProp.Add(Button10)
@@ -93,7 +93,7 @@ Public Class ClsITF000
     '
     '******************************************************************************
     Private Sub Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-                Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button6.Click, Button7.Click, Button8.Click
+                Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click
 
         Dim frm As System.Windows.Forms.Form
         Dim strBtnName As String
@@ -123,6 +123,10 @@ Public Class ClsITF000
             Case "Button4"
                 '計画編集 (ClsITF070 は通信起動画面 ClsITF060 の名: どこからも開かれていなかった)
                 frm = New ClsITF060(ITZ99Z, ITF099)
+                frm.ShowDialog()
+            Case "Button5"
+                '退避・復元 (表ごとの XML: ClsITF052 / ClsITF053)
+                frm = New ClsITF051(ITZ99Z, ITF099)
                 frm.ShowDialog()
             Case "Button6"
                 '日計帳票出力

@@ -28,9 +28,14 @@ Public Class quateRenGM
         {"一括受信", "ITJP.ClsITJ012, ITJP", ""},
         {"一括送信", "ITJP.ClsITJ016, ITJP", ""},
         {"初期導入処理", "ITXP.ClsITX091, ITXP", ""},
+        {"ホームページ", "ITXP.ClsITX032, ITXP", ""},
+        {"お知らせ・アップデート情報", "ITXP.ClsITX033, ITXP", ""},
         {"ITOPBP", "ITOPBP.ClsITOPBP099, ITOPBP", "11"},
         {"ITOPBP 連携", "ITOPBP.ClsITOPBP099, ITOPBP", "21"},
         {"ITOPCP", "ITOPCP.ClsITOPCP011, ITOPCP", ""},
+        {"ITOPCP 確認リスト再発行", "ITOPCP.ClsITOPCP031, ITOPCP", ""},
+        {"ITOPCP 仕入リスト", "ITOPCP.ClsITOPCP041, ITOPCP", ""},
+        {"ITOPCP 仕入データ作成", "ITOPCP.ClsITOPCP051, ITOPCP", ""},
         {"ITOPDP", "ITOPDP.ClsITOPD000, ITOPDP", ""},
         {"ITOPEP", "ITOPEP.ClsITOPEP000, ITOPEP", ""},
         {"ITOPFP", "ITOPFP.ClsITOPFP099, ITOPFP", "0"},
@@ -42,6 +47,8 @@ Public Class quateRenGM
         {"ITOPZP", "ITOPZP.ClsITOPZP099, ITOPZP", "999"}}
 
     Private Const c_strSep As String = ":"
+    '初期導入処理: チェーンが無くても開く (チェーンなしで設定ファイル登録、取引先なしで取引会社登録)
+    Private Const c_strSetupClass As String = "ITXP.ClsITX091"
 
     'プロセス取得エラーを無視して強制起動した（quateRen.Main が設定）
     Public blnProcCheckErrMsg As Boolean = False
@@ -115,7 +122,7 @@ Public Class quateRenGM
             MsgBox("この機能は提供されていません", MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
-        If Not SetChain() Then
+        If Not SetChain(t.FullName = c_strSetupClass) Then
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "チェーンと取引先を選択して下さい", Me.Text)
             Exit Sub
         End If
@@ -154,14 +161,19 @@ Public Class quateRenGM
     End Function
 
     ''' <summary>選択中のチェーン・取引先を ITZ99Z に設定する（チェーンの sysconf、帳票・スキーマパス、モード、VERSION）</summary>
-    Private Function SetChain() As Boolean
-        If cboChain.SelectedIndex < 0 OrElse cboVender.SelectedIndex < 0 Then Return False
+    Private Function SetChain(Optional ByVal blnSetup As Boolean = False) As Boolean
+        If Not blnSetup AndAlso (cboChain.SelectedIndex < 0 OrElse cboVender.SelectedIndex < 0) Then Return False
         Dim drRows As DataRow() = Nothing
         With ITZ99Z
+            .p_strChainCD = String.Empty : .p_strChainNM = String.Empty
+            .p_strVenderCD = String.Empty : .p_strVenderNM = String.Empty
+            If cboChain.SelectedIndex < 0 Then Return True
             .p_strChainCD = SelectedCode(cboChain)
             .p_strChainNM = CStr(cboChain.SelectedItem).Substring(.p_strChainCD.Length + 1)
-            .p_strVenderCD = SelectedCode(cboVender)
-            .p_strVenderNM = CStr(cboVender.SelectedItem).Substring(.p_strVenderCD.Length + 1)
+            If cboVender.SelectedIndex >= 0 Then
+                .p_strVenderCD = SelectedCode(cboVender)
+                .p_strVenderNM = CStr(cboVender.SelectedItem).Substring(.p_strVenderCD.Length + 1)
+            End If
             .p_ITZ09E.p_strChainID = .p_strChainCD
             If .p_ITZ09E.GetConfFile() = False Then Return False
             .p_strReportPath = .Combine("..\" & .REPORTFLD, .p_strChainCD)
