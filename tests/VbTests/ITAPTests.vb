@@ -792,3 +792,48 @@ Public Class ITAPNskSlipTests
     End Sub
 
 End Class
+
+' NSK の連携データ取込 (ClsITA001 の Button8 が開く ClsITA074): 固定長ファイルを分割 (ClsITA012) し、ClsITA014 が ITTDSH / ITTDSM へ。
+' 連番 (DSH / DSM_REN_NO) は 10 桁の文字のまま入る
+Public Class ITAPNskImportTests
+
+    Private Shared Sub JobImport()
+        ITOPTestApp.Answer(Function()
+                               Dim root As String = ITOPTestApp.Root()
+                               For Each id As String In {"ITAP", "ITA07"}
+                                   File.WriteAllText(Path.Combine(root, "conf", "C1", id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
+                               Next
+                               ITOPTestApp.Layout(root, "FJIFMT", "FJIRLDM", 70, {({"DSH_SYA_CD", "X", "3", "2"}), ({"DSH_TRI_CD", "X", "5", "2"}), ({"DSH_BST_CD", "X", "7", "2"}),
+                                   ({"DSH_SEI_CD", "X", "9", "2"}), ({"DSH_MSE_CD", "X", "11", "4"}), ({"DSH_NOU_DT", "9", "15", "8"}), ({"DSH_HAT_DT", "9", "23", "8"}),
+                                   ({"DSH_DEN_NO", "X", "31", "9"}), ({"DSH_REN_NO", "X", "40", "10"}), ({"DSM_GYO_NO", "9", "50", "2"}), ({"DSM_SHO_CD", "X", "52", "4"}),
+                                   ({"DSM_SU", "9", "56", "5"}), ({"DSM_HYM_KBN", "X", "61", "1"})})
+                               Dim inFile As String = Path.Combine(root, "nsk.dt0")
+                               File.WriteAllText(inFile, "DMC1V183P1M0012026120120261130000000420000000000101S1  000100".PadRight(70) & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strVersion = "NSK"
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using f As New ITAP.ClsITA074(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   ITOPTestApp.Ctl(f, "txtPath").Text = inFile
+                                   CType(ITOPTestApp.Ctl(f, "btnStart"), Button).PerformClick()
+                               End Using
+                               tmr.Stop()
+                               Dim r As New List(Of String)
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSH_DEN_NO, DSH_REN_NO, DSH_NOU_DT, DSH_DEL_F FROM ITTDSH"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_SU FROM ITTDSM"))
+                               r.AddRange(seen)
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub LinkDataIsImportedWithTheTextSerialNumber()
+        Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0);"
+        Assert.Equal("000000420/0000000001/20261201/0|0000000001/1/S1/10|データの取り込みが完了しました。 伝票件数 = 1",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobImport))
+    End Sub
+
+End Class
