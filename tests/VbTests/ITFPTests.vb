@@ -53,9 +53,9 @@ Public Class ITFPTests
 
     <Fact>
     Public Sub MenuOpensTheMaintenanceScreens()
-        ' Button4 (ClsITF070 の名で呼ばれていた通信起動) は ClsITF060、Button5 は表の退避・復元 ClsITF051。帳票設定は帳票の行の無いチェーンでそう告げる
+        ' Button4 (ClsITF070 の名で呼ばれていた通信起動) は ClsITF060、Button5 は表の退避・復元 ClsITF051。帳票設定 (ClsITF031) はチェーンの帳票の一覧 (sysconf の REPORT の行) で開く
         Assert.Equal("運用保守(チェーン) 取引先|送受信先設定,システム設定,帳票設定,通信起動,データ退避・復元,入出力レイアウト設定|" &
-                     "ClsITF010,ClsITF021,MSG 印刷のための帳票情報が設定されていません,ClsITF031,ClsITF060,ClsITF051,ClsITF041",
+                     "ClsITF010,ClsITF021,ClsITF031,ClsITF060,ClsITF051,ClsITF041",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMenu))
     End Sub
 
