@@ -49,6 +49,7 @@ Public Class quateRenGM
     Private Const c_strSep As String = ":"
     '初期導入処理: チェーンが無くても開く (チェーンなしで設定ファイル登録、取引先なしで取引会社登録)
     Private Const c_strSetupClass As String = "ITXP.ClsITX091"
+    Private blnSetupPart As Boolean
 
     'プロセス取得エラーを無視して強制起動した（quateRen.Main が設定）
     Public blnProcCheckErrMsg As Boolean = False
@@ -122,7 +123,8 @@ Public Class quateRenGM
             MsgBox("この機能は提供されていません", MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
-        If Not SetChain(t.FullName = c_strSetupClass) Then
+        blnSetupPart = (t.FullName = c_strSetupClass)
+        If Not SetChain() Then
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "チェーンと取引先を選択して下さい", Me.Text)
             Exit Sub
         End If
@@ -161,8 +163,8 @@ Public Class quateRenGM
     End Function
 
     ''' <summary>選択中のチェーン・取引先を ITZ99Z に設定する（チェーンの sysconf、帳票・スキーマパス、モード、VERSION）</summary>
-    Private Function SetChain(Optional ByVal blnSetup As Boolean = False) As Boolean
-        If Not blnSetup AndAlso (cboChain.SelectedIndex < 0 OrElse cboVender.SelectedIndex < 0) Then Return False
+    Private Function SetChain() As Boolean
+        If Not blnSetupPart AndAlso (cboChain.SelectedIndex < 0 OrElse cboVender.SelectedIndex < 0) Then Return False
         Dim drRows As DataRow() = Nothing
         With ITZ99Z
             .p_strChainCD = String.Empty : .p_strChainNM = String.Empty

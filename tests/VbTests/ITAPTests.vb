@@ -780,19 +780,16 @@ Public Class ITAPNskImportTests
     Private Shared Sub JobImport()
         ITOPTestApp.Answer(Function()
                                Dim root As String = ITOPTestApp.Root()
-                               For Each id As String In {"ITAP", "ITA07"}
-                                   File.WriteAllText(Path.Combine(root, "conf", "C1", id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
-                               Next
-                               ITOPTestApp.Layout(root, "FJIFMT", "FJIRLDM", 70, {({"DSH_SYA_CD", "X", "3", "2"}), ({"DSH_TRI_CD", "X", "5", "2"}), ({"DSH_BST_CD", "X", "7", "2"}),
-                                   ({"DSH_SEI_CD", "X", "9", "2"}), ({"DSH_MSE_CD", "X", "11", "4"}), ({"DSH_NOU_DT", "9", "15", "8"}), ({"DSH_HAT_DT", "9", "23", "8"}),
-                                   ({"DSH_DEN_NO", "X", "31", "9"}), ({"DSH_REN_NO", "X", "40", "10"}), ({"DSM_GYO_NO", "9", "50", "2"}), ({"DSM_SHO_CD", "X", "52", "4"}),
-                                   ({"DSM_SU", "9", "56", "5"}), ({"DSM_HYM_KBN", "X", "61", "1"})})
+                               ITOPTestApp.Layout(root, "FJIFMT", "FJIRLDM", 70, {({"DSH_SYA_CD", "X", "3", "4"}), ({"DSH_TRI_CD", "X", "7", "2"}), ({"DSH_BST_CD", "X", "9", "2"}),
+                                   ({"DSH_SEI_CD", "X", "11", "2"}), ({"DSH_MSE_CD", "X", "13", "4"}), ({"DSH_NOU_DT", "9", "17", "8"}), ({"DSH_HAT_DT", "9", "25", "8"}),
+                                   ({"DSH_DEN_NO", "X", "33", "9"}), ({"DSH_REN_NO", "X", "42", "10"}), ({"DSM_GYO_NO", "9", "52", "2"}), ({"DSM_SHO_CD", "X", "54", "4"}),
+                                   ({"DSM_SU", "9", "58", "5"}), ({"DSM_HYM_KBN", "X", "63", "1"})})
                                Dim inFile As String = Path.Combine(root, "nsk.dt0")
-                               File.WriteAllText(inFile, "DMC1V183P1M0012026120120261130000000420000000000101S1  000100".PadRight(70) & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+                               File.WriteAllText(inFile, "DM8888V183P1M0012026120120261130000000420000000000101S1  000100".PadRight(70) & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                s.p_strVersion = "NSK"
-                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定 (サンプルチェーンの ITAP.xml)
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
                                Using f As New ITAP.ClsITA074(s, New ITAP.ClsITA099)
@@ -811,7 +808,7 @@ Public Class ITAPNskImportTests
 
     <Fact>
     Public Sub LinkDataIsImportedWithTheTextSerialNumber()
-        Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('C1', 'V1', '取引先', 0);"
+        Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);"
         Assert.Equal("000000420/0000000001/20261201/0|0000000001/1/S1/10|データの取り込みが完了しました。 伝票件数 = 1",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobImport))
     End Sub
