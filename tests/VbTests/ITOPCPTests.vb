@@ -171,4 +171,16 @@ Public Class ITOPCPTests
         Assert.Equal({"3", """DM"",""D0002"",""1"",10,120", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' quateRen のメニューの ITOPCP の行: 確認リスト再発行 031、仕入リスト 041、仕入データ作成 051 を開く (サンプルチェーン 8888)
+    Private Shared Sub JobMenuLines()
+        IT1PartApp.Answer(Function() ITXPTests.PressMenu("ITOPCP 確認リスト再発行", "ITOPCP 仕入リスト", "ITOPCP 仕入データ作成"))
+    End Sub
+
+    <Fact>
+    Public Sub MenuLinesOpenTheListsAndTheExport()
+        Assert.Equal("ClsITOPCP031,ClsITOPCP041,ClsITOPCP051",
+                     IT1PartApp.Run(ITXPTests.MenuApp("INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'サンプルチェーン', '0', 0);" & vbLf &
+                                                      "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', '111111', '取引先', 0);"), AddressOf JobMenuLines))
+    End Sub
+
 End Class

@@ -127,4 +127,65 @@ Public Class ITXPTests
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobNews))
     End Sub
 
+    ' quateRenGM (IT1iteran.exe の現場版メニュー) を開き、ボタンを表示名で押す。開いたモーダル画面の名前 (初期導入処理は
+    ' Button1 の表示も) とメッセージの本文を集めて閉じる。root\bin にメニューのプログラムを置いてから動かす
+    Friend Shared Function PressMenu(ByVal ParamArray captions() As String) As String
+        Dim gmType As Type = GetType(Global.quateRen.quateRenGM)
+        gmType.Assembly.GetType("quateRen.quateRen").GetField("ITZ99Z").SetValue(Nothing, New ITZP.ClsITZ99Z())
+        Dim seen As New List(Of String)
+        Dim pending As Form = Nothing
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                 If top Is Nothing OrElse top IsNot pending Then pending = top : Exit Sub
+                                 pending = Nothing
+                                 If top.Name = "ClsITX091" Then
+                                     seen.Add(top.Name & ":" & IT1PartApp.Ctl(top, "Button1").Text)
+                                 Else
+                                     seen.Add(If(top.Name.StartsWith("ClsIT"), top.Name, "MSG " & ITFPTests.MsgText(top)))
+                                 End If
+                                 top.DialogResult = DialogResult.Cancel
+                             End Sub
+        tmr.Start()
+        Using gm As New Global.quateRen.quateRenGM()
+            gm.Show()
+            Dim pnl As Control = gm.Controls.Find("pnlMenu", False)(0)
+            For Each c As String In captions
+                CType(pnl.Controls.Cast(Of Control).First(Function(b) b.Text = c), Button).PerformClick()
+            Next
+        End Using
+        tmr.Stop()
+        Return String.Join(",", seen)
+    End Function
+
+    Friend Shared Function MenuApp(ByVal sql As String) As String
+        Dim root As String = IT1PartApp.Make(sql)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
+        Return root
+    End Function
+
+    Private Const Chain As String = "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'サンプルチェーン', '0', 0);"
+
+    ' メニューの初期導入処理: チェーンの無い DB では設定ファイル登録、チェーンはあっても取引先が無ければ取引会社登録として開く
+    Private Shared Sub JobMenuSetup()
+        IT1PartApp.Answer(Function() PressMenu("初期導入処理"))
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensTheSetupWithoutAChainOrVendor()
+        Assert.Equal("ClsITX091:設定ファイル登録", IT1PartApp.Run(MenuApp(""), AddressOf JobMenuSetup))
+        Assert.Equal("ClsITX091:取引会社登録", IT1PartApp.Run(MenuApp(Chain), AddressOf JobMenuSetup))
+    End Sub
+
+    ' メニューのホームページ (ClsITX032) とお知らせ・アップデート情報 (ClsITX033) の行は、選んだチェーン・取引先でそれぞれの画面を開く
+    Private Shared Sub JobMenuBrowsers()
+        IT1PartApp.Answer(Function() PressMenu("ホームページ", "お知らせ・アップデート情報"))
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensTheBrowserViews()
+        Assert.Equal("ClsITX032,ClsITX033",
+                     IT1PartApp.Run(MenuApp(Chain & vbLf & "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', '111111', '取引先', 0);"), AddressOf JobMenuBrowsers))
+    End Sub
+
 End Class
