@@ -32,12 +32,14 @@ Public Class ITBPTests
     ' 短いパス(送受信管理ファイルの DOS ファイル名は 50 バイト)に IT1 の配置を作る
     Friend Shared Function NewApp(ByVal prtNo As String) As String
         Dim root As String = Path.Combine(Path.GetTempPath(), "b" & Guid.NewGuid.ToString("N").Substring(0, 8))
-        For Each d As String In {"bin", "conf/8888", "mdb", "wk"}
+        For Each d As String In {"bin", "conf/8888", "rpt/8888", "xsd/8888", "mdb", "wk"}
             Directory.CreateDirectory(Path.Combine(root, d))
         Next
-        ' 出荷するサンプルチェーン 8888 の設定 (送受信先 CFTRN は試験の手順で置き換える)
-        For Each f As String In Directory.GetFiles(Path.Combine(RepoRoot, "app/conf/8888"))
-            File.Copy(f, Path.Combine(root, "conf/8888", Path.GetFileName(f)))
+        ' 出荷するサンプルチェーン 8888 の設定 (送受信先 CFTRN は試験の手順で置き換える) と帳票・スキーマ
+        For Each d As String In {"conf/8888", "rpt/8888", "xsd/8888"}
+            For Each f As String In Directory.GetFiles(Path.Combine(RepoRoot, "app", d))
+                File.Copy(f, Path.Combine(root, d, Path.GetFileName(f)))
+            Next
         Next
         For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
             File.Copy(f, Path.Combine(root, "bin", Path.GetFileName(f)))

@@ -49,6 +49,9 @@ Public Class ITCPTests
         s.p_ITZ09E.p_strChainID = "8888"
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
+        ' 帳票・スキーマの場所 (スケジューラ 029 / 051 と同じく bin から ..\rpt\<チェーン>、..\ + DTDPATH)
+        s.p_strReportPath = s.Combine("..\" & s.REPORTFLD, s.p_strChainCD)
+        s.p_strSchemaPath = "..\xsd\8888"
         Return s
     End Function
 
@@ -251,7 +254,7 @@ Public Class ITCPTests
                    RecordLayout(c, "TSYRLDH", "H", 40, "SSH_DEN_NO:7:X", "SSH_BST_CD:1:X", "SSH_MSE_CD:1:X", "SSH_TRI_CD:2:X", "SSH_SEI_CD:1:X",
                                 "SSH_NOU_DT:8:9", "SSH_REN_NO:1:X", "SSH_DAT_KBN:2:X", "SSH_ROT_KBN:1:X", "SSH_NOS_CD:2:X", "SSH_NOS_NM:4:X")
                    RecordLayout(c, "TSYRLDM", "D", 40, "SSM_GYO_NO:2:X", "SSM_SHO_CD:4:X", "SSM_SU:5:9", "SSM_GEN_TAN:4:9", "SSM_BAI_TAN:4:9",
-                                "SSM_BAN_SU:1:9", "SSM_SEI_GYO:1:9", "SSM_SU_FU:1:X", "SSM_KIN_FU:1:X")
+                                "SSM_BAN_SU:1:9", "SSM_SEI_GYO:1:9", "SSM_SU_FU:1:X", "SSM_KIN_FU:1:X", "SSM_SEI_DT:8:9", "SSM_SHO_DT:8:9")
                    Dim s As ITZP.ClsITZ99Z = Session(3)
                    Dim h As New ITCP.ClsPRISATRO099(s)
                    Dim shown As New List(Of String)
@@ -287,7 +290,7 @@ Public Class ITCPTests
         ITBPTests.ZtcpConf(root, host)
         ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
-        Dim recv() As String = {"H0000301BMT1S202401061511N1店舗", "D01A001000120010001511", "D02A002000030020003011"}
+        Dim recv() As String = {"H0000301BMT1S202401061511N1店舗", "D01A0010001200100015112024010120241231", "D02A0020000300200030112024010120241231"}
         File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(40 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
         Dim key As String = "'8888', 'T1', 'B', 'S', 'M', 20240106, '0000301', '1'"
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
@@ -310,8 +313,8 @@ Public Class ITCPTests
     Public Sub SlipOfAnUnknownTradeCodeIsNotImported()
         Dim root As String = ImportApp(False)
         ' 取引先が ITMTRI に無い伝票 (905) は取り込まない: 矛盾のメッセージ (91: ITTMR でも出る)、出荷確定も送信台帳もそのまま。
-        ' 矛盾があるとプルーフリストを刷るが、帳票の設定 (REPORT / SCHEMA) が無いのでメッセージ 4 で False
-        Assert.Equal("True|False/True/True|データの整合性に矛盾がありました。;帳票項目定義ファイルの読込に失敗しました。 処理を終了します。|0000301,,,|0000301,1,10,,/0000301,2,3,,||",
+        ' 矛盾があるとプルーフリスト (サンプルチェーンの帳票 RPTITC032) を作って刷る: この機械にはプリンタが無いと告げる
+        Assert.Equal("True|True/True/True|データの整合性に矛盾がありました。;No printers are installed.|0000301,,,|0000301,1,10,,/0000301,2,3,,||",
                      ITBPTests.RunInApp(root, AddressOf JobImport, root))
     End Sub
 
