@@ -67,33 +67,8 @@ Friend Class ITOP8
         ITBPTests.Conf(Path.Combine(root, "conf/8888/" & name & ".xml"), rows.ToArray)
     End Sub
 
-    ' 画面の設定ファイル (業務・機能): 行一つだけの最小のもの
-    Friend Shared Sub Screens(ByVal root As String, ByVal ParamArray ids() As String)
-        For Each c As String In ids
-            ITBPTests.Conf(Path.Combine(root, "conf/8888/" & c & ".xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", ""))
-        Next
-    End Sub
-
     Friend Shared Function K(ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, ByVal v As String) As String
         Return ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-    End Function
-
-    ' 帳票の設定 (sysconf: KUBUN REPORT / SCHEMA, KEY1 REPORT, KEY2 帳票ID。byID なら KUBUN REPORT, KEY1 帳票ID, KEY2 REPORT / SCHEMA)
-    ' と、帳票ファイル・スキーマ (表 1 つ、列は cols)
-    Friend Shared Function Report(ByVal root As String, ByVal id As String, ByVal table As String, ByVal cols As String(), Optional ByVal byID As Boolean = False) As String
-        File.WriteAllText(Path.Combine(root, "wk", id & ".rpt"), id)
-        Dim ds As New DataSet("DS")
-        Dim t As DataTable = ds.Tables.Add(table)
-        For Each c As String In cols
-            t.Columns.Add(c)
-        Next
-        ds.WriteXmlSchema(Path.Combine(root, "wk", id & ".xsd"))
-        If byID Then
-            Return ITBPTests.Row("Conf", "KUBUN", "REPORT", "KEY1", id, "KEY2", "REPORT", "KEY3", "", "VALUE", id & ".rpt") &
-                   ITBPTests.Row("Conf", "KUBUN", "REPORT", "KEY1", id, "KEY2", "SCHEMA", "KEY3", "", "VALUE", id & ".xsd")
-        End If
-        Return ITBPTests.Row("Conf", "KUBUN", "REPORT", "KEY1", "REPORT", "KEY2", id, "KEY3", "", "VALUE", id & ".rpt") &
-               ITBPTests.Row("Conf", "KUBUN", "SCHEMA", "KEY1", "REPORT", "KEY2", id, "KEY3", "", "VALUE", id & ".xsd")
     End Function
 
     ' サンプルチェーンの sysconf に行を足す
@@ -209,7 +184,8 @@ Public Class ITOPBPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
+                         ' 出荷するサンプルチェーンの帳票・スキーマ (メニューと同じく bin から)
+                         s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
                          ITOP8.Exec(s, JRH & "('01','8888','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
                                     JRH & "('01','8888','M1','V1',20261220,'D0002','店1','取引先',300,0)")
                          Using frm As New ITOPBP.CLSITOPBP011(s, ito, 11)
@@ -231,10 +207,6 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub ReceiptListPreviewsTheSlipsInRange()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "RptITOPBP003")
-        ITOP8.SysConf(root, ITOP8.Report(root, "RptITOPBP003", "RBP003",
-                                         {"RBP003_NOU_DT", "RBP003_DEN_NO", "RBP003_MSE_CD", "RBP003_MSE_NM", "RBP003_SYA_CD", "RBP003_BUN_CD", "RBP003_TRI_CD",
-                                          "RBP003_DEN_KBN", "RBP003_DEN_SYU", "RBP003_TRI_NM", "RBP003_GEN_KEI", "RBP003_START_DT", "RBP003_END_DT"}))
         Assert.Equal("ClsITZ014|1|D0001|0", ITBPTests.RunInApp(root, AddressOf JobList, root))
     End Sub
 

@@ -188,16 +188,8 @@ Public Class ITOPFPTests
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
-                               ' 帳票のスキーマ (設定 REPORT / SCHEMA が指すファイル): 両リストの列 F101_*
-                               Dim schema As New DataSet("RPTOPF")
-                               schema.Tables.Add("F101")
-                               For Each c As String In ("ERR RCV_DT TRI_CD TRI_NM SIME_DT KIKAN MSE_CD SYA_NM MSE_NM KEN_DT DEN_KBN DEN_NO URI_KBN BUMON_CD KOUMOKU_CD HAT_DT " &
-                                                        "SEI_KIN SEI_TAX SEI_KBN SHR_KIN SHR_CD SHR_KBN TTL_DEN_CNT TTL_SHR_CNT TTL_TEI_CNT TTL_MI_CNT TTL_SEI_KIN TTL_SEI_TAX " &
-                                                        "TTL_SHR_KIN TTL_SHR_TAX TTL_SHR_TTL").Split(" "c)
-                                   schema.Tables(0).Columns.Add("F101_" & c)
-                               Next
-                               Dim xsd As String = Path.Combine(ITOPTestApp.Root(), "RPTOPF.xsd")
-                               schema.WriteXmlSchema(xsd)
+                               ' 帳票のスキーマ (サンプルチェーンの REPORT / SCHEMA が指す、両リストの列 F101_* の表)
+                               Dim xsd As String = Path.Combine(ITOPTestApp.Root(), "RPTOPF001.xsd")
                                s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_KANA, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 'ﾄﾘﾋｷｻｷ', 0)")
                                ' 送信済みの請求 (SKS_DT あり) 1 件と未送信 1 件、支払 1 件と別の期間 1 件
                                For Each r As String() In {New String() {"D0001", "20261210"}, New String() {"D0002", "NULL"}}
@@ -226,8 +218,10 @@ Public Class ITOPFPTests
 
     <Fact>
     Public Sub ListsTakeTheStorePeriodRows()
+        Dim root As String = MakeScreenApp()
+        File.Copy(Path.Combine(IT1PartApp.Repo(), "app", "xsd", "8888", "RPTOPF001.xsd"), Path.Combine(root, "RPTOPF001.xsd"))
         Assert.Equal({"042 True", "D0001/ﾄﾘﾋｷｻｷ/2026/12/01 ～ 2026/12/31/5000/2026/12/05", "142 True", "P0001/2026/12/01 ～ 2026/12/31/1200/2026/12/06"},
-                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobLists).Split(CChar(vbLf)))
+                     ITOPTestApp.RunInApp(root, AddressOf JobLists).Split(CChar(vbLf)))
     End Sub
 
     ' 支払データ受信 (111): 「開始」で 112 が全銀TCP (Z_TCP.EXE の代わり) から TSHFMT を受けてレコードに分け、113 が取り込む

@@ -10,7 +10,8 @@ Public Class ITOPHPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
+                         ' 出荷するサンプルチェーンの帳票・スキーマ (メニューと同じく bin から)
+                         s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
                          Dim dnh As String = "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_TRI_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_MSE_NM,DNH_URI_KBN,DNH_DEL_F) VALUES "
                          Dim dnm As String = "INSERT INTO ITTDNM (DNM_SYA_CD,DNM_TRI_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SHO_NM,DNM_SU) VALUES "
                          ITOP8.Exec(s, dnh & "('8888','V1','G1','M1',20261205,'D1',0,20261205,'店1','',0)",
@@ -41,12 +42,6 @@ Public Class ITOPHPTests
     <Fact>
     Public Sub PickingListPreviewsTheDaysLines()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "RptITA042")
-        ITOP8.SysConf(root, ITOP8.Report(root, "RptITA042", "RA042",
-                                         {"RA042_BAI_GAK", "RA042_BAI_TAN", "RA042_BUN_CD", "RA042_DEN_KBN", "RA042_DEN_NO", "RA042_GEN_GAK", "RA042_GEN_TAN", "RA042_GRP_CD", "RA042_GRP_NM",
-                                          "RA042_GYO_NO", "RA042_HAT_DT", "RA042_HSH_CD", "RA042_HTN_SU", "RA042_IRISU", "RA042_JAN_CD", "RA042_MSE_CD", "RA042_MSE_NM", "RA042_NOU_DT",
-                                          "RA042_RCV_DT", "RA042_SHO_CD", "RA042_SHO_HIN", "RA042_SHO_IRO", "RA042_SHO_KKK", "RA042_SHO_NM", "RA042_SHO_SIZ", "RA042_SU", "RA042_SYA_CD",
-                                          "RA042_SYA_NM", "RA042_TANI", "RA042_TRI_CD", "RA042_TRI_NM", "RA042_URI_KBN", "RA042_YOBI1", "RA042_YOBI2", "RA042_YOBI3"}, True))
         Assert.Equal({"ClsITZ014,ClsITZ014",
                       "         ,2026/12/06,2026/12/05|M1/4901234567890/6/#;M1/4901234567891/2/#",
                       "         ,2026/12/06,2026/12/05|M1/4901234567890/6/@;M1/4901234567891/2/@",

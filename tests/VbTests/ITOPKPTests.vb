@@ -91,7 +91,8 @@ Public Class ITOPKPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
+                         ' 出荷するサンプルチェーンの帳票・スキーマ (メニューと同じく bin から)
+                         s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
                          ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_PST_CD,TRI_ADD,TRI_TEL,TRI_DEL_F) VALUES ('8888','V1','取引先','100-0001','東京都','03-0000-0000',0)",
                                     "INSERT INTO ITMMSE (MSE_SYA_CD,MSE_TRI_CD,MSE_MSE_CD,MSE_MSE_NM) VALUES ('8888','V1','12345','店12345')")
                          Dim file As String = Path.Combine(ITOP8.Root(), "wk", "tpa.dt2")
@@ -116,14 +117,6 @@ Public Class ITOPKPTests
     <Fact>
     Public Sub StatementPreviewsTheDaysPayments()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "RPTOPK001")
-        ' 帳票のスキーマ: 画面が書く PK001_ の列すべて
-        Dim cols As New List(Of String)
-        For Each line As String In File.ReadAllLines(Path.Combine(ITBPTests.RepoRoot, "037_ITOPKP/src/CLSITOPKP021.vb"))
-            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(line, "tempDR\(""(PK001_\w+)""\)")
-            If m.Success AndAlso Not cols.Contains(m.Groups(1).Value) Then cols.Add(m.Groups(1).Value)
-        Next
-        ITOP8.SysConf(root, ITOP8.Report(root, "RPTOPK001", "PK001", cols.ToArray, True))
         Assert.Equal("ClsITZ014|取引先/100-0001/000000000001/店12345/1500;取引先/100-0001/000000000002/店12345/300",
                      ITBPTests.RunInApp(root, AddressOf JobStatement, root))
     End Sub
