@@ -66,11 +66,18 @@ Public Class clsThreadDisplay
 
     End Sub
 
+    Private Sub CloseDisp()
+        DispFrm.Close()
+    End Sub
+
     Public Sub DisplayEndProc()
 
         ' DisplayStartProc must have run first, otherwise DispFrm is Nothing here.
-        DispFrm.Enabled = False
-        DispFrm.Hide()
+        ' フォームは表示スレッドのもの: 閉じるのもそのスレッドで (別スレッドからの Hide は Mono で止まる)。
+        ' 閉じたモーダルのループは他の画面を使えるように戻して終わる (中止されたループは戻さない)
+        If DispFrm.IsHandleCreated Then
+            DispFrm.Invoke(New MethodInvoker(AddressOf CloseDisp))
+        End If
 
         If Not (IsNothing(Disp_Thread)) Then
 
@@ -79,8 +86,9 @@ Public Class clsThreadDisplay
 
             Try
 
-                ' Abort ends ShowDialog, and Join waits until the display thread's Finally has
-                ' disposed the form.
+                ' The closed dialog ends its thread; Abort only ends a ShowDialog still running, and
+                ' Join waits until the display thread's Finally has disposed the form.
+                Disp_Thread.Join(3000)
                 Disp_Thread.Abort()
                 Disp_Thread.Join()
                 Disp_Thread = Nothing

@@ -325,6 +325,9 @@ Public Class FrmV7PSTNSendData
                 Exit Sub
             End If
 
+            '通信ファイル設定（文字コード変換・改行・EOF）の読込: initComm が読むのは PSTN の二チェーンだけなので、受信（clsProcRecv）と同じくここで読む
+            commProc.initPSTNCcommFileInfo()
+
             encodeFilePath = System.IO.Path.Combine(dirPSTNWork, wkSEND_FIX_FILE)
 
             'サーバが定義している種別文字コード所得
