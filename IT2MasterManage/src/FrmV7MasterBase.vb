@@ -74,9 +74,13 @@ Public Class FrmV7MasterBase
             Throw New Exception(engine.ERR_MSG)
         End If
         MasterTable = ds.Tables(0)
-        '新規モードは新しい行だけを入力する
+        '新規モードは新しい行だけを入力する: 空の一行を出す（Mono の DataGridView は新しい行への入力を表に渡さない）
         If mode = 1 Then MasterTable.Rows.Clear()
         MasterTable.AcceptChanges()
+        If mode = 1 Then
+            MasterTable.Rows.Add(MasterTable.NewRow())
+            grdMaster.AllowUserToAddRows = False
+        End If
         grdMaster.DataSource = MasterTable
     End Sub
 
