@@ -37,40 +37,82 @@ Public Class DALDETORTests
         Assert.Equal(40L, CLng(o.getUserDataDataTable()(0)("FILE_SIZE")))
     End Sub
 
-    ' 送信ファイル作成: 通信ファイル設定の文字コード 12 で IBM EBCDIC カナ表 (ENCODE_IBM_EBCDIC_KANA.xml) を通し、EOF 付加の設定で 1A が付く
-    <Fact>
-    Public Sub SendFileIsConvertedThroughTheEbcdicKanaTableWithEof()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "daldetor_" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(dir)
-        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(repo, "app", "conf", "9999", "ENCODE_IBM_EBCDIC_KANA.xml"))
-            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Dim table As String = Path.Combine(repo, "app", "conf", "9999", "ENCODE_IBM_EBCDIC_KANA.xml")
-        Dim info = MakeInfo("U01", dir)
+    ' 通信ファイル設定 (メニュー 14) にこの利用会社のデータ種を一つ登録する
+    Private Shared Sub AddDataType(ByVal info As IT2ShareInfo.clsShareInfo, ByVal name As String, ByVal mode As String, Optional ByVal repCode As String = "")
         Dim settings As New NorlaTix.clsCommFileXML(info)
-        settings.initSetXML()
-        settings.DATA_NAME = "受信"
-        settings.REC_SND_MODE = "0"
-        settings.saveNewData()
-        settings.DATA_NAME = "発注送信"
-        settings.REC_SND_MODE = "1"
-        settings.REP_TEXT_USE = "1"
-        settings.REP_TEXT_CODE = "12"
-        settings.EOF_ADD_USE = "1"
-        settings.saveNewData()
-        Dim id As String = settings.getDataTypeList(1).Keys.Cast(Of String).Single()
+        Assert.True(settings.initSetXML())
+        settings.DATA_NAME = name
+        settings.REC_SND_MODE = mode
+        If repCode <> "" Then
+            settings.REP_TEXT_USE = "1"
+            settings.REP_TEXT_CODE = repCode
+            settings.EOF_ADD_USE = "1"
+        End If
+        Assert.True(settings.saveNewData())
+    End Sub
 
-        Dim src As String = Path.Combine(dir, "sendFile.dat")
+    ' メニュー 15 (データ送信): 送信データ種 (文字コード 12、EOF 付加) でファイルを送ると (通信中の表示あり)、送ったファイルと IBM EBCDIC カナ表
+    ' (ENCODE_IBM_EBCDIC_KANA.xml) を通したファイルが conf\9999\send\001 に残り、送信履歴の一覧 (DISP_FrmV7PSTNSendData.xml の列) に出る
+    <Fact>
+    Public Sub Menu15SendsTheConvertedFileAndListsTheHistory()
+        Dim info = NorlaTixTests.Session()
+        Dim cx As New DranoVel.clsCommXml(info.DIR_CHAIN_XML, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("FILE"))
+        AddDataType(info, "受領受信", "0")
+        AddDataType(info, "発注送信", "1", "12")
+        Dim src As String = Path.Combine(info.DIR_WK, "order.dat")
         File.WriteAllBytes(src, New Byte() {&HB1, &H41, &H31, &HD, &HA})
-        Dim comm As New DranoVel.clsCommunicationProcMain(dir, "C01", "U01")
-        Assert.True(comm.initPSTNCcommFileInfo())
-        Dim code As String = ""
-        Assert.True(comm.getRepText(id, code))
-        Assert.Equal("12", code)
-        Dim dst As String = Path.Combine(dir, "sendFileFix.dat")
-        Assert.True(comm.CustomEncode(table, src, "DEFAULT", dst, "CUSTOM", id))
-        Assert.Equal(New Byte() {&H81, &HC1, &HF1, &HD, &H25, &H1A}, File.ReadAllBytes(dst))
+        Using ans As New DialogAnswerer, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(15)
+            frm.Show()
+            Application.DoEvents()
+            Assert.Equal("データ送信", frm.Text)
+            Dim kinds = ToolTest.Ctl(Of ComboBox)(frm, "cboTarget1")
+            Assert.Equal(2, kinds.Items.Count)
+            kinds.SelectedIndex = 1
+            ToolTest.Ctl(Of Control)(frm, "txtTarget2").Text = src
+            ToolTest.Ctl(Of Button)(frm, "btnTrans").PerformClick()
+            Assert.StartsWith("指定したデータファイルを正常に送信しました。", ans.Texts.Last())
+            ' 通信中の表示が閉じると画面はまた使える
+            Application.DoEvents()
+            Assert.True(frm.Enabled)
+            Dim grid = ToolTest.Ctl(Of GarleDex.IT2EXECMultiRow.GcMultiRow)(frm, "GcMultiRow1")
+            Dim row As DataRow = DirectCast(grid.DataSource, DataSet).Tables("Table1").Rows.Cast(Of DataRow).Single()
+            Assert.Equal({"発注送信", src}, {row("Column2"), row("Column3")})
+            Assert.Equal(5.0, CDbl(row("Column4")))
+        End Using
+        Dim saved As String() = Directory.GetFiles(Path.Combine(info.DIR_CHAIN_XML, "send", "001")).OrderBy(Function(f) f).ToArray()
+        Assert.Equal(2, saved.Length)
+        Assert.EndsWith("00001.dat", saved(0))
+        Assert.Equal(New Byte() {&HB1, &H41, &H31, &HD, &HA}, File.ReadAllBytes(saved(0)))
+        Assert.Equal(New Byte() {&H81, &HC1, &HF1, &HD, &H25, &H1A}, File.ReadAllBytes(saved(1)))
+    End Sub
+
+    ' メニュー 16 (データファイル出力): 受信データ種の受信日時 (新しい順) を選ぶと、conf\9999\receive\001 に保存された受信ファイルを指定のファイルへ出す
+    <Fact>
+    Public Sub Menu16WritesOutTheReceivedFileOfTheChosenTime()
+        Dim info = NorlaTixTests.Session()
+        AddDataType(info, "受領受信", "0")
+        Dim dir As String = Path.Combine(info.DIR_CHAIN_XML, "receive", "001")
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "00001" & "20241231235959000" & "00001.dat"), "OLDER")
+        File.WriteAllText(Path.Combine(dir, "00001" & "20250102030405678" & "00001.dat"), "RECEIVED")
+        Dim outFile As String = Path.Combine(info.DIR_WK, "out.dat")
+        Using ans As New DialogAnswerer, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(16)
+            frm.Show()
+            Application.DoEvents()
+            Assert.Equal("データファイル出力", frm.Text)
+            ToolTest.Ctl(Of ComboBox)(frm, "cboWhere1").SelectedIndex = 1
+            Dim times = ToolTest.Ctl(Of ComboBox)(frm, "cboWhere2")
+            Assert.Equal(2, times.Items.Count)
+            times.SelectedIndex = 0
+            Assert.Equal("2025/01/02 03:04:05", times.Text)
+            ToolTest.Ctl(Of Control)(frm, "txtOutPath").Text = outFile
+            ToolTest.Ctl(Of Button)(frm, "btnOutput").PerformClick()
+            Assert.StartsWith("ファイル出力が完了しました。", ans.Texts.Last())
+        End Using
+        Assert.Equal("RECEIVED", File.ReadAllText(outFile))
     End Sub
 
 End Class

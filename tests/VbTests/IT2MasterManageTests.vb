@@ -46,12 +46,11 @@ Public Class IT2MasterManageTests
             frm.LoadMaster()
             Assert.Equal("利用会社マスタ", frm.Text)
             Dim tbl As DataTable = CType(frm.grdMaster.DataSource, DataTable)
-            Assert.Equal(0, tbl.Rows.Count)
-            Dim r As DataRow = tbl.NewRow()
+            '新規モードは入力する空の一行だけ
+            Dim r As DataRow = tbl.Rows.Cast(Of DataRow).Single()
             r("SM_USER_CD") = "U01"
             r("SM_CLAIM_NAME") = "テスト商事"
             r("SM_CLAIM_NAME_KANA") = "ﾃｽﾄｼｮｳｼﾞ"
-            tbl.Rows.Add(r)
             Assert.True(frm.SaveMaster())
             Assert.True(frm.blnEnter)
             Assert.Equal("U01", frm.strSelCd)

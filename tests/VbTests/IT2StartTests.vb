@@ -13,7 +13,7 @@ Public Class IT2StartTests
         Return Path.Combine(d.FullName, "app")
     End Function
 
-    Private Shared Function NewStart() As IT2DLLctl.clsIT2SystemStart
+    Friend Shared Function NewStart() As IT2DLLctl.clsIT2SystemStart
         Dim root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
         Dim conf As String = Path.Combine(root, "conf")
         Dim mdb As String = Path.Combine(root, "mdb")
