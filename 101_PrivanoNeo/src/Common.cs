@@ -644,7 +644,16 @@ namespace Privano.Neo
                 { "NeoName", "NEO" }, { "Version", "" }, { "SerialNo", "" }, { "LicenseKey", "" }, { "InstallDate", "" },
                 { "LicenseRenewalDate", "" }, { "IsStartUpScheduler", "False" }, { "IsStartUpFileMonitor", "False" },
                 { "OutputOperationLogFolder", @"Log\Operation" }, { "OutputExecuteLogFolder", @"Log\Execute" },
-                { "OutputOperationLogLevel", "Info" }, { "LogStoragePeriod", "30" } };
+                { "OutputOperationLogLevel", "Info" }, { "LogStoragePeriod", "30" },
+                // Neo.exe の主画面（082 frmMain.getSystemSettings）が読む窓・ペインの大きさ、ログ表示の絞り込みと色
+                { "FormWindowState", "0" }, { "DesktopLocationX", "0" }, { "DesktopLocationY", "0" },
+                { "FormSizeWidth", "800" }, { "FormSizeHeight", "600" }, { "TreeSizeWidth", "200" }, { "TreeViewPattern", "flow" },
+                { "OperationLogPainSizeHeight", "240" }, { "SchedulePainSizeHeight", "120" }, { "IsShowToolBar", "True" },
+                { "LogPainSort", "date" }, { "LogShowSelect", "All" }, { "ExecuteSuccess", "True" }, { "ExecuteFailure", "True" },
+                { "ExecuteCancel", "True" }, { "OperationInfo", "True" }, { "OperationWarn", "True" }, { "OperationError", "True" },
+                { "OperationFatal", "True" }, { "IsHiddenLogID", "False" }, { "ColorLogOddLine", "FFFFFF" }, { "ColorLogEvenLine", "F0F0F0" },
+                { "ColorRetryOk", "FFE0B0" }, { "ColorRetryNg", "FFC0C0" }, { "ColorSelectRow", "3399FF" },
+                { "FilterLocationX", "0" }, { "FilterLocationY", "0" } };
             GetSystemSettingsDocument();
             Dictionary<string, string> missing = new Dictionary<string, string>();
             for (int i = 0; i < defaults.GetLength(0); i++)
