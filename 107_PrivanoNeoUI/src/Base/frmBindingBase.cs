@@ -130,7 +130,7 @@ namespace Privano.Neo.Base.Presentation
             }
             list.Add(binding);
 
-            if (binding.Type == BindingTypes.UnderlyingTable || !pi.CanRead) return;   // 画面から読むだけ
+            if (!pi.CanRead) return;   // 読めないプロパティは画面から戻すだけ
             _binding = true;
             try
             {
@@ -206,7 +206,7 @@ namespace Privano.Neo.Base.Presentation
                 case BindingTypes.Enabled: case BindingTypes.Visible: case BindingTypes.IsVisible: case BindingTypes.ReadOnly:
                 case BindingTypes.Font: case BindingTypes.ForeColor: case BindingTypes.TabIndex: case BindingTypes.CheckedValue:
                 case BindingTypes.DataMember: case BindingTypes.DisplayMember: case BindingTypes.ValueMember: case BindingTypes.DataSource:
-                case BindingTypes.SourceTable: case BindingTypes.IsListData:
+                case BindingTypes.SourceTable: case BindingTypes.IsListData: case BindingTypes.UnderlyingTable:
                     return false;
                 default:
                     return true;
@@ -222,12 +222,16 @@ namespace Privano.Neo.Base.Presentation
                 case BindingTypes.Checked: case BindingTypes.IsChecked: return "Checked";
                 case BindingTypes.Visible: case BindingTypes.IsVisible: return "Visible";
                 case BindingTypes.Value_DateTime: return "Value";
-                case BindingTypes.SourceTable: case BindingTypes.IsListData: case BindingTypes.UnderlyingTable: return "DataSource";
+                case BindingTypes.SourceTable: case BindingTypes.IsListData: return "DataSource";
+                // the table of the bound DataSet that the grid shows (084 UserProgramEntity ProgramArgumentsMember)
+                case BindingTypes.UnderlyingTable: return "DataMember";
                 case BindingTypes.Radio: case BindingTypes.RadioString: case BindingTypes.RadioGrpString: case BindingTypes.CheckedGroup:
                 case BindingTypes.EnumValue: case BindingTypes.EnumFieldToValue:
                     // EnumFieldToValue: the enum field a radio stands for (its CheckedValue), not whether it is checked
                     if (type == BindingTypes.EnumFieldToValue && control is EnumRadioButton) return "CheckedValue";
                     return control is RadioButton ? "Checked" : "SelectedValue";
+                // TabIndex on a radio (084 ApplicationFlowEntity WithSending ...): the value that radio stands for
+                case BindingTypes.TabIndex: return control is EnumRadioButton ? "CheckedValue" : "TabIndex";
                 default: return type.ToString();
             }
         }
