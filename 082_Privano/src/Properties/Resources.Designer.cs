@@ -40,5 +40,9 @@ namespace Privano.Neo.Properties
         internal static global::System.Drawing.Icon cancel { get { return (global::System.Drawing.Icon)ResourceManager.GetObject("cancel"); } }
         internal static global::System.Drawing.Icon neo { get { return (global::System.Drawing.Icon)ResourceManager.GetObject("neo"); } }
         internal static global::System.Drawing.Icon info { get { return (global::System.Drawing.Icon)ResourceManager.GetObject("info"); } }
+        internal static global::System.Drawing.Icon StarterCommand { get { return (global::System.Drawing.Icon)ResourceManager.GetObject("StarterCommand"); } }
+        internal static global::System.Drawing.Icon StarterFileMonitor { get { return (global::System.Drawing.Icon)ResourceManager.GetObject("StarterFileMonitor"); } }
+        internal static global::System.Drawing.Icon StarterGui { get { return (global::System.Drawing.Icon)ResourceManager.GetObject("StarterGui"); } }
+        internal static global::System.Drawing.Icon StarterSchedule { get { return (global::System.Drawing.Icon)ResourceManager.GetObject("StarterSchedule"); } }
     }
 }

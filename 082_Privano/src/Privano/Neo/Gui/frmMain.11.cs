@@ -82,18 +82,19 @@ namespace Privano.Neo.Gui
             return GetStatusIcon(status);
         }
 
-        /// <summary>起動元（ログの Starter：command / fm / gui / guir / sch）の表示名。</summary>
-        private string CreateStarter(string starter)
+        /// <summary>起動元（ログの Starter：command / fm / gui / guir / sch）のアイコン（Starter 列は画像の列）。知らない起動元は空。</summary>
+        private Image CreateStarter(string starter)
         {
+            Icon icon;
             switch ((starter ?? string.Empty).ToLower())
             {
-                case "command": return "コマンド";
-                case "fm": return "フォルダ監視";
-                case "gui": return "画面";
-                case "guir": return "画面（再実行）";
-                case "sch": return "スケジュール";
-                default: return starter ?? string.Empty;
+                case "command": icon = Properties.Resources.StarterCommand; break;
+                case "fm": icon = Properties.Resources.StarterFileMonitor; break;
+                case "gui": case "guir": icon = Properties.Resources.StarterGui; break;
+                case "sch": icon = Properties.Resources.StarterSchedule; break;
+                default: return null;
             }
+            return icon == null ? null : icon.ToBitmap();
         }
 
         /// <summary>再実行の表示：実行ログ（属性のある Log 要素）の ReExecute が true のとき。</summary>
