@@ -564,9 +564,16 @@ namespace Privano.Neo
         }
 
         /// <summary>動作ログの非表示ID（System.settings HiddenLogIDs、カンマ区切り）。</summary>
+        /// <summary>表示しないログID：082 frmFilter が HiddenLogID1 から HiddenLogID100 に書く 100 の枠（8 桁でない値の枠は null）。</summary>
         public static ArrayList GetHiddenLogIDs()
         {
-            return new ArrayList(GetSystemSettings("HiddenLogIDs").Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries).Select(x => x.Trim()).ToArray());
+            ArrayList ids = new ArrayList();
+            for (int i = 1; i <= 100; i++)
+            {
+                string id = GetSystemSettings("HiddenLogID" + i).Trim();
+                ids.Add(id.Length == 8 ? id : null);
+            }
+            return ids;
         }
 
         public static OSVersion GetOSVersion()

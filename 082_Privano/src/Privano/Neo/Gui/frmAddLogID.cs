@@ -28,7 +28,13 @@ namespace Privano.Neo.Gui
                 string id = txtLogID.Text.Trim();
                 if (id.Length == 0) return;
                 if (HiddenLogIDs == null) HiddenLogIDs = new ArrayList();
-                if (!HiddenLogIDs.Contains(id)) HiddenLogIDs.Add(id);
+                // 一覧は 100 の決まった枠（空きは null、frmFilter が HiddenLogID1-100 に書く）：空いた枠に入れます
+                int free = HiddenLogIDs.IndexOf(null);
+                if (!HiddenLogIDs.Contains(id))
+                {
+                    if (free < 0) HiddenLogIDs.Add(id);
+                    else HiddenLogIDs[free] = id;
+                }
                 DialogResult = DialogResult.OK;
             };
         }

@@ -941,7 +941,7 @@ namespace Privano.Neo.Gui
                     if (this._HiddenLogIDs[k] != null)
                     {
                         this.lstNonDisplayLog.Items.Add(this._HiddenLogIDs[k]);
-                        this._HiddenLogIDsUndo.Add((int)this._HiddenLogIDs[k]);
+                        this._HiddenLogIDsUndo.Add(this._HiddenLogIDs[k]);
                     }
                     else
                     {
