@@ -1050,7 +1050,8 @@ namespace Privano.Neo.UI
                     treeNodeUser.Name = entity.GetUser(i);//フォルダの識別名称を作成
 
                     // Nodeのプロトコルが基幹系の処理
-                    if (protocol.ToUpper().Equals(Common.Protocol.JX.ToString()))
+                    // 行のプロトコルはフロー定義の通信の型名（Jxc / Zgn）：JX は JXC と比べます
+                    if (protocol.ToUpper().Equals(Common.Protocol.JXC.ToString()))
                     {
                         // 希望プロトコルが基幹系と通常系
                         if (LicenseJX == (int)Common.LicenseType.FreeMode || LicenseJX == (int)Common.LicenseType.ProductMode)
@@ -1107,7 +1108,7 @@ namespace Privano.Neo.UI
                             treeNodeFlow = new TreeNode(entity.GetText(i), entity.GetFileType(i), entity.GetFileType(i) + 1);       // ツリーNode作成
                             treeNodeFlow.Name = entity.GetName(i);                                                                  // ツリーNodeの識別名称作成
                             treeNodeFlow.ToolTipText = entity.GetComment(i);  // ツールチップにコメント追加
-                            if (protocol.ToUpper().Equals(Common.Protocol.JX.ToString()))
+                            if (protocol.ToUpper().Equals(Common.Protocol.JXC.ToString()))
                             {
                                 // 基幹系は、ボックスのサブフォルダで作成
                                 treeNodeFile.Nodes.Add(treeNodeFlow);                                                                         // ツリーNodeを親下に作成
