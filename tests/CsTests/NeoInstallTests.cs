@@ -83,6 +83,8 @@ namespace CsTests
             Assert.Equal("False", value(r, "IsStartUpScheduler"));
             Assert.Equal("", value(r, "LicenseRenewalDate"));
             Assert.Equal("2020/01/01", value(r, "InstallDate"));
+            Assert.Equal("FFFFFF", value(r, "ColorLogOddLine"));   // and what Neo.exe's main window reads
+            Assert.Equal("800", value(r, "FormSizeWidth"));
         }
 
         [Fact]

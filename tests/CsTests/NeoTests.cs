@@ -94,6 +94,61 @@ namespace CsTests
             Assert.Equal("10201900,10000011|False", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainShow()));
         }
 
+        private static string Shipped
+        {
+            get { return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "app", "conf", "neo", "System.settings")); }
+        }
+
+        [Fact]
+        public void MainWindow_LoadsOnTheShippedSettings()
+        {
+            // the window and pane sizes, filters and colours of app/conf/neo/System.settings: Load and Shown run to their end
+            Assert.Equal("|False|800x600|Color [White]|日時", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainOnShippedSettings(Shipped)));
+        }
+
+        [Fact]
+        public void MainWindow_LogFilter_OpensWithTheHiddenLogIDsOfTheSettings()
+        {
+            // frmFilter reads and writes the hidden log IDs as the settings HiddenLogID1-100 (100 slots, empty ones null)
+            Assert.Equal("|100|10000011|1ページの件数|True", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainFilter(Shipped)));
+        }
+
+        [Fact]
+        public void MainWindow_FlowTree_ListsTheSavedFlows()
+        {
+            // the index as the flow store lists the saved flows once a key is in (the host hands the tree its licence answers):
+            // a flow without transfer under "no user", a JX send flow under its user, a JX receive flow in the user's BOX
+            Assert.Equal("ROOT(JXクライアント機能(u1(F3 <s1>,BOX(F2 <f1>))),全銀クライアント機能,User_Not_File(F1))",
+                PrivanoNeoAfpDataAccessTests.Run(j => j.NeoFlowTree()));
+        }
+
+        [Fact]
+        public void FlowSettings_UserProgramStepSetInItsDialog_GoesToTheSave_WhichTheLicenceRefuses()
+        {
+            string[] r = PrivanoNeoAfpDataAccessTests.Run(j => j.NeoFlowSettingsUserProgram());
+            Assert.Equal("F1|False|True|50", r[0]);         // the flow read for editing (name fixed), its first step on, the step dialog's arguments
+            Assert.Equal("True", r[1]);                     // the program chosen in frmUserApp is the flow's first step
+            Assert.StartsWith("フロー定義を保存できませんでした。", r[2]);   // the checks pass; the save stops at the licence
+            Assert.Contains("F1", r[2]);
+            Assert.Equal("None", r[3]);
+        }
+
+        [Fact]
+        public void CommandMode_ZgnSendAndReceiveDialogs_OpenWithTheirLabelledFields()
+        {
+            // the dialogs' layouts (.resx) load; their data stops at 108's own licence check of the ZGN settings (no key ships)
+            Assert.Equal(new[] { "frmSendFileSettings|全銀TCP/IP送信ファイルの設定|全銀ファイル名|True", "frmReceiveFileSettings|全銀TCP/IP受信ファイルの設定|全銀ファイル名|True",
+                    "ErrorEntity|全銀TCP/IP 機能のライセンスがありません。" },
+                PrivanoNeoAfpDataAccessTests.Run(j => j.NeoZgnDialogs("Send", "Receive")));
+        }
+
+        [Fact]
+        public void CommandMode_AnswerWithoutAConsole_DoesNotStopTheExit()
+        {
+            // kernel32 AttachConsole is missing here: the answer is not written, and Program goes on to Environment.Exit
+            Assert.Equal("written", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoConsoleWrite()));
+        }
+
         [Fact]
         public void MainWindow_OperationLogPane_FillsFromTheDaysLog_NewestAtTheBottom()
         {
@@ -206,6 +261,157 @@ namespace CsTests
                 .Concat(new[] { "newUserJXClentJToolStripMenuItem", "newFlowLToolStripMenuItem", "executeExecuteEToolStripMenuItem",
                     "helpLicenseLToolStripMenuItem", "visibleToolBarTToolStripMenuItem" }
                     .Select(name => (object)((ToolStripMenuItem)field(name)).Enabled)));
+        }
+
+        /// <summary>The main window shown as Application.Run does, on the shipped System.settings.</summary>
+        public string NeoMainOnShippedSettings(string shipped)
+        {
+            File.Copy(shipped, Path.Combine(Common.GetNeoRoot(), "System.settings"), true);
+            string errors = string.Empty;
+            Application.ThreadException += (s, e) => errors += e.Exception.GetType().Name + ":" + e.Exception.Message + ";";
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.Show();
+            for (int i = 0; i < 20; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            Func<string, object> field = name => typeof(Privano.Neo.Gui.frmMain).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            var grid = (DataGridView)field("dgvOperation");
+            string r = string.Join("|", errors, field("_IsLoad"), main.Width + "x" + main.Height, grid.DefaultCellStyle.BackColor, grid.Columns["LogDateTime"].HeaderText);
+            main.Close();
+            return r;
+        }
+
+        /// <summary>The log filter opened from the main window (menu 表示 - ログの絞り込み - 絞り込みの設定) on the shipped settings and one hidden log ID.</summary>
+        public string NeoMainFilter(string shipped)
+        {
+            File.Copy(shipped, Path.Combine(Common.GetNeoRoot(), "System.settings"), true);
+            Common.GetInstance().SetSetting(new Dictionary<string, string> { { "HiddenLogID1", "10000011" } });
+            string errors = string.Empty;
+            Application.ThreadException += (s, e) => errors += e.Exception.GetType().Name + ":" + e.Exception.Message + ";";
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.Show();
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            typeof(Privano.Neo.Gui.frmMain).GetMethod("showFilter", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, null);
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            var filter = Application.OpenForms.OfType<Privano.Neo.Gui.frmFilter>().First();
+            Control label = filter.Controls.Find("label11", true)[0], count = filter.Controls.Find("cboDisplayCount", true)[0];
+            string r = string.Join("|", errors, filter.HiddenLogIDs.Count, string.Join(",", ((ListBox)filter.Controls.Find("lstNonDisplayLog", true)[0]).Items.Cast<object>()),
+                label.Text, count.Left > label.Left);
+            filter.Close();
+            main.Close();
+            return r;
+        }
+
+        private static string dump(TreeNodeCollection nodes)
+        {
+            return string.Join(",", nodes.Cast<TreeNode>().Select(n => n.Text + (n.Nodes.Count > 0 ? "(" + dump(n.Nodes) + ")" : "")));
+        }
+
+        /// <summary>084 ApplicationFlowBiz.Edit over the index of three saved flows, drawn by 107 NeoTreeAfp.</summary>
+        public string NeoFlowTree()
+        {
+            WriteFlow("F1");
+            var index = System.Xml.Linq.XDocument.Parse("<Settings>" +
+                "<Setting><Name>F1</Name><Protocol></Protocol><User></User><File></File><SendOrReceive></SendOrReceive><Comment>c1</Comment></Setting>" +
+                "<Setting><Name>F2</Name><Protocol>Jxc</Protocol><User>u1</User><File>f1</File><SendOrReceive>Receive</SendOrReceive><Comment></Comment></Setting>" +
+                "<Setting><Name>F3</Name><Protocol>Jxc</Protocol><User>u1</User><File>s1</File><SendOrReceive>Send</SendOrReceive><Comment></Comment></Setting></Settings>");
+            typeof(Privano.Neo.Afp.Biz.StaticHelper).GetField("_index", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, index);
+            var entity = new Privano.Neo.Afp.Biz.ApplicationFlowBiz().Edit();
+            using (var form = new Form())
+            {
+                var tree = new Privano.Neo.UI.NeoTreeAfp { NeoRootTreeName = "ROOT", LicenseBasic = 0, LicenseJX = 0, LicenseZgn = 0 };
+                form.Controls.Add(tree);
+                form.Show();
+                typeof(Privano.Neo.UI.NeoTreeAfp).GetField("_NeoCommon", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(tree, Common.GetInstance());
+                var root = new TreeNode("ROOT");
+                typeof(Privano.Neo.UI.NeoTreeAfp).GetMethod("setTreeNode", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(tree, new object[] { entity, root });
+                return root.Text + "(" + dump(root.Nodes) + ")";
+            }
+        }
+
+        /// <summary>Closes the message boxes and drives 087's user-program dialog while the modal dialogs are up.</summary>
+        private static Timer driveDialogs(List<string> seen, Action<Form> userApp)
+        {
+            var timer = new Timer { Interval = 100 };
+            timer.Tick += (s, e) =>
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
+                {
+                    if (f.GetType().Name == "MessageBoxForm")
+                    {
+                        var text = f.GetType().GetField("msgbox_text", BindingFlags.Instance | BindingFlags.NonPublic);
+                        seen.Add(text == null ? f.Text : (string)text.GetValue(f));
+                        f.DialogResult = DialogResult.OK;
+                    }
+                    else if (f.GetType().Name == "frmUserApp" && f.Visible && f.DialogResult == DialogResult.None)
+                        userApp(f);
+                }
+            };
+            timer.Start();
+            return timer;
+        }
+
+        /// <summary>Flow F1 edited in 082 frmSettings: its first step's button opens 087 frmUserApp, where a program is chosen; then OK.</summary>
+        public string[] NeoFlowSettingsUserProgram()
+        {
+            WriteFlow("F1");
+            string program = Path.Combine(Common.GetNeoRoot(), "Any_Tran.exe");
+            var seen = new List<string>();
+            string rows = string.Empty;
+            var timer = driveDialogs(seen, f =>
+            {
+                rows = ((DataGridView)f.Controls.Find("grdProgramArguments", true)[0]).Rows.Count.ToString();
+                f.Controls.Find("txtProgramPath", true)[0].Text = program;
+                f.GetType().GetMethod("btnOK_Click", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(f, new object[] { f, EventArgs.Empty });
+            });
+            using (var form = new Privano.Neo.Gui.frmSettings("Edit", string.Empty, "F1"))
+            {
+                form.Show();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                Func<string, Control> control = name => form.Controls.Find(name, true)[0];
+                string opened = string.Join("|", control("txtName").Text, control("txtName").Enabled, ((CheckBox)control("chkFirst")).Checked);
+                ((Button)control("btnEditFirst")).PerformClick();
+                var entity = (Privano.Neo.Base.BusinessLogics.Entities.Entity)typeof(Privano.Neo.Gui.frmSettings)
+                    .GetField("_Entity", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form);
+                var first = (Privano.Neo.Afp.DataAccess.ClassesV1.UserProgram)((Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationFlow)entity.GetSource()).Sequence.Applications[0];
+                string set = (first.ProgramPath == program).ToString();
+                ((Button)control("btnOK")).PerformClick();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                timer.Stop();
+                return new[] { opened + "|" + rows, set, seen.FirstOrDefault() ?? string.Empty, form.DialogResult.ToString() };
+            }
+        }
+
+        /// <summary>Program.getForm for -Mode zgn -User u1 -SendOrReceive Send|Receive -EditMode New, shown: its caption, a label and where
+        /// its field stands; last, what 108 answers the dialogs' load for the user.</summary>
+        public string[] NeoZgnDialogs(params string[] sendOrReceive)
+        {
+            new ZgnJobs().MakeUser("u1", "f1", "/tmp/s.dat", "/tmp/r.dat", false, false);
+            var program = typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program");
+            Action<string, string> set = (name, value) => program.GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, value);
+            Application.ThreadException += (s, e) => { };   // the load's end at the refusal (it casts 108's error answer)
+            var forms = sendOrReceive.Select(sor =>
+            {
+                set("_Mode", "zgn"); set("_SendOrReceive", sor); set("_EditMode", "New"); set("_User", "u1"); set("_File", string.Empty);
+                using (var form = (Form)program.GetMethod("getForm", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null))
+                {
+                    form.Show();
+                    for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                    Control label = form.Controls.Find("lblZenginFileName", true)[0], box = form.Controls.Find("txtZenginFileName", true)[0];
+                    string r = string.Join("|", form.GetType().Name, form.Text, label.Text, box.Left > label.Left && box.Top <= label.Bottom);
+                    form.Close();
+                    return r;
+                }
+            }).ToList();
+            var answer = new Privano.Neo.Zgn.Biz.SendFileSetting().New("u1") as Privano.Neo.Base.BusinessLogics.Entities.ErrorEntity;
+            forms.Add(answer == null ? "entity" : "ErrorEntity|" + string.Join(";", answer.Errors.Cast<ErrorInfo>().Select(x => x.ErrorMessage)));
+            return forms.ToArray();
+        }
+
+        /// <summary>Program.consoleWrite, the command mode's answer before Environment.Exit.</summary>
+        public string NeoConsoleWrite()
+        {
+            typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program")
+                .GetMethod("consoleWrite", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, new object[] { "m", "g", 3 });
+            return "written";
         }
 
         public Common.GuiExitCodes[] NeoCommandMode(params string[][] cases)
