@@ -21,6 +21,15 @@ Public Class quateRenGM
         {"仕入計上受信", "ITIP.ClsITI011, ITIP", ""},
         {"仕入計上承認", "ITIP.ClsITI021, ITIP", ""},
         {"連携データ作成", "ITIP.ClsITI031, ITIP", ""},
+        {"出荷確定", "ITCP.ClsPRISATRO011, ITCP", ""},
+        {"出荷確定（NSK）", "ITCP.ClsPRISATRO012, ITCP", ""},
+        {"出荷報告受信", "ITCP.ClsPRISATRO025, ITCP", ""},
+        {"出荷プルーフリスト", "ITCP.ClsPRISATRO031, ITCP", ""},
+        {"納品リスト", "ITCP.ClsPRISATRO041, ITCP", ""},
+        {"出荷報告リスト", "ITCP.ClsPRISATRO042, ITCP", ""},
+        {"出荷報告リスト再出力", "ITCP.ClsPRISATRO043, ITCP", ""},
+        {"訂正伝票データ出力", "ITCP.ClsPRISATRO052, ITCP", ""},
+        {"製造日照会・修正", "ITCP.ClsPRISATRO071, ITCP", ""},
         {"マスタ保守", "ITEP.ClsITE000, ITEP", ""},
         {"運用保守", "ITFP.ClsITF000, ITFP", ""},
         {"処理履歴照会", "ITGP.ClsITG011, ITGP", ""},
@@ -119,6 +128,8 @@ Public Class quateRenGM
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "チェーンと取引先を選択して下さい", Me.Text)
             Exit Sub
         End If
+        '部品の業務設定 (conf\<チェーン>\<部品>.xml) を読んでおく: ITCP の画面は読まずに使う (029 のスケジューラ、ITAP のメニューが読むのと同じ)
+        If IO.File.Exists(IO.Path.Combine(ITZ99Z.p_ITZ09E.p_strXMLPath, ITZ99Z.p_strChainCD, t.Namespace & ".xml")) Then ITZ99Z.p_ITZ09E.GetConfFile(t.Namespace)
         Dim obj As Object = Activator.CreateInstance(t, PartArgs(t))
         If strFormNo <> "" Then
             '起動クラス（ClsITOP?P099 等）
@@ -130,13 +141,14 @@ Public Class quateRenGM
         End If
     End Sub
 
-    ''' <summary>部品のコンストラクタ: (ITZ99Z, ITO99Z)、(ITZ99Z, 部品の099)、(ITZ99Z) の順に、無ければ ()</summary>
+    ''' <summary>部品のコンストラクタ: (ITZ99Z, ITO99Z)、(ITZ99Z, 部品の099[, 処理モード])、(ITZ99Z) の順に、無ければ ()</summary>
     Private Function PartArgs(ByVal t As Type) As Object()
         Dim args As Object() = New Object() {}
         For Each c As ConstructorInfo In t.GetConstructors()
             Dim ps As ParameterInfo() = c.GetParameters()
-            If ps.Length = 0 OrElse ps.Length > 2 OrElse ps.Length <= args.Length Then Continue For
+            If ps.Length = 0 OrElse ps.Length > 3 OrElse ps.Length <= args.Length Then Continue For
             If ParamType(ps(0)) IsNot GetType(ITZP.ClsITZ99Z) Then Continue For
+            If ps.Length = 3 AndAlso ParamType(ps(2)) IsNot GetType(Integer) Then Continue For
             If ps.Length = 1 Then
                 args = New Object() {ITZ99Z}
             ElseIf ParamType(ps(1)) Is GetType(ITOP.ClsITO99Z) Then
@@ -144,6 +156,8 @@ Public Class quateRenGM
             Else
                 args = New Object() {ITZ99Z, Activator.CreateInstance(ParamType(ps(1)))}
             End If
+            '処理モード (ITCP の 031 / 041-043): 021 が 031 に渡すのと同じ 0
+            If ps.Length = 3 Then args = New Object() {args(0), args(1), 0}
         Next
         Return args
     End Function
