@@ -53,8 +53,9 @@ Partial Public Class ClsPRISATRO027
 
         ' The schema file name comes from the REPORT / RPTITC032 / SCHEMA config entry and is
         ' combined with the common schema folder.
-        If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", C_RPT_ID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Nothing) Then
-            strFile = CType(ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0).Rows(0).Item("VALUE"), String)
+        Dim drSchema As DataRow() = Nothing
+        If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", C_RPT_ID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSchema) Then
+            strFile = CType(drSchema(0).Item("VALUE"), String)
             If Not IsDBNull(strFile) Then
                 strFileP = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFile)
             End If

@@ -140,7 +140,7 @@ Partial Class ClsPRISATRO073
         Me.numTanisu1 = New ITYP.ClsITY012
         Me.txtSyoumibi1 = New ITYP.ClsITY011
         Me.txtSeizoubi1 = New ITYP.ClsITY011
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.ctlScrollBar = New System.Windows.Forms.VScrollBar
         Me.lblMSuryo2 = New System.Windows.Forms.Label
         Me.lblMTanisu2 = New System.Windows.Forms.Label
