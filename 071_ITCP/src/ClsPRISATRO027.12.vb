@@ -53,7 +53,7 @@ Partial Public Class ClsPRISATRO027
 
         ' The schema file name comes from the REPORT / RPTITC032 / SCHEMA config entry and is
         ' combined with the common schema folder.
-        Dim drSchema As DataRow() = Nothing
+        Dim drSchema() As DataRow = Nothing
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", C_RPT_ID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSchema) Then
             strFile = CType(drSchema(0).Item("VALUE"), String)
             If Not IsDBNull(strFile) Then

@@ -39,7 +39,7 @@ Public Class ITFPTests
                               menu.Show()
                               Application.DoEvents()
                               Dim caps As New List(Of String)
-                              For Each b As String In {"Button1", "Button2", "Button3", "Button4", "Button6"}
+                              For Each b As String In {"Button1", "Button2", "Button3", "Button4", "Button5", "Button6"}
                                   Dim btn As Button = CType(IT1PartApp.Ctl(menu, b), Button)
                                   caps.Add(btn.Text)
                                   btn.PerformClick()
@@ -53,9 +53,9 @@ Public Class ITFPTests
 
     <Fact>
     Public Sub MenuOpensTheMaintenanceScreens()
-        ' Button4 (ClsITF070 の名で呼ばれていた通信起動) は ClsITF060。帳票設定は帳票の行の無いチェーンでそう告げる
-        Assert.Equal("運用保守(チェーン) 取引先|送受信先設定,システム設定,帳票設定,通信起動,入出力レイアウト設定|" &
-                     "ClsITF010,ClsITF021,MSG 印刷のための帳票情報が設定されていません,ClsITF031,ClsITF060,ClsITF041",
+        ' Button4 (ClsITF070 の名で呼ばれていた通信起動) は ClsITF060、Button5 は表の退避・復元 ClsITF051。帳票設定 (ClsITF031) はチェーンの帳票の一覧 (sysconf の REPORT の行) で開く
+        Assert.Equal("運用保守(チェーン) 取引先|送受信先設定,システム設定,帳票設定,通信起動,データ退避・復元,入出力レイアウト設定|" &
+                     "ClsITF010,ClsITF021,ClsITF031,ClsITF060,ClsITF051,ClsITF041",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMenu))
     End Sub
 
@@ -194,7 +194,7 @@ Public Class ITFPTests
                               line.SelectedIndex = 1
                               IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(3)))
                               tmr.Stop()
-                              Dim saved As String() = Directory.GetFiles(Path.Combine(root, "conf", "8888"), "C*FMT.xml")
+                              Dim saved As String() = {Path.Combine(root, "conf", "8888", "CJYFMT.xml")}
                               Dim ds As New DataSet
                               ds.ReadXml(saved(0))
                               Return String.Join(",", seen).Replace(root, "<root>") & "|" & Path.GetFileName(saved(0)) & "|" &
@@ -204,8 +204,8 @@ Public Class ITFPTests
 
     <Fact>
     Public Sub LayoutSettingsSaveTheFileLayout()
-        ' 新しいレイアウトの保存では、まだ無いファイルを読もうとした知らせが出る (書かれたとおり)
-        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか,Could not find file ""<root>/conf/8888/CJYFMT.xml""|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
+        ' サンプルチェーンの受注データ出力のレイアウト (CJYFMT) を読み、CSV のファイル設定で保存する
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
     End Sub
 

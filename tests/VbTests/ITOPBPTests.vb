@@ -2,20 +2,20 @@ Imports System.IO
 Imports Xunit
 
 ' IT1 出力系画面 (I8: 019 ITOPZP, 030 ITOPGP, 037 ITOPKP, 050 ITOPBP, 078 ITOPHP) の試験に共通の手順。
-' 配置は ITBPTests.NewApp (bin / conf/C1 / mdb / wk)、ジョブは別 AppDomain で ITBPTests.RunInApp が動かす。
+' 配置は ITBPTests.NewApp (bin / conf/8888 / mdb / wk)、ジョブは別 AppDomain で ITBPTests.RunInApp が動かす。
 Friend Class ITOP8
 
     ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z (どちらも DBPATH の同じ DB)
     Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "C1" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
-        s.p_ITZ09E.p_strChainID = "C1"
+        s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+        s.p_ITZ09E.p_strChainID = "8888"
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         ito = New ITOP.ClsITO99Z(False)
         ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
-        ito.p_strChainCD = "C1" : ito.p_strChainNM = "チェーン" : ito.p_strVenderCD = "V1" : ito.p_strVenderNM = "取引先"
-        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "C1", "V1")
+        ito.p_strChainCD = "8888" : ito.p_strChainNM = "チェーン" : ito.p_strVenderCD = "V1" : ito.p_strVenderNM = "取引先"
+        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "8888", "V1")
         Return s
     End Function
 
@@ -49,7 +49,7 @@ Friend Class ITOP8
             recs.Add(K("RECORD", r, "IDENT", If(u Is Nothing, "", u.Split("="c).Last)))
             recs.Add(K("RECORD", r, "RECLEN", CStr(baseLen)))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & fileID & ".xml"), recs.ToArray)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/" & fileID & ".xml"), recs.ToArray)
     End Sub
 
     ' レコードレイアウト <name>.xml: 項目 {名前, 型 (X / 9), 長さ} を順に並べる (先頭は識別子)
@@ -64,41 +64,23 @@ Friend Class ITOP8
             rows.Add(K("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(K("COL", n, "BINDCOL", cols(i)(0)))
             pos += CInt(cols(i)(2))
         Next
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/" & name & ".xml"), rows.ToArray)
-    End Sub
-
-    ' 画面の設定ファイル (業務・機能): 行一つだけの最小のもの
-    Friend Shared Sub Screens(ByVal root As String, ByVal ParamArray ids() As String)
-        For Each c As String In ids
-            ITBPTests.Conf(Path.Combine(root, "conf/C1/" & c & ".xml"), ITBPTests.Row("Conf", "KUBUN", "OPTION", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", ""))
-        Next
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/" & name & ".xml"), rows.ToArray)
     End Sub
 
     Friend Shared Function K(ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, ByVal v As String) As String
         Return ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
     End Function
 
-    ' 帳票の設定 (sysconf: KUBUN REPORT / SCHEMA, KEY1 REPORT, KEY2 帳票ID。byID なら KUBUN REPORT, KEY1 帳票ID, KEY2 REPORT / SCHEMA)
-    ' と、帳票ファイル・スキーマ (表 1 つ、列は cols)
-    Friend Shared Function Report(ByVal root As String, ByVal id As String, ByVal table As String, ByVal cols As String(), Optional ByVal byID As Boolean = False) As String
-        File.WriteAllText(Path.Combine(root, "wk", id & ".rpt"), id)
-        Dim ds As New DataSet("DS")
-        Dim t As DataTable = ds.Tables.Add(table)
-        For Each c As String In cols
-            t.Columns.Add(c)
-        Next
-        ds.WriteXmlSchema(Path.Combine(root, "wk", id & ".xsd"))
-        If byID Then
-            Return ITBPTests.Row("Conf", "KUBUN", "REPORT", "KEY1", id, "KEY2", "REPORT", "KEY3", "", "VALUE", id & ".rpt") &
-                   ITBPTests.Row("Conf", "KUBUN", "REPORT", "KEY1", id, "KEY2", "SCHEMA", "KEY3", "", "VALUE", id & ".xsd")
-        End If
-        Return ITBPTests.Row("Conf", "KUBUN", "REPORT", "KEY1", "REPORT", "KEY2", id, "KEY3", "", "VALUE", id & ".rpt") &
-               ITBPTests.Row("Conf", "KUBUN", "SCHEMA", "KEY1", "REPORT", "KEY2", id, "KEY3", "", "VALUE", id & ".xsd")
-    End Function
-
+    ' サンプルチェーンの sysconf に行を足す
     Friend Shared Sub SysConf(ByVal root As String, ByVal ParamArray rows() As String)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/sysconf.xml"),
-                       {ITBPTests.Row("Conf", "KUBUN", "WKPATH", "KEY1", "", "KEY2", "", "KEY3", "", "VALUE", Path.Combine(root, "wk"))}.Concat(rows).ToArray)
+        Dim conf As String = Path.Combine(root, "conf/8888/sysconf.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        For Each r As String In rows
+            For Each e As XElement In XElement.Parse("<r>" & r & "</r>").Elements()
+                x.Root.Add(e)
+            Next
+        Next
+        x.Save(conf)
     End Sub
 
     Friend Shared Sub Exec(ByVal s As ITZP.ClsITZ99Z, ByVal ParamArray sql() As String)
@@ -163,7 +145,6 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub LauncherOpensEachScreen()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPBP", "ITOPBP01", "ITOPBP02")
         Assert.Equal("CLSITOPBP011,ClsITOPBP021", ITBPTests.RunInApp(root, AddressOf JobLauncher, root))
     End Sub
 
@@ -172,10 +153,10 @@ Public Class ITOPBPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         ITOP8.Exec(s, JRH & "('01','C1','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
-                                    JRH & "('01','C1','M2','V1',20261205,'D0002','店2','取引先',300,0)",
-                                    JRH & "('01','C1','M2','V1',20261206,'D0003','店2','取引先',999,1)",
-                                    JRH & "('01','C1','M2','V1',20261231,'D0004','店2','取引先',500,0)")
+                         ITOP8.Exec(s, JRH & "('01','8888','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
+                                    JRH & "('01','8888','M2','V1',20261205,'D0002','店2','取引先',300,0)",
+                                    JRH & "('01','8888','M2','V1',20261206,'D0003','店2','取引先',999,1)",
+                                    JRH & "('01','8888','M2','V1',20261231,'D0004','店2','取引先',500,0)")
                          Dim file As String = Path.Combine(ITOP8.Root(), "wk", "jr.csv")
                          Using frm As New ITOPBP.ClsITOPBP021(s, ito)
                              frm.Show()
@@ -194,9 +175,6 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub ExportWritesTheReceiptsAsCsv()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPBP", "ITOPBP02")
-        ITOP8.Fmt(root, "CJRFMT", 60, {"DM"})
-        ITOP8.Layout(root, "CJRRLDM", "DM", {({"JRH_DEN_NO", "X", "10"}), ({"JRH_MSE_NM", "X", "10"}), ({"JRH_GEN_KEI", "9", "10"})})
         Assert.Equal({"MSG データ出力完了しました。", """D0001"",""店1"",1200", """D0002"",""店2"",300"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
     End Sub
@@ -206,9 +184,10 @@ Public Class ITOPBPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
-                         ITOP8.Exec(s, JRH & "('01','C1','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
-                                    JRH & "('01','C1','M1','V1',20261220,'D0002','店1','取引先',300,0)")
+                         ' 出荷するサンプルチェーンの帳票・スキーマ (メニューと同じく bin から)
+                         s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
+                         ITOP8.Exec(s, JRH & "('01','8888','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
+                                    JRH & "('01','8888','M1','V1',20261220,'D0002','店1','取引先',300,0)")
                          Using frm As New ITOPBP.CLSITOPBP011(s, ito, 11)
                              frm.Show()
                              CType(frm.Controls.Find("rbo_Jyuryo", True)(0), RadioButton).Checked = True
@@ -228,10 +207,6 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub ReceiptListPreviewsTheSlipsInRange()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPBP", "ITOPBP01", "RptITOPBP003")
-        ITOP8.SysConf(root, ITOP8.Report(root, "RptITOPBP003", "RBP003",
-                                         {"RBP003_NOU_DT", "RBP003_DEN_NO", "RBP003_MSE_CD", "RBP003_MSE_NM", "RBP003_SYA_CD", "RBP003_BUN_CD", "RBP003_TRI_CD",
-                                          "RBP003_DEN_KBN", "RBP003_DEN_SYU", "RBP003_TRI_NM", "RBP003_GEN_KEI", "RBP003_START_DT", "RBP003_END_DT"}))
         Assert.Equal("ClsITZ014|1|D0001|0", ITBPTests.RunInApp(root, AddressOf JobList, root))
     End Sub
 

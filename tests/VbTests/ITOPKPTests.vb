@@ -24,7 +24,6 @@ Public Class ITOPKPTests
     <Fact>
     Public Sub MenuOpensEachScreen()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPKP", "ITOPKP01", "ITOPKP021")
         Assert.Equal("ClsITOPKP011,ClsITOPKP021", ITBPTests.RunInApp(root, AddressOf JobMenu, root))
     End Sub
 
@@ -34,7 +33,7 @@ Public Class ITOPKPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('C1','V1','取引先',0)")
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('8888','V1','取引先',0)")
                          Dim out As New List(Of String)
                          For Each tri As String In {"V9      ", "V1      "}
                              Dim file As String = Path.Combine(ITOP8.Root(), "wk", "tpa.dt2")
@@ -52,14 +51,6 @@ Public Class ITOPKPTests
     End Sub
 
     ' 買掛データのファイル構成と、伝票ヘッダ (D) / 明細 (M) のレイアウト
-    Private Shared Sub Layouts(ByVal root As String)
-        ITOP8.Fmt(root, "TPAFMT", 250, {"DH=D", "DM=M"}, 1)
-        ITOP8.Layout(root, "TPARLDH", "D", {({"TWL_TRI_CD", "X", "8"}), ({"TWL_HOUJIN_KBN", "X", "1"}), ({"TWL_PAY_BEGI_DATE", "X", "8"}),
-                                          ({"TWL_PAY_END_DATE", "X", "8"}), ({"TWL_CUR_PAY_FIX_AMT", "9", "10"})})
-        ITOP8.Layout(root, "TPARLDM", "M", {({"TWD1_REC_AREA_CD", "X", "4"}), ({"TWD1_DEN_NO", "X", "12"}), ({"TWD1_TENPO_CD", "X", "5"}),
-                                          ({"TWD1_DEN_DATE", "X", "8"}), ({"TWD1_SIIRE_AMT", "9", "10"})})
-    End Sub
-
     Private Shared ReadOnly Blocks As String = "000000000001" & "12345" & "20261201" & "0000001500" &
                                                "000000000002" & "12345" & "20261202" & "0000000300" & New String("0"c, 35 * 5)
 
@@ -68,7 +59,7 @@ Public Class ITOPKPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('C1','V1','取引先',0)")
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_DEL_F) VALUES ('8888','V1','取引先',0)")
                          Using frm As New ITOPKP.ClsITOPKP011(s, ito)
                              frm.Show()
                              CType(frm.Controls.Find("btnStart", True)(0), Button).PerformClick()
@@ -86,9 +77,7 @@ Public Class ITOPKPTests
         Dim root As String = MakeApp("3")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/C1/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TPAFMT", "TPARCV"))
-        ITOP8.Screens(root, "ITOPKP", "ITOPKP01")
-        Layouts(root)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TPAFMT", "TPARCV"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TPARCV.dt0"), "DV1      12026110120261130000000180" & "0" & vbCrLf & "M0001" & Blocks & vbCrLf,
                           Text.Encoding.GetEncoding("Shift_JIS"))
@@ -102,9 +91,10 @@ Public Class ITOPKPTests
         ITOP8.Answer(Function(seen)
                          Dim ito As ITOP.ClsITO99Z = Nothing
                          Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         s.p_strReportPath = Path.Combine(ITOP8.Root(), "wk") : s.p_strSchemaPath = s.p_strReportPath
-                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_PST_CD,TRI_ADD,TRI_TEL,TRI_DEL_F) VALUES ('C1','V1','取引先','100-0001','東京都','03-0000-0000',0)",
-                                    "INSERT INTO ITMMSE (MSE_SYA_CD,MSE_TRI_CD,MSE_MSE_CD,MSE_MSE_NM) VALUES ('C1','V1','12345','店12345')")
+                         ' 出荷するサンプルチェーンの帳票・スキーマ (メニューと同じく bin から)
+                         s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
+                         ITOP8.Exec(s, "INSERT INTO ITMTRI (TRI_SYA_CD,TRI_TRI_CD,TRI_TRI_NM,TRI_PST_CD,TRI_ADD,TRI_TEL,TRI_DEL_F) VALUES ('8888','V1','取引先','100-0001','東京都','03-0000-0000',0)",
+                                    "INSERT INTO ITMMSE (MSE_SYA_CD,MSE_TRI_CD,MSE_MSE_CD,MSE_MSE_NM) VALUES ('8888','V1','12345','店12345')")
                          Dim file As String = Path.Combine(ITOP8.Root(), "wk", "tpa.dt2")
                          IO.File.WriteAllLines(file, {"DV1      1" & "20261101" & "20261130" & "0000001800", "M0001" & Blocks}, Text.Encoding.GetEncoding("Shift_JIS"))
                          Dim imp As New ITOPKP.ClsITOPKP013(s, ito) With {.p_strFileID = "TPAFMT", .p_strFormat = "FIXED", .p_strFilePath = file}
@@ -127,15 +117,6 @@ Public Class ITOPKPTests
     <Fact>
     Public Sub StatementPreviewsTheDaysPayments()
         Dim root As String = MakeApp("1")
-        ITOP8.Screens(root, "ITOPKP", "ITOPKP021", "RPTOPK001")
-        Layouts(root)
-        ' 帳票のスキーマ: 画面が書く PK001_ の列すべて
-        Dim cols As New List(Of String)
-        For Each line As String In File.ReadAllLines(Path.Combine(ITBPTests.RepoRoot, "037_ITOPKP/src/CLSITOPKP021.vb"))
-            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(line, "tempDR\(""(PK001_\w+)""\)")
-            If m.Success AndAlso Not cols.Contains(m.Groups(1).Value) Then cols.Add(m.Groups(1).Value)
-        Next
-        ITOP8.SysConf(root, ITOP8.Report(root, "RPTOPK001", "PK001", cols.ToArray, True))
         Assert.Equal("ClsITZ014|取引先/100-0001/000000000001/店12345/1500;取引先/100-0001/000000000002/店12345/300",
                      ITBPTests.RunInApp(root, AddressOf JobStatement, root))
     End Sub
@@ -143,7 +124,6 @@ Public Class ITOPKPTests
     <Fact>
     Public Sub ImportStoresThePaymentListAfterTheCheck()
         Dim root As String = MakeApp("1")
-        Layouts(root)
         Assert.Equal({"MSG データの整合性に矛盾がありました。 データの取込処理を中止しました。,MSG データの取り込みが完了しました。 伝票件数 = 2",
                       "False::",
                       "True:V1|20261101|1800:000000000001|12345|1500;000000000002|12345|300"},
