@@ -205,7 +205,9 @@ Public Class ITCPTests
         ' 送信台帳に写した 2 伝票 (送信日時 = この回の時刻) の状況区分は一致 0 / 差異 1、計上数量は仕入計上から。通信履歴に件数 (見出し 2 + 明細 4)
         Assert.Equal("True|True|True|True/True|0000201,0/0000202,1|0000201,1,12,12/0000201,2,3,3/0000202,1,7,7/0000202,2,3,2|1,2,0000,6",
                      ITBPTests.RunInApp(root, AddressOf JobSendNsk, root))
-        Assert.Equal({"H0000201", "D0100012", "D0200003", "H0000202", "D0100007", "D0200003"},
+        ' 8888 の出荷報告レイアウト (TSYRLDH: 伝票番号・連番・部署・店・取引先・請求先・納品日…、TSYRLDM: 行・商品・数量…) の桁で
+        Dim h As String = "   1         B   M     V1    S     20240106613S", d As String = "00000000000000000000000  0000000000000000"
+        Assert.Equal({"H0000201" & h, "D014901         0000012" & d, "D024902         0000003" & d, "H0000202" & h, "D014901         0000007" & d, "D024902         0000003" & d},
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
@@ -245,77 +247,202 @@ Public Class ITCPTests
         Assert.Equal("""0000601"",1500/""01"",""A001"",12/""02"",""A002"",3/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
     End Sub
 
-    ' --- 出荷報告の受信と取込 (025 の受信開始: 026.BiginDownload → 027.ImportData): 受けた固定長を出荷確定 (ITTDS*) に戻し、送信台帳 (ITTSS*) へ ---
-    Private Shared Sub JobImport()
-        Answer(Function()
-                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "8888")
-                   FileLayout(c, "TSYFMT", 40, "DH:H", "DM:D")
-                   RecordLayout(c, "TSYRLDH", "H", 40, "SSH_DEN_NO:7:X", "SSH_BST_CD:1:X", "SSH_MSE_CD:1:X", "SSH_TRI_CD:2:X", "SSH_SEI_CD:1:X",
-                                "SSH_NOU_DT:8:9", "SSH_REN_NO:1:X", "SSH_DAT_KBN:2:X", "SSH_ROT_KBN:1:X", "SSH_NOS_CD:2:X", "SSH_NOS_NM:4:X")
-                   RecordLayout(c, "TSYRLDM", "D", 40, "SSM_GYO_NO:2:X", "SSM_SHO_CD:4:X", "SSM_SU:5:9", "SSM_GEN_TAN:4:9", "SSM_BAI_TAN:4:9",
-                                "SSM_BAN_SU:1:9", "SSM_SEI_GYO:1:9", "SSM_SU_FU:1:X", "SSM_KIN_FU:1:X", "SSM_SEI_DT:8:9", "SSM_SHO_DT:8:9")
-                   Dim s As ITZP.ClsITZ99Z = Session(3)
-                   Dim h As New ITCP.ClsPRISATRO099(s)
-                   Dim shown As New List(Of String)
-                   Dim tmr As New Timer With {.Interval = 50}
-                   AddHandler tmr.Tick, Sub()
-                                            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                                If f.GetType.Name.Contains("MessageBox") Then
-                                                    shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
-                                                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))).Replace(vbCrLf, " ").Replace(vbLf, " ").Trim)
-                                                    f.Close()
-                                                End If
-                                            Next
-                                        End Sub
-                   tmr.Start()
-                   Dim d As New ITCP.ClsPRISATRO026(s, h) With {.strFileID = "TSYFMT", .p_blnSaiJyushin = False}
-                   Dim r As New List(Of String) From {d.BiginDownload().ToString}
-                   Dim imp As New ITCP.ClsPRISATRO027(s, h) With {.p_strFileID = "TSYFMT", .p_strFormat = "FIXED", .p_strFilePath = d.strOutfileName, .p_intCMHNO = CInt(d.lngCMHNO)}
-                   r.Add(imp.ImportData() & "/" & imp.p_blnContainsData & "/" & imp.p_blnContainError)
-                   tmr.Stop()
-                   r.Add(String.Join(";", shown))
-                   r.Add(Query(s, "SELECT DSH_DEN_NO, DSH_UPD_KBN, DSH_JYO_FLG, CASE WHEN DSH_SHK_DT IS NULL THEN '' ELSE 'shk' END FROM ITTDSH ORDER BY DSH_DEN_NO"))
-                   r.Add(Query(s, "SELECT DSM_DEN_NO, DSM_GYO_NO, DSM_SU, DSM_GEN_GAK, DSM_BAI_GAK FROM ITTDSM ORDER BY DSM_DEN_NO, DSM_GYO_NO"))
-                   r.Add(Query(s, "SELECT SSH_DEN_NO, SSH_DAT_KBN FROM ITTSSH ORDER BY SSH_DEN_NO"))
-                   r.Add(Query(s, "SELECT SSM_DEN_NO, SSM_GYO_NO, SSM_SU, SSM_BAI_GAK FROM ITTSSM ORDER BY SSM_DEN_NO, SSM_GYO_NO"))
-                   Return String.Join("|", r)
-               End Function)
+    ' --- IT1 のメニュー (035 quateRenGM、IT1iteran.exe) から ITCP の画面を開き、主なボタンを押す。サンプルチェーン 8888 の出荷する設定
+    ' (app/conf/8888、帳票 app/xsd・rpt/8888) と、取引先 V1 の行を足した出荷スキーマで。画面は監視タイマーが動かして閉じ、
+    ' メッセージには OK / はいで答える。結果は「form:型:題名」「preview:題名」「msg:文」と、その後の表の行 ---
+    Private Shared Function Fixed(ByVal ParamArray fields() As String) As String
+        ' "値~桁" を桁 (Shift_JIS のバイト数) に詰める
+        Return String.Concat(fields.Select(Function(x) x.Split("~"c)(0) & Space(CInt(x.Split("~"c)(1)) - SJIS.GetByteCount(x.Split("~"c)(0)))))
+    End Function
+
+    Private Shared Sub Act(ByVal f As Form)
+        Dim c As Func(Of String, Control) = Function(n) f.Controls.Find(n, True)(0)
+        Dim tb As Action(Of String, Integer) = Sub(bar, i)
+                                                   Dim t As ToolBar = CType(c(bar), ToolBar)
+                                                   If t.Buttons(i).Enabled Then t.GetType.GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(t, {New ToolBarButtonClickEventArgs(t.Buttons(i))})
+                                               End Sub
+        Dim last As Action(Of String) = Sub(n) CType(c(n), ComboBox).SelectedIndex = CType(c(n), ComboBox).Items.Count - 1
+        Select Case f.Name
+            Case "ClsPRISATRO011"   '出荷確定: 納品日を選んで一覧、1 行目を確定
+                last("cboNohinDate") : tb("ctlToolBer", 1)
+                CType(c("chkSel1"), CheckBox).Checked = True : tb("ctlToolBer", 3)
+            Case "ClsPRISATRO025"   '出荷報告受信: 受信開始
+                CType(c("btnStart"), Button).PerformClick()
+            Case "ClsPRISATRO042"   '出荷報告リスト: 納品日を選んでプレビュー
+                last("cboSyoriDate") : tb("ctlToolBar", 3)
+            Case "ClsPRISATRO071"   '製造日照会・修正: JAN で読み、1 行目の製造日を入れて更新
+                last("cboJanCDJ")
+                CType(c("btnSeizoubi1"), Button).PerformClick()
+                tb("ctlToolBar", 0)
+            Case "ClsPRISATRO073"   '製造日入力: 1 行目に製造日・賞味期限・数量、確定
+                c("txtSeizoubi1").Text = "20240105"
+                c("txtSyoumibi1").Text = Today.AddDays(60).ToString("yyyyMMdd")
+                CType(c("numSuryo1"), ITYP.ClsITY012).ValueText = 12
+                tb("ctlToolBar", 0)
+        End Select
     End Sub
 
-    ' 受信ファイル (伝票 301: 区分 51、2 行) と出荷確定 (ITTDSH / DSM)。trade: 取引先 T1 を ITMTRI に置くか
-    Private Function ImportApp(ByVal trade As Boolean) As String
-        Dim root As String = MakeApp("3")
-        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
-        Directory.CreateDirectory(Path.Combine(host, "RECV"))
-        Dim recv() As String = {"H0000301BMT1S202401061511N1店舗", "D01A0010001200100015112024010120241231", "D02A0020000300200030112024010120241231"}
-        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(40 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
-        Dim key As String = "'8888', 'T1', 'B', 'S', 'M', 20240106, '0000301', '1'"
-        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
-            If(trade, "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T1', '取引', 0);" & vbLf, "") &
-            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
-            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 10, '0', '0', 0);" & vbLf &
-            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 2, 3, '0', '0', 0);")
+    Private Shared Sub JobMenu()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim job() As String = File.ReadAllLines(Path.Combine(root, "job.txt"))
+                              Dim seen As New List(Of String)
+                              Dim acted As New HashSet(Of Form)
+                              Directory.SetCurrentDirectory(Path.Combine(root, "bin"))
+                              GetType(Global.quateRen.quateRenGM).Assembly.GetType("quateRen.quateRen").GetField("ITZ99Z").SetValue(Nothing, New ITZP.ClsITZ99Z())
+                              Dim tmr As New Timer With {.Interval = 200}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm")
+                                                       If box IsNot Nothing Then
+                                                           Dim fld As Func(Of String, Object) = Function(n) box.GetType.GetField(n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)
+                                                           seen.Add("msg:" & CStr(fld("msgbox_text")).Replace(vbCrLf, " "))
+                                                           box.DialogResult = If(CType(fld("msgbox_buttons"), MessageBoxButtons).ToString.StartsWith("YesNo"), DialogResult.Yes, DialogResult.OK)
+                                                           Exit Sub
+                                                       End If
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not TypeOf f Is Global.quateRen.quateRenGM)
+                                                       If top Is Nothing Then Exit Sub
+                                                       If TypeOf top Is ITZP.ClsITZ014 OrElse acted.Contains(top) OrElse Not CBool(job(0)) Then
+                                                           If acted.Add(top) Then seen.Add(If(TypeOf top Is ITZP.ClsITZ014, "preview:", "form:" & top.Name & ":") & top.Text)
+                                                           top.Close()
+                                                       Else
+                                                           acted.Add(top)
+                                                           seen.Add("form:" & top.Name & ":" & top.Text)
+                                                           top.BeginInvoke(New MethodInvoker(Sub() Act(top)))
+                                                       End If
+                                                   End Sub
+                              tmr.Start()
+                              Using gm As New Global.quateRen.quateRenGM("8888")
+                                  gm.Show()
+                                  For Each caption As String In job(1).Split(CChar(vbTab))
+                                      gm.Controls.Find("pnlMenu", True)(0).Controls.OfType(Of Button).First(Function(b) b.Text = caption).PerformClick()
+                                  Next
+                              End Using
+                              tmr.Stop()
+                              Dim s As New ITZP.ClsITZ99Z()
+                              For Each sql As String In job.Skip(2)
+                                  seen.Add(Query(s, sql))
+                              Next
+                              Return String.Join("|", seen)
+                          End Function)
+    End Sub
+
+    ' 出荷するスキーマと 8888 の設定に、チェーン 8888 ・取引先 V1 と sql の行を足した IT1 の配置 (IT1iteran.exe、帳票つき)
+    Private Shared Function MenuApp(ByVal sql As String) As String
+        Dim root As String = IT1PartApp.Make(
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'サンプルチェーン', '0', 0);" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);" & vbLf & sql)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
+        For Each d As String In {"xsd", "rpt"}
+            Directory.CreateDirectory(Path.Combine(root, d, "8888"))
+            For Each f As String In Directory.GetFiles(Path.Combine(IT1PartApp.Repo(), "app", d, "8888"))
+                File.Copy(f, Path.Combine(root, d, "8888", Path.GetFileName(f)))
+            Next
+        Next
+        Directory.CreateDirectory(Path.Combine(root, "wk"))
         Return root
     End Function
 
+    ' act: 開いた画面の主なボタンを押す (False なら開いたことだけ記録して閉じる)。open: メニューの表示名、sql: 後で読む表
+    Private Shared Function RunMenu(ByVal root As String, ByVal act As Boolean, ByVal open() As String, ByVal ParamArray sql() As String) As String
+        File.WriteAllLines(Path.Combine(root, "job.txt"), {act.ToString, String.Join(vbTab, open)}.Concat(sql))
+        Return IT1PartApp.Run(root, AddressOf JobMenu)
+    End Function
+
     <Fact>
-    Public Sub ReceivedShipmentReportIsImportedIntoTheShipmentTables()
-        Dim root As String = ImportApp(True)
-        ' 区分 51 の伝票: 出荷確定の明細は受けた数量と金額 (数量 x 単価) に、見出しは更新区分 2・状況 1・出荷日あり、送信台帳へ写す。メッセージボックスは出ない
-        Assert.Equal("True|True/True/False||0000301,2,1,shk|0000301,1,12,120,180/0000301,2,3,60,90|0000301,51|0000301,1,12,180/0000301,2,3,90",
-                     ITBPTests.RunInApp(root, AddressOf JobImport, root))
+    Public Sub MenuOpensEachItcpScreen()
+        Dim root As String = MenuApp(
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_TNH_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DEL_F) VALUES ('8888', 'V1', 'M1', 20240106, 20240106, '0000101', 0, 0);")
+        Dim open() As String = Enumerable.Range(0, Global.quateRen.quateRenGM.MenuTable.GetLength(0)).Where(Function(i) Global.quateRen.quateRenGM.MenuTable(i, 1).EndsWith(", ITCP")).Select(Function(i) Global.quateRen.quateRenGM.MenuTable(i, 0)).ToArray
+        ' 各画面が 8888 の設定の題名 (チェーン名と取引先名つき) で開き、メッセージは出ない。041 / 042 は同じ設定を読むので設計時の題名
+        Assert.Equal("form:ClsPRISATRO011:出荷確定(サンプルチェーン) 取引先|form:ClsPRISATRO012:出荷確定(サンプルチェーン) 取引先|" &
+                     "form:ClsPRISATRO025:出荷報告受信(サンプルチェーン) 取引先|form:ClsPRISATRO031:出荷プルーフリスト印刷指示(サンプルチェーン) 取引先|" &
+                     "form:ClsPRISATRO041:納品リスト印刷指示|form:ClsPRISATRO042:出荷報告リスト|form:ClsPRISATRO043:出荷報告リスト再出力(サンプルチェーン) 取引先|" &
+                     "form:ClsPRISATRO052:出荷データ出力(サンプルチェーン) 取引先|form:ClsPRISATRO071:製造日照会(サンプルチェーン) 取引先",
+                     RunMenu(root, False, open))
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmationFromTheMenuStampsTheCheckedSlip()
+        Dim root As String = MenuApp(String.Concat({"0000101", "0000102"}.Select(Function(d) _
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_TNH_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_DAT_KBN, DNH_DEL_F) VALUES ('8888', 'V1', 'M1', 20240106, 20240106, '" & d & "', 0, '01', 0);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU, DNM_GEN_GAK) VALUES ('8888', 'M1', 'V1', 20240106, '" & d & "', 0, '01', 12, 1200);" & vbLf)))
+        ' 未確定の 2 伝票の一覧で 1 行目 (伝票 101) に印を付けて確定: 101 だけに出荷確定日時
+        Assert.Equal("form:ClsPRISATRO011:出荷確定(サンプルチェーン) 取引先|msg:出荷を確定しました|0000101,shk/0000102,",
+                     RunMenu(root, True, {"出荷確定"}, "SELECT DNH_DEN_NO, CASE WHEN DNH_SHK_DT IS NULL THEN '' ELSE 'shk' END FROM ITTDNH ORDER BY DNH_DEN_NO"))
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentReportListPreviewsFromTheMenu()
+        Dim root As String = MenuApp(
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_TNH_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'M1', 20240106, 20240106, '0000101', 0, '2024/01/05 12:00:00', 0);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES ('8888', 'M1', 'V1', 20240106, '0000101', 0, '01', 12);")
+        ' 出荷確定済みで未送信の伝票の納品日を選んでプレビュー (8888 の帳票 RPTITC042: 題名は設定の NAME)。印刷しないので発行日時は付かない
+        Assert.Equal("form:ClsPRISATRO042:出荷報告リスト|preview:出荷リスト|0000101,",
+                     RunMenu(root, True, {"出荷報告リスト"}, "SELECT DNH_DEN_NO, DNH_SHH_DT FROM ITTDNH"))
+    End Sub
+
+    <Fact>
+    Public Sub ManufactureDateIsEnteredFromTheCorrectionScreenAndSaved()
+        Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '0000601', '1'"
+        Dim root As String = MenuApp(
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHU_DT, SSH_DEL_F) VALUES (" & key & ", 20240107, 0);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU, SSM_IRISU, SSM_HTN_SU, SSM_HDK_KBN) VALUES (" & key & ", '01', 'A001', 'J001', 12, 1, 12, '1');")
+        ' JAN で明細を読み、1 行目の製造日 (複数行) で 073 に製造日と数量を入れて確定、071 で更新: ITTSSS に 1 行、明細に製造日と件数
+        Assert.Equal("form:ClsPRISATRO071:製造日照会(サンプルチェーン) 取引先|form:ClsPRISATRO073:製造日入力(サンプルチェーン) 取引先|msg:確定しました。|msg:確定しました。|" &
+                     "0000601,1,1,20240105,12|0000601,20240105,1",
+                     RunMenu(root, True, {"製造日照会・修正"}, "SELECT SSS_DEN_NO, SSS_GYO_NO, SSS_SEI_GYO, SSS_SEI_DT, SSS_SU FROM ITTSSS", "SELECT SSM_DEN_NO, SSM_SEI_DT, SSM_SEI_GYO FROM ITTSSM"))
+    End Sub
+
+    ' 出荷報告受信の準備: 利用者が送受信先設定で選ぶ全銀TCP (Z_TCP.EXE の代わり) を取引先 V1 に、受信ファイル (伝票 301: 区分 51、2 行) と出荷確定 (ITTDSH / DSM)。
+    ' trade: 取引先 W1 を ITMTRI に置くか
+    Private Function ReceiveApp(ByVal trade As Boolean) As String
+        Dim key As String = "'8888', 'W1', 'B', 'S', 'M', 20240106, '0000301', '1'"
+        Dim root As String = MenuApp(
+            If(trade, "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'W1', '取引', 0);" & vbLf, "") &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 10, '0', '0', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 2, 3, '0', '0', 0);")
+        Dim c As String = Path.Combine(root, "conf", "8888")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        For Each r As String() In {New String() {"CFTRN", ITBPTests.Row("CFTRN", "CF010_SYA_CD", "8888", "CF010_TRI_CD", "V1", "CF010_PRT_NO", "3", "CF010_SND_KANA", "ｿｳｼﾝ", "CF010_SND_TEL1", "0311112222", "CF010_RCV_KANA", "ｼﾞｭｼﾝ", "CF010_RCV_TEL1", "0311113333")},
+                                   New String() {"CFSNDRCV", ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV")}}
+            Dim f As String = Path.Combine(c, r(0) & ".xml")
+            File.WriteAllText(f, File.ReadAllText(f).Replace("</" & r(0) & "Configuration>", r(1) & "</" & r(0) & "Configuration>"))
+        Next
+        ' 8888 の TSYRLDH / TSYRLDM の桁で: 伝票番号・連番・部署・店・取引先・請求先・納品日・区分・ラベル区分・納品先・名称 / 行・商品・数量・原単価・売単価・版数・製造行
+        Dim recv() As String = {"H" & Fixed("0000301~10", "1~10", "B~4", "M~6", "W1~6", "S~6", "20240106~8", "51~2", "1~1", "N1~6", "店舗~20"),
+                                "D" & Fixed("01~2", "A001~13", "0000012~7", "000000010~9", "000000015~9", "001~3", "01~2", "~1", "~1", "20240101~8", "20241231~8"),
+                                "D" & Fixed("02~2", "A002~13", "0000003~7", "000000020~9", "000000030~9", "001~3", "01~2", "~1", "~1", "20240101~8", "20241231~8")}
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(128 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
+        Return root
+    End Function
+
+    Private Shared ReadOnly ImportSql() As String = {
+        "SELECT DSH_DEN_NO, DSH_UPD_KBN, DSH_JYO_FLG, CASE WHEN DSH_SHK_DT IS NULL THEN '' ELSE 'shk' END FROM ITTDSH ORDER BY DSH_DEN_NO",
+        "SELECT DSM_DEN_NO, DSM_GYO_NO, DSM_SU, DSM_GEN_GAK, DSM_BAI_GAK FROM ITTDSM ORDER BY DSM_DEN_NO, DSM_GYO_NO",
+        "SELECT SSH_DEN_NO, SSH_DAT_KBN FROM ITTSSH ORDER BY SSH_DEN_NO",
+        "SELECT SSM_DEN_NO, SSM_GYO_NO, SSM_SU, SSM_BAI_GAK FROM ITTSSM ORDER BY SSM_DEN_NO, SSM_GYO_NO"}
+
+    <Fact>
+    Public Sub ReceivedShipmentReportIsImportedFromTheMenuEntry()
+        Dim root As String = ReceiveApp(True)
+        ' 受信開始 (026 が Z_TCP で受け 027 が取り込む): 区分 51 の伝票の出荷確定の明細は受けた数量と金額 (数量 x 単価) に、
+        ' 見出しは更新区分 2・状況 1・出荷日あり、送信台帳へ写す
+        Assert.Equal("form:ClsPRISATRO025:出荷報告受信(サンプルチェーン) 取引先|msg:出荷報告受信処理を開始します|msg:データの取り込みが完了しました。 伝票件数 = 1|" &
+                     "0000301,2,1,shk|0000301,1,12,120,180/0000301,2,3,60,90|0000301,51|0000301,1,12,180/0000301,2,3,90",
+                     RunMenu(root, True, {"出荷報告受信"}, ImportSql))
     End Sub
 
     <Fact>
     Public Sub SlipOfAnUnknownTradeCodeIsNotImported()
-        Dim root As String = ImportApp(False)
-        ' 取引先が ITMTRI に無い伝票 (905) は取り込まない: 矛盾のメッセージ (91: ITTMR でも出る)、出荷確定も送信台帳もそのまま。
-        ' 矛盾があるとプルーフリスト (サンプルチェーンの帳票 RPTITC032) を作って刷る: この機械にはプリンタが無いと告げる
-        Assert.Equal("True|True/True/True|データの整合性に矛盾がありました。;No printers are installed.|0000301,,,|0000301,1,10,,/0000301,2,3,,||",
-                     ITBPTests.RunInApp(root, AddressOf JobImport, root))
+        Dim r() As String = RunMenu(ReceiveApp(False), True, {"出荷報告受信"}, ImportSql).Split("|"c)
+        ' 取引先が ITMTRI に無い伝票 (905) は取り込まない: 矛盾のメッセージ、出荷確定も送信台帳もそのまま。
+        ' 矛盾があると受信プルーフリスト (8888 の RPTITC032) を刷りに行く (プリンタが無ければその旨のメッセージ)
+        Assert.Contains("msg:データの整合性に矛盾がありました。", r)
+        Assert.Contains("msg:データの取り込みが完了しました。 伝票件数 = 0", r)
+        Assert.Equal({"0000301,,,", "0000301,1,10,,/0000301,2,3,,", "", ""}, r.Skip(r.Length - 4))
     End Sub
 
     ' --- 製造日の照会 (071): 画面を開くと送信台帳 (ITTSSH / SSM) の出荷済みの値で条件の一覧、状況は設定 COMBSET / JYOUKYO ---

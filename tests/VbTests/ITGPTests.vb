@@ -15,7 +15,7 @@ Public Class IT1PartApp
 
     ' extraSql: 出荷スキーマの後に足す行
     Public Shared Function Make(ByVal extraSql As String) As String
-        Dim root As String = Path.Combine(Path.GetTempPath(), "it1p_" & Guid.NewGuid.ToString("N"))
+        Dim root As String = Path.Combine(Path.GetTempPath(), "it1p_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Directory.CreateDirectory(Path.Combine(root, "bin"))
         Directory.CreateDirectory(Path.Combine(root, "mdb"))
         For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")

@@ -135,7 +135,8 @@ Public Class ITJPTests
         ' V1 の未送信 1 伝票だけを送り (見出し 1 + 明細 1)、V2 はデータなし; 画面の取引先は V0 に戻る
         Assert.Equal("V0|0000201,sent/0000202,sent|V1,0000201,0|1,V1,2,0000,2",
                      ITBPTests.RunInApp(root, AddressOf JobSend, root))
-        Assert.Equal({"H0000201", "D0100012"}, File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+        ' 8888 の出荷報告レイアウト (TSYRLDH / TSYRLDM) の桁で
+        Assert.Equal({"H0000201   1         B   M     V1    S     20240106613S", "D014901         000001200000000000000000000000  0000000000000000"}, File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
     ' --- 接続先の表示: チェーン 4902220000005 だけ、sysconf の CONIP が画面ごとの西サーバの URL なら西、他は東 ---
