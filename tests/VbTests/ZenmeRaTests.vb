@@ -62,7 +62,7 @@ Public Class ZenmeRaTests
         Assert.Equal(0, Insert(engine, "00000000000001", 0, #12/1/2026 9:30:00 AM#))
         Assert.Equal(0, Insert(engine, "00000000000002", 0, #11/30/2026 11:00:00 PM#))
         Assert.Equal(0, Insert(engine, "00000000000003", 1, #12/2/2026#))
-        Assert.Equal(1, Insert(engine, "00000000000001", 0, Now))
+        Assert.Equal(200, engine.executeSQL("INSERT INTO NO_SUCH_TABLE (PH_NO) VALUES ('1')"))   ' DB の実行エラーは 200 (ERR_MSG に理由)
 
         ' A Date condition becomes a #date# literal in the WHERE clause.
         Dim af As New IT2EXHashTable
