@@ -257,6 +257,7 @@ Partial Public Class CreateCreditSaleData
                 ERRMSG = "出荷ヘッダデータ取得エラー"
                 Return False
             End If
+            KeepSessionChainRows(olTbl, "OL_CHAIN_CD")
             '出荷明細データ取得
             If Not DataRead(GetSelectSqlByOrderShipDetails(), odTbl) Then
                 ERRMSG = "出荷明細データ取得エラー"
