@@ -644,6 +644,10 @@ Public Class frmOutputBase
             cboWhere42.Items.Clear()
             cboWhere51.Items.Clear()
             cboWhere52.Items.Clear()
+            ' Windows の CB_RESETCONTENT は入力欄の文字も消すが、Mono の Items.Clear は残す（デザイナの "0" が条件になる）
+            For Each cbo As ComboBox In New ComboBox() {cboWhere11, cboWhere12, cboWhere21, cboWhere22, cboWhere31, cboWhere32, cboWhere41, cboWhere42, cboWhere51, cboWhere52}
+                cbo.Text = String.Empty
+            Next
 
 
             If cboWhere11.Visible Then

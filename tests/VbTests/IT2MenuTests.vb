@@ -1,0 +1,158 @@
+Imports System.IO
+Imports Xunit
+
+' メニュー番号（060 clsDLLcontrol）から開く画面を、メニューと同じ起動（clsIT2SystemStart）で動かす。
+' 設定は出荷するサンプルチェーン 9999（app/conf/9999、旧型のチェーン 1234 はその BMS_SYSTEM を 5 にした写し）、
+' 表は app/mdb のスキーマ。行はテストが入れる。
+Public Class IT2MenuTests
+    Implements IDisposable
+
+    Private ReadOnly root As String = Path.Combine(Path.GetTempPath(), "IT2MenuTests_" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly st As New IT2DLLctl.clsIT2SystemStart
+    Private ReadOnly guard As New ScreenGuard
+
+    Private Shared Function RepoApp() As String
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until Directory.Exists(Path.Combine(d.FullName, "app", "conf"))
+            d = d.Parent
+        Loop
+        Return Path.Combine(d.FullName, "app")
+    End Function
+
+    Public Sub New()
+        For Each kind As String In New String() {"conf", "mdb", "xsd", "rpt", "wk"}
+            Directory.CreateDirectory(Path.Combine(root, kind))
+        Next
+        For Each chain As String In New String() {"9999", "1234"}
+            Directory.CreateDirectory(Path.Combine(root, "conf", chain))
+            For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), "conf", "9999"))
+                File.Copy(f, Path.Combine(root, "conf", chain, Path.GetFileName(f)))
+            Next
+        Next
+        Dim classic As String = Path.Combine(root, "conf", "1234", "sysconf.xml")
+        File.WriteAllText(classic, File.ReadAllText(classic).Replace("<BMS_SYSTEM>" & vbLf & "    <TYPE>7</TYPE>", "<BMS_SYSTEM>" & vbLf & "    <TYPE>5</TYPE>"))
+        For Each f As String In New String() {"IT2System.xml", "quateRenFunctional.xml"}
+            File.Copy(Path.Combine(RepoApp(), "conf", f), Path.Combine(root, "conf", f))
+        Next
+        ' 処理中の表示を出さない（DIR_XML の NonDisplay.xml）
+        File.WriteAllText(Path.Combine(root, "conf", "NonDisplay.xml"), "<x/>")
+        For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), "mdb"), "*.sql")
+            File.Copy(f, Path.Combine(root, "mdb", Path.GetFileName(f)))
+        Next
+        For Each kind As String In New String() {"xsd", "rpt"}
+            Directory.CreateDirectory(Path.Combine(root, kind, "9999"))
+            For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), kind, "9999"))
+                File.Copy(f, Path.Combine(root, kind, "9999", Path.GetFileName(f)))
+            Next
+        Next
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "quateRen.mdb"))
+        db.DBOpen()
+        db.Execute("INSERT INTO ITMBST (BST_SYA_CD,BST_BST_NM,BST_KANA_NM,BST_DATA_KBN,BST_FIL_NUM2) VALUES ('9999','サンプル','ｻﾝﾌﾟﾙ','0',2)")
+        db.Execute("INSERT INTO ITMBST (BST_SYA_CD,BST_BST_NM,BST_KANA_NM,BST_DATA_KBN,BST_FIL_NUM2) VALUES ('1234','旧型','ｷｭｳｶﾞﾀ','0',2)")
+        For Each chain As String In New String() {"9999", "1234"}
+            db.Execute("INSERT INTO SELLER_MASTER (SM_CHAIN_CD,SM_USER_CD,SM_CLAIM_NAME,SM_CLAIM_NAME_KANA,SM_CLAIM_CD,SM_CLAIM_GLN) VALUES ('" & chain & "','001','テスト商事','ﾃｽﾄ','C01','4900000000001')")
+        Next
+        db.DBClose()
+        st.info.DIR_XML = Path.Combine(root, "conf") & Path.DirectorySeparatorChar
+        st.info.DIR_MDB = Path.Combine(root, "mdb") & Path.DirectorySeparatorChar
+        st.info.DIR_XSD = Path.Combine(root, "xsd") & Path.DirectorySeparatorChar
+        st.info.DIR_RPT = Path.Combine(root, "rpt") & Path.DirectorySeparatorChar
+        st.info.DIR_WK = Path.Combine(root, "wk") & Path.DirectorySeparatorChar
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        guard.Dispose()
+        Try
+            st.info.setHistoryDBClose()
+            Directory.Delete(root, True)
+        Catch
+        End Try
+    End Sub
+
+    ' メニューと同じ順（連携先一覧、履歴 DB、チェーン、利用会社）でセッションを作る
+    Private Function Start(Optional ByVal chain As String = "9999") As IT2ShareInfo.clsShareInfo
+        st.getChainList()
+        st.info.setHistoryDBOpen()
+        Assert.Equal(0, st.setChainCode(chain))
+        Assert.Equal(0, st.setUserName("001"))
+        Return st.info
+    End Function
+
+    Private Sub Exec(ByVal sql As String)
+        Dim e As ZenmeRa.clsBaseEngine = st.info.DBECTL.getEngine("ACCEPTRETURN")
+        If Not e.engineStatus Then e.engineStart(True)
+        Assert.Equal(0, st.info.DBECTL.getDBctl("IT2data1").Execute(sql))
+    End Sub
+
+    ' メニュー番号の画面をメニューと同じく模様で開き、閉じるまで待つ
+    Private Sub OpenMenu(ByVal menuNo As Integer)
+        Dim dll As New IT2DLLctl.clsDLLcontrol(st.info)
+        dll.MainMenuStartDll(menuNo)
+    End Sub
+
+    ' 開いた画面（メッセージボックス以外）に、型名ごとの操作をメッセージループから一度ずつ行い、その後閉じる。
+    ' メッセージボックスは記録して「はい」/ OK で閉じる。
+    Private NotInheritable Class ScreenGuard
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Public ReadOnly Opened As New List(Of String)
+        Public ReadOnly Actions As New Dictionary(Of String, Action(Of Form))
+        Private ReadOnly seen As New HashSet(Of Form)
+        Private WithEvents tmr As New Timer With {.Interval = 50}
+        Public Sub New()
+            tmr.Start()
+        End Sub
+        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.GetType.Name.Contains("MessageBox") Then
+                    Shown.Add(String.Join(" ", f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                        .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                    Dim ok As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
+                    If ok IsNot Nothing Then ok.PerformClick() Else f.Close()
+                ElseIf f.Modal AndAlso f.Visible AndAlso seen.Add(f) Then
+                    Opened.Add(f.GetType.Name)
+                    Dim act As Action(Of Form) = Nothing
+                    Actions.TryGetValue(f.GetType.Name, act)
+                    Actions.Remove(f.GetType.Name)
+                    f.BeginInvoke(New MethodInvoker(Sub()
+                                                        If act IsNot Nothing Then act(f)
+                                                        f.Close()
+                                                    End Sub))
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+        End Sub
+    End Class
+
+    Private Shared Sub Click(ByVal f As Form, ByVal name As String)
+        CType(f.Controls.Find(name, True)(0), Button).PerformClick()
+    End Sub
+
+    ' 出力画面（PrivoLia の出力基底）：条件コンボの 1 段目に値を選び、出力先を入れて出力処理開始を押す
+    Private Shared Sub RunOutput(ByVal f As Form, ByVal outFile As String, ByVal cond1 As String)
+        Dim from As ComboBox = CType(f.Controls.Find("cboWhere11", True)(0), ComboBox)
+        from.SelectedIndex = from.Items.IndexOf(cond1)
+        f.Controls.Find("txtOutPath", True)(0).Text = outFile
+        Click(f, "Button1")
+    End Sub
+
+    ' メニュー 3 のボタン 7（返品データファイル出力）：計上日を選んだ返品の明細を、返品レイアウト（RTN）どおり CSV に書く
+    <Fact>
+    Public Sub MenuThreeButtonSevenWritesTheReturnData()
+        Start()
+        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_TRANS_OWNERSHIP_DATE) VALUES ('R1','9999','001','T001','H001','F1',20261205)")
+        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_TRANS_OWNERSHIP_DATE) VALUES ('R2','9999','001','T002','H002','F1',20261120)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R1','1','りんご',2)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R2','1','なし',3)")
+        Dim outFile As String = Path.Combine(root, "wk", "rtn.csv")
+        guard.Actions("FrmV7SubMenuREC") = Sub(f) Click(f, "Button7")
+        guard.Actions("FrmV7ReturnDataOutput") = Sub(f) RunOutput(f, outFile, "20261205")
+        OpenMenu(3)
+        Assert.Equal(New String() {"FrmV7SubMenuREC", "FrmV7ReturnDataOutput"}, guard.Opened.ToArray)
+        Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"""T001"",""H001"",""F1"","""",20261205,""1"",""りんご"",2,,"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
+    End Sub
+
+End Class
