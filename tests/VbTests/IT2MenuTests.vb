@@ -155,4 +155,52 @@ Public Class IT2MenuTests
         Assert.Equal(New String() {"""T001"",""H001"",""F1"","""",20261205,""1"",""りんご"",2,,"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
+    ' 一覧の行の詳細ボタン（MultiRow のボタンセル）を押す
+    Private Shared Sub ClickDetailButton(ByVal grid As GarleDex.IT2EXECMultiRow.GcMultiRow, ByVal row As Integer)
+        Dim dgv As DataGridView = CType(grid.Controls(0), DataGridView)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+            .Invoke(dgv, New Object() {New DataGridViewCellEventArgs(grid.Rows(row).Cells("Btn_Cell1").CellIndex, row)})
+    End Sub
+
+    ' メニュー 4 の集計表受領一覧から、差異のある伝票の明細（ピッキング検品明細）を開く：行は納品先ごとの指示・検品の数量を
+    ' 並べ、数量の違う行と合計を赤にする
+    <Fact>
+    Public Sub MenuFourPickAcceptListOpensTheDetails()
+        Start()
+        Exec("INSERT INTO PICKORDER_LIST (POL_INDEX, POL_CHAIN_CD, POL_CLAIM_CD, POL_SELLER_CD, POL_SELLER_NAME, POL_TRADE_NUMBER, POL_FINL_DELV_DATE, POL_QUANT_TOTAL, POL_WEIGHT_TOTAL, POL_AMOUNT_ORIGNL_PRICE_TOTAL, POL_AMOUNT_SELL_PRICE_TOTAL) VALUES ('1002','9999','001','S1','取引先一','P002',20261201,6,3,600,900)")
+        Exec("INSERT INTO PICKACCEPT_LIST (PAL_INDEX, PAL_CHAIN_CD, PAL_CLAIM_CD, PAL_SELLER_CD, PAL_SELLER_NAME, PAL_TRADE_NUMBER, PAL_FINL_DELV_DATE, PAL_QUANT_TOTAL, PAL_WEIGHT_TOTAL, PAL_AMOUNT_ORIGNL_PRICE_TOTAL, PAL_AMOUNT_SELL_PRICE_TOTAL) VALUES ('2002','9999','001','S1','取引先一','P002',20261201,5,3,600,900)")
+        For Each v As String In New String() {"'1002','9999','001','1','りんご','F1','本店',4,600", "'1002','9999','001','2','みかん','F2','支店',2,300"}
+            Exec("INSERT INTO PICKORDER_DETAILS (POD_INDEX, POD_CHAIN_CD, POD_CLAIM_CD, POD_LINE_NO, POD_ITEM_NAME, POD_FINL_DELV_CD, POD_FINL_DELV_NAME, POD_QUANT, POD_AMOUNT_ORIGNL_PRICE) VALUES (" & v & ")")
+        Next
+        For Each v As String In New String() {"'2002','9999','001','1','りんご','F1','本店',3,600,'01'", "'2002','9999','001','2','みかん','F2','支店',2,300,NULL"}
+            Exec("INSERT INTO PICKACCEPT_DETAILS (PAD_INDEX, PAD_CHAIN_CD, PAD_CLAIM_CD, PAD_LINE_NO, PAD_ITEM_NAME, PAD_FINL_DELV_CD, PAD_FINL_DELV_NAME, PAD_QUANT, PAD_AMOUNT_ORIGNL_PRICE, PAD_CORRECT_REASON_CD) VALUES (" & v & ")")
+        Next
+        Dim lines As New List(Of String), red As New List(Of Boolean), title As String = Nothing, totalRed As Boolean
+        guard.Actions("FrmV7SubMenuSHR") = Sub(f) Click(f, "Button8")
+        guard.Actions("FrmV7PickAcceptList") = Sub(f)
+                                                   Dim list As LorveTo.FrmV7PickAcceptList = CType(f, LorveTo.FrmV7PickAcceptList)
+                                                   list.txtDateFrom.Text = "20261201"
+                                                   list.txtDateTo.Text = "20261231"
+                                                   list.SearchButtonClick()
+                                                   ClickDetailButton(list.GcMultiRow1, 0)
+                                               End Sub
+        guard.Actions("FrmV7PickAcceptDetails") = Sub(f)
+                                                      Dim d As LorveTo.FrmV7PickAcceptDetails = CType(f, LorveTo.FrmV7PickAcceptDetails)
+                                                      title = d.Text
+                                                      For Each r As GrapeCity.Win.MultiRow.Row In d.GcMultiRow1.Rows
+                                                          lines.Add(String.Join(",", {"Txt_Cell1", "Txt_Cell2", "Txt_Cell7", "Txt_Cell8", "Txt_Cell13", "Txt_Cell14", "Txt_Cell15", "Txt_Cell16", "Txt_Cell17"}.Select(Function(c) CStr(r.Cells(c).Value))))
+                                                          red.Add(r.Cells("Txt_Cell8").Style.ForeColor = Color.Red)
+                                                      Next
+                                                      totalRed = d.txtTotal2.ForeColor = Color.Red
+                                                  End Sub
+        OpenMenu(4)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"FrmV7SubMenuSHR", "FrmV7PickAcceptList", "FrmV7PickAcceptDetails"}, guard.Opened.ToArray)
+        Assert.Equal("ピッキング検品明細", title)
+        ' 行・商品名・指示数量・検品数量、納品先 1（本店）の指示・検品・訂正理由、納品先 2（支店）の指示・検品
+        Assert.Equal(New String() {"1,りんご,4,3,4,3,01:欠品,0,0", "2,みかん,2,2,0,0,,2,2"}, lines.ToArray)
+        Assert.Equal(New Boolean() {True, False}, red.ToArray)
+        Assert.True(totalRed)
+    End Sub
+
 End Class
