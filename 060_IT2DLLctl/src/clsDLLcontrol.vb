@@ -14,8 +14,8 @@ Public Class clsDLLcontrol
     ''' 画面の部品がビルドに入ったら、ここに一行足す。見つからない番号は「提供されていません」。
     ''' </summary>
     Public Shared ReadOnly MenuTable As String(,) = {
-        {"1", "PrivoLia.frmInputBase, PrivoLia", "PrivoLia.FrmV7InputBase, PrivoLia"},
-        {"2", "PrivoLia.frmOutputBase, PrivoLia", "PrivoLia.FrmV7OutputBase, PrivoLia"},
+        {"1", "PrivoLia.frmDataInput, PrivoLia", "PrivoLia.FrmV7DataInput, PrivoLia"},
+        {"2", "PrivoLia.frmDataOutput, PrivoLia", "PrivoLia.FrmV7DataOutput, PrivoLia"},
         {"3", "LorveTo.FrmV7SubMenuREC, LorveTo", ""},
         {"4", "LorveTo.FrmV7SubMenuSHR, LorveTo", ""},
         {"5", "GalnoVex.FrmReceiveList, GalnoVex", ""},

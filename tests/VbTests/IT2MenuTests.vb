@@ -203,4 +203,27 @@ Public Class IT2MenuTests
         Assert.True(totalRed)
     End Sub
 
+    ' メニュー 1 / 2（データ取込・データ出力）：サンプルのデータ種（商品マスタ MTI）の CSV を取り込み、商品コードを選んで書き出す。
+    ' V7 のチェーン（9999）と旧型のチェーン（1234）で、それぞれの画面が同じ定義で動く
+    <Theory>
+    <InlineData("9999", "FrmV7DataInput", "FrmV7DataOutput")>
+    <InlineData("1234", "frmDataInput", "frmDataOutput")>
+    Public Sub MenusOneAndTwoImportAndExportTheItemMaster(ByVal chain As String, ByVal inForm As String, ByVal outForm As String)
+        Start(chain)
+        Dim sjis As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
+        Dim inFile As String = Path.Combine(root, "wk", "item.csv"), outFile As String = Path.Combine(root, "wk", "out.csv")
+        File.WriteAllText(inFile, """001"",""A001"",""りんご"",12,100,198" & vbCrLf & """001"",""B002"",""みかん"",6,50,98" & vbCrLf, sjis)
+        guard.Actions(inForm) = Sub(f)
+                                    f.Controls.Find("txtInFile", True)(0).Text = inFile
+                                    Click(f, "Button1")
+                                End Sub
+        OpenMenu(1)
+        Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル入力が完了しました"), String.Join("|", guard.Shown))
+        guard.Actions(outForm) = Sub(f) RunOutput(f, outFile, "B002")
+        OpenMenu(2)
+        Assert.Equal(New String() {inForm, outForm}, guard.Opened.ToArray)
+        Assert.True(guard.Shown.Count = 2 AndAlso guard.Shown(1).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"""001"",""B002"",""みかん"",6,50,98"}, File.ReadAllLines(outFile, sjis))
+    End Sub
+
 End Class
