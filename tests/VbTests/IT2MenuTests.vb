@@ -40,9 +40,11 @@ Public Class IT2MenuTests
             File.Copy(f, Path.Combine(root, "mdb", Path.GetFileName(f)))
         Next
         For Each kind As String In New String() {"xsd", "rpt"}
-            Directory.CreateDirectory(Path.Combine(root, kind, "9999"))
-            For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), kind, "9999"))
-                File.Copy(f, Path.Combine(root, kind, "9999", Path.GetFileName(f)))
+            For Each chain As String In New String() {"9999", "1234"}
+                Directory.CreateDirectory(Path.Combine(root, kind, chain))
+                For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), kind, "9999"))
+                    File.Copy(f, Path.Combine(root, kind, chain, Path.GetFileName(f)))
+                Next
             Next
         Next
         Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "quateRen.mdb"))
@@ -224,6 +226,83 @@ Public Class IT2MenuTests
         Assert.Equal(New String() {inForm, outForm}, guard.Opened.ToArray)
         Assert.True(guard.Shown.Count = 2 AndAlso guard.Shown(1).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
         Assert.Equal(New String() {"""001"",""B002"",""みかん"",6,50,98"}, File.ReadAllLines(outFile, sjis))
+    End Sub
+
+    ' 旧型チェーンの受領・返品・売掛の一覧（メニュー 3 / 31 / 32）：計上日の期間で検索し、1 行目の明細ボタンで伝票の明細を開く
+    <Theory>
+    <InlineData(3, "FrmAcceptList", "FrmAcceptCorrect", "T001")>
+    <InlineData(31, "FrmReturnList", "FrmReturnCorrect", "T002")>
+    <InlineData(32, "FrmCreditSaleList", "FrmCreditSaleDetails", "T003")>
+    Public Sub ClassicListMenusOpenTheSlipDetails(ByVal menuNo As Integer, ByVal listForm As String, ByVal detailForm As String, ByVal trade As String)
+        Start("1234")
+        Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_CLAIM_CD, AL_TRADE_NUMBER, AL_TRANS_OWNERSHIP_DATE) VALUES ('A1','1234','001','T001',20261205)")
+        Exec("INSERT INTO ACCEPT_DETAILS (AD_INDEX, AD_LINE_NO, AD_ITEM_NAME) VALUES ('A1','1','りんご')")
+        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_TRADE_NUMBER, RL_TRANS_OWNERSHIP_DATE) VALUES ('R1','1234','001','T002',20261205)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME) VALUES ('R1','1','りんご')")
+        Exec("INSERT INTO CREDITSALE_LIST (CL_INDEX, CL_CHAIN_CD, CL_CLAIM_CD, CL_TRADE_NUMBER, CL_TRANS_OWNERSHIP_DATE, CL_STATUS) VALUES ('C1','1234','001','T003',20261205,'2')")
+        Exec("INSERT INTO CREDITSALE_DETAILS (CD_INDEX, CD_LINE_NO, CD_ITEM_NAME) VALUES ('C1','1','りんご')")
+        Dim shown As String = Nothing, item As String = Nothing
+        guard.Actions(listForm) = Sub(f)
+                                      f.Controls.Find("txtDateFrom", True)(0).Text = "20261201"
+                                      f.Controls.Find("txtDateTo", True)(0).Text = "20261231"
+                                      CType(f, GarleDex.frmBaseList).SearchButtonClick()
+                                      Click(f, "btnColA1")
+                                  End Sub
+        guard.Actions(detailForm) = Sub(f)
+                                        shown = f.Controls.Find("txtListColA", True)(0).Text
+                                        item = f.Controls.Find("txtDetailD1", True)(0).Text
+                                    End Sub
+        OpenMenu(menuNo)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Assert.Equal(New String() {listForm, detailForm}, guard.Opened.ToArray)
+        Assert.Equal(trade, shown)
+        Assert.Equal("りんご", item)
+    End Sub
+
+    ' 旧型チェーンの売掛データ出力（メニュー 35、CDS）
+    <Fact>
+    Public Sub MenuThirtyFiveWritesTheCreditSaleData()
+        Start("1234")
+        Exec("INSERT INTO CREDITSALE_LIST (CL_INDEX, CL_CHAIN_CD, CL_CLAIM_CD, CL_TRADE_NUMBER, CL_FINL_DELV_CD, CL_TRANS_OWNERSHIP_DATE, CL_STATUS) VALUES ('C1','1234','001','T003','F1',20261205,'2')")
+        Exec("INSERT INTO CREDITSALE_DETAILS (CD_INDEX, CD_LINE_NO, CD_ITEM_NAME, CD_SHIP_QUANT, CD_ACCEPT_QUANT) VALUES ('C1','1','りんご',10,10)")
+        Dim outFile As String = Path.Combine(root, "wk", "cds.csv")
+        guard.Actions("frmCreditSaleDataOutput") = Sub(f) RunOutput(f, outFile, "20261205")
+        OpenMenu(35)
+        Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"""T003"",""F1"","""",20261205,""2"",""1"",""りんご"",10,10,,"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
+    End Sub
+
+    ' 受領・返品の印刷（メニュー 36）と照合リスト（37）：期間の返品をプレビューする
+    <Theory>
+    <InlineData(36, "FrmPrintOutAcceptReturn")>
+    <InlineData(37, "frmPrintOutProof")>
+    Public Sub AcceptReturnPrintMenusPreviewTheReturns(ByVal menuNo As Integer, ByVal form As String)
+        Start("1234")
+        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_ADD_TRADE_NUMBER, RL_TRANS_OWNERSHIP_DATE) VALUES ('R1','1234','001','H001',20261205)")
+        Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R1','1','りんご',2)")
+        Dim rows As Integer = -1
+        guard.Actions(form) = Sub(f)
+                                  f.Controls.Find("txtWhere1", True)(0).Text = "20261201"
+                                  f.Controls.Find("txtWhere2", True)(0).Text = "20261231"
+                                  CType(f, SelsaRex.FrmBasePrintOut).outPint(1)
+                                  rows = CType(f, SelsaRex.FrmBasePrintOut).ParentDs.Tables(0).Rows.Count
+                              End Sub
+        OpenMenu(menuNo)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Assert.Equal(New String() {form, "clsPrint"}, guard.Opened.Take(2).ToArray)
+        Assert.Equal(1, rows)
+    End Sub
+
+    ' 入出力レイアウト設定（メニュー 17、V7）：FILE_INOUT のデータ種を並べる
+    <Fact>
+    Public Sub MenuSeventeenListsTheDataKinds()
+        Start()
+        Dim kinds As String() = Nothing
+        guard.Actions("FrmV7MapSetStart") = Sub(f) kinds = CType(f.Controls.Find("cboKey", True)(0), ComboBox).Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray
+        OpenMenu(17)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Assert.Contains("商品マスタ", kinds)
+        Assert.Contains("返品", kinds)
     End Sub
 
 End Class

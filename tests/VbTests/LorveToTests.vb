@@ -445,9 +445,10 @@ Public Class LorveToTests
         Assert.Equal("H002", out.Tables("RECEIPT_HEAD").Rows(0)("RETURN_NUMBER"))
     End Sub
 
-    ' メニュー番号 3 / 4（060 clsDLLcontrol.MenuTable）は受領・返品のサブメニューを開く
+    ' メニュー番号 3 / 4（060 clsDLLcontrol.MenuTable）は V7 のチェーンで受領・返品のサブメニューを開く
     <Fact>
     Public Sub MenuThreeAndFourOpenTheReceivingSubMenus()
+        info.CHAIN_BMS_SYSTEM = 7
         Dim dll As New IT2DLLctl.clsDLLcontrol(info)
         Assert.Equal(GetType(LorveTo.FrmV7SubMenuREC), dll.getMenuType(3))
         Assert.Equal(GetType(LorveTo.FrmV7SubMenuSHR), dll.getMenuType(4))
