@@ -140,21 +140,32 @@ Public Class IT2MenuTests
         Click(f, "Button1")
     End Sub
 
-    ' メニュー 3 のボタン 7（返品データファイル出力）：計上日を選んだ返品の明細を、返品レイアウト（RTN）どおり CSV に書く
-    <Fact>
-    Public Sub MenuThreeButtonSevenWritesTheReturnData()
+    ' 受領・返品のサブメニュー（メニュー 3 / 4）のデータファイル出力：条件の 1 段目を選んだ伝票の明細を、データ種のレイアウトどおり CSV に書く
+    ' （3 のボタン 7 = 返品 RTN、ボタン 6 = 受領訂正 RCC、4 のボタン 10 = 集計表受領 SHR）
+    <Theory>
+    <InlineData(3, "FrmV7SubMenuREC", "Button7", "FrmV7ReturnDataOutput", "20261205", """T001"",""H001"",""F1"","""",20261205,""1"",""りんご"",2,,")>
+    <InlineData(3, "FrmV7SubMenuREC", "Button6", "FrmV7AcceptCorrectDataOutput", "20261206", """T003"",""C003"",""F1"",20261206,""1"",""みかん"",5,4,400")>
+    <InlineData(4, "FrmV7SubMenuSHR", "Button10", "FrmV7PickAcceptDataOutput", "20261207", """P001"",""S1"",20261207,""1"",""りんご"",""F1"",3,,600,""01""")>
+    Public Sub SubMenuDataOutputsWriteTheirDataKind(ByVal menuNo As Integer, ByVal subMenu As String, ByVal button As String, ByVal form As String, ByVal cond1 As String, ByVal expected As String)
         Start()
         Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_TRANS_OWNERSHIP_DATE) VALUES ('R1','9999','001','T001','H001','F1',20261205)")
         Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_TRANS_OWNERSHIP_DATE) VALUES ('R2','9999','001','T002','H002','F1',20261120)")
         Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R1','1','りんご',2)")
         Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_LINE_NO, RD_ITEM_NAME, RD_RET_QUANT) VALUES ('R2','1','なし',3)")
-        Dim outFile As String = Path.Combine(root, "wk", "rtn.csv")
-        guard.Actions("FrmV7SubMenuREC") = Sub(f) Click(f, "Button7")
-        guard.Actions("FrmV7ReturnDataOutput") = Sub(f) RunOutput(f, outFile, "20261205")
-        OpenMenu(3)
-        Assert.Equal(New String() {"FrmV7SubMenuREC", "FrmV7ReturnDataOutput"}, guard.Opened.ToArray)
+        ' 受領（区分 0）と受領訂正（区分 1）
+        Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_CLAIM_CD, AL_TRADE_NUMBER, AL_ADD_TRADE_NUMBER, AL_FINL_DELV_CD, AL_TRANS_OWNERSHIP_DATE, AL_ACCEPT_TYPE) VALUES ('A1','9999','001','T003','','F1',20261206,0)")
+        Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_CLAIM_CD, AL_TRADE_NUMBER, AL_ADD_TRADE_NUMBER, AL_FINL_DELV_CD, AL_TRANS_OWNERSHIP_DATE, AL_ACCEPT_TYPE) VALUES ('A2','9999','001','T003','C003','F1',20261206,1)")
+        Exec("INSERT INTO ACCEPT_DETAILS (AD_INDEX, AD_LINE_NO, AD_ITEM_NAME, AD_SHIP_QUANT, AD_ACCEPT_QUANT, AD_AMOUNT_ORIGNL_PRICE) VALUES ('A1','1','みかん',5,5,500)")
+        Exec("INSERT INTO ACCEPT_DETAILS (AD_INDEX, AD_LINE_NO, AD_ITEM_NAME, AD_SHIP_QUANT, AD_ACCEPT_QUANT, AD_AMOUNT_ORIGNL_PRICE) VALUES ('A2','1','みかん',5,4,400)")
+        Exec("INSERT INTO PICKACCEPT_LIST (PAL_INDEX, PAL_CHAIN_CD, PAL_CLAIM_CD, PAL_SELLER_CD, PAL_TRADE_NUMBER, PAL_FINL_DELV_DATE) VALUES ('2001','9999','001','S1','P001',20261207)")
+        Exec("INSERT INTO PICKACCEPT_DETAILS (PAD_INDEX, PAD_LINE_NO, PAD_ITEM_NAME, PAD_FINL_DELV_CD, PAD_QUANT, PAD_AMOUNT_ORIGNL_PRICE, PAD_CORRECT_REASON_CD) VALUES ('2001','1','りんご','F1',3,600,'01')")
+        Dim outFile As String = Path.Combine(root, "wk", "out.csv")
+        guard.Actions(subMenu) = Sub(f) Click(f, button)
+        guard.Actions(form) = Sub(f) RunOutput(f, outFile, cond1)
+        OpenMenu(menuNo)
+        Assert.Equal(New String() {subMenu, form}, guard.Opened.ToArray)
         Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
-        Assert.Equal(New String() {"""T001"",""H001"",""F1"","""",20261205,""1"",""りんご"",2,,"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
+        Assert.Equal(New String() {expected}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
     ' 一覧の行の詳細ボタン（MultiRow のボタンセル）を押す
