@@ -316,4 +316,27 @@ Public Class IT2MenuTests
         Assert.Contains("返品", kinds)
     End Sub
 
+    ' 集計表リスト出力（メニュー 4 のボタン 11）：最終納品日の期間の検品明細をプレビューする
+    <Fact>
+    Public Sub MenuFourButtonElevenPreviewsThePickAcceptance()
+        Start()
+        Exec("INSERT INTO PICKACCEPT_LIST (PAL_INDEX, PAL_CHAIN_CD, PAL_CLAIM_CD, PAL_TRADE_NUMBER, PAL_FINL_DELV_DATE) VALUES ('2001','9999','001','P001',20261207)")
+        For Each line As String In New String() {"'2001','1','りんご','F1',3", "'2001','2','みかん','F1',2"}
+            Exec("INSERT INTO PICKACCEPT_DETAILS (PAD_INDEX, PAD_LINE_NO, PAD_ITEM_NAME, PAD_FINL_DELV_CD, PAD_QUANT) VALUES (" & line & ")")
+        Next
+        Dim rows As Integer = -1
+        guard.Actions("FrmV7SubMenuSHR") = Sub(f) Click(f, "Button11")
+        guard.Actions("FrmV7PrintOutPickAcceptList") = Sub(f)
+                                                           Dim p As SelsaRex.FrmV7BasePrintOut = CType(f, SelsaRex.FrmV7BasePrintOut)
+                                                           p.txtWhere1.Text = "20261201"
+                                                           p.txtWhere2.Text = "20261231"
+                                                           p.outPint(1)
+                                                           rows = p.ParentDs.Tables(0).Rows.Count
+                                                       End Sub
+        OpenMenu(4)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"FrmV7SubMenuSHR", "FrmV7PrintOutPickAcceptList", "clsV7Print"}, guard.Opened.ToArray)
+        Assert.Equal(2, rows)
+    End Sub
+
 End Class
