@@ -14,9 +14,15 @@ Public Class clsDLLcontrol
     ''' 画面の部品がビルドに入ったら、ここに一行足す。見つからない番号は「提供されていません」。
     ''' </summary>
     Public Shared ReadOnly MenuTable As String(,) = {
-        {"1", "PrivoLia.frmInputBase, PrivoLia", "PrivoLia.FrmV7InputBase, PrivoLia"},
-        {"2", "PrivoLia.frmOutputBase, PrivoLia", "PrivoLia.FrmV7OutputBase, PrivoLia"},
-        {"3", "LorveTo.FrmV7SubMenuREC, LorveTo", ""},
+        {"1", "PrivoLia.frmDataInput, PrivoLia", "PrivoLia.FrmV7DataInput, PrivoLia"},
+        {"2", "PrivoLia.frmDataOutput, PrivoLia", "PrivoLia.FrmV7DataOutput, PrivoLia"},
+        {"3", "LorveTo.FrmAcceptList, LorveTo", "LorveTo.FrmV7SubMenuREC, LorveTo"},
+        {"31", "LorveTo.FrmReturnList, LorveTo", ""},
+        {"32", "LorveTo.FrmCreditSaleList, LorveTo", ""},
+        {"34", "LorveTo.frmReturnDataOutput, LorveTo", ""},
+        {"35", "LorveTo.frmCreditSaleDataOutput, LorveTo", ""},
+        {"36", "LorveTo.FrmPrintOutAcceptReturn, LorveTo", ""},
+        {"37", "LorveTo.frmPrintOutProof, LorveTo", ""},
         {"4", "LorveTo.FrmV7SubMenuSHR, LorveTo", ""},
         {"5", "GalnoVex.FrmReceiveList, GalnoVex", ""},
         {"561", "GalnoVex.FrmOrderShipList, GalnoVex", ""},
@@ -40,6 +46,7 @@ Public Class clsDLLcontrol
         {"14", "", "NorlaTix.FrmV7CommFileSettings, NorlaTix"},
         {"15", "", "DALDETOR.FrmV7PSTNSendData, DALDETOR"},
         {"16", "", "DALDETOR.FrmV7PSTNDataOutput, DALDETOR"},
+        {"17", "", "PrivoLia.FrmV7MapSetStart, PrivoLia"},
         {"52", "IT2MasterManage.FrmV7SellerMaster, IT2MasterManage", ""},
         {"53", "IT2MasterManage.FrmV7SellerMaster, IT2MasterManage", ""},
         {"55", "IT2SetupWizard.frmMainWizard, IT2SetupWizard", ""},

@@ -72,6 +72,9 @@ Public Class LorveToTests
              "OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIP_AMOUNT_SELL_PRICE_TOTAL, OL_SHIP_TAX_TOTAL, OL_SHIP_UNITQUANT_TOTAL, OL_TAX_RATE, OL_SHIPTRANS_DATE) " &
              "VALUES ('O1','9999','P1','B1','T001','F1','U01','S1',20261201,10,1000,1500,100,10,10,'2026/12/01 10:00:00')")
         Exec("INSERT INTO ORDERSHIP_DETAILS (OD_INDEX, OD_CHAIN_CD, OD_CLAIM_CD, OD_TRADE_NUMBER, OD_LINE_NO, OD_ITEM_NAME, OD_SHIP_QUANT, OD_SHIP_AMOUNT_ORIGNL_PRICE) VALUES ('O1','9999','U01','T001',1,'りんご',10,1000)")
+        ' 他チェーンの出荷（一覧にも売掛にも出ない）
+        Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_CLAIM_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_FINL_DELV_DATE, OL_SHIP_QUANT_TOTAL, OL_SHIPTRANS_DATE) " &
+             "VALUES ('O9','5555','U01','T009','F1',20261201,3,'2026/12/01 10:00:00')")
         Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_PAYER_CD, AL_BUYER_CD, AL_TRADE_NUMBER, AL_FINL_DELV_CD, AL_CLAIM_CD, AL_SELLER_CD, AL_FINL_DELV_DATE, " &
              "AL_TRANS_OWNERSHIP_DATE, AL_QUANT_TOTAL, AL_AMOUNT_ORIGNL_PRICE_TOTAL, AL_AMOUNT_SELL_PRICE_TOTAL, AL_TAX_TOTAL, AL_ORDERUNIT_QUANT_TOTAL, AL_TAX_RATE, AL_ACCEPT_TYPE) " &
              "VALUES ('A1','9999','P1','B1','T001','F1','U01','S1',20261201,20261201," & acceptQuant & "," & acceptPrice & ",1200,80,8,10,0)")
@@ -97,7 +100,7 @@ Public Class LorveToTests
         Assert.Equal(status, CStr(cl.Rows(0)("CL_STATUS")))
         Assert.Equal(1, Query("SELECT CD_INDEX FROM CREDITSALE_DETAILS").Rows.Count)
         Assert.Equal(0, Query("SELECT AL_INDEX FROM ACCEPT_LIST WHERE AL_CREDITSALE_DATE IS NULL").Rows.Count)
-        Assert.Equal(0, Query("SELECT OL_INDEX FROM ORDERSHIP_LIST WHERE OL_CREDITSALE_DATE IS NULL").Rows.Count)
+        Assert.Equal(0, Query("SELECT OL_INDEX FROM ORDERSHIP_LIST WHERE OL_CREDITSALE_DATE IS NULL AND OL_CHAIN_CD = '9999'").Rows.Count)
     End Sub
 
     ' 画面が出すメッセージボックスを閉じて記録する（テストが止まらないように）
@@ -134,8 +137,8 @@ Public Class LorveToTests
     <Fact>
     Public Sub AcceptCheckListPairsShipmentAndAcceptanceAndMarksDifferences()
         SeedShipAndAccept(8, 800)
-        Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_FINL_DELV_DATE, OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIPTRANS_DATE) " &
-             "VALUES ('O2','9999','T002','F1',20261202,5,500,'2026/12/02 10:00:00')")
+        Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_CLAIM_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_FINL_DELV_DATE, OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIPTRANS_DATE) " &
+             "VALUES ('O2','9999','U01','T002','F1',20261202,5,500,'2026/12/02 10:00:00')")
         Using guard As New MsgBoxGuard, frm As New LorveTo.FrmV7AcceptCheckList(info)
             frm.Show()
             Application.DoEvents()
@@ -442,9 +445,10 @@ Public Class LorveToTests
         Assert.Equal("H002", out.Tables("RECEIPT_HEAD").Rows(0)("RETURN_NUMBER"))
     End Sub
 
-    ' メニュー番号 3 / 4（060 clsDLLcontrol.MenuTable）は受領・返品のサブメニューを開く
+    ' メニュー番号 3 / 4（060 clsDLLcontrol.MenuTable）は V7 のチェーンで受領・返品のサブメニューを開く
     <Fact>
     Public Sub MenuThreeAndFourOpenTheReceivingSubMenus()
+        info.CHAIN_BMS_SYSTEM = 7
         Dim dll As New IT2DLLctl.clsDLLcontrol(info)
         Assert.Equal(GetType(LorveTo.FrmV7SubMenuREC), dll.getMenuType(3))
         Assert.Equal(GetType(LorveTo.FrmV7SubMenuSHR), dll.getMenuType(4))
