@@ -176,9 +176,9 @@ Public Class clsPrivanoCommProc
 
             ' The name is the data kind plus day, 12-hour time and year digit. Two copies of one
             ' kind within a second get the same name, and File.Copy without overwrite then throws.
-            ' WorkDir\DATA must already exist.
+            ' WorkDir\data (the receive folder of the other protocols and of the import) must already exist.
             Dim strDataFileName As String = strDataKind & Format(Now, "ddhhmmssy")
-            Dim strCopyFilePath As String = Path.Combine(Path.Combine(WorkDir, "DATA"), strDataFileName)
+            Dim strCopyFilePath As String = Path.Combine(Path.Combine(WorkDir, "data"), strDataFileName)
 
             File.Copy(strFilePath, strCopyFilePath)
 

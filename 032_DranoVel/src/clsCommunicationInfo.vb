@@ -134,7 +134,7 @@ Public Class clsCommunicationInfo
 #Region "★ コンパイル不具合対応"
     ''' <summary>
     ''' Returns the folder of the assembly whose code calls this method, not the folder of the
-    ''' running executable. The relative ..\wk and ..\acmsliteNeo paths are resolved from it.
+    ''' running executable. The relative ..\wk and ..\ACMSliteNeo paths are resolved from it.
     ''' </summary>
     Public Function getMyPath() As String
         Dim myAsm As System.Reflection.Assembly

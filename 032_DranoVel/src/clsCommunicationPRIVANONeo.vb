@@ -33,9 +33,9 @@ Public Class clsCommunicationPRIVANONeo
     Private Sub setNeoSetInfo()
         Try
             NeoSetInfo = New clsNeoSetInfo
-            ' LocalPath of the Uri collapses the ".." segment, so C:\app\bin\..\acmsliteNeo
-            ' becomes C:\app\acmsliteNeo.
-            NeoSetInfo.InstallFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\acmsliteNeo")).LocalPath
+            ' LocalPath of the Uri collapses the ".." segment, so C:\app\bin\..\ACMSliteNeo
+            ' becomes C:\app\ACMSliteNeo.
+            NeoSetInfo.InstallFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\ACMSliteNeo")).LocalPath
             NeoSetInfo.SystemName = "ITRN"
             NeoSetInfo.NeoVersion = "1.0.0.0"
             NeoSetInfo.DataFileFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\wk\data\NeoWork")).LocalPath
@@ -71,7 +71,7 @@ Public Class clsCommunicationPRIVANONeo
             result = New clsCommunicationInfo.COMM_RESULT
 
             NeoCtlInfo = New clsNeoCtlInfo
-            NeoCtlInfo.InstallFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\acmsliteNeo")).LocalPath
+            NeoCtlInfo.InstallFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\ACMSliteNeo")).LocalPath
             NeoCtlInfo.SystemName = "ITRN"
             NeoCtlInfo.DataFileFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\wk\data\NeoWork")).LocalPath
             If dataID = String.Empty Then
@@ -156,7 +156,7 @@ Public Class clsCommunicationPRIVANONeo
             result = New clsCommunicationInfo.COMM_RESULT
 
             NeoCtlInfo = New clsNeoCtlInfo
-            NeoCtlInfo.InstallFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\acmsliteNeo")).LocalPath
+            NeoCtlInfo.InstallFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\ACMSliteNeo")).LocalPath
             NeoCtlInfo.SystemName = "ITRN"
             NeoCtlInfo.DataFileFolder = New Uri(Path.Combine(ComInfo.getMyPath, "..\wk\data\NeoWork")).LocalPath
             NeoCtlInfo.ProcessType = clsNeoCtlInfo.PROCESS_TYPE.SENDONLY

@@ -67,14 +67,14 @@ Public Class ClsITB062
     ''' <remarks></remarks>
     Private Sub setNeoSetInfo()
         ' Paths are relative to getMyPath's folder, and Uri.LocalPath resolves the "..". For
-        ' example, C:\app\bin gives C:\app\acmsliteNeo.
+        ' example, C:\app\bin gives C:\app\ACMSliteNeo.
         Try
 
             '' NEO設定情報クラスのインスタンス化
             NeoSetInfo = New CylaNor.clsNeoSetInfo
 
             '' NEOインストールフォルダ情報の設定
-            NeoSetInfo.InstallFolder = New Uri(IO.Path.Combine(ComInfo.getMyPath, "..\acmsliteNeo")).LocalPath
+            NeoSetInfo.InstallFolder = New Uri(IO.Path.Combine(ComInfo.getMyPath, "..\ACMSliteNeo")).LocalPath
 
             '' システムコード
             NeoSetInfo.SystemName = "ITRN"
@@ -151,7 +151,7 @@ Public Class ClsITB062
             NeoCtlInfo = New CylaNor.clsNeoCtlInfo
 
             '' NEOインストールフォルダ情報の設定
-            NeoCtlInfo.InstallFolder = New Uri(IO.Path.Combine(ComInfo.getMyPath, "..\acmsliteNeo")).LocalPath
+            NeoCtlInfo.InstallFolder = New Uri(IO.Path.Combine(ComInfo.getMyPath, "..\ACMSliteNeo")).LocalPath
 
             '' システムコード
             NeoCtlInfo.SystemName = "ITRN"
@@ -288,7 +288,7 @@ Public Class ClsITB062
             NeoCtlInfo = New CylaNor.clsNeoCtlInfo
 
             '' NEOインストールフォルダ情報の設定
-            NeoCtlInfo.InstallFolder = New Uri(IO.Path.Combine(ComInfo.getMyPath, "..\acmsliteNeo")).LocalPath
+            NeoCtlInfo.InstallFolder = New Uri(IO.Path.Combine(ComInfo.getMyPath, "..\ACMSliteNeo")).LocalPath
 
             '' システムコード
             NeoCtlInfo.SystemName = "ITRN"

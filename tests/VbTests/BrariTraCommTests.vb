@@ -1,15 +1,15 @@
 Imports System.IO
 Imports Xunit
 
-' ACMSlite の転送後コマンド（BrariTraComm.exe）: wk\PRIVANO_RESULT.xml の行、wk\DATA への写し、終了印 PRIVANO_PROC
+' ACMSlite の転送後コマンド（BrariTraComm.exe）: wk\PRIVANO_RESULT.xml の行、wk\data への写し、終了印 PRIVANO_PROC
 Public Class BrariTraCommTests
 
-    ' exe を一時フォルダの bin2 に置き、その隣に wk\DATA を作って動かす
+    ' exe を一時フォルダの bin2 に置き、その隣に wk\data を作って動かす
     Private Shared Function Run(ByVal root As String, ByVal ParamArray args As String()) As Integer
         Dim bin As String = Path.Combine(root, "bin2")
         If Not Directory.Exists(bin) Then
             Directory.CreateDirectory(bin)
-            Directory.CreateDirectory(Path.Combine(root, "wk", "DATA"))
+            Directory.CreateDirectory(Path.Combine(root, "wk", "data"))
             File.Copy(GetType(BrariTraComm.clsPrivanoComm).Assembly.Location, Path.Combine(bin, "BrariTraComm.exe"))
         End If
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(bin, "BrariTraComm.exe") & """ " & String.Join(" ", args.Select(Function(a) """" & a & """")))
@@ -39,7 +39,7 @@ Public Class BrariTraCommTests
         Assert.Single(r)
         Assert.Equal("OK", CStr(r(0)("PROC_RESULT")))
         Assert.Equal("ORD", CStr(r(0)("DATA_ID")))
-        Dim copied As String() = Directory.GetFiles(Path.Combine(root, "wk", "DATA"), "ORD*")
+        Dim copied As String() = Directory.GetFiles(Path.Combine(root, "wk", "data"), "ORD*")
         Assert.Single(copied)
         Assert.Equal("DATA1", File.ReadAllText(copied(0)))
         Assert.Equal("END", File.ReadAllText(Path.Combine(root, "wk", "PRIVANO_PROC")))
@@ -53,7 +53,7 @@ Public Class BrariTraCommTests
         Assert.Equal("NG", CStr(r(1)("PROC_RESULT")))
         Assert.Equal("0300", CStr(r(1)("PROC_CODE")))
         Assert.Equal("9001", CStr(r(2)("PROC_CODE")))
-        Assert.Single(Directory.GetFiles(Path.Combine(root, "wk", "DATA")))
+        Assert.Single(Directory.GetFiles(Path.Combine(root, "wk", "data")))
         Assert.True(File.Exists(Path.Combine(root, "wk", "PRIVANO_PROC")))
     End Sub
 

@@ -128,6 +128,133 @@ Public Class DranoVelTests
         End Try
     End Sub
 
+    ' ACMSlite の受信: ゲートウェイ（stubs/ACMSlite）の転送後コマンド BrariTraComm.exe（bin2）が受信ファイルを
+    ' wk\data（受信画面が取り込み、wk\data\Backup へ移すフォルダ）に写し、振分けの結果がそのファイルを指す
+    <Fact>
+    Public Sub AcmsliteReceiveHandsTheFileInWkData()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        Dim ins As String = Path.Combine(root, "ACMSlite")
+        Dim bin As String = Path.Combine(root, "bin2")
+        Directory.CreateDirectory(Path.Combine(ins, "java", "jdk1.5.0_11", "bin"))
+        Directory.CreateDirectory(Path.Combine(ins, "remote", "receive"))
+        Directory.CreateDirectory(bin)
+        Directory.CreateDirectory(Path.Combine(root, "wk", "data", "Backup"))
+        Dim standIn As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ACMSliteStandIn.exe")
+        File.Copy(standIn, Path.Combine(ins, "load"))
+        File.Copy(standIn, Path.Combine(ins, "java", "jdk1.5.0_11", "bin", "java"))
+        File.Copy(GetType(BrariTraComm.clsPrivanoComm).Assembly.Location, Path.Combine(bin, "BrariTraComm.exe"))
+        File.WriteAllText(Path.Combine(ins, "acmslite.properties"), "next.command=" & Path.Combine(bin, "BrariTraComm.exe") & vbLf)
+        File.WriteAllText(Path.Combine(ins, "remote", "receive", "ORD0001"), "order")
+        Process.Start("chmod", "+x """ & Path.Combine(ins, "load") & """").WaitForExit()
+        File.Copy(Path.Combine(RepoApp(), "conf", "9999", "COMMUNICATION.xml"), Path.Combine(xmlDir, "COMMUNICATION.xml"), True)
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("JX_PRIVANO"))
+        Dim user As New TorlaVel.clsCommInfoXmlForPrivanoLite(xmlDir, "001")
+        user.initXml()
+        user.setUserInfo("0042", New ArrayList, New Hashtable)
+
+        Const key As String = "SOFTWARE\DAL\PRIVANOLite"
+        Dim path0 As String = Environment.GetEnvironmentVariable("PATH")
+        Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key)
+            k.SetValue("InstallDir", ins)
+        End Using
+        Environment.SetEnvironmentVariable("PATH", ins & Path.PathSeparator & path0)
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        db.DBOpen()
+        Try
+            Dim proc As New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            Assert.True(proc.initComm("RCV", "").R_PROC_ERR_FLG)
+            Dim info As DranoVel.clsCommunicationInfo = proc.RecvCommunication(False)
+            Assert.Equal("12100", info.R_PROC_END_CODE)
+            Assert.Equal(1D, info.R_FILE_COUNT)
+            Assert.Equal("ORD", info.RESULT(0).FILE_DATA_KIND)
+            Assert.Equal(Path.Combine(root, "wk", "data"), Path.GetDirectoryName(info.RESULT(0).FILE_PATH))
+            Assert.Equal("order", File.ReadAllText(info.RESULT(0).FILE_PATH))
+        Finally
+            db.DBClose()
+            Environment.SetEnvironmentVariable("PATH", path0)
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(key, False)
+        End Try
+    End Sub
+
+    ' ACMSlite Neo の受信: 通信ツールは bin2 の隣の ACMSliteNeo（CylaNor の設定画面・README と同じ名前）から動かす。
+    ' NeoJxClient.exe は受信ファイルを置いて 0 で終わるテスト用スクリプト
+    <Fact>
+    Public Sub NeoReceiveRunsTheToolsInACMSliteNeo()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("JX_NEO"))
+        Dim bin As String = Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location)
+        Dim neo As String = Path.GetFullPath(Path.Combine(bin, "..", "ACMSliteNeo"))
+        Dim work As String = Path.GetFullPath(Path.Combine(bin, "..", "wk", "data", "NeoWork"))
+        Directory.CreateDirectory(Path.Combine(neo, "Settings", "Afp"))
+        Directory.CreateDirectory(work)
+        Dim tool As String = Path.Combine(neo, "NeoJxClient.exe")
+        File.WriteAllText(tool, "#!/bin/sh" & vbLf & "printf 'order' > """ & Path.Combine(work, "ORD.1.dat") & """" & vbLf & "exit 0" & vbLf)
+        Process.Start("chmod", "+x """ & tool & """").WaitForExit()
+        Dim setting As New CylaNor.clsNeoSetInfo
+        setting.InstallFolder = neo
+        setting.SystemName = "ITRN"
+        setting.User = "9999_001"
+        setting.HostURL = "http://127.0.0.1:8080/jx/"
+        Dim rd As New CylaNor.clsNeoSetInfo.RECEIVE_DEFINE
+        rd.RecvDataID = "ORD" : rd.FormatType = "" : rd.DocumentType = "Order" : rd.BMSversion = ""
+        rd.DataFileName = Path.Combine(work, "ORD")
+        setting.setReceiveDefine(rd)
+        Assert.Equal(0, New CylaNor.clsNeoSetInterface(setting).setNeoCommSettingInfo())
+
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        db.DBOpen()
+        Try
+            Dim proc As New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            Assert.True(proc.initComm("RCV", "").R_PROC_ERR_FLG)
+            Dim info As DranoVel.clsCommunicationInfo = proc.RecvCommunication(False)
+            Assert.True(info.R_PROC_ERR_FLG, info.R_PROC_ERR_MSG)
+            Assert.Equal(1D, info.R_FILE_COUNT)
+            Assert.Equal("ORD", info.RESULT(0).FILE_DATA_KIND)
+            Assert.True(info.RESULT(0).ERR_FLG)
+        Finally
+            db.DBClose()
+            Directory.Delete(neo, True)
+            Directory.Delete(Path.GetDirectoryName(work), True)
+        End Try
+    End Sub
+
+    ' メニュー 13 の手順選択画面で ACMSlite Neo の詳細設定: 出荷する conf\9999\CommunicationNeo.Xml の接続先を初期値に
+    ' Neo の通信設定画面（CylaNor.frmNeoCommSettingForITRN）が開く
+    <Fact>
+    Public Sub NeoDetailSettingsOpenOnTheShippedChainFile()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        File.Copy(Path.Combine(RepoApp(), "conf", "9999", "CommunicationNeo.Xml"), Path.Combine(xmlDir, "CommunicationNeo.Xml"))
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        cx.setUserProtocol("JX_NEO")
+        Dim info As New IT2ShareInfo.clsShareInfo
+        info.DIR_CHAIN_XML = xmlDir
+        info.CHAIN_CODE = "9999"
+        info.USER_CODE = "001"
+        Dim opened As String = Nothing
+        Using ans As New DialogAnswerer, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(13)
+            ans.OnForm = Function(f)
+                             opened = f.GetType.Name & "|" & f.Controls.Find("txtURL", True)(0).Text
+                             f.Close()
+                             Return True
+                         End Function
+            frm.Show()
+            CType(frm.Controls.Find("Button1", True)(0), Button).PerformClick()
+            Assert.Empty(ans.Texts)
+        End Using
+        Assert.Equal("frmNeoCommSettingForITRN|http://127.0.0.1:8080/jx/", opened)
+    End Sub
+
     ' メニュー 13（clsDLLcontrol の MenuTable）で開く手順選択画面: 利用者の保存した手順が選ばれ、JX_ARGO は出ない
     <Fact>
     Public Sub MenuOpensTheProtocolScreenWithTheUsersChoice()

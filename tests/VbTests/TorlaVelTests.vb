@@ -61,7 +61,7 @@ Public Class TorlaVelTests
         Directory.CreateDirectory(Path.Combine(ins, "java", "jdk1.5.0_11", "bin"))
         Directory.CreateDirectory(Path.Combine(ins, "remote", "receive"))
         Directory.CreateDirectory(bin)
-        Directory.CreateDirectory(Path.Combine(wk, "DATA"))
+        Directory.CreateDirectory(Path.Combine(wk, "data"))
         Dim standIn As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ACMSliteStandIn.exe")
         File.Copy(standIn, Path.Combine(ins, "load"))
         File.Copy(standIn, Path.Combine(ins, "java", "jdk1.5.0_11", "bin", "java"))
