@@ -19,7 +19,7 @@ Partial Public Class FrmSupport
     'サポートツール情報XMLパス
     Private Const strSupportXmlPath As String = "\conf\CaltaLin.xml"
     'iTERANパス
-    Private Const striTERAN_MDBPath As String = "\mdb\quateren.mdb"
+    Private Const striTERAN_MDBPath As String = "\mdb\quateRen.mdb"
 
     '更新処理用
     Private dsXML As DataSet

@@ -42,7 +42,7 @@ Partial Public Class FrmV7Support
     Private Const strSupportXmlName As String = "CaltaLin"
     Private Const strSupportXmlPath As String = "\conf\CaltaLin.xml"
     Private Const strLogXmlPath As String = "\bin2\IT2log.xml"
-    Private Const striTERAN_MDBPath As String = "\mdb\quateren.mdb"
+    Private Const striTERAN_MDBPath As String = "\mdb\quateRen.mdb"
     Private Const strBMS13Master_MDBPath As String = "\mdb\BMS13master.mdb"
     ''' <summary>
     ''' These suffixes start with an underscore and are appended directly to a name. _ExpCheck.xml

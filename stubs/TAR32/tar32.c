@@ -1,6 +1,8 @@
 /* TAR32.DLL の代替 (stand-in for the Windows tar/gzip DLL, built as libTAR32.so, mapped by IT2Compress.dll.config).
    Tar(hwnd, cmdline, out, size): TAR32 形式のコマンド行 (--display-dialog=N -cv -z9 -f "arc" "file" ...) を
-   読み、システムの tar (gzip) で実際に圧縮・展開する。戻り値 0 = 正常、それ以外 = tar の終了コード。 */
+   読み、システムの tar (gzip) で実際に圧縮・展開する。圧縮するファイル名のワイルドカード (mdb/*.mdb など) は
+   TAR32 と同じく展開する (一致しない語はそのまま)。戻り値 0 = 正常、それ以外 = tar の終了コード。 */
+#include <glob.h>
 #include <spawn.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -52,13 +54,26 @@ int Tar(int hwnd, const char *cmd, char *out, int size)
         break;
     }
     if (!mode || !arc) return -1;
+    glob_t g = {0};
+    if (mode == 'c') {
+        int j;
+        for (j = i; j < n; j++) glob(w[j], GLOB_NOCHECK | (j > i ? GLOB_APPEND : 0), NULL, &g);
+        free(a);
+        a = calloc(g.gl_pathc + 8, sizeof(char *));
+    }
     a[k++] = "tar";
     a[k++] = mode == 'c' ? "-c" : mode == 'x' ? "-x" : "-t";
     if (gz) a[k++] = "-z";
     a[k++] = "-f";
     a[k++] = (char *)arc;
     if (i < n) a[k++] = "--";
-    for (; i < n; i++) a[k++] = w[i];
+    if (mode == 'c') {
+        size_t j;
+        for (j = 0; j < g.gl_pathc; j++) a[k++] = g.gl_pathv[j];
+    } else {
+        int j;
+        for (j = i; j < n; j++) a[k++] = w[j];
+    }
     a[k] = NULL;
 
     posix_spawn_file_actions_t fa;
@@ -71,6 +86,7 @@ int Tar(int hwnd, const char *cmd, char *out, int size)
     else
         st = -1;
     posix_spawn_file_actions_destroy(&fa);
+    if (mode == 'c') globfree(&g);
     for (i = 0; i < n; i++) free(w[i]);
     free(w); free(a);
     return st;
