@@ -184,7 +184,8 @@ Public Class clsBatchProc
                 oPRISATRO022.strFileID = jobID
                 oPRISATRO022.strFormat = "FIXED"
                 oPRISATRO022.strReRunMode = String.Empty
-                oPRISATRO022.ControlProc()
+                ' 送る伝票があったときは送信の結果を返す（伝票なしでも ControlProc は False: 正常終了のまま）
+                If Not oPRISATRO022.ControlProc() AndAlso oPRISATRO022.dsTemp.Tables(0).Rows.Count > 0 Then Return False
                 oPRISATRO021 = Nothing
 
             Case "TJYFMT"
@@ -291,7 +292,7 @@ Public Class clsBatchProc
                 'nop
         End Select
 
-        ' NSD と同じく、選んだ処理を終えたら True (無かったため標準版のジョブは常に異常終了と記録されていた)
+        ' NSD と同じく、選んだ処理を終えたら True (出荷の送信失敗は上で False)
         Return True
 
     End Function
