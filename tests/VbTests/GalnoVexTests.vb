@@ -509,6 +509,43 @@ Public Class GalnoVexTests
         Next
     End Sub
 
+    '売上計画一覧（572 計画・573 店別・574 集計）の印刷：チェックした受信の明細を帳票 SALE_PLAN / SALE_STORE / SALE_SUMMARY
+    '（sysconf の REPORT、RPT_SALE_*.xml の DATA_MAP、xsd、rpt）でプレビューする
+    <Fact>
+    Public Sub SaleListsPreviewTheTickedReceipt()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        UsePrintFiles(info)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("CKDATA2")
+        Assert.True(eng.engineStart())
+        Assert.Equal(0, eng.executeSQL("INSERT INTO SALE_PLAN (SP_CHAIN_CD, SP_USER_CD, SP_RECV_DATE, SP_BIND_NO, SP_JAN_CD) VALUES ('9999', 'U01', '2026-12-01 09:30:00', '12', '4901234567894')"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO SALE_PLAN_STORE (ST_CHAIN_CD, ST_USER_CD, ST_RECV_DATE, ST_BIND_NO, ST_JAN_CD) VALUES ('9999', 'U01', '2026-12-01 09:30:00', '21', '4901234567900')"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO SALE_PLAN_SUMMARY (SS_CHAIN_CD, SS_USER_CD, SS_RECV_DATE, SS_BIND_NO, SS_JAN_CD) VALUES ('9999', 'U01', '2026-12-01 09:30:00', '31', '4901234567917')"))
+        For Each m In New Object() {New Object() {572, "SALE_PLAN", "4901234567894"}, New Object() {573, "SALE_STORE", "4901234567900"}, New Object() {574, "SALE_SUMMARY", "4901234567917"}}
+            Dim preview As String = Nothing
+            Dim tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.GetType.Name.Contains("MessageBox"))
+                                     If d Is Nothing Then Return
+                                     tmr.Stop()
+                                     preview = d.Text
+                                     d.Close()
+                                 End Sub
+            Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(CInt(m(0)))
+                frm.Show()
+                Application.DoEvents()
+                Ctl(Of CheckBox)(frm, "chkSel1").Checked = True
+                tmr.Start()
+                Click(Ctl(Of ToolBar)(frm, "ToolBar1"), Ctl(Of ToolBar)(frm, "ToolBar1").Buttons(1))
+                tmr.Dispose()
+                Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+                Assert.Equal("印刷プレビュー", preview)
+                Dim printed As DataTable = CType(frm, GalnoVex.frmSaleListBase).prtOut.printDs.Tables(0)
+                Assert.Equal(CStr(m(1)), printed.TableName)
+                Assert.Equal(CStr(m(2)), printed.Rows(0)("JAN_CD"))
+            End Using
+        Next
+    End Sub
+
     '受信一覧：受信ごとの一覧（明細数、未出力は「未」）、選択した受信の明細を REC レイアウトで出しファイル出力日を入れる
     <Fact>
     Public Sub ReceiveListExportsTickedReceipt()
