@@ -442,6 +442,12 @@ namespace IT2ProcessCtl
                         ExePath = Path.Combine(strMyRootPath, ProcessName3);
                         break;
                 }
+                // getProcessNo2Name と同じく "\" を区切りに読み、".." を解いた完全なパスにする
+                // (Mono は最後の "/" の前を起動したプログラムのフォルダとするので、bin2/..\bin\IT1iteran.exe は bin2 の扱い)
+                if (ExePath != null)
+                {
+                    ExePath = Path.GetFullPath(ExePath.Replace('\\', Path.DirectorySeparatorChar));
+                }
                 //------------------
                 // プロセスファイルの存在チェック
                 //------------------
