@@ -95,6 +95,32 @@ Public Class quateRenGM
         If cboVender.Items.Count > 0 Then cboVender.SelectedIndex = 0
     End Sub
 
+    '取引先を選んだら、そのチェーン・取引先の新しいお知らせを確かめる
+    Private Sub cboVender_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboVender.SelectedIndexChanged
+        If cboVender.SelectedIndex >= 0 Then CheckNewInfo()
+    End Sub
+
+    ''' <summary>
+    ''' 新しいお知らせの確認（023 INFORMATION.ClsGETINFO）: 実行環境（quateren.xml）の INFO_URL に、お知らせ画面
+    ''' （080 ClsITX033）と同じチェーン・取引先・版（点なし）を送る。新しいお知らせ（1）ならその日付でお知らせ画面を開く。
+    ''' INFO_URL の無い環境では確かめない。
+    ''' </summary>
+    Private Sub CheckNewInfo()
+        Dim drRows As DataRow() = Nothing
+        If Not ITZ99Z.p_ITZ09E.GetConfInfo("INFO_URL", ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0), drRows) Then Exit Sub
+        Dim strChain As String = SelectedCode(cboChain)
+        Using objInfo As New INFORMATION.ClsGETINFO(CStr(drRows(0)("VALUE")))
+            If objInfo.judgmentNewInfo(strChain, SelectedCode(cboVender), ITZ99Z.p_strVerNo.Replace(".", "")) <> 1 Then Exit Sub
+            Dim t As Type = Type.GetType("ITXP.ClsITX033, ITXP", False)
+            If t Is Nothing OrElse Not SetChain() Then Exit Sub
+            Dim frmInfo As Object = Activator.CreateInstance(t, PartArgs(t))
+            frmInfo.newDate = objInfo.getNewDateRegist(strChain)
+            Using frm As Form = CType(frmInfo, Form)
+                frm.ShowDialog(Me)
+            End Using
+        End Using
+    End Sub
+
     Private Sub btnExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExit.Click
         Me.Close()
     End Sub

@@ -59,7 +59,12 @@ Public Class quateRenTests
                 For i As Integer = 1 To 600
                     Threading.Thread.Sleep(100)
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                        If closed.Contains(f) OrElse Not f.Visible Then Continue For
+                        If Not f.Visible Then Continue For
+                        ' 記録した画面も、まだ開いていればまた閉じる（読込中に別の画面を開いているメニューは、それが閉じてから閉じる）
+                        If closed.Contains(f) Then
+                            f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                            Continue For
+                        End If
                         closed.Add(f)
                         ' 画面のスレッドで読む（Load がチェーンを読み込み、続けて二度同じに読めるまで待って）
                         Dim text As String = Nothing
@@ -115,6 +120,57 @@ Public Class quateRenTests
         Try
             Assert.Equal("quateRenTM|4900000000001:チェーン1|", Start(root))
         Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Sub
+
+    ' 現場版メニューで取引先を選ぶと新しいお知らせを確かめ (023 INFORMATION.ClsGETINFO: 実行環境の INFO_URL にチェーン・
+    ' 取引先・日付・版)、新しければお知らせ画面 (080 ClsITX033) を開く。二度目は同じ日付なので開かない
+    <Fact>
+    Public Sub NewNoticeOfTheChosenVendorOpensTheNoticePage()
+        Dim root As String = MakeApp("G")
+        Dim code As String = "T" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim port As Integer = New Random().Next(20000, 40000)
+        Dim conf As String = Path.Combine(root, "conf", "quateren.xml")
+        File.WriteAllText(conf, File.ReadAllText(conf).Replace("</iTeranConfiguration>", Row("INFO_URL", "http://127.0.0.1:" & port & "/INFO/newRequest.jsp") & "</iTeranConfiguration>"))
+        File.AppendAllText(Path.Combine(root, "mdb", "quateren.sql"),
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('" & code & "', 'チェーン3', '0', 0);" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('" & code & "', '333333', '取引先3', 0);" & vbLf)
+        Directory.CreateDirectory(Path.Combine(root, "conf", code))
+        ITBPTests.Conf(Path.Combine(root, "conf", code, "sysconf.xml"), Row("WKPATH", Path.Combine(root, "wk")))
+        File.Copy(Path.Combine(ITBPTests.RepoRoot, "app", "conf", "9999", "ClsITX033.xml"), Path.Combine(root, "conf", code, "ClsITX033.xml"))
+        Dim key As String = "SOFTWARE\EVRIFEN\QUATEREN\" & code
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key).Close()
+        Dim queries As New List(Of String)
+        Dim listener As New Net.HttpListener
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        listener.Start()
+        Dim server As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Dim ctx As Net.HttpListenerContext = listener.GetContext()
+                        SyncLock queries
+                            queries.Add(ctx.Request.Url.Query)
+                        End SyncLock
+                        Dim body() As Byte = Text.Encoding.GetEncoding("shift-jis").GetBytes("2026121401")
+                        ctx.Response.OutputStream.Write(body, 0, body.Length)
+                        ctx.Response.Close()
+                    Loop
+                Catch ex As Exception
+                End Try
+            End Sub) With {.IsBackground = True}
+        server.Start()
+        Try
+            Dim seen() As String = Start(root, code).Split(";"c)
+            Assert.Equal(2, seen.Length)
+            Assert.Contains(seen, Function(t) t.StartsWith("お知らせ・アップデート情報"))
+            Assert.Contains("quateRenGM|" & code & ":チェーン3|333333:取引先3", seen)
+            Assert.StartsWith("?SYA_CODE=" & code & "&TORI_CODE=333333&INFO_DATE=0000000000&VERSION=10&R=", queries(0))
+            Assert.Equal("quateRenGM|" & code & ":チェーン3|333333:取引先3", Start(root, code))
+        Finally
+            listener.Stop()
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(key, False)
             Try : Directory.Delete(root, True) : Catch : End Try
         End Try
     End Sub
