@@ -67,7 +67,7 @@ Public Class IT2ProcessCtlTests
         ' コンストラクタと同じ形の根: <bin2>\..\
         GetType(IT2ProcessCtl.clsProcessCtl).GetField("strMyRootPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(ctl, Path.Combine(Path.Combine(root, "bin2"), "..\"))
         Try
-            Assert.Equal(0, ctl.StartProcess(1, "True C1 チェーン V1 取引先 09 05 NONE 切替 DUMMY DUMMY " & jobq))
+            Assert.Equal(0, ctl.StartProcess(1, "True 8888 チェーン V1 取引先 09 05 NONE 切替 DUMMY DUMMY " & jobq))
             For i As Integer = 1 To 300
                 If File.Exists(jobq) Then Exit For
                 Threading.Thread.Sleep(200)
