@@ -138,7 +138,7 @@ Public Class quateRenTests
             "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('" & code & "', '333333', '取引先3', 0);" & vbLf)
         Directory.CreateDirectory(Path.Combine(root, "conf", code))
         ITBPTests.Conf(Path.Combine(root, "conf", code, "sysconf.xml"), Row("WKPATH", Path.Combine(root, "wk")))
-        File.Copy(Path.Combine(ITBPTests.RepoRoot, "app", "conf", "9999", "ClsITX033.xml"), Path.Combine(root, "conf", code, "ClsITX033.xml"))
+        File.Copy(Path.Combine(ITBPTests.RepoRoot, "app", "conf", "8888", "ClsITX033.xml"), Path.Combine(root, "conf", code, "ClsITX033.xml"))
         Dim key As String = "SOFTWARE\EVRIFEN\QUATEREN\" & code
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key).Close()
         Dim queries As New List(Of String)
