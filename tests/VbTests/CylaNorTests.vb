@@ -119,4 +119,26 @@ Public Class CylaNorTests
         Assert.Equal(1L, ctl.RS_OKFileCount)
     End Sub
 
+    ' 利用会社の設定 (ウィザード手順 2、FrmV7SetupUser) で ACMSlite Neo を選んで詳細設定: Neo の通信設定画面が開き、
+    ' そのデータ種設定ボタンでデータ種設定画面が開く (どちらも画像リストに三つの画像)
+    <Fact>
+    Public Sub SetupUserOpensBothNeoSettingScreens()
+        Dim info = NorlaTixTests.Session()
+        Dim opened As New List(Of String)
+        Using ans As New DialogAnswerer, frm As New NorlaTix.FrmV7SetupUser(info, 1, 1)
+            ans.OnForm = Function(f)
+                             opened.Add(f.GetType.Name)
+                             If TypeOf f Is CylaNor.FrmV7NeoCommSettingForITRN Then ToolTest.Ctl(Of Button)(f, "Button1").PerformClick()
+                             f.Close()
+                             Return True
+                         End Function
+            frm.Show()
+            Application.DoEvents()
+            ToolTest.Ctl(Of ComboBox)(frm, "cboProtcol").Text = "ACMSlite Neo"
+            ToolTest.Ctl(Of Button)(frm, "Button4").PerformClick()
+            Assert.Equal({"選択されたプロトコルを保存し、詳細設定画面を開きますか？"}, ans.Texts.ToArray)
+        End Using
+        Assert.Equal({"FrmV7NeoCommSettingForITRN", "FrmV7NeoDataSettingForITRN"}, opened.ToArray)
+    End Sub
+
 End Class
