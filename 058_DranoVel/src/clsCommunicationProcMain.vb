@@ -398,6 +398,9 @@ Public Class clsCommunicationProcMain
             Return ComInfo
 
         Catch ex As Exception
+            ' 正常時と同じく通信中表示を終える (残ると Mono では画面が応答しない)
+            If dispFlg AndAlso CpRacFile Then DispThread.DisplayEndProc()
+            If dispFlg AndAlso Not CpRacFile Then System.IO.File.Delete(WkDir & RunCom)
 
             If blnHistoryRecFlg = True Then
                 Try
@@ -426,13 +429,12 @@ Public Class clsCommunicationProcMain
     Public Function SendCommunication(ByVal strSendDataFile As String, _
                                 Optional dispFlg As Boolean = False) As clsCommunicationInfo
 
+        Dim CpRacFile As Boolean = True
         Try
             log.DEBUG("[SND]:送信処理開始")
             log.DEBUG("[SND]:ユーザコード-" & ComInfo.P_USER_CODE)
             log.DEBUG("[SND]:通信プロトコル-" & ComInfo.P_PROTOCOL)
             log.DEBUG("[SND]:データ種-" & ComInfo.P_DATA_KIND)
-
-            Dim CpRacFile As Boolean = True
 
             Dim confDir As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(ComInfo.P_XML_DIR, "..\..\conf"))
 
@@ -520,6 +522,8 @@ Public Class clsCommunicationProcMain
             Return ComInfo
 
         Catch ex As Exception
+            If dispFlg AndAlso CpRacFile Then DispThread.DisplayEndProc()
+            If dispFlg AndAlso Not CpRacFile Then System.IO.File.Delete(WkDir & RunCom)
         End Try
     End Function
 

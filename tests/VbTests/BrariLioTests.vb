@@ -107,4 +107,29 @@ Public Class BrariLioTests
         End Try
     End Sub
 
+    ' メニュー 6 の［受信］で受信が例外になっても (名前が 3 文字に満たない受信ファイル)、通信中の表示は閉じ、画面は使える
+    <Fact>
+    Public Sub ReceiveErrorClosesTheBusyBox()
+        Dim info = NewInfo("FILE")
+        File.Delete(Path.Combine(info.DIR_XML, "NonDisplay.xml"))
+        Dim dataDir As String = Path.Combine(Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location), "..", "wk", "data")
+        Directory.CreateDirectory(dataDir)
+        For Each f In Directory.GetFiles(dataDir) : File.Delete(f) : Next
+        File.WriteAllText(Path.Combine(dataDir, "ab"), "x")
+        Dim frm As New BrariLio.FrmV7Receive(info)
+        Try
+            frm.Show()
+            Dim btn As Button = frm.Controls.OfType(Of Button).First(Function(b) b.Text = "受信")
+            btn.PerformClick()
+            Application.DoEvents()
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is DranoVel.frmCommunicationDisp)
+            Assert.True(btn.Enabled)
+            Assert.StartsWith("受信でエラーが発生しました。", frm.Controls.OfType(Of Label).First.Text)
+        Finally
+            frm.Dispose()
+            CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl).DBClose()
+            Directory.Delete(dataDir, True)
+        End Try
+    End Sub
+
 End Class
