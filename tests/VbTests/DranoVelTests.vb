@@ -226,6 +226,54 @@ Public Class DranoVelTests
         End Try
     End Sub
 
+    ' IT2 の ACMSlite Neo 受信を組み立てたままの Neo (app/ACMSliteNeo を bin2 の隣に): 利用者の設定の受信を NeoJxClient.exe が受け、
+    ' その使用許諾の確認で止まる（鍵は無い）。「ACMSliteNeoが存在しません」(90699) ではなく、Neo の断りが通信の誤りとして返る
+    <Fact>
+    Public Sub NeoReceiveRunsTheShippedNeoUpToItsLicenceGate()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("JX_NEO"))
+        Dim bin As String = Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location)
+        Dim neo As String = Path.GetFullPath(Path.Combine(bin, "..", "ACMSliteNeo"))
+        Dim src As String = Path.Combine(RepoApp(), "ACMSliteNeo")
+        For Each d In Directory.GetDirectories(src, "*", SearchOption.AllDirectories)
+            Directory.CreateDirectory(neo & d.Substring(src.Length))
+        Next
+        For Each f In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
+            File.Copy(f, neo & f.Substring(src.Length))
+        Next
+        Dim work As String = Path.GetFullPath(Path.Combine(bin, "..", "wk", "data", "NeoWork"))
+        Directory.CreateDirectory(work)
+        Dim setting As New CylaNor.clsNeoSetInfo
+        setting.InstallFolder = neo
+        setting.SystemName = "ITRN"
+        setting.User = "9999_001"
+        setting.HostURL = "http://127.0.0.1:8080/jx/"
+        Dim rd As New CylaNor.clsNeoSetInfo.RECEIVE_DEFINE
+        rd.RecvDataID = "ORD" : rd.FormatType = "" : rd.DocumentType = "Order" : rd.BMSversion = ""
+        rd.DataFileName = Path.Combine(work, "ORD")
+        setting.setReceiveDefine(rd)
+        Assert.Equal(0, New CylaNor.clsNeoSetInterface(setting).setNeoCommSettingInfo())
+
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        db.DBOpen()
+        Try
+            Dim proc As New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            Assert.True(proc.initComm("RCV", "").R_PROC_ERR_FLG)
+            Dim info As DranoVel.clsCommunicationInfo = proc.RecvCommunication(False)
+            Assert.False(info.R_PROC_ERR_FLG)
+            Assert.Equal("94197", info.R_PROC_END_CODE)
+            Assert.Contains("JX手順クライアントのライセンスがありません。", info.R_PROC_ERR_MSG)
+        Finally
+            db.DBClose()
+            Directory.Delete(neo, True)
+            Directory.Delete(Path.GetDirectoryName(work), True)
+        End Try
+    End Sub
+
     ' メニュー 13 の手順選択画面で ACMSlite Neo の詳細設定: 出荷する conf\9999\CommunicationNeo.Xml の接続先を初期値に
     ' Neo の通信設定画面（CylaNor.frmNeoCommSettingForITRN）が開く
     <Fact>
