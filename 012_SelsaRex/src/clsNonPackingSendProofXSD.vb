@@ -318,7 +318,7 @@ Public Class clsNonPackingSendProofXSD
             Call Pxml.getDataMapDataRowAry(dataAry)
 
             For Each defRow As DataRow In dataAry
-                str = defRow("DB_COLUMN_NAME").ToString
+                str = Pxml.getDBColumnName(defRow)
                 'DB_COLUMN_NAME("カラム名")をリストに追加
                 If excludeList.Contains(str) = False Then
                     excludeList.Add(str)

@@ -597,6 +597,12 @@ Public Class clsProcRecv
             Catch ex2 As Exception
             End Try
 
+            '取り込んだ受領・返品から売掛データを作成（sysconf CLAIM_CREATE_CTRL で売掛を作るチェーン）
+            If Info.CREDITSALE_FLG Then
+                Dim creditSale As New LorveTo.CreateCreditSaleData(Info)
+                If Not creditSale.CreateData() Then log.ERR("売掛データ作成失敗" & creditSale.ERRMSG)
+            End If
+
             ' Only the clean result clears the resume marker. 101 and 301 leave INPUT_ERR set, and
             ' 201 leaves whatever marker was already there.
             If inputErr And commErr Then

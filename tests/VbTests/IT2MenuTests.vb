@@ -29,6 +29,11 @@ Public Class IT2MenuTests
                 File.Copy(f, Path.Combine(root, "conf", chain, Path.GetFileName(f)))
             Next
         Next
+        ' wk のフォルダは app/wk のとおり（受信の取込が移す data\Backup はビルドが作る）
+        Dim wk As String = Path.Combine(RepoApp(), "wk")
+        For Each d As String In Directory.GetDirectories(wk, "*", SearchOption.AllDirectories)
+            Directory.CreateDirectory(Path.Combine(root, "wk", d.Substring(wk.Length + 1)))
+        Next
         Dim classic As String = Path.Combine(root, "conf", "1234", "sysconf.xml")
         File.WriteAllText(classic, File.ReadAllText(classic).Replace("<BMS_SYSTEM>" & vbLf & "    <TYPE>7</TYPE>", "<BMS_SYSTEM>" & vbLf & "    <TYPE>5</TYPE>"))
         For Each f As String In New String() {"IT2System.xml", "quateRenFunctional.xml"}
@@ -65,6 +70,7 @@ Public Class IT2MenuTests
     Public Sub Dispose() Implements IDisposable.Dispose
         guard.Dispose()
         Try
+            If Directory.Exists(ReceiveDir) Then Directory.Delete(ReceiveDir, True)
             st.info.setHistoryDBClose()
             Directory.Delete(root, True)
         Catch
@@ -80,11 +86,38 @@ Public Class IT2MenuTests
         Return st.info
     End Function
 
+    ' 通信手順 FILE の受信フォルダ（DranoVel の dll の ..\wk\data）
+    Private ReadOnly ReceiveDir As String = Path.Combine(Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location), "..", "wk", "data")
+
+    ' 利用会社 001 の通信手順を FILE にし（メニュー 13 が書く COMM_INFO.xml）、受信フォルダに商品マスタ（MTI）のファイルを置く
+    Private Sub PutReceivedItemFile(ByVal line As String)
+        Dim cx As New DranoVel.clsCommXml(st.info.DIR_CHAIN_XML, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        cx.setUserProtocol("FILE")
+        Directory.CreateDirectory(ReceiveDir)
+        For Each f As String In Directory.GetFiles(ReceiveDir) : File.Delete(f) : Next
+        File.WriteAllText(Path.Combine(ReceiveDir, "MTI0001.csv"), line & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+    End Sub
+
+    ' 受信画面（メニュー 6）の［受信］
+    Private Shared Sub ClickReceive(ByVal f As Form)
+        f.Controls.OfType(Of Button).First(Function(b) b.Text = "受信").PerformClick()
+    End Sub
+
     Private Sub Exec(ByVal sql As String)
         Dim e As ZenmeRa.clsBaseEngine = st.info.DBECTL.getEngine("ACCEPTRETURN")
         If Not e.engineStatus Then e.engineStart(True)
         Assert.Equal(0, st.info.DBECTL.getDBctl("IT2data1").Execute(sql))
     End Sub
+
+    Private Function ItemRows(ByVal sql As String) As DataTable
+        Dim e As ZenmeRa.clsBaseEngine = st.info.DBECTL.getEngine("ITEM")
+        If Not e.engineStatus Then e.engineStart(True)
+        Dim ds As New DataSet
+        Assert.True(e.getDataDataSet(ds, "T", sql), e.ERR_MSG)
+        Return ds.Tables(0)
+    End Function
 
     ' メニュー番号の画面をメニューと同じく模様で開き、閉じるまで待つ
     Private Sub OpenMenu(ByVal menuNo As Integer)
@@ -217,12 +250,13 @@ Public Class IT2MenuTests
     End Sub
 
     ' メニュー 1 / 2（データ取込・データ出力）：サンプルのデータ種（商品マスタ MTI）の CSV を取り込み、商品コードを選んで書き出す。
-    ' V7 のチェーン（9999）と旧型のチェーン（1234）で、それぞれの画面が同じ定義で動く
+    ' V7 のチェーン（9999）と旧型のチェーン（1234）で、それぞれの画面が同じ定義で動き、同じ商品コードの他チェーンの行には触れない
     <Theory>
-    <InlineData("9999", "FrmV7DataInput", "FrmV7DataOutput")>
-    <InlineData("1234", "frmDataInput", "frmDataOutput")>
-    Public Sub MenusOneAndTwoImportAndExportTheItemMaster(ByVal chain As String, ByVal inForm As String, ByVal outForm As String)
+    <InlineData("9999", "1234", "FrmV7DataInput", "FrmV7DataOutput")>
+    <InlineData("1234", "9999", "frmDataInput", "frmDataOutput")>
+    Public Sub MenusOneAndTwoImportAndExportTheItemMaster(ByVal chain As String, ByVal other As String, ByVal inForm As String, ByVal outForm As String)
         Start(chain)
+        Exec("INSERT INTO ITEM_MASTER (IM_INDEX, IM_CHAIN_CD, IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME) VALUES ('X1','" & other & "','001','B002','他チェーン')")
         Dim sjis As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
         Dim inFile As String = Path.Combine(root, "wk", "item.csv"), outFile As String = Path.Combine(root, "wk", "out.csv")
         File.WriteAllText(inFile, """001"",""A001"",""りんご"",12,100,198" & vbCrLf & """001"",""B002"",""みかん"",6,50,98" & vbCrLf, sjis)
@@ -237,6 +271,59 @@ Public Class IT2MenuTests
         Assert.Equal(New String() {inForm, outForm}, guard.Opened.ToArray)
         Assert.True(guard.Shown.Count = 2 AndAlso guard.Shown(1).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
         Assert.Equal(New String() {"""001"",""B002"",""みかん"",6,50,98"}, File.ReadAllLines(outFile, sjis))
+        Dim rows As DataTable = ItemRows("SELECT IM_CHAIN_CD, IM_ITEM_NAME FROM ITEM_MASTER WHERE IM_ITEM_CD = 'B002' ORDER BY IM_CHAIN_CD")
+        Assert.Equal(New String() {"1234", "9999"}, rows.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+        Assert.Equal("他チェーン", rows.Select("IM_CHAIN_CD = '" & other & "'")(0)("IM_ITEM_NAME"))
+    End Sub
+
+    ' メニュー 6（受信、通信手順 FILE）：受信した商品マスタ（MTI）のファイルを既定の定義で ITEM_MASTER に取り込み、wk\data\Backup へ移す
+    <Fact>
+    Public Sub MenuSixImportsTheReceivedItemFile()
+        Start()
+        PutReceivedItemFile("""001"",""A001"",""りんご"",12,100,198")
+        guard.Actions("FrmV7Receive") = AddressOf ClickReceive
+        OpenMenu(6)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"FrmV7Receive"}, guard.Opened.ToArray)
+        Assert.Equal(New Object() {"9999", "001", "A001", "りんご"}, ItemRows("SELECT IM_CHAIN_CD, IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME FROM ITEM_MASTER").Rows.Cast(Of DataRow).Single.ItemArray)
+        Assert.True(File.Exists(Path.Combine(root, "wk", "data", "Backup", "MTI0001.csv")))
+        Assert.Empty(Directory.GetFiles(ReceiveDir))
+    End Sub
+
+    ' 旧型チェーンの受信（メニュー 6）：取込の後、sysconf CLAIM_CREATE_CTRL のとおり利用会社の出荷・受領・返品から売掛を作り、
+    ' 売掛一覧（32）が並べ、売掛データ出力（35）が書く
+    <Fact>
+    Public Sub ClassicReceiveBuildsTheCreditSalesThatMenusThirtyTwoAndThirtyFiveShow()
+        Start("1234")
+        ' 伝票 T001：出荷 10 個 1000 円、受領 8 個 800 円、返品 2 個 200 円
+        Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_PAYER_CD, OL_BUYER_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_CLAIM_CD, OL_SELLER_CD, OL_FINL_DELV_DATE, OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIPTRANS_DATE) " &
+             "VALUES ('O1','1234','P1','B1','T001','F1','001','S1',20261205,10,1000,'2026/12/05 10:00:00')")
+        Exec("INSERT INTO ORDERSHIP_DETAILS (OD_INDEX, OD_CHAIN_CD, OD_CLAIM_CD, OD_TRADE_NUMBER, OD_LINE_NO, OD_ITEM_NAME, OD_SHIP_QUANT, OD_SHIP_AMOUNT_ORIGNL_PRICE) VALUES ('O1','1234','001','T001',1,'りんご',10,1000)")
+        Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_PAYER_CD, AL_BUYER_CD, AL_TRADE_NUMBER, AL_FINL_DELV_CD, AL_CLAIM_CD, AL_SELLER_CD, AL_FINL_DELV_DATE, AL_TRANS_OWNERSHIP_DATE, AL_QUANT_TOTAL, AL_AMOUNT_ORIGNL_PRICE_TOTAL, AL_ACCEPT_TYPE) " &
+             "VALUES ('A1','1234','P1','B1','T001','F1','001','S1',20261205,20261205,8,800,0)")
+        Exec("INSERT INTO ACCEPT_DETAILS (AD_INDEX, AD_CHAIN_CD, AD_TRADE_NUMBER, AD_LINE_NO, AD_ITEM_NAME, AD_SHIP_QUANT, AD_ACCEPT_QUANT, AD_AMOUNT_ORIGNL_PRICE) VALUES ('A1','1234','T001',1,'りんご',10,8,800)")
+        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_PAYER_CD, RL_BUYER_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_CLAIM_CD, RL_SELLER_CD, RL_TRANS_OWNERSHIP_DATE, RL_QUANT_TOTAL, RL_AMOUNT_ORIGNL_PRICE_TOTAL) " &
+             "VALUES ('R1','1234','P1','B1','H001','T001','F1','001','S1',20261205,2,200)")
+        PutReceivedItemFile("""001"",""A001"",""りんご"",12,100,198")
+        guard.Actions("frmReceive") = AddressOf ClickReceive
+        OpenMenu(6)
+        Dim listed As New List(Of String)
+        guard.Actions("FrmCreditSaleList") = Sub(f)
+                                                 f.Controls.Find("txtDateFrom", True)(0).Text = "20261201"
+                                                 f.Controls.Find("txtDateTo", True)(0).Text = "20261231"
+                                                 CType(f, GarleDex.frmBaseList).SearchButtonClick()
+                                                 For Each c As String In {"txtColB1", "txtColF1", "txtColG1", "txtColK1", "txtColB2"}
+                                                     listed.Add(f.Controls.Find(c, True)(0).Text)
+                                                 Next
+                                             End Sub
+        OpenMenu(32)
+        Dim outFile As String = Path.Combine(root, "wk", "cds.csv")
+        guard.Actions("frmCreditSaleDataOutput") = Sub(f) RunOutput(f, outFile, "20261205")
+        OpenMenu(35)
+        Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"frmReceive", "FrmCreditSaleList", "frmCreditSaleDataOutput"}, guard.Opened.ToArray)
+        Assert.Equal(New String() {"T001", "8", "2", "3", ""}, listed.ToArray)
+        Assert.Equal(New String() {"""T001"",""F1"","""",20261205,""3"",""1"",""りんご"",10,8,0,800"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
     ' 旧型チェーンの受領・返品・売掛の一覧（メニュー 3 / 31 / 32）：計上日の期間で検索し、1 行目の明細ボタンで伝票の明細を開く

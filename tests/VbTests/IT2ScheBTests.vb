@@ -21,7 +21,11 @@ Public Class IT2ScheBTests
         Directory.CreateDirectory(bin2)
         Directory.CreateDirectory(Path.Combine(conf, "9999"))
         Directory.CreateDirectory(mdb)
-        Directory.CreateDirectory(Path.Combine(root, "wk", "data", "Backup"))
+        ' wk のフォルダは app/wk のとおり（受信の取込が移す data\Backup はビルドが作る）
+        Dim wk As String = Path.Combine(RepoApp(), "wk")
+        For Each d In Directory.GetDirectories(wk, "*", SearchOption.AllDirectories)
+            Directory.CreateDirectory(Path.Combine(root, "wk", d.Substring(wk.Length + 1)))
+        Next
         For Each f In Directory.GetFiles(Path.Combine(RepoApp(), "bin2"))
             If f.EndsWith(".dll") OrElse f.EndsWith(".exe") OrElse f.EndsWith(".config") Then
                 File.Copy(f, Path.Combine(bin2, Path.GetFileName(f)))
@@ -30,7 +34,9 @@ Public Class IT2ScheBTests
         For Each f In Directory.GetFiles(Path.Combine(RepoApp(), "conf", "9999"))
             File.Copy(f, Path.Combine(conf, "9999", Path.GetFileName(f)))
         Next
-        File.Copy(Path.Combine(RepoApp(), "conf", "IT2System.xml"), Path.Combine(conf, "IT2System.xml"))
+        For Each f In New String() {"IT2System.xml", "SCHEDULE_OUTPUT.xml"}
+            File.Copy(Path.Combine(RepoApp(), "conf", f), Path.Combine(conf, f))
+        Next
         File.WriteAllText(Path.Combine(conf, "NonDisplay.xml"), "<NonDisplay/>")
         Dim cx As New DranoVel.clsCommXml(Path.Combine(conf, "9999"), "001")
         cx.initCiDs()
@@ -47,12 +53,10 @@ Public Class IT2ScheBTests
         Return root
     End Function
 
-    <Fact>
-    Public Sub ScheduledReceiveRunsAndRecordsItsResult()
-        Dim root As String = NewRoot()
+    ' 067 の引数（システム区分2：ファイル種別 0 = CSV）で受信ジョブを走らせ、終了コードを返す。出力先なしは DUMMY
+    Private Shared Function RunReceiveJob(ByVal root As String, ByVal outPath As String) As Integer
         Dim jobq As String = Path.Combine(root, "conf", "SCHEDULE_JOBQ.xml")
-        ' 067 の引数（システム区分2：ファイル種別あり）。空の値は DUMMY
-        Dim args As String = "True ""9999"" ""サンプル"" ""001"" ""テスト商事"" 09 05 ""RECEIVE"" ""受信"" ""DUMMY"" ""0"" ""DUMMY"" """ & jobq & """"
+        Dim args As String = "True ""9999"" ""サンプル"" ""001"" ""テスト商事"" 09 05 ""RECEIVE"" ""受信"" ""DUMMY"" ""0"" """ & outPath & """ """ & jobq & """"
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(root, "bin2", "IT2ScheB.exe") & """ " & args)
         psi.UseShellExecute = False
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
@@ -61,8 +65,15 @@ Public Class IT2ScheBTests
                 p.Kill()
                 Assert.True(False, "IT2ScheB did not end (a message box?)")
             End If
-            Assert.Equal(0, p.ExitCode)
+            Return p.ExitCode
         End Using
+    End Function
+
+    <Fact>
+    Public Sub ScheduledReceiveRunsAndRecordsItsResult()
+        Dim root As String = NewRoot()
+        Dim jobq As String = Path.Combine(root, "conf", "SCHEDULE_JOBQ.xml")
+        Assert.Equal(0, RunReceiveJob(root, "DUMMY"))
 
         Dim q As New IT2ScheCommonLib.clsScheduleJobqXml(jobq)
         q.initScheduleJobqXml()
@@ -78,6 +89,29 @@ Public Class IT2ScheBTests
         hist.OpenDataSet(ds, "PROC_HISTORY", "SELECT PH_PROC_CONTENTS FROM PROC_HISTORY")
         hist.DBClose()
         Assert.Contains(ds.Tables(0).Rows.Cast(Of DataRow), Function(r) CStr(r(0)) = "[受信]ジョブ正常終了：受信データなし")
+        Directory.Delete(root, True)
+    End Sub
+
+    ' 受信した商品マスタ（MTI）のファイルを取り込み（ITEM_MASTER、ファイルは wk\data\Backup へ）、
+    ' 受信後のスケジュール出力（conf\SCHEDULE_OUTPUT.xml）がそのデータ種を出力先に書く
+    <Fact>
+    Public Sub ScheduledReceiveImportsTheItemFileAndExportsIt()
+        Dim root As String = NewRoot()
+        Dim sjis As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
+        Dim line As String = """001"",""A001"",""りんご"",12,100,198"
+        File.WriteAllText(Path.Combine(root, "wk", "data", "MTI0001.csv"), line & vbCrLf, sjis)
+        Dim outDir As String = Path.Combine(root, "out")
+        Directory.CreateDirectory(outDir)
+        Assert.Equal(0, RunReceiveJob(root, outDir))
+
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2data1.mdb"))
+        db.DBOpen()
+        Dim ds As DataSet = Nothing
+        db.OpenDataSet(ds, "ITEM_MASTER", "SELECT IM_CHAIN_CD, IM_ITEM_CD, IM_ITEM_NAME FROM ITEM_MASTER")
+        db.DBClose()
+        Assert.Equal(New Object() {"9999", "A001", "りんご"}, ds.Tables(0).Rows.Cast(Of DataRow).Single.ItemArray)
+        Assert.True(File.Exists(Path.Combine(root, "wk", "data", "Backup", "MTI0001.csv")))
+        Assert.Equal(New String() {line}, File.ReadAllLines(Directory.GetFiles(outDir, "MTI*.txt").Single, sjis))
         Directory.Delete(root, True)
     End Sub
 

@@ -332,4 +332,45 @@ Public Class SelsaRexTests
         Assert.Equal("ITEM0001", rows(0)("OD_ORDER_ITEM_CD"))
     End Sub
 
+    ' 出荷の帳票データ（エンジン ORDERSHIP）をサンプルチェーン 9999 の設定で作る：梱包紐付無送信プルーフは出荷指示ごとの梱包
+    ' （IT2data1 の PACKING_INFO）を行にし、欠品でない明細に DUMMY 行を足す。個口別納品明細書も同じエンジンで動く
+    <Fact>
+    Public Sub OrderShipBuildersRunOnTheSampleChain()
+        Dim st As IT2DLLctl.clsIT2SystemStart = IT2StartTests.NewStart()
+        st.getChainList()
+        st.info.setHistoryDBOpen()
+        Try
+            Assert.Equal(0, st.setChainCode("9999"))
+            Dim e As ZenmeRa.clsBaseEngine = st.info.DBECTL.getEngine("ACCEPTRETURN")
+            e.engineStart(True)
+            Dim db As TelteVik.clsdbctl = st.info.DBECTL.getDBctl("IT2data1")
+            Assert.Equal(0, db.Execute("INSERT INTO PACKING_INFO (PI_CHAIN_CD, PI_USER_CD, PI_PACKING_MGR_NO, PI_PACKAGE_NUMBER, PI_SHIP_DATE) VALUES ('9999','001','M1','0001','20261205')"))
+            Assert.Equal(0, db.Execute("INSERT INTO PACKING_DETAIL_RELATION (PR_CHAIN_CD, PR_USER_CD, PR_PI_PACKING_MGR_NO, PR_OL_INDEX) VALUES ('9999','001','M1','O1')"))
+            e.engineStop()
+            Dim def As String = write("NP_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>NP.xsd</XSD_FILE></REPORT>" &
+                  "<DATA_MAP><DB_COLUMN>OL_TRADE_NUMBER</DB_COLUMN><XSD_COLUMN>OL_TRADE_NUMBER</XSD_COLUMN></DATA_MAP></REPORT_DEFINE>")
+            Dim schema As String = xsd("NP", "OL_TRADE_NUMBER", "PI_PACKAGE_NUMBER", "PI_SHIP_DATE", "PI_PERSON_KANA", "PI_TEL", "OD_STOCKOUT_QUANT", "OD_STOCKOUT_CD", "OD_EXTRA_TEXT2")
+            Dim src As New DataSet
+            Dim t As DataTable = src.Tables.Add("ORDER")
+            For Each c As String In {"OL_SHIPTRANS_DATE", "OL_CLAIM_CD", "OL_SELLER_CD", "OL_DIRCT_DELV_CD", "OL_SELLER_BRANCH", "OL_DISP_SPACE_CD",
+                                     "OL_DELV_SERVICE_CD", "OL_FINL_DELV_CD", "OL_TRADE_NUMBER", "OD_LINE_NO", "OL_EXTRA_TEXT1", "OD_ORDER_QUANT",
+                                     "OD_STOCKOUT_QUANT", "OL_DELV_SHIP_NUMBER", "PI_SHIP_DATE", "OL_DIRCT_DELV_DATE"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("20261205", "001", "S1", "D1", "", "", "1", "F1", "T001", "1", "O1", "5", "0")
+
+            Dim proof As New clsNonPackingSendProofXSD(def)
+            proof.DBECTL = st.info.DBECTL
+            Dim printDs As DataSet = Nothing
+            Assert.True(within(Function() proof.setXsd(src, schema, printDs)))
+            Assert.Equal({"|0001|20261205", "T001|DUMMY|20261205"}, printDs.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Take(3))).ToArray)
+
+            Dim box As New clsTORLERENDeliveryListXSD(def, "TORLEREN_BOX_DELV_LIST")
+            box.DBECTL = st.info.DBECTL
+            Assert.True(within(Function() box.setXsd(src.Clone, schema, printDs)))
+        Finally
+            st.info.setHistoryDBClose()
+        End Try
+    End Sub
+
 End Class
