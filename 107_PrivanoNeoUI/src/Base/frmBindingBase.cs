@@ -120,7 +120,7 @@ namespace Privano.Neo.Base.Presentation
         {
             PropertyInfo pi = data.GetType().GetProperty(propertyName);
             if (pi == null) return;
-            Binding binding = new Binding { Data = data, Property = pi, Type = (BindingTypes)Enum.Parse(typeof(BindingTypes), bindingType) };
+            Binding binding = new Binding { Data = data, Property = pi, Type = bindingTypeOf(control, (BindingTypes)Enum.Parse(typeof(BindingTypes), bindingType)) };
             List<Binding> list;
             if (!_bindings.TryGetValue(control, out list))
             {
@@ -129,14 +129,36 @@ namespace Privano.Neo.Base.Presentation
                 hookChanged(control);
             }
             list.Add(binding);
+            apply(control, binding);
 
-            if (!pi.CanRead) return;   // 読めないプロパティは画面から戻すだけ
+            // ラジオの値（IsChecked / CheckedValue / TabIndex）が組の値の後に結ばれたとき：組は選ばれた値を示し直す
+            if (!(control is EnumRadioButton)) return;
+            Control group = control.Parent;
+            while (group != null && !(group is IEnumSelector)) group = group.Parent;
+            if (group != null && _bindings.TryGetValue(group, out list))
+                foreach (Binding b in list.Where(x => isSelection(x.Type)).ToList()) apply(group, b);
+        }
+
+        /// <summary>
+        /// 108 の ZGN ファイル設定の形：組（EnumPanel）への Enabled はその組で選ばれた値、ラジオへの IsChecked はそのラジオの表す値。
+        /// </summary>
+        private static BindingTypes bindingTypeOf(Control control, BindingTypes type)
+        {
+            if (type == BindingTypes.Enabled && control is EnumPanel) return BindingTypes.SelectedCheckedValue;
+            if (type == BindingTypes.IsChecked && control is EnumRadioButton) return BindingTypes.CheckedValue;
+            return type;
+        }
+
+        /// <summary>結び付け1つの、エンティティの今の値をコントロールに示します。</summary>
+        private void apply(Control control, Binding binding)
+        {
+            if (!binding.Property.CanRead) return;   // 読めないプロパティは画面から戻すだけ
             _binding = true;
             try
             {
                 object value;
                 // 新規の行の未設定の値（094 の IsActive など）は読めない：コントロールはそのまま、残りの結び付けは続ける
-                try { value = pi.GetValue(data, null); }
+                try { value = binding.Property.GetValue(binding.Data, null); }
                 catch (TargetInvocationException) { return; }
                 IEnumSelector selector = control as IEnumSelector;
                 if (selector != null && isSelection(binding.Type))
@@ -162,6 +184,10 @@ namespace Privano.Neo.Base.Presentation
                     ? selector.SelectedCheckedValue
                     : getControlValue(control, controlProperty(control, b.Type));
                 b.Property.SetValue(b.Data, convert(value, b.Property.PropertyType), null);
+                // 値の変わったデータの一方向の結び付け（087 の IsDirty → OK の Enabled など）を示し直します
+                foreach (KeyValuePair<Control, List<Binding>> other in _bindings.ToList())
+                    foreach (Binding o in other.Value.Where(x => x.Data == b.Data && !isTwoWay(x.Type)).ToList())
+                        apply(other.Key, o);
             }
         }
 
