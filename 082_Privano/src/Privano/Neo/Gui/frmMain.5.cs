@@ -348,9 +348,11 @@ namespace Privano.Neo.Gui
                     // Status and result codes are kept in hidden code columns and turned into
                     // display text here, so this must run after the grid has been filled.
                     NextStatus = Common.TryParseString(dgvScheduleList["nsStatusCode", row].Value);
-                    dgvScheduleList["nsStatus", row].Value = Utilitiy.CreateNextScheduleStatus(NextStatus);
-                    dgvScheduleList["nsExecuteResult", row].Value =
-                        Utilitiy.CreateNextScheduleExecuteResult(Common.TryParseString(dgvScheduleList["nsExecuteResultCode", row].Value));
+                    // the image columns take bitmaps (as the log pane hands its icons over)
+                    Icon status = Utilitiy.CreateNextScheduleStatus(NextStatus);
+                    Icon result = Utilitiy.CreateNextScheduleExecuteResult(Common.TryParseString(dgvScheduleList["nsExecuteResultCode", row].Value));
+                    dgvScheduleList["nsStatus", row].Value = status == null ? null : status.ToBitmap();
+                    dgvScheduleList["nsExecuteResult", row].Value = result == null ? null : result.ToBitmap();
                     // An executing schedule's row colour overrides the alternating colours set
                     // above.
                     if (NextStatus.Equals("Executing"))
