@@ -76,11 +76,12 @@ namespace Privano.Neo.Gui
                 if (EditingForms[i].Length > 0)
                 {
                     btnEdits[i] = new ApplicationEditButton { Name = "btnEdit" + Steps[i], Text = "設定...", ApplicationIndex = i, EditingForm = EditingForms[i] };
-                    btnEdits[i].SetBounds(348, y, 100, 24);
+                    // 084 setFont gives an active step's button the bold 9 pt font: under Mono its caption needs 27 px to be drawn
+                    btnEdits[i].SetBounds(348, y, 100, 28);
                     btnEdits[i].OnEdited += (s, e) => { if (((ApplicationEditButton)s).Result == DialogResult.OK) { _Entity.IsDirty = true; refreshSteps(); } };
                     Controls.Add(btnEdits[i]);
                 }
-                y += 28;
+                y += 30;
             }
             var commentLabel = new Label { Text = "コメント", AutoSize = true };
             commentLabel.SetBounds(12, y + 4, 130, 20);
