@@ -81,17 +81,17 @@ namespace CsTests
         }
 
         [Fact]
-        public void MainWindow_NextSchedulePane_ListsTheSavedSchedule()
+        public void MainWindow_NextSchedulePane_ListsAndPaintsTheSavedSchedule()
         {
-            Assert.Equal("|S1", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainSchedulePane()));
+            Assert.Equal("||S1:Bitmap", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainSchedulePane(Shipped)));
         }
 
         [Fact]
         public void MainWindow_StartsToItsLicenceAnswer()
         {
-            // Load: NeoChkConime.exe (stand-in) answers 0, the licence is read (no key: 10201900) and the menus follow it;
-            // Shown logs the start (10000011)
-            Assert.Equal("10201900,10000011|False", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainShow()));
+            // Load: NeoChkConime.exe (stand-in) answers 0, the licence is read (no key: 10201900) and the menus follow it, the
+            // trees read the settings (refused without a key: 10000002); Shown logs the start (10000011)
+            Assert.Equal("10201900,10000002,10000011|False", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainShow(Shipped)));
         }
 
         private static string Shipped
@@ -140,6 +140,34 @@ namespace CsTests
             Assert.Equal(new[] { "frmSendFileSettings|全銀TCP/IP送信ファイルの設定|全銀ファイル名|True", "frmReceiveFileSettings|全銀TCP/IP受信ファイルの設定|全銀ファイル名|True",
                     "ErrorEntity|全銀TCP/IP 機能のライセンスがありません。" },
                 PrivanoNeoAfpDataAccessTests.Run(j => j.NeoZgnDialogs("Send", "Receive")));
+        }
+
+        [Fact]
+        public void CommandMode_ZgnSendAndReceiveDialogsInEdit_ShowTheDefinition_AndSaveAChange()
+        {
+            // 108's radio groups: the panel shows the stored choice (cycle control on), a radio chosen goes to the save
+            // (OK's licence check refuses without a key: behind it, the dialog's own entity is saved)
+            Assert.Equal(new[] { "|ZFf1|True|True|Binary", "|ZFf1|True|True|Binary" },
+                PrivanoNeoAfpDataAccessTests.Run(j => j.NeoZgnEditDialogs("Send", "Receive")));
+        }
+
+        [Fact]
+        public void MainWindow_FlowTreeTab_IsOnScreen()
+        {
+            // the shipped TreeViewPattern flow: Load shows the flow tab, whose tree has its window and shows the flows it is given
+            Assert.Equal("|1|True|True|NEO(JXクライアント機能,全銀クライアント機能,User_Not_File(F1))", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainFlowTreeOnScreen(Shipped)));
+        }
+
+        [Fact]
+        public void FlowSettings_StepButtons_DrawTheirCaption()
+        {
+            Assert.Equal("True", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoFlowSettingsStepCaption()));
+        }
+
+        [Fact]
+        public void FlowSettings_GoodFlowReadForEditing_LogsNoSchemaError()
+        {
+            Assert.Equal("F1|False", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoFlowSettingsSchema()));
         }
 
         [Fact]
@@ -198,9 +226,10 @@ namespace CsTests
             }).ToArray();
         }
 
-        /// <summary>The main window opened as Application.Run does (Load, Shown), then closed.</summary>
-        public string NeoMainShow()
+        /// <summary>The main window opened as Application.Run does (Load, Shown) on the shipped System.settings, then closed.</summary>
+        public string NeoMainShow(string shipped)
         {
+            File.Copy(shipped, Path.Combine(Common.GetNeoRoot(), "System.settings"), true);
             var main = Privano.Neo.Gui.frmMain.GetInstance();
             main.Show();
             for (int i = 0; i < 20; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
@@ -212,10 +241,17 @@ namespace CsTests
             return string.Join(",", ids.Distinct()) + "|" + newFlow;
         }
 
-        /// <summary>A box-receive schedule saved with the scheduler on (as PrivanoNeoScheduleBizTests does): the next-schedule pane lists it.</summary>
-        public string NeoMainSchedulePane()
+        /// <summary>A box-receive schedule saved with the scheduler on (as PrivanoNeoScheduleBizTests does): the main window, shown on
+        /// the shipped settings, lists it in the next-schedule pane and paints its row (status and result are image columns).</summary>
+        public string NeoMainSchedulePane(string shipped)
         {
             string root = Common.GetNeoRoot();
+            File.Copy(shipped, Path.Combine(root, "System.settings"), true);
+            string errors = string.Empty;
+            Application.ThreadException += (s, x) => errors += x.Exception.GetType().Name + ";";
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.Show();
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
             File.WriteAllText(Path.Combine(root, "NeoAutoOperation.exe.config"),
                 "<configuration><appSettings><add key=\"IsActiveScheduler\" value=\"true\"/></appSettings></configuration>");
             Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
@@ -227,10 +263,107 @@ namespace CsTests
             e.ErrorSettings = e.ErrorSettingsStart;
             e.ExecutionTime.Rows.Add("09:00", "09:00");
             string saved = string.Join(",", setting.Save(e).Cast<ErrorInfo>().Select(x => x.ErrorCode));
-            var main = Privano.Neo.Gui.frmMain.GetInstance();
             main.RepaintNextSchedulePane();
+            for (int i = 0; i < 20; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
             var grid = (DataGridView)typeof(Privano.Neo.Gui.frmMain).GetField("dgvScheduleList", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
-            return saved + "|" + string.Join(",", grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells["nsScheduleName"].Value)));
+            string r = string.Join("|", saved, errors, string.Join(",", grid.Rows.Cast<DataGridViewRow>().Select(row =>
+                Convert.ToString(row.Cells["nsScheduleName"].Value) + ":" + (row.Cells["nsStatus"].Value == null ? "null" : row.Cells["nsStatus"].Value.GetType().Name))));
+            main.Close();
+            return r;
+        }
+
+        /// <summary>The main window shown on the shipped settings: the flow tab and its tree (107 NeoTreeAfp's tvwFlow).</summary>
+        public string NeoMainFlowTreeOnScreen(string shipped)
+        {
+            File.Copy(shipped, Path.Combine(Common.GetNeoRoot(), "System.settings"), true);
+            string errors = string.Empty;
+            Application.ThreadException += (s, e) => errors += e.Exception.GetType().Name + ":" + e.Exception.Message + ";";
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.Show();
+            for (int i = 0; i < 20; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            Func<object, string, object> field = (o, name) => o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(o);
+            var neoTreeAfp = (Privano.Neo.UI.NeoTreeAfp)field(main, "neoTreeAfp");
+            var tree = (TreeView)field(neoTreeAfp, "tvwFlow");
+            // the flow store lists no flow without a key: behind it, the tree takes flow F1 from the index as NeoFlowTree does
+            WriteFlow("F1");
+            neoTreeAfp.LicenseBasic = neoTreeAfp.LicenseJX = neoTreeAfp.LicenseZgn = 0;
+            typeof(Privano.Neo.Afp.Biz.StaticHelper).GetField("_index", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, System.Xml.Linq.XDocument.Parse(
+                "<Settings><Setting><Name>F1</Name><Protocol></Protocol><User></User><File></File><SendOrReceive></SendOrReceive><Comment></Comment></Setting></Settings>"));
+            typeof(Privano.Neo.UI.NeoTreeAfp).GetMethod("setTreeNode", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(neoTreeAfp, new object[] { new Privano.Neo.Afp.Biz.ApplicationFlowBiz().Edit(), tree.Nodes[0] });
+            string r = string.Join("|", errors, ((TabControl)field(main, "tabTree")).SelectedIndex, tree.IsHandleCreated, tree.Visible, dump(tree.Nodes));
+            main.Close();
+            return r;
+        }
+
+        /// <summary>Flow F1 in frmSettings: its first step (on: the bold font) has a button that, drawn, holds caption pixels
+        /// (dark on the button's face).</summary>
+        public string NeoFlowSettingsStepCaption()
+        {
+            WriteFlow("F1");
+            using (var form = new Privano.Neo.Gui.frmSettings("Edit", string.Empty, "F1"))
+            {
+                form.Show();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                Control button = form.Controls.Find("btnEditFirst", true)[0];
+                using (var bitmap = new System.Drawing.Bitmap(button.Width, button.Height))
+                {
+                    button.DrawToBitmap(bitmap, new System.Drawing.Rectangle(0, 0, button.Width, button.Height));
+                    int dark = 0;
+                    for (int x = 4; x < button.Width - 4; x++)
+                        for (int y = 4; y < button.Height - 4; y++)
+                            if (bitmap.GetPixel(x, y).GetBrightness() < 0.3) dark++;
+                    form.Close();
+                    return (dark > 0).ToString();
+                }
+            }
+        }
+
+        /// <summary>Flow F1 as 085 writes it, opened for editing in frmSettings (084 Edit checks the schema first): no 10202153.</summary>
+        public string NeoFlowSettingsSchema()
+        {
+            WriteFlow("F1");
+            using (var form = new Privano.Neo.Gui.frmSettings("Edit", string.Empty, "F1"))
+            {
+                form.Show();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                string r = form.Controls.Find("txtName", true)[0].Text + "|" + Logged("10202153");
+                form.Close();
+                return r;
+            }
+        }
+
+        /// <summary>Program.getForm for -Mode zgn -User u1 -File f1 -EditMode Edit: what the dialog shows of u1's definition
+        /// (ZENGIN file name, record ID fixed, cycle control on), then the record ID set to binary and the dialog's entity saved.</summary>
+        public string[] NeoZgnEditDialogs(params string[] sendOrReceive)
+        {
+            new ZgnJobs().MakeUser("u1", "f1", "/tmp/s.dat", "/tmp/r.dat", true, false);
+            var program = typeof(Privano.Neo.Gui.frmMain).Assembly.GetType("Privano.Neo.Gui.Program");
+            Action<string, string> set = (name, value) => program.GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, value);
+            string errors = string.Empty;
+            Application.ThreadException += (s, e) => errors += e.Exception.GetType().Name + ":" + e.Exception.Message + ";";
+            return sendOrReceive.Select(sor =>
+            {
+                errors = string.Empty;
+                set("_Mode", "zgn"); set("_SendOrReceive", sor); set("_EditMode", "Edit"); set("_User", "u1"); set("_File", "f1");
+                using (var form = (Privano.Neo.Base.Presentation.frmBindingBase)program.GetMethod("getForm", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null))
+                {
+                    form.Show();
+                    for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                    Func<string, Control> control = name => form.Controls.Find(name, true)[0];
+                    string shown = string.Join("|", errors, control("txtZenginFileName").Text,
+                        ((RadioButton)control("rdoRecordIDFixed")).Checked, ((RadioButton)control("rdoIsCycleControlTrue")).Checked);
+                    ((RadioButton)control("rdoRecordIDBinary")).Checked = true;
+                    Func<string, object> field = name => form.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
+                    object biz = field("_biz");
+                    biz.GetType().GetMethod("Save").Invoke(biz, new[] { field("_entity") });
+                    form.ConfirmClosing = false;
+                    form.Close();
+                    var saved = new Privano.Neo.Zgn.DataAccess.Settings("u1", true, "2020/01/01", 1).Load();
+                    return shown + "|" + saved.Root.Element("FileType").Elements(Privano.Neo.Zgn.DataAccess.Settings.XE_ZFT)
+                        .Where(f => (string)f.Element("SendOrReceive") == sor).Select(f => (string)f.Element("RecordID")).Single();
+                }
+            }).ToArray();
         }
 
         /// <summary>Two received files of u1 wait to be taken in: the send/receive state pane lists them.</summary>

@@ -31,6 +31,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void ConversionStep_ChangedInItsDialog_IsConfirmedWithOk()
+        {
+            // OK follows the step's IsDirty (bound to its Enabled): off on opening, on once a value changes
+            Assert.Equal("False|True|OK|True", PrivanoNeoAfpDataAccessTests.Run(j => j.AnyAppOk()));
+        }
+
+        [Fact]
         public void AnotherRunAhead_NotWaitRefuses_WaitWaitsThenRuns()
         {
             Assert.Equal(new[] { "4|[20201583]|False", "0||True" }, PrivanoNeoAfpDataAccessTests.Run(j => new[] {
@@ -40,6 +47,26 @@ namespace CsTests
 
     public partial class AfpJobs
     {
+        /// <summary>The conversion step of flow F1 (084 Edit, as frmSettings reads it) in 087 frmAnyApp: a settings file typed, then OK.</summary>
+        public string AnyAppOk()
+        {
+            WriteFlow("F1");
+            var entity = (Privano.Neo.Afp.Biz.Entities.ApplicationFlowEntity)new Privano.Neo.Afp.Biz.ApplicationFlowBiz().Edit(string.Empty, "F1", false);
+            string map = System.IO.Path.Combine(Privano.Neo.Common.GetNeoRoot(), "m1.txt");
+            using (var form = new frmAnyApp(entity, 1))
+            {
+                form.Show();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                bool opened = form.OkEnabled;
+                form.Controls.Find("txtSettingPath", true)[0].Text = map;
+                bool typed = form.OkEnabled;
+                ((Button)form.Controls.Find("btnOK", true)[0]).PerformClick();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                var any = (Privano.Neo.Afp.DataAccess.ClassesV1.Any)((Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationFlow)entity.GetSource()).Sequence.Applications[1];
+                return string.Join("|", opened, typed, form.DialogResult, any.SettingPath == map);
+            }
+        }
+
         /// <summary>The user's "notify at the end" setting keeps the window open after a successful run.</summary>
         private static void keepWindowOpen()
         {
