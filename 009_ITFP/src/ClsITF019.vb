@@ -993,7 +993,13 @@ Public Class ClsITF019
     Private Function check_ros3_iniFile() As Boolean
         Dim ret As Integer
         Dim paramTemp As String = New String(" "c, 256)
-        ret = ClsITF019.GetPrivateProfileString("ROS3WEB", "ros3_Default.Folder", "", paramTemp, 256, pri_Ros_Path)
+        Try
+            ret = ClsITF019.GetPrivateProfileString("ROS3WEB", "ros3_Default.Folder", "", paramTemp, 256, pri_Ros_Path)
+        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+            ' kernel32 の無いところ (Mono) では同じキーを定義ファイルから読む
+            paramTemp = ITBP.ClsITB051.ReadIniValue(pri_Ros_Path, "ROS3WEB", "ros3_Default.Folder")
+            ret = paramTemp.Length
+        End Try
         If ret <= 0 Then
             MsgBox("クライアント定義ファイルの読み込みに失敗しました" & vbCrLf _
             & "定義ファイルが存在しない、又は破損している可能性があります " & vbCrLf _

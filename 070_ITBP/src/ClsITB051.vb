@@ -351,7 +351,13 @@ ErrorProc:
         strReturnValue = New String(" ", 256)
 
         ' With an empty default, a missing section or key returns 0 and is treated as failure.
-        intLength = GetPrivateProfileString(strROSConfSection, strROSConfKey, "", strReturnValue, 256, strConfigPath)
+        Try
+            intLength = GetPrivateProfileString(strROSConfSection, strROSConfKey, "", strReturnValue, 256, strConfigPath)
+        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+            ' kernel32 の無いところ (Mono) では同じキーを定義ファイルから読む
+            strReturnValue = ReadIniValue(strConfigPath, strROSConfSection, strROSConfKey)
+            intLength = strReturnValue.Length
+        End Try
 
         If intLength <= 0 Then
             MsgBox("クライアント定義ファイルの読み込みに失敗しました" & vbCrLf & _
@@ -364,6 +370,34 @@ ErrorProc:
 
 
         Return True
+
+    End Function
+
+    '********************************************************
+    '　機能：ini ファイルの [section] の key の値 (無ければ空)。kernel32 の
+    '　　　　GetPrivateProfileString の無いところ (Mono) で使う
+    '********************************************************
+    Public Shared Function ReadIniValue(ByVal iniFilename As String, ByVal section As String, ByVal key As String) As String
+
+        Dim blnSection As Boolean = False
+        Dim strLine As String
+
+        If File.Exists(iniFilename) = False Then
+            Return String.Empty
+        End If
+
+        For Each strLine In File.ReadAllLines(iniFilename, Encoding.GetEncoding("Shift_JIS"))
+            strLine = strLine.Trim()
+            If strLine.StartsWith("[") AndAlso strLine.EndsWith("]") Then
+                blnSection = String.Compare(strLine.Substring(1, strLine.Length - 2).Trim(), section, True) = 0
+            ElseIf blnSection AndAlso strLine.IndexOf("=") > 0 Then
+                If String.Compare(strLine.Substring(0, strLine.IndexOf("=")).Trim(), key, True) = 0 Then
+                    Return strLine.Substring(strLine.IndexOf("=") + 1).Trim()
+                End If
+            End If
+        Next
+
+        Return String.Empty
 
     End Function
 

@@ -219,8 +219,7 @@ Public Class ITBPTests
                      "CF011_BAS_FLG", "FALSE", "CF011_BAS_UID", "", "CF011_BAS_PWD", ""))
             Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("1", "2", "TIYFMT", "TIYRCV"), SndRcv("1", "1", "TNYFMT", "TNYSND"))
             File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "納品データ", Encoding.GetEncoding("Shift_JIS"))
-            Conf(Path.Combine(root, "conf/8888/ClsITB041.xml"),
-                 Row("ClsITB041", "CB041_SYA_CD", "8888", "CB041_TRI_CD", "V1", "CB041_CMD_NO", "-1", "CB041_STATUS", "NG", "CB041_FILE_ID", "TJYFMT"))
+            ' コマンド番号の表 ClsITB041.xml はサンプルチェーンのもの (行なし。無ければ受信ごとにエラーのボックス)
 
             Dim r() As String = RunInApp(root, AddressOf JobReceiveTIYSendTNY).Split(CChar(vbLf))
             ' 受信したファイルは .dt1 (コード変換後)、送信は .dt0 を変換した .dt1 を送る。通信履歴は 200 + 0 と接続先 URL
@@ -236,6 +235,31 @@ Public Class ITBPTests
         Finally
             listener.Close()
         End Try
+    End Sub
+
+    ' ROS3 (ClsITB051): RWCLreq.exe (stubs の代わり) を起動し、クライアント定義ファイル RWCLreq.ini の [ROS3WEB]
+    ' ros3_Default.Folder のデータフォルダを通して送る・受ける (kernel32 の無い Mono では定義ファイルを読む)
+    <Fact>
+    Public Sub Ros3SendsAndReceivesThroughRwclReq()
+        Dim root As String = MakeApp("4")
+        Dim host As String = PlaceHost(root, "ROS3", "RWCLreq.exe")
+        Dim data As String = Path.Combine(root, "ros3data")
+        Directory.CreateDirectory(data)
+        File.WriteAllText(Path.Combine(host, "RWCLreq.ini"), "[ROS3WEB]" & vbCrLf & "ros3_Default.Folder=" & data & vbCrLf)
+        Conf(Path.Combine(root, "conf/8888/CFROS3.xml"),
+             Row("CFROS3", "CF014_SYA_CD", "8888", "CF014_TRI_CD", "V1", "CF014_ROS3APP_PATH", host, "CF014_ROS3_TEIGI", Path.Combine(host, "RWCLreq.ini"),
+                 "CF014_AGENTIP", "127.0.0.1", "CF014_AGENTPORT", "8080", "CF014_MYIP", "127.0.0.1", "CF014_BROWSER", "0", "CF014_TCPTIME", "30",
+                 "CF014_DEBUG", "0", "CF014_GROUP_ID", "G1", "CF014_USER_ID", "U1", "CF014_ROSPASS", "P1", "CF014_URL", "http://127.0.0.1/ros3"))
+        Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("4", "2", "TIYFMT", "TIYRCV"), SndRcv("4", "1", "TNYFMT", "TNYSND"))
+        File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "ROS3 SEND")
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV"), "ROS3 RECV")
+
+        Dim r() As String = RunInApp(root, AddressOf JobReceiveTIYSendTNY).Split(CChar(vbLf))
+        ' 受信はセンターのファイルが作業フォルダの .dt0 に、送信は .dt0 がクライアントの送信フォルダに。どちらも通信履歴 2000
+        Assert.Equal({"True|ROS3|TIYRCV.dt0|1", "True|ROS3|TNYSND.dt0|2", "1//1/2000/0", "2//2/2000/0"}, r)
+        Assert.Equal("ROS3 RECV", File.ReadAllText(Path.Combine(root, "wk/TIYRCV.dt0")))
+        Assert.Equal("ROS3 SEND", File.ReadAllText(Path.Combine(host, "SEND/TNYSND")))
     End Sub
 End Class
 

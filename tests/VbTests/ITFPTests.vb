@@ -247,4 +247,26 @@ Public Class ITFPTests
         Assert.Equal("画面内容を保存します。宜しいですか|8888/111111/4/1/999/000|INFODISP=FALSE", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobSystemSettings))
     End Sub
 
+    ' 送受信ファイル設定 (ClsITF019) を ROS3 (ClsITF014 のファイル設定) で: PC のファイル名を入れると、クライアント定義ファイルの
+    ' [ROS3WEB] ros3_Default.Folder の下のパスを出す (kernel32 の無い Mono では定義ファイルを読む)
+    Private Shared Sub JobRos3File()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim ini As String = Path.Combine(root, "RWCLreq.ini")
+                              File.WriteAllText(ini, "[ROS3WEB]" & vbCrLf & "ros3_Default.Folder=" & Path.Combine(root, "ros3data") & vbCrLf)
+                              Using f As New ITFP.ClsITF019(Session(), New ITFP.ClsITF099, 4, ini)
+                                  f.Show()
+                                  Dim t As Control = IT1PartApp.Ctl(f, "txt_PC_FILE_NM")
+                                  t.Text = "TIYRCV"
+                                  IT1PartApp.Invoke(f, "txt_PC_FILE_NM_Leave", t, EventArgs.Empty)
+                                  Return IT1PartApp.Ctl(f, "lbl_PC_FILE_NM2").Text.Replace(root, "<root>")
+                              End Using
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub Ros3FileSettingShowsTheClientDataFolder()
+        Assert.Equal(Path.Combine("<root>", "ros3data") & "\TIYRCV", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobRos3File))
+    End Sub
+
 End Class
