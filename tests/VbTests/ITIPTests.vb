@@ -91,10 +91,10 @@ Public Class ITIPTests
         Dim root As String = MakeApp("3")
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"),
             vbLf & "CREATE TABLE IF NOT EXISTS ITMTRI (TRI_SYA_CD TEXT, TRI_TRI_CD TEXT, TRI_TRI_NM TEXT, TRI_DEL_F INTEGER);" & vbLf)
-        ' 伝票ヘッダ / 明細のレイアウト (TIYFMT / TIYRLDH / TIYRLDM) はサンプルチェーンのもの
+        ' 伝票ヘッダ / 明細のレイアウト (TIYFMT / TIYRLDH / TIYRLDM) はサンプルチェーンのもの (ヘッダの 52 桁目から受領日)
         Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
         File.WriteAllText(data,
-            "DHB001T00001S001261201DEN0000171N0011200NOUNYU    0         " & vbCrLf &
+            "DHB001T00001S001261201DEN0000171N0011200NOUNYU    020261130 " & vbCrLf &
             "DM01490123456789000010000012000001071                       " & vbCrLf &
             "DM02490123456789100002000000000000271                       " & vbCrLf)
 
@@ -179,7 +179,7 @@ Public Class ITIPTests
                 .Execute("INSERT INTO ITTKSH (KSH_SYA_CD,KSH_BST_CD,KSH_MSE_CD,KSH_SEI_CD,KSH_TRI_CD,KSH_NOU_DT,KSH_DEN_NO,KSH_REN_NO,KSH_DAT_KBN,KSH_SIM_DT,KSH_DEL_F,KSH_ADD_DT)" &
                          " VALUES ('8888','B001','M1','S001','V1',261201,'DEN00001','0','71',261231,0,'2026/12/10 09:00:00')")
                 For Each ln As String() In {New String() {"01", "4901234567890", "10", "1200"}, New String() {"02", "4901234567891", "3", "360"}}
-                    .Execute("INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DAT_KBN,KSM_JAN_CD,KSM_SU,KSM_NSK_GAK,KSM_DEL_F)" &
+                    .Execute("INSERT INTO ITTKSM (KSM_SYA_CD,KSM_BST_CD,KSM_MSE_CD,KSM_SEI_CD,KSM_TRI_CD,KSM_NOU_DT,KSM_DEN_NO,KSM_REN_NO,KSM_GYO_NO,KSM_DAT_KBN,KSM_SHO_CD,KSM_SU,KSM_NSK_GAK,KSM_DEL_F)" &
                              " VALUES ('8888','B001','M1','S001','V1',261201,'DEN00001','0','" & ln(0) & "','71','" & ln(1) & "'," & ln(2) & "," & ln(3) & ",0)")
                 Next
                 .CommitTrans()
@@ -203,7 +203,7 @@ Public Class ITIPTests
     Public Sub ExportWritesTheLinkDataAsCsv()
         Dim root As String = MakeApp("3")
         ' CSV のレイアウト (CIYFMT / CIYRLDM) はサンプルチェーンのもの
-        ' 明細 1 行が 1 行: レコード識別子、伝票番号、行番号、JAN、数量、金額
+        ' 明細 1 行が 1 行: レコード識別子、伝票番号、行番号、商品コード (取込が KSM_SHO_CD に入れたもの)、数量、金額
         Assert.Equal({"""DM"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
     End Sub
@@ -220,5 +220,75 @@ Public Class ITIPTests
         File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), dh & dm, Text.Encoding.GetEncoding("Shift_JIS"))
 
         Assert.Equal("True|TIYRCV.dt1|1|" & dh & "/" & dm & "/", ITBPTests.RunInApp(root, AddressOf JobDownload))
+    End Sub
+
+    ' 取り込んだ伝票 (新規 71 の後に訂正 73: 仕入 ITTSSH にある伝票の更新) を仕入計上承認 (ClsITI021) の伝票番号で一覧し、
+    ' 1 行目の明細表示で仕入計上明細 (ClsITI022) を開く。取込が書かない出荷側の列 (SSH_NGK_GOU ...) は表の既定値 0
+    Private Shared Sub JobImportListDetail()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        Dim detail As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler detail.Tick, Sub()
+                                    Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "ClsITI022" AndAlso x.Visible)
+                                    If f Is Nothing Then Exit Sub
+                                    For Each n As String In {"txtDenpyoNO", "txtJokyo", "txtNShoCD1", "lblKSuryo1", "lblKGenka1", "txtNShoCD2"}
+                                        out.Add(n & "=" & f.Controls.Find(n, True)(0).Text)
+                                    Next
+                                    f.DialogResult = DialogResult.Cancel
+                                End Sub
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "T00001"
+            s.p_ITZ09E.p_strChainID = "8888"
+            s.p_ITZ09E.GetConfFile()
+            s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
+            ' メニューと同じく帳票・スキーマはサンプルチェーンのもの (bin から)
+            s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
+            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
+            For Each kbn As String In {"71", "73"}
+                s.p_ITZ09E.GetConfFile("ITIP")
+                Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099) With {.p_strFileID = "TIYFMT", .p_strFormat = "FIXED", .p_intCMHNO = CInt(kbn),
+                                                                             .p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file")) & kbn}
+                out.Add("import " & kbn & " " & imp.ImportData())
+            Next
+            Using frm As New ITIP.ClsITI021(s, New ITIP.ClsITI099)
+                frm.Show()
+                Dim cbo As ComboBox = CType(frm.Controls.Find("cboDenpyoNO", True)(0), ComboBox)
+                cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList.FindIndex(Function(x) CStr(x).StartsWith("DEN00001"))
+                For Each n As String In {"txtDenNo1", "txtJokyo1", "lblKDenTotal1", "txtDenNo2"}
+                    out.Add(n & "=" & frm.Controls.Find(n, True)(0).Text)
+                Next
+                detail.Start()
+                CType(frm.Controls.Find("btnMeisai1", True)(0), Button).PerformClick()
+                detail.Stop()
+                frm.Close()
+            End Using
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        out.AddRange(seen)
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub ImportedSlipsAreListedForApprovalAndShownInDetail()
+        Dim root As String = MakeApp("3")
+        Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
+        ' 新規 (データ区分 71) と、同じ伝票の訂正 (73: 1 行目の数量 10 → 8)
+        File.WriteAllText(data & "71",
+            "DHB001T00001S001261201DEN0000171N0011200NOUNYU    020261130 " & vbCrLf &
+            "DM01490123456789000010000012000001071                       " & vbCrLf &
+            "DM02490123456789100002000000000000271                       " & vbCrLf)
+        File.WriteAllText(data & "73",
+            "DHB001T00001S001261201DEN0000173N0010960NOUNYU    020261130 " & vbCrLf &
+            "DM01490123456789000008000009600000873                       " & vbCrLf &
+            "DM02490123456789100002000000000000273                       " & vbCrLf)
+        ' 承認の一覧に伝票 1 件 (仕入側の合計 960、出荷側はまだ無いので差異有)、明細に訂正後の仕入の行
+        Assert.Equal({"import 71 True", "import 73 True", "txtDenNo1=DEN00001", "txtJokyo1=差異有", "lblKDenTotal1=960", "txtDenNo2=",
+                      "txtDenpyoNO=DEN00001", "txtJokyo=差異有", "txtNShoCD1=4901234567890", "lblKSuryo1=8", "lblKGenka1=960", "txtNShoCD2=4901234567891",
+                      "データの取り込みが完了しました。 伝票件数 = 1", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITBPTests.RunInApp(root, AddressOf JobImportListDetail, data).Split(CChar(vbLf)))
     End Sub
 End Class
