@@ -267,9 +267,9 @@ Public Class ITOPEPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
-    ' 仕入実績ファイル (サンプルチェーンの TSJFMT: 伝票ヘッダ DH と明細 DM) の、伝票 1 件・明細 2 行の中身
+    ' 仕入実績ファイル (サンプルチェーンの TSJFMT: 伝票ヘッダ DH と明細 DM) の、伝票 1 件・明細 2 行の中身 (取引先は 6 桁)
     Private Shared Function Received(ByVal root As String) As String
-        Return "DHV1M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
+        Return "DH111111M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
                "DM0149012345678900001000000120".PadRight(60) & vbCrLf &
                "DM0249012345678910000300000120".PadRight(60) & vbCrLf
     End Function
@@ -280,7 +280,7 @@ Public Class ITOPEPTests
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPEP.ClsITOPEP000), ito)
                                s.p_ITZ09E.GetConfFile("ITOPEP")
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0)")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', '111111', '取引先', 0)")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
                                Using frm As New ITOPEP.ClsITOPEP011(s, ito)
@@ -311,7 +311,7 @@ Public Class ITOPEPTests
         ITOPTestApp.OutDb(root)
         ' 確認に「はい」: 受信の履歴にレコード 3 件、新規 (訂正フラグ 00) の伝票 1 件 (チェーンは取り込み側で補う)・明細 2 行が出力用 DB に入る。
         ' 明細の原価金額 = 原単価 x 数量
-        Assert.Equal({"1/3", "8888/V1/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+        Assert.Equal({"1/3", "8888/111111/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
     End Sub
 
