@@ -234,4 +234,52 @@ Public Class ITOPJPTests
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' 請求リスト (031): 請求年月度を選び、合計と明細をそれぞれプレビューする。帳票は sysconf の REPORT の行 (合計 RPTOPJ001、明細 RPTOPJ002)、
+    ' プレビュー (ClsITZ014) の題名はその NAME
+    Private Shared Sub JobLists()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
+                               Dim seen As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 300}
+                               AddHandler tmr.Tick, Sub()
+                                                        Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                        If top Is Nothing Then Exit Sub
+                                                        seen.Add(top.Name & ":" & top.Text & If(top.Name = "", " " & ITFPTests.MsgText(top), ""))
+                                                        top.DialogResult = DialogResult.Cancel
+                                                    End Sub
+                               tmr.Start()
+                               Using frm As New ITOPJP.ClsITOPJP031(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "cboSkyDT"), ComboBox).SelectedItem = "2026/12"
+                                   CType(ITOPTestApp.Ctl(frm, "rdoBoth"), RadioButton).Checked = True
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   For Each rdo As String In {"rdoGoukei", "rdoMeisai"}
+                                       CType(ITOPTestApp.Ctl(frm, rdo), RadioButton).Checked = True
+                                       GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+                                   Next
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BillingListsPreviewUnderTheirOwnTitles()
+        Dim sql As String = "INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_TNH_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+                            "VALUES ('8888','B1','M1','S1','V1',20261201,'D0001','0',202612,20261210,2,'N1','2026/12/10 09:00:00',0);" & vbLf &
+                            "INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+                            "VALUES ('8888','B1','M1','S1','V1',20261201,'D0001','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0);" & vbLf
+        Dim root As String = ITOPTestApp.MakeApp(sql)
+        For Each d As String In {"rpt", "xsd"}
+            Directory.CreateDirectory(Path.Combine(root, d, "8888"))
+            For Each f As String In Directory.GetFiles(Path.Combine(IT1PartApp.Repo(), "app", d, "8888"))
+                File.Copy(f, Path.Combine(root, d, "8888", Path.GetFileName(f)))
+            Next
+        Next
+        Assert.Equal({"ClsITZ014:請求合計リスト", "ClsITZ014:請求明細リスト"}, ITOPTestApp.RunInApp(root, AddressOf JobLists).Split(CChar(vbLf)))
+    End Sub
+
 End Class
