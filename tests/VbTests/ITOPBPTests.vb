@@ -179,6 +179,37 @@ Public Class ITOPBPTests
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
     End Sub
 
+    ' 連携データ作成: 受領を固定長で (サンプルチェーンの FJRFMT / FJRRLDM: 60 桁の明細 DM に店、納品日、伝票番号、店名、原価合計)
+    Private Shared Sub JobExportFixed()
+        ITOP8.Answer(Function(seen)
+                         Dim ito As ITOP.ClsITO99Z = Nothing
+                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
+                         ITOP8.Exec(s, JRH & "('01','8888','M1','V1',20261201,'D0001','店1','取引先',1200,0)",
+                                    JRH & "('01','8888','M2','V1',20261205,'D0002','店2','取引先',300,0)")
+                         Dim file As String = Path.Combine(ITOP8.Root(), "wk", "jr.dat")
+                         Using frm As New ITOPBP.ClsITOPBP021(s, ito)
+                             frm.Show()
+                             CType(frm.Controls.Find("rdoFixed", True)(0), RadioButton).Checked = True
+                             CType(frm.Controls.Find("rbo_Jyuryo", True)(0), RadioButton).Checked = True
+                             CType(frm.Controls.Find("dtp_NOU_ST", True)(0), DateTimePicker).Value = #12/1/2026#
+                             CType(frm.Controls.Find("dtp_NOU_end", True)(0), DateTimePicker).Value = #12/10/2026#
+                             frm.Controls.Find("txtpath", True)(0).Text = file
+                             CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+                             frm.Close()
+                         End Using
+                         Return String.Join(",", seen) & vbLf & String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")))
+                     End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheReceiptsAsFixedLengthRecords()
+        Dim root As String = MakeApp("1")
+        Assert.Equal({"MSG データ出力完了しました。",
+                      "DMM1    20261201D0001     店1                 0000001200    ",
+                      "DMM2    20261205D0002     店2                 0000000300    "},
+                     ITBPTests.RunInApp(root, AddressOf JobExportFixed, root).Split(CChar(vbLf)))
+    End Sub
+
     ' 受領リストのプレビュー: 範囲の受領が伝票ごとに帳票のデータになる (印刷しないので発行日時は付かない)
     Private Shared Sub JobList()
         ITOP8.Answer(Function(seen)
