@@ -110,4 +110,70 @@ Public Class ITEPTests
         Assert.Equal("ClsITZ014:商品マスタリスト", IT1PartApp.Run(root, AddressOf JobItemList))
     End Sub
 
+    ' マスタダウンロード (Button5 → ClsITE041): 商品・店を選んで実行。全銀TCP (Z_TCP の代わり) で TSHFMT / TMSFMT を受け (ClsITE042)、
+    ' サンプルチェーンの TSHFMT1 / 2、TMSFMT1 / 2 (1 件 2 行) で ITMSHO / ITMMSE に入れる (ClsITE043: ある JAN・店は更新、無ければ追加)
+    Private Shared Sub JobDownload()
+        IT1PartApp.Answer(Function()
+                                     Dim s As New ITZP.ClsITZ99Z()
+                                     s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+                                     s.p_ITZ09E.p_strChainID = "8888"
+                                     s.p_ITZ09E.GetConfFile()
+                                     s.p_strVersion = "STD"
+                                     s.p_ITZ09D.Execute("INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_DEL_F) VALUES ('8888', 'V1', '4900000000011', 'ﾌﾙｲﾅﾏｴ', 0)")
+                                     s.p_ITZ09D.Execute("INSERT INTO ITMMSE (MSE_DATA_KBN, MSE_SYA_CD, MSE_GRP_CD, MSE_MSE_CD, MSE_TRI_CD, MSE_MSE_NM, MSE_DEL_F) VALUES ('1', '8888', '', '0001', 'V1', 'ﾌﾙｲﾐｾ', 0)")
+                                     Dim seen As New List(Of String)
+                                     ' 画面のボタンの中で出るメッセージは別のタイマーで控えて閉じる
+                                     Dim msg As New Timer With {.Interval = 200}
+                                     AddHandler msg.Tick, Sub()
+                                                              Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
+                                                              If box Is Nothing Then Exit Sub
+                                                              seen.Add("MSG " & ITFPTests.MsgText(box))
+                                                              box.DialogResult = DialogResult.OK
+                                                          End Sub
+                                     msg.Start()
+                                     Dim tmr As Timer = Driver(seen, Sub(f)
+                                                                         CType(IT1PartApp.Ctl(f, "chkSho"), CheckBox).Checked = True
+                                                                         CType(IT1PartApp.Ctl(f, "chkMse"), CheckBox).Checked = True
+                                                                         CType(IT1PartApp.Ctl(f, "cmdSubmit"), Button).PerformClick()
+                                                                     End Sub)
+                                     Using menu As New ITEP.ClsITE000(s)
+                                         menu.Show()
+                                         CType(IT1PartApp.Ctl(menu, "Button5"), Button).PerformClick()
+                                     End Using
+                                     tmr.Stop()
+                                     msg.Stop()
+                                     Return String.Join(",", seen) & "|" &
+                                            ITOP8.Query(s, "SELECT SHO_JAN_CD, SHO_SHO_CD, SHO_SHO_NM, SHO_SHO_KKK, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN FROM ITMSHO ORDER BY SHO_JAN_CD") & "|" &
+                                            ITOP8.Query(s, "SELECT MSE_MSE_CD, MSE_MSE_NM, MSE_PST_CD, MSE_TEL FROM ITMMSE ORDER BY MSE_MSE_CD")
+                                 End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MasterDownloadUpdatesAndAddsItemsAndStores()
+        Dim root As String = ITBPTests.NewApp("3")
+        Try
+            Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+            ITBPTests.ZtcpConf(root, host)
+            ITBPTests.Conf(IO.Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSHFMT", "TSHRCV"), ITBPTests.SndRcv("3", "2", "TMSFMT", "TMSRCV"))
+            IO.Directory.CreateDirectory(IO.Path.Combine(host, "RECV"))
+            Dim sho As Func(Of String, String, String, String, Integer, Integer, String) =
+                Function(jan, cd, nm, kkk, irisu, tan) "H" & "8888".PadRight(13) & "V1".PadRight(6) & jan & cd.PadRight(20) & "".PadRight(20) & nm & vbCrLf &
+                                                       "D" & kkk.PadRight(40) & irisu.ToString("000000") & "ｺ".PadRight(4) & tan.ToString("00000000") & (tan * 2).ToString("00000000") &
+                                                       "00000000" & "".PadRight(26) & "0000000000000000" & vbCrLf
+            IO.File.WriteAllText(IO.Path.Combine(host, "RECV/TSHRCV.dt0"),
+                                 sho("4900000000011", "S001", "ﾘﾝｺﾞ", "L", 12, 100) & sho("4900000000028", "S002", "ﾐｶﾝ", "M", 24, 50), Text.Encoding.GetEncoding("Shift_JIS"))
+            Dim mse As Func(Of String, String, String, String) =
+                Function(cd, nm, tel) "H1" & "8888".PadRight(13) & "".PadRight(6) & cd.PadRight(6) & "V1".PadRight(6) & nm.PadRight(40) & "".PadRight(20) & vbCrLf &
+                                      "D" & "1000001".PadRight(68) & tel.PadRight(90) & "0000000000000000" & vbCrLf
+            IO.File.WriteAllText(IO.Path.Combine(host, "RECV/TMSRCV.dt0"), mse("0001", "ｴｷﾏｴﾃﾝ", "0311112222") & mse("0002", "ﾎﾝﾃﾝ", "0311113333"), Text.Encoding.GetEncoding("Shift_JIS"))
+            ' 既存の JAN・店は名前などを更新、新しいものは追加。完了のメッセージ
+            Assert.Equal("ClsITE041:マスタ受信(チェーン) 取引先,MSG ダウンロ－ドを完了しました。|" &
+                         "4900000000011|S001|ﾘﾝｺﾞ|L|12|100|200;4900000000028|S002|ﾐｶﾝ|M|24|50|100|" &
+                         "0001|ｴｷﾏｴﾃﾝ|1000001|0311112222;0002|ﾎﾝﾃﾝ|1000001|0311113333",
+                         ITBPTests.RunInApp(root, AddressOf JobDownload, root))
+        Finally
+            Try : IO.Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Sub
+
 End Class
