@@ -224,7 +224,7 @@ Public Class ITAPTests
                    s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
                    s.p_ITZ09E.p_strChainID = "8888"
                    s.p_ITZ09E.GetConfFile()
-                   ' 受注データのファイル構成 (TJYFMT: 38 桁の明細 D) はサンプルチェーンのもの
+                   ' 受注データのファイル構成 (TJYFMT: 48 桁の明細 D) はサンプルチェーンのもの
                    Dim r As New List(Of String)
                    Dim d As New ITAP.ClsITA012(s, New ITAP.ClsITA099) With {.strFileID = "TJYFMT"}
                    r.Add(d.BiginDownload() & "/" & d.lngCMHNO & "/" & Path.GetFileName(d.strOutfileName.Replace("\", "/")))
@@ -248,10 +248,97 @@ Public Class ITAPTests
             ITBPTests.ZtcpConf(root, host)
             ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
             Directory.CreateDirectory(Path.Combine(host, "RECV"))
-            Dim d1 As String = "D0001000010124010601490000000001100012", d2 As String = "D0001000010124010602490000000002800003", d3 As String = "D0002000010224010601490000000001100001"
+            Dim d1 As String = "D0001000010124010601490000000001100012A-100     ", d2 As String = "D0001000010124010602490000000002800003B-200     ", d3 As String = "D0002000010224010601490000000001100001A-100     "
             File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), d1 & d2 & vbCrLf & d3 & vbCrLf, SJIS)
             ' 受信して (通信管理番号 1) 1 行に続いた明細も 38 桁ずつ分けて出力へ、完了コードと件数を通信履歴へ
             Assert.Equal("True/1/TJYRCV.dt1|" & d1 & "/" & d2 & "/" & d3 & "/|1/0000/2", ITBPTests.RunInApp(root, AddressOf JobOnline, root))
+        Finally
+            Try : Directory.Delete(root, True) : Catch : End Try
+        End Try
+    End Sub
+
+    ' 電話受注データ確認プルーフ (ClsITA038、伝票入力 ClsITA061 のプルーフのボタン): 画面の設定 ITA038.xml を読み、電話受注日・納品日の一覧を出し、
+    ' 選んだ日のプレビューを開く (帳票 RPTITA038)
+    Private Shared Sub JobPhoneProof()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
+                               Dim seen As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 300}
+                               AddHandler tmr.Tick, Sub()
+                                                        Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                        If top Is Nothing Then Exit Sub
+                                                        seen.Add(top.Name & ":" & If(top.Name = "", ITFPTests.MsgText(top), top.Text))
+                                                        top.DialogResult = DialogResult.Cancel
+                                                    End Sub
+                               tmr.Start()
+                               Dim r As New List(Of String)
+                               Using f As New ITAP.ClsITA038(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim jyu As ComboBox = CType(ITOPTestApp.Ctl(f, "cboJyusin"), ComboBox)
+                                   r.Add(f.Text.Split("("c)(0) & "|" & String.Join(",", jyu.Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())) & "|" &
+                                         String.Join(",", CType(ITOPTestApp.Ctl(f, "cboNouhin"), ComboBox).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))
+                                   jyu.SelectedIndex = 1
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+                               End Using
+                               tmr.Stop()
+                               Return String.Join("|", r.Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PhoneOrderProofListsTheDatesAndPreviews()
+        Dim sql As String = ""
+        For Each d As String() In {({"0000101", "2024/01/04 10:00:00", "20240105"}), ({"0000102", "2024/01/06 09:30:00", "20240107"})}
+            sql &= "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_HAT_DT, DNH_RCV_DT, DNH_TEL_DT, DNH_DEL_F) " &
+                   "VALUES ('8888', 'V1', 'B', 'G', 'M1', " & d(2) & ", '" & d(0) & "', 0, " & d(2) & ", 20240101, '2024/01/04 10:00:00', '" & d(1) & "', 0);" & vbLf &
+                   "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU) " &
+                   "VALUES ('8888', 'V1', 'B', 'G', 'M1', " & d(2) & ", '" & d(0) & "', 0, 1, '4900000000011', 'りんご', 5);" & vbLf
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql)
+        For Each d As String In {"rpt", "xsd"}
+            Directory.CreateDirectory(Path.Combine(root, d, "8888"))
+            For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), d, "8888"))
+                File.Copy(f, Path.Combine(root, d, "8888", Path.GetFileName(f)))
+            Next
+        Next
+        ' 題名は設定から、日付は (空欄の後に) 新しい順。選んだ電話受注日のプレビュー
+        Assert.Equal("電話受注データ確認プルーフ|,2024/01/06,2024/01/04|,2024/01/07,2024/01/05|ClsITZ014:電話受注データ確認プルーフ",
+                     ITOPTestApp.RunInApp(root, AddressOf JobPhoneProof))
+    End Sub
+
+    ' チェーン別モード 3 (複数倉庫) の受信 (ClsITA011 の開始): ClsITA015 が全銀TCP で受け、サンプルチェーンの振分設定 TJYFURIWAKE で
+    ' 1 桁目の識別子ごとのファイルに分ける (D = 受注 TJYFMT、J = 受領 TJRFMT)。分けたファイルを ClsITA016 が取り込む
+    Private Shared Sub JobMultiWarehouse()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   s.p_strChainNM = "チェーン" : s.p_strVenderNM = "取引先"
+                   s.p_intChainMod = 3
+                   Dim d As New ITAP.ClsITA015(s, New ITAP.ClsITA099) With {.strFileID = "TJYFMT"}
+                   Dim r As New List(Of String) From {d.BiginDownload() & "/" & String.Join(",", d.strMlFileKey) & "/" & String.Join(",", d.strMlFileID)}
+                   For Each f As String In d.strFuriOutFileName
+                       r.Add(Path.GetFileName(f.Replace("\", "/")) & ":" & File.ReadAllText(f, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"))
+                   Next
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MultiWarehouseReceiveSplitsTheFileByIdent()
+        Dim root As String = ITBPTests.NewApp("3")
+        Try
+            Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+            ITBPTests.ZtcpConf(root, host)
+            ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
+            Directory.CreateDirectory(Path.Combine(host, "RECV"))
+            Dim d1 As String = "D0001000010124010601490000000001100012A-100     ", j1 As String = "J0001000010124010601".PadRight(48), d2 As String = "D0002000010224010601490000000001100003A-100     "
+            File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), d1 & vbCrLf & j1 & vbCrLf & d2 & vbCrLf, SJIS)
+            ' 受注 2 行が D のファイルへ、受領 1 行が J のファイルへ
+            Assert.Equal("True/D,J/TJYFMT,TJRFMT|TJYRCV.dt0_D:" & d1 & "/" & d2 & "/|TJYRCV.dt0_J:" & j1 & "/",
+                         ITBPTests.RunInApp(root, AddressOf JobMultiWarehouse, root))
         Finally
             Try : Directory.Delete(root, True) : Catch : End Try
         End Try
@@ -654,6 +741,37 @@ Public Class ITAPProductCorrectionTests
         ' 同じ商品の 2 店が 1 行に並ぶ。2 店目を 10 個 → 4 個: 原価 100 × 4、売価 150 × 4、その店だけ更新区分 2 (訂正)
         Assert.Equal("2024/01/05,S1|M1/M2/10/10|400/600|M1/10/1000/1500/1|M2/4/400/600/2|",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCorrect))
+    End Sub
+
+    ' 受信した受注 (サンプルチェーンの TJYFMT / TJYRLDM: 39 桁目から規格) を取り込み (ClsITA013)、商品別の訂正で表示: 規格と 2 店が 1 行に並ぶ
+    Private Shared Sub JobImportedSpec()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.blnITTMR = True
+                               s.p_ITZ09E.GetConfFile("ITAP")
+                               Dim inFile As String = Path.Combine(ITOPTestApp.Root, "recv.dt1")
+                               File.WriteAllText(inFile, "D0001000010124010601490000000001100012A-100     " & vbCrLf &
+                                                         "D0002000010224010601490000000001100003A-100     " & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+                               Dim imp As New ITAP.ClsITA013(s, New ITAP.ClsITA099) With {.p_strFileID = "TJYFMT", .p_strFormat = "FIXED", .p_strFilePath = inFile, .p_intCMHNO = 7}
+                               Dim r As New List(Of String) From {CStr(imp.ImportData())}
+                               Using f As New ITAP.ClsITA023(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   Application.DoEvents()
+                                   r.Add(String.Join("/", {"txtKKK1", "txtMiseCD11", "txtMiseCD21", "numSuryoAF11", "numSuryoAF21", "txtKKK2"}.Select(Function(n) ITOPTestApp.Ctl(f, n).Text)))
+                               End Using
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ImportedOrdersAreListedByProductWithTheirSpec()
+        Dim sql As String = "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_BST_NM) VALUES ('8888', 'V1', '', '0', 'チェーン');" & vbLf &
+                            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);" & vbLf
+        Assert.Equal("True|A-100/0001/0002/12/3/", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobImportedSpec))
     End Sub
 
 End Class
