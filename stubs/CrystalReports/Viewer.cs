@@ -81,16 +81,7 @@ namespace CrystalDecisions.Windows.Forms
         {
             PrintOptions o = (source as ReportDocument)?.PrintOptions;
             // 1/100 inch at 100 dpi
-            Size paper;
-            switch (o?.PaperSize ?? PaperSize.PaperA4)
-            {
-                case PaperSize.PaperA3: paper = new Size(1169, 1654); break;
-                case PaperSize.PaperA5: paper = new Size(583, 827); break;
-                case PaperSize.PaperB4: paper = new Size(1012, 1433); break;
-                case PaperSize.PaperB5: paper = new Size(717, 1012); break;
-                default: paper = new Size(827, 1169); break;
-            }
-            if (o != null && o.PaperOrientation == PaperOrientation.Landscape) paper = new Size(paper.Height, paper.Width);
+            Size paper = o != null ? o.Paper100() : new Size(827, 1169);
             float scale = zoom == 1 ? Math.Max(ClientSize.Width - 20, 1) / (float)paper.Width
                         : zoom == 2 ? Math.Max(ClientSize.Height - 20, 1) / (float)paper.Height
                         : zoom / 100f;
