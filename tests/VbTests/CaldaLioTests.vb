@@ -47,4 +47,62 @@ Public Class CaldaLioTests
         End Using
     End Sub
 
+    ' 納品明細書の印刷（メニュー 570、プレビューなし）：プリンタの無いここでは頁が PNG へ出て、印刷した伝票に印刷日が入る
+    <Fact>
+    Public Sub DeliveryListPrintStampsThePrintDate()
+        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "CKORDER.sql"))
+            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "CaldaLioTests_" & Guid.NewGuid.ToString("N"))
+        For Each d As String() In {({"conf", "conf/9999"}), ({"xsd", "xsd/9999"}), ({"rpt", "rpt/9999"}), ({"mdb", "mdb/CKORDER.sql"}), ({"mdb", "mdb/IT2history.sql"})}
+            Directory.CreateDirectory(Path.Combine(dir, d(0)))
+            Dim src As String = Path.Combine(repo, "app", d(1))
+            For Each f As String In If(File.Exists(src), {src}, Directory.GetFiles(src))
+                File.Copy(f, Path.Combine(dir, d(0), Path.GetFileName(f)))
+            Next
+        Next
+        Try
+            Dim info As New IT2ShareInfo.clsShareInfo With {.CHAIN_CODE = "9999", .USER_CODE = "U01", .DIR_CHAIN_XML = Path.Combine(dir, "conf"),
+                .DIR_MDB = Path.Combine(dir, "mdb"), .DIR_WK = dir & Path.DirectorySeparatorChar, .DIR_CHAIN_XSD = Path.Combine(dir, "xsd"),
+                .DIR_CHAIN_RPT = Path.Combine(dir, "rpt"), .SYSCONF_FILE = "sysconf.xml"}
+            info.setHistoryDBOpen()
+            info.DBECTL = New ZenmeRa.clsDBEngineCtl(Path.Combine(info.DIR_CHAIN_XML, "sysconf.xml"))
+            info.DBECTL.setMDBPath(info.DIR_MDB)
+            info.DBECTL.setSQLPath(info.DIR_CHAIN_XML)
+            Assert.True(info.DBECTL.setEngine())
+            Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+            Assert.True(eng.engineStart())
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_LIST (CKOL_INDEX, CKOL_CHAIN_CD, CKOL_USER_CD, CKOL_ORDER_NO, CKOL_STATUS, CKOL_DELV_FORM_CD, CKOL_SHIPFIX_DATE, CKOL_STORE_DELV_DATE) VALUES (1, '9999', 'U01', 'A001', '0', '2', '2026-12-01 10:00:00', '20261203')"))
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_SHIP_QUANT) VALUES (1, '01', '商品A', 10)"))
+            Dim shown As New List(Of String)
+            Dim tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                         shown.Add(f.Text)
+                                         f.Close()
+                                     Next
+                                 End Sub
+            Environment.SetEnvironmentVariable(ReportDocument.PrintFolderSetting, Path.Combine(dir, "print"))
+            Using frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(570)
+                Dim screen As Object = frm
+                frm.Show()
+                Application.DoEvents()
+                screen.txtWhere1.Text = "20261201"
+                screen.txtWhere2.Text = "20261231"
+                tmr.Start()
+                screen.outPint(0)
+                tmr.Dispose()
+            End Using
+            Assert.True(shown.Count = 0, String.Join("|", shown))
+            Dim ds As New DataSet
+            Assert.True(eng.getDataDataSet(ds, "T", "SELECT CKOL_DELVPRINT_DATE FROM CK_ORDER_LIST"))
+            Assert.False(IsDBNull(ds.Tables(0).Rows(0)(0)))
+            Assert.Single(Directory.GetFiles(Directory.GetDirectories(Path.Combine(dir, "print")).Single, "*.png"))
+        Finally
+            Environment.SetEnvironmentVariable(ReportDocument.PrintFolderSetting, Nothing)
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
 End Class

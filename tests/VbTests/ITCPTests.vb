@@ -478,4 +478,37 @@ Public Class ITCPTests
         Assert.Equal(",J001|,A001|,S|,20240108|,K1:生協|,20240107|,入力済,未入力|False/True", ITBPTests.RunInApp(root, AddressOf JobInquiry, root))
     End Sub
 
+    ' --- 送信プルーフリスト (029 の NSK 送信の後): 023 が送った伝票の一覧を作り、081 がプレビューなしで印刷し、023 が発行日時を入れる ---
+    Private Shared Sub JobProofPrint()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   ' プリンタの無いここでは頁が PNG で root\print の下へ
+                   Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Path.Combine(root, "print"))
+                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   Dim h As New ITCP.ClsPRISATRO099(s)
+                   s.p_ITZ09E.GetConfFile("ITCP")
+                   Dim r As New List(Of String)
+                   Using f23 As New ITCP.ClsPRISATRO023(s, h), f81 As New ITCP.ClsPRISATRO081(s, h)
+                       f23.p_STRUpdateTime = "2024/01/06 09:30:00"
+                       r.Add(f23.LP_CreateDataSetProof(f23.LP_CreateSQLProof()).ToString)
+                       f81.dsTemp = f23.dsTempProof
+                       r.Add(f81.PrintReport().ToString & "/" & f23.LPblnUpdSSH())
+                   End Using
+                   r.Add(Query(s, "SELECT SSH_DEN_NO, SSH_PRF_DT FROM ITTSSH"))
+                   r.Add(Directory.GetFiles(Path.Combine(root, "print"), "*.png", SearchOption.AllDirectories).Length.ToString)
+                   Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Nothing)
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ProofListPrintsWithoutPreviewAndStampsThePrintTime()
+        Dim root As String = MakeApp("3")
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_TNH_DT, SSH_SHU_DT, SSH_DEL_F) VALUES ('8888', 'V1', 'B', 'S', 'M', 20240106, '0000201', '1', '2024/01/06 09:30:00', 20240106, 20240105, 0);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU, SSM_SEI_GYO, SSM_SEI_DT, SSM_SHO_DT) VALUES ('8888', 'V1', 'B', 'S', 'M', 20240106, '0000201', '1', '1', '4901', '4901', 12, 0, 20240101, 20240301);")
+        ' 一覧は 1 頁 (1 部)
+        Assert.Equal("True|True/True|0000201,2024/01/06 9:30:00|1", ITBPTests.RunInApp(root, AddressOf JobProofPrint, root))
+    End Sub
+
 End Class
