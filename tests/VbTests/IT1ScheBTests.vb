@@ -11,17 +11,8 @@ Public Class IT1ScheBTests
 
     ' 取引先 V1 に出荷報告の伝票 1 件がある IT1 の一時配置 (app/bin の組み立てを写す)。send: Z_TCP の送信先設定 (CFZTCP / CFSNDRCV) も置く
     Private Function ShipmentApp(ByVal send As Boolean, ByRef host As String) As String
-        Dim root As String = MakeApp("3")
-        Dim appBin As String = Path.Combine(ITBPTests.RepoRoot, "app", "bin")
-        For Each f As String In Directory.GetFiles(appBin)
-            Dim dst As String = Path.Combine(root, "bin", Path.GetFileName(f))
-            If (f.EndsWith(".dll") OrElse f.EndsWith(".exe")) AndAlso Not File.Exists(dst) Then File.Copy(f, dst)
-        Next
+        Dim root As String = BatchApp("8888")
         Dim c As String = Path.Combine(root, "conf", "8888")
-        ITBPTests.Conf(Path.Combine(c, "sysconf.xml"), ITCPTests.K("WKPATH", "", "", "", Path.Combine(root, "wk")), ITCPTests.K("CHAIN_MOD_FLG", "", "", "", "1"))
-        ITCPTests.FileLayout(c, "TSYFMT", 12, "DH:H", "DM:D")
-        ITCPTests.RecordLayout(c, "TSYRLDH", "H", 12, "DNH_DEN_NO:7:X", "DNH_SEQ_CNT:3:9")
-        ITCPTests.RecordLayout(c, "TSYRLDM", "D", 12, "DNM_SEQ_CNT:3:9", "DNM_SU:5:9")
         If send Then
             host = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
             ITBPTests.ZtcpConf(root, host)
@@ -29,17 +20,30 @@ Public Class IT1ScheBTests
         End If
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
             "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000301', 0, '2024/01/05 10:00:00');" & vbLf &
-            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES ('8888', 'B', 'G', 'M', 'V1', 20240106, '0000301', 0, '01', 5);")
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_TAN, DNM_GEN_GAK) VALUES ('8888', 'B', 'G', 'M', 'V1', 20240106, '0000301', 0, '01', '4901', 'りんご', 5, 100, 500);")
         Return root
     End Function
 
-    ' IT1ScheB.exe を 067 の引数 (システム区分 0: ファイル種別なしの 12 個。空の値は DUMMY) で TSYFMT を別 AppDomain
+    ' チェーン chain の IT1 の一時配置 (出荷するサンプルチェーンの設定、app/bin の組み立てを写す)
+    Private Function BatchApp(ByVal chain As String) As String
+        Dim root As String = MakeApp("3", chain)
+        Dim appBin As String = Path.Combine(ITBPTests.RepoRoot, "app", "bin")
+        For Each f As String In Directory.GetFiles(appBin)
+            Dim dst As String = Path.Combine(root, "bin", Path.GetFileName(f))
+            If (f.EndsWith(".dll") OrElse f.EndsWith(".exe")) AndAlso Not File.Exists(dst) Then File.Copy(f, dst)
+        Next
+        Return root
+    End Function
+
+    ' IT1ScheB.exe を 067 の引数 (システム区分 0: ファイル種別なしの 12 個。空の値は DUMMY) でチェーン chain の jobID を別 AppDomain
     ' (ApplicationBase = root\bin) に起動し (出たメッセージボックスは閉じる)、「終了コード|JOBQ の結果」を返す
-    Private Shared Function RunShipmentJob(ByVal root As String) As String
+    Private Shared Function RunShipmentJob(ByVal root As String, Optional ByVal chain As String = "8888", Optional ByVal jobID As String = "TSYFMT") As String
         Dim jobq As String = Path.Combine(root, "conf", "SCHEDULE_JOBQ.xml")
         Dim dom As AppDomain = AppDomain.CreateDomain("it1scheb", Nothing, New AppDomainSetup With {.ApplicationBase = Path.Combine(root, "bin")})
         dom.SetData("exe", Path.Combine(root, "bin", "IT1ScheB.exe"))
-        dom.SetData("args", New String() {"True", "8888", "チェーン", "V1", "取引先", "09", "05", "TSYFMT", "出荷", "DUMMY", "DUMMY", jobq})
+        dom.SetData("args", New String() {"True", chain, "チェーン", "V1", "取引先", "09", "05", jobID, "出荷", "DUMMY", "DUMMY", jobq})
+        ' README の起動と同じく app/bin から (サンプルチェーンの WKPATH は ..\wk)
+        Directory.SetCurrentDirectory(Path.Combine(root, "bin"))
         Dim th As New Threading.Thread(Sub() dom.DoCallBack(AddressOf RunMain)) With {.IsBackground = True}
         th.SetApartmentState(Threading.ApartmentState.STA)
         th.Start()
@@ -49,7 +53,7 @@ Public Class IT1ScheBTests
         q.initScheduleJobqXml()
         Dim rows() As DataRow = q.MyDs.Tables("SCHEDULE").Select("SCHEDULE_DATE = '" & Format(Now, "MMdd") & "'")
         Assert.Single(rows)
-        Assert.Equal("TSYFMT", rows(0)("JOB_ID"))
+        Assert.Equal(jobID, rows(0)("JOB_ID"))
         Return code & "|" & CStr(rows(0)("JOB_STATUS"))
     End Function
 
@@ -76,7 +80,7 @@ Public Class IT1ScheBTests
         Dim host As String = Nothing
         Dim root As String = ShipmentApp(True, host)
         Assert.Equal("0|0", RunShipmentJob(root))
-        Assert.Equal({"H0000301001", "D00200005"},
+        Assert.Equal({ITCPTests.StdH("0000301"), ITCPTests.StdD("01", "4901", "0000005", "りんご")},
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
@@ -84,6 +88,31 @@ Public Class IT1ScheBTests
     <Fact>
     Public Sub ShipmentReportSendThatFailsEndsTheJobAsAnError()
         Assert.Equal("1|1", RunShipmentJob(ShipmentApp(False, Nothing)))
+    End Sub
+
+    ' NSK のサンプルチェーン 7777 (VERSION NSK) の受注データ受信 (TJYFMT): 全銀TCP で受け (チェーンの ITCTENCD.xml で文字コード変換)、
+    ' 7777 の TJYFMT / TJYRLDM (NSK 版) で ClsITA014 が出荷確定 ITTDSH / ITTDSM に取り込む
+    Private Shared Sub JobReadNsk()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "7777")
+                               Return String.Join("|", ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO FROM ITTDSH").Concat(
+                                                  ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_TAN FROM ITTDSM")))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskOrdersAreReceivedAndImportedOnTheNskChain()
+        Dim root As String = BatchApp("7777")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf", "7777", "CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV", "7777"))
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);")
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"),
+                          ("DMV1    83  P1    M001  2026120120261130000000420000000000101S1           4900000000011" & "0000012" & "000012050" & "0").PadRight(128) & vbCrLf, SJIS)
+        Assert.Equal("0|0", RunShipmentJob(root, "7777", "TJYFMT"))
+        Assert.Equal("7777/V1/83/P1/M001/20261201/000000420/0000000001|1/S1/4900000000011/12/120.5", ITOPTestApp.RunInApp(root, AddressOf JobReadNsk))
     End Sub
 
 End Class

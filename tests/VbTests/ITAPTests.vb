@@ -167,11 +167,59 @@ Public Class ITAPTests
         Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
             "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, 0);" & vbLf &
             "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240107, '0000102', 0, 20240104, 0);" & vbLf &
-            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 2, 'みかん', 3);" & vbLf &
-            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, 'りんご', 12);"
-        ' 作成対象日の一覧 (先頭は空欄、新しい日から) と、その日の伝票だけを行番号順に
-        Assert.Equal(",2024/01/05,2024/01/04|""D"",""0000101"",""りんご"",12/""D"",""0000101"",""みかん"",3/",
-                     RunInApp(MakeApp(sql), AddressOf JobExport))
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 2, '4900000000028', 'みかん', 3);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 12);"
+        ' 作成対象日の一覧 (先頭は空欄、新しい日から) と、その日の伝票だけを行番号順に、8888 の CJYRLDM (識別子・店・伝票番号・納品日・行・JAN・商品名・数量) で
+        Assert.Equal(",2024/01/05,2024/01/04|" & OrderCsv.Replace(vbCrLf, "/"), RunInApp(MakeApp(sql), AddressOf JobExport))
+    End Sub
+
+    ' 受注データ出力 (072) が書き、受注ファイル取込 (071) が読む CSV
+    Private Const OrderCsv As String = """D"",""M"",""0000101"",20240106,""1"",""4900000000011"",""りんご"",12" & vbCrLf &
+                                       """D"",""M"",""0000101"",20240106,""2"",""4900000000028"",""みかん"",3" & vbCrLf
+
+    ' --- 受注ファイル取込 (ClsITA071、受発注（大臣在庫業者）メニューのボタン 10): 072 の形の CSV を分割 (CJYFMT) して ClsITA013 が ITTDNH / ITTDNM へ ---
+    Private Shared Sub JobFileImport()
+        Answer(Function()
+                   Dim inFile As String = Path.Combine(Root(), "order.csv")
+                   File.WriteAllText(inFile, OrderCsv, SJIS)
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   s.blnITTMR = True
+                   s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA000) が読む業務の設定
+                   Using f As New ITAP.ClsITA071(s, New ITAP.ClsITA099)
+                       f.Show()
+                       Application.DoEvents()
+                       For Each c As String In {"chkProof", "chkPicking_M", "chkPicking_S", "chkPicking_Yoko"}
+                           Ctl(Of CheckBox)(f, c).Checked = False
+                       Next
+                       Ctl(Of RadioButton)(f, "rdoCSV").Checked = True
+                       Ctl(Of TextBox)(f, "txtPath").Text = inFile
+                       Ctl(Of Button)(f, "btnStart").PerformClick()
+                       f.Close()
+                   End Using
+                   Dim r As New List(Of String)
+                   With s.p_ITZ09D
+                       .OpenReader(.p_oleRdr, "SELECT DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_DEN_NO, DNH_NOU_DT, DNH_DEL_F FROM ITTDNH")
+                       While .p_oleRdr.Read()
+                           r.Add(String.Join(",", Enumerable.Range(0, 6).Select(Function(i) .GetString(.p_oleRdr, i))))
+                       End While
+                       .p_oleRdr.Close()
+                       .OpenReader(.p_oleRdr, "SELECT DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU FROM ITTDNM ORDER BY DNM_GYO_NO")
+                       While .p_oleRdr.Read()
+                           r.Add(String.Join(",", Enumerable.Range(0, 4).Select(Function(i) .GetString(.p_oleRdr, i))))
+                       End While
+                       .p_oleRdr.Close()
+                   End With
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub OrderFileOfTheExportFormIsImported()
+        Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);"
+        ' 2 行が 1 枚の伝票 (チェーン・取引先はセッションから) になる
+        Assert.Equal("8888,V1,M,0000101,20240106,0|01,4900000000011,りんご,12|02,4900000000028,みかん,3",
+                     RunInApp(MakeApp(sql), AddressOf JobFileImport))
     End Sub
 
     ' --- 受注データの取り込み (ClsITA013.ImportData): 固定長の明細行 (DM) を伝票にまとめ、名称をマスタから引いて ITTDNH / ITTDNM へ ---
@@ -332,6 +380,26 @@ Public Class ITAPMenuTests
         ' 受信、訂正 (021 / 023 / 022)、電話注文の伝票入力、検品リスト、ピッキング、伝票発行、ファイル取込、ファイル出力
         Assert.Equal("ClsITA011,ClsITA021,ClsITA023,ClsITA022,ClsITA061,ClsITA081,ClsITA041,ClsITA051,ClsITA031,ClsITA072 | ClsITA011",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenus))
+    End Sub
+
+    ' NSK のサンプルチェーン 7777 (VERSION NSK): メニュー (quateRenGM が開くのと同じセッション) の各ボタンが NSK の画面を開き、メッセージは出ない
+    Private Shared Sub JobNskMenu()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITAP.ClsITA001), ito, "7777")
+                               Using m As New ITAP.ClsITA001(s)
+                                   Return s.p_strVersion & ":" & PressAll(m, Enumerable.Range(1, 10).Select(Function(i) "Button" & i).ToArray())
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskMenuOpensTheNskScreensOnTheNskChain()
+        Dim root As String = ITOPTestApp.MakeApp("", "7777")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
+        ' 受信、伝票訂正 025、出荷訂正 024、伝票入力 062、電話注文 061、帳票発行 091、納品伝票 052、連携データ取込 074、出荷データ出力 073、受注データ出力 072
+        Assert.Equal("NSK:ClsITA011,ClsITA025,ClsITA024,ClsITA062,ClsITA061,ClsITA091,ClsITA052,ClsITA074,ClsITA073,ClsITA072",
+                     ITOPTestApp.RunInApp(root, AddressOf JobNskMenu))
     End Sub
 
     ' InitializeComponent を組み立て直した NSK の訂正・入力画面: ツールバーのボタン順 (コードの Buttons.IndexOf) と明細 6 行
@@ -663,13 +731,9 @@ Public Class ITAPNskSlipTests
 
     Private Shared Sub JobEntry()
         ITOPTestApp.Answer(Function()
-                               Dim c As String = Path.Combine(ITOPTestApp.Root(), "conf", "8888")
-                               File.WriteAllText(Path.Combine(c, "ITAP.xml"), "<ITAPConfiguration>" & ITOPTestApp.Row("COMBSET", "NDENKBN", "01", "通常") & "</ITAPConfiguration>")
-                               For Each id As String In ("ITA06 CLSITA062").Split(" "c)
-                                   File.WriteAllText(Path.Combine(c, id & ".xml"), "<" & id & "Configuration>" & ITOPTestApp.Row("OPTION", "", "", "") & "</" & id & "Configuration>")
-                               Next
+                               ' 業務の設定 (ITAP.xml の納品伝票区分 COMBSET NDENKBN) と画面の設定 (CLSITA062.xml) は NSK のサンプルチェーン 7777 のもの
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "7777")
                                s.p_strVersion = "NSK"
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
                                Dim msgs As New List(Of String)
@@ -723,17 +787,17 @@ Public Class ITAPNskSlipTests
 
     <Fact>
     Public Sub NskSlipIsWrittenWithTheNextNumber()
-        Dim sql As String = "INSERT INTO ITMSAI VALUES ('8888', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
-            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_KANA, TRI_FIL_CHR1, TRI_DEL_F) VALUES ('8888', 'V1', 'ﾔﾏﾀﾞ', 'N01', 0);" & vbLf &
-            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_TANI, SHO_DEL_F) VALUES ('8888', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, '1', 0);"
+        Dim sql As String = "INSERT INTO ITMSAI VALUES ('7777', 'V1', 41, 1, 9999999, '0000000');" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_KANA, TRI_FIL_CHR1, TRI_DEL_F) VALUES ('7777', 'V1', 'ﾔﾏﾀﾞ', 'N01', 0);" & vbLf &
+            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_SHO_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_TANI, SHO_DEL_F) VALUES ('7777', 'V1', 'S1', '4900000000011', 'りんご', 1, 100, 150, '1', 0);"
         ' 41 の次の 42 → 00042 + 検査数字 0
-        sql &= vbLf & "INSERT INTO ITMCOP (COP_SYA_CD, COP_TRI_CD, COP_COP_CD, COP_MSE_KAN, COP_DEL_F) VALUES ('8888', 'V1', 'P1', 'ｾｲｷｮｳ', 0);" & vbLf &
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_KANA_NM, BST_DEL_F) VALUES ('8888', 'V1', '83', '1', 'ﾌﾞｼｮ', 0);"
+        sql &= vbLf & "INSERT INTO ITMCOP (COP_SYA_CD, COP_TRI_CD, COP_COP_CD, COP_MSE_KAN, COP_DEL_F) VALUES ('7777', 'V1', 'P1', 'ｾｲｷｮｳ', 0);" & vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_KANA_NM, BST_DEL_F) VALUES ('7777', 'V1', '83', '1', 'ﾌﾞｼｮ', 0);"
         ' 41 の次の 42 → 00042 + 検査数字 0。一覧は生協・部署 (ITMCOP / ITMBST)、納品伝票区分 (設定)、商品 (ITMSHO: 名称と単位を明細へ)。
         ' 確定で ITTDSH / ITTDSM に書き (商品名はカナの列へ、金額は単位数 × 単価)、ITMSAI は 42 へ
-        Assert.Equal("000000420|/V1|cboKSeikyoCD=/P1:ｾｲｷｮｳ|cboNDenKbn=/01:通常|cboBstKbn=/83|cboNShoCD1=/S1|20240106/4900000000011/りんご|" &
+        Assert.Equal("000000420|/V1|cboKSeikyoCD=/P1:ｾｲｷｮｳ|cboNDenKbn=/01:通常/02:返品|cboBstKbn=/83|cboNShoCD1=/S1|20240106/4900000000011/りんご|" &
                      "000000420/V1/83/20240106|42|000000420/1/4900000000011/りんご/1/5/500/750|確定しました。",
-                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobEntry))
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobEntry))
     End Sub
 
 End Class
@@ -744,15 +808,14 @@ Public Class ITAPNskImportTests
 
     Private Shared Sub JobImport()
         ITOPTestApp.Answer(Function()
+                               ' 連携データのレイアウト (FJIFMT / FJIRLDM: 取引先・部署・請求先・店・納品日・発注日・伝票番号・連番・行・商品・JAN・数量・原単価・欠品区分) は
+                               ' NSK のサンプルチェーン 7777 のもの
                                Dim root As String = ITOPTestApp.Root()
-                               ITOPTestApp.Layout(root, "FJIFMT", "FJIRLDM", 70, {({"DSH_SYA_CD", "X", "3", "4"}), ({"DSH_TRI_CD", "X", "7", "2"}), ({"DSH_BST_CD", "X", "9", "2"}),
-                                   ({"DSH_SEI_CD", "X", "11", "2"}), ({"DSH_MSE_CD", "X", "13", "4"}), ({"DSH_NOU_DT", "9", "17", "8"}), ({"DSH_HAT_DT", "9", "25", "8"}),
-                                   ({"DSH_DEN_NO", "X", "33", "9"}), ({"DSH_REN_NO", "X", "42", "10"}), ({"DSM_GYO_NO", "9", "52", "2"}), ({"DSM_SHO_CD", "X", "54", "4"}),
-                                   ({"DSM_SU", "9", "58", "5"}), ({"DSM_HYM_KBN", "X", "63", "1"})})
                                Dim inFile As String = Path.Combine(root, "nsk.dt0")
-                               File.WriteAllText(inFile, "DM8888V183P1M0012026120120261130000000420000000000101S1  000100".PadRight(70) & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+                               File.WriteAllText(inFile, ("DMV1    83  P1    M001  2026120120261130000000420000000000101S1           4900000000011" & "0000010" & "000012000" & "0").PadRight(128) & vbCrLf,
+                                                 Text.Encoding.GetEncoding("Shift_JIS"))
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "7777")
                                s.p_strVersion = "NSK"
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定 (サンプルチェーンの ITAP.xml)
                                Dim seen As New List(Of String)
@@ -773,9 +836,47 @@ Public Class ITAPNskImportTests
 
     <Fact>
     Public Sub LinkDataIsImportedWithTheTextSerialNumber()
-        Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);"
+        Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);"
         Assert.Equal("000000420/0000000001/20261201/0|0000000001/1/S1/10|データの取り込みが完了しました。 伝票件数 = 1",
-                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobImport))
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobImport))
+    End Sub
+
+End Class
+
+' NSK の出荷データ出力 (ClsITA073、NSK のメニューのボタン 9): 未出荷の出荷確定 (ITTDSH / ITTDSM) を NSK のサンプルチェーン 7777 の CJYFMT / CJYRLDM の CSV で
+Public Class ITAPNskExportTests
+
+    Private Shared Sub JobExport()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "7777")
+                               s.p_strVersion = "NSK"
+                               s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root(), "ship.csv")
+                               Using f As New ITAP.ClsITA073(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   CType(ITOPTestApp.Ctl(f, "chkOnline"), CheckBox).Checked = True      ' 受注の種類: オンライン
+                                   CType(ITOPTestApp.Ctl(f, "rdoCsv"), RadioButton).Checked = True
+                                   ITOPTestApp.Ctl(f, "txtpath").Text = file
+                                   CType(ITOPTestApp.Ctl(f, "btnSubmit"), Button).PerformClick()
+                                   f.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join("|", IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Concat(seen))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub UnshippedSlipsAreExportedWithTheNskLayout()
+        Dim key As String = "'7777', 'V1', '83', 'P1', 'M001', 20261201, '000000420', '0000000001'"
+        Dim sql As String = "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_ADD_KBN, DSH_RCV_DT, DSH_DEL_F) VALUES (" & key & ", '2', '2026/11/30 10:00:00', 0);" & vbLf &
+                            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_SU, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 'S1', '12', '0', 0);"
+        ' 識別子・伝票番号・連番・店・納品日・行・商品・数量
+        Assert.Equal("""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""12""|データ出力完了しました。",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobExport))
     End Sub
 
 End Class

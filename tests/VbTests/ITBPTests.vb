@@ -30,13 +30,13 @@ Public Class ITBPTests
     End Sub
 
     ' 短いパス(送受信管理ファイルの DOS ファイル名は 50 バイト)に IT1 の配置を作る
-    Friend Shared Function NewApp(ByVal prtNo As String) As String
+    Friend Shared Function NewApp(ByVal prtNo As String, Optional ByVal chain As String = "8888") As String
         Dim root As String = Path.Combine(Path.GetTempPath(), "b" & Guid.NewGuid.ToString("N").Substring(0, 8))
-        For Each d As String In {"bin", "conf/8888", "rpt/8888", "xsd/8888", "mdb", "wk"}
+        For Each d As String In {"bin", "conf/" & chain, "rpt/" & chain, "xsd/" & chain, "mdb", "wk"}
             Directory.CreateDirectory(Path.Combine(root, d))
         Next
-        ' 出荷するサンプルチェーン 8888 の設定 (送受信先 CFTRN は試験の手順で置き換える) と帳票・スキーマ
-        For Each d As String In {"conf/8888", "rpt/8888", "xsd/8888"}
+        ' 出荷するサンプルチェーン (8888 または chain) の設定 (送受信先 CFTRN は試験の手順で置き換える) と帳票・スキーマ
+        For Each d As String In {"conf/" & chain, "rpt/" & chain, "xsd/" & chain}
             For Each f As String In Directory.GetFiles(Path.Combine(RepoRoot, "app", d))
                 File.Copy(f, Path.Combine(root, d, Path.GetFileName(f)))
             Next
@@ -49,14 +49,14 @@ Public Class ITBPTests
         Conf(Path.Combine(root, "conf/quateren.xml"), k("SYSTEM", "0"), k("VERSION", "1.0"), k("DBPATH", Path.Combine(root, "mdb/quateRen.mdb")),
              Row("Conf", "KUBUN", "OPTION", "KEY1", "HISTORY", "KEY2", "LEVEL", "KEY3", "", "VALUE", "1"))
         Conf(Path.Combine(root, "conf/VERUP.xml"), k("VERSION", "1.0"))
-        Conf(Path.Combine(root, "conf/8888/CFTRN.xml"),
-             Row("CFTRN", "CF010_SYA_CD", "8888", "CF010_TRI_CD", "V1", "CF010_PRT_NO", prtNo,
+        Conf(Path.Combine(root, "conf/" & chain & "/CFTRN.xml"),
+             Row("CFTRN", "CF010_SYA_CD", chain, "CF010_TRI_CD", "V1", "CF010_PRT_NO", prtNo,
                  "CF010_SND_KANA", "ｿｳｼﾝ", "CF010_SND_TEL1", "0311112222", "CF010_RCV_KANA", "ｼﾞｭｼﾝ", "CF010_RCV_TEL1", "0311113333"))
         Return root
     End Function
 
-    Friend Shared Function SndRcv(ByVal prtNo As String, ByVal srKbn As String, ByVal fileID As String, ByVal pcFile As String) As String
-        Return Row("CFSNDRCV", "CF019_SYA_CD", "8888", "CF019_TRI_CD", "V1", "CF019_SR_KBN", srKbn, "CF019_PRT_NO", prtNo,
+    Friend Shared Function SndRcv(ByVal prtNo As String, ByVal srKbn As String, ByVal fileID As String, ByVal pcFile As String, Optional ByVal chain As String = "8888") As String
+        Return Row("CFSNDRCV", "CF019_SYA_CD", chain, "CF019_TRI_CD", "V1", "CF019_SR_KBN", srKbn, "CF019_PRT_NO", prtNo,
                    "CF019_FILE_ID", fileID, "CF019_DATA_NM", "DATA", "CF019_DATA_TYPE", "01", "CF019_REC_SIZE", "00128", "CF019_DB_SIZE", "02048",
                    "CF019_PC_FILE_NM", pcFile, "CF019_CT_FILE_NM", pcFile, "CF019_SJIS", "0", "CF019_ORG_TBL", "0", "CF019_ZFA_KEY", "KEY001",
                    "CF019_LOCAL_NO", "1")
@@ -126,9 +126,9 @@ Public Class ITBPTests
         Return dir
     End Function
 
-    Friend Shared Sub ZtcpConf(ByVal root As String, ByVal host As String)
-        Conf(Path.Combine(root, "conf/8888/CFZTCP.xml"),
-             Row("CFZTCP", "CF013_SYA_CD", "8888", "CF013_TRI_CD", "V1", "CF013_APP_PATH", host, "CF013_LOCAL_NO", "1",
+    Friend Shared Sub ZtcpConf(ByVal root As String, ByVal host As String, Optional ByVal chain As String = "8888")
+        Conf(Path.Combine(root, "conf/" & chain & "/CFZTCP.xml"),
+             Row("CFZTCP", "CF013_SYA_CD", chain, "CF013_TRI_CD", "V1", "CF013_APP_PATH", host, "CF013_LOCAL_NO", "1",
                  "CF013_LINE_TYPE", "1", "CF013_YOUR_ID", "0102030405060A", "CF013_MY_ID", "0A0B0C0D0E0F10", "CF013_PASS_CODE", "E",
                  "CF013_ZG_PASS", "PASS01", "CF013_CONNECT", "0", "CF013_TOUT_CNT", "3", "CF013_PPP_NAME", "PPP", "CF013_IP_ADRS", "127.0.0.1",
                  "CF013_NINSHO", "ID", "CF013_NINSHO_PASS", "PW", "CF013_CHK_HOST_NAME", "0", "CF013_HOST_NAME", "localhost", "CF013_PULSEDIAL", "0"))
@@ -244,8 +244,8 @@ Public MustInherit Class IT1AppTest
     Implements IDisposable
     Private ReadOnly roots As New List(Of String)
 
-    Protected Function MakeApp(ByVal prtNo As String) As String
-        Dim root As String = ITBPTests.NewApp(prtNo)
+    Protected Function MakeApp(ByVal prtNo As String, Optional ByVal chain As String = "8888") As String
+        Dim root As String = ITBPTests.NewApp(prtNo, chain)
         roots.Add(root)
         Return root
     End Function

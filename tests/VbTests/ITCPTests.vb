@@ -13,45 +13,20 @@ Public Class ITCPTests
         Return ITBPTests.Row("Conf", "KUBUN", kubun, "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", value)
     End Function
 
-    ' ファイル構成 (<ID>.xml): 使うレコードは IDENT / RECLEN、他は USAGE NO
-    Friend Shared Sub FileLayout(ByVal c As String, ByVal id As String, ByVal baseLen As Integer, ByVal ParamArray used() As String)
-        Dim rows As New List(Of String) From {K("LAYOUT", "FILE", "BASELEN", "", baseLen.ToString), K("LAYOUT", "FILE", "IDTPOS", "", "1"),
-                                              K("LAYOUT", "FILE", "IDTLEN", "", "1"), K("LAYOUT", "FILE", "IDTLINE", "", "CRLF")}
-        For Each rc As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            Dim u As String = used.FirstOrDefault(Function(x) x.StartsWith(rc & ":"))
-            rows.Add(K("LAYOUT", "RECORD", rc, "USAGE", If(u Is Nothing, "NO", "YES")))
-            rows.Add(K("LAYOUT", "RECORD", rc, "IDENT", If(u Is Nothing, rc.ToLower, u.Split(":"c)(1))))
-            rows.Add(K("LAYOUT", "RECORD", rc, "RECLEN", baseLen.ToString))
-        Next
-        ITBPTests.Conf(Path.Combine(c, id & ".xml"), rows.ToArray)
-    End Sub
-
-    ' レコードレイアウト (ClsITZ09H): 識別子は 1 桁目、列は "列名:長さ:型" を 2 桁目から順に
-    Friend Shared Sub RecordLayout(ByVal c As String, ByVal name As String, ByVal ident As String, ByVal len As Integer, ByVal ParamArray cols() As String)
-        Dim rows As New List(Of String) From {K("LAYOUT", "RECORD", "NAME", "", name), K("LAYOUT", "RECORD", "LENGTH", "", len.ToString),
-                                              K("LAYOUT", "RECORD", "IDENT", "", ident), K("LAYOUT", "RECORD", "IDTPOS", "", "1"), K("LAYOUT", "RECORD", "IDTLEN", "", "1")}
-        Dim pos As Integer = 2
-        For n As Integer = 0 To cols.Length - 1
-            Dim a() As String = cols(n).Split(":"c)
-            Dim key As String = "C" & (n + 1).ToString("00")
-            rows.AddRange({K("LAYOUT", "COL", key, "START", pos.ToString), K("LAYOUT", "COL", key, "LENGTH", a(1)),
-                           K("LAYOUT", "COL", key, "DATATYPE", a(2)), K("LAYOUT", "COL", key, "BINDCOL", a(0))})
-            pos += CInt(a(1))
-        Next
-        ITBPTests.Conf(Path.Combine(c, name & ".xml"), rows.ToArray)
-    End Sub
-
-    Private Shared Function Session(ByVal chainMod As Integer) As ITZP.ClsITZ99Z
+    ' chain: サンプルチェーン (8888 STD、7777 NSK)。版 (VERSION) はチェーンの sysconf から (quateRenGM.SetChain と同じ)
+    Private Shared Function Session(ByVal chainMod As Integer, Optional ByVal chain As String = "8888") As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
+        s.p_strChainCD = chain : s.p_strChainNM = "チェーン" : s.p_strVenderCD = "V1" : s.p_strVenderNM = "取引先"
         s.p_intChainMod = chainMod
         s.blnITTMR = True
-        s.p_ITZ09E.p_strChainID = "8888"
+        s.p_ITZ09E.p_strChainID = chain
         s.p_ITZ09E.GetConfFile()
+        Dim rows As DataRow() = Nothing
+        If s.p_ITZ09E.GetConfInfo("VERSION", s.p_ITZ09E.p_dsSysConf.Tables(0), rows) Then s.p_strVersion = CStr(rows(0)("VALUE"))
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         ' 帳票・スキーマの場所 (スケジューラ 029 / 051 と同じく bin から ..\rpt\<チェーン>、..\ + DTDPATH)
         s.p_strReportPath = s.Combine("..\" & s.REPORTFLD, s.p_strChainCD)
-        s.p_strSchemaPath = "..\xsd\8888"
+        s.p_strSchemaPath = "..\xsd\" & chain
         Return s
     End Function
 
@@ -78,12 +53,8 @@ Public Class ITCPTests
     ' --- 出荷報告送信 標準 (029 の TSYFMT / STD): 021.LP_CreateDataSet → 022.ControlProc が固定長ファイルを書き、Z_TCP で送り、伝票に送信日 ---
     Private Shared Sub JobSendStd()
         Answer(Function()
-                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "8888")
-                   FileLayout(c, "TSYFMT", 14, "DH:H", "DM:D")
-                   RecordLayout(c, "TSYRLDH", "H", 14, "DNH_DEN_NO:7:X", "DNH_SEQ_CNT:3:9", "DNH_RCD_CNT:3:9")
-                   RecordLayout(c, "TSYRLDM", "D", 14, "DNM_GYO_NO:2:X", "DNM_SEQ_CNT:3:9", "DNM_SU:5:9")
-                   Dim s As ITZP.ClsITZ99Z = Session(1)
+                   ' 出荷報告のレイアウト (TSYFMT / TSYRLDH / TSYRLDM: 納品伝票 ITTDNH / DNM の列) はサンプルチェーン 8888 のもの
+                   Dim s As ITZP.ClsITZ99Z = Session(0)
                    Dim h As New ITCP.ClsPRISATRO099(s)
                    s.p_ITZ09E.GetConfFile("ITCP")
                    Dim r As New List(Of String)
@@ -110,26 +81,34 @@ Public Class ITCPTests
             ins.AppendLine("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES " &
                            "('8888', 'V1', 'B', 'G', 'M', 20240106, '" & a(0) & "', 0, " & If(d.EndsWith(":"), "NULL", "'" & d.Substring(10) & "'") & ");")
         Next
-        For Each d In {"0000101:01:12", "0000101:02:3", "0000102:01:7", "0000103:01:1"}
+        For Each d In {"0000101:01:12:4901:りんご", "0000101:02:3:4902:みかん", "0000102:01:7:4901:りんご", "0000103:01:1:4901:りんご"}
             Dim a() As String = d.Split(":"c)
-            ins.AppendLine("INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES " &
-                           "('8888', 'B', 'G', 'M', 'V1', 20240106, '" & a(0) & "', 0, '" & a(1) & "', " & a(2) & ");")
+            ins.AppendLine("INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_TAN, DNM_GEN_GAK) VALUES " &
+                           "('8888', 'B', 'G', 'M', 'V1', 20240106, '" & a(0) & "', 0, '" & a(1) & "', '" & a(3) & "', '" & a(4) & "', " & a(2) & ", 100, " & CInt(a(2)) * 100 & ");")
         Next
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
-        ' 出荷済み (DNH_SHK_DT あり) で未送信の 2 伝票だけ。チェーン区分 1 の通番はファイル通し (見出し 1, 明細 2, 3, 見出し 4, 明細 5; 総数 6)
+        ' 出荷済み (DNH_SHK_DT あり) で未送信の 2 伝票だけが、伝票の値で (8888 の TSYRLDH: 伝票番号・枝番・部署・グループ・店・取引先・納品日・発注日…、
+        ' TSYRLDM: 行・JAN・商品・入数・数量・原単価 (小数 2 桁)・売単価・原価金額・売価金額・商品名)
         Assert.Equal("True|0000101,2,sent/0000102,2,sent/0000103,,unsent|1,2,0000",
                      ITBPTests.RunInApp(root, AddressOf JobSendStd, root))
-        Assert.Equal({"H0000101001006", "D0100200012", "D0200300003", "H0000102004000", "D0100500007"},
+        Assert.Equal({StdH("0000101"), StdD("01", "4901", "0000012", "りんご"), StdD("02", "4902", "0000003", "みかん"), StdH("0000102"), StdD("01", "4901", "0000007", "りんご")},
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
-    ' --- 出荷報告の受信 (025 の受信開始: 026.BiginDownload): ITBP.ClsITB011 が Z_TCP で受け、ITCP の設定で識別子ごとに分割 ---
+    ' 8888 の出荷報告 (標準版) の見出しと明細 (部署 B・グループ G・店 M・取引先 V1・納品日 2024/01/06、原単価 100 の伝票)、行末の空白は除く
+    Friend Shared Function StdH(ByVal den As String) As String
+        Return "H" & Fixed(den & "~10", "00~2", "B~4", "G~4", "M~6", "V1~6", "20240106~8", "00000000~8")
+    End Function
+
+    Friend Shared Function StdD(ByVal gyo As String, ByVal jan As String, ByVal su As String, ByVal nm As String) As String
+        Return "D" & Fixed(gyo & "~2", jan & "~13", "~13", "00000~5", su & "~7", "000010000~9", "000000000~9", "0000" & su.Substring(3) & "00~10", "0000000000~10", nm & "~20").TrimEnd()
+    End Function
+
+    ' --- 出荷報告の受信 (025 の受信開始: 026.BiginDownload): ITBP.ClsITB011 が Z_TCP で受け (NSK 版はチェーンの ITCTENCD.xml で文字コードを変換)、
+    ' ITCP の設定とサンプルチェーン 7777 の TSYFMT (128 桁、識別子 H / D) で識別子ごとに分割 ---
     Private Shared Sub JobReceive()
         Answer(Function()
-                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   Dim c As String = Path.Combine(root, "conf", "8888")
-                   FileLayout(c, "TSYFMT", 10, "DH:H", "DM:D")
-                   Dim s As ITZP.ClsITZ99Z = Session(1)
+                   Dim s As ITZP.ClsITZ99Z = Session(1, "7777")
                    Dim d As New ITCP.ClsPRISATRO026(s, New ITCP.ClsPRISATRO099(s)) With {.strFileID = "TSYFMT", .p_blnSaiJyushin = False}
                    Dim r As New List(Of String) From {d.BiginDownload() & "/" & d.lngCMHNO & "/" & Path.GetFileName(d.strOutfileName.Replace("\", "/"))}
                    r.Add(File.ReadAllText(d.strOutfileName, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"))
@@ -140,14 +119,15 @@ Public Class ITCPTests
 
     <Fact>
     Public Sub ShipmentReportIsReceivedWithTheItcpSettingsAndSplit()
-        Dim root As String = MakeApp("3")
+        Dim root As String = MakeApp("3", "7777")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV"))
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV", "7777"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
-        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), "H000000101D000000012" & vbCrLf & "x000000000" & vbCrLf, SJIS)
+        Dim h As String = "H0000101".PadRight(128), d As String = "D01店舗".PadRight(126)
+        File.WriteAllText(Path.Combine(host, "RECV/TSYRCV.dt0"), h & d & vbCrLf & "x".PadRight(128) & vbCrLf, SJIS)
         ' 使うレコード (H / D) だけが出力 (.dt1) に、件数は通信履歴へ。ITAP の設定 (ITAP.xml) は無くても受けられる
-        Assert.Equal("True/1/TSYRCV.dt1|H000000101/D000000012/|1,1,0000,2",
+        Assert.Equal("True/1/TSYRCV.dt1|" & h & "/" & d & "/|1,1,0000,2",
                      ITBPTests.RunInApp(root, AddressOf JobReceive, root))
     End Sub
 
@@ -155,8 +135,8 @@ Public Class ITCPTests
     Private Shared Sub JobSendNsk()
         Answer(Function()
                    Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
-                   ' 出荷報告のレイアウト (TSYFMT / TSYRLDH / TSYRLDM) はサンプルチェーンのもの
-                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   ' 出荷報告のレイアウト (TSYFMT / TSYRLDH / TSYRLDM: 送信台帳 ITTSSH / SSM の列) は NSK のサンプルチェーン 7777 のもの
+                   Dim s As ITZP.ClsITZ99Z = Session(3, "7777")
                    Dim h As New ITCP.ClsPRISATRO099(s)
                    s.p_ITZ09E.GetConfFile("ITCP")
                    Dim r As New List(Of String)
@@ -178,15 +158,15 @@ Public Class ITCPTests
 
     <Fact>
     Public Sub NskShipmentIsStagedWrittenAndSent()
-        Dim root As String = MakeApp("3")
+        Dim root As String = MakeApp("3", "7777")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777"))
         ' 伝票 201 は仕入計上 (ITTKSH / KSM) と一致、202 は 2 行目の数量が違う (計上 2、出荷 3)
         Dim ins As New StringBuilder
         For Each den In {"0000201:12,3:12,3", "0000202:7,3:7,2"}
             Dim a() As String = den.Split(":"c)
-            Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
+            Dim key As String = "'7777', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
             Dim su() As String = a(1).Split(","c), ksu() As String = a(2).Split(","c)
             Dim total As Integer = su.Sum(Function(x) CInt(x) * 100)
             ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" & key & ", 20240106, '2024/01/05 10:00:00', '3', 0);")
@@ -205,7 +185,7 @@ Public Class ITCPTests
         ' 送信台帳に写した 2 伝票 (送信日時 = この回の時刻) の状況区分は一致 0 / 差異 1、計上数量は仕入計上から。通信履歴に件数 (見出し 2 + 明細 4)
         Assert.Equal("True|True|True|True/True|0000201,0/0000202,1|0000201,1,12,12/0000201,2,3,3/0000202,1,7,7/0000202,2,3,2|1,2,0000,6",
                      ITBPTests.RunInApp(root, AddressOf JobSendNsk, root))
-        ' 8888 の出荷報告レイアウト (TSYRLDH: 伝票番号・連番・部署・店・取引先・請求先・納品日…、TSYRLDM: 行・商品・数量…) の桁で
+        ' 7777 の出荷報告レイアウト (TSYRLDH: 伝票番号・連番・部署・店・取引先・請求先・納品日…、TSYRLDM: 行・商品・数量…) の桁で
         Dim h As String = "   1         B   M     V1    S     20240106613S", d As String = "00000000000000000000000  0000000000000000"
         Assert.Equal({"H0000201" & h, "D014901         0000012" & d, "D024902         0000003" & d, "H0000202" & h, "D014901         0000007" & d, "D024902         0000003" & d},
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
@@ -250,7 +230,7 @@ Public Class ITCPTests
     ' --- IT1 のメニュー (035 quateRenGM、IT1iteran.exe) から ITCP の画面を開き、主なボタンを押す。サンプルチェーン 8888 の出荷する設定
     ' (app/conf/8888、帳票 app/xsd・rpt/8888) と、取引先 V1 の行を足した出荷スキーマで。画面は監視タイマーが動かして閉じ、
     ' メッセージには OK / はいで答える。結果は「form:型:題名」「preview:題名」「msg:文」と、その後の表の行 ---
-    Private Shared Function Fixed(ByVal ParamArray fields() As String) As String
+    Friend Shared Function Fixed(ByVal ParamArray fields() As String) As String
         ' "値~桁" を桁 (Shift_JIS のバイト数) に詰める
         Return String.Concat(fields.Select(Function(x) x.Split("~"c)(0) & Space(CInt(x.Split("~"c)(1)) - SJIS.GetByteCount(x.Split("~"c)(0)))))
     End Function
@@ -311,7 +291,7 @@ Public Class ITCPTests
                                                        End If
                                                    End Sub
                               tmr.Start()
-                              Using gm As New Global.quateRen.quateRenGM("8888")
+                              Using gm As New Global.quateRen.quateRenGM(job(2))
                                   gm.Show()
                                   For Each caption As String In job(1).Split(CChar(vbTab))
                                       gm.Controls.Find("pnlMenu", True)(0).Controls.OfType(Of Button).First(Function(b) b.Text = caption).PerformClick()
@@ -319,32 +299,34 @@ Public Class ITCPTests
                               End Using
                               tmr.Stop()
                               Dim s As New ITZP.ClsITZ99Z()
-                              For Each sql As String In job.Skip(2)
+                              For Each sql As String In job.Skip(3)
                                   seen.Add(Query(s, sql))
                               Next
                               Return String.Join("|", seen)
                           End Function)
     End Sub
 
-    ' 出荷するスキーマと 8888 の設定に、チェーン 8888 ・取引先 V1 と sql の行を足した IT1 の配置 (IT1iteran.exe、帳票つき)
-    Private Shared Function MenuApp(ByVal sql As String) As String
+    ' 出荷するスキーマとサンプルチェーン (8888 または chain) の設定に、そのチェーン (名前はサンプルチェーン)・取引先 V1 と sql の行を足した
+    ' IT1 の配置 (IT1iteran.exe、帳票つき)
+    Private Shared Function MenuApp(ByVal sql As String, Optional ByVal chain As String = "8888") As String
         Dim root As String = IT1PartApp.Make(
-            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'サンプルチェーン', '0', 0);" & vbLf &
-            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);" & vbLf & sql)
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('" & chain & "', 'サンプルチェーン', '0', 0);" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('" & chain & "', 'V1', '取引先', 0);" & vbLf & sql)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
         For Each d As String In {"xsd", "rpt"}
-            Directory.CreateDirectory(Path.Combine(root, d, "8888"))
-            For Each f As String In Directory.GetFiles(Path.Combine(IT1PartApp.Repo(), "app", d, "8888"))
-                File.Copy(f, Path.Combine(root, d, "8888", Path.GetFileName(f)))
+            Directory.CreateDirectory(Path.Combine(root, d, chain))
+            For Each f As String In Directory.GetFiles(Path.Combine(IT1PartApp.Repo(), "app", d, chain))
+                File.Copy(f, Path.Combine(root, d, chain, Path.GetFileName(f)))
             Next
         Next
         Directory.CreateDirectory(Path.Combine(root, "wk"))
         Return root
     End Function
 
-    ' act: 開いた画面の主なボタンを押す (False なら開いたことだけ記録して閉じる)。open: メニューの表示名、sql: 後で読む表
+    ' act: 開いた画面の主なボタンを押す (False なら開いたことだけ記録して閉じる)。open: メニューの表示名、sql: 後で読む表。チェーンは root の配置にある 7777 か 8888
     Private Shared Function RunMenu(ByVal root As String, ByVal act As Boolean, ByVal open() As String, ByVal ParamArray sql() As String) As String
-        File.WriteAllLines(Path.Combine(root, "job.txt"), {act.ToString, String.Join(vbTab, open)}.Concat(sql))
+        Dim chain As String = If(Directory.Exists(Path.Combine(root, "rpt", "7777")), "7777", "8888")
+        File.WriteAllLines(Path.Combine(root, "job.txt"), {act.ToString, String.Join(vbTab, open), chain}.Concat(sql))
         Return IT1PartApp.Run(root, AddressOf JobMenu)
     End Function
 
@@ -393,24 +375,24 @@ Public Class ITCPTests
                      RunMenu(root, True, {"製造日照会・修正"}, "SELECT SSS_DEN_NO, SSS_GYO_NO, SSS_SEI_GYO, SSS_SEI_DT, SSS_SU FROM ITTSSS", "SELECT SSM_DEN_NO, SSM_SEI_DT, SSM_SEI_GYO FROM ITTSSM"))
     End Sub
 
-    ' 出荷報告受信の準備: 利用者が送受信先設定で選ぶ全銀TCP (Z_TCP.EXE の代わり) を取引先 V1 に、受信ファイル (伝票 301: 区分 51、2 行) と出荷確定 (ITTDSH / DSM)。
-    ' trade: 取引先 W1 を ITMTRI に置くか
+    ' 出荷報告受信の準備 (NSK のサンプルチェーン 7777): 利用者が送受信先設定で選ぶ全銀TCP (Z_TCP.EXE の代わり) を取引先 V1 に、受信ファイル
+    ' (伝票 301: 区分 51、2 行) と出荷確定 (ITTDSH / DSM)。trade: 取引先 W1 を ITMTRI に置くか
     Private Function ReceiveApp(ByVal trade As Boolean) As String
-        Dim key As String = "'8888', 'W1', 'B', 'S', 'M', 20240106, '0000301', '1'"
+        Dim key As String = "'7777', 'W1', 'B', 'S', 'M', 20240106, '0000301', '1'"
         Dim root As String = MenuApp(
-            If(trade, "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'W1', '取引', 0);" & vbLf, "") &
+            If(trade, "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'W1', '取引', 0);" & vbLf, "") &
             "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
             "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 10, '0', '0', 0);" & vbLf &
-            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 2, 3, '0', '0', 0);")
-        Dim c As String = Path.Combine(root, "conf", "8888")
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 2, 3, '0', '0', 0);", "7777")
+        Dim c As String = Path.Combine(root, "conf", "7777")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        For Each r As String() In {New String() {"CFTRN", ITBPTests.Row("CFTRN", "CF010_SYA_CD", "8888", "CF010_TRI_CD", "V1", "CF010_PRT_NO", "3", "CF010_SND_KANA", "ｿｳｼﾝ", "CF010_SND_TEL1", "0311112222", "CF010_RCV_KANA", "ｼﾞｭｼﾝ", "CF010_RCV_TEL1", "0311113333")},
-                                   New String() {"CFSNDRCV", ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV")}}
+        ITBPTests.ZtcpConf(root, host, "7777")
+        For Each r As String() In {New String() {"CFTRN", ITBPTests.Row("CFTRN", "CF010_SYA_CD", "7777", "CF010_TRI_CD", "V1", "CF010_PRT_NO", "3", "CF010_SND_KANA", "ｿｳｼﾝ", "CF010_SND_TEL1", "0311112222", "CF010_RCV_KANA", "ｼﾞｭｼﾝ", "CF010_RCV_TEL1", "0311113333")},
+                                   New String() {"CFSNDRCV", ITBPTests.SndRcv("3", "2", "TSYFMT", "TSYRCV", "7777")}}
             Dim f As String = Path.Combine(c, r(0) & ".xml")
             File.WriteAllText(f, File.ReadAllText(f).Replace("</" & r(0) & "Configuration>", r(1) & "</" & r(0) & "Configuration>"))
         Next
-        ' 8888 の TSYRLDH / TSYRLDM の桁で: 伝票番号・連番・部署・店・取引先・請求先・納品日・区分・ラベル区分・納品先・名称 / 行・商品・数量・原単価・売単価・版数・製造行
+        ' 7777 の TSYRLDH / TSYRLDM の桁で: 伝票番号・連番・部署・店・取引先・請求先・納品日・区分・ラベル区分・納品先・名称 / 行・商品・数量・原単価・売単価・版数・製造行
         Dim recv() As String = {"H" & Fixed("0000301~10", "1~10", "B~4", "M~6", "W1~6", "S~6", "20240106~8", "51~2", "1~1", "N1~6", "店舗~20"),
                                 "D" & Fixed("01~2", "A001~13", "0000012~7", "000000010~9", "000000015~9", "001~3", "01~2", "~1", "~1", "20240101~8", "20241231~8"),
                                 "D" & Fixed("02~2", "A002~13", "0000003~7", "000000020~9", "000000030~9", "001~3", "01~2", "~1", "~1", "20240101~8", "20241231~8")}

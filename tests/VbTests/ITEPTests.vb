@@ -24,8 +24,8 @@ Public Class ITEPTests
     End Function
 
     ' メニュー (quateRenGM.SetChain) が部品に渡すセッション: 版 (VERSION) と帳票・スキーマの場所 (app/bin から) をチェーンの sysconf から
-    Private Shared Function Session() As ITZP.ClsITZ99Z
-        Dim s As ITZP.ClsITZ99Z = IT1PartApp.Session()
+    Private Shared Function Session(Optional ByVal chain As String = "8888") As ITZP.ClsITZ99Z
+        Dim s As ITZP.ClsITZ99Z = IT1PartApp.Session(chain)
         Dim rows As DataRow() = Nothing
         s.p_ITZ09E.GetConfInfo("VERSION", s.p_ITZ09E.p_dsSysConf.Tables(0), rows)
         s.p_strVersion = CStr(rows(0)("VALUE"))
@@ -72,6 +72,32 @@ Public Class ITEPTests
     Public Sub ItemMasterSaveWritesOneRowInTheTablesOrder()
         Assert.Equal("ClsITE011:商品マスタ(チェーン) 取引先|8888/111111/4900000000011/S001/H001/りんご////12//100/150/0/0",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobItemSave))
+    End Sub
+
+    ' NSK のサンプルチェーン 7777 (VERSION NSK、取引先の行あり): メニューのボタン 1-5 が NSK のマスタ (商品 012、会員生協 061、運送店 071、部支所 032、自社 052) を
+    ' チェーンの画面設定の題名で開き、メッセージは出ない
+    Private Shared Sub JobNskMenu()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session("7777")
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Driver(seen, Sub(f)
+                                                              End Sub)
+                              Using menu As New ITEP.ClsITE000(s)
+                                  menu.Show()
+                                  For i As Integer = 1 To 5
+                                      CType(IT1PartApp.Ctl(menu, "Button" & i), Button).PerformClick()
+                                  Next
+                              End Using
+                              tmr.Stop()
+                              Return s.p_strVersion & "|" & String.Join(",", seen)
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskMenuOpensTheNskMastersOnTheNskChain()
+        Assert.Equal("NSK|ClsITE012:商品マスタ(チェーン) 取引先,ClsITE061:会員生協マスタ(チェーン) 取引先,ClsITE071:運送店マスタ(チェーン) 取引先," &
+                     "ClsITE032:部支所マスタ(チェーン) 取引先,ClsITE052:自社マスタ(チェーン) 取引先",
+                     IT1PartApp.Run(IT1PartApp.Make("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', '111111', '取引先', 0);"), AddressOf JobNskMenu))
     End Sub
 
     ' 商品マスタリスト (Button6): 出荷する帳票 RPTITE012 (sysconf の REPORT / SCHEMA / NAME、app/rpt と app/xsd の 8888、

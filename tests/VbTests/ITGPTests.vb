@@ -69,12 +69,12 @@ Public Class IT1PartApp
         End Try
     End Sub
 
-    ' メニュー (035 quateRenGM) が部品を開くときのセッション: サンプルチェーン 8888 と取引先
-    Public Shared Function Session() As ITZP.ClsITZ99Z
+    ' メニュー (035 quateRenGM) が部品を開くときのセッション: サンプルチェーン (8888 または chain) と取引先
+    Public Shared Function Session(Optional ByVal chain As String = "8888") As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "8888" : s.p_strChainNM = "チェーン"
+        s.p_strChainCD = chain : s.p_strChainNM = "チェーン"
         s.p_strVenderCD = "111111" : s.p_strVenderNM = "取引先"
-        s.p_ITZ09E.p_strChainID = "8888"
+        s.p_ITZ09E.p_strChainID = chain
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         Return s

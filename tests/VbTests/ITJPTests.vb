@@ -96,8 +96,8 @@ Public Class ITJPTests
     ' --- 一括送信: チェーンの取引先 (ITMTRI) ごとに出荷確定を送信台帳に写し、Z_TCP で送り、送信日時と通信件数を記録 ---
     Private Shared Sub JobSend()
         Answer(Function()
-                   ' 出荷報告のレイアウト (TSYFMT / TSYRLDH / TSYRLDM) はサンプルチェーンのもの
-                   Dim s As ITZP.ClsITZ99Z = Session("8888")
+                   ' 出荷報告のレイアウト (TSYFMT / TSYRLDH / TSYRLDM: 送信台帳の列) と画面設定は NSK のサンプルチェーン 7777 のもの
+                   Dim s As ITZP.ClsITZ99Z = Session("7777")
                    s.p_strVenderCD = "V0"
                    Using f As New ITJP.ClsITJ016(s, New ITJP.ClsITJ099)
                        Press(f, "chkProofList")
@@ -111,18 +111,17 @@ Public Class ITJPTests
 
     <Fact>
     Public Sub BulkSendSendsTheUnsentShipmentsOfEachVendorAndMarksThem()
-        Dim root As String = MakeApp("3")
+        Dim root As String = MakeApp("3", "7777")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
-        ShipConf(root, "8888")
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777"))
         Dim ins As New StringBuilder
-        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0);")
-        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V2', 'データなし', 0);")
+        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);")
+        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V2', 'データなし', 0);")
         ' 伝票 201 は出荷確定で未送信、202 は送信済み (送らない)
         For Each den In {"0000201:NULL", "0000202:'2024/01/05 12:00:00'"}
             Dim a() As String = den.Split(":"c)
-            Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
+            Dim key As String = "'7777', 'V1', 'B', 'S', 'M', 20240106, '" & a(0) & "', '1'"
             ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_SHS_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" &
                            key & ", 20240106, '2024/01/05 10:00:00', " & den.Substring(8) & ", '3', 0);")
             ins.AppendLine("INSERT INTO ITTKSH (KSH_SYA_CD, KSH_TRI_CD, KSH_BST_CD, KSH_SEI_CD, KSH_MSE_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_REN_NO, KSH_JUR_DT, KSH_NGK_GOU) VALUES (" & key & ", 20240106, 1200);")
@@ -135,7 +134,7 @@ Public Class ITJPTests
         ' V1 の未送信 1 伝票だけを送り (見出し 1 + 明細 1)、V2 はデータなし; 画面の取引先は V0 に戻る
         Assert.Equal("V0|0000201,sent/0000202,sent|V1,0000201,0|1,V1,2,0000,2",
                      ITBPTests.RunInApp(root, AddressOf JobSend, root))
-        ' 8888 の出荷報告レイアウト (TSYRLDH / TSYRLDM) の桁で
+        ' 7777 の出荷報告レイアウト (TSYRLDH / TSYRLDM) の桁で
         Assert.Equal({"H0000201   1         B   M     V1    S     20240106613S", "D014901         000001200000000000000000000000  0000000000000000"}, File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 

@@ -34,8 +34,8 @@ Public Class ITOPCPTests
         Dim out As String
         Try
             Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "8888"
+            s.p_strChainCD = "6666" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "6666"
             s.p_ITZ09E.GetConfFile()
             Dim d As New ITOPCP.ClsITOPCP012(s, New ITOPCP.ClsITOPCP098)
             d.strFileID = "TIYFMT"
@@ -52,51 +52,39 @@ Public Class ITOPCPTests
 
     <Fact>
     Public Sub DownloadSplitsThePostingRecords()
-        Dim root As String = MakeApp("3")
+        ' 出力のサンプルチェーン 6666 の TIYFMT (128 桁、FH / DH / DM / FT)。使わないレコード (XX) は sysconf の RECPATH (利用者が足す) へ
+        Dim root As String = MakeApp("3", "6666")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
-        Dim k As Func(Of String, String, String, String, String) =
-            Function(kubun, k1, k2, v) ITBPTests.Row("Conf", "KUBUN", kubun, "KEY1", k1, "KEY2", k2, "KEY3", "", "VALUE", v)
-        Dim conf As String = Path.Combine(root, "conf/8888/sysconf.xml")
+        ITBPTests.ZtcpConf(root, host, "6666")
+        ITBPTests.Conf(Path.Combine(root, "conf/6666/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV", "6666"))
+        Dim conf As String = Path.Combine(root, "conf/6666/sysconf.xml")
         Dim x As XDocument = XDocument.Load(conf)
         x.Root.Add(XElement.Parse(ITOPTestApp.Row("RECPATH", "", "", Path.Combine(root, "wk/rec.dat"))))
         x.Save(conf)
-        Dim recs As New List(Of String) From {k("FMT", "FILE", "BASELEN", "10"), k("FMT", "FILE", "IDTPOS", "1"), k("FMT", "FILE", "IDTLEN", "2")}
-        For Each r As String In {"FH", "DH", "DM"}
-            For Each kv As String() In {({"IDENT", r}), ({"USAGE", If(r = "FH", "NO", "YES")}), ({"RECLEN", "10"}), ({"MULTIREC", "NO"}), ({"MIXEDREC", "NO"})}
-                recs.Add(ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", "RECORD", "KEY2", r, "KEY3", kv(0), "VALUE", kv(1)))
-            Next
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/TIYFMT.xml"), recs.ToArray)
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
-        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), "FH20261201DH仕入0001DM明細0001", Text.Encoding.GetEncoding("Shift_JIS"))
+        Dim fh As String = "FHV1".PadRight(128), xx As String = "XX0001".PadRight(128), dm As String = "DM明細0001".PadRight(126)
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), fh & vbCrLf & xx & vbCrLf & dm & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
 
         ' 通信履歴 (受信) の件数はレコード 3 件
-        Assert.Equal({"True|TIYRCV.dt1|DH仕入0001/DM明細0001/|FH20261201/|1/3"}, ITBPTests.RunInApp(root, AddressOf JobDownload).Split(CChar(vbLf)))
+        Assert.Equal({"True|TIYRCV.dt1|" & fh & "/" & dm & "/|" & xx & "/|1/3"}, ITBPTests.RunInApp(root, AddressOf JobDownload).Split(CChar(vbLf)))
     End Sub
 
-    ' 仕入計上ファイル (TIYFMT): ファイルヘッダ FH / 伝票 DH / 明細 DM / トレーラ FT の設定と、伝票 1 件・明細 2 行の中身
-    Private Shared Function Received(ByVal root As String) As String
-        ITOPTestApp.Layout(root, "TIYFMT", "TIYRLFH", 60, {({"SKH_TRI_CD", "X", "3", "2"}), ({"SKH_KEIJO", "9", "5", "6"})}, "FH DH DM FT")
-        ITOPTestApp.Layout(root, Nothing, "TIYRLFT", 60, {({"SKH_ALL_CNT", "9", "3", "6"})})
-        ITOPTestApp.Layout(root, Nothing, "TIYRLDH", 60, {({"SKG_SEI_CD", "X", "3", "4"}), ({"SKG_MSE_CD", "X", "7", "2"}), ({"SKG_NOU_DT", "9", "9", "8"}), ({"SKG_DEN_NO", "X", "17", "8"}), ({"SKG_DAT_KBN2", "X", "25", "2"})})
-        ITOPTestApp.Layout(root, Nothing, "TIYRLDM", 60, {({"SKM_NOU_DT", "9", "3", "8"}), ({"SKM_DEN_NO", "X", "11", "8"}), ({"SKM_DAT_KBN2", "X", "19", "2"}), ({"SKM_DEN_GYO", "X", "21", "2"}),
-                                                          ({"SKM_SU", "9", "23", "5"}), ({"SKM_GEN_TAN", "9", "28", "8"})})
-        Return "FHV1202612".PadRight(60) & vbCrLf &
-               "DHS001M120261201D000000101".PadRight(60) & vbCrLf &
-               "DM20261201D00000010101000100000120".PadRight(60) & vbCrLf &
-               "DM20261201D00000010102000030000120".PadRight(60) & vbCrLf &
-               "FT000002".PadRight(60) & vbCrLf
+    ' 仕入計上ファイル: 6666 の TIYFMT / TIYRL* (ファイルヘッダ FH: 取引先・名・計上月、伝票 DH、明細 DM、トレーラ FT) の桁で伝票 1 件・明細 2 行
+    Private Shared Function Received() As String
+        Return String.Concat({"FHV1    取引先" & Space(14) & "202612",
+                              "DHS001  M1    20261201D0000001  01" & Space(9) & "0000001560",
+                              "DM20261201D0000001  0101                          りんご" & Space(14) & "0000000000100000120000000001200",
+                              "DM20261201D0000001  0102                          みかん" & Space(14) & "0000000000030000120000000000360",
+                              "FT000002"}.Select(Function(l) l & Space(128 - Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(l)) & vbCrLf))
     End Function
 
     ' 仕入計上受信 (011 の開始: quateRen のメニューやスケジュールの入口): 全銀TCP で受け、ITOPEP の受信・分割 (ClsITOPCP012) で分け、013 で取り込む
     Private Shared Sub JobReceive()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPCP.ClsITOPCP011), ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPCP.ClsITOPCP011), ito, "6666")
                                s.p_ITZ09E.GetConfFile("ITOPCP")
-                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 0)")
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('6666', 'V1', '取引先', 0)")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
                                Using frm As New ITOPCP.ClsITOPCP011(s, ito)
@@ -112,7 +100,7 @@ Public Class ITOPCPTests
                                out.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_KBN, CMH_SR_CNT FROM ITCCMH"))
                                out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKH_TRI_CD, SKH_KEIJO, length(SKH_JYU_DT), SKH_ALL_CNT FROM ITTSKH"))
                                out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKG_TRI_CD, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_KEIJO, SKG_JYU_DT = (SELECT SKH_JYU_DT FROM ITTSKH) FROM ITTSKG"))
-                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_NO, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN FROM ITTSKM ORDER BY SKM_DEN_GYO"))
+                               out.AddRange(ITOPTestApp.Rows(ito.p_ITZ09D, "SELECT SKM_DEN_NO, SKM_DEN_GYO, SKM_SHO_NM, SKM_SU, SKM_GEN_TAN, SKM_GEN_KIN FROM ITTSKM ORDER BY SKM_DEN_GYO"))
                                out.AddRange(seen)
                                Return String.Join(vbLf, out)
                            End Function)
@@ -120,16 +108,16 @@ Public Class ITOPCPTests
 
     <Fact>
     Public Sub ReceiveDownloadsSplitsAndImports()
-        Dim root As String = MakeApp("3")
+        Dim root As String = MakeApp("3", "6666")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV"))
+        ITBPTests.ZtcpConf(root, host, "6666")
+        ITBPTests.Conf(Path.Combine(root, "conf/6666/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TIYFMT", "TIYRCV", "6666"))
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
-        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), Received(root), Text.Encoding.GetEncoding("Shift_JIS"))
-        ITOPTestApp.OutDb(root)
+        File.WriteAllText(Path.Combine(host, "RECV/TIYRCV.dt0"), Received(), Text.Encoding.GetEncoding("Shift_JIS"))
+        ITOPTestApp.OutDb(root, "6666")
         ' 確認に「はい」: 受信の履歴にレコード 5 件。ファイルヘッダ (取引先・計上月・件数) と伝票 1 件・明細 2 行が出力用 DB に入り、
         ' 伝票は取引先と計上月をファイルヘッダから受け、受信日時も同じ
-        Assert.Equal({"1/5", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/10/120", "D0000001/2/3/120", "仕入計上受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+        Assert.Equal({"1/5", "V1/202612/19/2", "V1/S001/M1/20261201/D0000001/202612/1", "D0000001/1/りんご/10/120/1200", "D0000001/2/みかん/3/120/360", "仕入計上受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
     End Sub
 
@@ -137,7 +125,7 @@ Public Class ITOPCPTests
     Private Shared Sub JobExport()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
                                Dim file As String = Path.Combine(ITOPTestApp.Root, "shiire.csv")
@@ -163,12 +151,11 @@ Public Class ITOPCPTests
         For Each j As String() In {({"'2026/12/10 09:30:00'", "D0001"}), ({"'2026/11/10 08:00:00'", "D0002"})}
             sql.Append("INSERT INTO ITTSKH (SKH_TRI_CD, SKH_KEIJO, SKH_JYU_DT, SKH_DEL_F) VALUES ('V1', '202612', " & j(0) & ", 0);" & vbLf)
             sql.Append("INSERT INTO ITTSKG (SKG_TRI_CD, SKG_KEIJO, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_DAT_KBN2, SKG_JYU_DT, SKG_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', " & j(0) & ", 0);" & vbLf)
-            sql.Append("INSERT INTO ITTSKM (SKM_TRI_CD, SKM_KEIJO, SKM_SEI_CD, SKM_MSE_CD, SKM_NOU_DT, SKM_DEN_NO, SKM_DAT_KBN2, SKM_DEN_GYO, SKM_SU, SKM_GEN_TAN, SKM_JYU_DT, SKM_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', '1', 10, 120, " & j(0) & ", 0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKM (SKM_TRI_CD, SKM_KEIJO, SKM_SEI_CD, SKM_MSE_CD, SKM_NOU_DT, SKM_DEN_NO, SKM_DAT_KBN2, SKM_DEN_GYO, SKM_JAN_CD, SKM_SU, SKM_GEN_TAN, SKM_GEN_KIN, SKM_JYU_DT, SKM_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', '1', '4901', 10, 120, 1200, " & j(0) & ", 0);" & vbLf)
         Next
-        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
-        ITOPTestApp.Layout(root, "CIYFMT", "CIYRLDM", 60, {({"SKG_DEN_NO", "X", "1", "8"}), ({"SKM_DEN_GYO", "X", "2", "2"}), ({"SKM_SU", "9", "3", "5"}), ({"SKM_GEN_TAN", "9", "4", "8"})})
-        ' 受信日時の一覧は空行と 2 回分 (新しい順)。古い方 (11 月) を選ぶと、その受信の D0002 だけを書く
-        Assert.Equal({"3", """DM"",""D0002"",""1"",10,120", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString, "6666")
+        ' 受信日時の一覧は空行と 2 回分 (新しい順)。古い方 (11 月) を選ぶと、その受信の D0002 だけを 6666 の CIYRLDM (伝票番号・店・納品日・行・JAN・数量・原単価・原価金額) で書く
+        Assert.Equal({"3", """DM"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
     ' quateRen のメニューの ITOPCP の行: 確認リスト再発行 031、仕入リスト 041、仕入データ作成 051 を開く (サンプルチェーン 8888)

@@ -5,11 +5,11 @@ Imports Xunit
 ' ClsITZ09E は自分の DLL の場所から ..\conf\ を探すので、DLL の写しを置いた別 AppDomain で動かす。
 Friend Class ITOPTestApp
 
-    ' 出荷するサンプルチェーン 8888 の設定 (app/conf/8888) と IT1 のスキーマ (app/mdb/quateRen.sql) に試験のデータを足した一時アプリ
-    Friend Shared Function MakeApp(ByVal sql As String) As String
+    ' 出荷するサンプルチェーン (8888 または chain) の設定 (app/conf/<chain>) と IT1 のスキーマ (app/mdb/quateRen.sql) に試験のデータを足した一時アプリ
+    Friend Shared Function MakeApp(ByVal sql As String, Optional ByVal chain As String = "8888") As String
         Dim root As String = Path.Combine(Path.GetTempPath(), "itop_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(root, "bin"))
-        Directory.CreateDirectory(Path.Combine(root, "conf", "8888"))
+        Directory.CreateDirectory(Path.Combine(root, "conf", chain))
         Directory.CreateDirectory(Path.Combine(root, "mdb"))
         Directory.CreateDirectory(Path.Combine(root, "wk"))
         For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
@@ -21,8 +21,8 @@ Friend Class ITOPTestApp
             Row("DBPATH", "", "", db) & "</iTeranConfiguration>")
         File.WriteAllText(Path.Combine(root, "conf", "VERUP.xml"), "<VERUPConfiguration>" & Row("VERSION", "", "", "1.0") & "</VERUPConfiguration>")
         Dim d As String = IT1PartApp.Repo()
-        For Each f As String In Directory.GetFiles(Path.Combine(d, "app", "conf", "8888"))
-            File.Copy(f, Path.Combine(root, "conf", "8888", Path.GetFileName(f)))
+        For Each f As String In Directory.GetFiles(Path.Combine(d, "app", "conf", chain))
+            File.Copy(f, Path.Combine(root, "conf", chain, Path.GetFileName(f)))
         Next
         File.WriteAllText(Path.Combine(root, "mdb", "it1.sql"), File.ReadAllText(Path.Combine(d, "app", "mdb", "quateRen.sql")) & vbLf & sql)
         Return root
@@ -64,41 +64,41 @@ Friend Class ITOPTestApp
     End Function
 
     ' quateRenGM がチェーン選択後に渡すのと同じ ITZ99Z / ITO99Z (出力用 DB も本体の DBPATH: OUT_DBPATH の無いチェーン)
-    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
+    Friend Shared Function Session(ByRef ito As ITOP.ClsITO99Z, Optional ByVal chain As String = "8888") As ITZP.ClsITZ99Z
         Dim s As New ITZP.ClsITZ99Z()
-        s.p_strChainCD = "8888"
+        s.p_strChainCD = chain
         s.p_strVenderCD = "V1"
-        s.p_ITZ09E.p_strChainID = "8888"
+        s.p_ITZ09E.p_strChainID = chain
         s.p_ITZ09E.GetConfFile()
         s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
         ito = New ITOP.ClsITO99Z(False)
         ito.p_ITZ09A = s.p_ITZ09A : ito.p_ITZ09B = s.p_ITZ09B : ito.p_ITZ09C = s.p_ITZ09C : ito.p_ITZ09E = s.p_ITZ09E
-        ito.p_strChainCD = "8888" : ito.p_strVenderCD = "V1"
-        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, "8888", "V1")
+        ito.p_strChainCD = chain : ito.p_strVenderCD = "V1"
+        ito.p_ITZ09G = New ITZP.ClsITZ09G(ito.p_ITZ09D, chain, "V1")
         Return s
     End Function
 
-    ' 出力用 DB を別のファイルにする: チェーン 8888 の sysconf に OUT_DBPATH (mdb/out.mdb、スキーマは本体と同じ) を足し、
+    ' 出力用 DB を別のファイルにする: チェーン (8888 または chain) の sysconf に OUT_DBPATH (mdb/out.mdb、スキーマは本体と同じ) を足し、
     ' quateRenGM (IT1iteran.exe) を bin に置く
-    Friend Shared Sub OutDb(ByVal root As String)
+    Friend Shared Sub OutDb(ByVal root As String, Optional ByVal chain As String = "8888")
         Dim outDb As String = Path.Combine(root, "mdb", "out.mdb")
         File.Copy(Directory.GetFiles(Path.Combine(root, "mdb"), "*.sql")(0), Path.ChangeExtension(outDb, ".sql"))
-        Dim conf As String = Path.Combine(root, "conf", "8888", "sysconf.xml")
+        Dim conf As String = Path.Combine(root, "conf", chain, "sysconf.xml")
         Dim x As XDocument = XDocument.Load(conf)
         x.Root.Add(XElement.Parse(Row("OUT_DBPATH", "", "", outDb)))
         x.Save(conf)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
     End Sub
 
-    ' quateRenGM が部品を開くときと同じ: チェーン 8888・取引先 V1 を選び (SetChain)、部品 part のコンストラクタに渡す
-    ' (ITZ99Z, ITO99Z) を作る (PartArgs: 出力用 DB は sysconf の OUT_DBPATH)
-    Friend Shared Function MenuSession(ByVal part As Type, ByRef ito As ITOP.ClsITO99Z) As ITZP.ClsITZ99Z
+    ' quateRenGM が部品を開くときと同じ: チェーン (8888 または chain)・取引先 V1 を選び (SetChain: VERSION などはチェーンの sysconf)、
+    ' 部品 part のコンストラクタに渡す (ITZ99Z, ITO99Z) を作る (PartArgs: 出力用 DB は sysconf の OUT_DBPATH)
+    Friend Shared Function MenuSession(ByVal part As Type, ByRef ito As ITOP.ClsITO99Z, Optional ByVal chain As String = "8888") As ITZP.ClsITZ99Z
         Dim gmType As Type = GetType(Global.quateRen.quateRenGM)
         gmType.Assembly.GetType("quateRen.quateRen").GetField("ITZ99Z").SetValue(Nothing, New ITZP.ClsITZ99Z())
         Dim f As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Dim args As Object()
         Using gm As New Global.quateRen.quateRenGM()
-            For Each c As String() In {New String() {"cboChain", "8888:チェーン"}, New String() {"cboVender", "V1:取引先"}}
+            For Each c As String() In {New String() {"cboChain", chain & ":チェーン"}, New String() {"cboVender", "V1:取引先"}}
                 With CType(gm.Controls.Find(c(0), False)(0), ComboBox)
                     .Items.Add(c(1))
                     .SelectedIndex = 0
@@ -107,7 +107,7 @@ Friend Class ITOPTestApp
             If Not CBool(gmType.GetMethod("SetChain", f).Invoke(gm, Nothing)) Then Throw New InvalidOperationException("SetChain")
             args = CType(gmType.GetMethod("PartArgs", f).Invoke(gm, New Object() {part}), Object())
         End Using
-        ito = CType(args(1), ITOP.ClsITO99Z)
+        ito = If(args.Length > 1, TryCast(args(1), ITOP.ClsITO99Z), Nothing)
         Return CType(args(0), ITZP.ClsITZ99Z)
     End Function
 
@@ -168,28 +168,6 @@ Friend Class ITOPTestApp
                  "CF012_PASSWORD_SND", "PASS01", "CF012_CENTERCODE_RCV", "CEN002", "CF012_CUSTOMERCODE_RCV", "CUST0002", "CF012_PASSWORD_RCV", "PASS02",
                  "CF012_PORT_NO", "1", "CF012_LINESPEED", "1"))
         ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("2", "1", fileID, pcFile))
-    End Sub
-
-    ' ファイル構成 (<fmt>.xml: used のレコードを使う。fmt が Nothing なら書かない) とレコード <rl> (名前の末尾 2 文字) のレイアウト。cols は 名前, 型, 開始, 長さ
-    Friend Shared Sub Layout(ByVal root As String, ByVal fmt As String, ByVal rl As String, ByVal baseLen As Integer, ByVal cols()() As String, Optional ByVal used As String = "DM")
-        Dim k As Func(Of String, String, String, String, String) =
-            Function(k1, k2, k3, v) ITBPTests.Row("Conf", "KUBUN", "FMT", "KEY1", k1, "KEY2", k2, "KEY3", k3, "VALUE", v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", CStr(baseLen)), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(used.Contains(r), "YES", "NO")))
-            recs.Add(k("RECORD", r, "IDENT", r))
-            recs.Add(k("RECORD", r, "RECLEN", CStr(baseLen)))
-        Next
-        If fmt IsNot Nothing Then ITBPTests.Conf(Path.Combine(root, "conf/8888/" & fmt & ".xml"), recs.ToArray)
-        Dim rec As String = rl.Substring(rl.Length - 2)
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", rec), k("RECORD", "LENGTH", "", CStr(baseLen)), k("RECORD", "IDENT", "", rec),
-                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        For i As Integer = 0 To cols.Length - 1
-            Dim n As String = (i + 1).ToString("00")
-            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", cols(i)(2))) : rows.Add(k("COL", n, "LENGTH", cols(i)(3)))
-            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-        Next
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/" & rl & ".xml"), rows.ToArray)
     End Sub
 
     ' メニューを開き、ボタンを順に押す

@@ -34,26 +34,6 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobLauncherAndMenu))
     End Sub
 
-    ' 出力のレイアウト (ClsITZ09H): ファイル形式 fmt は DM だけ使い、明細レイアウト rl の列は 20 桁ずつ
-    Friend Shared Sub Layout(ByVal root As String, ByVal fmt As String, ByVal rl As String, ByVal cols()() As String)
-        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "60"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO")))
-            recs.Add(k("RECORD", r, "IDENT", If(r = "DM", r, "")))
-            recs.Add(k("RECORD", r, "RECLEN", "60"))
-        Next
-        File.WriteAllText(Path.Combine(root, "conf", "8888", fmt & ".xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "60"), k("RECORD", "IDENT", "", "DM"),
-                                              k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        For i As Integer = 0 To cols.Length - 1
-            Dim n As String = (i + 1).ToString("00")
-            rows.Add(k("COL", n, "NAME", cols(i)(0))) : rows.Add(k("COL", n, "START", CStr(i + 1))) : rows.Add(k("COL", n, "LENGTH", "20"))
-            rows.Add(k("COL", n, "DATATYPE", cols(i)(1))) : rows.Add(k("COL", n, "BINDCOL", cols(i)(0)))
-        Next
-        File.WriteAllText(Path.Combine(root, "conf", "8888", rl & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
-    End Sub
-
     ' 出力画面 (051 / 151) で店舗は全店、対象期間は一覧の最後 (先頭は空白)、書式 CSV と保存先を指定して実行し、書いたファイルを返す
     Friend Shared Function Export(ByVal frm As Form, ByVal file As String, ByVal seen As List(Of String)) As String
         Dim tmr As Timer = ITOPTestApp.Closer(seen)
@@ -94,14 +74,14 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
     End Sub
 
-    ' 請求データ出力 (051): 作成済みの請求データ (ITTSKH) を CSKFMT の CSV で書く (店が変わるごとに伝票ヘッダの区切り)
+    ' 請求データ出力 (051): 作成済みの請求データ (ITTSKH) を出力のサンプルチェーン 6666 の CSKFMT / CSKRLDM の CSV で書く
     Private Shared Sub JobBillingExport()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
                                For Each r As String() In {New String() {"M01", "D0001", "5000"}, New String() {"M01", "D0002", "700"}, New String() {"M02", "D0003", "80"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SIME_DT, " &
-                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_DEL_F) VALUES ('8888', 'V1', '" & r(0) & "', '店', '" & r(1) & "', " & r(2) &
+                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_DEL_F) VALUES ('6666', 'V1', '" & r(0) & "', '店', '" & r(1) & "', " & r(2) &
                                                         ", 20261231, 20261201, 20261231, 0)")
                                Next
                                Dim seen As New List(Of String)
@@ -113,10 +93,10 @@ Public Class ITOPFPTests
 
     <Fact>
     Public Sub BillingExportWritesTheBillingRows()
-        Dim root As String = MakeScreenApp()
-        Layout(root, "CSKFMT", "CSKRLDM", {({"SKH_MSE_CD", "X"}), ({"SKH_DEN_NO", "X"}), ({"SKH_SK_GAK", "9"})})
-        Assert.Equal("""DM"",""M01"",""D0001"",5000" & vbLf & """DM"",""M01"",""D0002"",700" & vbLf & """DM"",""M02"",""D0003"",80",
-                     ITOPTestApp.RunInApp(root, AddressOf JobBillingExport))
+        ' 店・伝票番号・締日・期間・請求額・消費税額 (無い値は空)・店名
+        Dim l As Func(Of String, String, String, String) = Function(mse, den, gak) """DM"",""" & mse & """,""" & den & """,20261231,20261201,20261231," & gak & ",,""店"""
+        Assert.Equal(l("M01", "D0001", "5000") & vbLf & l("M01", "D0002", "700") & vbLf & l("M02", "D0003", "80"),
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobBillingExport))
     End Sub
 
     Private Shared Function SkhRows(ByVal db As ITZP.ClsITZ09D) As String
@@ -262,10 +242,10 @@ Public Class ITOPFPTests
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPFP.ClsITOPF031), ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPFP.ClsITOPF031), ito, "6666")
                                For Each r As String() In {New String() {"D0001", "5000", "NULL"}, New String() {"D0002", "700", "NULL"}, New String() {"D0003", "80", "'2026/12/01 10:00:00'"}}
                                    ito.p_ITZ09D.Execute("INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SHO_GAK, SKH_SHR_GAK, SKH_SIME_DT, " &
-                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('8888', 'V1', 'M01', '店', '" & r(0) & "', " & r(1) &
+                                                        "SKH_KIKAN_ST, SKH_KIKAN_ED, SKH_ADD_DT, SKH_SKS_DT, SKH_DEL_F) VALUES ('6666', 'V1', 'M01', '店', '" & r(0) & "', " & r(1) &
                                                         ", 0, 0, 20261231, 20261201, 20261231, '2026/12/05 09:00:00', " & r(2) & ", 0)")
                                Next
                                Using frm As New ITOPFP.ClsITOPF031(s, ito)
@@ -291,33 +271,18 @@ Public Class ITOPFPTests
 
     <Fact>
     Public Sub SendWritesAndSendsTheUnsentBillingWithItsTrailer()
-        Dim root As String = MakeApp("3")
+        Dim root As String = MakeApp("3", "6666")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSKFMT", "TSKSND"))
-        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM" Or r = "FT", "YES", "NO"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "40"))
-        Next
-        File.WriteAllText(Path.Combine(root, "conf", "8888", "TSKFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
-        ' 明細 DM は請求データの行、トレーラ FT は 032 が ITTSKT に作る合計 (伝票数と請求額)
-        For Each rl As String()() In {New String()() {({"DM"}), ({"01", "SKH_MSE_CD", "3", "4", "X"}), ({"02", "SKH_DEN_NO", "7", "8", "X"}), ({"03", "SKH_SK_GAK", "15", "8", "9"})},
-                                      New String()() {({"FT"}), ({"01", "SKT_DEN_SU", "3", "4", "9"}), ({"02", "SKT_SK_KEI", "7", "10", "9"})}}
-            Dim rows As New List(Of String) From {k("RECORD", "NAME", "", rl(0)(0)), k("RECORD", "LENGTH", "", "40"), k("RECORD", "IDENT", "", rl(0)(0)),
-                                                  k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-            For Each c As String() In rl.Skip(1)
-                rows.Add(k("COL", c(0), "NAME", c(1))) : rows.Add(k("COL", c(0), "START", c(2))) : rows.Add(k("COL", c(0), "LENGTH", c(3)))
-                rows.Add(k("COL", c(0), "DATATYPE", c(4))) : rows.Add(k("COL", c(0), "BINDCOL", c(1)))
-            Next
-            File.WriteAllText(Path.Combine(root, "conf", "8888", "TSKRL" & rl(0)(0) & ".xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
-        Next
+        ITBPTests.ZtcpConf(root, host, "6666")
+        ITBPTests.Conf(Path.Combine(root, "conf/6666/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSKFMT", "TSKSND", "6666"))
         ' 未送信の 2 件 (送信済みの D0003 は除く) の合計がトレーラになり、明細とともに相手先の SEND に届く
-        ITOPTestApp.OutDb(root)
+        ITOPTestApp.OutDb(root, "6666")
         ' 送った 2 件に送信日時が入り、前に送った D0003 はそのまま
         Assert.Equal({"20261201/20261231/2/5700", "D0001/1", "D0002/1", "D0003/0"}, ITBPTests.RunInApp(root, AddressOf JobSend).Split(CChar(vbLf)))
-        Assert.Equal("DMM01 D0001   00005000" & Space(18) & vbCrLf & "DMM01 D0002   00000700" & Space(18) & vbCrLf & "FT00020000005700" & Space(24) & vbCrLf,
-                     File.ReadAllText(Path.Combine(host, "SEND/TSKSND.dt0")))
+        ' 6666 の TSKRLDM (店・伝票番号・締日・期間・請求額・消費税額・店名) と TSKRLFT (期間・伝票数・請求額の合計) の桁で
+        Dim dm As Func(Of String, String, String) = Function(den, gak) "DMM01   " & den & "     2026123120261201202612310000" & gak & "0000000000店"
+        Assert.Equal({dm("D0001", "005000"), dm("D0002", "000700"), "FT2026120120261231000002000000005700"},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSKSND.dt0"), Text.Encoding.GetEncoding("Shift_JIS")).Select(Function(x) x.TrimEnd()).ToArray)
     End Sub
 
 End Class

@@ -27,22 +27,22 @@ Public Class ITOPIPTests
                      ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobMenu))
     End Sub
 
-    ' ASN データの行 (ITTNHH の 1 件と、その KEY_DATE を NHM_ADD_DT に持つ明細 ITTNHM)
+    ' ASN データの行 (出力のサンプルチェーン 6666: ITTNHH の 1 件と、その KEY_DATE を NHM_ADD_DT に持つ明細 ITTNHM)
     Friend Shared Sub AddAsn(ByVal db As ITZP.ClsITZ09D, ByVal mse As String, ByVal key As String, ByVal asns As String, ByVal lines As String()())
         db.Execute("INSERT INTO ITTNHH (NHH_SYA_CD, NHH_TRI_CD, NHH_NOU_DT, NHH_MSE_CD, NHH_BUN_CD, NHH_KEY_DATE, NHH_ASNK_DT, NHH_ASNS_DT, NHH_DEL_F) " &
-                   "VALUES ('8888', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '2026/12/04 10:00:00', " & If(asns Is Nothing, "NULL", "'" & asns & "'") & ", 0)")
+                   "VALUES ('6666', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '2026/12/04 10:00:00', " & If(asns Is Nothing, "NULL", "'" & asns & "'") & ", 0)")
         For Each l As String() In lines
             db.Execute("INSERT INTO ITTNHM (NHM_SYA_CD, NHM_TRI_CD, NHM_NOU_DT, NHM_MSE_CD, NHM_BUN_CD, NHM_ADD_DT, NHM_DEN_NO, NHM_GYO_NO, NHM_JAN_CD, NHM_SU, " &
-                       "NHM_KPN_FLG, NHM_DEL_F) VALUES ('8888', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '" & l(0) & "', '" & l(1) & "', '" & l(2) & "', " & l(3) & ", '0', 0)")
+                       "NHM_KPN_FLG, NHM_DEL_F) VALUES ('6666', 'V1', 20261205, '" & mse & "', 'B1', '" & key & "', '" & l(0) & "', '" & l(1) & "', '" & l(2) & "', " & l(3) & ", '0', 0)")
         Next
     End Sub
 
-    ' 外部データ連携 (061): 納品日を選び、書式 CSV と保存先を指定して実行すると、その日の ASN データを 022 が CSYFMT で書く
+    ' 外部データ連携 (061): 納品日を選び、書式 CSV と保存先を指定して実行すると、その日の ASN データを 022 が 6666 の CSYFMT / CSYRLDM で書く
     Private Shared Sub JobExport()
         ITOPTestApp.Answer(Function()
                                ' 日付の文字列は日本語 Windows の書式 (yyyy/MM/dd)
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
                                AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}, New String() {"D001", "02", "4901234567891", "3"}})
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
@@ -65,10 +65,9 @@ Public Class ITOPIPTests
 
     <Fact>
     Public Sub ExternalLinkWritesTheAsnLinesOfTheDay()
-        Dim root As String = MakeScreenApp()
-        ITOPFPTests.Layout(root, "CSYFMT", "CSYRLDM", {({"NHH_MSE_CD", "X"}), ({"NHM_DEN_NO", "X"}), ({"NHM_JAN_CD", "X"}), ({"NHM_SU", "9"})})
-        Assert.Equal("""DM"",""M01"",""D001"",""4901234567890"",12" & vbLf & """DM"",""M01"",""D001"",""4901234567891"",3",
-                     ITOPTestApp.RunInApp(root, AddressOf JobExport))
+        ' 店・納品日・伝票番号・行・JAN・数量
+        Assert.Equal("""DM"",""M01"",20261205,""D001"",""01"",""4901234567890"",12" & vbLf & """DM"",""M01"",20261205,""D001"",""02"",""4901234567891"",3",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobExport))
     End Sub
 
     ' 出荷報告送信 (021 → 022、TSYFMT): 未送信の ASN データを固定長で書き、全銀TCP (Z_TCP.EXE の代わり) で送り、
@@ -79,11 +78,11 @@ Public Class ITOPIPTests
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPIP.ClsITOPIP021), ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.MenuSession(GetType(ITOPIP.ClsITOPIP021), ito, "6666")
                                AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}})
                                AddAsn(ito.p_ITZ09D, "M02", "2026/12/04 10:00:00", "2026/12/04 11:00:00", {New String() {"D009", "01", "4901234567899", "1"}})
                                s.p_ITZ09D.Execute("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_BUN_CD, DNH_TNH_DT, DNH_DEN_NO, DNH_SHK_DT, DNH_DEL_F) " &
-                                                  "VALUES ('8888', 'V1', 'M01', 'B1', 20261205, 'D001', '2026/12/04 10:00:00', 0)")
+                                                  "VALUES ('6666', 'V1', 'M01', 'B1', 20261205, 'D001', '2026/12/04 10:00:00', 0)")
                                Using frm As New ITOPIP.ClsITOPIP021(s, ito)
                                    frm.Show()
                                    Application.DoEvents()
@@ -106,27 +105,16 @@ Public Class ITOPIPTests
 
     <Fact>
     Public Sub SendWritesAndSendsTheUnsentAsnAndStampsIt()
-        Dim root As String = MakeApp("3")
+        Dim root As String = MakeApp("3", "6666")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-        ITBPTests.ZtcpConf(root, host)
-        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
-        Dim k As Func(Of String, String, String, String, String) = Function(k1, k2, k3, v) ITOPTestApp.Row("FMT", k1, k2, k3, v)
-        Dim recs As New List(Of String) From {k("FILE", "BASELEN", "", "40"), k("FILE", "IDTPOS", "", "1"), k("FILE", "IDTLEN", "", "2"), k("FILE", "IDTLINE", "", "CRLF")}
-        For Each r As String In {"FH", "DH", "HO", "DM", "MO", "DT", "FT"}
-            recs.Add(k("RECORD", r, "USAGE", If(r = "DM", "YES", "NO"))) : recs.Add(k("RECORD", r, "IDENT", r)) : recs.Add(k("RECORD", r, "RECLEN", "40"))
-        Next
-        File.WriteAllText(Path.Combine(root, "conf", "8888", "TSYFMT.xml"), "<CONF>" & String.Join("", recs) & "</CONF>")
-        Dim rows As New List(Of String) From {k("RECORD", "NAME", "", "DM"), k("RECORD", "LENGTH", "", "40"), k("RECORD", "IDENT", "", "DM"), k("RECORD", "IDTPOS", "", "1"), k("RECORD", "IDTLEN", "", "2")}
-        For Each c As String() In {New String() {"01", "NHH_MSE_CD", "3", "4", "X"}, New String() {"02", "NHM_DEN_NO", "7", "8", "X"},
-                                   New String() {"03", "NHM_JAN_CD", "15", "13", "X"}, New String() {"04", "NHM_SU", "28", "5", "9"}}
-            rows.Add(k("COL", c(0), "NAME", c(1))) : rows.Add(k("COL", c(0), "START", c(2))) : rows.Add(k("COL", c(0), "LENGTH", c(3)))
-            rows.Add(k("COL", c(0), "DATATYPE", c(4))) : rows.Add(k("COL", c(0), "BINDCOL", c(1)))
-        Next
-        File.WriteAllText(Path.Combine(root, "conf", "8888", "TSYRLDM.xml"), "<CONF>" & String.Join("", rows) & "</CONF>")
+        ITBPTests.ZtcpConf(root, host, "6666")
+        ITBPTests.Conf(Path.Combine(root, "conf/6666/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "6666"))
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
-        ' 未送信の店 M01 の 1 行だけが送られ (相手先の SEND に届く)、納品伝票と M01 の ASN に送信日時が入る (M02 は前のまま)
+        ' 未送信の店 M01 の分だけが送られ (相手先の SEND に届く)、納品伝票と M01 の ASN に送信日時が入る (M02 は前のまま)
         Assert.Equal({"DNH sent", "M01/1", "M02/0"}, ITBPTests.RunInApp(root, AddressOf JobSend, root).Split(CChar(vbLf)))
-        Assert.Equal("DMM01 D001    490123456789000012" & Space(8) & vbCrLf, File.ReadAllText(Path.Combine(host, "SEND/TSYSND.dt0")))
+        ' 6666 の ASN レイアウトの桁で: 見出し DH (通番・取引先・店・納品日・分類)、明細 DM (通番・伝票番号・行・JAN・数量・入数・原単価)
+        Assert.Equal({"DH000001V1    M01   20261205B1", "DM000002D001      01" & "4901234567890" & "0000012" & "00000" & "000000000"},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0")).Select(Function(x) x.TrimEnd()).ToArray)
     End Sub
 
 End Class

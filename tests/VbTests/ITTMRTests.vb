@@ -44,22 +44,18 @@ Public Class ITTMRTests
             If (f.EndsWith(".dll") OrElse f.EndsWith(".exe")) AndAlso Not File.Exists(dst) Then File.Copy(f, dst)
         Next
         Dim c As String = Path.Combine(root, "conf", "8888")
-        ITBPTests.Conf(Path.Combine(c, "sysconf.xml"), ITCPTests.K("WKPATH", "", "", "", Path.Combine(root, "wk")), ITCPTests.K("CHAIN_MOD_FLG", "", "", "", "1"))
-        ITCPTests.FileLayout(c, "TSYFMT", 12, "DH:H", "DM:D")
-        ITCPTests.RecordLayout(c, "TSYRLDH", "H", 12, "DNH_DEN_NO:7:X", "DNH_SEQ_CNT:3:9")
-        ITCPTests.RecordLayout(c, "TSYRLDM", "D", 12, "DNM_SEQ_CNT:3:9", "DNM_SU:5:9")
         Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
         ITBPTests.ZtcpConf(root, host)
         ITBPTests.Conf(Path.Combine(c, "CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
             "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000401', 0, '2024/01/05 10:00:00');" & vbLf &
-            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES ('8888', 'B', 'G', 'M', 'V1', 20240106, '0000401', 0, '01', 8);")
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_TAN, DNM_GEN_GAK) VALUES ('8888', 'B', 'G', 'M', 'V1', 20240106, '0000401', 0, '01', '4901', 'りんご', 8, 100, 800);")
         ' スケジュール (ClsITTMR011 が保存する形): 今の分の送信行
         File.WriteAllText(Path.Combine(root, "conf", "ITTMR.xml"),
             "<ITTMRConfiguration><ITTMRConf><SYA_CD>8888</SYA_CD><TRI_CD>V1</TRI_CD><TIME>" & Format(Now, "HHmm") & "</TIME><SR>2</SR><FIL_ID>TSYFMT</FIL_ID></ITTMRConf></ITTMRConfiguration>")
 
         Assert.Equal("done", ITBPTests.RunInApp(root, AddressOf JobTick))
-        Assert.Equal({"H0000401001", "D00200008"},
+        Assert.Equal({ITCPTests.StdH("0000401"), ITCPTests.StdD("01", "4901", "0000008", "りんご")},
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
