@@ -1,14 +1,14 @@
 Imports System.IO
 Imports Xunit
 
-' 010 ITOPCP: quateRen のメニューの入口 ClsITOPCP011 (仕入計上受信) と、031 / 041 / 051 の画面が開く
+' 010 ITOPCP (出力のサンプルチェーン 6666): quateRen のメニューの入口 ClsITOPCP011 (仕入計上受信) と、031 / 041 / 051 の画面が開く
 Public Class ITOPCPTests
     Inherits IT1AppTest
 
     Private Shared Sub JobScreens()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                For Each f As Form In New Form() {New ITOPCP.ClsITOPCP011(s, ito), New ITOPCP.ClsITOPCP031(s, ito),
@@ -24,7 +24,7 @@ Public Class ITOPCPTests
     <Fact>
     Public Sub EachScreenOpens()
         Assert.Equal("ClsITOPCP011,ClsITOPCP031,ClsITOPCP041,ClsITOPCP051",
-                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobScreens))
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobScreens))
     End Sub
 
     ' 受信 (ClsITOPCP012 = ITOPEP の受信・分割に業務設定 ITOPCP): 全銀TCP で受け、使うレコードを .dt1 に、使わないものを RECPATH に分ける
@@ -158,7 +158,7 @@ Public Class ITOPCPTests
         Assert.Equal({"3", """DM"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
-    ' quateRen のメニューの ITOPCP の行: 確認リスト再発行 031、仕入リスト 041、仕入データ作成 051 を開く (サンプルチェーン 8888)
+    ' quateRen のメニューの ITOPCP の行: 確認リスト再発行 031、仕入リスト 041、仕入データ作成 051 を開く (出力のサンプルチェーン 6666)
     Private Shared Sub JobMenuLines()
         IT1PartApp.Answer(Function() ITXPTests.PressMenu("ITOPCP 確認リスト再発行", "ITOPCP 仕入リスト", "ITOPCP 仕入データ作成"))
     End Sub
@@ -166,8 +166,8 @@ Public Class ITOPCPTests
     <Fact>
     Public Sub MenuLinesOpenTheListsAndTheExport()
         Assert.Equal("ClsITOPCP031,ClsITOPCP041,ClsITOPCP051",
-                     IT1PartApp.Run(ITXPTests.MenuApp("INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('8888', 'サンプルチェーン', '0', 0);" & vbLf &
-                                                      "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', '111111', '取引先', 0);"), AddressOf JobMenuLines))
+                     IT1PartApp.Run(ITXPTests.MenuApp("INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('6666', 'サンプルチェーン（出力）', '0', 0);" & vbLf &
+                                                      "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('6666', '111111', '取引先', 0);"), AddressOf JobMenuLines))
     End Sub
 
 End Class

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-' 077 ITOPFP: 起動クラス ClsITOPFP099 が画面 0 で拡張メニュー ClsITOPF000 を開き、メニューから各画面
+' 077 ITOPFP (出力のサンプルチェーン 6666、支払は 8888 でも): 起動クラス ClsITOPFP099 が画面 0 で拡張メニュー ClsITOPF000 を開き、メニューから各画面
 ' (021 EDI外請求データ作成 / 031 請求データ送信 / 041 請求リスト / 051 請求データ出力 / 111 支払データ受信 / 121 支払データ照会 /
 ' 141 支払リスト / 151 支払データ出力) が開く。ほかの番号は「提供されていません」。
 Public Class ITOPFPTests
@@ -15,7 +15,7 @@ Public Class ITOPFPTests
     Private Shared Sub JobLauncherAndMenu()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Closer(seen)
                                Dim launcher As New ITOPFP.ClsITOPFP099(s, ito)
@@ -31,7 +31,7 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub LauncherOpensMenuAndMenuOpensEachScreen()
         Assert.Equal("ClsITOPF000,ClsITOPFP999,ClsITOPF021,ClsITOPF031,ClsITOPF041,ClsITOPF051,ClsITOPF111,ClsITOPF121,ClsITOPF141,ClsITOPF151",
-                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobLauncherAndMenu))
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobLauncherAndMenu))
     End Sub
 
     ' 出力画面 (051 / 151) で店舗は全店、対象期間は一覧の最後 (先頭は空白)、書式 CSV と保存先を指定して実行し、書いたファイルを返す

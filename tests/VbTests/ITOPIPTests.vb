@@ -1,20 +1,16 @@
 Imports System.IO
 Imports Xunit
 
-' 079 ITOPIP: メニュー ClsITOPIP000 から各画面 (011 ASN データ作成 / 021 出荷報告送信 / 031 送信プルーフリスト /
+' 079 ITOPIP (出力のサンプルチェーン 6666): メニュー ClsITOPIP000 から各画面 (011 ASN データ作成 / 021 出荷報告送信 / 031 送信プルーフリスト /
 ' 041 納品明細・個口リスト / 051 請求区分別内訳票 / 061 外部データ連携) が開く。
 Public Class ITOPIPTests
     Inherits IT1AppTest
 
-    ' 画面の設定 (業務 ITOPIP と各機能) は出荷するサンプルチェーンのもの
-    Friend Shared Function MakeScreenApp() As String
-        Return ITOPTestApp.MakeApp("")
-    End Function
 
     Private Shared Sub JobMenu()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
                                Using m As New ITOPIP.ClsITOPIP000(s, ito)
                                    Return ITOPTestApp.PressAll(m, {"Button1", "Button2", "Button6", "Button7", "Button8", "Button10"})
                                End Using
@@ -24,7 +20,7 @@ Public Class ITOPIPTests
     <Fact>
     Public Sub MenuOpensEachScreen()
         Assert.Equal("ClsITOPIP011,ClsITOPIP021,CLSITOPIP031,CLSITOPIP041,ClsITOPIP051,ClsITOPIP061",
-                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobMenu))
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobMenu))
     End Sub
 
     ' ASN データの行 (出力のサンプルチェーン 6666: ITTNHH の 1 件と、その KEY_DATE を NHM_ADD_DT に持つ明細 ITTNHM)
