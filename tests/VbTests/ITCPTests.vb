@@ -421,7 +421,7 @@ Public Class ITCPTests
     Public Sub SlipOfAnUnknownTradeCodeIsNotImported()
         Dim r() As String = RunMenu(ReceiveApp(False), True, {"出荷報告受信"}, ImportSql).Split("|"c)
         ' 取引先が ITMTRI に無い伝票 (905) は取り込まない: 矛盾のメッセージ、出荷確定も送信台帳もそのまま。
-        ' 矛盾があると受信プルーフリスト (8888 の RPTITC032) を刷りに行く (プリンタが無ければその旨のメッセージ)
+        ' 矛盾があると受信プルーフリスト (RPTITC032) を刷りに行く (プリンタが無ければページを PNG に書く)
         Assert.Contains("msg:データの整合性に矛盾がありました。", r)
         Assert.Contains("msg:データの取り込みが完了しました。 伝票件数 = 0", r)
         Assert.Equal({"0000301,,,", "0000301,1,10,,/0000301,2,3,,", "", ""}, r.Skip(r.Length - 4))
