@@ -115,4 +115,52 @@ Public Class IT1ScheBTests
         Assert.Equal("7777/V1/83/P1/M001/20261201/000000420/0000000001|1/S1/4900000000011/12/120.5", ITOPTestApp.RunInApp(root, AddressOf JobReadNsk))
     End Sub
 
+    ' 送信台帳 (ITTSSH) の伝票・状況区分・発行日時 (= 送信日時なら proof)
+    Private Shared Sub JobReadSsh()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Return String.Join("|", ITOPTestApp.Rows(ITOPTestApp.Session(ito, "7777").p_ITZ09D,
+                                   "SELECT SSH_DEN_NO, SSH_JYO_KBN, CASE WHEN SSH_PRF_DT = SSH_SHS_DT THEN 'proof' END FROM ITTSSH ORDER BY SSH_DEN_NO"))
+                           End Function)
+    End Sub
+
+    ' NSK のサンプルチェーン 7777 の出荷報告送信 (TSYFMT): 029 の NSK の道 (023 が出荷確定を送信台帳に写し、024 が Z_TCP で送り、
+    ' 081 がプルーフをプレビューなしで印刷、023 が発行日時) を組み立てどおりの配置 (bin\ZTCP の Z_TCP、作業フォルダ ..\wk) で。
+    ' 伝票は NSK の伝票入力 (ITAP 062) が書く形 (配送完了 '3'、検品・欠品区分 '0'、製造日・賞味期限・製造行 0) で出荷確定 (ITCP 012) 済み、
+    ' チェーンの仕入計上 (ITTKSH / KSM) はまだ無い
+    <Fact>
+    Public Sub NskShipmentReportJobSendsPrintsTheProofAndStampsTheSlips()
+        Dim root As String = BatchApp("7777")
+        Dim host As String = Path.Combine(root, "bin", "ZTCP")
+        Directory.CreateDirectory(host)
+        File.Copy(Path.Combine(ITBPTests.RepoRoot, "app/bin/ZTCP/Z_TCP.EXE"), Path.Combine(host, "Z_TCP.EXE"))
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ' 送受信先設定 (ClsITF019) の保存: 出荷するファイルの雛形に取引先 V1 の送信の行
+        Dim snd As String = Path.Combine(root, "conf", "7777", "CFSNDRCV.xml")
+        File.WriteAllText(snd, File.ReadAllText(snd).Replace("</CFSNDRCVConfiguration>", ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777") & "</CFSNDRCVConfiguration>"))
+        Dim ins As New StringBuilder
+        ins.AppendLine("INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('7777', 'サンプルチェーン（NSK）', '0', 0);")
+        ins.AppendLine("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);")
+        For Each den As String In {"0000201", "0000202"}
+            Dim key As String = "'7777', 'V1', 'B', 'S', 'M', 20240106, '" & den & "', '1'"
+            ins.AppendLine("INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" & key & ", 20240106, '2024/01/05 10:00:00', '3', 0);")
+            ins.AppendLine("INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_SEI_DT, DSM_SHO_DT, DSM_SEI_GYO, DSM_DEL_F) VALUES (" &
+                           key & ", 1, '4901', '4901', 12, 1200, '0', '0', 0, 0, 0, 0);")
+        Next
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
+        ' プリンタの無いここではプルーフの頁が PNG で root\print の下へ
+        Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Path.Combine(root, "print"))
+        Try
+            Assert.Equal("0|0", RunShipmentJob(root, "7777"))
+        Finally
+            Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Nothing)
+        End Try
+        Dim d As String = "D014901         000001200000000000000000000000  0000000000000000"
+        Assert.Equal({"H0000201   1         B   M     V1    S     20240106613S", d, "H0000202   1         B   M     V1    S     20240106613S", d},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+        Assert.Single(Directory.GetFiles(Path.Combine(root, "print"), "*.png", SearchOption.AllDirectories))
+        ' 送った 2 伝票は送信台帳に: 状況区分は計上との差異 1 (計上が無い: 計上側は 0)、発行日時 = 送信日時
+        Assert.Equal("0000201/1/proof|0000202/1/proof", ITOPTestApp.RunInApp(root, AddressOf JobReadSsh))
+    End Sub
+
 End Class
