@@ -91,7 +91,7 @@ Public Class IT1ScheBTests
     End Sub
 
     ' NSK のサンプルチェーン 7777 (VERSION NSK) の受注データ受信 (TJYFMT): 全銀TCP で受け (チェーンの ITCTENCD.xml で文字コード変換)、
-    ' 7777 の TJYFMT / TJYRLDM (NSK 版) で ClsITA014 が出荷確定 ITTDSH / ITTDSM に取り込む
+    ' 7777 の TJYFMT / TJYRLDH / TJYRLDM (NSK 版: 伝票見出し DH と明細 DM) で ClsITA014 が出荷確定 ITTDSH / ITTDSM に取り込む
     Private Shared Sub JobReadNsk()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
@@ -109,8 +109,9 @@ Public Class IT1ScheBTests
         ITBPTests.Conf(Path.Combine(root, "conf", "7777", "CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV", "7777"))
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);")
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
-        File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"),
-                          ("DMV1    83  P1    M001  2026120120261130000000420000000000101S1           4900000000011" & "0000012" & "000012050" & "0").PadRight(128) & vbCrLf, SJIS)
+        File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), String.Concat(
+            {ITCPTests.Fixed("DH~2", "V1~6", "83~4", "P1~6", "M001~6", "20261201~8", "20261130~8", "000000420~9", "0000000001~10", "20261130~8"),
+             ITCPTests.Fixed("DM~2", "01~2", "S1~13", "4900000000011~13", "0000012~7", "000012050~9", "0000001446~10", "0~1", "0~1", "00000000~8", "00000000~8")}.Select(Function(l) l.PadRight(128) & vbCrLf)), SJIS)
         Assert.Equal("0|0", RunShipmentJob(root, "7777", "TJYFMT"))
         Assert.Equal("7777/V1/83/P1/M001/20261201/000000420/0000000001|1/S1/4900000000011/12/120.5", ITOPTestApp.RunInApp(root, AddressOf JobReadNsk))
     End Sub
