@@ -138,6 +138,69 @@ Public Class ITJPTests
         Assert.Equal({"H0000201   1         B   M     V1    S     20240106613S", "D014901         000001200000000000000000000000  0000000000000000"}, File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
+    ' --- NSK のサンプルチェーン 7777: 一括受信 (ClsITJ012 → ClsITA014 が 7777 の TJYFMT / TJYRLDH / TJYRLDM で取り込む) した受注を、出荷確定 (NSK)
+    ' (ClsPRISATRO012: 表示、チェックＯＮ、確定) で確定し、一括送信 (ClsITJ016) が画面の既定どおりプルーフつきで送る ---
+    Private Shared Sub JobNskOrders()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session("7777")
+                   s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)   ' メニューが部品に渡すとおり (コンボの一覧)
+                   Dim seen As New List(Of String)
+                   Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                   Using f As New ITJP.ClsITJ012(s, New ITJP.ClsITJ099)
+                       Press(f)
+                       f.Close()
+                   End Using
+                   s.p_ITZ09E.GetConfFile("ITCP")
+                   Using f As New ITCP.ClsPRISATRO012(s, New ITCP.ClsPRISATRO099(s))
+                       f.Show()
+                       Application.DoEvents()
+                       For Each b As String In {"ctlToolBer2:4", "ctlToolBer2:0", "ctlToolBer:0"}
+                           Dim t As ToolBar = CType(f.Controls.Find(b.Split(":"c)(0), True)(0), ToolBar)
+                           t.GetType.GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(t, {New ToolBarButtonClickEventArgs(t.Buttons(CInt(b.Split(":"c)(1))))})
+                       Next
+                       f.Close()
+                   End Using
+                   Using f As New ITJP.ClsITJ016(s, New ITJP.ClsITJ099)
+                       Press(f)
+                       f.Close()
+                   End Using
+                   tmr.Stop()
+                   Return Query(s, "SELECT DSH_DEN_NO, DSH_SHU_DT, CASE WHEN DSH_SHK_DT IS NULL THEN '' ELSE 'shk' END, CASE WHEN DSH_SHS_DT IS NULL THEN '' ELSE 'sent' END FROM ITTDSH") & "|" &
+                          Query(s, "SELECT SSH_DEN_NO, CASE WHEN SSH_PRF_DT = SSH_SHS_DT THEN 'proof' END FROM ITTSSH") & "|" & String.Join("/", seen)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NskOrdersReceivedInBulkAreConfirmedAndSentWithTheirProof()
+        Dim root As String = MakeApp("3", "7777")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV", "7777"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777"))
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_TRI_CD, BST_BST_CD, BST_DATA_KBN, BST_DEL_F) VALUES ('7777', 'V1', '', '0', 0);" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);")
+        ' 7777 の受注 (TJYFMT): 見出し DH (TJYRLDH: 取引先・部署・請求先・店・納品日・発注日・伝票番号・連番・集荷日) と
+        ' 明細 DM (TJYRLDM: 行・商品・JAN・数量・原単価・原価金額・変非区分・検品区分・製造日・賞味期限 (未定の 0))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), String.Concat(
+            {ITCPTests.Fixed("DH~2", "V1~6", "83~4", "P1~6", "M001~6", "20261201~8", "20261130~8", "000000420~9", "0000000001~10", "20261130~8"),
+             ITCPTests.Fixed("DM~2", "01~2", "S1~13", "4900000000011~13", "0000012~7", "000012000~9", "0000001440~10", "0~1", "0~1", "00000000~8", "00000000~8")}.Select(Function(l) l.PadRight(128) & vbCrLf)), SJIS)
+        ' プリンタの無いここではプルーフの頁が PNG で root\print の下へ
+        Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Path.Combine(root, "print"))
+        Dim r As String
+        Try
+            r = ITBPTests.RunInApp(root, AddressOf JobNskOrders, root)
+        Finally
+            Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Nothing)
+        End Try
+        ' 受けた伝票は集荷日つきで確定され送信済み、送信台帳の発行日時 = 送信日時 (プルーフを印刷)。メッセージは出ない
+        Assert.Equal("000000420,20261130,shk,sent|000000420,proof|", r)
+        ' 7777 の出荷報告 (TSYRLDH / TSYRLDM) の桁で、製造日・賞味期限は 0
+        Assert.Equal({"H000000420 000000000183  M001  V1    P1    2026120151 P1", "D01S1           000001200000012000000000000000  0000000000000000"},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+        Assert.Single(Directory.GetFiles(Path.Combine(root, "print"), "*.png", SearchOption.AllDirectories))
+    End Sub
+
     ' --- 接続先の表示: チェーン 4902220000005 だけ、sysconf の CONIP が画面ごとの西サーバの URL なら西、他は東 ---
     Private Shared Sub JobServerLabel()
         Answer(Function()
