@@ -358,38 +358,106 @@ Public Class ITAPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobPhoneProof))
     End Sub
 
-    ' チェーン別モード 3 (複数倉庫) の受信 (ClsITA011 の開始): ClsITA015 が全銀TCP で受け、サンプルチェーンの振分設定 TJYFURIWAKE で
-    ' 1 桁目の識別子ごとのファイルに分ける (D = 受注 TJYFMT、J = 受領 TJRFMT)。分けたファイルを ClsITA016 が取り込む
+    ' --- チェーン別モード 3 (複数倉庫) のオンライン受信をメニューから (IT1iteran.exe の受発注 → 受注データ受信、帳票すべてに印を付けて開始)。
+    ' サンプルチェーン 5555 の設定で ClsITA015 が全銀TCP (Z_TCP) で受け、振分設定 TJYFURIWAKE で 1 桁目の識別子ごとのファイルに分け
+    ' (D = 受注 TJYFMT、J = 受領 TJRFMT)、ClsITA016 が受注を本体の DB の ITTDNH / ITTDNM へ、受領を出力用 DB (OUT_DBPATH) の ITTJRH へ
+    ' 取り込み、続く帳票 (ClsITA031 のプルーフリスト 2 つ、ClsITA041 のピッキングリスト 3 つ、ClsITA051 の伝票) を印刷する
+    ' (プリンタが無いのでページの画像)。メッセージには「はい」で答え、動かした画面は閉じる ---
     Private Shared Sub JobMultiWarehouse()
-        Answer(Function()
-                   Dim s As ITZP.ClsITZ99Z = Session()
-                   s.p_strChainNM = "チェーン" : s.p_strVenderNM = "取引先"
-                   s.p_intChainMod = 3
-                   Dim d As New ITAP.ClsITA015(s, New ITAP.ClsITA099) With {.strFileID = "TJYFMT"}
-                   Dim r As New List(Of String) From {d.BiginDownload() & "/" & String.Join(",", d.strMlFileKey) & "/" & String.Join(",", d.strMlFileID)}
-                   For Each f As String In d.strFuriOutFileName
-                       r.Add(Path.GetFileName(f.Replace("\", "/")) & ":" & File.ReadAllText(f, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"))
-                   Next
-                   Return String.Join("|", r)
-               End Function)
+        IT1PartApp.Answer(Function()
+                              Dim seen As New List(Of String)
+                              Dim acted As New HashSet(Of Form), closing As New HashSet(Of Form)
+                              Directory.SetCurrentDirectory(Path.Combine(Root(), "bin"))
+                              Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Path.Combine(Root(), "print"))
+                              GetType(Global.quateRen.quateRenGM).Assembly.GetType("quateRen.quateRen").GetField("ITZ99Z").SetValue(Nothing, New ITZP.ClsITZ99Z())
+                              Dim tmr As New Timer With {.Interval = 200}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm")
+                                                       If box IsNot Nothing Then
+                                                           seen.Add("msg:" & CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)).Replace(vbCrLf, " "))
+                                                           box.DialogResult = DialogResult.Yes
+                                                           Exit Sub
+                                                       End If
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       ' 動かした画面は一度だけ閉じる (受信中は画面が使えないので待つ。閉じる時のメッセージにも答えられるよう後で)
+                                                       If Not acted.Add(top) Then
+                                                           If top.Enabled AndAlso closing.Add(top) Then top.BeginInvoke(New MethodInvoker(AddressOf top.Close))
+                                                           Exit Sub
+                                                       End If
+                                                       seen.Add(top.Name)
+                                                       If top.Name = "ClsITA011" Then
+                                                           For Each c As String In {"chkProof", "chkPicking_M", "chkPicking_S", "chkPicking_Yoko", "chkDenpyo"}
+                                                               Ctl(Of CheckBox)(top, c).Checked = True
+                                                           Next
+                                                       End If
+                                                       top.BeginInvoke(New MethodInvoker(AddressOf Ctl(Of Button)(top, If(top.Name = "ClsITA011", "btnStart", "Button1")).PerformClick))
+                                                   End Sub
+                              tmr.Start()
+                              Using gm As New Global.quateRen.quateRenGM("5555")
+                                  gm.Show()
+                                  gm.Controls.Find("pnlMenu", True)(0).Controls.OfType(Of Button).First(Function(b) b.Text = "受発注").PerformClick()
+                              End Using
+                              Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Nothing)
+                              For Each f As String In Directory.GetFiles(Path.Combine(Root(), "wk"), "TJYRCV.dt0_*").OrderBy(Function(x) x)
+                                  seen.Add(Path.GetFileName(f) & ":" & File.ReadAllText(f, SJIS).Replace(vbCrLf, "/").Replace(vbLf, "/"))
+                              Next
+                              seen.Add("print:" & String.Join(",", Directory.GetDirectories(Path.Combine(Root(), "print")).Select(Function(d) Path.GetFileName(d).Split(" "c)(1)).OrderBy(Function(x) x)))
+                              Dim q As Func(Of ITZP.ClsITZ09D, String, String) =
+                                  Function(db, sql)
+                                      Dim r As New List(Of String)
+                                      db.OpenReader(db.p_oleRdr, sql)
+                                      While db.p_oleRdr.Read()
+                                          r.Add(String.Join(",", Enumerable.Range(0, db.p_oleRdr.FieldCount).Select(Function(i) db.GetString(db.p_oleRdr, i))))
+                                      End While
+                                      db.p_oleRdr.Close()
+                                      Return String.Join("/", r)
+                                  End Function
+                              Dim main As ITZP.ClsITZ09D = New ITZP.ClsITZ99Z().p_ITZ09D
+                              seen.Add(q(main, "SELECT DNH_SYA_CD, DNH_TRI_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_DEN_NO, DNH_NOU_DT FROM ITTDNH"))
+                              seen.Add(q(main, "SELECT DNM_DEN_NO, DNM_GYO_NO, DNM_JAN_CD, DNM_SU, DNM_SHO_KKK, DNM_GEN_GAK FROM ITTDNM ORDER BY DNM_GYO_NO"))
+                              seen.Add(q(New ITOP.ClsITO09D("..\mdb\quateRenOut.mdb", False), "SELECT JRH_SYA_CD, JRH_TRI_CD, JRH_MSE_CD, JRH_DEN_NO, JRH_NOU_DT, JRH_GEN_KEI FROM ITTJRH"))
+                              tmr.Stop()
+                              Return String.Join("|", seen)
+                          End Function)
     End Sub
 
     <Fact>
-    Public Sub MultiWarehouseReceiveSplitsTheFileByIdent()
-        Dim root As String = ITBPTests.NewApp("3")
-        Try
-            Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
-            ITBPTests.ZtcpConf(root, host)
-            ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV"))
-            Directory.CreateDirectory(Path.Combine(host, "RECV"))
-            Dim d1 As String = "D0001000010124010601490000000001100012A-100     ", j1 As String = "J0001000010124010601".PadRight(48), d2 As String = "D0002000010224010601490000000001100003A-100     "
-            File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), d1 & vbCrLf & j1 & vbCrLf & d2 & vbCrLf, SJIS)
-            ' 受注 2 行が D のファイルへ、受領 1 行が J のファイルへ
-            Assert.Equal("True/D,J/TJYFMT,TJRFMT|TJYRCV.dt0_D:" & d1 & "/" & d2 & "/|TJYRCV.dt0_J:" & j1 & "/",
-                         ITBPTests.RunInApp(root, AddressOf JobMultiWarehouse, root))
-        Finally
-            Try : Directory.Delete(root, True) : Catch : End Try
-        End Try
+    Public Sub MultiWarehouseReceiveFromTheMenuSplitsAndImportsOrdersAndReceipts()
+        Dim root As String = IT1PartApp.Make("INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN, BST_DEL_F) VALUES ('5555', 'サンプルチェーン（複数倉庫）', '0', 0);" & vbLf &
+                                             "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('5555', 'V1', '取引先', 0);")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IT1iteran.exe"), Path.Combine(root, "bin", "IT1iteran.exe"))
+        File.Copy(Path.Combine(RepoApp(), "mdb", "quateRenOut.sql"), Path.Combine(root, "mdb", "quateRenOut.sql"))
+        For Each d As String In {"xsd", "rpt"}
+            Directory.CreateDirectory(Path.Combine(root, d, "5555"))
+            For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), d, "5555"))
+                File.Copy(f, Path.Combine(root, d, "5555", Path.GetFileName(f)))
+            Next
+        Next
+        Directory.CreateDirectory(Path.Combine(root, "wk"))
+        ' 利用者が送受信先設定で取引先 V1 に選ぶ全銀TCP (Z_TCP.EXE の代わり) と受信ファイル TJYFMT
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host, "5555")
+        For Each r As String() In {New String() {"CFTRN", ITBPTests.Row("CFTRN", "CF010_SYA_CD", "5555", "CF010_TRI_CD", "V1", "CF010_PRT_NO", "3", "CF010_SND_KANA", "ｿｳｼﾝ", "CF010_SND_TEL1", "0311112222", "CF010_RCV_KANA", "ｼﾞｭｼﾝ", "CF010_RCV_TEL1", "0311113333")},
+                                   New String() {"CFSNDRCV", ITBPTests.SndRcv("3", "2", "TJYFMT", "TJYRCV", "5555")}}
+            Dim f As String = Path.Combine(root, "conf", "5555", r(0) & ".xml")
+            File.WriteAllText(f, File.ReadAllText(f).Replace("</" & r(0) & "Configuration>", r(1) & "</" & r(0) & "Configuration>"))
+        Next
+        ' 5555 の TJYRLDM (グループ・店・伝票番号・納品日・分類・区分・行・JAN・数量・規格・原単価) と TJRRLDH (店・伝票番号・納品日・分類・原価金額合計) の桁で
+        Dim d1 As String = ITCPTests.Fixed("D~1", "0010~4", "0001~4", "0000101~7", "240106~6", "01~2", "~1", "01~2", "4900000000011~13", "00012~5", "A-100~10", "0000100~7").PadRight(64)
+        Dim d2 As String = ITCPTests.Fixed("D~1", "0010~4", "0001~4", "0000101~7", "240106~6", "01~2", "~1", "02~2", "4900000000028~13", "00003~5", "B-200~10", "0000250~7").PadRight(64)
+        Dim j1 As String = ITCPTests.Fixed("J~1", "0001~4", "0000201~7", "240105~6", "01~2", "000001950~9").PadRight(64)
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TJYRCV.dt0"), d1 & vbCrLf & j1 & vbCrLf & d2 & vbCrLf, SJIS)
+        ' 受注 2 行が D のファイルへ、受領 1 行が J のファイルへ。受注は 1 枚の伝票 (グループ・店は下 3 桁、金額は数量 x 原単価) で本体の DB に、
+        ' 受領は出力用 DB に。6 つの帳票が印刷される
+        Assert.Equal("ClsITA001|ClsITA011|msg:ストックフォームをセットしてください|msg:オンライン受信処理を開始します|" &
+                     "msg:データの取り込みが完了しました。 【伝票件数】 　発注 = 1 　受領 = 1 　返品・値引き = 0 　支払 = 0 |" &
+                     "TJYRCV.dt0_D:" & d1 & "/" & d2 & "/|TJYRCV.dt0_J:" & j1 & "/|" &
+                     "print:ピッキングリスト（商品別）,ピッキングリスト（商品別店横）,ピッキングリスト（店別）,受注プルーフリスト,受領プルーフリスト,納品伝票|" &
+                     "5555,V1,010,001,0000101,20240106|0000101,01,4900000000011,12,A-100,1200/0000101,02,4900000000028,3,B-200,750|" &
+                     "5555,V1,001,0000201,20240105,1950",
+                     IT1PartApp.Run(root, AddressOf JobMultiWarehouse))
     End Sub
 
     ' リポジトリの app フォルダ (IT1 のスキーマ app/mdb/quateRen.sql)
