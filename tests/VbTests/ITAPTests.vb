@@ -989,17 +989,19 @@ Public Class ITAPNskSlipTests
 End Class
 
 ' NSK の連携データ取込 (ClsITA001 の Button8 が開く ClsITA074): 固定長ファイルを分割 (ClsITA012) し、ClsITA014 が ITTDSH / ITTDSM へ。
-' 連番 (DSH / DSM_REN_NO) は 10 桁の文字のまま入る
+' 連番 (DSH / DSM_REN_NO) は 10 桁の文字のまま入り、取り込んだ伝票は出荷確定 (NSK) (ITCP ClsPRISATRO012: 表示、チェックＯＮ、確定) が確定する
 Public Class ITAPNskImportTests
 
     Private Shared Sub JobImport()
         ITOPTestApp.Answer(Function()
-                               ' 連携データのレイアウト (FJIFMT / FJIRLDM: 取引先・部署・請求先・店・納品日・発注日・伝票番号・連番・行・商品・JAN・数量・原単価・欠品区分) は
-                               ' NSK のサンプルチェーン 7777 のもの
+                               ' 連携データのレイアウトは NSK のサンプルチェーン 7777 のもの: 見出し DH (FJIRLDH: 取引先・部署・請求先・店・納品日・発注日・伝票番号・連番・集荷日) と
+                               ' 明細 DM (FJIRLDM: 行・商品・JAN・数量・原単価・原価金額・変非区分・製造日・賞味期限 (未定の 0))
                                Dim root As String = ITOPTestApp.Root()
                                Dim inFile As String = Path.Combine(root, "nsk.dt0")
-                               File.WriteAllText(inFile, ("DMV1    83  P1    M001  2026120120261130000000420000000000101S1           4900000000011" & "0000010" & "000012000" & "0").PadRight(128) & vbCrLf,
-                                                 Text.Encoding.GetEncoding("Shift_JIS"))
+                               File.WriteAllText(inFile, String.Concat(
+                                   {ITCPTests.Fixed("DH~2", "V1~6", "83~4", "P1~6", "M001~6", "20261201~8", "20261130~8", "000000420~9", "0000000001~10", "20261130~8"),
+                                    ITCPTests.Fixed("DM~2", "01~2", "S1~13", "4900000000011~13", "0000010~7", "000012000~9", "0000001200~10", "0~1", "00000000~8", "00000000~8")}.Select(Function(l) l.PadRight(128) & vbCrLf)),
+                                   Text.Encoding.GetEncoding("Shift_JIS"))
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "7777")
                                s.p_strVersion = "NSK"
@@ -1011,19 +1013,30 @@ Public Class ITAPNskImportTests
                                    ITOPTestApp.Ctl(f, "txtPath").Text = inFile
                                    CType(ITOPTestApp.Ctl(f, "btnStart"), Button).PerformClick()
                                End Using
+                               s.p_ITZ09E.GetConfFile("ITCP")
+                               Using f As New ITCP.ClsPRISATRO012(s, New ITCP.ClsPRISATRO099(s))
+                                   f.Show()
+                                   Application.DoEvents()
+                                   For Each b As String In {"ctlToolBer2:4", "ctlToolBer2:0", "ctlToolBer:0"}
+                                       Dim t As ToolBar = CType(ITOPTestApp.Ctl(f, b.Split(":"c)(0)), ToolBar)
+                                       t.GetType.GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(t, {New ToolBarButtonClickEventArgs(t.Buttons(CInt(b.Split(":"c)(1))))})
+                                   Next
+                                   f.Close()
+                               End Using
                                tmr.Stop()
                                Dim r As New List(Of String)
-                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSH_DEN_NO, DSH_REN_NO, DSH_NOU_DT, DSH_DEL_F FROM ITTDSH"))
-                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_SU FROM ITTDSM"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSH_DEN_NO, DSH_REN_NO, DSH_NOU_DT, DSH_SHU_DT, CASE WHEN DSH_SHK_DT IS NULL THEN '' ELSE 'shk' END FROM ITTDSH"))
+                               r.AddRange(ITOPTestApp.Rows(s.p_ITZ09D, "SELECT DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_SEI_DT, DSM_SHO_DT FROM ITTDSM"))
                                r.AddRange(seen)
                                Return String.Join("|", r)
                            End Function)
     End Sub
 
     <Fact>
-    Public Sub LinkDataIsImportedWithTheTextSerialNumber()
+    Public Sub LinkDataIsImportedWithTheTextSerialNumberAndConfirmedForShipment()
         Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);"
-        Assert.Equal("000000420/0000000001/20261201/0|0000000001/1/S1/10|データの取り込みが完了しました。 伝票件数 = 1",
+        ' 検品区分は取込が '0' (検品不要) で埋め、製造日は DSM_SEI_DT へも
+        Assert.Equal("000000420/0000000001/20261201/20261130/shk|0000000001/1/S1/10/1200/0/0/0|データの取り込みが完了しました。 伝票件数 = 1|出荷を確定しました",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobImport))
     End Sub
 
