@@ -245,11 +245,13 @@ Partial Public Class CreateCreditSaleData
                     ERRMSG = "返品ヘッダデータ取得エラー"
                     Return False
                 End If
+                KeepSessionChainRows(rlTbl, "RL_CHAIN_CD")
                 '返品明細データ取得
                 If Not DataRead(GetSelectSqlByReturnDetails(), rdTbl) Then
                     ERRMSG = "返品明細データ取得エラー"
                     Return False
                 End If
+                KeepSessionChainRows(rdTbl, "RD_CHAIN_CD")
             End If
 
             '出荷リストの取引番号にて抽出した受領データの出荷リストデータ取得

@@ -192,7 +192,7 @@ Partial Public Class CreateCreditSaleData
 
                 'SQL文作成(返品)
                 strSQL = "UPDATE RETURN_LIST SET RL_CREDITSALE_DATE = NOW()"
-                strSQL += " WHERE RL_CREDITSALE_DATE Is Null "
+                strSQL += " WHERE RL_CREDITSALE_DATE Is Null AND RL_CHAIN_CD = '" & Replace(info.CHAIN_CODE, "'", "''") & "'"
 
                 If engine.executeSQL(strSQL) >= 2 Then
                     Return False

@@ -39,7 +39,7 @@ Partial Public Class CreateCreditSaleData
         End Try
     End Function
 
-    ''' <summary>出荷の売掛元はセッションのチェーンの伝票だけ（抽出日時を押す範囲と同じ。モード 0 の出荷の読込はチェーンで絞らない）</summary>
+    ''' <summary>出荷・返品の売掛元はセッションのチェーンの伝票だけ（抽出日時を押す範囲と同じ。モード 0 の出荷・返品の読込はチェーンで絞らない）</summary>
     Private Sub KeepSessionChainRows(ByVal tbl As DataTable, ByVal chainColumn As String)
         For i As Integer = tbl.Rows.Count - 1 To 0 Step -1
             If IsDBNull(tbl.Rows(i)(chainColumn)) OrElse CStr(tbl.Rows(i)(chainColumn)) <> info.CHAIN_CODE Then tbl.Rows.RemoveAt(i)

@@ -304,6 +304,10 @@ Public Class IT2MenuTests
         Exec("INSERT INTO ACCEPT_DETAILS (AD_INDEX, AD_CHAIN_CD, AD_TRADE_NUMBER, AD_LINE_NO, AD_ITEM_NAME, AD_SHIP_QUANT, AD_ACCEPT_QUANT, AD_AMOUNT_ORIGNL_PRICE) VALUES ('A1','1234','T001',1,'りんご',10,8,800)")
         Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_PAYER_CD, RL_BUYER_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_CLAIM_CD, RL_SELLER_CD, RL_TRANS_OWNERSHIP_DATE, RL_QUANT_TOTAL, RL_AMOUNT_ORIGNL_PRICE_TOTAL) " &
              "VALUES ('R1','1234','P1','B1','H001','T001','F1','001','S1',20261205,2,200)")
+        ' 受領の無い返品 T002：旧型チェーンのは返品だけの売掛になり、受信したのでないチェーン 9999 のは売掛にならず抽出日時も押されない
+        For Each chain As String In New String() {"1234", "9999"}
+            Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_TRANS_OWNERSHIP_DATE, RL_QUANT_TOTAL) VALUES ('R" & chain & "','" & chain & "','001','H002','T002',20261205,1)")
+        Next
         PutReceivedItemFile("""001"",""A001"",""りんご"",12,100,198")
         guard.Actions("frmReceive") = AddressOf ClickReceive
         OpenMenu(6)
@@ -322,7 +326,9 @@ Public Class IT2MenuTests
         OpenMenu(35)
         Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
         Assert.Equal(New String() {"frmReceive", "FrmCreditSaleList", "frmCreditSaleDataOutput"}, guard.Opened.ToArray)
-        Assert.Equal(New String() {"T001", "8", "2", "3", ""}, listed.ToArray)
+        Assert.Equal(New String() {"T001", "8", "2", "3", "T002"}, listed.ToArray)
+        Assert.Equal(0, ItemRows("SELECT CL_INDEX FROM CREDITSALE_LIST WHERE CL_CHAIN_CD = '9999'").Rows.Count)
+        Assert.Equal("R9999", ItemRows("SELECT RL_INDEX FROM RETURN_LIST WHERE RL_CREDITSALE_DATE IS NULL").Rows.Cast(Of DataRow).Single()(0))
         Assert.Equal(New String() {"""T001"",""F1"","""",20261205,""3"",""1"",""りんご"",10,8,0,800"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
