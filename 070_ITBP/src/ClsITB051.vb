@@ -142,9 +142,9 @@ Public Class ClsITB051
             Exit Function
         End If
 
-        ' On receive, the client's downloaded file replaces the work-folder copy after the client
-        ' has finished.
-        If strCommMode = "1" Then
+        ' On a successful receive, the client's downloaded file replaces the work-folder copy after
+        ' the client has finished.
+        If strCommMode = "1" AndAlso strStatus = "2000" Then
 
             Try
                 If File.Exists(ITB099.strFilePath) Then
@@ -252,8 +252,10 @@ ErrorProc:
             strMsg = Mid(strMsg, 2)
         End If
 
-        ' The status becomes "2000", the one value the main routine treats as success.
-        strStatus = Format(i, "2000")
+        ' The client's code 0 is a success (status 2000); any other is the status, e.g. -2011 (nothing to
+        ' receive) gives 2011.
+        i = CInt(strMsg)
+        strStatus = If(i = 0, "2000", Format(i, "0000"))
 
         Return True
 

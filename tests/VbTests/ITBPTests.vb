@@ -119,6 +119,10 @@ Public Class ITBPTests
         Transfer("RCV:TIYFMT", "SND:TNYFMT")
     End Sub
 
+    Private Shared Sub JobReceiveTIY()
+        Transfer("RCV:TIYFMT")
+    End Sub
+
     Friend Shared Function PlaceHost(ByVal root As String, ByVal folder As String, ByVal exe As String) As String
         Dim dir As String = Path.Combine(root, folder)
         Directory.CreateDirectory(dir)
@@ -260,6 +264,12 @@ Public Class ITBPTests
         Assert.Equal({"True|ROS3|TIYRCV.dt0|1", "True|ROS3|TNYSND.dt0|2", "1//1/2000/0", "2//2/2000/0"}, r)
         Assert.Equal("ROS3 RECV", File.ReadAllText(Path.Combine(root, "wk/TIYRCV.dt0")))
         Assert.Equal("ROS3 SEND", File.ReadAllText(Path.Combine(host, "SEND/TNYSND")))
+
+        ' 取り込んだ後、待つデータの無い受信は失敗 (通信履歴 2011 受信データなし) で、前に受けたファイルを作業フォルダに置かない
+        File.Delete(Path.Combine(root, "wk/TIYRCV.dt0"))
+        r = RunInApp(root, AddressOf JobReceiveTIY).Split(CChar(vbLf))
+        Assert.Equal({"False|ROS3|TIYRCV.dt0|3", "1//1/2000/0", "2//2/2000/0", "3//1/2011/0"}, r)
+        Assert.False(File.Exists(Path.Combine(root, "wk/TIYRCV.dt0")))
     End Sub
 End Class
 
