@@ -81,9 +81,11 @@ namespace CsTests
         }
 
         [Fact]
-        public void MainWindow_NextSchedulePane_ListsAndPaintsTheSavedSchedule()
+        public void MainWindow_NextSchedulePane_ListsAndPaintsTheSavedSchedules()
         {
-            Assert.Equal("||S1:Bitmap", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainSchedulePane(Shipped)));
+            // S1 has not run: no result icon, and its cells paint no mark (Mono paints its error image for a null image);
+            // S2 ran (Success): the result cell holds its 16x16 icon. Status is the wait icon for both.
+            Assert.Equal("||S1:16x16:1x1:no mark,S2:16x16:16x16:no mark", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainSchedulePane(Shipped)));
         }
 
         [Fact]
@@ -241,8 +243,9 @@ namespace CsTests
             return string.Join(",", ids.Distinct()) + "|" + newFlow;
         }
 
-        /// <summary>A box-receive schedule saved with the scheduler on (as PrivanoNeoScheduleBizTests does): the main window, shown on
-        /// the shipped settings, lists it in the next-schedule pane and paints its row (status and result are image columns).</summary>
+        /// <summary>Two box-receive schedules saved with the scheduler on (as PrivanoNeoScheduleBizTests does), S2 with a run's result:
+        /// the main window, shown on the shipped settings, lists them in the next-schedule pane and paints their rows (status and result
+        /// are image columns): per row the image sizes and whether the painted cells show a mark.</summary>
         public string NeoMainSchedulePane(string shipped)
         {
             string root = Common.GetNeoRoot();
@@ -256,18 +259,37 @@ namespace CsTests
                 "<configuration><appSettings><add key=\"IsActiveScheduler\" value=\"true\"/></appSettings></configuration>");
             Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
             File.WriteAllText(Path.Combine(root, "Settings", "JX", "U1.xml"), "<x/>");
-            var setting = new Privano.Neo.Schedule.Biz.Setting();
-            var e = (Privano.Neo.Schedule.Biz.Entities.SettingEntities)setting.New("JX", "U1", "BOX", string.Empty);
-            e.Schedule = "S1";
-            e.PeriodEnd = DateTime.Parse("9000-12-31T00:00:00");
-            e.ErrorSettings = e.ErrorSettingsStart;
-            e.ExecutionTime.Rows.Add("09:00", "09:00");
-            string saved = string.Join(",", setting.Save(e).Cast<ErrorInfo>().Select(x => x.ErrorCode));
+            string saved = string.Empty;
+            foreach (string name in new[] { "S1", "S2" })
+            {
+                string time = name == "S1" ? "09:00" : "10:00";
+                var setting = new Privano.Neo.Schedule.Biz.Setting();
+                var e = (Privano.Neo.Schedule.Biz.Entities.SettingEntities)setting.New("JX", "U1", "BOX", string.Empty);
+                e.Schedule = name;
+                e.PeriodEnd = DateTime.Parse("9000-12-31T00:00:00");
+                e.ErrorSettings = e.ErrorSettingsStart;
+                e.ExecutionTime.Rows.Add(time, time);
+                // S2's result as the scheduler writes it after a run (SceduleUtility)
+                if (name == "S2") ((System.Data.DataSet)e.GetSource()).Tables[0].Rows[0]["ExecutedResult"] = "Success";
+                saved += string.Join(",", setting.Save(e).Cast<ErrorInfo>().Select(x => x.ErrorCode));
+            }
             main.RepaintNextSchedulePane();
             for (int i = 0; i < 20; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
             var grid = (DataGridView)typeof(Privano.Neo.Gui.frmMain).GetField("dgvScheduleList", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            grid.ClearSelection();
+            var shot = new System.Drawing.Bitmap(grid.Width, grid.Height);
+            grid.DrawToBitmap(shot, new System.Drawing.Rectangle(System.Drawing.Point.Empty, shot.Size));
+            // a cell paints no mark when its inner pixels all have one colour (its background)
+            Func<DataGridViewCell, bool> blank = c =>
+            {
+                var box = grid.GetCellDisplayRectangle(c.ColumnIndex, c.RowIndex, false);
+                box.Inflate(-2, -2);
+                return box.Width > 0 && Enumerable.Range(box.Left, box.Width).SelectMany(x => Enumerable.Range(box.Top, box.Height).Select(y => shot.GetPixel(x, y))).Distinct().Count() == 1;
+            };
+            Func<object, string> size = v => v is System.Drawing.Image ? ((System.Drawing.Image)v).Width + "x" + ((System.Drawing.Image)v).Height : Convert.ToString(v ?? "null");
             string r = string.Join("|", saved, errors, string.Join(",", grid.Rows.Cast<DataGridViewRow>().Select(row =>
-                Convert.ToString(row.Cells["nsScheduleName"].Value) + ":" + (row.Cells["nsStatus"].Value == null ? "null" : row.Cells["nsStatus"].Value.GetType().Name))));
+                Convert.ToString(row.Cells["nsScheduleName"].Value) + ":" + size(row.Cells["nsStatus"].Value) + ":" + size(row.Cells["nsExecuteResult"].Value) + ":" +
+                (blank(row.Cells["nsStatus"]) && blank(row.Cells["nsExecuteResult"]) ? "no mark" : "mark"))));
             main.Close();
             return r;
         }

@@ -348,11 +348,12 @@ namespace Privano.Neo.Gui
                     // Status and result codes are kept in hidden code columns and turned into
                     // display text here, so this must run after the grid has been filled.
                     NextStatus = Common.TryParseString(dgvScheduleList["nsStatusCode", row].Value);
-                    // the image columns take bitmaps (as the log pane hands its icons over)
+                    // the image columns take bitmaps (as the log pane hands its icons over); an empty one where there is
+                    // no icon (a schedule that has not run), as Mono paints its error image for null whatever the NullValue
                     Icon status = Utilitiy.CreateNextScheduleStatus(NextStatus);
                     Icon result = Utilitiy.CreateNextScheduleExecuteResult(Common.TryParseString(dgvScheduleList["nsExecuteResultCode", row].Value));
-                    dgvScheduleList["nsStatus", row].Value = status == null ? null : status.ToBitmap();
-                    dgvScheduleList["nsExecuteResult", row].Value = result == null ? null : result.ToBitmap();
+                    dgvScheduleList["nsStatus", row].Value = status == null ? new Bitmap(1, 1) : status.ToBitmap();
+                    dgvScheduleList["nsExecuteResult", row].Value = result == null ? new Bitmap(1, 1) : result.ToBitmap();
                     // An executing schedule's row colour overrides the alternating colours set
                     // above.
                     if (NextStatus.Equals("Executing"))
