@@ -89,15 +89,14 @@ Public Class IT2MenuTests
     ' 通信手順 FILE の受信フォルダ（DranoVel の dll の ..\wk\data）
     Private ReadOnly ReceiveDir As String = Path.Combine(Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location), "..", "wk", "data")
 
-    ' 利用会社 001 の通信手順を FILE にし（メニュー 13 が書く COMM_INFO.xml）、受信フォルダに商品マスタ（MTI）のファイルを置く
-    Private Sub PutReceivedItemFile(ByVal line As String)
+    ' 利用会社 001 の通信手順を FILE にし（メニュー 13 が書く COMM_INFO.xml）、受信フォルダにファイル（名前の先頭 3 文字がデータ種）を置く
+    Private Sub PutReceivedFile(ByVal name As String, ByVal ParamArray lines() As String)
         Dim cx As New DranoVel.clsCommXml(st.info.DIR_CHAIN_XML, "001")
         cx.initCiDs()
         cx.initUcDs()
         cx.setUserProtocol("FILE")
         Directory.CreateDirectory(ReceiveDir)
-        For Each f As String In Directory.GetFiles(ReceiveDir) : File.Delete(f) : Next
-        File.WriteAllText(Path.Combine(ReceiveDir, "MTI0001.csv"), line & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+        File.WriteAllLines(Path.Combine(ReceiveDir, name), lines, Text.Encoding.GetEncoding("Shift_JIS"))
     End Sub
 
     ' 受信画面（メニュー 6）の［受信］
@@ -280,7 +279,7 @@ Public Class IT2MenuTests
     <Fact>
     Public Sub MenuSixImportsTheReceivedItemFile()
         Start()
-        PutReceivedItemFile("""001"",""A001"",""りんご"",12,100,198")
+        PutReceivedFile("MTI0001.csv", """001"",""A001"",""りんご"",12,100,198")
         guard.Actions("FrmV7Receive") = AddressOf ClickReceive
         OpenMenu(6)
         Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
@@ -290,40 +289,76 @@ Public Class IT2MenuTests
         Assert.Empty(Directory.GetFiles(ReceiveDir))
     End Sub
 
-    ' 旧型チェーンの受信（メニュー 6）：取込の後、sysconf CLAIM_CREATE_CTRL のとおり利用会社の出荷・受領・返品から売掛を作り、
-    ' 売掛一覧（32）が並べ、売掛データ出力（35）が書く
+    ' 受信した受領（REC）・返品（RTN）の行（請求取引先、取引番号、[取引付属番号、] 支払法人、発注者、取引先、最終納品先、名、[最終納品日、] 計上日、明細）
+    Private Sub PutReceivedAcceptAndReturn(ByVal acceptLines() As String, ByVal returnLine As String)
+        PutReceivedFile("REC0001.csv", acceptLines.Select(Function(l) """001"",""T001"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205,20261205," & l).ToArray)
+        PutReceivedFile("RTN0001.csv", """001"",""H001"",""T001"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205," & returnLine)
+    End Sub
+
+    ' 旧型の一覧（frmBaseList）：計上日の期間で検索し、欄の値を並べる
+    Private Shared Function ListAction(ByVal listed As List(Of String), ByVal ParamArray cols() As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.Find("txtDateFrom", True)(0).Text = "20261201"
+                   f.Controls.Find("txtDateTo", True)(0).Text = "20261231"
+                   CType(f, GarleDex.frmBaseList).SearchButtonClick()
+                   listed.AddRange(cols.Select(Function(c) f.Controls.Find(c, True)(0).Text))
+               End Sub
+    End Function
+
+    ' メニュー 6 で受信した受領（REC、明細 2 行）・返品（RTN）を既定の定義で ACCEPT_LIST / RETURN_LIST と明細に取り込み（伝票の計は明細から）、
+    ' メニュー 3 の受領・返品一覧が並べる
     <Fact>
-    Public Sub ClassicReceiveBuildsTheCreditSalesThatMenusThirtyTwoAndThirtyFiveShow()
+    Public Sub MenuThreeListsTheReceivedAcceptsAndReturns()
+        Start()
+        PutReceivedAcceptAndReturn({"""1"",""りんご"",10,8,100,800", """2"",""みかん"",5,5,50,250"}, """1"",""りんご"",2,100,200")
+        guard.Actions("FrmV7Receive") = AddressOf ClickReceive
+        OpenMenu(6)
+        Dim rows As New List(Of String)
+        guard.Actions("FrmV7SubMenuREC") = Sub(f) Click(f, "Button1")
+        guard.Actions("FrmV7AcceptReturnList") = Sub(f)
+                                                     Dim list As LorveTo.FrmV7AcceptReturnList = CType(f, LorveTo.FrmV7AcceptReturnList)
+                                                     list.txtDateFrom.Text = "20261201"
+                                                     list.txtDateTo.Text = "20261231"
+                                                     list.SearchButtonClick()
+                                                     For Each r As GrapeCity.Win.MultiRow.Row In list.GcMultiRow1.Rows
+                                                         rows.Add(String.Join(",", {"Txt_Cell2", "Txt_Cell4", "Txt_Cell7", "Txt_Cell8"}.Select(Function(c) CStr(r.Cells(c).Value))))
+                                                     Next
+                                                 End Sub
+        OpenMenu(3)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Assert.Equal(New String() {"FrmV7Receive", "FrmV7SubMenuREC", "FrmV7AcceptReturnList"}, guard.Opened.ToArray)
+        Assert.Equal(New String() {"0,F1,13,1050", "2,F1,2,200"}, rows.ToArray)
+        Dim lines As DataTable = ItemRows("SELECT AD_CHAIN_CD, AD_CLAIM_CD, AD_TRADE_NUMBER, AD_ITEM_NAME FROM ACCEPT_DETAILS INNER JOIN ACCEPT_LIST ON AD_INDEX = AL_INDEX UNION ALL " &
+                                       "SELECT RD_CHAIN_CD, RD_CLAIM_CD, RD_TRADE_NUMBER, RD_ITEM_NAME FROM RETURN_DETAILS INNER JOIN RETURN_LIST ON RD_INDEX = RL_INDEX")
+        Assert.Equal(New String() {"9999,001,T001,りんご", "9999,001,T001,みかん", "9999,001,H001,りんご"}, lines.Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)).ToArray)
+    End Sub
+
+    ' 旧型チェーンの受信（メニュー 6）：受領・返品を取り込み、sysconf CLAIM_CREATE_CTRL のとおり利用会社の出荷・受領・返品から売掛を作る。
+    ' 受領一覧（3）・返品一覧（31）・売掛一覧（32）が並べ、売掛データ出力（35）が書く
+    <Fact>
+    Public Sub ClassicReceiveOfAcceptsAndReturnsBuildsTheCreditSalesThatMenusThirtyTwoAndThirtyFiveShow()
         Start("1234")
-        ' 伝票 T001：出荷 10 個 1000 円、受領 8 個 800 円、返品 2 個 200 円
+        ' 伝票 T001：出荷 10 個 1000 円（テストが入れる）、受信する受領 8 個 800 円、返品 2 個 200 円
         Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_PAYER_CD, OL_BUYER_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_CLAIM_CD, OL_SELLER_CD, OL_FINL_DELV_DATE, OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIPTRANS_DATE) " &
              "VALUES ('O1','1234','P1','B1','T001','F1','001','S1',20261205,10,1000,'2026/12/05 10:00:00')")
         Exec("INSERT INTO ORDERSHIP_DETAILS (OD_INDEX, OD_CHAIN_CD, OD_CLAIM_CD, OD_TRADE_NUMBER, OD_LINE_NO, OD_ITEM_NAME, OD_SHIP_QUANT, OD_SHIP_AMOUNT_ORIGNL_PRICE) VALUES ('O1','1234','001','T001',1,'りんご',10,1000)")
-        Exec("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_PAYER_CD, AL_BUYER_CD, AL_TRADE_NUMBER, AL_FINL_DELV_CD, AL_CLAIM_CD, AL_SELLER_CD, AL_FINL_DELV_DATE, AL_TRANS_OWNERSHIP_DATE, AL_QUANT_TOTAL, AL_AMOUNT_ORIGNL_PRICE_TOTAL, AL_ACCEPT_TYPE) " &
-             "VALUES ('A1','1234','P1','B1','T001','F1','001','S1',20261205,20261205,8,800,0)")
-        Exec("INSERT INTO ACCEPT_DETAILS (AD_INDEX, AD_CHAIN_CD, AD_TRADE_NUMBER, AD_LINE_NO, AD_ITEM_NAME, AD_SHIP_QUANT, AD_ACCEPT_QUANT, AD_AMOUNT_ORIGNL_PRICE) VALUES ('A1','1234','T001',1,'りんご',10,8,800)")
-        Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_PAYER_CD, RL_BUYER_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_CLAIM_CD, RL_SELLER_CD, RL_TRANS_OWNERSHIP_DATE, RL_QUANT_TOTAL, RL_AMOUNT_ORIGNL_PRICE_TOTAL) " &
-             "VALUES ('R1','1234','P1','B1','H001','T001','F1','001','S1',20261205,2,200)")
-        PutReceivedItemFile("""001"",""A001"",""りんご"",12,100,198")
+        PutReceivedAcceptAndReturn({"""1"",""りんご"",10,8,100,800"}, """1"",""りんご"",2,100,200")
         guard.Actions("frmReceive") = AddressOf ClickReceive
         OpenMenu(6)
         Dim listed As New List(Of String)
-        guard.Actions("FrmCreditSaleList") = Sub(f)
-                                                 f.Controls.Find("txtDateFrom", True)(0).Text = "20261201"
-                                                 f.Controls.Find("txtDateTo", True)(0).Text = "20261231"
-                                                 CType(f, GarleDex.frmBaseList).SearchButtonClick()
-                                                 For Each c As String In {"txtColB1", "txtColF1", "txtColG1", "txtColK1", "txtColB2"}
-                                                     listed.Add(f.Controls.Find(c, True)(0).Text)
-                                                 Next
-                                             End Sub
+        guard.Actions("FrmAcceptList") = ListAction(listed, "txtColB1", "txtColF1")
+        OpenMenu(3)
+        guard.Actions("FrmReturnList") = ListAction(listed, "txtColB1", "txtColG1")
+        OpenMenu(31)
+        guard.Actions("FrmCreditSaleList") = ListAction(listed, "txtColB1", "txtColF1", "txtColG1", "txtColK1", "txtColB2")
         OpenMenu(32)
         Dim outFile As String = Path.Combine(root, "wk", "cds.csv")
         guard.Actions("frmCreditSaleDataOutput") = Sub(f) RunOutput(f, outFile, "20261205")
         OpenMenu(35)
         Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル出力が完了しました"), String.Join("|", guard.Shown))
-        Assert.Equal(New String() {"frmReceive", "FrmCreditSaleList", "frmCreditSaleDataOutput"}, guard.Opened.ToArray)
-        Assert.Equal(New String() {"T001", "8", "2", "3", ""}, listed.ToArray)
-        Assert.Equal(New String() {"""T001"",""F1"","""",20261205,""3"",""1"",""りんご"",10,8,0,800"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
+        Assert.Equal(New String() {"frmReceive", "FrmAcceptList", "FrmReturnList", "FrmCreditSaleList", "frmCreditSaleDataOutput"}, guard.Opened.ToArray)
+        Assert.Equal(New String() {"T001", "8", "T001", "2", "T001", "8", "2", "3", ""}, listed.ToArray)
+        Assert.Equal(New String() {"""T001"",""F1"",""本店"",20261205,""3"",""1"",""りんご"",10,8,0,800"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
     End Sub
 
     ' 旧型チェーンの受領・返品・売掛の一覧（メニュー 3 / 31 / 32）：計上日の期間で検索し、1 行目の明細ボタンで伝票の明細を開く
