@@ -209,6 +209,60 @@ Public Class ITFPTests
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
     End Sub
 
+    ' レコード構成 (ClsITF042) をメニューの「入出力レイアウト設定」(ClsITF041) の明細のリンクから: 出荷する受信 CSV の明細
+    ' (8888 の CJYRLDM) の項目名を一つ変えて保存する。ほかの項目名と結合列は出荷したまま残る
+    Private Shared Sub JobRecordLayout()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim seen As New List(Of String)
+                              Dim tmr As New Timer With {.Interval = 300}
+                              AddHandler tmr.Tick, Sub()
+                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                       If top Is Nothing Then Exit Sub
+                                                       If top.Name = "ClsITF041" AndAlso seen.Count = 0 Then
+                                                           seen.Add(top.Name)
+                                                           CType(IT1PartApp.Ctl(top, "rdoRcv"), RadioButton).Checked = True
+                                                           CType(IT1PartApp.Ctl(top, "rdoCsv"), RadioButton).Checked = True
+                                                           Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
+                                                           IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                                                           CType(IT1PartApp.Ctl(top, "cboLine"), ComboBox).SelectedIndex = 1 ' 041 は CJYFMT の改行コードを出さない
+                                                           top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "LinkLabel_Click", IT1PartApp.Ctl(top, "lnkDMRecset"), EventArgs.Empty))
+                                                       ElseIf top.Name = "ClsITF042" AndAlso seen.Count = 1 Then
+                                                           seen.Add(top.Name)
+                                                           IT1PartApp.Ctl(top, "txtName1").Text = "識別子"
+                                                           Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
+                                                           top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1))))
+                                                       ElseIf Not top.Name.StartsWith("ClsIT") Then
+                                                           seen.Add(MsgText(top))
+                                                           top.DialogResult = DialogResult.Yes
+                                                       Else
+                                                           seen.Add(top.Name)
+                                                           top.DialogResult = DialogResult.Cancel
+                                                       End If
+                                                   End Sub
+                              tmr.Start()
+                              Dim menu As New ITFP.ClsITF000(IT1PartApp.Session())
+                              menu.Show()
+                              CType(IT1PartApp.Ctl(menu, "Button6"), Button).PerformClick()
+                              tmr.Stop()
+                              menu.Close()
+                              Dim ds As New DataSet
+                              ds.ReadXml(Path.Combine(root, "conf", "8888", "CJYRLDM.xml"))
+                              Dim cols As IEnumerable(Of DataRow) = ds.Tables(0).Rows.Cast(Of DataRow).Where(Function(r) CStr(r("KEY1")) <> "RECORD")
+                              Return String.Join(",", seen) & "|" &
+                                  String.Join(",", cols.Where(Function(r) CStr(r("KEY3")) = "NAME").Select(Function(r) r("KEY2") & "=" & r("VALUE"))) & "|" &
+                                  String.Join(",", cols.Where(Function(r) CStr(r("KEY3")) = "BINDCOL").Select(Function(r) r("VALUE")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub RecordLayoutSavesAShippedLayout()
+        Assert.Equal("ClsITF041,ClsITF042,画面内容を設定ファイルに保存します。宜しいですか,ClsITF041|" &
+                     "C01=識別子,C02=店コード,C03=伝票番号,C04=納品日,C05=行番号,C06=JANコード,C07=商品名,C08=数量|" &
+                     ",DNH_MSE_CD,DNH_DEN_NO,DNH_NOU_DT,DNM_GYO_NO,DNM_JAN_CD,DNM_SHO_NM,DNM_SU",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobRecordLayout))
+    End Sub
+
     ' システム設定 (ClsITF021): 保存で伝票採番 (ITMSAI) と iTERAN の設定 (quateRen.xml: ログ期間、お知らせ表示) を書く
     Private Shared Sub JobSystemSettings()
         IT1PartApp.Answer(Function()
