@@ -714,8 +714,9 @@ CREATE TABLE INVOICE_SOURCE (
   IS_SEND_DATE DATETIME
 );
 -- 商品マスタ（データ種 MTI: メニュー 1 / 2 のデータ取込・データ出力、004 PrivoLia FrmV7DataInput / FrmV7DataOutput）
+-- IM_INDEX は Jet のオートナンバー（取込は MTI のキーを振らず、DB が振る）
 CREATE TABLE ITEM_MASTER (
-  IM_INDEX TEXT,
+  IM_INDEX INTEGER PRIMARY KEY,
   IM_CHAIN_CD TEXT,
   IM_USER_CD TEXT,
   IM_ITEM_CD TEXT,

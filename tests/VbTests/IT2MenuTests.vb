@@ -59,6 +59,7 @@ Public Class IT2MenuTests
         For Each chain As String In New String() {"9999", "1234"}
             db.Execute("INSERT INTO SELLER_MASTER (SM_CHAIN_CD,SM_USER_CD,SM_CLAIM_NAME,SM_CLAIM_NAME_KANA,SM_CLAIM_CD,SM_CLAIM_GLN) VALUES ('" & chain & "','001','テスト商事','ﾃｽﾄ','C01','4900000000001')")
         Next
+        db.Execute("INSERT INTO SELLER_MASTER (SM_CHAIN_CD,SM_USER_CD,SM_CLAIM_NAME,SM_CLAIM_NAME_KANA,SM_CLAIM_CD,SM_CLAIM_GLN) VALUES ('9999','002','二番商事','ﾆﾊﾞﾝ','C02','4900000000002')")
         db.DBClose()
         st.info.DIR_XML = Path.Combine(root, "conf") & Path.DirectorySeparatorChar
         st.info.DIR_MDB = Path.Combine(root, "mdb") & Path.DirectorySeparatorChar
@@ -89,15 +90,15 @@ Public Class IT2MenuTests
     ' 通信手順 FILE の受信フォルダ（DranoVel の dll の ..\wk\data）
     Private ReadOnly ReceiveDir As String = Path.Combine(Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location), "..", "wk", "data")
 
-    ' 利用会社 001 の通信手順を FILE にし（メニュー 13 が書く COMM_INFO.xml）、受信フォルダに商品マスタ（MTI）のファイルを置く
-    Private Sub PutReceivedItemFile(ByVal line As String)
-        Dim cx As New DranoVel.clsCommXml(st.info.DIR_CHAIN_XML, "001")
+    ' 利用会社の通信手順を FILE にし（メニュー 13 が書く COMM_INFO.xml）、受信フォルダに商品マスタ（MTI）のファイルを置く
+    Private Sub PutReceivedItemFile(ByVal line As String, Optional ByVal user As String = "001")
+        Dim cx As New DranoVel.clsCommXml(st.info.DIR_CHAIN_XML, user)
         cx.initCiDs()
         cx.initUcDs()
         cx.setUserProtocol("FILE")
         Directory.CreateDirectory(ReceiveDir)
         For Each f As String In Directory.GetFiles(ReceiveDir) : File.Delete(f) : Next
-        File.WriteAllText(Path.Combine(ReceiveDir, "MTI0001.csv"), line & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+        File.WriteAllText(Path.Combine(ReceiveDir, "MTI0" & user & ".csv"), line & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
     End Sub
 
     ' 受信画面（メニュー 6）の［受信］
@@ -256,7 +257,9 @@ Public Class IT2MenuTests
     <InlineData("1234", "9999", "frmDataInput", "frmDataOutput")>
     Public Sub MenusOneAndTwoImportAndExportTheItemMaster(ByVal chain As String, ByVal other As String, ByVal inForm As String, ByVal outForm As String)
         Start(chain)
-        Exec("INSERT INTO ITEM_MASTER (IM_INDEX, IM_CHAIN_CD, IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME) VALUES ('X1','" & other & "','001','B002','他チェーン')")
+        ' 前の取込の行（他チェーンの B002、自チェーンの B002）：取り込むのは A001 の新規と B002 の更新だけ
+        Exec("INSERT INTO ITEM_MASTER (IM_CHAIN_CD, IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME) VALUES ('" & other & "','001','B002','他チェーン')")
+        Exec("INSERT INTO ITEM_MASTER (IM_CHAIN_CD, IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME) VALUES ('" & chain & "','001','B002','旧名')")
         Dim sjis As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
         Dim inFile As String = Path.Combine(root, "wk", "item.csv"), outFile As String = Path.Combine(root, "wk", "out.csv")
         File.WriteAllText(inFile, """001"",""A001"",""りんご"",12,100,198" & vbCrLf & """001"",""B002"",""みかん"",6,50,98" & vbCrLf, sjis)
@@ -265,7 +268,7 @@ Public Class IT2MenuTests
                                     Click(f, "Button1")
                                 End Sub
         OpenMenu(1)
-        Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("ファイル入力が完了しました"), String.Join("|", guard.Shown))
+        Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("新規件数(伝票) ： 1 件") AndAlso guard.Shown(0).Contains("更新件数(伝票) ： 1 件"), String.Join("|", guard.Shown))
         guard.Actions(outForm) = Sub(f) RunOutput(f, outFile, "B002")
         OpenMenu(2)
         Assert.Equal(New String() {inForm, outForm}, guard.Opened.ToArray)
@@ -274,19 +277,28 @@ Public Class IT2MenuTests
         Dim rows As DataTable = ItemRows("SELECT IM_CHAIN_CD, IM_ITEM_NAME FROM ITEM_MASTER WHERE IM_ITEM_CD = 'B002' ORDER BY IM_CHAIN_CD")
         Assert.Equal(New String() {"1234", "9999"}, rows.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
         Assert.Equal("他チェーン", rows.Select("IM_CHAIN_CD = '" & other & "'")(0)("IM_ITEM_NAME"))
+        Assert.Equal(3, ItemRows("SELECT IM_INDEX FROM ITEM_MASTER WHERE IM_INDEX IS NOT NULL").Rows.Count)
     End Sub
 
-    ' メニュー 6（受信、通信手順 FILE）：受信した商品マスタ（MTI）のファイルを既定の定義で ITEM_MASTER に取り込み、wk\data\Backup へ移す
+    ' メニュー 6（受信、通信手順 FILE）：受信した商品マスタ（MTI）のファイルを既定の定義で ITEM_MASTER に取り込み、wk\data\Backup へ移す。
+    ' 利用会社 001、002 の順に受信し、それぞれ自分の商品だけを書き、数える（入出力履歴の新規・更新件数）
     <Fact>
     Public Sub MenuSixImportsTheReceivedItemFile()
         Start()
-        PutReceivedItemFile("""001"",""A001"",""りんご"",12,100,198")
-        guard.Actions("FrmV7Receive") = AddressOf ClickReceive
-        OpenMenu(6)
+        For Each user As String In New String() {"001", "002"}
+            Assert.Equal(0, st.setUserName(user))
+            PutReceivedItemFile("""" & user & """,""A001"",""りんご"",12,100,198" & vbCrLf & """" & user & """,""B" & user & """,""みかん"",6,50,98", user)
+            guard.Actions("FrmV7Receive") = AddressOf ClickReceive
+            OpenMenu(6)
+            Threading.Thread.Sleep(1000) ' 履歴の管理番号は秒と受信ごとの連番
+        Next
         Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
-        Assert.Equal(New String() {"FrmV7Receive"}, guard.Opened.ToArray)
-        Assert.Equal(New Object() {"9999", "001", "A001", "りんご"}, ItemRows("SELECT IM_CHAIN_CD, IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME FROM ITEM_MASTER").Rows.Cast(Of DataRow).Single.ItemArray)
-        Assert.True(File.Exists(Path.Combine(root, "wk", "data", "Backup", "MTI0001.csv")))
+        Assert.Equal(New String() {"FrmV7Receive", "FrmV7Receive"}, guard.Opened.ToArray)
+        Assert.Equal({"001,A001", "001,B001", "002,A001", "002,B002"}, ItemRows("SELECT IM_USER_CD, IM_ITEM_CD FROM ITEM_MASTER WHERE IM_CHAIN_CD = '9999' ORDER BY IM_USER_CD, IM_ITEM_CD").Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+        Dim ds As DataSet = Nothing
+        CType(st.info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl).OpenDataSet(ds, "H", "SELECT IOH_CLAIM_CD, IOH_INPUT_P_COUNT, IOH_UPDATE_P_COUNT FROM INOUT_HISTORY ORDER BY IOH_NO")
+        Assert.Equal({"001,2,0", "002,2,0"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+        Assert.True(File.Exists(Path.Combine(root, "wk", "data", "Backup", "MTI0002.csv")))
         Assert.Empty(Directory.GetFiles(ReceiveDir))
     End Sub
 

@@ -102,14 +102,18 @@ Public Class IT2ScheBTests
         File.WriteAllText(Path.Combine(root, "wk", "data", "MTI0001.csv"), line & vbCrLf, sjis)
         Dim outDir As String = Path.Combine(root, "out")
         Directory.CreateDirectory(outDir)
-        Assert.Equal(0, RunReceiveJob(root, outDir))
-
+        ' 先に取り込まれた利用会社 002 の商品（前の取込の行は取込の入力にならない）
         Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2data1.mdb"))
         db.DBOpen()
-        Dim ds As DataSet = Nothing
-        db.OpenDataSet(ds, "ITEM_MASTER", "SELECT IM_CHAIN_CD, IM_ITEM_CD, IM_ITEM_NAME FROM ITEM_MASTER")
+        db.Execute("INSERT INTO ITEM_MASTER (IM_CHAIN_CD, IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME, IM_ADD_DATE) VALUES ('9999','002','B002','みかん','2020/01/01')")
         db.DBClose()
-        Assert.Equal(New Object() {"9999", "A001", "りんご"}, ds.Tables(0).Rows.Cast(Of DataRow).Single.ItemArray)
+        Assert.Equal(0, RunReceiveJob(root, outDir))
+
+        db.DBOpen()
+        Dim ds As DataSet = Nothing
+        db.OpenDataSet(ds, "ITEM_MASTER", "SELECT IM_USER_CD, IM_ITEM_CD, IM_ITEM_NAME FROM ITEM_MASTER ORDER BY IM_USER_CD")
+        db.DBClose()
+        Assert.Equal({"001,A001,りんご", "002,B002,みかん"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
         Assert.True(File.Exists(Path.Combine(root, "wk", "data", "Backup", "MTI0001.csv")))
         Assert.Equal(New String() {line}, File.ReadAllLines(Directory.GetFiles(outDir, "MTI*.txt").Single, sjis))
         Directory.Delete(root, True)
