@@ -72,7 +72,7 @@ namespace CrystalDecisions.CrystalReports.Engine
                 if (current == page)
                 {
                     if (img != null) g.DrawImage(img, bounds.Left, y, Math.Min(img.Width, bounds.Width), h);
-                    else g.DrawString((string)item, TextFont, Brushes.Black, new RectangleF(bounds.Left, y, bounds.Width, lineH));
+                    else g.DrawString((string)item, TextFont, Brushes.Black, bounds.Left, y); // at a point: Mono clips a layout rectangle away on a printer
                 }
                 y += h;
             }

@@ -1,5 +1,6 @@
 // Stand-in for System.Data.OleDb.OleDbDataReader over a SQLite reader. Columns declared as a date
-// type come back as DateTime however the text was written (Jet stores dates, SQLite text).
+// type come back as DateTime however the text was written (Jet stores dates, SQLite text), and a number
+// written to one as the date it stands for, as Jet reads it.
 using System;
 using System.Collections;
 using System.Data;
@@ -57,7 +58,9 @@ public class OleDbDataReader : DbDataReader
         if (_inner.IsDBNull(ordinal)) return DBNull.Value;
         if (IsDateColumn(ordinal))
         {
-            string text = _inner.GetString(ordinal);
+            string text;
+            try { text = _inner.GetString(ordinal); }
+            catch (InvalidCastException) { return DateTime.FromOADate(_inner.GetDouble(ordinal)); } // a number: Jet's days since 1899/12/30
             return JetTypes.ToDate(text) ?? (object)text;
         }
         return _inner.GetValue(ordinal);

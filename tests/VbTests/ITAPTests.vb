@@ -992,27 +992,30 @@ End Class
 ' 連番 (DSH / DSM_REN_NO) は 10 桁の文字のまま入り、取り込んだ伝票は出荷確定 (NSK) (ITCP ClsPRISATRO012: 表示、チェックＯＮ、確定) が確定する
 Public Class ITAPNskImportTests
 
+    ' 連携データのレイアウトは NSK のサンプルチェーン 7777 のもの: 見出し DH (FJIRLDH: 取引先・部署・請求先・店・納品日・発注日・伝票番号・連番・集荷日) と
+    ' 明細 DM (FJIRLDM: 行・商品・JAN・数量・原単価・原価金額・変非区分・製造日・賞味期限 (未定の 0))
+    Friend Shared Sub ImportLinkData(ByVal s As ITZP.ClsITZ99Z)
+        Dim inFile As String = Path.Combine(ITOPTestApp.Root(), "nsk.dt0")
+        File.WriteAllText(inFile, String.Concat(
+            {ITCPTests.Fixed("DH~2", "V1~6", "83~4", "P1~6", "M001~6", "20261201~8", "20261130~8", "000000420~9", "0000000001~10", "20261130~8"),
+             ITCPTests.Fixed("DM~2", "01~2", "S1~13", "4900000000011~13", "0000010~7", "000012000~9", "0000001200~10", "0~1", "00000000~8", "00000000~8")}.Select(Function(l) l.PadRight(128) & vbCrLf)),
+            Text.Encoding.GetEncoding("Shift_JIS"))
+        Using f As New ITAP.ClsITA074(s, New ITAP.ClsITA099)
+            f.Show()
+            ITOPTestApp.Ctl(f, "txtPath").Text = inFile
+            CType(ITOPTestApp.Ctl(f, "btnStart"), Button).PerformClick()
+        End Using
+    End Sub
+
     Private Shared Sub JobImport()
         ITOPTestApp.Answer(Function()
-                               ' 連携データのレイアウトは NSK のサンプルチェーン 7777 のもの: 見出し DH (FJIRLDH: 取引先・部署・請求先・店・納品日・発注日・伝票番号・連番・集荷日) と
-                               ' 明細 DM (FJIRLDM: 行・商品・JAN・数量・原単価・原価金額・変非区分・製造日・賞味期限 (未定の 0))
-                               Dim root As String = ITOPTestApp.Root()
-                               Dim inFile As String = Path.Combine(root, "nsk.dt0")
-                               File.WriteAllText(inFile, String.Concat(
-                                   {ITCPTests.Fixed("DH~2", "V1~6", "83~4", "P1~6", "M001~6", "20261201~8", "20261130~8", "000000420~9", "0000000001~10", "20261130~8"),
-                                    ITCPTests.Fixed("DM~2", "01~2", "S1~13", "4900000000011~13", "0000010~7", "000012000~9", "0000001200~10", "0~1", "00000000~8", "00000000~8")}.Select(Function(l) l.PadRight(128) & vbCrLf)),
-                                   Text.Encoding.GetEncoding("Shift_JIS"))
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "7777")
                                s.p_strVersion = "NSK"
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定 (サンプルチェーンの ITAP.xml)
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
-                               Using f As New ITAP.ClsITA074(s, New ITAP.ClsITA099)
-                                   f.Show()
-                                   ITOPTestApp.Ctl(f, "txtPath").Text = inFile
-                                   CType(ITOPTestApp.Ctl(f, "btnStart"), Button).PerformClick()
-                               End Using
+                               ImportLinkData(s)
                                s.p_ITZ09E.GetConfFile("ITCP")
                                Using f As New ITCP.ClsPRISATRO012(s, New ITCP.ClsPRISATRO099(s))
                                    f.Show()
@@ -1042,7 +1045,7 @@ Public Class ITAPNskImportTests
 
 End Class
 
-' NSK の出荷データ出力 (ClsITA073、NSK のメニューのボタン 9): 未出荷の出荷確定 (ITTDSH / ITTDSM) を NSK のサンプルチェーン 7777 の CJYFMT / CJYRLDM の CSV で
+' NSK の出荷データ出力 (ClsITA073、NSK のメニューのボタン 9): 連携データ取込 (ClsITA074) が出荷確定 (ITTDSH / ITTDSM) に書いた未出荷の伝票を NSK のサンプルチェーン 7777 の CJYFMT / CJYRLDM の CSV で
 Public Class ITAPNskExportTests
 
     Private Shared Sub JobExport()
@@ -1053,6 +1056,7 @@ Public Class ITAPNskExportTests
                                s.p_ITZ09E.GetConfFile("ITAP")      ' メニュー (ClsITA001) が読む業務の設定
                                Dim seen As New List(Of String)
                                Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               ITAPNskImportTests.ImportLinkData(s)
                                Dim file As String = Path.Combine(ITOPTestApp.Root(), "ship.csv")
                                Using f As New ITAP.ClsITA073(s, New ITAP.ClsITA099)
                                    f.Show()
@@ -1070,11 +1074,10 @@ Public Class ITAPNskExportTests
 
     <Fact>
     Public Sub UnshippedSlipsAreExportedWithTheNskLayout()
-        Dim key As String = "'7777', 'V1', '83', 'P1', 'M001', 20261201, '000000420', '0000000001'"
-        Dim sql As String = "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_ADD_KBN, DSH_RCV_DT, DSH_DEL_F) VALUES (" & key & ", '2', '2026/11/30 10:00:00', 0);" & vbLf &
-                            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_SU, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 'S1', '12', '0', 0);"
+        ' 取り込んだ伝票 (ClsITA014 は日付の無い DSH_SAN_DT を 0 で書く: Jet の日付の数値)
+        Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);"
         ' 識別子・伝票番号・連番・店・納品日・行・商品・数量
-        Assert.Equal("""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""12""|データ出力完了しました。",
+        Assert.Equal("""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""10""|データの取り込みが完了しました。 伝票件数 = 1|データ出力完了しました。",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobExport))
     End Sub
 

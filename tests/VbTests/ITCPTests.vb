@@ -483,14 +483,37 @@ Public Class ITCPTests
                End Function)
     End Sub
 
-    <Fact>
-    Public Sub ProofListPrintsWithoutPreviewAndStampsThePrintTime()
+    ' printer: 一時フォルダで動かす CUPS (cupsd) に既定のプリンタ raw があり、一覧は PNG でなくそこへ行く。
+    ' プリンタが受けた印刷データ (PostScript) はフォルダに d*-001 として残り、その頁の文字 ((…)TJ) に伝票番号が載る
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub ProofListPrintsWithoutPreviewAndStampsThePrintTime(ByVal printer As Boolean)
         Dim root As String = MakeApp("3")
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
             "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_TNH_DT, SSH_SHU_DT, SSH_DEL_F) VALUES ('8888', 'V1', 'B', 'S', 'M', 20240106, '0000201', '1', '2024/01/06 09:30:00', 20240106, 20240105, 0);" & vbLf &
             "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU, SSM_SEI_GYO, SSM_SEI_DT, SSM_SHO_DT) VALUES ('8888', 'V1', 'B', 'S', 'M', 20240106, '0000201', '1', '1', '4901', '4901', 12, 0, 20240101, 20240301);")
-        ' 一覧は 1 頁 (1 部)
-        Assert.Equal("True|True/True|0000201,2024/01/06 9:30:00|1", ITBPTests.RunInApp(root, AddressOf JobProofPrint, root))
+        Dim cups As String = Path.Combine(root, "cups")
+        Dim cupsd As Process = Nothing
+        If printer Then
+            Directory.CreateDirectory(cups)
+            Directory.CreateDirectory(Path.Combine(root, "print"))
+            File.WriteAllText(Path.Combine(cups, "cupsd.conf"), "Listen " & cups & "/sock" & vbLf & "PreserveJobFiles Yes" & vbLf)
+            File.WriteAllText(Path.Combine(cups, "cups-files.conf"), String.Concat({"ServerRoot", "RequestRoot", "TempDir", "CacheDir", "StateDir", "ErrorLog", "AccessLog", "PageLog"}.Select(Function(k) k & " " & cups & If(k.EndsWith("Log"), "/log", "") & vbLf)))
+            File.WriteAllText(Path.Combine(cups, "printers.conf"), "<DefaultPrinter raw>" & vbLf & "DeviceURI file:///dev/null" & vbLf & "State Idle" & vbLf & "Accepting Yes" & vbLf & "</DefaultPrinter>" & vbLf)
+            cupsd = Process.Start("/usr/sbin/cupsd", "-f -c " & cups & "/cupsd.conf -s " & cups & "/cups-files.conf")
+            Do Until File.Exists(Path.Combine(cups, "sock")) OrElse cupsd.WaitForExit(100) : Loop
+            Environment.SetEnvironmentVariable("CUPS_SERVER", Path.Combine(cups, "sock"))
+        End If
+        Try
+            ' 一覧は 1 頁 (1 部)
+            Assert.Equal("True|True/True|0000201,2024/01/06 9:30:00|" & If(printer, 0, 1), ITBPTests.RunInApp(root, AddressOf JobProofPrint, root))
+            If printer Then
+                Dim ps As String = File.ReadAllText(Directory.GetFiles(cups, "d*").Single)
+                Assert.Contains("0000201", String.Concat(RegularExpressions.Regex.Matches(ps.Substring(ps.IndexOf("%%Page:")), "\(([^)]*)\)").Cast(Of RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)))
+            End If
+        Finally
+            Environment.SetEnvironmentVariable("CUPS_SERVER", Nothing)
+            If cupsd IsNot Nothing Then cupsd.Kill() : cupsd.WaitForExit()
+        End Try
     End Sub
 
 End Class
