@@ -305,12 +305,12 @@ Public Class IT2MenuTests
                End Sub
     End Function
 
-    ' メニュー 6 で受信した受領（REC、明細 2 行）・返品（RTN）を既定の定義で ACCEPT_LIST / RETURN_LIST と明細に取り込み（伝票の計は明細から）、
+    ' メニュー 6 で受信した受領（REC、明細 2 行）・返品（RTN）を既定の定義で ACCEPT_LIST / RETURN_LIST と明細に取り込み（伝票の計は明細から、計上日は明細にも、返品の明細には元行番号）、
     ' メニュー 3 の受領・返品一覧が並べる
     <Fact>
     Public Sub MenuThreeListsTheReceivedAcceptsAndReturns()
         Start()
-        PutReceivedAcceptAndReturn({"""1"",""りんご"",10,8,100,800", """2"",""みかん"",5,5,50,250"}, """1"",""りんご"",2,100,200")
+        PutReceivedAcceptAndReturn({"""1"",""りんご"",10,8,100,800", """2"",""みかん"",5,5,50,250"}, """1"",""1"",""りんご"",2,100,200")
         guard.Actions("FrmV7Receive") = AddressOf ClickReceive
         OpenMenu(6)
         Dim rows As New List(Of String)
@@ -328,9 +328,9 @@ Public Class IT2MenuTests
         Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
         Assert.Equal(New String() {"FrmV7Receive", "FrmV7SubMenuREC", "FrmV7AcceptReturnList"}, guard.Opened.ToArray)
         Assert.Equal(New String() {"0,F1,13,1050", "2,F1,2,200"}, rows.ToArray)
-        Dim lines As DataTable = ItemRows("SELECT AD_CHAIN_CD, AD_CLAIM_CD, AD_TRADE_NUMBER, AD_ITEM_NAME FROM ACCEPT_DETAILS INNER JOIN ACCEPT_LIST ON AD_INDEX = AL_INDEX UNION ALL " &
-                                       "SELECT RD_CHAIN_CD, RD_CLAIM_CD, RD_TRADE_NUMBER, RD_ITEM_NAME FROM RETURN_DETAILS INNER JOIN RETURN_LIST ON RD_INDEX = RL_INDEX")
-        Assert.Equal(New String() {"9999,001,T001,りんご", "9999,001,T001,みかん", "9999,001,H001,りんご"}, lines.Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)).ToArray)
+        Dim lines As DataTable = ItemRows("SELECT AD_CHAIN_CD, AD_CLAIM_CD, AD_TRADE_NUMBER, AD_LINE_NO, AD_TRANS_OWNERSHIP_DATE, AD_ITEM_NAME FROM ACCEPT_DETAILS INNER JOIN ACCEPT_LIST ON AD_INDEX = AL_INDEX UNION ALL " &
+                                       "SELECT RD_CHAIN_CD, RD_CLAIM_CD, RD_TRADE_NUMBER, RD_ADD_LINE_NO, RD_TRANS_OWNERSHIP_DATE, RD_ITEM_NAME FROM RETURN_DETAILS INNER JOIN RETURN_LIST ON RD_INDEX = RL_INDEX")
+        Assert.Equal(New String() {"9999,001,T001,1,20261205,りんご", "9999,001,T001,2,20261205,みかん", "9999,001,H001,1,20261205,りんご"}, lines.Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)).ToArray)
     End Sub
 
     ' 旧型チェーンの受信（メニュー 6）：受領・返品を取り込み、sysconf CLAIM_CREATE_CTRL のとおり利用会社の出荷・受領・返品から売掛を作る。
@@ -342,7 +342,7 @@ Public Class IT2MenuTests
         Exec("INSERT INTO ORDERSHIP_LIST (OL_INDEX, OL_CHAIN_CD, OL_PAYER_CD, OL_BUYER_CD, OL_TRADE_NUMBER, OL_FINL_DELV_CD, OL_CLAIM_CD, OL_SELLER_CD, OL_FINL_DELV_DATE, OL_SHIP_QUANT_TOTAL, OL_SHIP_AMOUNT_ORIGNL_PRICE_TOTAL, OL_SHIPTRANS_DATE) " &
              "VALUES ('O1','1234','P1','B1','T001','F1','001','S1',20261205,10,1000,'2026/12/05 10:00:00')")
         Exec("INSERT INTO ORDERSHIP_DETAILS (OD_INDEX, OD_CHAIN_CD, OD_CLAIM_CD, OD_TRADE_NUMBER, OD_LINE_NO, OD_ITEM_NAME, OD_SHIP_QUANT, OD_SHIP_AMOUNT_ORIGNL_PRICE) VALUES ('O1','1234','001','T001',1,'りんご',10,1000)")
-        PutReceivedAcceptAndReturn({"""1"",""りんご"",10,8,100,800"}, """1"",""りんご"",2,100,200")
+        PutReceivedAcceptAndReturn({"""1"",""りんご"",10,8,100,800"}, """1"",""1"",""りんご"",2,100,200")
         ' 受領の無い返品 T002：旧型チェーンのは返品だけの売掛になり、受信したのでないチェーン 9999 のは売掛にならず抽出日時も押されない
         For Each chain As String In New String() {"1234", "9999"}
             Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_CLAIM_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_TRANS_OWNERSHIP_DATE, RL_QUANT_TOTAL) VALUES ('R" & chain & "','" & chain & "','001','H002','T002',20261205,1)")
@@ -364,7 +364,9 @@ Public Class IT2MenuTests
         Assert.Equal(New String() {"T001", "8", "T001", "2", "T001", "8", "2", "3", "T002"}, listed.ToArray)
         Assert.Equal(0, ItemRows("SELECT CL_INDEX FROM CREDITSALE_LIST WHERE CL_CHAIN_CD = '9999'").Rows.Count)
         Assert.Equal("R9999", ItemRows("SELECT RL_INDEX FROM RETURN_LIST WHERE RL_CREDITSALE_DATE IS NULL").Rows.Cast(Of DataRow).Single()(0))
-        Assert.Equal(New String() {"""T001"",""F1"",""本店"",20261205,""3"",""1"",""りんご"",10,8,0,800"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
+        Assert.Equal(New String() {"""T001"",""F1"",""本店"",20261205,""3"",""1"",""りんご"",10,8,2,800"}, File.ReadAllLines(outFile, Text.Encoding.GetEncoding("Shift_JIS")))
+        ' 返品は元行番号で受領の行に付く：行の返品は 2 個、単価 100、金額 200
+        Assert.Equal("2,100,200", String.Join(",", ItemRows("SELECT CD_RETURN_QUANT, CD_ORIGNL_PRICE_RETURN, CD_AMOUNT_ORIGNL_PRICE_RETURN FROM CREDITSALE_DETAILS WHERE CD_CHAIN_CD = '1234'").Rows.Cast(Of DataRow).Single.ItemArray))
     End Sub
 
     ' 旧型チェーンの受領・返品・売掛の一覧（メニュー 3 / 31 / 32）：計上日の期間で検索し、1 行目の明細ボタンで伝票の明細を開く
