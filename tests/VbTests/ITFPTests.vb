@@ -170,7 +170,7 @@ Public Class ITFPTests
         Assert.Equal("1|画面内容を設定ファイルに保存します。宜しいですか|True|DUMMY/1,111111/3", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobDestination))
     End Sub
 
-    ' 入出力レイアウト設定 (ClsITF041): 受信 CSV のレイアウトを読み (無ければ新規)、改行コードを決めて保存する
+    ' 入出力レイアウト設定 (ClsITF041): 受信 CSV のファイル構成を読み (無ければ新規)、そのまま保存する
     Private Shared Sub JobLayout()
         IT1PartApp.Answer(Function()
                               Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
@@ -190,8 +190,6 @@ Public Class ITFPTests
                               CType(IT1PartApp.Ctl(f041, "rdoCsv"), RadioButton).Checked = True
                               Dim bar As ToolBar = CType(IT1PartApp.Ctl(f041, "ctlToolBar"), ToolBar)
                               IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
-                              Dim line As ComboBox = CType(IT1PartApp.Ctl(f041, "cboLine"), ComboBox)
-                              line.SelectedIndex = 1
                               IT1PartApp.Invoke(f041, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(3)))
                               tmr.Stop()
                               Dim saved As String() = {Path.Combine(root, "conf", "8888", "CJYFMT.xml")}
@@ -204,63 +202,83 @@ Public Class ITFPTests
 
     <Fact>
     Public Sub LayoutSettingsSaveTheFileLayout()
-        ' サンプルチェーンの受注データ出力のレイアウト (CJYFMT) を読み、CSV のファイル設定で保存する
-        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=0,IDTLEN=0,IDTLINE=CRLF",
+        ' サンプルチェーンの受注データ出力のファイル構成 (CJYFMT) を読み、出荷した識別子の位置と改行コードのまま CSV で保存する
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|CJYFMT.xml|FORMAT=CSV,BASELEN=0,IDTPOS=1,IDTLEN=0,IDTLINE=CRLF",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobLayout))
     End Sub
 
-    ' レコード構成 (ClsITF042) をメニューの「入出力レイアウト設定」(ClsITF041) の明細のリンクから: 出荷する受信 CSV の明細
-    ' (8888 の CJYRLDM) の項目名を一つ変えて保存する。ほかの項目名と結合列は出荷したまま残る
+    ' レコード構成 (ClsITF042) をメニューの「入出力レイアウト設定」(ClsITF041) の明細のリンクから: 出荷するレイアウト (chain の file) の
+    ' 項目名を一つ (1 行目、識別子の項目) 変えて保存する。ほかの項目名と結合列は出荷したまま残り、041 が読んだ識別子の位置が入る
+    Private Shared Function EditLayout(ByVal chain As String, ByVal radios() As String, ByVal file As String) As String
+        Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+        Dim seen As New List(Of String)
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                 If top Is Nothing Then Exit Sub
+                                 If top.Name = "ClsITF041" AndAlso seen.Count = 0 Then
+                                     seen.Add(top.Name)
+                                     For Each r As String In radios
+                                         CType(IT1PartApp.Ctl(top, r), RadioButton).Checked = True
+                                     Next
+                                     Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
+                                     IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                                     top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "LinkLabel_Click", IT1PartApp.Ctl(top, "lnkDMRecset"), EventArgs.Empty))
+                                 ElseIf top.Name = "ClsITF042" AndAlso seen.Count = 1 Then
+                                     seen.Add(top.Name)
+                                     IT1PartApp.Ctl(top, "txtName1").Text = "識別子"
+                                     Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
+                                     top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1))))
+                                 ElseIf Not top.Name.StartsWith("ClsIT") Then
+                                     seen.Add(MsgText(top))
+                                     top.DialogResult = DialogResult.Yes
+                                 Else
+                                     seen.Add(top.Name)
+                                     top.DialogResult = DialogResult.Cancel
+                                 End If
+                             End Sub
+        tmr.Start()
+        Dim s As ITZP.ClsITZ99Z = IT1PartApp.Session(chain)
+        Dim rows() As DataRow = Nothing   ' 版 (STD / NSK) は起動 (ITJP) と同じく sysconf の VERSION
+        If s.p_ITZ09E.GetConfInfo("VERSION", s.p_ITZ09E.p_dsSysConf.Tables(0), rows) Then s.p_strVersion = CStr(rows(0)("VALUE"))
+        Dim menu As New ITFP.ClsITF000(s)
+        menu.Show()
+        CType(IT1PartApp.Ctl(menu, "Button6"), Button).PerformClick()
+        tmr.Stop()
+        menu.Close()
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(root, "conf", chain, file & ".xml"))
+        Dim cols As IEnumerable(Of DataRow) = ds.Tables(0).Rows.Cast(Of DataRow).Where(Function(r) CStr(r("KEY1")) <> "RECORD")
+        Return String.Join(",", seen) & "|" &
+            String.Join(",", cols.Where(Function(r) CStr(r("KEY3")) = "NAME").Select(Function(r) r("KEY2") & "=" & r("VALUE"))) & "|" &
+            String.Join(",", cols.Where(Function(r) CStr(r("KEY3")) = "BINDCOL").Select(Function(r) r("VALUE"))) & "|" &
+            CStr(ds.Tables(0).Select("KEY1 = 'RECORD' AND KEY2 = 'IDTPOS'")(0)("VALUE"))
+    End Function
+
     Private Shared Sub JobRecordLayout()
-        IT1PartApp.Answer(Function()
-                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
-                              Dim seen As New List(Of String)
-                              Dim tmr As New Timer With {.Interval = 300}
-                              AddHandler tmr.Tick, Sub()
-                                                       Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-                                                       If top Is Nothing Then Exit Sub
-                                                       If top.Name = "ClsITF041" AndAlso seen.Count = 0 Then
-                                                           seen.Add(top.Name)
-                                                           CType(IT1PartApp.Ctl(top, "rdoRcv"), RadioButton).Checked = True
-                                                           CType(IT1PartApp.Ctl(top, "rdoCsv"), RadioButton).Checked = True
-                                                           Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
-                                                           IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
-                                                           CType(IT1PartApp.Ctl(top, "cboLine"), ComboBox).SelectedIndex = 1 ' 041 は CJYFMT の改行コードを出さない
-                                                           top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "LinkLabel_Click", IT1PartApp.Ctl(top, "lnkDMRecset"), EventArgs.Empty))
-                                                       ElseIf top.Name = "ClsITF042" AndAlso seen.Count = 1 Then
-                                                           seen.Add(top.Name)
-                                                           IT1PartApp.Ctl(top, "txtName1").Text = "識別子"
-                                                           Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
-                                                           top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1))))
-                                                       ElseIf Not top.Name.StartsWith("ClsIT") Then
-                                                           seen.Add(MsgText(top))
-                                                           top.DialogResult = DialogResult.Yes
-                                                       Else
-                                                           seen.Add(top.Name)
-                                                           top.DialogResult = DialogResult.Cancel
-                                                       End If
-                                                   End Sub
-                              tmr.Start()
-                              Dim menu As New ITFP.ClsITF000(IT1PartApp.Session())
-                              menu.Show()
-                              CType(IT1PartApp.Ctl(menu, "Button6"), Button).PerformClick()
-                              tmr.Stop()
-                              menu.Close()
-                              Dim ds As New DataSet
-                              ds.ReadXml(Path.Combine(root, "conf", "8888", "CJYRLDM.xml"))
-                              Dim cols As IEnumerable(Of DataRow) = ds.Tables(0).Rows.Cast(Of DataRow).Where(Function(r) CStr(r("KEY1")) <> "RECORD")
-                              Return String.Join(",", seen) & "|" &
-                                  String.Join(",", cols.Where(Function(r) CStr(r("KEY3")) = "NAME").Select(Function(r) r("KEY2") & "=" & r("VALUE"))) & "|" &
-                                  String.Join(",", cols.Where(Function(r) CStr(r("KEY3")) = "BINDCOL").Select(Function(r) r("VALUE")))
-                          End Function)
+        IT1PartApp.Answer(Function() EditLayout("8888", {"rdoRcv", "rdoCsv"}, "CJYRLDM"))
     End Sub
 
     <Fact>
     Public Sub RecordLayoutSavesAShippedLayout()
+        ' 受信 CSV の明細 (8888 の CJYRLDM)
         Assert.Equal("ClsITF041,ClsITF042,画面内容を設定ファイルに保存します。宜しいですか,ClsITF041|" &
                      "C01=識別子,C02=店コード,C03=伝票番号,C04=納品日,C05=行番号,C06=JANコード,C07=商品名,C08=数量|" &
-                     ",DNH_MSE_CD,DNH_DEN_NO,DNH_NOU_DT,DNM_GYO_NO,DNM_JAN_CD,DNM_SHO_NM,DNM_SU",
+                     ",DNH_MSE_CD,DNH_DEN_NO,DNH_NOU_DT,DNM_GYO_NO,DNM_JAN_CD,DNM_SHO_NM,DNM_SU|1",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobRecordLayout))
+    End Sub
+
+    Private Shared Sub JobFixedRecordLayout()
+        IT1PartApp.Answer(Function() EditLayout("7777", {"rdoRcv", "rdoFix", "rdoIn"}, "FJIRLDM"))
+    End Sub
+
+    <Fact>
+    Public Sub RecordLayoutSavesAShippedFixedLayout()
+        ' 固定長では識別子の位置と長さの項目に固定値が要る: NSK のチェーン 7777 の連携データ (インライン受信) の明細 FJIRLDM
+        Assert.Equal("ClsITF041,ClsITF042,画面内容を設定ファイルに保存します。宜しいですか,ClsITF041|" &
+                     "C00=識別子,C01=行番号,C02=商品コード,C03=JANコード,C04=数量,C05=原単価,C06=原価金額,C07=変非区分,C08=製造日,C09=賞味期限|" &
+                     ",DSM_GYO_NO,DSM_SHO_CD,DSM_JAN_CD,DSM_SU,DSM_GEN_TAN,DSM_GEN_GAK,DSM_HYM_KBN,DSM_SSZ_DT,DSM_SHO_DT|1",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobFixedRecordLayout))
     End Sub
 
     ' システム設定 (ClsITF021): 保存で伝票採番 (ITMSAI) と iTERAN の設定 (quateRen.xml: ログ期間、お知らせ表示) を書く

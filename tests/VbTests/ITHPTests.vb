@@ -36,10 +36,10 @@ Public Class ITHPTests
     <Fact>
     Public Sub ExportsTheSlipsOfTheChosenDate()
         Dim root As String = IT1PartApp.Make(Slips)
-        ' 072: 伝票ヘッダ D (伝票番号, 明細件数) と明細 M (行番号, JAN, 数量); 071: 明細だけ (識別子なし)。2026/01/06 の伝票は出ない
+        ' 072: 伝票ヘッダ D (伝票番号, 明細件数) と明細 M (行番号, JAN, 数量); 071: 明細だけ。2026/01/06 の伝票は出ない
         Dim pad As String = New String(" "c, 20)
         Assert.Equal("納品データ出力(チェーン) 取引先:,2026/01/06,2026/01/05|DDEN00001002" & pad & "        /M0149012345678940012" & pad & "/M0249098765432100003" & pad & "/|" &
-                     "納品明細データ出力(チェーン) 取引先:,2026/01/06,2026/01/05|0149012345678940012" & pad & " /0249098765432100003" & pad & " /",
+                     "納品明細データ出力(チェーン) 取引先:,2026/01/06,2026/01/05|M0149012345678940012" & pad & "/M0249098765432100003" & pad & "/",
                      IT1PartApp.Run(root, AddressOf JobExport))
     End Sub
 
