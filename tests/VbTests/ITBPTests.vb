@@ -170,7 +170,7 @@ Public Class ITBPTests
     End Sub
 
     ' HTTP EDI サーバーの代わり: 0106 で 1 ブロック(7 番目の項目がデータ長)を返し、0110 で終了を受ける
-    Private Shared Function Serve(ByVal listener As HttpListener, ByVal data As String, ByVal seen As List(Of String)) As Threading.Thread
+    Friend Shared Function Serve(ByVal listener As HttpListener, ByVal data As String, ByVal seen As List(Of String)) As Threading.Thread
         Dim th As New Threading.Thread(
             Sub()
                 Try

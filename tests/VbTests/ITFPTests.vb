@@ -269,4 +269,185 @@ Public Class ITFPTests
         Assert.Equal(Path.Combine("<root>", "ros3data") & "\TIYRCV", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobRos3File))
     End Sub
 
+    ' 開いたモーダル画面を名前ごとの手順 (steps) で入力し、メッセージには「はい」で答えて本文を集める
+    Private Shared Function Drive(ByVal seen As List(Of String), ByVal steps As Dictionary(Of String, Action(Of Form))) As Timer
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                 If top Is Nothing Then Exit Sub
+                                 If steps.ContainsKey(top.Name) Then
+                                     Dim stp As Action(Of Form) = steps(top.Name)
+                                     steps.Remove(top.Name)
+                                     top.BeginInvoke(Sub() stp(top))
+                                 ElseIf Not top.Name.StartsWith("ClsIT") Then
+                                     seen.Add(MsgText(top))
+                                     top.DialogResult = DialogResult.Yes
+                                 End If
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    Private Shared Sub Press(ByVal f As Form, ByVal button As Integer)
+        Dim bar As ToolBar = CType(IT1PartApp.Ctl(f, "ctlToolBar"), ToolBar)
+        IT1PartApp.Invoke(f, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(button)))
+    End Sub
+
+    ' 名前=値 の入力
+    Private Shared Sub Enter(ByVal f As Form, ByVal ParamArray texts() As String)
+        For Each t As String In texts
+            IT1PartApp.Ctl(f, t.Substring(0, t.IndexOf("="c))).Text = t.Substring(t.IndexOf("="c) + 1)
+        Next
+    End Sub
+
+    ' 送受信ファイル設定 (ClsITF019): 一覧の TNYFMT (出荷データ、送信) を表示し、texts を入れ、コード変換種別の一覧の 1 番目 (0 変換なし) で保存して閉じる
+    Private Shared Sub FileRow(ByVal f As Form, ByVal ParamArray texts() As String)
+        Dim id As ComboBox = CType(IT1PartApp.Ctl(f, "cbo_File_ID"), ComboBox)
+        id.SelectedIndex = id.FindString("TNYFMT")
+        Press(f, 1)
+        Enter(f, texts)
+        CType(IT1PartApp.Ctl(f, "cbo_SJIS"), ComboBox).SelectedIndex = 1
+        Press(f, 3)
+        f.Close()
+    End Sub
+
+    ' 送受信先設定 (ClsITF010) でプロトコル prt を選んでその設定画面を開き、steps で入力・保存したあと、保存した設定で
+    ' TNYFMT を送る (070 ClsITB011)。「メッセージ|送信の結果|プロトコル|取引先の送受信ファイルの行」を返す
+    Private Shared Function SaveAndSend(ByVal prt As Integer, ByVal steps As Dictionary(Of String, Action(Of Form))) As String
+        Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+        Dim s As ITZP.ClsITZ99Z = Session()
+        Dim seen As New List(Of String)
+        Dim tmr As Timer = Drive(seen, steps)
+        Dim f010 As New ITFP.ClsITF010(s, New ITFP.ClsITF099)
+        f010.Show()
+        CType(IT1PartApp.Ctl(f010, "cbo_PRT_NO"), ComboBox).SelectedIndex = prt
+        IT1PartApp.Invoke(f010, "Button_Click", Nothing, EventArgs.Empty)
+        tmr.Stop()
+        f010.Close()
+        Directory.CreateDirectory(Path.Combine(root, "wk"))
+        File.WriteAllText(Path.Combine(root, "wk", "TNYSND.dt0"), "SHUKKA")
+        Directory.SetCurrentDirectory(Path.Combine(root, "bin"))
+        Dim b As New ITBP.ClsITB011(s)
+        b.ITB099.strFileID = "TNYFMT" : b.ITB099.strProcMode = "SND" : b.ITB099.strReRunMode = ""
+        Dim sent As Boolean = b.ControlProc()
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(root, "conf", "8888", "CFSNDRCV.xml"))
+        Return String.Join(",", seen) & "|" & sent & "|" & b.ITB099.strProtocol & "|" &
+            String.Join(",", ds.Tables(0).Select("CF019_TRI_CD = '111111'").Select(Function(r) r("CF019_PRT_NO") & "/" & r("CF019_FILE_ID") & "/" & r("CF019_SR_KBN") & "/" & r("CF019_SJIS")))
+    End Function
+
+    ' 全銀TCP (ClsITF013) と送受信ファイル (ClsITF019: コード変換種別の一覧は CLSITF019.xml の行) を保存し、その設定で Z_TCP (stubs) から送る
+    Private Shared Sub JobZtcp()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim host As String = Path.Combine(root, "ZTCP")
+                              Dim r As String = SaveAndSend(3, New Dictionary(Of String, Action(Of Form)) From {
+                                  {"ClsITF013", Sub(f)
+                                                    CType(IT1PartApp.Ctl(f, "rdo_LAN"), RadioButton).Checked = True
+                                                    Enter(f, "txt_APP_PATH=" & host, "txt_YOUR_ID=0102030405060A", "txt_MY_ID=0A0B0C0D0E0F10", "txt_ZG_PASS=PASS01",
+                                                          "num_IP1=127", "num_IP2=0", "num_IP3=0", "num_IP4=1")
+                                                    IT1PartApp.Invoke(f, "btnFILE_Click", Nothing, EventArgs.Empty)
+                                                    Press(f, 1)
+                                                End Sub},
+                                  {"ClsITF019", Sub(f) FileRow(f, "txt_DATA_NM=出荷データ", "txt_CT_FILE_NM=TNYSND", "txt_PC_FILE_NM=TNYSND", "txt_ZFA_KEY=KEY001")}})
+                              Return r & "|" & File.ReadAllText(Path.Combine(host, "SEND", "TNYSND.dt0"))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ZtcpSettingsSavedFromTheMenuSendThroughZTcp()
+        Dim root As String = IT1PartApp.Make("")
+        ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|True|ZTCP|3/TNYFMT/1/0|SHUKKA", IT1PartApp.Run(root, AddressOf JobZtcp))
+    End Sub
+
+    ' HTTPS (ClsITF011: データ部文字コードの一覧は CLSITF011.xml の行、接続はチェーンの CFHTTPS の行) と送受信ファイル (取引先の行が無いので
+    ' チェーンの DUMMY の行を出す) を保存し、その設定でこのマシンの HTTP サーバー (ITBPTests.Serve) に送る
+    Private Shared Sub JobHttps()
+        IT1PartApp.Answer(Function()
+                              Dim tcp As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+                              tcp.Start()
+                              Dim url As String = "http://127.0.0.1:" & CType(tcp.LocalEndpoint, Net.IPEndPoint).Port & "/edi/"
+                              tcp.Stop()
+                              Dim listener As New Net.HttpListener
+                              listener.Prefixes.Add(url)
+                              listener.Start()
+                              Dim got As New List(Of String)
+                              ITBPTests.Serve(listener, "", got)
+                              Try
+                                  Return SaveAndSend(1, New Dictionary(Of String, Action(Of Form)) From {
+                                      {"ClsITF011", Sub(f)
+                                                        Dim enc As ComboBox = CType(IT1PartApp.Ctl(f, "cboGetEncodNM"), ComboBox)
+                                                        enc.SelectedIndex = enc.FindString("932:")
+                                                        CType(IT1PartApp.Ctl(f, "cboDelimit"), ComboBox).SelectedIndex = 0
+                                                        CType(IT1PartApp.Ctl(f, "chkBASFlg"), CheckBox).Checked = True
+                                                        Enter(f, "txtConIp=" & url, "txtUId=U1", "txtYID=Y1", "txtMID=M1", "txtPswd=P1", "txtBasUid=B1", "txtBasPwd=BP")
+                                                        IT1PartApp.Invoke(f, "btnFILE_Click", Nothing, EventArgs.Empty)
+                                                        Press(f, 1)
+                                                    End Sub},
+                                      {"ClsITF019", Sub(f) FileRow(f)}}) & "|" & String.Join(",", got)
+                              Finally
+                                  listener.Close()
+                              End Try
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub HttpsSettingsSavedFromTheMenuSendToTheServer()
+        ' 取引先の HTTPS の行 (文字コード 932、BASIC 認証) と、チェーンの DUMMY の行からできた送信ファイルの行で送る (0311 番号取得、0301 送信)
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|True|HTTPS|1/TNYFMT/1/0|0311:TNYSND:10,0301:TNYSND:10:SHUKKA",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobHttps))
+    End Sub
+
+    ' ROS3 (ClsITF014: ブラウザ・デバッグの一覧は ClsITF014.xml の行、既定値はチェーンの CFROS3 の DUMMY の行) と送受信ファイルを保存し、
+    ' その設定で RWCLreq (stubs) から送る
+    Private Shared Sub JobRos3()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim host As String = Path.Combine(root, "ROS3")
+                              Dim ini As String = Path.Combine(host, "RWCLreq.ini")
+                              Directory.CreateDirectory(Path.Combine(root, "ros3data"))
+                              File.WriteAllText(ini, "[ROS3WEB]" & vbCrLf & "ros3_Default.Folder=" & Path.Combine(root, "ros3data") & vbCrLf)
+                              Dim r As String = SaveAndSend(4, New Dictionary(Of String, Action(Of Form)) From {
+                                  {"ClsITF014", Sub(f)
+                                                    CType(IT1PartApp.Ctl(f, "cbo_browser"), ComboBox).SelectedIndex = 3
+                                                    Enter(f, "txt_ROS3_PATH=" & host, "txt_ROS3_teigi=" & ini, "txt_URL=http://127.0.0.1/ros3",
+                                                          "txt_GROUP_ID=G1", "txt_USER_ID=U1", "txt_ROS_PASS=P1", "num_TCP_TIME=30")
+                                                    IT1PartApp.Invoke(f, "btnFILE_Click", Nothing, EventArgs.Empty)
+                                                    Press(f, 1)
+                                                End Sub},
+                                  {"ClsITF019", Sub(f) FileRow(f, "txt_DATA_NM=出荷データ", "txt_CT_FILE_NM=TNYSND", "txt_PC_FILE_NM=TNYSND")}})
+                              Dim ds As New DataSet
+                              ds.ReadXml(Path.Combine(root, "conf", "8888", "CFROS3.xml"))
+                              Return r & "|" & File.ReadAllText(Path.Combine(host, "SEND", "TNYSND")) & "|" &
+                                  String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(x) x("CF014_TRI_CD") & "/" & x("CF014_BROWSER") & "/" & x("CF014_DEBUG") & "/" & x("CF014_AGENTIP")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub Ros3SettingsSavedFromTheMenuSendThroughRwclReq()
+        Dim root As String = IT1PartApp.Make("")
+        ITBPTests.PlaceHost(root, "ROS3", "RWCLreq.exe")
+        ' 取引先の行はブラウザ 3、デバッグ e (一覧の 1 番目、DUMMY の既定値)、エージェントは DUMMY の行の値
+        Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|True|ROS3|4/TNYFMT/1/0|SHUKKA|DUMMY/1/e/127.0.0.1,111111/3/e/127.0.0.1",
+                     IT1PartApp.Run(root, AddressOf JobRos3))
+    End Sub
+
+    ' 入出力レイアウト設定 (ClsITF041) をサンプルチェーン 5555 (sysconf MULTIDATA TRUE) で開く: 業務の一覧は CLSITF041.xml の DATAKIND の行
+    Private Shared Sub JobDataKinds()
+        IT1PartApp.Answer(Function()
+                              Dim f041 As New ITFP.ClsITF041(IT1PartApp.Session("5555"), New ITFP.ClsITF099)
+                              f041.Show()
+                              Dim kinds As ComboBox = CType(IT1PartApp.Ctl(f041, "CboDataKind"), ComboBox)
+                              Return kinds.Visible & "|" & String.Join(",", kinds.Items.Cast(Of Object))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutSettingsListTheDataKindsOfAMultiDataChain()
+        Assert.Equal("True|受注 (出力):JY,受注 (入力):JI,出荷 (出力):SY,出荷 (入力):SI,仕入計上:IY,受領:JR",
+                     IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobDataKinds))
+    End Sub
+
 End Class
