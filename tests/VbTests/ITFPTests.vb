@@ -452,7 +452,7 @@ Public Class ITFPTests
                                       {"ClsITF011", Sub(f)
                                                         Dim enc As ComboBox = CType(IT1PartApp.Ctl(f, "cboGetEncodNM"), ComboBox)
                                                         enc.SelectedIndex = enc.FindString("932:")
-                                                        CType(IT1PartApp.Ctl(f, "cboDelimit"), ComboBox).SelectedIndex = 0
+                                                        CType(IT1PartApp.Ctl(f, "cboDelimit"), ComboBox).SelectedIndex = 1 ' TJYFMT の IDTLINE (CRLF)
                                                         CType(IT1PartApp.Ctl(f, "chkBASFlg"), CheckBox).Checked = True
                                                         Enter(f, "txtConIp=" & url, "txtUId=U1", "txtYID=Y1", "txtMID=M1", "txtPswd=P1", "txtBasUid=B1", "txtBasPwd=BP")
                                                         IT1PartApp.Invoke(f, "btnFILE_Click", Nothing, EventArgs.Empty)
