@@ -221,14 +221,12 @@ Public Class ITFPTests
                                      For Each r As String In radios
                                          CType(IT1PartApp.Ctl(top, r), RadioButton).Checked = True
                                      Next
-                                     Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
-                                     IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1)))
+                                     Press(top, 1)
                                      top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "LinkLabel_Click", IT1PartApp.Ctl(top, "lnkDMRecset"), EventArgs.Empty))
                                  ElseIf top.Name = "ClsITF042" AndAlso seen.Count = 1 Then
                                      seen.Add(top.Name)
                                      IT1PartApp.Ctl(top, "txtName1").Text = "識別子"
-                                     Dim bar As ToolBar = CType(IT1PartApp.Ctl(top, "ctlToolBar"), ToolBar)
-                                     top.BeginInvoke(Sub() IT1PartApp.Invoke(top, "ctlToolBar_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(1))))
+                                     top.BeginInvoke(Sub() Press(top, 1))
                                  ElseIf Not top.Name.StartsWith("ClsIT") Then
                                      seen.Add(MsgText(top))
                                      top.DialogResult = DialogResult.Yes
