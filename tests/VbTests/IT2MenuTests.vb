@@ -381,6 +381,30 @@ Public Class IT2MenuTests
         Assert.Equal("2,100,200", String.Join(",", ItemRows("SELECT CD_RETURN_QUANT, CD_ORIGNL_PRICE_RETURN, CD_AMOUNT_ORIGNL_PRICE_RETURN FROM CREDITSALE_DETAILS WHERE CD_CHAIN_CD = '1234'").Rows.Cast(Of DataRow).Single.ItemArray))
     End Sub
 
+    ' 受信（メニュー 6）の売掛作成：計上日が受領（12/10、2 行 11 個）と同じ返品 H302 は受領の売掛から引き、後の日（12/12）の返品 H301 は
+    ' 返品だけの売掛（符号 -）になる。旧型チェーンでは売掛一覧（32）が並べる
+    <Theory>
+    <InlineData("9999", "FrmV7Receive")>
+    <InlineData("1234", "frmReceive")>
+    Public Sub ReturnBookedOnALaterDayThanItsAcceptIsItsOwnCreditSale(ByVal chain As String, ByVal receiveForm As String)
+        Start(chain)
+        PutReceivedFile("REC0001.csv", "001", {"""1"",""りんご"",6,6,100,600", """2"",""みかん"",5,5,50,250"}.Select(Function(l) """001"",""T101"",""P1"",""B1"",""S1"",""F1"",""本店"",20261210,20261210," & l).ToArray)
+        PutReceivedFile("RTN0001.csv", "001", """001"",""H301"",""T101"",""P1"",""B1"",""S1"",""F1"",""本店"",20261212,""1"",""1"",""りんご"",2,100,200",
+                        """001"",""H301"",""T101"",""P1"",""B1"",""S1"",""F1"",""本店"",20261212,""2"",""2"",""みかん"",1,50,50",
+                        """001"",""H302"",""T101"",""P1"",""B1"",""S1"",""F1"",""本店"",20261210,""1"",""1"",""りんご"",1,100,100")
+        guard.Actions(receiveForm) = AddressOf ClickReceive
+        OpenMenu(6)
+        Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+        Dim cl As DataTable = ItemRows("SELECT CL_TRADE_NUMBER, CL_TRANS_OWNERSHIP_DATE, CL_CLAIM_SIGN, CL_QUANT_TOTAL_RETURN, CL_QUANT_TOTAL_INVOICE, CL_ORIGNLPRICE_TOTAL_INVOICE FROM CREDITSALE_LIST WHERE CL_CHAIN_CD = '" & chain & "' ORDER BY CL_TRANS_OWNERSHIP_DATE")
+        Assert.Equal(New String() {"T101,20261210,+,1,10,750", "T101,20261212,-,3,-3,-250"}, cl.Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)).ToArray)
+        If chain = "1234" Then
+            Dim listed As New List(Of String)
+            guard.Actions("FrmCreditSaleList") = ListAction(listed, "txtColB1", "txtColG1", "txtColB2", "txtColG2")
+            OpenMenu(32)
+            Assert.Equal(New String() {"T101", "1", "T101", "3"}, listed.ToArray)
+        End If
+    End Sub
+
     ' 旧型チェーンの受領・返品・売掛の一覧（メニュー 3 / 31 / 32）：計上日の期間で検索し、1 行目の明細ボタンで伝票の明細を開く
     <Theory>
     <InlineData(3, "FrmAcceptList", "FrmAcceptCorrect", "T001")>
