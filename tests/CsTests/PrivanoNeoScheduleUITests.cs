@@ -24,6 +24,15 @@ namespace CsTests
             Assert.Equal("S1|U1|09:00", r[1]);                              // tomorrow's 09:00 run of S1 in the grid
             Assert.Equal("0", r[2]);                                        // the day after the period: nothing
         }
+
+        [Fact]
+        public void ScheduleList_ChangedAndCancelledRunsKeepTheirPlaceInTheJapaneseCulture()
+        {
+            string[] r = PrivanoNeoScheduleBizTests.Run<ScheduleUiJobs, string[]>(j => j.ChangeFromList());
+            Assert.Equal("", r[0]);                                         // no message box on the way
+            Assert.Equal("S1|08:30|Wait;S1|10:00|Cancel", r[1]);            // 09:00 moved to 08:30 in frmScheduleChange, 10:00 cancelled
+            Assert.Contains("<Status>Change</Status>", r[2]);               // Settings/Schedule/Change.xml holds the change
+        }
     }
 
     public class ScheduleUiJobs : MarshalByRefObject
@@ -64,6 +73,68 @@ namespace CsTests
                 r[2] = grid.Rows.Count.ToString();
                 form.Close();
             }
+            return r;
+        }
+
+        public string[] ChangeFromList()
+        {
+            var ja = new System.Globalization.CultureInfo("ja-JP");
+            System.Threading.Thread.CurrentThread.CurrentCulture = ja;
+            System.Threading.Thread.CurrentThread.CurrentUICulture = ja;
+            string root = Common.GetNeoRoot();
+            string st = Path.Combine(root, "System.settings");
+            File.WriteAllText(st, File.ReadAllText(st).Replace("<settings>", "<settings><setting name=\"NeoName\">NEO</setting>"));
+            Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
+            File.WriteAllText(Path.Combine(root, "Settings", "JX", "U1.xml"), "<x/>");
+            DateTime tomorrow = DateTime.Today.AddDays(1);
+            var setting = new Setting();
+            var e = (SettingEntities)setting.New("JX", "U1", "BOX", string.Empty);
+            e.Schedule = "S1";
+            e.PeriodEnd = tomorrow.AddHours(12);
+            e.ErrorSettings = e.ErrorSettingsStart;
+            e.ExecutionTime.Rows.Add("09:00", "09:00");
+            e.ExecutionTime.Rows.Add("10:00", "10:00");
+            setting.Save(e);
+
+            var r = new string[3];
+            var seen = new System.Collections.Generic.List<string>();
+            var timer = new Timer { Interval = 100 };
+            timer.Tick += (s, a) =>
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
+                {
+                    if (f.GetType().Name == "MessageBoxForm") { seen.Add(f.Text); f.DialogResult = DialogResult.OK; }
+                    else if (f is frmScheduleChange && f.Visible && f.DialogResult == DialogResult.None)
+                    {
+                        f.Controls.Find("cboChangeHour", true)[0].Text = "08";
+                        f.Controls.Find("cboChangeMinute", true)[0].Text = "30";
+                        ((Button)f.Controls.Find("btnOK", true)[0]).PerformClick();
+                    }
+                }
+            };
+            timer.Start();
+            using (var form = new frmScheduleList())
+            {
+                form.Show();
+                Application.DoEvents();
+                ((MonthCalendar)form.Controls.Find("calSchedule", true)[0]).SetDate(tomorrow);
+                var grid = (DataGridView)form.Controls.Find("dgvSchedule", true)[0];
+                Action<string, int> press = (item, row) =>
+                {
+                    typeof(frmScheduleList).GetMethod("dgvSchedule_CellMouseClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(form,
+                        new object[] { grid, new DataGridViewCellMouseEventArgs(0, row, 0, 0, new MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)) });
+                    typeof(frmScheduleList).GetMethod(item, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(form, new object[] { form, EventArgs.Empty });
+                };
+                typeof(frmScheduleList).GetMethod("Reload", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(form, null);
+                press("schedulePainCancelToolStripMenuItem_Click", 1);
+                press("schedulePainModifyToolStripMenuItem_Click", 0);
+                r[1] = string.Join(";", grid.Rows.Cast<DataGridViewRow>().Select(x => x.Cells["slScheduleName"].Value + "|"
+                    + Convert.ToDateTime(x.Cells["slScheduleDateTime"].Value).ToString("HH:mm") + "|" + x.Cells["slStatusCode"].Value));
+                form.Close();
+            }
+            timer.Stop();
+            r[0] = string.Join(",", seen);
+            r[2] = File.ReadAllText(Path.Combine(root, "Settings", "Schedule", "Change.xml"));
             return r;
         }
     }
