@@ -37,7 +37,8 @@ namespace CsTests
 
     public class ScheduleUiJobs : MarshalByRefObject
     {
-        public string[] ScheduleList()
+        // Daily schedule S1 of JX user U1 in the Neo root named NEO, run at the given times until tomorrow noon.
+        private static DateTime SaveDailyS1(params string[] times)
         {
             string root = Common.GetNeoRoot();
             string st = Path.Combine(root, "System.settings");
@@ -50,8 +51,14 @@ namespace CsTests
             e.Schedule = "S1";
             e.PeriodEnd = tomorrow.AddHours(12);
             e.ErrorSettings = e.ErrorSettingsStart;
-            e.ExecutionTime.Rows.Add("09:00", "09:00");
+            foreach (string t in times) e.ExecutionTime.Rows.Add(t, t);
             setting.Save(e);
+            return tomorrow;
+        }
+
+        public string[] ScheduleList()
+        {
+            DateTime tomorrow = SaveDailyS1("09:00");
 
             var r = new string[3];
             var watch = new Watch();
@@ -82,19 +89,7 @@ namespace CsTests
             System.Threading.Thread.CurrentThread.CurrentCulture = ja;
             System.Threading.Thread.CurrentThread.CurrentUICulture = ja;
             string root = Common.GetNeoRoot();
-            string st = Path.Combine(root, "System.settings");
-            File.WriteAllText(st, File.ReadAllText(st).Replace("<settings>", "<settings><setting name=\"NeoName\">NEO</setting>"));
-            Directory.CreateDirectory(Path.Combine(root, "Settings", "JX"));
-            File.WriteAllText(Path.Combine(root, "Settings", "JX", "U1.xml"), "<x/>");
-            DateTime tomorrow = DateTime.Today.AddDays(1);
-            var setting = new Setting();
-            var e = (SettingEntities)setting.New("JX", "U1", "BOX", string.Empty);
-            e.Schedule = "S1";
-            e.PeriodEnd = tomorrow.AddHours(12);
-            e.ErrorSettings = e.ErrorSettingsStart;
-            e.ExecutionTime.Rows.Add("09:00", "09:00");
-            e.ExecutionTime.Rows.Add("10:00", "10:00");
-            setting.Save(e);
+            DateTime tomorrow = SaveDailyS1("09:00", "10:00");
 
             var r = new string[3];
             var seen = new System.Collections.Generic.List<string>();
