@@ -387,9 +387,10 @@ namespace TelteVik
                 log.DEBUG("[clsDBctl] OpenDataSet SQL=" + strSQL);
 
                 logDB.DEBUG(strSQL);
-                // The adapter uses the connection but not the open transaction, so this query does
-                // not run under BeginTrans.
+                // The adapter uses the connection and any transaction opened by BeginTrans, so
+                // this query runs under it.
                 p_oleAdp = new OleDbDataAdapter(strSQL, p_oleCon);
+                p_oleAdp.SelectCommand.Transaction = p_oleTrn;
                 p_oleAdp.Fill(objDataSet, strTable);
             }
             catch (Exception objErr)

@@ -86,9 +86,10 @@ namespace CsTests
             var db = Open();
             Assert.True(db.BeginTrans());
             db.Execute("INSERT INTO ITMTRI (TRI_CD) VALUES ('001')");
-            // OpenDataSet's adapter is not bound to the pending transaction, so it fails.
+            // OpenDataSet's adapter runs under the pending transaction and sees its insert.
             DataSet during = null;
-            Assert.False(db.OpenDataSet(ref during, "T", "SELECT TRI_CD FROM ITMTRI"));
+            Assert.True(db.OpenDataSet(ref during, "T", "SELECT TRI_CD FROM ITMTRI"), db.ERR_MSG);
+            Assert.Single(during.Tables["T"].Rows);
             Assert.True(db.RollbackTrans());
             Assert.True(db.BeginTrans());
             db.Execute("INSERT INTO ITMTRI (TRI_CD) VALUES ('002')");
