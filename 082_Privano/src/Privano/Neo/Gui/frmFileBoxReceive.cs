@@ -447,10 +447,10 @@ namespace Privano.Neo.Gui
 						dsFileEdit.Dispose();
 						dsUser.Clear();
 						dsFile.Clear();
-						// Reloads the originals after a failed check, using _BoxReceiveName as the
+						// Reloads the originals after a failed check, using _File as the
 						// file name. The caller keeps the dialog open through
 						// _ErrorInfoList.Count.
-						_NeoSettings.ReadFile(this._User, this._BoxReceiveName, dsUser, dsFile, ref _ErrorInfoList, "BoxReceive");
+						_NeoSettings.ReadFile(this._User, this._File, dsUser, dsFile, ref _ErrorInfoList, "BoxReceive");
 						return;
 					}
 
