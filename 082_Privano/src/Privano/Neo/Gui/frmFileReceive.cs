@@ -371,7 +371,7 @@ namespace Privano.Neo.Gui
                 if (elementName.Equals("File") || elementName.Equals("DataFileName") || elementName.Equals("ReceiveInformationFileName")
                     || elementName.Equals("ZeroByteFileName") || elementName.Equals("Comment"))
                 {
-                    errorCtrlName += "txt" + elementName;
+                    errorCtrlName += (elementName.Equals("Comment") ? "nxt" : "txt") + elementName;
                 }
                 else if (elementName.Equals("ReceiveCount") || elementName.Equals("IsRetry") || elementName.Equals("IsNoReceiveFile") || elementName.Equals("IsMakeZeroByteFile"))
                 {
