@@ -665,7 +665,7 @@ namespace Privano.Neo.Gui
                         string status = (string)log.Element("Status");
                         if (status == "Success")
                         {
-                            dgvOperation.Rows[nRow].DefaultCellStyle.BackColor = colRetryNg;
+                            dgvOperation.Rows[nRow].DefaultCellStyle.BackColor = Color.Empty;
                         }
                         else
                         {
