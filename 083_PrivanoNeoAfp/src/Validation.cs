@@ -101,9 +101,9 @@ namespace Privano.Neo.Afp
 
             string sendOrReceive = StaticData.SendOrReceive;
 
-            // JXC is compared case-sensitively here but in upper case in CheckSpecifiedUser, so
-            // "jxc" passes lookup there yet falls into the final branch here.
-            if (StaticData.Protocol.Equals(ProtocolValues.JXC.ToString()))
+            // JXC is compared in upper case here, as in CheckSpecifiedUser, so "jxc" takes the
+            // same branch as "JXC".
+            if (StaticData.Protocol.ToUpper().Equals(ProtocolValues.JXC.ToString()))
             {
                 // プロトコルがJXCの場合は、受信種別に"Start", "Restart"は指定できない
                 if (StaticData.ReceiveType.Equals(ReceiveTypeValues.Start.ToString())
@@ -114,7 +114,7 @@ namespace Privano.Neo.Afp
                     return;
                 }
             }
-            else if (StaticData.Protocol.Equals(ProtocolValues.ZGN.ToString()))
+            else if (StaticData.Protocol.ToUpper().Equals(ProtocolValues.ZGN.ToString()))
             {
                 // プロトコルがZGNの場合は、受信種別に"Start", "Restart"以外は使用できない
                 if (StaticData.ReceiveType.Equals(ReceiveTypeValues.All.ToString())
@@ -198,7 +198,7 @@ namespace Privano.Neo.Afp
                 // ファイル一括送信
                 StaticData.ExecutionType = ApplicationFlowExecutionTypes.Send;
             }
-            else if (StaticData.Protocol.Equals(Common.Protocol.ZGN.ToString()))
+            else if (StaticData.Protocol.ToUpper().Equals(Common.Protocol.ZGN.ToString()))
             {
                 // ファイル指定取込
                 StaticData.ExecutionType = ApplicationFlowExecutionTypes.ImportSpecified;
