@@ -210,8 +210,9 @@ namespace Privano.Neo.Afp.Biz
             // the returned list is expected to collect their errors.
             var l_errorList = this.createErrorList();
 
-            // All three checks always run, so one flow can collect several errors at once.
+            // All four checks always run, so one flow can collect several errors at once.
             this.checkIndispensability();     // 未入力
+            this.checkSize();                   // サイズ
             this.checkIllegalCharacters();              // 禁則文字
             this.checkFileName();               // ファイル名
 
