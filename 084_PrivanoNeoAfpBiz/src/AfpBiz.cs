@@ -112,7 +112,7 @@ namespace Privano.Neo.Afp.Biz
                         c => c.Element("Protocol").Value.ToUpper().Equals(protocol.ToUpper()) &&
                              c.Element("User").Value.Equals(user) &&
                              c.Element("File").Value.Equals(file) &&
-                             (protocol.ToUpper().Equals(Protocol.Http.ToString()) || c.Element("SendOrReceive").Value.Equals(sendOrReceive))
+                             (protocol.ToUpper().Equals(Protocol.Http.ToString().ToUpper()) || c.Element("SendOrReceive").Value.Equals(sendOrReceive))
                     )
                     .Select(c => c.Element("Name").Value)
                     )
