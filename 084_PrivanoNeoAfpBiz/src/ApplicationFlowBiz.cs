@@ -116,9 +116,9 @@ namespace Privano.Neo.Afp.Biz
                     da.Check(name);
                     if (da.IsCorrectSchema())
                     {
-                        // On a valid schema this returns an empty ApplicationFlow and does not
-                        // read the file. Only the unchecked branch loads the stored definition.
-                        result = new ApplicationFlowEntity(new ApplicationFlow());
+                        // On a valid schema this reads the stored definition, as the unchecked
+                        // branch does.
+                        result = new ApplicationFlowEntity(da.Read(name), "Edit", protocol);
                     }
                     else
                     {
@@ -638,11 +638,13 @@ namespace Privano.Neo.Afp.Biz
                                 .Elements("File").Where(c => c.Element("Name").Value.Equals(setting.Element("File").Value) && c.Element("SendOrReceive").Value.ToUpper().Equals(setting.Element("SendOrReceive").Value.ToUpper())).Count() == 0)
                             {
                                 // ファイルディレクトリ定義書の登録がない場合
+                                bool beforeIsEntryCheck = BusinessLogic.isEntryCheck;
                                 BusinessLogic.isEntryCheck = false;
                                 BusinessLogic.putError(
                                     "10202153",
                                     Path.GetFileNameWithoutExtension(flowName),
                                     Statements.MessageNoSettingFile);
+                                BusinessLogic.isEntryCheck = beforeIsEntryCheck;
                                 continue;
                             }
                             else
@@ -698,8 +700,10 @@ namespace Privano.Neo.Afp.Biz
                             {
                                 // A direction other than SEND or RECEIVE drops the row and logs
                                 // the same no-settings message.
+                                bool beforeIsEntryCheck = BusinessLogic.isEntryCheck;
                                 BusinessLogic.isEntryCheck = false;
                                 BusinessLogic.putError("10202153", Path.GetFileNameWithoutExtension(flowName), Statements.MessageNoSettingFile);
+                                BusinessLogic.isEntryCheck = beforeIsEntryCheck;
                                 continue;
                             }
 

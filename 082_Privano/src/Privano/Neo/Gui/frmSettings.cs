@@ -111,11 +111,10 @@ namespace Privano.Neo.Gui
             Entity entity;
             try
             {
-                // 編集は 084 の形どおり 2 段：スキーマを確かめ（答えは空のフロー）、通ったら定義を読みます
+                // 編集は 084 の Edit がスキーマを確かめ、通ったら定義を読みます
                 if ("Edit".Equals(_Mode))
                 {
                     entity = _Biz.Edit(_Protocol, _Flow, true);
-                    if (entity is ApplicationFlowEntity) entity = _Biz.Edit(_Protocol, _Flow, false);
                 }
                 else entity = "Copy".Equals(_Mode) ? _Biz.Copy(_Protocol, _Flow, true) : _Biz.New();
             }
