@@ -371,9 +371,9 @@ namespace Privano.Neo.Afp.Biz
                       c.Element("User").Value.Equals(user) &&
                       c.Element("File").Value.Equals(file) &&
                       (
-                        c.Element("Protocol").Value.ToUpper().Equals(Common.Protocol.Webdav.ToString()) ||
+                        c.Element("Protocol").Value.ToUpper().Equals(Common.Protocol.Webdav.ToString().ToUpper()) ||
                         (
-                          c.Element("Protocol").Value.ToUpper().Equals(Common.Protocol.Aws.ToString()) &&
+                          c.Element("Protocol").Value.ToUpper().Equals(Common.Protocol.Aws.ToString().ToUpper()) &&
                           c.Element("SendOrReceive").Value.Equals(sendOrReceive)
                         )
                       )
