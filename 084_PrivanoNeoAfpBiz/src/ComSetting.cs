@@ -47,6 +47,7 @@ namespace Privano.Neo.Afp.Biz
             checkIndispensability();
             checkIllegalCharacters();
             checkIllegalFileName();
+            checkSize();
             checkUserFile();
             checkFaultAction();
             checkNoReceiveFileAction();
