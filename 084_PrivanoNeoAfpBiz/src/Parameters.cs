@@ -226,7 +226,7 @@ namespace Privano.Neo.Afp.Biz
 							} else {
 								_options.Add(key, s);
 							}
-						} else if (key.Equals("MESSAGEID") || (key.Equals("INFILE")) || (key.Equals("OUTFILE"))) {
+						} else if (key.Equals("MESSAGEID") || (key.Equals("INFILE")) || (key.Equals("OUTFILE")) || (key.Equals("RELATIONID"))) {
 							_options.Add(key, s);
 						} else {
 							// Values of any option not named above are lower-cased, and the enum
@@ -259,6 +259,10 @@ namespace Privano.Neo.Afp.Biz
 						ReceiveType = ReceiveTypeOptionValues.All;
 					} else if (_options.Values[index].ToUpper().Equals(ReceiveTypeOptionValues.Specified.ToString().ToUpper())) {
 						ReceiveType = ReceiveTypeOptionValues.Specified;
+					} else if (_options.Values[index].ToUpper().Equals(ReceiveTypeOptionValues.Start.ToString().ToUpper())) {
+						ReceiveType = ReceiveTypeOptionValues.Start;
+					} else if (_options.Values[index].ToUpper().Equals(ReceiveTypeOptionValues.Restart.ToString().ToUpper())) {
+						ReceiveType = ReceiveTypeOptionValues.Restart;
 					}
 					//-MODE
 				} else if (key1.Equals("MODE")) {
@@ -315,6 +319,9 @@ namespace Privano.Neo.Afp.Biz
 					//-MESSAGEID
 				} else if (key1.Equals("MESSAGEID")) {
 					MessageId = _options.Values[index];
+					//-RELATIONID
+				} else if (key1.Equals("RELATIONID")) {
+					RelationId = _options.Values[index];
 				}
 			}
 			Logging.DebugFinishing();
