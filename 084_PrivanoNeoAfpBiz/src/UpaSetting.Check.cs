@@ -34,6 +34,7 @@ namespace Privano.Neo.Afp.Biz
             // with one defect can appear twice, once from checkIllegalCharacters and once from
             // checkIllegalFileName, because they use different error ids.
             checkIndispensability();
+            checkSize();
             checkIllegalCharacters();
             checkIllegalFileName();
             checkIndexOfFile();
