@@ -370,9 +370,9 @@ namespace Privano.Neo.Afp.DataAccess {
                 );
             try {
                 var filterd = this.GetIndex().Element(X_ROOT).Elements(X_ELEMENT)
-                    .Where(c => c.Element(X_USER).Value.Equals(user));
-                // The file argument is the same for every loop pass, so each matching entry
-                // receives the direction of the first file setting that matches it. files.First()
+                    .Where(c => c.Element(X_USER).Value.Equals(user) && c.Element(X_FILE).Value.Equals(file));
+                // Each entry of that user and file receives the direction of the first file setting
+                // that matches the file. files.First()
                 // throws when nothing matches; the catch then returns xdoc with whatever entries
                 // were added before the failure.
                 if (0 < filterd.Count()) {
@@ -411,7 +411,7 @@ namespace Privano.Neo.Afp.DataAccess {
                     result = ApplicationFlowTypes.None;
                 }
                 else {
-                    IEnumerable<XElement> tmpElements2 = null;
+                    IEnumerable<XElement> tmpElements2 = Enumerable.Empty<XElement>();
                     // The protocol text stored in the index is upper-cased and compared with the
                     // enum member names. For Jxc the direction is looked up in the user's
                     // communication settings, because the index stores it empty.
@@ -424,8 +424,8 @@ namespace Privano.Neo.Afp.DataAccess {
                     else if (tmpElements1.First().Element(X_PROTOCOL).Value.ToUpper().Equals(Common.Protocol.ZG.ToString())) {
                         tmpElements2 = tmpElements1;
                     }
-                    // tmpElements2 stays null when the protocol matches neither JX nor ZG, and
-                    // Count() then throws ArgumentNullException rather than returning Unknown.
+                    // tmpElements2 stays empty when the protocol matches neither JX nor ZG, and
+                    // the result then remains Unknown.
                     if (0 < tmpElements2.Count()) {
                         if (tmpElements2.First().Element(X_SOR).Value.ToUpper().Equals("SEND")) {
                             result = ApplicationFlowTypes.SendFlow;
