@@ -590,7 +590,10 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
             continue;
           }
         }
-        exitCodeProgram = StaticData.GetProcess().ExitCode;
+        if (StaticData.GetProcess().HasExited)
+        {
+          exitCodeProgram = StaticData.GetProcess().ExitCode;
+        }
         // When aborted, the program's own exit code is kept only in the result record and the unit
         // reports Cancelled.
         if (StaticData.RequestedAbort)
@@ -599,7 +602,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
         }
         else
         {
-          this.ReturnCode = StaticData.GetProcess().ExitCode;
+          this.ReturnCode = exitCodeProgram;
         }
         this.doEvents();
 
@@ -638,8 +641,8 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
           {
             this.FaultAction.Execute((ApplicationUnit)this);
           }
-          this.EndedNormally = false;
         }
+        this.EndedNormally = false;
 
         StaticData.GetRealTimeInformation().SetEnded(_input, _output, this.ReturnCode);
         StaticData.GetRealTimeInformation().Write();
@@ -808,7 +811,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
         countOfArguments++;
       }
 
-      if (_programArguments.Length != countOfArguments + 1)
+      if (_programArguments == null || _programArguments.Length != countOfArguments)
       {
         _programArguments = new string[countOfArguments];
         this.IsDirty = true;
