@@ -251,6 +251,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                         // A killed process leaves the loop and its exit code is then read like a
                         // normal end.
                         p.Kill();
+                        p.WaitForExit();
                         break;
                     }
 
@@ -396,7 +397,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 
             // The row count includes the empty padding rows, so after a round trip the stored
             // array holds 50 entries and blanks are dropped only in getArguments.
-            if (this._programArguments.Length != rowCount)
+            if (this.ProgramArguments.Length != rowCount)
             {
                 this._programArguments = new string[rowCount];
                 this.IsDirty = true;
