@@ -291,6 +291,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 			{
 				// 20201600:Ç`ÇmÇeçsó†âÒÇµÇ≈ÇÕÅ@ÇmÇeçsì‡ÇÃÉpÉåÅ[É^Ç™ïsê≥Ç≈Ç∑ÅB $(1) $(2) $(3) $(4)
 				StaticData.PutError("20201600", new string[] { this.Parent.Parent.Name, this.ApplicationType, this.Name, this.programPath });
+				returnValue = true;
 			}	// if
 			return returnValue;
 		}	// hasErrorBeforeExecution()
