@@ -561,9 +561,9 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                 }
             }
 
-            // Children run only when ReturnCode is 0. That includes the pre-check failure path,
-            // where ReturnCode is never reassigned in this method.
-            if (ReturnCode == 0 && ChildAny != null)
+            // Children run only when ReturnCode is 0 and this unit ended normally. ReturnCode is
+            // never reassigned in this method on the pre-check failure path.
+            if (ReturnCode == 0 && EndedNormally && ChildAny != null)
             {
                 // Children run in array order and inherit this unit's Parent and Position. The
                 // first child that does not end normally stops the loop and passes its ReturnCode
