@@ -83,7 +83,7 @@ namespace Privano.Neo.Afp.DataAccess
 
             // An empty output name in the received row means no step wrote one yet, so the
             // original data file name is used instead.
-            if (temp == null ||
+            if (temp == null || temp == DBNull.Value ||
                 ((string)temp).Equals(string.Empty))
                 _lastOutputDataFileName = (string)receive[(int)ReceiveInformation.Index.DataFileName];
             else
