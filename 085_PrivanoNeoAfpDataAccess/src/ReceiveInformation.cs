@@ -575,7 +575,14 @@ namespace Privano.Neo.Afp.DataAccess
             }
             catch (Exception ex)
             {
-                File.Copy(backup, file.FullName);
+                if (File.Exists(backup) == true)
+                {
+                    File.Copy(backup, file.FullName, true);
+                }
+                else if (File.Exists(file.FullName) == true)
+                {
+                    File.Delete(file.FullName);
+                }
                 throw ex;
             }
             finally
