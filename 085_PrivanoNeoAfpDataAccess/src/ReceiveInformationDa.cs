@@ -186,10 +186,10 @@ namespace Privano.Neo.Afp.DataAccess
                 dt.Dispose();
             }
 
-            // If reading fails for any reason, such as a missing or unreadable file, the DataSet
-            // is built fresh by Create instead.
+            // If reading fails because the file does not exist, the DataSet is built fresh by
+            // Create instead. Any other read error is passed on to the caller.
             try { Read(ds, user); } 
-            catch (Exception) { Create(ds); }
+            catch (Exception) when (!File.Exists($@"{_dir}\{user}.xml")) { Create(ds); }
         }
         
         /// <summary>
