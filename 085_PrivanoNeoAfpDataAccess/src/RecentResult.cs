@@ -351,7 +351,7 @@ namespace Privano.Neo.Afp.DataAccess
                     if (com.SendOrReceive.ToLower().Equals(Common.SendOrReceive.receive.ToString().ToLower()) ||
                         com.SendOrReceive.ToLower().Equals("rereceive"))
                     {
-                        if (com.ExitCode == 0 && ResultExecution.ComProtocol.Where(proto => proto.Flow.Equals(com.Flow) && proto.GroupID == com.GroupID && !string.IsNullOrEmpty(proto.Items[2].ToString())).Count() > 0)
+                        if (com.ExitCode == 0 && ResultExecution.ComProtocol.Where(proto => proto.Flow.Equals(com.Flow) && proto.GroupID == com.GroupID && !string.IsNullOrEmpty(proto.Items[2])).Count() > 0)
                         {
                             count++;
                         }
@@ -486,9 +486,9 @@ namespace Privano.Neo.Afp.DataAccess
 
             for (int i = 0; i < ResultExecution.Com.Count; i++)
             {
-                // Groups count up only across adjacent entries of the same flow, and any change of
-                // flow resets to 0. Example: flows A, A, B, A give 0, 1, 0, 0. The three parallel
-                // lists must get the same value at the same index.
+                // Groups count up across all entries of the same flow, and a change of flow goes
+                // on from that flow's earlier entries. Example: flows A, A, B, A give 0, 1, 0, 2.
+                // The three parallel lists must get the same value at the same index.
                 if (comFlow.Equals(ResultExecution.Com[i].Flow))
                 {
                     groupID++;
@@ -496,7 +496,7 @@ namespace Privano.Neo.Afp.DataAccess
                 else
                 {
                     comFlow = ResultExecution.Com[i].Flow;
-                    groupID = 0;
+                    groupID = ResultExecution.Com.Take(i).Count(c => c.Flow.Equals(comFlow));
                 }
                 ResultExecution.Com[i].GroupID = groupID;
                 ResultExecution.ComFault[i].GroupID = groupID;
@@ -971,9 +971,9 @@ namespace Privano.Neo.Afp.DataAccess
                                 // downstream group is written once. Example: two sends and a
                                 // highest group of 3 write group 0 after the first send, then
                                 // groups 1, 2 and 3 after the second. With a single send there is
-                                // no break, and the loop runs up to underOfCount, which is a count
-                                // of entries rather than a highest group number.
-                                for (int j = i; j < underOfCount; j++)
+                                // no break, and the loop runs through the highest group number, or
+                                // up to underOfCount when that count is larger.
+                                for (int j = i; j < Math.Max(underOfCount, underOfMaxCount + 1); j++)
                                 {
                                     ResultDeCompress deComp = ResultExecution.GetDeCompress(data.Name, Result.IndexType.DeCompress, j);
                                     if (deComp != null) { XE_AF.Add(new XElement(createDeCompress(deComp))); }
@@ -1003,7 +1003,7 @@ namespace Privano.Neo.Afp.DataAccess
 
                                 underOfMaxCount = maxDecompGroupNo > maxAnyTranGroupNo ? maxDecompGroupNo : (maxAnyTranGroupNo > maxUserProgramGroupNo ? maxAnyTranGroupNo : maxUserProgramGroupNo);
 
-                                for (int j = i; j < underOfCount; j++)
+                                for (int j = i; j < Math.Max(underOfCount, underOfMaxCount + 1); j++)
                                 {
                                     ResultDeCompress deComp = ResultExecution.GetDeCompress(data.Name, Result.IndexType.DeCompress, j);
                                     if (deComp != null) { XE_AF.Add(new XElement(createDeCompress(deComp))); }
