@@ -96,6 +96,7 @@ namespace Privano.Neo.Afp.DataAccess
 
             try
             {
+                _xsl.Seek(0, SeekOrigin.Begin);
                 using (var reader = XmlReader.Create(_xsl))
                 {
                     transform.Load(reader);
