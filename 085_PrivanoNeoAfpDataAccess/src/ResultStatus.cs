@@ -304,9 +304,8 @@ namespace Privano.Neo.Afp.DataAccess
                 if (xDoc.Root == null) return result;
                 foreach (var status in xDoc.Element("ApplicationFlow").Attributes("ExitCode"))
                 {
-                    // Only the last character is passed to TryParseInt, so 12 is read from its 2
-                    // and -1 from its 1.
-                    result = Common.TryParseInt(status.Value.Substring(status.Value.Length - 1, 1));
+                    // The whole value is passed to TryParseInt, so 12 is read as 12 and -1 as -1.
+                    result = Common.TryParseInt(status.Value);
                 }
             }
             catch (System.Exception e)
