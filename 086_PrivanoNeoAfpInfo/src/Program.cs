@@ -36,9 +36,10 @@ namespace Privano.Neo.Afp.Info {
         return;
       }
       catch (Exception exp) {
-        // Unexpected errors while reading parameters are only logged to debug, so the exit code is
-        // left at its default.
+        // Unexpected errors while reading parameters are logged to debug and end with the failure
+        // exit code.
         Logging.DebugException(exp);
+        Environment.ExitCode = (int)ChkSettings.Utility.ConvertResultToReturn(ResultCodes.Execution);
         return;
       }
 
@@ -75,6 +76,7 @@ namespace Privano.Neo.Afp.Info {
       }
       catch (Exception exp) {
         Logging.DebugException(exp);
+        Environment.ExitCode = (int)ChkSettings.Utility.ConvertResultToReturn(ResultCodes.Execution);
       }
     }
 
