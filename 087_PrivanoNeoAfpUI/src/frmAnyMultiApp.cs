@@ -118,9 +118,10 @@ namespace Privano.Neo.Afp.UI
 
                 if (this.closingConfirmation == DialogResult.Yes)
                 {
-                    // Yes saves through the normal OK path. If validation fails there, the handler
-                    // returns early, but the close is not cancelled, so the form still closes.
+                    // Yes saves through the normal OK path. If validation fails there, the flags
+                    // still differ from the source and the close is cancelled.
                     this.btnOK_Click(sender, e);
+                    e.Cancel = isDirtyCheckBox();
                 }
                 else if (this.closingConfirmation == DialogResult.No)
                 {
@@ -154,8 +155,9 @@ namespace Privano.Neo.Afp.UI
                 }
 
                 // The checkbox states are written into the source flow before cloning and
-                // validation. They stay in the source object even when a check below fails and the
+                // validation. The previous flags are restored when a check below fails and the
                 // method returns.
+                bool[] savedFlags = getActiveFlags();
                 getCheckBoxValue();
 
                 // Validation runs on a converted copy of the source flow, so the check reads the
@@ -186,6 +188,7 @@ namespace Privano.Neo.Afp.UI
                     {
                         this.setError(control, Statements.ErrorMessageOfAnyApply);
                     }
+                    setActiveFlags(savedFlags);
                     return;
                 }
 
@@ -225,6 +228,7 @@ namespace Privano.Neo.Afp.UI
                         {
                             this.setError(control, Statements.ErrorMessageOfAnyApply);
                         }
+                        setActiveFlags(savedFlags);
                         return;
                     }
                 }
@@ -502,6 +506,40 @@ namespace Privano.Neo.Afp.UI
             if (((DataClasses.Any)Info.Sequence.Applications[this._unitIndex]).ChildAny[3] != null)
             {
                 ((DataClasses.Any)Info.Sequence.Applications[this._unitIndex]).ChildAny[3].Any.IsActive = chkFifthAnyApp.Checked;
+            }
+        }
+
+        /// <summary>
+        /// アプリケーション情報の有効フラグを取得
+        /// </summary>
+        private bool[] getActiveFlags()
+        {
+            DataClasses.Any any = (DataClasses.Any)((DataClasses.ApplicationFlow)((ApplicationFlowEntity)this.parent).GetSource()).Sequence.Applications[this._unitIndex];
+            bool[] flags = new bool[5];
+            flags[0] = any.IsActive;
+            for (int i = 0; i < 4; i++)
+            {
+                if (any.ChildAny[i] != null)
+                {
+                    flags[i + 1] = any.ChildAny[i].Any.IsActive;
+                }
+            }
+            return flags;
+        }
+
+        /// <summary>
+        /// アプリケーション情報の有効フラグを設定
+        /// </summary>
+        private void setActiveFlags(bool[] flags)
+        {
+            DataClasses.Any any = (DataClasses.Any)((DataClasses.ApplicationFlow)((ApplicationFlowEntity)this.parent).GetSource()).Sequence.Applications[this._unitIndex];
+            any.IsActive = flags[0];
+            for (int i = 0; i < 4; i++)
+            {
+                if (any.ChildAny[i] != null)
+                {
+                    any.ChildAny[i].Any.IsActive = flags[i + 1];
+                }
             }
         }
 
