@@ -120,15 +120,18 @@ namespace Privano.Neo.Afp.UI
         {
             Logging.DebugBegan();
 
-            this.DialogResult = this.ShowConsole();
-            this.Close();
+            e.Result = this.ShowConsole();
 
             Logging.DebugFinishing();
         }
 
         private void observeWaiting_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
         {
-            return;
+            if (e.Error == null)
+            {
+                this.DialogResult = (DialogResult)e.Result;
+            }
+            this.Close();
         }
 
         // interface
