@@ -424,12 +424,19 @@ namespace Privano.Neo.AutoOperation
                 // スケジューラー機能実行中
                 isExecuteScheduler = true;
                 // スケジュールの取得を実行
-                int interval = neoScheduler.Execute();
+                int interval;
+                try
+                {
+                    interval = neoScheduler.Execute();
+                }
+                finally
+                {
+                    // スケジューラー機能実行中ではない
+                    isExecuteScheduler = false;
+                }
                 // While isExecuteScheduler is true, the stop and exit menu items refuse to act.
                 // The flag is static and shared with the Changed handler.
                 Logging.Debug("TickScheduleTimer Execute 起動待ち時間 = " + interval);
-                // スケジューラー機能実行中ではない
-                isExecuteScheduler = false;
                 // スケジュールカウントダウンタイマを起動させる
                 scheduleTimer.Change(interval * this.milliSecond, 0);
                 // 次実行予定リスト監視を再開する
@@ -438,6 +445,10 @@ namespace Privano.Neo.AutoOperation
             catch (Exception ex)
             {
                 Logging.DebugException(ex);
+                if (nextScheduleWatcher != null)
+                {
+                    nextScheduleWatcher.EnableRaisingEvents = true;
+                }
                 PutFatal("30001201", new string[] { ex.Message });
             }
         }
@@ -463,10 +474,16 @@ namespace Privano.Neo.AutoOperation
                     isExecuteFileMonitor = true;
                     // isExecuteFileMonitor is true only for this pass, which keeps the stop and
                     // exit menu items from acting during it.
-                    neoFileMonitor.Execute();
-                    isExecuteFileMonitor = false;
-                    // ディレクトリ監視カウントダウンタイマを起動させる
-                    monitoringFileTimer.Change(this.fileMonitorInterval * this.milliSecond, 0);
+                    try
+                    {
+                        neoFileMonitor.Execute();
+                    }
+                    finally
+                    {
+                        isExecuteFileMonitor = false;
+                        // ディレクトリ監視カウントダウンタイマを起動させる
+                        monitoringFileTimer.Change(this.fileMonitorInterval * this.milliSecond, 0);
+                    }
                 }
                 else
                 {
@@ -503,10 +520,16 @@ namespace Privano.Neo.AutoOperation
                 monitoringFileTimer.Change(-1, -1);
                 // ディレクトリ監視を取得
                 isExecuteFileMonitor = true;
-                neoFileMonitor.Execute();
-                isExecuteFileMonitor = false;
-                // ディレクトリ監視カウントダウンタイマを起動させる
-                monitoringFileTimer.Change(this.fileMonitorInterval * this.milliSecond, 0);
+                try
+                {
+                    neoFileMonitor.Execute();
+                }
+                finally
+                {
+                    isExecuteFileMonitor = false;
+                    // ディレクトリ監視カウントダウンタイマを起動させる
+                    monitoringFileTimer.Change(this.fileMonitorInterval * this.milliSecond, 0);
+                }
             }
             catch (Exception ex)
             {
@@ -720,9 +743,16 @@ namespace Privano.Neo.AutoOperation
                     // スケジューラー機能実行中
                     isExecuteScheduler = true;
                     // スケジュールの取得を実行
-                    int interval = neoScheduler.Execute();
-                    // スケジューラー機能実行中ではない
-                    isExecuteScheduler = false;
+                    int interval;
+                    try
+                    {
+                        interval = neoScheduler.Execute();
+                    }
+                    finally
+                    {
+                        // スケジューラー機能実行中ではない
+                        isExecuteScheduler = false;
+                    }
                     // The countdown restarts from the new interval and replaces any pending one.
                     Logging.Debug("Watcher_Changed Execute 起動待ち時間 = " + interval);
                     // スケジュールカウントダウンタイマを更新
@@ -734,6 +764,10 @@ namespace Privano.Neo.AutoOperation
             catch (Exception ex)
             {
                 Logging.DebugException(ex);
+                if (nextScheduleWatcher != null)
+                {
+                    nextScheduleWatcher.EnableRaisingEvents = true;
+                }
                 PutFatal("30001201", new string[] { ex.Message });
             }
         }
