@@ -354,8 +354,8 @@ namespace Privano.Neo.Base.DataAccesses
                         // temporary DataSet and only their first table is merged in.
                         if (first)
                         {
-                            first = false;
                             this.Read(ds, fi.FullName);
+                            first = false;
                         }
                         else
                         {
@@ -649,8 +649,8 @@ namespace Privano.Neo.Base.DataAccesses
             }
             catch (XmlException xe)
             {
-                // Parse errors go to the callback but do not clear isCorrectSchema, so
-                // IsCorrectSchema may still return true for a malformed file.
+                // Parse errors go to the callback and also clear isCorrectSchema.
+                this.isCorrectSchema = false;
                 if (this.getSchemaErrorCallback != null)
                 {
                     this.getSchemaErrorCallback(xe.LineNumber, xe.LinePosition, path, xe.Message);
@@ -658,6 +658,7 @@ namespace Privano.Neo.Base.DataAccesses
             }
             catch (Exception ex)
             {
+                this.isCorrectSchema = false;
                 if (this.getSchemaErrorCallback != null)
                 {
                     this.getSchemaErrorCallback(0, 0, path, ex.Message);
