@@ -86,6 +86,8 @@ namespace Privano.Neo.ChkSettings
             return ReturnCodes.Parameter;
         case ResultCodes.OptionValue:
             return ReturnCodes.Parameter;
+        case ResultCodes.Multiple:
+            return ReturnCodes.Parameter;
             
         // 経過結果
         case ResultCodes.FileSystem:
