@@ -74,13 +74,16 @@ namespace NeoInstall
                 #region 「処理開始とパラメータチェック処理」
 
                 //パラメータ数チェック（呼び出しは4つ or 5つ）
-                if (args.Length == 5)
+                if (args.Length == 4 || args.Length == 5)
                 {
                     // args[4] is the debug log path; it is opened before anything is logged and
                     // then nulled, so the remaining checks and commands only look at args[0] to
                     // args[3].
-                    debugNew(args[4]);//デバッグログ初期化
-                    args[4] = null;
+                    if (args.Length == 5)
+                    {
+                        debugNew(args[4]);//デバッグログ初期化
+                        args[4] = null;
+                    }
                 }
                 else
                 {
@@ -841,7 +844,8 @@ namespace NeoInstall
         {
             try
             {
-                sw.Close();
+                // sw is null when no debug log path was given or debugNew failed.
+                if (sw != null) sw.Close();
             }
             catch (Exception e)
             {
