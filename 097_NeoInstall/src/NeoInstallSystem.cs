@@ -112,10 +112,10 @@ namespace NeoInstall
             }
             catch (Exception e)
             {
-                // On an exception, the exception text is returned in place of the setting value,
-                // so callers cannot tell an error apart from a stored value. A null return means
-                // either that GetSetting failed or that no row matched.
-                return e.ToString();
+                // On an exception, the exception is logged and null is returned. A null return means
+                // that GetSetting failed, that no row matched, or that an exception occurred.
+                NeoInstallMain.debug("[NeoInstallSystem]::[GetSystemSettings]SystemSetting取得例外発生。例外情報=" + e.ToString());
+                return null;
             }
             return strValue;
         }
