@@ -201,8 +201,8 @@ namespace Privano.Neo.JxClient
             }
             else
             {
-                destination = string.Format("{0}\\{1}.{2}",
-                    Path.GetDirectoryName(dataFileName), Path.GetFileNameWithoutExtension(dataFileName), extension);
+                destination = Path.Combine(Path.GetDirectoryName(dataFileName),
+                    string.Format("{0}.{1}", Path.GetFileNameWithoutExtension(dataFileName), extension));
             }
 
             Backup(source, destination);
