@@ -284,10 +284,14 @@ namespace Privano.Neo.JxClient
 
             try
             {
-                int.TryParse(common.DataTableSystemSettings.AsEnumerable()
+                int parsedPeriod;
+                if (int.TryParse(common.DataTableSystemSettings.AsEnumerable()
                     .Where(settings => settings.Field<String>("SettingName").Contains("LogStoragePeriod"))
                     .First()
-                    .Field<String>("SettingValue"), out expirationPeriod);
+                    .Field<String>("SettingValue"), out parsedPeriod))
+                {
+                    expirationPeriod = parsedPeriod;
+                }
             }
             catch (Exception ex)
             {
