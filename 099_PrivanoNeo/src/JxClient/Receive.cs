@@ -283,7 +283,7 @@ namespace Privano.Neo.JxClient {
 				receiveInformationData = null;
 			}
 			this.receiveInfomationReferenceColumns.Clear();
-			this.receiveInfomationReferenceColumns = null;
+			this.receiveInfomationReferenceColumns = getCsvColumnsOutputDefinition();
 		}
 		/// <summary>
 		/// <para lang="ja">SOAPメソッドの実行前に、必要なプロパティの設定があるかチェックします。</para>
@@ -1550,8 +1550,7 @@ namespace Privano.Neo.JxClient {
 			}
 			// Each selected column is written with a trailing separator, so the last character is
 			// dropped. This assumes a one-character separator and at least one column; column 0 is
-			// always added as true, so at least one column is emitted unless the definition was
-			// cleared.
+			// always added as true, so at least one column is emitted.
 			output.Remove(output.Length - 1, 1);
 			// The per-parameter information file is written only in Receive mode; the session-wide
 			// file below is written in every mode, except in Receive mode when it is the file just
