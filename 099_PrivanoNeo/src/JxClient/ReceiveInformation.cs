@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.Globalization;
 using System.IO;
 using System.Reflection;
 using System.Text;
@@ -362,7 +363,14 @@ namespace Privano.Neo.JxClient
             }
             catch (Exception e)
             {
-                File.Copy(tempFileName, f.FullName);
+                if (File.Exists(tempFileName))
+                {
+                    File.Copy(tempFileName, f.FullName, true);
+                }
+                else if (File.Exists(f.FullName))
+                {
+                    File.Delete(f.FullName);
+                }
 
                 throw e;
             }
@@ -380,7 +388,7 @@ namespace Privano.Neo.JxClient
             Logging.DebugBegan();
 
             //  期限切れの条件を生成する。
-            string filter = string.Format("{0} < #{1}#", Columns.ReceivedDateTime.ToString(), expiration);
+            string filter = string.Format(CultureInfo.InvariantCulture, "{0} < #{1}#", Columns.ReceivedDateTime.ToString(), expiration);
 
             //  期限切れの行だけを選択する。
             DataRow[] rows = _data.Tables[0].Select(filter);
