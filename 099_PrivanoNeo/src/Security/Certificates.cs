@@ -139,8 +139,15 @@ namespace Privano.Neo.Security
             var filterAtPrivateKey = new Func<X509Certificate2, bool>(c =>
             {
                 //秘密鍵を持っている且つ秘密鍵がICカードである場合にフィルタリング
-                return c.HasPrivateKey && c.PrivateKey is ICspAsymmetricAlgorithm
-                    ? ((ICspAsymmetricAlgorithm)c.PrivateKey).CspKeyContainerInfo.HardwareDevice : false;
+                try
+                {
+                    return c.HasPrivateKey && c.PrivateKey is ICspAsymmetricAlgorithm
+                        ? ((ICspAsymmetricAlgorithm)c.PrivateKey).CspKeyContainerInfo.HardwareDevice : false;
+                }
+                catch (Exception)
+                {
+                    return false;
+                }
             });
 
             /*
@@ -243,8 +250,8 @@ namespace Privano.Neo.Security
         {
             Logging.DebugBegan();
 
-            // The search is case-sensitive, so "ou", "o" and the other lowercase keys in the
-            // callers below match only lowercase attribute names.
+            // The search ignores case, so "ou", "o" and the other lowercase keys in the
+            // callers below also match uppercase attribute names.
             return GetSubjectElement(certificate, "CN");
         }
 
@@ -313,7 +320,7 @@ namespace Privano.Neo.Security
             subject = subject.Replace("\"", string.Empty);
 
             //キーによって取得位置を決める
-            int startPoint = subject.IndexOf(key + "=");
+            int startPoint = subject.IndexOf(key + "=", StringComparison.OrdinalIgnoreCase);
             // A missing key returns an empty string rather than throwing.
             if (0 > startPoint)
             {
@@ -323,14 +330,14 @@ namespace Privano.Neo.Security
 
             //ターゲットの位置
             startPoint += key.Length + 1;
-            //終了位置を空白までにする
-            int endPoint = subject.IndexOf(" ", startPoint);
-            // With no following space the value runs to the end of the string. Example: "CN=abc,
+            //終了位置を「, 」までにする
+            int endPoint = subject.IndexOf(", ", startPoint) + 1;
+            // With no following ", " the value runs to the end of the string. Example: "CN=abc,
             // O=x" yields "abc," and the trailing comma is then removed.
             if (0 >= endPoint)
                 endPoint = subject.Length;
 
-            // A value that itself contains spaces is cut at the first space.
+            // A value that itself contains ", " is cut at the first ", ".
             subject = subject.Substring(startPoint, endPoint - startPoint);
 
             //「,」が最後なら除く
@@ -356,7 +363,7 @@ namespace Privano.Neo.Security
             subject = subject.Replace("\"", string.Empty);
 
             //キーによって取得位置を決める
-            int startPoint = subject.IndexOf(key + "=");
+            int startPoint = subject.IndexOf(key + "=", StringComparison.OrdinalIgnoreCase);
             if (0 > startPoint)
             {
                 //情報なし
@@ -365,8 +372,8 @@ namespace Privano.Neo.Security
 
             //ターゲットの位置
             startPoint += key.Length + 1;
-            //終了位置を空白までにする
-            int endPoint = subject.IndexOf(" ", startPoint);
+            //終了位置を「, 」までにする
+            int endPoint = subject.IndexOf(", ", startPoint) + 1;
             // Same parsing rules as GetSubjectElement, applied to the issuer name.
             if (0 >= endPoint)
                 endPoint = subject.Length;
