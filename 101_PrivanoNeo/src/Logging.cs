@@ -2363,9 +2363,9 @@ namespace Privano.Neo
                                     strMessage.Append("\t\t<").Append("LogID").Append(">").Append(this._OperationID).Append("</").Append("LogID").Append(">").Append(Environment.NewLine);
                                     strMessage.Append("\t\t<").Append("Status").Append(">").Append(statusName(this._OperationStatus)).Append("</").Append("Status").Append(">").Append(Environment.NewLine);
                                     // Only Message, Guidance and, for execute records, Extend1 and
-                                    // Extend2 are wrapped in CDATA. Every other value, including
-                                    // IDs, user, file and flow names, goes into the XML without
-                                    // escaping.
+                                    // Extend2 are wrapped in CDATA. IDs go into the XML without
+                                    // escaping, while protocol, user, send/receive, file and flow
+                                    // names are escaped as element text.
                                     strMessage.Append("\t\t<").Append("Message").Append(">").Append("<![CDATA[").Append(this._DebugMessage).Append(fixedMessage).Append(variableMessage).Append("]]></").Append("Message").Append(">").Append(Environment.NewLine);
                                     strMessage.Append("\t\t<").Append("Guidance").Append(">").Append("<![CDATA[").Append(guidance).Append("]]></").Append("Guidance").Append(">").Append(Environment.NewLine);
                                 }
@@ -2391,11 +2391,11 @@ namespace Privano.Neo
                                 strMessage.Append("\t\t<").Append("ScheduleDateTime").Append(">").Append(scheduleDatetime).Append("</").Append("ScheduleDateTime").Append(">").Append(Environment.NewLine);
                                 strMessage.Append("\t\t<").Append("Starter").Append(">").Append(starter.ToString()).Append("</").Append("Starter").Append(">").Append(Environment.NewLine);
 
-                                strMessage.Append("\t\t<").Append("Protocol").Append(">").Append(this._Protocol).Append("</").Append("Protocol").Append(">").Append(Environment.NewLine);
-                                strMessage.Append("\t\t<").Append("User").Append(">").Append(this._UserName).Append("</").Append("User").Append(">").Append(Environment.NewLine);
-                                strMessage.Append("\t\t<").Append("SendOrReceive").Append(">").Append(this._SendOrReceive).Append("</").Append("SendOrReceive").Append(">").Append(Environment.NewLine);
-                                strMessage.Append("\t\t<").Append("File").Append(">").Append(this._FileName).Append("</").Append("File").Append(">").Append(Environment.NewLine);
-                                strMessage.Append("\t\t<").Append("Flow").Append(">").Append(this._FlowName).Append("</").Append("Flow").Append(">").Append(Environment.NewLine);
+                                strMessage.Append("\t\t<").Append("Protocol").Append(">").Append(System.Security.SecurityElement.Escape(this._Protocol)).Append("</").Append("Protocol").Append(">").Append(Environment.NewLine);
+                                strMessage.Append("\t\t<").Append("User").Append(">").Append(System.Security.SecurityElement.Escape(this._UserName)).Append("</").Append("User").Append(">").Append(Environment.NewLine);
+                                strMessage.Append("\t\t<").Append("SendOrReceive").Append(">").Append(System.Security.SecurityElement.Escape(this._SendOrReceive)).Append("</").Append("SendOrReceive").Append(">").Append(Environment.NewLine);
+                                strMessage.Append("\t\t<").Append("File").Append(">").Append(System.Security.SecurityElement.Escape(this._FileName)).Append("</").Append("File").Append(">").Append(Environment.NewLine);
+                                strMessage.Append("\t\t<").Append("Flow").Append(">").Append(System.Security.SecurityElement.Escape(this._FlowName)).Append("</").Append("Flow").Append(">").Append(Environment.NewLine);
                                 
                                 strMessage.Append("\t</Log>").Append(Environment.NewLine);
                                 // Re-added with a trailing line break so the Replace above matches
@@ -2415,14 +2415,25 @@ namespace Privano.Neo
                 catch (IOException ex)
                 {
                     // Only a disk-full IOException ends the loop early: the message is shown and
-                    // the whole process exits with code 0. Any other IOException is neither logged
-                    // nor rethrown, even on the last attempt, so the method then returns false.
+                    // the whole process exits with code 0. Any other IOException is logged and,
+                    // on the last attempt, rethrown for execute logs like other failures.
                     if (this._NeoCommon.CheckDiskFull(ex))
                     {
                         this._NeoCommon.MessageID = "10000033";
                         Common.ShowMessageError(this._NeoCommon.GetFixedMessage() + this._NeoCommon.GetVariableMessage(ex.Message), Logging._NeoName);
                         ex.Data.Clear();
                         Environment.Exit(0);
+                    }
+
+                    Debug(string.Format("{0} をオープンしようとしました", targetFilePath));
+                    DebugException(ex);
+                    if (i == (RETRY_COUNT_OTHER_PROCESS_USING - 1))
+                    {
+                        Debug(string.Format("リトライオーバーで、{0} 出力は行われませんでした。", logType));
+                        if (logType.Equals(Statements.LogTypeExecute))
+                        {
+                            throw;
+                        }
                     }
                 }
                 catch (Exception ex)
