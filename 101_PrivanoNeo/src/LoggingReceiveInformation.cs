@@ -483,7 +483,14 @@ namespace Privano.Neo
 			}
 			catch (Exception e)
 			{
-				File.Copy(temporaryFileName, info.FullName);
+				if (File.Exists(temporaryFileName))
+				{
+					File.Copy(temporaryFileName, info.FullName, true);
+				}
+				else if (File.Exists(info.FullName))
+				{
+					File.Delete(info.FullName);
+				}
 				throw e;
 			}
 			finally
