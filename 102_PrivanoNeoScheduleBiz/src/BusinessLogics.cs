@@ -573,7 +573,7 @@ namespace Privano.Neo.Schedule.Biz {
             DateTime MinChangeDt = DateTime.Parse("1900/01/01 0:00");
             // A false value formats as 'False', selecting rows not yet executed. Rows whose
             // ChangeDateTime is still the 1900/01/01 initial value are excluded.
-            return string.Format("Protocol='{0}' AND Flow ='{1}' AND User ='{2}' AND File ='{3}' AND Schedule ='{4}' AND IsExecute ='{5}' AND ChangeDateTime <> '#{6}#'",
+            return string.Format(System.Globalization.CultureInfo.InvariantCulture, "Protocol='{0}' AND Flow ='{1}' AND User ='{2}' AND File ='{3}' AND Schedule ='{4}' AND IsExecute ='{5}' AND ChangeDateTime <> #{6}#",
                                         row["Protocol"].ToString(),
                                         row["Flow"].ToString().Replace("'", "''"),
                                         row["User"].ToString().Replace("'", "''"),
