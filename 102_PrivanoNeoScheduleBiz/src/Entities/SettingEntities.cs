@@ -742,11 +742,13 @@ namespace Privano.Neo.Schedule.Biz.Entities
 
             if (_SpecifiedDate != null)
                 dr[13] = ConvertString(_SpecifiedDate);
-            // Column 14 is always overwritten. If ExecutionTime was never read, the cache is null
-            // and the column becomes an empty string.
-            dr[14] = ConvertString(_ExecutionTime);
+            // Column 14 is likewise written only when ExecutionTime was read, so its stored
+            // text is kept otherwise.
+            if (_ExecutionTime != null)
+                dr[14] = ConvertString(_ExecutionTime);
 
-            dr[14] = ConvertString(_ExecutionTime);
+            if (_ExecutionTime != null)
+                dr[14] = ConvertString(_ExecutionTime);
         }
 
         /// <summary>
