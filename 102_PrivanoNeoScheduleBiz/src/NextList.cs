@@ -401,6 +401,7 @@ namespace Privano.Neo.Schedule.Biz
                 DataRow[] rowNext = dtNext.Select(sqlNext);
                 // The caller's DataSet is cleared even when nothing matches.
                 dsNextList.Clear();
+                executeDataLoad = false;
 
                 if (rowNext.Length != 0)
                 {
