@@ -53,8 +53,7 @@ namespace Privano.Neo.Schedule.Biz
         /// </summary>
         private ErrorList ReadData(int schType, DataSet _sds, DataSet _cds, DataTable dt)
         {
-            // Only the last ChangeListCheck1 result is kept in errorList. Earlier results are
-            // overwritten by assignment.
+            // Every ChangeListCheck1 result is added to errorList.
             ErrorList errorList = new ErrorList();
 
             string errCode = string.Empty;
@@ -120,7 +119,7 @@ namespace Privano.Neo.Schedule.Biz
                         if (inFlg)
                         {
                             //変更リストチェック
-                            errorList = ChangeListCheck1(sdr, _cds, dt, NextDay, PrevScheduleDateTime);
+                            errorList.AddRange(ChangeListCheck1(sdr, _cds, dt, NextDay, PrevScheduleDateTime));
                         }
 
                         //次へ
@@ -489,10 +488,16 @@ namespace Privano.Neo.Schedule.Biz
                     errorList = SetDate(schType, dtTargetDate);
 
                     //スケジュールデータチェック
-                    errorList = ReadData(schType, _sds, _cds, dt);
+                    foreach (ErrorInfo info in ReadData(schType, _sds, _cds, dt))
+                    {
+                        errorList.Add(info);
+                    }
 
                     //変更リストチェック
-                    errorList = ChangeListCheck2(schType, _cds, dt);
+                    foreach (ErrorInfo info in ChangeListCheck2(schType, _cds, dt))
+                    {
+                        errorList.Add(info);
+                    }
 
                     //スケジュール検索結果を並び替える
                     SortScheduleList(dt);
