@@ -147,7 +147,10 @@ namespace Privano.Neo.Schedule.Biz
 					return errorList;
 				}
 				DataSet dataSet2 = this.InitialSetting();
-				this.GetSettingList(dataSet2);
+				if (!this.GetSettingList(dataSet2))
+				{
+					return this.errorList;
+				}
 				// Only in Edit mode are the stored rows with the same five-part key removed before
 				// merging; in New mode a matching stored row stays and the second CheckValidation
 				// reports it as a duplicate schedule.
