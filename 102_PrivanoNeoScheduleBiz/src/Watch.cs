@@ -344,6 +344,7 @@ namespace Privano.Neo.Schedule.Biz
                 // only the save result survives.
                 bReturn = blLog.SortScheduleDateTime(dtChangeList);
                 bReturn = SetChangeList(dsChangeList);
+                bool bSaved = bReturn;
                 string sFlowName = blLog.GetFlowName(flow, user, file);
                 string sStatus = string.Empty;
                 switch (statusType)
@@ -367,7 +368,7 @@ namespace Privano.Neo.Schedule.Biz
                 //NextList 取得
                 dsNextList = InitialNextList();
                 bReturn = MakeNextList(dsNextList);
-                bReturn = SetNextList(dsNextList);
+                bReturn = SetNextList(dsNextList) && bSaved;
             }
             catch (Exception ex)
             {
@@ -1406,6 +1407,10 @@ namespace Privano.Neo.Schedule.Biz
                 if (!m.WaitOne(0, false))
                 {
                     bReturn = true;
+                }
+                else
+                {
+                    m.ReleaseMutex();
                 }
                 // 解放する
                 m.Close();
