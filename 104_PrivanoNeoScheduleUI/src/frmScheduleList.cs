@@ -446,11 +446,9 @@ namespace Privano.Neo.Schedule.UI
 
             // 「過去」はスキップ
             DateTime now = System.DateTime.Now;
-            // This assumes the current culture's default DateTime string begins with "yyyy/MM".
-            // For example, "yyyy/MM/dd HH:mm:ss" is cut to "yyyy/MM" and becomes "yyyy/MM/01", the
-            // first day of the current month. The selected month is allowed only if it is not
-            // earlier than that day.
-            if (DateTime.Parse(now.ToString().Substring(0, 7) + "/01").Date > targetDateTime)
+            // The first day of the current month is built from the current year and month.
+            // The selected month is allowed only if it is not earlier than that day.
+            if (new DateTime(now.Year, now.Month, 1) > targetDateTime)
             {
                 Common.ShowMessageInfo(Resources.Statements.NotDisplayPastSchedule, this.Text);
                 return;
