@@ -957,7 +957,7 @@ namespace Privano.Neo.Schedule.UI
             this.rdoReceiveTypeSpecified.AccessibleName = null;
             resources.ApplyResources(this.rdoReceiveTypeSpecified, "rdoReceiveTypeSpecified");
             this.rdoReceiveTypeSpecified.BackgroundImage = null;
-            this.rdoReceiveTypeSpecified.CheckedValue = "force";
+            this.rdoReceiveTypeSpecified.CheckedValue = "Specified";
             this.errorProvider.SetError(this.rdoReceiveTypeSpecified, resources.GetString("rdoReceiveTypeSpecified.Error"));
             this.rdoReceiveTypeSpecified.Font = null;
             this.errorProvider.SetIconAlignment(this.rdoReceiveTypeSpecified, ((System.Windows.Forms.ErrorIconAlignment)(resources.GetObject("rdoReceiveTypeSpecified.IconAlignment"))));
