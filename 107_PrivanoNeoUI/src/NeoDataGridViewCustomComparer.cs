@@ -64,10 +64,10 @@ namespace Privano.Neo.UI
                 DataGridViewRow rdRow01 = (DataGridViewRow)x;
                 DataGridViewRow rdRow02 = (DataGridViewRow)y;
                 //--
-                intResult = string.Compare(rdRow01.Cells[_FirstOrderBy].Value.ToString(), rdRow02.Cells[_FirstOrderBy].Value.ToString());
+                intResult = string.Compare(Convert.ToString(rdRow01.Cells[_FirstOrderBy].Value), Convert.ToString(rdRow02.Cells[_FirstOrderBy].Value));
                 if (intResult == 0)
                 {
-                    intResult = string.Compare(rdRow01.Cells[_SecondOrderBy].Value.ToString(), rdRow02.Cells[_SecondOrderBy].Value.ToString());
+                    intResult = string.Compare(Convert.ToString(rdRow01.Cells[_SecondOrderBy].Value), Convert.ToString(rdRow02.Cells[_SecondOrderBy].Value));
                 }
             }
             catch (Exception ex)
