@@ -487,6 +487,10 @@ namespace Privano.Neo.UI {
         // readSettings loaded them.
         this._DstUser.Dispose();
         this._DstFile.Dispose();
+        if (!this._NeoContextMenuVisible) {
+          this._DstUser = null;
+          this._DstFile = null;
+        }
       } catch (Exception ex) {
         Logging.DebugException(ex);
       } finally {
