@@ -470,8 +470,8 @@ namespace Privano.Neo.UI
                 int screenWidth = Utilitiy.GetAllScreensWidth(ScreenType.WorkingArea);
                 int screenHeight = Utilitiy.GetAllScreensHeight(ScreenType.WorkingArea);
 
-                // 対象x座標と対象横幅の合計値と、対象y座標と対象高さの合計値が、スクリーンの横幅と高さ合計を下回っていれば真。
-                if (targetX + targetWidth <= screenWidth && targetY + targetHeight <= screenHeight)
+                // 対象x座標と対象y座標が仮想画面（全モニタ）の左端・上端を下回らず、対象x座標と対象横幅の合計値と、対象y座標と対象高さの合計値が、スクリーンの横幅と高さ合計を下回っていれば真。
+                if (targetX >= SystemInformation.VirtualScreen.Left && targetY >= SystemInformation.VirtualScreen.Top && targetX + targetWidth <= screenWidth && targetY + targetHeight <= screenHeight)
                 {
                     ret = true;
                 }
