@@ -731,9 +731,9 @@ namespace Privano.Neo.Zgn.Biz.Entities
          Privano.Neo.Base.BusinessLogics.Entities.BindingTargetAttribute("grpSSLCheckServerCommonName", Privano.Neo.Base.BusinessLogics.Entities.BindingTypes.CheckedGroup)]
         public string SSLCheckServerCommonName
         {
-            // Unlike SSLCheckRevocation, this read is not lower-cased, so the stored text must
-            // already be in lower case to match the lower-cased button values.
-            get { return this._sSLCertificationType.Element("SSLCheckServerCommonName").Value; }
+            // Like SSLCheckRevocation, this read is lower-cased so it matches the lower-cased
+            // button values, whatever case the XML holds.
+            get { return this._sSLCertificationType.Element("SSLCheckServerCommonName").Value.ToLower(); }
             set
             {
                 // Both sides are lower-cased for the comparison, and the value is stored in lower
