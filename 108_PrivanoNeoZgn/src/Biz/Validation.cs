@@ -422,33 +422,33 @@ namespace Privano.Neo.Zgn.Biz
                         break;
                     case RestrictionType.LengthRasName:
                         // The remaining types compare the configured limit against the length with
-                        // "<" instead of equality. elementName is fetched, and so _errorMessage is
-                        // set, whenever the limit is not less than the trimmed length.
-                        elementName = Common.TryParseInt(Index.LengthRasName) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasName);
+                        // ">=" instead of equality. elementName is fetched, and so _errorMessage is
+                        // set, whenever the trimmed length exceeds the limit.
+                        elementName = Common.TryParseInt(Index.LengthRasName) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasName);
                         break;
                     case RestrictionType.LengthRasUser:
-                        elementName = Common.TryParseInt(Index.LengthRasUser) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasUser);
+                        elementName = Common.TryParseInt(Index.LengthRasUser) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasUser);
                         break;
                     case RestrictionType.LengthRasPassword:
-                        elementName = Common.TryParseInt(Index.LengthRasPassword) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasPassword);
+                        elementName = Common.TryParseInt(Index.LengthRasPassword) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasPassword);
                         break;
                     case RestrictionType.LengthProxyPassword:
-                        elementName = Common.TryParseInt(Index.LengthProxyPassword) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyPassword);
+                        elementName = Common.TryParseInt(Index.LengthProxyPassword) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyPassword);
                         break;
                     case RestrictionType.LengthProxyServer:
-                        elementName = Common.TryParseInt(Index.LengthProxyServer) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyServer);
+                        elementName = Common.TryParseInt(Index.LengthProxyServer) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyServer);
                         break;
                     case RestrictionType.LengthProxyUser:
-                        elementName = Common.TryParseInt(Index.LengthProxyUser) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyUser);
+                        elementName = Common.TryParseInt(Index.LengthProxyUser) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyUser);
                         break;
                     case RestrictionType.LengthSSLCertFile:
-                        elementName = Common.TryParseInt(Index.LengthSSLCertFile) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLCertFile);
+                        elementName = Common.TryParseInt(Index.LengthSSLCertFile) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLCertFile);
                         break;
                     case RestrictionType.LengthSSLPassword:
-                        elementName = Common.TryParseInt(Index.LengthSSLPassword) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPassword);
+                        elementName = Common.TryParseInt(Index.LengthSSLPassword) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPassword);
                         break;
                     case RestrictionType.LengthSSLPrivateKey:
-                        elementName = Common.TryParseInt(Index.LengthSSLPrivateKey) < type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPrivateKey);
+                        elementName = Common.TryParseInt(Index.LengthSSLPrivateKey) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPrivateKey);
                         break;
                     default:
                         break;
