@@ -538,6 +538,10 @@ namespace Privano.Neo.Zgn.DataAccess
 
             // データ列の定義
 
+            if (this._DsZgnTree.Tables.Contains(Index.TreeDataTableName))
+            {
+                this._DsZgnTree.Tables.Remove(Index.TreeDataTableName);
+            }
             DataTable dt = this._DsZgnTree.Tables.Add(Index.TreeDataTableName);
             try
             {
