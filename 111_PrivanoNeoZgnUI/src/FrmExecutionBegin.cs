@@ -148,6 +148,7 @@ namespace Privano.Neo.Zgn.UI
                     this.pnlReceiveType.Visible = false;
                     break;
                 case "Receive":
+                case "ReReceive":
                     this.lblSendOrReceive.Text = Privano.Neo.Zgn.UI.Resources.Statements.Receive;
                     this.lblSendDataFileName.Visible = false;
                     this.lblReceiveDataFileName.Visible = true;
@@ -322,12 +323,14 @@ namespace Privano.Neo.Zgn.UI
             }
             catch (Exception excptn)
             {
-                // A launch failure is only written to the operation log, tagged with the user
-                // name.
+                // A launch failure is written to the operation log, tagged with the user
+                // name, and shown to the user while the dialog stays open.
                 this._NeoLogger.OperationID = "10101002";
                 this._NeoLogger.UserName = this._User;
                 this._NeoLogger.OperationStatus = Logging.OperationStatusType.Error;
                 this._NeoLogger.OperationAppend(excptn.Message);
+                Common.ShowMessageWarn(excptn.Message, this.Text);
+                this.DialogResult = DialogResult.None;
             }
 
             Logging.DebugFinishing();
