@@ -226,6 +226,8 @@ namespace Privano.Neo.Zgn.UI {
             this.LastResult = this.defaultResultNoClick;
          }
 
+         SetClickStatus(false, false, false);
+
          return;
 
       }
