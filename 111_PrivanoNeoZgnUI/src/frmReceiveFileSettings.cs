@@ -436,9 +436,11 @@ namespace Privano.Neo.Zgn.UI
                                 // エラー一覧メッセージを表示します。
                                 Common.ShowMessageError(((ErrorInfoEx)errorList[0]).Message, this.Text);
                             }
-
-                            // 自動閉じモードを保持します。
-                            this.DialogResult = DialogResult.OK;
+                            else
+                            {
+                                // 自動閉じモードを保持します。
+                                this.DialogResult = DialogResult.OK;
+                            }
                         }
                     }
                 }
