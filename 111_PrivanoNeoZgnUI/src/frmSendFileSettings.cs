@@ -326,8 +326,10 @@ namespace Privano.Neo.Zgn.UI
                             {
                                 Common.ShowMessageError(((ErrorInfoEx)(object)errors[0]).Message, this.Text);
                             }
-
-                            this.DialogResult = DialogResult.OK;
+                            else
+                            {
+                                this.DialogResult = DialogResult.OK;
+                            }
                         }
                     }
                 }
