@@ -156,6 +156,7 @@ Public Class ClsITZ09D
             ' The adapter builds its own command on p_oleCon and replaces p_oleAdp on every call.
             ' Fill adds rows to an existing table of the same name.
             p_oleAdp = New OleDb.OleDbDataAdapter(strSQL, p_oleCon)
+            p_oleAdp.SelectCommand.Transaction = p_oleTrn
             p_oleAdp.Fill(objDataSet, strTable)
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.Critical)
