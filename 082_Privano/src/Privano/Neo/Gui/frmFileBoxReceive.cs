@@ -259,7 +259,7 @@ namespace Privano.Neo.Gui
 					|| elementName.Equals("ZeroByteFileName")
 					|| elementName.Equals("Comment"))
 				{
-					controlName += "txt" + elementName;
+					controlName += (elementName.Equals("Comment") ? "nxt" : "txt") + elementName;
 				}
 				else if (elementName.Equals("ReceiveCount")
 					|| elementName.Equals("IsRetry")
