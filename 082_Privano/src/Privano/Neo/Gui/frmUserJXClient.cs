@@ -271,7 +271,7 @@ namespace Privano.Neo.Gui
                     // The control name is built from the element name. For example, "HostURL"
                     // becomes "txtHostURL", and a radio group gives the prefix plus the name plus
                     // "False".
-                    p_strCompornentName += "txt" + elementName;
+                    p_strCompornentName += (elementName.Equals(Common.KeywordUser.Comment) ? "nxt" : "txt") + elementName;
                 }
                 else if (elementName.Equals("IsHttpBasicCertification") ||
                         elementName.Equals("ProxyMode") ||
