@@ -45,6 +45,7 @@ namespace Privano.Neo.Afp.Biz
             {
                 //共通检查一：必须项检查
                 checkIndispensability();
+                checkSize();
 
                 //共通检查二：非法字符检查
                 checkIllegalCharacters();
