@@ -93,13 +93,21 @@ namespace CsTests
         {
             Assert.Equal("LicenseViolationException|False", Run(j => j.WriteFlowWithoutLicence()));
         }
+
+        [Fact]
+        public void Flow_UserProgramThatCannotStart_WithTheFaultBranchOff_StopsTheFlow()
+        {
+            string[] r = Run(j => j.RunFlow("0", unstartable: true));
+            Assert.EndsWith("|False", r[0]);
+            Assert.Single(XElement.Parse(r[2]).Element("ApplicationFlow").Elements("ApplicationUnit"));
+        }
     }
 
     // Runs inside the sandbox domain.
     public partial class AfpJobs : MarshalByRefObject
     {
         /// <summary>フロー F1：前処理プログラム（Any_Tran.exe を利用者プログラムとして h→H）、前変換（e→E）。</summary>
-        public string[] RunFlow(string userProgramSuccess, bool abort = false)
+        public string[] RunFlow(string userProgramSuccess, bool abort = false, bool unstartable = false)
         {
             string root = Common.GetNeoRoot();
             string input = Path.Combine(root, "in.txt");
@@ -124,6 +132,11 @@ namespace CsTests
             any.IsActive = true;
             any.SettingPath = map2;
             if (abort) StaticData.RequestAbort();   // Ctrl+C in NeoAfp
+            if (unstartable)   // a program file that cannot be started, with the fault branch switched off
+            {
+                up.ProgramPath = map2;
+                up.IsFaultActionActive = false;
+            }
             af.Execute();
             using (var recent = new RecentResult()) recent.Write();
 
