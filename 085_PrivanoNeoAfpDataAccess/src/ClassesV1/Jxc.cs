@@ -45,6 +45,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                         this.programPath
                     }
                 );
+                result = true;
             }
 
             DataView setDv = (DataView)setting;
