@@ -447,7 +447,6 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 
             bool hasError = false;
 
-            // A missing client program is reported, but this check alone does not set hasError.
             if (!System.IO.File.Exists(programPath))
             {
                 StaticData.PutError(
@@ -457,6 +456,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                     Name,
                     programPath
                 );
+                hasError = true;
             }
 
             // 送信の時のみチェックする
