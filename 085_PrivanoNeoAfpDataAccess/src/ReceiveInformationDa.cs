@@ -286,9 +286,9 @@ namespace Privano.Neo.Afp.DataAccess
             catch (Exception e)
             {
                 Logging.DebugException(e);
-                // Restore the previous contents from the .tmp copy. This step expects the copy to
-                // exist, which holds only when the file existed before the write.
-                File.Copy(backup, path, true);
+                // Restore the previous contents from the .tmp copy. There is a copy only when the
+                // file existed before the write.
+                if (File.Exists(backup)) File.Copy(backup, path, true);
                 throw e;
             }
             finally
