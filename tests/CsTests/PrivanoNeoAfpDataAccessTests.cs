@@ -101,6 +101,21 @@ namespace CsTests
             Assert.EndsWith("|False", r[0]);
             Assert.Single(XElement.Parse(r[2]).Element("ApplicationFlow").Elements("ApplicationUnit"));
         }
+
+        [Fact]
+        public void RecentResult_BoxReceiveForInterleavedFlows_WritesEverySendWithItsNextStep()
+        {
+            // three received files go to flows A, B, A; A's first file is read by a user program, its second is
+            // decompressed; the JX client handed over no protocol information
+            Assert.Equal("A:JxcTran r0.dat,UserProgram r0.dat,JxcTran r2.dat,DeCompress r2.dat B:JxcTran r1.dat,DeCompress r1.dat",
+                Run(j => j.WriteBoxReceiveResults()));
+        }
+
+        [Fact]
+        public void ResultStatus_TwoDigitExitCode_IsReadBackWhole()
+        {
+            Assert.Equal((int)Common.ReturnCode.UserProgramTimeout, Run(j => j.ReadBackExitCode((int)Common.ReturnCode.UserProgramTimeout)));
+        }
     }
 
     // Runs inside the sandbox domain.
@@ -178,6 +193,38 @@ namespace CsTests
             catch (LicenseViolationException ex)
             {
                 return ex.GetType().Name + "|" + File.Exists(Path.Combine(Common.GetNeoRoot(), "Settings", "Afp", "F2.xml"));
+            }
+        }
+
+        public string WriteBoxReceiveResults()
+        {
+            StaticData.ApplicationFlowName = "ApplicationFlows";
+            ResultExecution.Box = true;
+            using (var recent = new RecentResult())
+            {
+                foreach (string file in new[] { "r0.dat", "r1.dat", "r2.dat" })
+                {
+                    var com = new ResultCom { Flow = "ApplicationFlows", Protocol = "JXC", SendOrReceive = "Receive", DataFileName = file };
+                    recent.ResultAppendCom(com, new ResultComFault(), new ResultComNoReceiveFile(), new ResultComProtocol());
+                }
+                recent.ResultAppendUserProgram(new ResultUserProgram { Flow = "A", Index = Result.IndexType.BackwardUserProgram, InputDataFileName = "r0.dat" }, new ResultUserProgramFault());
+                recent.ResultAppendDeCompress(new ResultDeCompress { Flow = "B", InputDataFileName = "r1.dat" });
+                recent.ResultAppendDeCompress(new ResultDeCompress { Flow = "A", InputDataFileName = "r2.dat" });
+                recent.Write();
+            }
+            XElement result = XElement.Load(Path.Combine(Common.GetNeoRoot(), "Data", "Afp", "RecentResult.xml"));
+            return string.Join(" ", result.Elements("ApplicationFlow").Select(f => f.Attribute("Name").Value + ":" + string.Join(",",
+                f.Elements("ApplicationUnit").Select(u => u.Attribute("Type").Value + " " + ((string)u.Attribute("DataFileName") ?? u.Attribute("InputDataFileName").Value)))));
+        }
+
+        public int ReadBackExitCode(int exitCode)
+        {
+            StaticData.SetRelationId();
+            StaticData.ApplicationFlowName = "F1";
+            using (var status = new ResultStatus())
+            {
+                status.Write("F1", "u1", "F", exitCode);
+                return status.GetExitCode(status.Read("F1"));
             }
         }
     }
