@@ -38,6 +38,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void ConversionSteps_AChildCheckedButUnset_FailsOkAndLeavesTheFlowAsItWas()
+        {
+            // OK refused (the second conversion has no settings): the dialog stays open, the flow keeps the child inactive
+            Assert.Equal("False|True", PrivanoNeoAfpDataAccessTests.Run(j => j.AnyMultiAppOkRefused()));
+        }
+
+        [Fact]
         public void AnotherRunAhead_NotWaitRefuses_WaitWaitsThenRuns()
         {
             Assert.Equal(new[] { "4|[20201583]|False", "0||True" }, PrivanoNeoAfpDataAccessTests.Run(j => new[] {
@@ -64,6 +71,30 @@ namespace CsTests
                 for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
                 var any = (Privano.Neo.Afp.DataAccess.ClassesV1.Any)((Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationFlow)entity.GetSource()).Sequence.Applications[1];
                 return string.Join("|", opened, typed, form.DialogResult, any.SettingPath == map);
+            }
+        }
+
+        /// <summary>The conversion step of flow F1 in 087 frmAnyMultiApp: the second conversion checked (its settings dialog, which
+        /// that opens, cancelled), then OK.</summary>
+        public string AnyMultiAppOkRefused()
+        {
+            WriteFlow("F1");
+            var entity = (Privano.Neo.Afp.Biz.Entities.ApplicationFlowEntity)new Privano.Neo.Afp.Biz.ApplicationFlowBiz().Edit(string.Empty, "F1", false);
+            using (var form = new frmAnyMultiApp(entity, 1))
+            using (var timer = new Timer { Interval = 200 })
+            {
+                form.Show();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                timer.Tick += (s, e) => { foreach (Form open in Application.OpenForms.Cast<Form>().OfType<frmAnyApp>().ToArray()) open.Close(); };
+                timer.Start();
+                ((CheckBox)form.Controls.Find("chkSecondAnyApp", true)[0]).Checked = true;
+                timer.Stop();
+                ((Button)form.Controls.Find("btnOK", true)[0]).PerformClick();
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                var any = (Privano.Neo.Afp.DataAccess.ClassesV1.Any)((Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationFlow)entity.GetSource()).Sequence.Applications[1];
+                string result = string.Join("|", any.ChildAny[0].Any.IsActive, form.Visible);
+                form.Hide();
+                return result;
             }
         }
 
