@@ -605,7 +605,7 @@ namespace Privano.Neo.Afp.DataAccess
             // 以下を条件とした抽出
             // Columns.ReceivedDateTime < expiration
 
-            string condition = string.Format("{0} < #{1}#",
+            string condition = string.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} < #{1}#",
                 Columns.ReceivedDateTime.ToString(),
                 expiration);
             // Select returns a separate array, so rows can be removed from the table inside this
