@@ -91,8 +91,16 @@ namespace CsTests
         public void WrongArgumentCount_ReturnsParameterError()
         {
             string origin = AppDomain.CurrentDomain.BaseDirectory;
-            string r = PrivanoNeoScheduleBizTests.Run<NeoInstallJobs, string>(j => j.MainRaw(origin, new[] { "x", "SystemSet", "NeoName", "N" }));
+            string r = PrivanoNeoScheduleBizTests.Run<NeoInstallJobs, string>(j => j.MainRaw(origin, new[] { "x", "SystemSet", "NeoName" }));
             Assert.Equal("-2", r);
+        }
+
+        [Fact]
+        public void WithoutDebugLogPath_TheCommandRuns()
+        {
+            string origin = AppDomain.CurrentDomain.BaseDirectory;
+            string r = PrivanoNeoScheduleBizTests.Run<NeoInstallJobs, string>(j => j.MainRaw(origin, new[] { "x", "SystemSet", "NeoName", "N" }));
+            Assert.Equal("20", r);
         }
     }
 
