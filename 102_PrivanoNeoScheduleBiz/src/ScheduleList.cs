@@ -548,10 +548,9 @@ namespace Privano.Neo.Schedule.Biz
                     OutStYMD = tpDate.Date;
 
                     int dayCnt = System.DateTime.DaysInMonth(this.OutStYMD.Year, this.OutStYMD.Month);
-                    // Builds the month's last day from the culture text "yyyy/MM" plus the day
-                    // count, e.g. 2024/02 and 29 give 2024/02/29. This assumes the culture's date
-                    // format puts yyyy/MM first.
-                    OutEnd = DateTime.Parse(this.OutStYMD.ToString().Substring(0, 7) + "/" + dayCnt.ToString());
+                    // Builds the month's last day from the year, the month and the day count,
+                    // e.g. 2024/02 and 29 give 2024/02/29.
+                    OutEnd = new DateTime(this.OutStYMD.Year, this.OutStYMD.Month, dayCnt);
                     // The end is exclusive: the day after the month's last day, e.g. 2024/03/01.
                     OutEndYMD = OutEnd.AddDays(1);
                 }
