@@ -81,6 +81,16 @@ namespace CsTests
                 debug.Length == 1 ? File.ReadAllText(debug[0]) : debug.Length + " debug files" };
         }
 
+        public string AppendOperationLogOfFile(string file)
+        {
+            var log = new Logging();
+            log.FileName = file;
+            log.OperationID = "10201915";
+            log.OperationStatus = Logging.OperationStatusType.Failed;
+            log.OperationAppend(file);
+            return File.ReadAllText(Path.Combine(Common.GetNeoRoot(), "Log", "Operation", DateTime.Now.ToString("yyyyMMdd") + ".xml"));
+        }
+
         public string LicenceAnswer(string key, string serial)
         {
             Common.GetInstance().SetSetting(new System.Collections.Generic.Dictionary<string, string> { { "LicenseKey", key }, { "SerialNo", serial } });
@@ -189,6 +199,16 @@ namespace CsTests
                 XDocument execute = XDocument.Parse(logs[1]);
                 Assert.Equal("Success", (string)execute.Root.Element("Log").Element("Status"));
                 Assert.Contains("debug-line", logs[2]);     // IsOutPutDebugLog=true: Log\Debug beside the programs
+            }
+        }
+
+        [Fact]
+        public void ARecordOfAFileNamedWithAnAmpersandKeepsTheDailyLogReadable()
+        {
+            using (var box = new NeoSandbox())
+            {
+                XDocument log = XDocument.Parse(box.Jobs.AppendOperationLogOfFile("R&D"));
+                Assert.Equal("R&D", (string)log.Root.Element("Log").Element("File"));
             }
         }
 
