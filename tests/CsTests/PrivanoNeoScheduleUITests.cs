@@ -33,6 +33,15 @@ namespace CsTests
             Assert.Equal("S1|08:30|Wait;S1|10:00|Cancel", r[1]);            // 09:00 moved to 08:30 in frmScheduleChange, 10:00 cancelled
             Assert.Contains("<Status>Change</Status>", r[2]);               // Settings/Schedule/Change.xml holds the change
         }
+
+        [Fact]
+        public void ScheduleSettings_EditShowsTheSavedScheduleAndOkSavesTheChange()
+        {
+            string[] r = PrivanoNeoScheduleBizTests.Run<ScheduleUiJobs, string[]>(j => j.EditSettings());
+            Assert.Equal("S1|True|09:00", r[0]);                           // name, the daily radio and the execution time of S1
+            Assert.StartsWith("OK|", r[1]);                                 // OK saves and closes
+            Assert.Contains("<Comment>c1</Comment>", r[1]);
+        }
     }
 
     public class ScheduleUiJobs : MarshalByRefObject
@@ -130,6 +139,26 @@ namespace CsTests
             timer.Stop();
             r[0] = string.Join(",", seen);
             r[2] = File.ReadAllText(Path.Combine(root, "Settings", "Schedule", "Change.xml"));
+            return r;
+        }
+
+        public string[] EditSettings()
+        {
+            SaveDailyS1("09:00");
+            var r = new string[2];
+            using (var form = new frmScheduleSettings("Edit", "JX", "U1", "BOX", string.Empty, Common.FlowType.Normal, "S1"))
+            {
+                form.Show();
+                Application.DoEvents();
+                Func<string, Control> find = name => form.Controls.Find(name, true)[0];
+                var times = (ListBox)find("lstExecutionTime");
+                r[0] = find("txtSchedule").Text + "|" + ((RadioButton)find("rdoIntervalDaily")).Checked + "|"
+                    + string.Join(",", times.Items.Cast<object>().Select(times.GetItemText));
+                find("nxtComment").Text = "c1";
+                ((Button)find("btnOK")).PerformClick();
+                r[1] = form.DialogResult + "|";
+            }
+            r[1] += File.ReadAllText(Path.Combine(Common.GetNeoRoot(), "Settings", "Schedule", "Setting.xml"));
             return r;
         }
     }

@@ -253,8 +253,8 @@ namespace Privano.Neo.Base.Presentation
                 case BindingTypes.UnderlyingTable: return "DataMember";
                 case BindingTypes.Radio: case BindingTypes.RadioString: case BindingTypes.RadioGrpString: case BindingTypes.CheckedGroup:
                 case BindingTypes.EnumValue: case BindingTypes.EnumFieldToValue:
-                    // EnumFieldToValue: the enum field a radio stands for (its CheckedValue), not whether it is checked
-                    if (type == BindingTypes.EnumFieldToValue && control is EnumRadioButton) return "CheckedValue";
+                    // EnumFieldToValue, RadioString: the value a radio stands for (its CheckedValue), not whether it is checked
+                    if ((type == BindingTypes.EnumFieldToValue || type == BindingTypes.RadioString) && control is EnumRadioButton) return "CheckedValue";
                     return control is RadioButton ? "Checked" : "SelectedValue";
                 // TabIndex on a radio (084 ApplicationFlowEntity WithSending ...): the value that radio stands for
                 case BindingTypes.TabIndex: return control is EnumRadioButton ? "CheckedValue" : "TabIndex";
