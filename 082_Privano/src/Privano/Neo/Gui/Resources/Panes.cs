@@ -1,5 +1,5 @@
 // 書かれたもの（最初のコミットに無かった）：Neo.exe の各ペインの既定値（列幅の下限・列名）と操作ログ参照画面の文言。
-//呼び出し元（frmMain.2 / frmOperationLogViewer / frmLicense）の読む名前だけ。
+//呼び出し元（frmMain.ColumnWidthsAndChecks / frmOperationLogViewer / frmLicense）の読む名前だけ。
 namespace Privano.Neo.Gui.Resources
 {
     /// <summary>送受信状態ペインの列幅（既定）</summary>
