@@ -473,7 +473,7 @@ namespace Privano.Neo.Afp.Info {
         }
       }
       else if (Mode == ModeValues.log) {
-        // 「-OperationFile」OR「-ExecuteFile」は必ず設定する
+        // 「-OperationFile」と「-ExecuteFile」は必ず設定する
         if (OperationFile.Equals(string.Empty)) {
           errorNumber = "20202008";
           CommonData.PutError(errorNumber);

@@ -619,7 +619,7 @@ namespace Privano.Neo
             bool ret = false;
             DataSet dsDwUserData = CreateUserList();
             DataSet dsDwFileData = CreateFileList();
-            bool isBoxFile = false; // PDB-3015対応
+            bool isBoxFile = false;
 
             // UserData must hold at least one row, since its first row's user name selects the
             // file to rewrite.

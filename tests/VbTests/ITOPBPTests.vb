@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-' IT1 出力系画面 (I8: 019 ITOPZP, 030 ITOPGP, 037 ITOPKP, 050 ITOPBP, 078 ITOPHP) の試験に共通の手順。
+' IT1 出力系画面 (019 ITOPZP, 030 ITOPGP, 037 ITOPKP, 050 ITOPBP, 078 ITOPHP) の試験に共通の手順。
 ' 配置は ITBPTests.NewApp (bin / conf/8888 / mdb / wk)、ジョブは別 AppDomain で ITBPTests.RunInApp が動かす。
 Friend Class ITOP8
 
