@@ -13,7 +13,7 @@ namespace Privano.Neo.Afp.Biz
         protected AfpDa da;
 
         protected const string NO_NAME = "N/A Application Flow";
-        protected const string FM_REMATIONID = "{0:yyyy/MM/dd HH:mm:ss.fff}-{1}";
+        protected const string FM_RELATIONID = "{0:yyyy/MM/dd HH:mm:ss.fff}-{1}";
 
         /// <summary>
         /// リレーションIDを設定します。
@@ -23,7 +23,7 @@ namespace Privano.Neo.Afp.Biz
         {
             // Produces, for example, "2024/05/01 13:05:09.123-alice" from the local clock with
             // millisecond precision.
-            log.RelationID = string.Format(FM_REMATIONID, DateTime.Now, user);
+            log.RelationID = string.Format(FM_RELATIONID, DateTime.Now, user);
         }
 
 

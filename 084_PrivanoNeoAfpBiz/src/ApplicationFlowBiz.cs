@@ -564,9 +564,9 @@ namespace Privano.Neo.Afp.Biz
                 DataSet scheduleSetting = scheduleWatch.InitialSetting();
                 scheduleWatch.GetSettingList(scheduleSetting);
 
-                Neo.FileMonitor.Biz.Watch fileMonitorWacth = new Neo.FileMonitor.Biz.Watch();
-                DataSet fileMonitorSetting = fileMonitorWacth.InitialSetting();
-                fileMonitorWacth.GetSettingList(fileMonitorSetting);
+                Neo.FileMonitor.Biz.Watch fileMonitorWatch = new Neo.FileMonitor.Biz.Watch();
+                DataSet fileMonitorSetting = fileMonitorWatch.InitialSetting();
+                fileMonitorWatch.GetSettingList(fileMonitorSetting);
 
                 // 復旧対象であるかどうか調べる為に必要
                 TreePane treePane = new TreePane() { IsPutLog = false };
@@ -910,9 +910,9 @@ namespace Privano.Neo.Afp.Biz
                 }
 
                 fileMonitorSetting.Dispose();
-                if (fileMonitorWacth != null)
+                if (fileMonitorWatch != null)
                 {
-                    fileMonitorWacth = null;
+                    fileMonitorWatch = null;
                 }
 
                 dvFileMonitor.Dispose();

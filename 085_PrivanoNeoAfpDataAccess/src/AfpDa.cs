@@ -295,7 +295,7 @@ namespace Privano.Neo.Afp.DataAccess {
 
             index = this.GetIndex();
             // ファイルの整合性チェック
-            List<string> priestToRemove = new List<string>();
+            List<string> namesToRemove = new List<string>();
             // Entries cannot be removed while Elements() is being enumerated, so names are
             // collected here and removed in a second pass.
             foreach (var ele in index.Element(X_ROOT).Elements(X_ELEMENT)) {
@@ -318,7 +318,7 @@ namespace Privano.Neo.Afp.DataAccess {
                         }
                         else {
                             Logging.Debug(" ... will remove. Cause valid");
-                            priestToRemove.Add(name);
+                            namesToRemove.Add(name);
                         }
                     }
                     else {
@@ -328,10 +328,10 @@ namespace Privano.Neo.Afp.DataAccess {
                 }
                 catch (Exception) {
                     Logging.Debug(" ... will remove. Cause exception");
-                    priestToRemove.Add(name);
+                    namesToRemove.Add(name);
                 }
             }
-            foreach (string name in priestToRemove) {
+            foreach (string name in namesToRemove) {
                 // Removes every index entry with the same name. Names come from file names, so
                 // there is normally one.
                 index.Element(X_ROOT).Elements(X_ELEMENT).Where(c => c.Element(X_NAME).Value.Equals(name)).Remove();
@@ -369,17 +369,17 @@ namespace Privano.Neo.Afp.DataAccess {
                 new XElement(X_ROOT)
                 );
             try {
-                var filterd = this.GetIndex().Element(X_ROOT).Elements(X_ELEMENT)
+                var filtered = this.GetIndex().Element(X_ROOT).Elements(X_ELEMENT)
                     .Where(c => c.Element(X_USER).Value.Equals(user) && c.Element(X_FILE).Value.Equals(file));
                 // Each entry of that user and file receives the direction of the first file setting
                 // that matches the file. files.First()
                 // throws when nothing matches; the catch then returns xdoc with whatever entries
                 // were added before the failure.
-                if (0 < filterd.Count()) {
+                if (0 < filtered.Count()) {
                     var jxcSettings = new JxcSettings(user);
                     if (((XsdAccess)jxcSettings).Exist()) {
                         var jxcSettingsDoc = ((XsdAccess)jxcSettings).Load();
-                        foreach (var ele in filterd) {
+                        foreach (var ele in filtered) {
                             var files = JxcSettings.GetFiles(jxcSettingsDoc, file);
                             ele.Element(X_SOR).SetValue(files.First().Element(X_SOR).Value);
                             // Adding an element that already has a parent copies it into xdoc.

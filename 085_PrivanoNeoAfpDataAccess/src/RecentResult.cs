@@ -110,7 +110,7 @@ namespace Privano.Neo.Afp.DataAccess
         /// The fault action is added only when a fault record exists. On any exception null is
         /// returned.
         /// </summary>
-        private XElement createUserAppri(ResultUserProgram data, ResultUserProgramFault fault)
+        private XElement createUserAppli(ResultUserProgram data, ResultUserProgramFault fault)
         {
             Logging.DebugBegan();
 
@@ -931,7 +931,7 @@ namespace Privano.Neo.Afp.DataAccess
                         {
                             ResultUserProgram user = ResultExecution.GetUserProgram(data.Name, Result.IndexType.ForwardUserProgram, i);
                             ResultUserProgramFault userFault = ResultExecution.GetUserProgramFault(data.Name, Result.IndexType.ForwardUserProgram, i);
-                            if (user != null) { XE_AF.Add(new XElement(createUserAppri(user, userFault))); }
+                            if (user != null) { XE_AF.Add(new XElement(createUserAppli(user, userFault))); }
 
                             createAnyApply(XE_AF, data.Name, Result.IndexType.ForwardAnyTran, i);
 
@@ -1012,7 +1012,7 @@ namespace Privano.Neo.Afp.DataAccess
 
                                     ResultUserProgram userJ = ResultExecution.GetUserProgram(data.Name, Result.IndexType.BackwardUserProgram, j);
                                     ResultUserProgramFault userFaultJ = ResultExecution.GetUserProgramFault(data.Name, Result.IndexType.BackwardUserProgram, j);
-                                    if (userJ != null) { XE_AF.Add(new XElement(createUserAppri(userJ, userFaultJ))); }
+                                    if (userJ != null) { XE_AF.Add(new XElement(createUserAppli(userJ, userFaultJ))); }
 
                                     if (comCount > 1)
                                     {
@@ -1027,7 +1027,7 @@ namespace Privano.Neo.Afp.DataAccess
 
                                             ResultUserProgram user_k1 = ResultExecution.GetUserProgram(data.Name, Result.IndexType.BackwardUserProgram, k + 1);
                                             ResultUserProgramFault userFault_k1 = ResultExecution.GetUserProgramFault(data.Name, Result.IndexType.BackwardUserProgram, k + 1);
-                                            if (user_k1 != null) { XE_AF.Add(new XElement(createUserAppri(user_k1, userFault_k1))); }
+                                            if (user_k1 != null) { XE_AF.Add(new XElement(createUserAppli(user_k1, userFault_k1))); }
                                         }
                                         break;
                                     }
@@ -1051,7 +1051,7 @@ namespace Privano.Neo.Afp.DataAccess
 
                             ResultUserProgram user = ResultExecution.GetUserProgram(data.Name, Result.IndexType.BackwardUserProgram, 0);
                             ResultUserProgramFault userFault = ResultExecution.GetUserProgramFault(data.Name, Result.IndexType.BackwardUserProgram, 0);
-                            if (user != null) { XE_AF.Add(new XElement(createUserAppri(user, userFault))); }
+                            if (user != null) { XE_AF.Add(new XElement(createUserAppli(user, userFault))); }
                         }
                     }
                 }

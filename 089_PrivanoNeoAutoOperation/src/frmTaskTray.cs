@@ -171,7 +171,7 @@ namespace Privano.Neo.AutoOperation
                 SetScheduler(this.isStartScheduler, true);
 
                 // ディレクトリ監視機能起動設定
-                this.monitoringFileTimer = new System.Threading.Timer(new System.Threading.TimerCallback(this.TickMoniteringFileTimer), null, -1, -1);
+                this.monitoringFileTimer = new System.Threading.Timer(new System.Threading.TimerCallback(this.TickMonitoringFileTimer), null, -1, -1);
                 // システム設定情報を再取得
                 neoCommon.GetSystemSettingsDocument();
                 // ディレクトリ監視機能を起動するかどうか
@@ -508,7 +508,7 @@ namespace Privano.Neo.AutoOperation
         /// ディレクトリ監視機能のカウント処理
         ///   ディレクトリ監視カウントダウンタイマを起動させる処理
         /// </summary>
-        private void TickMoniteringFileTimer(object sender)
+        private void TickMonitoringFileTimer(object sender)
         {
             // Follows the same stop, run and re-arm pattern as the schedule timer, so passes never
             // overlap and each delay counts from the end of a pass.

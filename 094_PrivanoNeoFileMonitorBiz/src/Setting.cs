@@ -79,9 +79,9 @@ namespace Privano.Neo.FileMonitor.Biz
                 if (0 >= dsSetting.Tables[0].Rows.Count)
                 {
                     string errorCode = "10205057";
-                    string errots = this.getErrorMessages(errorCode, new string[] { flow, filemonitor });
+                    string errorMessage = this.getErrorMessages(errorCode, new string[] { flow, filemonitor });
                     BusinessLogics.PutError(errorCode, new string[] { flow, filemonitor });
-                    Common.ShowMessageError(errots, Statements.TitleFileMonitorSetting.ToString());
+                    Common.ShowMessageError(errorMessage, Statements.TitleFileMonitorSetting.ToString());
                 }
 
                 SettingEntities entities = new SettingEntities(dsSetting);
@@ -170,7 +170,7 @@ namespace Privano.Neo.FileMonitor.Biz
 
             string errEnd = string.Empty;
 
-            string errots = string.Empty;
+            string errorMessage = string.Empty;
 
             DataSet dsAddSetting = new DataSet();
 
@@ -183,11 +183,11 @@ namespace Privano.Neo.FileMonitor.Biz
                 //サーバ空き容量のチェック
                 if (Common.GetInstance().CheckDiskFull())
                 {
-                    errorCode = "10205051"; errEnd = "Write"; errots = Statements.MessageOfDiskFull;
+                    errorCode = "10205051"; errEnd = "Write"; errorMessage = Statements.MessageOfDiskFull;
                     // Earlier errors are discarded, so the disk-full error is the only one
                     // returned.
                     errorList.Clear();
-                    errorList.Add(new ErrorInfo(string.Empty, errots, errorCode, string.Empty, string.Empty, new string[] { errEnd }));
+                    errorList.Add(new ErrorInfo(string.Empty, errorMessage, errorCode, string.Empty, string.Empty, new string[] { errEnd }));
                     return errorList;
                 }
 
@@ -278,8 +278,8 @@ namespace Privano.Neo.FileMonitor.Biz
             {
                 // An exception is appended to whatever errorList already holds; the list is not
                 // cleared first.
-                errorCode = "10205051"; errEnd = "Write"; errots = err.Message;
-                errorList.Add(new ErrorInfo(string.Empty, errots, errorCode, string.Empty, string.Empty, new string[] { errEnd }));
+                errorCode = "10205051"; errEnd = "Write"; errorMessage = err.Message;
+                errorList.Add(new ErrorInfo(string.Empty, errorMessage, errorCode, string.Empty, string.Empty, new string[] { errEnd }));
             }
             return errorList;
         }
@@ -338,8 +338,8 @@ namespace Privano.Neo.FileMonitor.Biz
             catch (Exception err)
             {
                 string errorCode = "10205053";
-                string errots = getErrorMessages(errorCode, new string[] { err.Message });
-                errorList.Add(new ErrorInfo(string.Empty, errots, errorCode, string.Empty, string.Empty, new string[] { "Read" }));
+                string errorMessage = getErrorMessages(errorCode, new string[] { err.Message });
+                errorList.Add(new ErrorInfo(string.Empty, errorMessage, errorCode, string.Empty, string.Empty, new string[] { "Read" }));
                 BusinessLogics.PutError(errorCode, new string[] { err.Message });
                 return false;
             }

@@ -22,7 +22,7 @@ namespace Privano.Neo.JxClient {
 		/// <value>
 		/// <para lang="ja"> 受信情報ファイルの行に記述するCSVのカラム定義 を取得または設定します。</para>
 		/// </value>
-		protected System.Collections.Generic.SortedDictionary<int, bool> receiveInfomationReferenceColumns; // CSVカラム定義
+		protected System.Collections.Generic.SortedDictionary<int, bool> receiveInformationReferenceColumns; // CSVカラム定義
 		/// <value>
 		/// <para lang="ja"> 受信情報ファイルの行に記述するCSVの区切り文字 を取得または設定します。</para>
 		/// </value>
@@ -261,7 +261,7 @@ namespace Privano.Neo.JxClient {
 		/// </summary>
 		private void initializeReceiveInformationSetting() {
 			receiveInformationData = null;
-			this.receiveInfomationReferenceColumns = getCsvColumnsOutputDefinition();
+			this.receiveInformationReferenceColumns = getCsvColumnsOutputDefinition();
 			this.receiveInformationSeparator = getCsvSeparator();
 		}
 
@@ -282,8 +282,8 @@ namespace Privano.Neo.JxClient {
 				receiveInformationData.Dispose();
 				receiveInformationData = null;
 			}
-			this.receiveInfomationReferenceColumns.Clear();
-			this.receiveInfomationReferenceColumns = getCsvColumnsOutputDefinition();
+			this.receiveInformationReferenceColumns.Clear();
+			this.receiveInformationReferenceColumns = getCsvColumnsOutputDefinition();
 		}
 		/// <summary>
 		/// <para lang="ja">SOAPメソッドの実行前に、必要なプロパティの設定があるかチェックします。</para>
@@ -1543,7 +1543,7 @@ namespace Privano.Neo.JxClient {
 				// Columns with no entry in the definition are written by default, and only columns
 				// explicitly set to false are left out. For example, with entries {0:true,
 				// 3:false}, every column except index 3 is written.
-				if (!this.receiveInfomationReferenceColumns.ContainsKey(count) || this.receiveInfomationReferenceColumns[count]) {
+				if (!this.receiveInformationReferenceColumns.ContainsKey(count) || this.receiveInformationReferenceColumns[count]) {
 					output.Append(string.Format(
 						"\"{0}\"{1}", (string)receiveInformationData.Rows[0][count], this.receiveInformationSeparator));
 				}

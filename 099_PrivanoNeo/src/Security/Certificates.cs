@@ -278,7 +278,7 @@ namespace Privano.Neo.Security
         /// <summary>
         /// L取得
         /// </summary>
-        public static String GetLocalization(X509Certificate certificate)
+        public static String GetLocality(X509Certificate certificate)
         {
             Logging.DebugBegan();
 

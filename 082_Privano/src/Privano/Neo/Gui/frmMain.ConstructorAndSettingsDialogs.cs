@@ -162,7 +162,7 @@ namespace Privano.Neo.Gui
                 SecondOrder = _SecondOrder,
                 RelationID = _RowRelationID,
                 LogDateTime = Common.TryParseDateTime(_RowLogDateTime),
-                Exetend1 = _RowExtend1,
+                Extend1 = _RowExtend1,
                 Protocol = _RowProtocol,
                 User = _RowUser,
                 SendOrReceive = _RowSendOrReceive,

@@ -42,7 +42,7 @@ namespace Privano.Neo.Gui
         string _RelationID;
 
         DateTime _LogDateTime;
-        string _Exetend1;
+        string _Extend1;
         string _Protocol;
         string _User;
         string _SendOrReceive;
@@ -126,7 +126,7 @@ namespace Privano.Neo.Gui
             _RelationID = string.Empty;
 
             _LogDateTime = DateTime.MinValue;
-            _Exetend1 = string.Empty;
+            _Extend1 = string.Empty;
             _Protocol = string.Empty;
             _User = string.Empty;
             _SendOrReceive = string.Empty;
@@ -203,9 +203,9 @@ namespace Privano.Neo.Gui
             set { _LogDateTime = value; }
         }
 
-        public string Exetend1
+        public string Extend1
         {
-            set { _Exetend1 = value; }
+            set { _Extend1 = value; }
         }
 
         public string Protocol
@@ -372,7 +372,7 @@ namespace Privano.Neo.Gui
 
             try
             {
-                // The title starts from the protocol name and is replaced below when Exetend1
+                // The title starts from the protocol name and is replaced below when Extend1
                 // carries its own tag.
                 if (_Protocol.Equals(Common.GetProtocolName(Common.Protocol.JXC)))
                 {
@@ -387,11 +387,11 @@ namespace Privano.Neo.Gui
                     lblExtend1Title.Text = string.Empty;
                 }
 
-                // Exetend1 is a comma list of tag, value and data file name. Example: "jxc,V,F"
+                // Extend1 is a comma list of tag, value and data file name. Example: "jxc,V,F"
                 // gives the JXC title (the tag is compared upper-cased), value "V" and file name
                 // "F". With no comma, value and file name are blank. An empty tag blanks the
                 // title; an unknown tag keeps the protocol-based one.
-                string[] extend1 = _Exetend1.Split(',');
+                string[] extend1 = _Extend1.Split(',');
 
                 if (extend1.Length > 1)
                 {

@@ -239,7 +239,7 @@ namespace Privano.Neo.Gui
         {
             Logging.DebugBegan();
 
-            string p_strCompornentName = string.Empty;
+            string p_strComponentName = string.Empty;
 
             try
             {
@@ -271,16 +271,16 @@ namespace Privano.Neo.Gui
                     // The control name is built from the element name. For example, "HostURL"
                     // becomes "txtHostURL", and a radio group gives the prefix plus the name plus
                     // "False".
-                    p_strCompornentName += (elementName.Equals(Common.KeywordUser.Comment) ? "nxt" : "txt") + elementName;
+                    p_strComponentName += (elementName.Equals(Common.KeywordUser.Comment) ? "nxt" : "txt") + elementName;
                 }
                 else if (elementName.Equals("IsHttpBasicCertification") ||
                         elementName.Equals("ProxyMode") ||
                         elementName.Equals("IsSSLCertification"))
                 {
-                    p_strCompornentName += "rdo" + elementName + "False";
+                    p_strComponentName += "rdo" + elementName + "False";
                 }
 
-                System.Windows.Forms.Control p_cComponent = UI.Utilitiy.FindControl(this, p_strCompornentName);
+                System.Windows.Forms.Control p_cComponent = UI.Utilitiy.FindControl(this, p_strComponentName);
 
                 #endregion
 
