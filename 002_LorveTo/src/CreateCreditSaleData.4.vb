@@ -183,6 +183,7 @@ Partial Public Class CreateCreditSaleData
                 & "IIf(Sum(RD.RD_RET_QUANT) Is Null,0,Sum(RD.RD_RET_QUANT)) AS RD_RET_QUANT " _
                 & "FROM RETURN_LIST AS RL LEFT JOIN RETURN_DETAILS AS RD ON " _
                 & "RL.RL_TRADE_NUMBER = RD.RD_TRADE_NUMBER " _
+                & "WHERE (((RL.RL_CREDITSALE_DATE) Is Null)) " _
                 & "GROUP BY RD.RD_CHAIN_CD, RL.RL_ADD_TRADE_NUMBER, RD.RD_ADD_LINE_NO, " _
                 & "RD.RD_TRANS_OWNERSHIP_DATE]. AS RDQ ON (AD.AD_CHAIN_CD = " _
                 & "RDQ.RD_CHAIN_CD) AND (AD.AD_TRADE_NUMBER = RDQ.RL_ADD_TRADE_NUMBER) AND " _
