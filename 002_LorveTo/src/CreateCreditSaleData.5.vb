@@ -61,9 +61,9 @@ Partial Public Class CreateCreditSaleData
         & "Max(RD.RD_SIZE_CD) AS RD_SIZE_CD," _
         & "Max(RD.RD_SIZE_NAME) AS RD_SIZE_NAME," _
         & "Max(RD.RD_SIZE_KANA) AS RD_SIZE_KANA," _
-        & "Sum(RD.RD_ORIGNL_PRICE) AS RD_ORIGNL_PRICE," _
+        & "Max(RD.RD_ORIGNL_PRICE) AS RD_ORIGNL_PRICE," _
         & "Sum(RD.RD_AMOUNT_ORIGNL_PRICE) AS RD_AMOUNT_ORIGNL_PRICE," _
-        & "Sum(RD.RD_SELL_PRICE) AS RD_SELL_PRICE," _
+        & "Max(RD.RD_SELL_PRICE) AS RD_SELL_PRICE," _
         & "Sum(RD.RD_AMOUNT_SELL_PRICE) AS RD_AMOUNT_SELL_PRICE," _
         & "Sum(RD.RD_ITEM_TAX) AS RD_ITEM_TAX," _
         & "Sum(RD.RD_RET_QUANT) AS RD_RET_QUANT," _
