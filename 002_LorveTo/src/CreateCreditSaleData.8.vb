@@ -185,7 +185,7 @@ Partial Public Class CreateCreditSaleData
                 ' The accept quantities start equal to the shipped quantities.
                 cdRow("CD_ACCEPT_QUANT") = odView(i2)("OD_SHIP_QUANT")
                 cdRow("CD_ACCEPT_UNIT_QUANT") = odView(i2)("OD_SHIP_UNIT_QUANT")
-                cdRow("CD_RETURN_QUANT") = odView(i2)("OD_SHIP_QUANT")
+                cdRow("CD_RETURN_QUANT") = 0
                 cdRow("CD_ADD_DATE") = Now
                 cdTbl.Rows.Add(cdRow)
             Else
