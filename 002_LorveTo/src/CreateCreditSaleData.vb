@@ -142,7 +142,7 @@ Partial Public Class CreateCreditSaleData
                 Return False
             End If
 
-            If engine.engineTransStart Then
+            If Not IsNothing(engine) AndAlso engine.engineTransStart Then
 
                 'データを取得する
                 If GetCreditSaleData() = False Then
@@ -175,7 +175,7 @@ Partial Public Class CreateCreditSaleData
         Catch oExcept As Exception
             Throw New Exception("売掛データ作成処理エラー" & vbCrLf & oExcept.Message)
         Finally
-            If engine.engineStatus Then
+            If Not IsNothing(engine) AndAlso engine.engineStatus Then
                 engine.engineStop()
             End If
 
