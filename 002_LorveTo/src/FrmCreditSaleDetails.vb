@@ -81,6 +81,8 @@ Public Class FrmCreditSaleDetails
     ''' Leave handling on the key number boxes is switched off before the form closes.
     ''' </summary>
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
+        MyBase.OnClosing(e)
+        If e.Cancel Then Return
         cboKeyNo.setLeaveEvent(False)
         txtDetailKey.setLeaveEvent(False)
     End Sub
