@@ -618,7 +618,8 @@ Public Class FrmV7AcceptCheckDetails
                             dt.ImportRow(dt.Rows(c))
                             Array.Copy(dt.Rows(c).ItemArray, dt.Rows(dt.Rows.Count - 1).ItemArray, dt.Rows(c).ItemArray.Length)
                             c_index = dt.Rows.Count - 1
-
+                        Else
+                            c_index = c
                         End If
 
                         ' Slots 0 to 2 must exist in tmpDs2. Slots 3 to 6 are copied only when
