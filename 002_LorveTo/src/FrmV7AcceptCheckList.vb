@@ -427,6 +427,8 @@ Public Class FrmV7AcceptCheckList
             AddWHash = scr.getComboSQLWhere(Me.GrpWhereAdd.Name)
 
             '期間の処理
+            Me.txtDateFrom.Text = strSearchFrom
+            Me.txtDateTo.Text = strSearchTo
             scr.setDBWhereHashWithTextBoxFromTo(txtDateFrom, txtDateTo, AddWHash)
 
             ' Where条件によりフィルタ処理を行う。
@@ -504,6 +506,7 @@ Public Class FrmV7AcceptCheckList
             ' Reset on every search, so an earlier duplicate abort does not keep blocking later
             ' lists.
             exitFlg = False
+            ds = New DataSet
 
             ' 取得データの重複チェックを行う(1:出荷、2:確定)
             For selDataKubn As Integer = 1 To 2
@@ -1231,10 +1234,10 @@ Public Class FrmV7AcceptCheckList
                         Case 9
                             If diffFinlFlg Then
                                 CType(row, GrapeCity.Win.MultiRow.Section).Cells(DiffOptionStr & "7").Style.ForeColor = Color.Red
-                                CType(row, GrapeCity.Win.MultiRow.Section).Cells(DiffOptionStr & "9").Style.ForeColor = Color.Red
+                                CType(row, GrapeCity.Win.MultiRow.Section).Cells(DiffOptionStr & "8").Style.ForeColor = Color.Red
                             End If
                             If diffAddFlg Then
-                                CType(row, GrapeCity.Win.MultiRow.Section).Cells(DiffOptionStr & "8").Style.ForeColor = Color.Red
+                                CType(row, GrapeCity.Win.MultiRow.Section).Cells(DiffOptionStr & "9").Style.ForeColor = Color.Red
                                 CType(row, GrapeCity.Win.MultiRow.Section).Cells(DiffOptionStr & "10").Style.ForeColor = Color.Red
                             End If
                     End Select
