@@ -31,6 +31,7 @@ Public Class FrmV7PickAcceptDataOutput
 
 		' 表示制御
 		Call Display()
+		MyBase.OnLoad(e)
 
 	End Sub
 #End Region
