@@ -501,7 +501,7 @@ Public Class FrmV7PickAcceptDetails
             'MultiRow
             Dim strCellName As String = "Txt_Cell"
             Dim cellCntDetail As Integer = 0
-            For Each dtRow As DataRow In dtDetailInfo.Rows
+            For Each dtRow As DataRow In DetailsDataDataRowAry
                 cellCntDetail = 0
                 With GcMultiRow1.Rows(CellCnt)
                     ' Slots are walked while column group slot + 1 exists, at most six per page.
@@ -1268,8 +1268,8 @@ Public Class FrmV7PickAcceptDetails
             If Me.viewID < Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID)) OrElse _
                 Me.viewID > Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID)) + ((Me.HashInputTypeList.Count - 1) * 3) Then
 
-                Me.viewID = Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID))
                 Me.InputViewID = 0
+                Me.viewID = Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID))
                 Me.page = 1
             ElseIf Me.InputViewID < 0 OrElse Me.InputViewID > 2 Then
                 Me.InputViewID = 0
