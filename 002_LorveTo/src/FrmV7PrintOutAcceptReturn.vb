@@ -63,7 +63,7 @@ Public Class FrmV7PrintOutAcceptReturn
                     Return False
                 End If
             Else
-                MyBase.makePrintDataSet(printProc)
+                If MyBase.makePrintDataSet(printProc) = False Then Return False
             End If
 
             Return True
@@ -86,7 +86,7 @@ Public Class FrmV7PrintOutAcceptReturn
                 If make.setXsd(ParentDs, printProc.strXsdFile, retDs) = False Then Return False
                 printProc.setXsdDsFromXsdDs(retDs)
             Else
-                MyBase.makeXsdDs(printProc)
+                If MyBase.makeXsdDs(printProc) = False Then Return False
             End If
 
 
