@@ -33,7 +33,9 @@ Public Class FrmV7PrintOutPickAcceptList
     Public Overrides Function makeXsdDs(ByRef printProc As clsPrintOutProc) As Boolean
         Try
 
-            MyBase.makeXsdDs(printProc)
+            If Not MyBase.makeXsdDs(printProc) Then
+                Return False
+            End If
 
 
             Return True
