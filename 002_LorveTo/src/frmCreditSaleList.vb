@@ -39,6 +39,7 @@ Partial Public Class FrmCreditSaleList
             isDetailes = True
         Catch ex As Exception
             MsgBox("明細画面遷移エラー" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            isDetailes = True
         End Try
     End Sub
 
@@ -185,6 +186,7 @@ Partial Public Class FrmCreditSaleList
 
         Catch ex As Exception
             MsgBox("画面の作成に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            isDetailes = True
         End Try
     End Sub
 
