@@ -15,11 +15,11 @@ Module Module1
                 '各証明書をロード
                 cert = New X509Certificate2(strCertFile)
                 '証明書の種類により格納先を変更
-                If strCertFile.ToUpper.IndexOf("ROOT") < 0 Then
+                If Path.GetFileName(strCertFile).ToUpper.IndexOf("ROOT") < 0 Then
                     store = New X509Store(StoreName.CertificateAuthority, StoreLocation.LocalMachine)
                 Else
-                    ' The test covers the full path, folder names included, so a folder with
-                    ' "root" in its name sends every file here.
+                    ' The test covers the file name only, so folder names do not
+                    ' decide the store.
                     store = New X509Store(StoreName.Root, StoreLocation.LocalMachine)
                 End If
 
