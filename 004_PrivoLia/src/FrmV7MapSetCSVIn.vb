@@ -85,6 +85,7 @@ Public Class FrmV7MapSetCSVIn
             If IOxml.initReadXml(info.DIR_CHAIN_XML) = False Then
                 MsgBox(vbCrLf & "入出力定義ファイルが存在しません", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
 
             '入出力定義DataRow　データ設定
@@ -153,6 +154,7 @@ Public Class FrmV7MapSetCSVIn
             If ixml.initInputXml() = False Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "ユーザ定義ファイルが存在しませんでした" & InputUserFile, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             'ユーザ指定CSV順序で読み込んだXMLの中身を取得
@@ -366,10 +368,10 @@ Public Class FrmV7MapSetCSVIn
                 'ドラッグ先の位置指定
                 tmpAfterNodeIndex = TreeView1.Nodes.IndexOf(ptTarget)
                 TreeView2.Nodes.Remove(myTreeNode)
-                ' IndexOf gives -1 when there is no node under the drop point. Only an index of 1
-                ' or more inserts before the target node; a drop on the first node or on empty
-                ' space appends at the end.
-                If tmpAfterNodeIndex > 0 Then
+                ' IndexOf gives -1 when there is no node under the drop point. An index of 0
+                ' or more inserts before the target node; a drop on empty space appends at
+                ' the end.
+                If tmpAfterNodeIndex >= 0 Then
                     TreeView1.Nodes.Insert(tmpAfterNodeIndex, myTreeNode)
                 Else
                     TreeView1.Nodes.Add(myTreeNode)
@@ -401,8 +403,7 @@ Public Class FrmV7MapSetCSVIn
                     'ドラッグ先の位置指定
                     tmpAfterNodeIndex = TreeView2.Nodes.IndexOf(ptTarget)
                     TreeView1.Nodes.Remove(myTreeNode)
-                    ' As in the layout list, a drop on the first node or on empty space appends at
-                    ' the end.
+                    ' A drop on the first node or on empty space appends at the end.
                     If tmpAfterNodeIndex > 0 Then
                         TreeView2.Nodes.Insert(tmpAfterNodeIndex, myTreeNode)
                     Else
