@@ -454,7 +454,7 @@ Public Class FrmV7MapSetCSVOut
                 ' appended at the end.
                 index = TreeView1.Nodes.IndexOf(destinationNode)
                 TreeView2.Nodes.Remove(sourcenode)
-                If index > 0 Then
+                If index >= 0 Then
                     ' Inserting at the target's index places the dragged column just before the
                     ' node it was dropped on.
                     TreeView1.Nodes.Insert(index, sourcenode)
@@ -490,7 +490,7 @@ Public Class FrmV7MapSetCSVOut
                 index = TreeView2.Nodes.IndexOf(destinationNode)
 
                 TreeView1.Nodes.Remove(sourcenode)
-                If index > 0 Then
+                If index >= 0 Then
                     TreeView2.Nodes.Insert(index, sourcenode)
                 Else
                     TreeView2.Nodes.Add(sourcenode)
