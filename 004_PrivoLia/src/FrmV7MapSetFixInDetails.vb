@@ -220,6 +220,7 @@ Public Class FrmV7MapSetFixInDetails
                 MsgBox("画面起動に失敗しました" & ControlChars.CrLf & _
                        "入力定義ファイル(DEF)が存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             Dim tmpRecordTypeList As New ArrayList
@@ -621,6 +622,11 @@ Public Class FrmV7MapSetFixInDetails
                     Exit Sub
                 End If
 
+                If NodeMoveTree = 1 AndAlso target.ImageIndex = IMAGE_RED Then
+                    MsgBox(target.Text & "は必須項目のためレイアウトから外すことはできません", MsgBoxStyle.Exclamation, Me.Text)
+                    Exit Sub
+                End If
+
                 TreeView1.Nodes.Remove(target)
 
                 ' A gap dropped here is removed from TreeView1 and added nowhere, so it is
@@ -1014,8 +1020,6 @@ Public Class FrmV7MapSetFixInDetails
 
             Dim tmpDr As DataRow
 
-            ixml.setRecordDetailClear(RecordNo)
-
             Dim colDic As Hashtable
             Dim laDr As DataRow
 
@@ -1054,6 +1058,8 @@ Public Class FrmV7MapSetFixInDetails
                        "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+
+            ixml.setRecordDetailClear(RecordNo)
 
             ' Gaps are not stored. On the next load their widths reappear as the distance between
             ' neighbouring starts, which makeTreeView turns back into gap nodes.
@@ -1112,7 +1118,7 @@ Public Class FrmV7MapSetFixInDetails
 
                 ' Restores the snapshot taken in New, then rebuilds both trees and RecordInHash
                 ' from it.
-                ixml.MyDs = ixmlCopyDs
+                ixml.MyDs = ixmlCopyDs.Copy
 
                 makeTreeView()
 
