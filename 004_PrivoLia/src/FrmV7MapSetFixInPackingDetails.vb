@@ -387,9 +387,9 @@ Partial Public Class FrmV7MapSetFixInPackingDetails
 
 			Dim targetNode As TreeNode = TreeView1.SelectedNode
 
-			Int32.TryParse(strLength, txtLength.Text)
-			Int32.TryParse(strAtt, cboAttribute.SelectedIndex)
-			Int32.TryParse(strFewLen, txtFewLen.Text)
+			Int32.TryParse(txtLength.Text, strLength)
+			Int32.TryParse(cboAttribute.SelectedIndex, strAtt)
+			Int32.TryParse(txtFewLen.Text, strFewLen)
 
 			' An identifier is recognised by its text containing c_IDENT_NAME. Any item whose
 			' name contains that text is treated the same way.
@@ -607,9 +607,9 @@ Partial Public Class FrmV7MapSetFixInPackingDetails
 					Exit Sub
 				End If
 
-				Int32.TryParse(strLength, txtLength.Text)
-				Int32.TryParse(strAtt, cboAttribute.SelectedIndex)
-				Int32.TryParse(strFewLen, txtFewLen.Text)
+				Int32.TryParse(txtLength.Text, strLength)
+				Int32.TryParse(cboAttribute.SelectedIndex, strAtt)
+				Int32.TryParse(txtFewLen.Text, strFewLen)
 
 				Dim idx As Integer = 0
 
@@ -956,8 +956,6 @@ Partial Public Class FrmV7MapSetFixInPackingDetails
 			Dim TmpInfo As Hashtable
 			Dim ColumnDr, NewRecordDetailDr As DataRow
 
-			ixml.setRecordDetailClear(RecordNo)
-
 			Dim DataCount As Integer = 1
 			Dim DataLen As Integer = 0
 
@@ -983,6 +981,8 @@ Partial Public Class FrmV7MapSetFixInPackingDetails
 				MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
 				Return False
 			End If
+
+			ixml.setRecordDetailClear(RecordNo)
 
 			For Each objTN As TreeNode In Me.TreeView1.Nodes
 
@@ -1074,7 +1074,7 @@ Partial Public Class FrmV7MapSetFixInPackingDetails
 				Exit Sub
 			End If
 			' 入力フォーマット情報XMLから編集前のデータソースを用意
-			ixml.MyDs = ixmlCopyDs
+			ixml.MyDs = ixmlCopyDs.Copy()
 			' 再描画
 			makeTreeView()
 			Me.Refresh()
