@@ -192,7 +192,7 @@ Public Class FrmV7MapSetFixOutDetails
             Dim chkxml As New clsOutputXml(XMLPath)
             If chkxml.initOutputXml() = False Then
                 MsgBox("画面起動に失敗しました" & vbNewLine & "入力定義ファイル(DEF)が存在しませんでした", MsgBoxStyle.Exclamation, Me.DISPLAY_NAME)
-                Me.Close()
+                Return False
             End If
             Dim tmpRecordInCsvNoAryLst As New ArrayList()
             chkxml.getRecordDetailSetCsvNoList(tmpRecordInCsvNoAryLst, Me.RecordNo)
@@ -826,6 +826,9 @@ Public Class FrmV7MapSetFixOutDetails
             Dim newDetailInfo As New Hashtable()
             ' Needs a node selected in TreeView1. The sort after it moves the start of every
             ' following item by the change in length.
+            If IsNothing(Me.TreeView1.SelectedNode) = True Then
+                Exit Sub
+            End If
             Me.setNewDetailInfo(Me.TreeView1.SelectedNode.Text, _
                                 CInt(Me.txtLength.ValueText), CInt(Me.txtStart.ValueText), _
                                 Me.cboAttribute.SelectedIndex, CInt(Me.txtFewLen.ValueText))
@@ -877,9 +880,6 @@ Public Class FrmV7MapSetFixOutDetails
 
     Private Function setInputXml() As Boolean
         Try
-            ' Clears the saved details of this record before they are rebuilt from the tree.
-            Me.oxml.setRecordDetailClear(Me.RecordNo)
-
             Dim bufh As Hashtable
             Dim tmpRecordDetailDr As DataRow
             Dim tmpColumnDr As DataRow
@@ -918,6 +918,9 @@ Public Class FrmV7MapSetFixOutDetails
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbNewLine & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+
+            ' Clears the saved details of this record before they are rebuilt from the tree.
+            Me.oxml.setRecordDetailClear(Me.RecordNo)
 
             For Each node As TreeNode In Me.TreeView1.Nodes
                 '識別子は対象外
@@ -971,7 +974,7 @@ Public Class FrmV7MapSetFixOutDetails
                 Exit Sub
             End If
             '> 戻す時の処理
-            Me.oxml.MyDS = Me.oxmlCopyDs
+            Me.oxml.MyDS = Me.oxmlCopyDs.Copy()
             Me.makeTreeView()
 
             Me.Refresh()
