@@ -28,6 +28,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
 
 
     Private ChangeFlg As Boolean = False
+    Private IsReloading As Boolean = False
 
     Private cllCtl As Collection
 
@@ -329,13 +330,13 @@ Partial Public Class FrmV7MapSetInPackingStruct
             '出荷梱包内容・ＩＴＦ情報は両方使用なしにはできない
             Select Case intTag
                 Case 3
-                    If CheckBox5.Checked = False Then
+                    If Not IsReloading AndAlso CheckBox5.Checked = False Then
                         MsgBox(SELECT_ERR_MSG, MsgBoxStyle.Exclamation, SELECT_TITLE)
                         chk.Checked = True
                         Exit Sub
                     End If
                 Case 5
-                    If CheckBox3.Checked = False Then
+                    If Not IsReloading AndAlso CheckBox3.Checked = False Then
                         MsgBox(SELECT_ERR_MSG, MsgBoxStyle.Exclamation, SELECT_TITLE)
                         chk.Checked = True
                         Exit Sub
@@ -345,7 +346,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
             ' Putting the tick back raises this handler again with Checked = True, so the checked
             ' branch re-enables the row's controls before this call exits. The same happens in the
             ' two rule checks above.
-            If setNotUsedRecord(intTag) = False Then
+            If Not IsReloading AndAlso setNotUsedRecord(intTag) = False Then
                 chk.Checked = Not chk.Checked
                 Exit Sub
             End If
@@ -409,7 +410,12 @@ Partial Public Class FrmV7MapSetInPackingStruct
                     If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
                         ' Cancel reloads the screen from the saved user file and rebuilds the
                         ' control collection.
+                        IsReloading = True
                         setFixInputInfo()
+                        IsReloading = False
+                        CheckBox1.Enabled = False
+                        CheckBox2.Enabled = False
+                        CheckBox4.Enabled = False
                     Else
                         Exit Sub
                     End If
@@ -608,7 +614,12 @@ Partial Public Class FrmV7MapSetInPackingStruct
                 Case Keys.F10
                     Return True
                 Case Keys.F12
-                    ' F12 closes the form directly, as the label of the close toolbar button says.
+                    ' F12 closes the form, asking first while editing, as the close toolbar button does.
+                    If Me.ChangeFlg Then
+                        If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.No Then
+                            Return True
+                        End If
+                    End If
                     Me.Close() '終了
                     Return True
                 Case Else
