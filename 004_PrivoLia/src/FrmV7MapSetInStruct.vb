@@ -70,6 +70,7 @@ Public Class FrmV7MapSetInStruct
                 MsgBox("画面起動に失敗しました" & vbCrLf & _
                     "入出力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
 
 
@@ -216,6 +217,7 @@ Public Class FrmV7MapSetInStruct
                 MsgBox("画面の作成に失敗しました" & vbCrLf & _
                                     "入力定義ファイル内にレコード情報が定義されていませんでした", MsgBoxStyle.OkOnly)
                 Me.Close()
+                Return False
             End If
 
             For i As Integer = 0 To drAry.Length - 1
@@ -477,7 +479,7 @@ Public Class FrmV7MapSetInStruct
 
     Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         ' The discard prompt appears only when ChangeFlg is set. F12 in ProcessCmdKey closes
-        ' without it.
+        ' through here as well.
         If ChangeFlg Then
             If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
             Else
@@ -680,7 +682,7 @@ Public Class FrmV7MapSetInStruct
                 Case Keys.F10
                     Return True
                 Case Keys.F12
-                    Me.Close()
+                    ToolBar1_ButtonClick(ToolBar1, Nothing)
                     Return True
                 Case Else
                     Return MyBase.ProcessCmdKey(msg, keyData)
