@@ -23,6 +23,7 @@ Public Class FrmV7MapSetOutStruct
     Dim oxml As clsOutputXml
     Private DataKey As String
     Private ChangeFlg As Boolean = False
+    Private LoadingRecords As Boolean = False
 
     Private cllCtl As Collection
 
@@ -57,6 +58,7 @@ Public Class FrmV7MapSetOutStruct
                 MsgBox("画面起動に失敗しました" & vbCrLf _
                      & "入出力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             ' Record lengths are never typed here; txtRecInfo_TextChanged copies the basic length
             ' into them, and the check box handlers change only Enabled, not ReadOnly.
@@ -104,6 +106,7 @@ Public Class FrmV7MapSetOutStruct
 
             If setFixInputInfo() = False Then
                 Me.Dispose()
+                Exit Sub
             End If
 
             ' Identifier start and length come only from the XML; they cannot be edited on this
@@ -215,7 +218,9 @@ Public Class FrmV7MapSetOutStruct
             If oxml.getRecordInfoDrAry(ary) = False Then
                 MsgBox("画面の作成に失敗しました" & vbCrLf & "入力定義ファイル内にレコード情報が定義されていませんでした", MsgBoxStyle.OkOnly)
                 Me.Close()
+                Return False
             End If
+            LoadingRecords = True
             ' Record rows are set after the basic fields. On the cancel path the handlers are
             ' already attached, so the reset fired by the basic length is then overwritten by each
             ' stored length.
@@ -260,6 +265,8 @@ Public Class FrmV7MapSetOutStruct
                    , MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, DISPLAY_NAME)
             Return False
 
+        Finally
+            LoadingRecords = False
         End Try
 
     End Function
@@ -274,6 +281,9 @@ Public Class FrmV7MapSetOutStruct
     ''' <param name="intRecNo">番号</param>
     ''' -----------------------------------------------------------------------------
     Private Function setNotUsedRecord(ByVal intRecNo As Integer) As Boolean
+
+        ' While rows are loaded from the XML, the stored flag is taken as it is.
+        If LoadingRecords Then Return True
 
         ' An exception falls through to the function's default return of False, so the caller
         ' re-checks the box as if the user had answered No.
