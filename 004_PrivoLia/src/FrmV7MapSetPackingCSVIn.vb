@@ -112,6 +112,7 @@ Public Class FrmV7MapSetPackingCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf _
                        & "入出力定義ファイルが存在しません", MsgBoxStyle.Critical, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             IOxml.getInOutDefineDr(IoDr, DataKey, 1, 1)
             dataName = IOxml.getDataName(IoDr)
@@ -200,6 +201,7 @@ Public Class FrmV7MapSetPackingCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf _
                         & "ユーザ定義ファイルが存在しませんでした" & InputUserFile, MsgBoxStyle.Critical, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             'データセットにデータコピー
@@ -210,6 +212,7 @@ Public Class FrmV7MapSetPackingCSVIn
             Dim aryInfo2 As New ArrayList
             'データセットの中身を検証する
             aryInfo2 = GetOtherMustInfo(dsTmp)
+            If aryInfo2 Is Nothing Then aryInfo2 = New ArrayList
             ' The keyword table and group lists are refilled on every rebuild (load, cancel,
             ' reset). keyHash.Add throws on a REC_NO it already holds, which would stop
             ' GetUseRecordInfo part way. Both trees are already empty here, so RemoveNodes calls
