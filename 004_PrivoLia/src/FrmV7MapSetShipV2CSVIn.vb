@@ -216,6 +216,7 @@ Public Class FrmV7MapSetShipV2CSVIn
 
             'Category:レコード使っているかどうかの判定
             GetUseRecordInfo(ixmlInfoDs)
+            ChangeFlg = False
 
 
             'CSV利用カラムの取得
@@ -467,13 +468,13 @@ Public Class FrmV7MapSetShipV2CSVIn
 
                 ' ドロップ先ノードのインデックス
                 index = 0
-                ' A drop on blank space (-1) or on the first node (0) appends at the end. Any
-                ' other target inserts the node before that target.
+                ' A drop on blank space (-1) appends at the end. Any other target inserts the
+                ' node before that target.
                 index = Me.TreeView1.Nodes.IndexOf(targetNode)
                 Me.TreeView2.Nodes.Remove(dragNode)                     ' 元の場所からも除去
 
                 ' 無事にレベルが取得できたのであれば，それを保持する
-                If index > 0 Then
+                If index >= 0 Then
                     Me.TreeView1.Nodes.Insert(index, dragNode)
                 Else
                     Me.TreeView1.Nodes.Add(dragNode)
@@ -515,7 +516,7 @@ Public Class FrmV7MapSetShipV2CSVIn
                 Else
                     ' ドロップ先ノードのインデックス
                     index = 0
-                    ' The same index rule as TreeView1 applies: -1 or 0 appends at the end.
+                    ' A drop on blank space (-1) or on the first node (0) appends at the end.
                     index = Me.TreeView2.Nodes.IndexOf(targetNode)
                     Me.TreeView1.Nodes.Remove(dragNode)                     ' 元の場所からも除去
 
@@ -707,7 +708,7 @@ Public Class FrmV7MapSetShipV2CSVIn
     'Action_Closingアクション
     Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
         Try
-            ' Answering No closes without saving. The close itself is never cancelled here.
+            ' Answering No closes without saving. A failed save cancels the close.
             If ChangeFlg = True Then
                 If MsgBox("設定が変更されています" & vbCrLf & _
                           "設定を保存しますか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Text) = MsgBoxResult.Yes Then
@@ -720,6 +721,7 @@ Public Class FrmV7MapSetShipV2CSVIn
             MsgBox("予期せぬエラーが発生しました" & vbCrLf & _
                     ex.Message & vbCrLf & _
                     ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            e.Cancel = True
         End Try
     End Sub
 #End Region
