@@ -1108,14 +1108,15 @@ Public Class FrmV7OutputBase
             ' in slot 01, so num starts at 1.
             OutRow = sourDs.Tables(0).Rows(0)
             BrInx = sourDs.Tables(0).Rows(0)("PTB_INDEX")
-            ' A first row with no loop type stops the whole conversion and returns False. A LEFT
+            ' A first row with no loop type fills no loop slot. A LEFT
             ' JOIN gives such a row when a basis record has no loop rows.
             If System.DBNull.Value Is sourDs.Tables(0).Rows(0)("PTL_LOOP_TYPE") Then
-                Return False
+                psID = String.Empty
+            Else
+                psID = sourDs.Tables(0).Rows(0)("PTL_LOOP_TYPE")
             End If
-            psID = sourDs.Tables(0).Rows(0)("PTL_LOOP_TYPE")
             ' When the first row is a print row, it fills print slot 1 instead.
-            If psID = "1" Then PtgNum = 1
+            If psID = "1" Then PtgNum = 1 : num = 0
 
             '価格タグ一覧データへ出力
             For i As Integer = 1 To sourDs.Tables(0).Select.Length - 1
@@ -1204,8 +1205,12 @@ Public Class FrmV7OutputBase
                     num = 1
                     PtgNum = 0
 
-                    psID = sourDs.Tables(0).Rows(i)("PTL_LOOP_TYPE")
-                    If psID = "1" Then PtgNum = 1
+                    If System.DBNull.Value Is sourDs.Tables(0).Rows(i)("PTL_LOOP_TYPE") Then
+                        psID = String.Empty
+                    Else
+                        psID = sourDs.Tables(0).Rows(i)("PTL_LOOP_TYPE")
+                    End If
+                    If psID = "1" Then PtgNum = 1 : num = 0
                 End If
             Next
             ' The last group is never closed inside the loop, so its unused slots are cleared and
