@@ -109,6 +109,7 @@ Public Class FrmV7PriceTagNum
             If Not (outXml.initOutputXml()) Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "ユーザ定義ファイルが存在しませんでした" & InputUserFile, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
 
             TextBox1.Text = CStr(outXml.getBarcodeLoopNum)
@@ -258,7 +259,7 @@ Public Class FrmV7PriceTagNum
 
     '終了
     Private Sub ToolBar3_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar3.ButtonClick
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
