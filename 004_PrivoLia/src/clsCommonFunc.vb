@@ -160,7 +160,7 @@ Public Class clsCommonFunc
             ' An intLen beyond the byte count is clamped, so the whole text is returned.
             If UBound(arrByte) < intLen Then intLen = UBound(arrByte) + 1
 
-            LeftB = System.Text.Encoding.Default.GetString(arrByte, 0, intLen)
+            LeftB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(arrByte, 0, intLen)
         Catch ex As Exception
             Throw (ex)
         End Try
@@ -188,7 +188,7 @@ Public Class clsCommonFunc
             If intLen = 0 Then intLen = UBound(arrByte) - intStart + 1
             If UBound(arrByte) < intStart + intLen - 1 Then intLen = UBound(arrByte) - intStart + 1
 
-            MidB = System.Text.Encoding.Default.GetString(arrByte, intStart, intLen)
+            MidB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(arrByte, intStart, intLen)
         Catch ex As Exception
             Throw (ex)
         End Try
@@ -208,7 +208,7 @@ Public Class clsCommonFunc
             If UBound(arrByte) < intLen Then intLen = UBound(arrByte) + 1
 
             ' The slice starts intLen bytes before the end, after the same clamp as LeftB.
-            RightB = System.Text.Encoding.Default.GetString(arrByte, UBound(arrByte) + 1 - intLen, intLen)
+            RightB = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(arrByte, UBound(arrByte) + 1 - intLen, intLen)
         Catch ex As Exception
             Throw (ex)
         End Try
@@ -249,7 +249,7 @@ Public Class clsCommonFunc
             ' inserted span, so the result has the byte length of strTarget. Example: a 10-byte
             ' target with a 3-byte insert at 4 gives the first 4 bytes, the insert, then the last
             ' 3 bytes.
-            Dim strSecond As String = RightB(strTarget, LenB(strTarget) - intInsertStart - LenB(strInsertString))
+            Dim strSecond As String = RightB(strTarget, Math.Max(0, LenB(strTarget) - intInsertStart - LenB(strInsertString)))
 
             Return strFirst & strInsertString & strSecond
         Catch ex As Exception
