@@ -243,8 +243,8 @@ Public Class clsFixConv
     ''' with ERR_MSG set or left as set by the step that failed.
     ''' </summary>
     Public Function Csv2Fix(ByVal strOutFile As String) As Boolean
+        Dim sReader As StreamReader = Nothing
         Try
-            Dim sReader As StreamReader
             Dim strInArr As String()
             Dim ReaderCount As Integer = 0
             Dim InputLine As String = ""
@@ -322,6 +322,9 @@ Public Class clsFixConv
             Return True
         Catch ex As Exception
             ERR_MSG = ex.Message + ":" + ex.StackTrace
+            If sReader IsNot Nothing Then
+                sReader.Close()
+            End If
             Return False
         End Try
     End Function
@@ -343,6 +346,7 @@ Public Class clsFixConv
             ' Columns A_DATA to G_DATA correspond to record numbers 1 to 7.
             For rCount As Integer = 0 To InsDs.Tables(0).Rows.Count - 1
                 csvWData = String.Empty
+                Array.Clear(csvSplit, 0, csvSplit.Length)
                 rowData = InsDs.Tables(0).Rows(rCount)
                 If Not IsDBNull(rowData("A_DATA")) Then
                     If Not strMapCsvAry(rowData("A_DATA"), 1) Then
@@ -1124,7 +1128,7 @@ Public Class clsFixConv
 
             For sCounterI As Integer = 0 To rowDetail.Length - 1
                 ' Detail情報取得
-                If csvSplitAry.Length < oxml.getRecordDetailCsvNo(rowDetail(sCounterI)) - 1 Then
+                If csvSplitAry.Length <= oxml.getRecordDetailCsvNo(rowDetail(sCounterI)) - 1 Then
                     Continue For
                 Else
                     ' CSV numbers are 1-based on this side.
@@ -1207,6 +1211,8 @@ Public Class clsFixConv
                 Return False
             End If
             ReDim RecUsedFlg(8)
+            FixDatailCount = 0
+            FixDatailDataAry = Nothing
 
             ' 出力ファイル名の設定
             strOutputFile = strDataFile + "_tmp.CSV"
