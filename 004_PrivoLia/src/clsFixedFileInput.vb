@@ -74,6 +74,12 @@ Public Class clsFixedFileInput
     ''' </summary>
     Private BeforeIndexNo As String
 
+    ''' <summary>
+    ''' True when forCKinputShipment started the engine itself. Only then is it stopped after the
+    ''' shipment import, as the connection is shared with the engines of the same DB_KEY.
+    ''' </summary>
+    Private ShipEngineStarted As Boolean
+
     Public Sub New(ByRef paraDBECTL As ZenmeRa.clsDBEngineCtl, _
                    ByVal paraChainCode As String, _
                    ByVal paraUserCode As String, _
@@ -136,11 +142,35 @@ Public Class clsFixedFileInput
                     ' they are committed here. A commit failure is shown in a message box, and the
                     ' call still returns 0. The counters and InsertResult stay at 0 for this file
                     ' type.
-                    forCKinputShipment(strFile)
+                    Dim shipRet As Integer
+                    ShipEngineStarted = False
+                    Try
+                        shipRet = forCKinputShipment(strFile)
+                    Catch ex As Exception
+                        Try
+                            engine.engineTransRollBack()
+                        Catch rbEx As Exception
+                            log.ERR(rbEx.Message)
+                        End Try
+                        Try
+                            If ShipEngineStarted Then engine.engineStop()
+                        Catch stopEx As Exception
+                        End Try
+                        Throw
+                    End Try
+                    If shipRet <> 0 OrElse InRecordCount <= 0 Then
+                        If ErrMsg = "" AndAlso ErrAryLst IsNot Nothing AndAlso ErrAryLst.Count > 0 Then ErrMsg = ErrAryLst(0)
+                        Return -1
+                    End If
                     Try
                         engine.engineTransCommit()
                     Catch ex As Exception
                         MsgBox("入荷予定データのUターン処理で失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical)
+                    Finally
+                        Try
+                            If ShipEngineStarted Then engine.engineStop()
+                        Catch stopEx As Exception
+                        End Try
                     End Try
                     Return 0
                 Case Else
@@ -1451,6 +1481,7 @@ Public Class clsFixedFileInput
                 If Not engine.engineStart(True) Then
                     Throw New Exception(engine.ERR_MSG)
                 Else
+                    ShipEngineStarted = True
                     log.DEBUG("--- CKDATA1エンジンを起動しました")
                 End If
             Else
@@ -1509,18 +1540,18 @@ Public Class clsFixedFileInput
 
                         engine.makeDataRowUpdate(selectdr, "ORDER_LIST_UPDATE_FOR_DS")
                         strSQL = sqledit.makeSQLUpdate(selectdr, updateMeisaiParamHash, whereParamHash, updateParamHash, "")
-                        ' A failed update only shows a message box. The loop goes on, and the
-                        ' remaining updates stay in the open transaction.
+                        ' A failed update throws, so the caller rolls the transaction back.
                         If engine.executeSQL(strSQL) <> 0 Then
-                            MsgBox("更新失敗" & vbCrLf & strSQL)
+                            Throw New Exception("更新失敗" & vbCrLf & strSQL & vbCrLf & engine.ERR_MSG)
                         End If
                     Else
+                        Identifier = ""
                         dbctl.p_oleRdr.Close()
                     End If
                 End If
 
                 ' Identifier was cleared before this loop and now holds the ORDER_LIST index found
-                ' by the lookup. Details are skipped while no lookup has yet found a header.
+                ' by the lookup. Details are skipped when the lookup for their slip found no header.
                 If Identifier = String.Empty Then
                     Continue For
                 End If
@@ -1541,7 +1572,7 @@ Public Class clsFixedFileInput
                 engine.makeDataRowUpdate(selectdr, "ORDER_DETAILS_UPDATE_FOR_DS")
                 strSQL = sqledit.makeSQLUpdate(selectdr, updateMeisaiParamHash, whereMeisaiParamHash, updateParamHash, "")
                 If engine.executeSQL(strSQL) <> 0 Then
-                    MsgBox("更新失敗" & vbCrLf & strSQL)
+                    Throw New Exception("更新失敗" & vbCrLf & strSQL & vbCrLf & engine.ERR_MSG)
                 End If
             Next
             ' Returns without committing, rolling back or stopping the engine. InputFileForCKFile
