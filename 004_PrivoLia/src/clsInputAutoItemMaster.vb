@@ -178,10 +178,14 @@ Public Class clsInputAutoItemMaster
             ' original error. If clsInputProc was never created, this block throws and the error
             ' is swallowed here.
             Try
-                InputProc.InsertDBRollBack()
+                ' No transaction is open before InsertDB, and the rollback then throws.
+                Try
+                    InputProc.InsertDBRollBack()
+                Catch ex3 As Exception
+                End Try
                 HistoryObj.registInOutHistoryNotDBE(0, 0, _
                                                          strRecID, _
-                                                         OrderDr.Length, _
+                                                         If(OrderDr Is Nothing, 0, OrderDr.Length), _
                                                          InputProc.InsertParentCount, _
                                                          InputProc.InsertChildCount, _
                                                          InputProc.UpdateParentCount, _
