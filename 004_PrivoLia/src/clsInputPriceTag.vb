@@ -334,6 +334,8 @@ Public Class clsInputPriceTag
                     Else
                         'データ数不一致
                         Me.ErrAryLst.Add("受信データに不備があります。CSV項目数エラー" & ControlChars.CrLf & "実際の配列数=" & items.Length & "計算値=" & intColumnCnt)
+                        '入力件数カウント
+                        intInCount += 1
 
                     End If
 
@@ -379,6 +381,8 @@ Public Class clsInputPriceTag
                 End If
                 log.DEBUG("トランザクションを開始しました")
 
+                tmpPubDsBasis = dsPtBasis
+                tmpPubDsLoop = dsPtLoop
                 Dim dra() As DataRow = tmpPubDsBasis.Tables(0).Select
                 For i As Integer = 0 To (dra.Length - 1) Step 1
 
@@ -494,7 +498,9 @@ Public Class clsInputPriceTag
         Finally
 
             ' This runs on every exit, including the early Return False paths.
-            engine.engineStop()
+            If Not IsNothing(engine) Then
+                engine.engineStop()
+            End If
 
         End Try
 
