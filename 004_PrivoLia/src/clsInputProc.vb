@@ -248,8 +248,8 @@ Public Class clsInputProc
             XmlUserFixedFile = oInfoXml.getDataUsrFixFile(InfoDr)
 
             XmlDefaultFile = System.IO.Path.Combine(strXmlDir, XmlDefaultFile)
-            XmlUserFile = System.IO.Path.Combine(strXmlDir, XmlUserFile)
-            XmlUserFixedFile = System.IO.Path.Combine(strXmlDir, XmlUserFixedFile)
+            If XmlUserFile <> String.Empty Then XmlUserFile = System.IO.Path.Combine(strXmlDir, XmlUserFile)
+            If XmlUserFixedFile <> String.Empty Then XmlUserFixedFile = System.IO.Path.Combine(strXmlDir, XmlUserFixedFile)
             '必要に応じてデフォルトXMLをコピーする
             If ProcType > 0 Then
                 If XmlUserFile <> String.Empty Then
@@ -1164,6 +1164,7 @@ Public Class clsInputProc
             Dim SumCol As Hashtable = ixml.getAutoSumCol()
 
             For ParentCount As Integer = 0 To ParentDr.Length - 1
+                reSult = 0
                 'chainコード登録
                 ParentDr(ParentCount).Item(ParentDBE.getChainCodeDBColumn(ixml.getParentTable())) = strChainCode
 
@@ -1210,6 +1211,7 @@ Public Class clsInputProc
                             InsertDuplicate = True
                             '親がデータが重複している場合は更新される子の数があやしくなります
                         Case 1, 2
+                            InsertFlag = True
                             '重複データを削除
                             reSult = ParentDBE.executeSQL("DELETE FROM " & ixml.getParentTable() & " " & sqlSQL)
                             If reSult > 0 Then
@@ -1252,7 +1254,6 @@ Public Class clsInputProc
                                     DupCheckAry(0).Item(strUpdate) = dateInsert
                                 Next
                             End If
-                            InsertFlag = True
                             UpdateFlag = True
                     End Select
 
@@ -1659,6 +1660,7 @@ Public Class clsInputProc
 
         Try
             '必須項目の確認
+            If IsNothing(MustCheckAryLst) Then Return True
             For i As Integer = 0 To MustCheckAryLst.Count - 1
                 If paraCSVAry(CType(MustCheckAryLst.Item(i), Integer) - 1) = String.Empty Then
                     paraCSVAry(CType(MustCheckAryLst.Item(i), Integer) - 1) = c_NO_VALUE
@@ -1688,6 +1690,7 @@ Public Class clsInputProc
         Dim ItemLimiDr As DataRow
         Try
             'csvの統制が保たれていることを信用する
+            If IsNothing(LimitCheckAryLst) Then Return True
             For i As Integer = 0 To LimitCheckAryLst.Count - 1
                 InputNo = CType(LimitCheckAryLst.Item(i), Integer) - 1
                 InputItem = paraCSVAry(InputNo)
@@ -1778,6 +1781,7 @@ Public Class clsInputProc
                             End If
                         Case 2 '日付のとき ΩOK!
                             Try
+                                If strInputValue = String.Empty Then Exit Try
                                 Dim dtTemp As Date = CType(strInputValue, Date)
                             Catch ex As Exception
                                 ErrAryLst.Add(paraDataCount.ToString & "行目:" & ixml.getItemName(ItemInfoDrAry(i)) & "の入力日付が正しくありません")
@@ -1926,6 +1930,7 @@ Public Class clsInputProc
                 Dim sqlEdit As New ZenmeRa.clsSQLEdit
                 TableName = sqlxml.getTableName(dataDr)
                 'データセットを作成するためのSQLをつくる
+                conditionHash.Clear()
                 If ixml.getLimitChainWhere(DBAry(DBcnt)) Then
                     conditionHash.Add(DBEng.getChainCodeDBColumn(TableName), strChainCode)
                 End If
@@ -2039,7 +2044,7 @@ Public Class clsInputProc
                             For i As Integer = 0 To FndDr.Length - 1
                                 'タイプ１はLimitLstにデータをボコボコ入れてく
                                 'Limitkeyがかぶっているとインデキササー教死体が出る。
-                                LimitAryLst.Add(FndDr(i).Item(ColKey))
+                                LimitAryLst.Add(FndDr(i).Item(ColKey).ToString)
                             Next
                         Else
                             Throw New IT2InOutException("ItemLimitに使用していないDBグループ名が使用されています")
@@ -2087,7 +2092,7 @@ Public Class clsInputProc
         Try
             'グループDBデータセットの作成
             If Not setGroupDBDataset() Then
-                Return False
+                log.DEBUG("[IN_SET_ITEM_LIMIT]--- DBグループは定義されていません")
             End If
 
             'リミットの作成
@@ -2386,7 +2391,7 @@ Public Class clsInputProc
                 UpdateParentCount = 0
                 UpdateChildCount = 0
 
-                ErrParentCount = ParentDs.Tables(0).Rows.Count
+                ErrParentCount = If(IsNothing(ParentDs), 0, ParentDs.Tables(0).Rows.Count)
                 If ErrParentCount = 0 Then
                     ErrParentCount = InsertCSVCount
                 End If
