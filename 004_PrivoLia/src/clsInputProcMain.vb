@@ -242,6 +242,7 @@ Public Class clsInputProcMain
             strDataID = DataID
             intInputType = InputType
             strInputFile = strFile
+            ErrMsg = ""
 
             ' A fresh clsInputProc is created for each file, so no counts or errors are
             ' carried over from an earlier import.
@@ -365,6 +366,9 @@ Public Class clsInputProcMain
 
         Try '全体を囲むTry
 
+            intInputType = Nothing
+            strInputFile = strFile
+
             Select Case ChainMode
                 Case 3
                     ' Only ChainMode 3 is handled, and the data ID comes from the first three
@@ -396,11 +400,11 @@ Public Class clsInputProcMain
 
 
         Catch iex As IT2InOutException
-            Call RecHistory(iex.Message)
+            Call RecHistory(iex.Message, 0, 0, 0, 0, 0, 0, 0, 9)
             ErrMsg = iex.Message
             Return False
         Catch ex As Exception
-            Call RecHistory(ex.Message)
+            Call RecHistory(ex.Message, 0, 0, 0, 0, 0, 0, 0, 9)
             ErrMsg = ex.Message
             Return False
         End Try
@@ -461,7 +465,9 @@ Public Class clsInputProcMain
             Return True
         Catch ex As Exception
             ErrMsg = Mid(ex.Message, 1, 255)
-            Call RecHistory((Mid(ErrMsg, 1, 255)), InputObj.intInCount, 0, 0, 0, 0, InputObj.intInCount, InputObj.intInCount, 9)
+            Dim lngInCount As Long = 0
+            If InputObj IsNot Nothing Then lngInCount = InputObj.intInCount
+            Call RecHistory((Mid(ErrMsg, 1, 255)), lngInCount, 0, 0, 0, 0, lngInCount, lngInCount, 9)
             Return False
 
         End Try
