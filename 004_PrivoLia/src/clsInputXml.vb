@@ -2073,6 +2073,7 @@ Public Class clsInputXml
             ' This removes every detail row of every record. A copy taken beforehand with
             ' getRecordDetailsTable is the only remaining source for the old rows.
             Xmlds.Tables(c_RECORD_DETAILS).Rows.Clear()
+            Return True
 
         Catch ex As System.Exception
             Throw ex
