@@ -346,7 +346,7 @@ Public Class clsOutputXml
     Public Function getLoopCsvNo(ByVal csvNoRangeHead As Integer, ByVal csvNoRangeEnd As Integer, ByVal userNoSet As Integer) As Boolean
         Try
 
-            Dim drAry() As DataRow = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & csvNoRangeHead & "' and CSV_NO <= '" & csvNoRangeEnd & "'")
+            Dim drAry() As DataRow = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & Format(csvNoRangeHead, "000") & "' and CSV_NO <= '" & Format(csvNoRangeEnd, "000") & "'")
 
             If IsNothing(drAry) Then
                 Return False
@@ -370,7 +370,7 @@ Public Class clsOutputXml
     Public Function getLoopCsvNoUnUse(ByVal csvNoRangeHead As Integer, ByVal csvNoRangeEnd As Integer, ByVal userNoSet As Integer, ByVal unUsedCsvNo As Integer) As Boolean
         Try
 
-            Dim drAry() As DataRow = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & csvNoRangeHead & "' and CSV_NO <= '" & csvNoRangeEnd & "'")
+            Dim drAry() As DataRow = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & Format(csvNoRangeHead, "000") & "' and CSV_NO <= '" & Format(csvNoRangeEnd, "000") & "'")
 
             If IsNothing(drAry) Then
                 Return False
@@ -1076,9 +1076,10 @@ Public Class clsOutputXml
                 Drary = Xmlds.Tables(c_RECORD_DETAILS).Select("CSV_NO='" & Format(list(ix), "000") & "'")
                 If IsNothing(Drary) = False Then
                     If Drary.Length > 0 Then
-                        ' Only the first detail row for each CSV_NO is removed, so any further
-                        ' rows with the same CSV_NO remain.
-                        Xmlds.Tables(c_RECORD_DETAILS).Rows.Remove(Drary(0))
+                        ' Every detail row for each CSV_NO is removed.
+                        For Each Dr As DataRow In Drary
+                            Xmlds.Tables(c_RECORD_DETAILS).Rows.Remove(Dr)
+                        Next
                     End If
                 End If
             Next
