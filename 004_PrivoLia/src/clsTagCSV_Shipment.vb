@@ -53,7 +53,7 @@ Public Class clsTagCSV_Shipment
             End If
 
             ' (3)タグファイル（CSV）作成
-            makeShipmentTagCSV()
+            makeTagCsv_shipment = makeShipmentTagCSV()
 
             ' (4)出荷データの更新
             UpdateOutData()
@@ -96,15 +96,16 @@ Public Class clsTagCSV_Shipment
         Try
             DBengine.engineTransStart()
 
-            ' The WHERE clause must stay identical to the one in GetOutData so that the rows
-            ' stamped are the rows selected for the file. Single quotes are doubled so the codes
-            ' stay inside their SQL literals.
+            ' The WHERE clause repeats the one in GetOutData and is limited to the OL_INDEX values
+            ' selected, so that the rows stamped are the rows written to the file. Single quotes
+            ' are doubled so the codes stay inside their SQL literals.
             strSQL = " UPDATE ORDERSHIP_LIST " _
                    & " SET ORDERSHIP_LIST.OL_SHIPTRANS_DATE = NOW " _
                    & "WHERE ORDERSHIP_LIST.OL_CHAIN_CD = '" & Replace(ChainCode, "'", "''") & "' " _
                    & " AND ORDERSHIP_LIST.OL_CLAIM_CD = '" & Replace(UserCode, "'", "''") & "' " _
                    & " AND ORDERSHIP_LIST.OL_SHIPFIX_DATE is not NULL " _
-                   & " AND ORDERSHIP_LIST.OL_SHIPTRANS_DATE is NULL "
+                   & " AND ORDERSHIP_LIST.OL_SHIPTRANS_DATE is NULL " _
+                   & " AND ORDERSHIP_LIST.OL_INDEX IN (" & SelectedIndexList() & ") "
 
             ' A return greater than 1 is treated as failure and rolled back; any other value is
             ' committed.
@@ -120,6 +121,21 @@ Public Class clsTagCSV_Shipment
         Catch oExcept As Exception
             Throw New Exception("データ取得エラー:" & oExcept.Message & vbCrLf & oExcept.StackTrace)
         End Try
+    End Function
+
+    ' ---------------------------------------------------------------------------------------------
+    ' 機能：取得した行のOL_INDEXをIN句用に並べる
+    ' ---------------------------------------------------------------------------------------------
+    Private Function SelectedIndexList() As String
+        Dim quote As Boolean = (OutDs.Tables(0).Columns("OL_INDEX").DataType Is GetType(String))
+        Dim keys As New System.Collections.Generic.List(Of String)
+        Dim key As String
+        For Each r As DataRow In OutDs.Tables(0).Rows
+            key = r("OL_INDEX").ToString()
+            If quote Then key = "'" & Replace(key, "'", "''") & "'"
+            If Not keys.Contains(key) Then keys.Add(key)
+        Next
+        Return String.Join(",", keys.ToArray())
     End Function
 
     ' ---------------------------------------------------------------------------------------------
@@ -146,6 +162,7 @@ Public Class clsTagCSV_Shipment
                    & " ORDER BY ORDERSHIP_LIST.OL_PAYER_CD " _
                    & ",ORDERSHIP_LIST.OL_BUYER_CD" _
                    & ",ORDERSHIP_LIST.OL_TRADE_NUMBER" _
+                   & ",ORDERSHIP_LIST.OL_INDEX" _
                    & ", ORDERSHIP_DETAILS.OD_LINE_NO"
 
 
@@ -225,6 +242,7 @@ Public Class clsTagCSV_Shipment
 
 
             ' The count is of C records only; A and B records are not included.
+            sw.Flush()
             Return cntRecord
 
         Catch oExcept As Exception
@@ -233,7 +251,7 @@ Public Class clsTagCSV_Shipment
         Finally
             ' ファイルクローズ
             Try
-                ' Close flushes the buffered output, so the file is incomplete until this point.
+                ' After a successful run the output is already flushed; otherwise Close flushes it.
                 ' If the constructor threw, sw is Nothing and the resulting exception is
                 ' swallowed.
                 sw.Close()
