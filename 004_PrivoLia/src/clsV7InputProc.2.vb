@@ -166,7 +166,7 @@ Partial Public Class clsV7InputProc
                 ' For chain mode 16001 with data ID "SHO", only the first six characters are
                 ' looked up, so "123456XY" matches an entry "123456".
                 If info.CHAIN_MODE = 16001 AndAlso strDataID = "SHO" Then
-                    Return AryLst.Contains(strValue.Substring(0, 6))
+                    Return AryLst.Contains(Strings.Left(strValue, 6))
                 Else
                     ' ArrayList.Contains uses Equals, so the match is exact: case, spaces and
                     ' leading zeros all count, and entries must be strings to match.
@@ -648,6 +648,8 @@ TOP_NEXT_RECORD:
         Finally
             If sr IsNot Nothing Then sr.Close()
         End Try
+
+        Return InsertCSVCount
 
     End Function
 
