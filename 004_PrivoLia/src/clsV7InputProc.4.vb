@@ -695,7 +695,9 @@ Partial Public Class clsV7InputProc
 
 
                     Catch memE As Exception
-                        InsertParentCount -= 1
+                        If strNewRow.RowState <> DataRowState.Detached Then
+                            InsertParentCount -= 1
+                        End If
                         ParentInsertFlg = False
                         ' L1 is 0-based, so the message gives the 1-based row position in MemCsv.
                         ErrAryLst.Add((L1 + 1).ToString & "番目のデータにて格納エラーがありました:データが重複しているか、またはデータが不正です。")
