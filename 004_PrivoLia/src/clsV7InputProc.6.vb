@@ -520,6 +520,7 @@ Partial Public Class clsV7InputProc
                     Else '格納処理の場合
                         blnParentInsertFlg = True
                         blnUpdateFlg2 = False
+                        ReValue = 0
                     End If
                 Else '存在した場合
                     If intPorC = 0 Then
@@ -600,8 +601,10 @@ Partial Public Class clsV7InputProc
                             Next
                         End If
 
-                        blnParentInsertFlg = True
-                        blnUpdateFlg2 = True
+                        If ReValue = 0 Then
+                            blnParentInsertFlg = True
+                            blnUpdateFlg2 = True
+                        End If
 
                     End If
                 End If
@@ -652,6 +655,8 @@ Partial Public Class clsV7InputProc
                                             blnChildInsertFlg = False
                                             blnAlertFlg = True
 
+                                            j = j + 1
+                                            Continue For
                                         End If
                                     End If
                                 End If
@@ -759,6 +764,7 @@ Partial Public Class clsV7InputProc
 
                                     If ReArr.Length = 0 Then
                                         '子テーブルに存在しない
+                                        If intPorC <> 2 Then
                                         Me.ErrAryLst.Add("親" & i.ToString & "行目の子" & j.ToString & "行目のデータは既存データがありません")
 
                                         If Me.InsertChildCount > 0 Then Me.InsertChildCount -= 1
@@ -766,6 +772,7 @@ Partial Public Class clsV7InputProc
 
                                         blnChildInsertFlg = False
                                         blnErrFlg = True
+                                        End If
 
                                     Else   '子テーブルに存在して子テーブルを更新する時、それに紐付く子テーブルを更新（旧データを削除）する
                                         ' The old detail row is deleted in the database, and
@@ -832,8 +839,10 @@ Partial Public Class clsV7InputProc
                                                     ChildDr(0).Item(strItem) = Me.dateInsert
                                                 Next
                                             End If
-                                            blnChildInsertFlg = True
-                                            blnChildUpdateFlg = True
+                                            If ReValue = 0 Then
+                                                blnChildInsertFlg = True
+                                                blnChildUpdateFlg = True
+                                            End If
                                         End If
                                     End If
 
