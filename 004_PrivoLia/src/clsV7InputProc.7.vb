@@ -103,6 +103,8 @@ Partial Public Class clsV7InputProc
                     '何もしない
                     '子テーブルのデータの抽出は後ほど実施
                     '子テーブルは、親キーをもってデータを探す必要がある
+                Else
+                    Throw New Exception("InsertDB:子テーブル既存データ取得に失敗しました" & ChildDBE.ERR_MSG)
                 End If
             End If
 
@@ -245,8 +247,8 @@ Partial Public Class clsV7InputProc
             'リレーション利用時
             If RelationUsedFlg = True Then
 
-                '親と子のエンジンが同じであればコミットは不要
-                If strParentDBEName = strChildDBEName Then
+                '親と子のパスが同じであればコミットは不要
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBcommit]--- 子が親と同じエンジンのため、コミットは行わない")
                 Else
                     If ChildDBE.engineTransCommit = False Then
@@ -288,8 +290,8 @@ Partial Public Class clsV7InputProc
             'リレーション利用時
             If RelationUsedFlg = True Then
 
-                '親と子のエンジンが同じであればロールバックは不要
-                If strParentDBEName = strChildDBEName Then
+                '親と子のパスが同じであればロールバックは不要
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBRollBack]--- 子が親と同じエンジンのため、ロールバックは行わない")
                 Else
                     If ChildDBE.engineTransRollBack = False Then
