@@ -210,8 +210,8 @@ Partial Public Class clsV7InputProc
             XmlUserFixedFile = inoutXml.getDataUsrFixFile(IsRow)
 
             XmlDefaultFile = Path.Combine(strXmlDir, XmlDefaultFile)
-            XmlUserFile = Path.Combine(strXmlDir, XmlUserFile)
-            XmlUserFixedFile = Path.Combine(strXmlDir, XmlUserFixedFile)
+            If XmlUserFile <> String.Empty Then XmlUserFile = Path.Combine(strXmlDir, XmlUserFile)
+            If XmlUserFixedFile <> String.Empty Then XmlUserFixedFile = Path.Combine(strXmlDir, XmlUserFixedFile)
 
             ' An existing user definition file is never overwritten; a missing one starts as a
             ' copy of the default definition.
@@ -507,15 +507,27 @@ Partial Public Class clsV7InputProc
 
                 tdrSqlCtlDr = Nothing
                 If limitDBe.makeDataRowSelect(tdrSqlCtlDr, ixml.getLimitDBSQLID(rsetDr(lcount))) = False Then
+                    If bStarted = True Then
+                        If limitDBe.engineStop = False Then
+                            log.ERR("DBエンジンストップに失敗しました")
+                        End If
+                    End If
                     Throw New IT2InOutException(limitDBe.ERR_MSG)
                 End If
                 If IsNothing(tdrSqlCtlDr) = True Then
+                    If bStarted = True Then
+                        If limitDBe.engineStop = False Then
+                            log.ERR("DBエンジンストップに失敗しました")
+                        End If
+                    End If
                     Throw New IT2InOutException(limitDBe.ERR_MSG)
                 End If
 
                 Dim sqlXml As New clsSqlXml
                 Dim sqlEdit As New clsSQLEdit
                 strLimitDBTableName = sqlXml.getTableName(tdrSqlCtlDr)
+                ChainWhere = New IT2EXHashTable()
+                UserWhere = New IT2EXHashTable()
                 If ixml.getLimitChainWhere(rsetDr(lcount)) Then
                     ChainWhere.Add(limitDBe.getChainCodeDBColumn(strLimitDBTableName), strChainCode)
                 End If
@@ -789,6 +801,7 @@ Partial Public Class clsV7InputProc
         Dim ErrMsg As String = String.Empty
         Try
 
+            If IsNothing(MustAryLst) Then Return True
             For lcount As Integer = 0 To MustAryLst.Count - 1
                 ' Column numbers in the must list are 1-based, so column 3 reads index 2. An empty
                 ' required field is overwritten with c_NO_VALUE in the row array itself, so the
