@@ -88,6 +88,7 @@ Public Class clsV7InputProcMain
             strDataID = DataID
             intInputType = InputType
             strInputFile = strFile
+            ErrMsg = ""
 
             '*** データ取込 *************************************************
             Input = New clsV7InputProc(info)
@@ -430,10 +431,10 @@ Public Class clsV7InputProcMain
                                     Dim strSQLInvDelKey As String = strSQLInvDelHead & "'" & Index.Replace("'", "''") & "'"
                                     DelCnt = Con.executeSQL(strSQLInvDelKey)
 
-                                    ' If any index matches at least one unsent row, every delete
-                                    ' in this loop is rolled back, the log and marker files are
-                                    ' written, and the commit is skipped. The commit runs only
-                                    ' when no index matched.
+                                    ' executeSQL returns 0 when the delete runs, whatever the
+                                    ' row count. On a failed delete every delete in this loop is
+                                    ' rolled back, the log and marker files are written, and
+                                    ' the commit is skipped.
                                     If DelCnt > 0 Then
                                         Con.engineTransRollBack()
                                         'ログファイル作成
@@ -451,7 +452,11 @@ Public Class clsV7InputProcMain
                                 Con.engineTransCommit()
 
                             Catch ex As Exception
-                                Con.engineTransRollBack()
+                                Try
+                                    Con.engineTransRollBack()
+                                Catch
+
+                                End Try
                                 'ログファイル作成
                                 Call CreateGalrovikLogFile("Exception")
                                 GalrovikInvDelErrFlag = 1
@@ -574,11 +579,11 @@ RecGalrovikMsgEnd:
             ' "格納エラー:" prefix.
             Return True
         Catch ex As IT2InOutException
-            RecHistory(ex.Message)
+            RecHistory(ex.Message, 0, 0, 0, 0, 0, 0, 0, 9)
             ErrMsg = ex.Message
             Return False
         Catch ex As Exception
-            RecHistory(ex.Message)
+            RecHistory(ex.Message, 0, 0, 0, 0, 0, 0, 0, 9)
             ErrMsg = ex.Message
             Return False
         End Try
@@ -639,7 +644,9 @@ RecGalrovikMsgEnd:
 
         Catch ex As Exception
             ErrMsg = Mid(ex.Message, 1, 255)
-            RecHistory(Mid(ErrMsg, 1, 255), PriceTagInput.intInCount, 0, 0, 0, 0, PriceTagInput.intInCount, PriceTagInput.intInCount, 9)
+            Dim lngInCount As Long = 0
+            If PriceTagInput IsNot Nothing Then lngInCount = PriceTagInput.intInCount
+            RecHistory(Mid(ErrMsg, 1, 255), lngInCount, 0, 0, 0, 0, lngInCount, lngInCount, 9)
             Return False
         End Try
     End Function
