@@ -386,7 +386,7 @@ Public Class frmInputBase
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        If txtInFile.Text = "" Then OpenFileDialog1.FileName = txtInFile.Text
+        If txtInFile.Text <> "" Then OpenFileDialog1.FileName = txtInFile.Text
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName <> "" Then
             txtInFile.Text = OpenFileDialog1.FileName
