@@ -70,6 +70,7 @@ Public Class frmMapSetCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf & _
                 "入出力定義ファイルが存在しません", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             IOxml.getInOutDefineDr(IoDr, DataKey, 1, 1)
             dataName = IOxml.getDataName(IoDr)
@@ -129,6 +130,7 @@ Public Class frmMapSetCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf & _
                 "ユーザ定義ファイルが存在しませんでした" & InputUserFile, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
             ' Nodes are added in the order getUserSetCsvNo returns, which becomes the initial list
             ' order.
