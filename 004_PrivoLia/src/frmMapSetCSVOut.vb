@@ -92,6 +92,7 @@ Public Class frmMapSetCSVOut
             If Not (IOxml.initReadXml(info.DIR_CHAIN_XML)) Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入出力定義ファイルが存在しません", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             IOxml.getInOutDefineDr(IoDr, DataKey, 1, 2)
             dataName = IOxml.getDataName(IoDr)
@@ -168,6 +169,7 @@ Public Class frmMapSetCSVOut
             If Not (oxml.initOutputXml) Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "ユーザ定義ファイルが存在しませんでした" & InputUserFile, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             ' The "PTB" key takes its column list from a different call than every other key.
@@ -577,6 +579,7 @@ Public Class frmMapSetCSVOut
             MsgBox("予期せぬエラーが発生しました" & vbCrLf _
                    & ex.Message & vbCrLf _
                    & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            e.Cancel = True
         End Try
     End Sub
 
