@@ -611,8 +611,8 @@ Public Class frmMapSetFixInDetails
             TreeView2.Nodes.Remove(moveNode)
 
             ' IndexOf gives -1 for a drop on empty space, and that appends at the end. An index of
-            ' 0 also appends.
-            If targetIndex > 0 Then
+            ' 0 inserts at the top.
+            If targetIndex >= 0 Then
                 TreeView1.Nodes.Insert(targetIndex, moveNode)
             Else
                 TreeView1.Nodes.Add(moveNode)
@@ -672,7 +672,7 @@ Public Class frmMapSetFixInDetails
             ' A filler dropped on the right tree is discarded, not listed.
             If moveNode.Text.IndexOf(c_SPACE_NAME) >= 0 Then
             Else
-                If targetIndex > 0 Then
+                If targetIndex >= 0 Then
                     TreeView2.Nodes.Insert(targetIndex, moveNode)
                 Else
                     TreeView2.Nodes.Add(moveNode)
@@ -1016,9 +1016,6 @@ Public Class frmMapSetFixInDetails
             Dim hs As Hashtable
             Dim moveDr As DataRow
 
-            'レコードレイアウトテーブル内の設定を一度クリア
-            ixml.setRecordDetailClear(RecordNo)
-
             Dim BasicLen As Integer
 
             BasicLen = 0
@@ -1051,6 +1048,9 @@ Public Class frmMapSetFixInDetails
                 MsgBox("設定したレイアウトはレコード長を超えています" & ControlChars.CrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+
+            'レコードレイアウトテーブル内の設定を一度クリア
+            ixml.setRecordDetailClear(RecordNo)
 
 
             ' Only real items become rows. The identifier and filler nodes are not stored. Filler
