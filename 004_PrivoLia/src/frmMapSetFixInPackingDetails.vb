@@ -326,9 +326,9 @@ Public Class frmMapSetFixInPackingDetails
 
             nodeParent = Me.TreeView1.SelectedNode
 
-            Integer.TryParse(intLength, txtLength.Text)                      '項目長の表示
-            Integer.TryParse(intAttribute, cboAttribute.SelectedIndex)       '項目属性の表示
-            Integer.TryParse(intFewLength, txtFewLen.Text)                   '項目少数桁数の表示
+            Integer.TryParse(txtLength.Text, intLength)                      '項目長の表示
+            Integer.TryParse(cboAttribute.SelectedIndex.ToString(), intAttribute)       '項目属性の表示
+            Integer.TryParse(txtFewLen.Text, intFewLength)                   '項目少数桁数の表示
 
             '識別子項目を外した場合
             If nodeParent.Text.IndexOf(c_IDENT_NAME) >= 0 Then
@@ -583,9 +583,9 @@ Public Class frmMapSetFixInPackingDetails
                     Exit Sub
                 End If
 
-                Integer.TryParse(intLength, txtLength.Text)                      '項目長の表示
-                Integer.TryParse(intAttribute, cboAttribute.SelectedIndex)       '項目属性の表示
-                Integer.TryParse(intFewLength, txtFewLen.Text)                   '項目少数桁数の表示
+                Integer.TryParse(txtLength.Text, intLength)                      '項目長の表示
+                Integer.TryParse(cboAttribute.SelectedIndex.ToString(), intAttribute)       '項目属性の表示
+                Integer.TryParse(txtFewLen.Text, intFewLength)                   '項目少数桁数の表示
 
                 Dim index As Integer = 0
                 index = Me.TreeView2.Nodes.IndexOf(destNode)
@@ -613,7 +613,7 @@ Public Class frmMapSetFixInPackingDetails
                 End If
 
                 '移動元がTree1の場合
-                If NodeMoveTree = 1 Then
+                If NodeMoveTree = 1 AndAlso myNode.Text.IndexOf(c_SPACE_NAME) < 0 Then
                     '詳細情報を削除
                     delDetailInfo(myNode.Text)
                     'レイアウト開始位置の再計算
@@ -992,9 +992,6 @@ Public Class frmMapSetFixInPackingDetails
             Dim usedDr As DataRow               '使用状況更新用Dr(使用)
             Dim unusedDr As DataRow             '使用状況更新用Dr(未使用)
 
-            ' ----- レイアウト詳細情報を全てクリア ----- '
-            ixml.setRecordDetailClear(Me.RecordNo)
-
             '広がりチェック
             Dim curPos As Integer = 1                           '現在のダンプ上のByte位置
             Dim mapEndPos As Integer = 0                        '現在までのマップの終了位置
@@ -1019,13 +1016,16 @@ Public Class frmMapSetFixInPackingDetails
                 End If
             Next
             '使用している範囲がレコード長を超えていないかチェック
-            If mapEndPos > Me.txtRecLen.ValueText Then
+            If mapEndPos - 1 > Me.txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & _
                         "設定を見直してください", _
                            MsgBoxStyle.Exclamation, Me.Text)
                 setInputXml = False
                 Exit Function
             End If
+
+            ' ----- レイアウト詳細情報を全てクリア ----- '
+            ixml.setRecordDetailClear(Me.RecordNo)
 
             ' ----- TreeViewを使用状況フラグを更新してコピー ----- '
             For Each aNode As TreeNode In Me.TreeView1.Nodes
@@ -1130,7 +1130,7 @@ Public Class frmMapSetFixInPackingDetails
             If MsgBox("設定を元に戻しますが、よろしいですか？", vbQuestion + vbYesNo, Me.Text) <> MsgBoxResult.Yes Then
                 Exit Sub
             End If
-            Me.ixml.MyDs = Me.ixmlCopyDs
+            Me.ixml.MyDs = Me.ixmlCopyDs.Copy()
             '画面クリア
             makeTreeView()
             Me.Refresh()
