@@ -669,7 +669,8 @@ Public Class frmMapSetFixOutDetails
         Try
             Dim objDt As New Hashtable
             ' Rebuilds the whole entry from the four controls, then repacks, so the lengths of all
-            ' following entries shift their starts. Relies on a node being selected in TreeView1.
+            ' following entries shift their starts. Does nothing when no node is selected in TreeView1.
+            If Me.TreeView1.SelectedNode Is Nothing Then Exit Sub
             setNewDetailInfo(Me.TreeView1.SelectedNode.Text, CInt(Me.txtLength.ValueText), CInt(Me.txtStart.ValueText), Me.cboAttribute.SelectedIndex, CInt(Me.txtFewLen.ValueText))
             SortDetailInfo()
         Catch ex As Exception
@@ -729,7 +730,7 @@ Public Class frmMapSetFixOutDetails
                     MaxLen = CInt(OutputerInfo.Item(c_ColStart) + OutputerInfo.Item(c_ColLen))
                 End If
             Next
-            If MaxLen > txtRecLen.ValueText Then
+            If MaxLen - 1 > txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
@@ -765,7 +766,7 @@ Public Class frmMapSetFixOutDetails
         Try
             If MsgBox("設定を元に戻しますが、よろしいですか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Me.Text) <> MsgBoxResult.Yes Then Exit Sub
             ' Reverts to the data as it was when this form was built, then rebuilds both trees.
-            oxml.MyDS = oxmlCopyDs
+            oxml.MyDS = oxmlCopyDs.Copy
             makeTreeView()
             Me.Refresh()
         Catch ex As Exception
