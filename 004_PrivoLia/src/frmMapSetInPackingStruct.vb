@@ -81,6 +81,7 @@ Public Class frmMapSetInPackingStruct
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入出力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, _
                       DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             '初期処理を行う
             txtlength1.ReadOnly = True
@@ -526,7 +527,7 @@ Public Class frmMapSetInPackingStruct
     Private Sub txtRecInfo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim i As Integer
-            For i = 1 To 7
+            For i = 1 To 6
                 '入力可能バイト数を取得
                 DirectCast(cllCtl("txtIdent" & i.ToString), WeldeVio.IT2EXCtextBox).MaxLength = CInt(txtIdentLength.ValueText)
                 DirectCast(cllCtl("txtlength" & i.ToString), WeldeVio.IT2EXCtextBox).MaxValue = CDec(txtBasicLength.Text)
