@@ -45,6 +45,7 @@ Partial Public Class frmMapSetInStruct
   Private DataKey As String                'データキー
 
   Private ChangeFlg As Boolean = False    '編集フラグ（編集中？）
+  Private blnReloading As Boolean = False '読込中フラグ
   Private cllCtl As Collection            'コントロールコレクション
 
 #End Region
@@ -77,6 +78,7 @@ Partial Public Class frmMapSetInStruct
       If IOxml.initReadXml(Info.DIR_CHAIN_XML) = False Then
         MsgBox("画面起動に失敗しました" & vbCrLf & "入出力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
         Me.Close()
+        Exit Sub
       End If
 
       '非表示の為のREADONLY化
@@ -112,6 +114,7 @@ Partial Public Class frmMapSetInStruct
       If setFixInputInfo() = False Then
         ' A failed load disposes the form instead of showing an empty screen.
         Me.Dispose()
+        Exit Sub
       End If
 
       ' Handlers are attached only after the loaded values are in place. Otherwise setting the
@@ -217,7 +220,9 @@ Partial Public Class frmMapSetInStruct
           ' row's identifier, length and layout button.
           CType(cllCtl("CheckBox" & intRecNo.ToString), System.Windows.Forms.CheckBox).Checked = True
         Else
+          blnReloading = True
           CType(cllCtl("CheckBox" & intRecNo.ToString), System.Windows.Forms.CheckBox).Checked = False
+          blnReloading = False
         End If
         '使用必須チェック
         If ixml.getRecordInfoUsedMust(AryDr(intKey)) > 0 Then
@@ -254,6 +259,7 @@ Partial Public Class frmMapSetInStruct
   '***********************************************************************************************
   Private Function setNotUsedRecord(ByVal intRecNo As Integer) As Boolean
     Try
+      If blnReloading Then Return True
       Dim strRecordName As String
 
       Select Case intRecNo
@@ -661,7 +667,7 @@ Partial Public Class frmMapSetInStruct
     Try
       Dim intRecNo As Integer
       '現在までの入力を保存
-      setRecordInfo()
+      If setRecordInfo() = False Then Exit Sub
       ' The record number is the last character of the button's name, so "Button1" to "Button7"
       ' give 1 to 7. Renaming a button, or adding a tenth, would give the wrong record or a
       ' conversion error.
