@@ -94,6 +94,7 @@ Partial Public Class frmMapSetOutStruct
             If IOxml.initReadXml(Info.DIR_CHAIN_XML) = False Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入出力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
 
             '固定長取込設定情報背景色設定
@@ -145,6 +146,7 @@ Partial Public Class frmMapSetOutStruct
             '固定長入力情報設定処理
             If setFixInputInfo() = False Then
                 Me.Dispose()
+                Exit Sub
             End If
 
 
