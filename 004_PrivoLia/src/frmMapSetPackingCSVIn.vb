@@ -91,6 +91,7 @@ Public Class frmMapSetPackingCSVIn
             If Not IOxml.initReadXml(info.DIR_CHAIN_XML) Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入出力定義ファイルが存在しません", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
 
 #End Region
