@@ -143,7 +143,8 @@ Public Class frmOutputBase
                 If WHash.Keys.Count = 0 Then
                     If MsgBox("出力条件が指定されていません。" & vbCrLf & _
                         "対象の全データが出力されますがよろしいですか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "出力条件検査") = MsgBoxResult.No Then
-                        ' Cancelling here leaves result as True.
+                        ' Cancelling here reports the output as not done.
+                        result = False
                         Return False
                     End If
                 End If
@@ -242,6 +243,7 @@ Public Class frmOutputBase
 
                         MsgBox("ファイル出力処理にてエラーが発生しました", MsgBoxStyle.Critical, Me.Text)
                         result = False
+                        Return False
                     End If
                 Case 2                                                                      'FIX
                     If Out.OutputDS2FIX(OutDs, txtOutPath.Text, False) = False Then
@@ -267,6 +269,7 @@ Public Class frmOutputBase
 
                         MsgBox("ファイル出力処理にてエラーが発生しました", MsgBoxStyle.Critical, Me.Text)
                         result = False
+                        Return False
                     End If
             End Select
 
@@ -562,7 +565,7 @@ Public Class frmOutputBase
 
 
             '初期画面表示
-            rdoCsv.Checked = True   ''チェックボックスの初期設定
+            If Not rdoFix.Checked Then rdoCsv.Checked = True   ''チェックボックスの初期設定
             info.setProcHistory(Me.Text, Me.Text & "画面開始", 0)
 
         Catch ex As Exception
@@ -1130,19 +1133,20 @@ Public Class frmOutputBase
             If dataDs.Tables(0).Select.Length = 0 Then
                 Return False
             End If
-            ' The first row's own BN01/PN01 already count as a filled slot. PCnt starts at 1 only
-            ' when that row is a print row (loop type "1").
+            ' The first row's own BN01 or PN01 counts as a filled slot. BCnt starts at 1 only when
+            ' that row is a barcode row, and PCnt only when it is a print row (loop type "1").
             Dim BCnt As Integer = 1
             Dim PCnt As Integer = 0
             LoopRow = dataDs.Tables(0).Rows(0)
             Kellton = CType(dataDs.Tables(0).Rows(0)("PTB_INDEX"), String)
             ' A base record with no loop rows comes back from the LEFT JOIN with a null loop type.
-            ' In that case nothing is emitted and OutDs keeps its empty table.
+            ' In that case all of its slots are left blank.
             If dataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE") Is System.DBNull.Value Then
-                Return False
+                BCnt = 0
             Else
                 Dim LTYPE As String = CType(dataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE"), String)
                 If LTYPE = "1" Then
+                    BCnt = 0
                     PCnt = 1
                 End If
             End If
@@ -1219,9 +1223,14 @@ Public Class frmOutputBase
                     ' type.
                     BCnt = 1
                     PCnt = 0
-                    Dim LTYPE As String = CType(dataDs.Tables(0).Rows(I)("PTL_LOOP_TYPE"), String)
-                    If LTYPE = "1" Then
-                        PCnt = 1
+                    If dataDs.Tables(0).Rows(I)("PTL_LOOP_TYPE") Is System.DBNull.Value Then
+                        BCnt = 0
+                    Else
+                        Dim LTYPE As String = CType(dataDs.Tables(0).Rows(I)("PTL_LOOP_TYPE"), String)
+                        If LTYPE = "1" Then
+                            BCnt = 0
+                            PCnt = 1
+                        End If
                     End If
                 End If
             Next
@@ -1250,6 +1259,8 @@ Public Class frmOutputBase
 
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            ' OutDs is left with no table, as in getOutData.
+            OutDs = New DataSet
         End Try
     End Function
 #End Region
