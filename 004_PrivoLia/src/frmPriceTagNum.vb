@@ -107,6 +107,7 @@ Partial Public Class frmPriceTagNum
             If outXml.initOutputXml = False Then
                 MsgBox("画面起動に失敗しました" & ControlChars.CrLf & "ユーザ定義ファイルが存在しませんでした" & InputUserFile, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             TextBox1.Text = outXml.getBarcodeLoopNum()
             TextBox2.Text = outXml.getPrintLoopNum()
@@ -241,7 +242,7 @@ Partial Public Class frmPriceTagNum
 
 #Region "閉じるボタンクリック"
     Private Sub ToolBar3_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar3.ButtonClick
-        MyBase.Dispose()
+        Me.Close()
     End Sub
 #End Region
 
