@@ -595,9 +595,9 @@ Public Class frmV7MapSetFixInShipV2Details
   Private Sub ToolBar2_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar2.ButtonClick
     Try
       If MsgBox("設定を元に戻しますが、よろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
-        ' ixml.MyDs becomes the copy itself. makeTreeView then rebuilds both lists and both tables
-        ' from it.
-        ixml.MyDs = ixmlCopyDs
+        ' ixml.MyDs becomes a fresh copy of the saved state. makeTreeView then rebuilds both lists
+        ' and both tables from it.
+        ixml.MyDs = ixmlCopyDs.Copy()
         makeTreeView()
         Me.Refresh()
       End If
@@ -861,8 +861,6 @@ Public Class frmV7MapSetFixInShipV2Details
 
       Dim colRd As DataRow = Nothing
 
-      '詳細全削除
-      ixml.setRecordDetailClear(RecordNo)
       '最初にすべての項目が全長に収まっているか確認する
       For Each startNode As TreeNode In TreeView1.Nodes
         nodeInfo = CType(RecordInHash(startNode.Text), Hashtable)
@@ -874,15 +872,18 @@ Public Class frmV7MapSetFixInShipV2Details
             Return False
           End If
         End If
-        ' Tracks the largest start plus length over the left list.
-        If intPreLen < nodeInfo(c_ColStart) + nodeInfo(c_ColLen) Then
-          intPreLen = CInt(nodeInfo(c_ColStart) + nodeInfo(c_ColLen))
+        ' Tracks the largest last byte (start plus length minus one) over the left list.
+        If intPreLen < nodeInfo(c_ColStart) + nodeInfo(c_ColLen) - 1 Then
+          intPreLen = CInt(nodeInfo(c_ColStart) + nodeInfo(c_ColLen) - 1)
         End If
       Next
       If intPreLen > txtRecLen.ValueText Then
         MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
         Return False
       End If
+
+      '詳細全削除
+      ixml.setRecordDetailClear(RecordNo)
 
       ' Only real fields get detail rows. On the next load makeTreeView rebuilds fillers from the
       ' gaps between saved starts, and the identifier from the basic settings.
