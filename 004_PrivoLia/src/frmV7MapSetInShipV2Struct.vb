@@ -39,6 +39,11 @@ Public Class FrmV7MapSetInShipV2Struct
     Dim ChangeFlg As Boolean = False
 
     ''' <summary>
+    ''' This is True while the form is refilled from the definition file.
+    ''' </summary>
+    Dim ReloadFlg As Boolean = False
+
+    ''' <summary>
     ''' This holds the controls of grp2 keyed by Name, rebuilt on every setFixInputInfo.
     ''' </summary>
     Dim cllCtl As Collection = Nothing
@@ -83,6 +88,7 @@ Public Class FrmV7MapSetInShipV2Struct
                 MsgBox("画面起動に失敗しました" & vbCrLf _
                      & "入出力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             ' タイトル、項目名等を入出力定義オブジェクトから取得
             '   入出力定義へのアクセス用Drを取得
@@ -198,6 +204,7 @@ Public Class FrmV7MapSetInShipV2Struct
                 MsgBox("画面起動に失敗しました" & vbCrLf _
                      & "入力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             '基本情報
@@ -224,6 +231,7 @@ Public Class FrmV7MapSetInShipV2Struct
                 MsgBox("画面の作成に失敗しました" & vbCrLf _
                      & "入力定義ファイル内にレコード情報が定義されていませんでした", MsgBoxStyle.OkOnly)
                 Me.Close()
+                Return False
             End If
             For i As Integer = 0 To recInfo.Length - 1
                 recNo = ixml.getRecordInfoNo(recInfo(i))
@@ -321,10 +329,13 @@ Public Class FrmV7MapSetInShipV2Struct
 
             ' Only the box for recRecordNo asks for confirmation when it is unchecked. Every other
             ' box toggles its row without asking.
-            Dim cb As CheckBox = CType(cllCtl("CheckBox" & recRecordNo.ToString), CheckBox)
+            Dim cb As CheckBox = Nothing
+            If cllCtl.Contains("CheckBox" & recRecordNo.ToString) Then
+                cb = CType(cllCtl("CheckBox" & recRecordNo.ToString), CheckBox)
+            End If
             'コントロールオブジェクト取得（添字で判断）
-            If tmpFlg = False Then
-                If tmpCb.Name = cb.Name Then
+            If tmpFlg = False AndAlso Not ReloadFlg Then
+                If cb IsNot Nothing AndAlso tmpCb.Name = cb.Name Then
                     If Not setNotUsedRecord(recRecordNo) Then
                         ' Setting Checked back runs this handler again with Checked true. That
                         ' second run re-enables the identifier and the button and sets ChangeFlg.
@@ -371,7 +382,9 @@ Public Class FrmV7MapSetInShipV2Struct
                     ' 取消
                     If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
                         ' 定義ファイルから再表示
-                        setFixInputInfo()
+                        ReloadFlg = True
+                        If setFixInputInfo() Then ChangeFlg = False
+                        ReloadFlg = False
                     Else
                         Exit Sub
                     End If
@@ -527,7 +540,7 @@ Public Class FrmV7MapSetInShipV2Struct
             ' As with the check boxes, "Button3" gives 3. The number must stay a single digit.
             Dim tmpBtnNo As Integer = CInt(tmpBtn.Name.Substring(tmpBtn.Name.Length - 1))
             'フォーム表示前に、すべての項目を設定する
-            setRecordInfo()
+            If Not setRecordInfo() Then Exit Sub
 
             ' The editor gets the same ixml, so its changes are written by this form's Save.
             Dim f As New frmV7MapSetFixInShipV2Details(Info, DataKey, IOxml, ixml, tmpBtnNo)
