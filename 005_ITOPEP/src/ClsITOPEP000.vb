@@ -187,6 +187,9 @@ Public Class ClsITOPEP000
                                      ITZ99Z.p_ITZ09C.GetFormName(Me), _
                                      ITZ99Z.p_ITZ09C.GetFormName(Me) & c_Finish)
 
+      '基本クラスの呼出しを行ってください。
+      MyBase.OnClosed(e)
+
     End Sub
 
 End Class
