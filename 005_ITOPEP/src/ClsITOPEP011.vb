@@ -210,7 +210,7 @@ Public Class ClsITOPEP011
 
         With ITZ99Z
             ' 実行確認メッセージの表示
-            If .p_ITZ09C.ShowMsgBox(94, c_Msg, c_Kakunin) = MsgBoxResult.No Then
+            If Not sche_flg AndAlso .p_ITZ09C.ShowMsgBox(94, c_Msg, c_Kakunin) = MsgBoxResult.No Then
                 Exit Sub
             End If
 
@@ -285,6 +285,8 @@ Public Class ClsITOPEP011
                             End If
                             If strReportPath = String.Empty Then '未定義の場合を追加
                                 .p_ITZ09C.ShowMsgBox(5, Nothing, Me.Text)
+                                Me.Cursor = Cursors.Default
+                                Me.Enabled = True
                                 Exit Sub
                             End If
 
@@ -347,7 +349,7 @@ Public Class ClsITOPEP011
                         Else
 
                             Dim itz As New ITZP.ClsITZ014(ITZ99Z)
-                            itz.PrepareReport(strReportPath, strReportID, ita51.dsTemp)
+                            itz.PrepareReport(strReportPath, strReportID2, ita51.dsTemp)
                             itz.PrintReport()
 
                             itz = Nothing
@@ -645,6 +647,7 @@ Public Class ClsITOPEP011
                     .p_oleRdr = Nothing
                 Catch
                 End Try
+                Return False
             End If
         End With
 
