@@ -160,6 +160,8 @@ Public Class ClsITOPEP012
             End If
         Catch ex As Exception
             'ファイルオープンエラーの時
+            If Not objSReader Is Nothing Then objSReader.Close()
+            If Not objSWriter Is Nothing Then objSWriter.Close()
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, ex.Message, "ClsITOPEP012")
             ITZ99Z.WriteLog("ClsITOPEP012", "SplitData", ex.Message)
             Return False
@@ -186,9 +188,9 @@ Public Class ClsITOPEP012
                 '改行コードが設定されている時
                 If strIdtLine = vbCrLf Then
                     ' 受信データ中に改行コードが標準のCR+LFでなくLFのみであった際の対応
-                    ' CR+LFをCRに変更してから分割する
-                    strWork = strWork.Replace(vbCrLf, vbCr)
-                    strIdtLine = vbCr
+                    ' CR+LFをLFに変更してから分割する
+                    strWork = strWork.Replace(vbCrLf, vbLf)
+                    strIdtLine = vbLf
                 End If
 
                 '改行毎に分割配列に格納
@@ -259,6 +261,7 @@ Public Class ClsITOPEP012
             ' record at the front and cuts intRecLen off it. CSV always makes one pass per line.
             Do
                 'レコード数分処理
+                intRecLen = p_intRecLen
                 intRecCnt = aryCol.Count
                 For i = 1 To intRecCnt
                     '取得格納行をクリアする
@@ -273,7 +276,11 @@ Public Class ClsITOPEP012
                             ReDim strTemp(0)
                             strTemp = strWork.Split(CType(",", Char))
                             '識別子の取り出し
-                            strIdt = strTemp(intIdtPos - 1)
+                            If strTemp.Length >= intIdtPos Then
+                                strIdt = strTemp(intIdtPos - 1)
+                            Else
+                                strIdt = String.Empty
+                            End If
                             strIdt = strIdt.Trim(CType("""", Char))
                         Case Else
                             '識別子の取り出し
@@ -364,10 +371,9 @@ Public Class ClsITOPEP012
         'テーブル内の設定情報を取得する
         Dim dtTBL As DataTable = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strFileID)
         Dim dtRows() As DataRow = dtTBL.Select("", "KEY2 ASC")
-        ' With one row or none the table is accepted as is, and the length and position checks at
-        ' the end are skipped.
+        ' With one row or none the table cannot hold the required settings and is rejected.
         If dtRows.GetUpperBound(0) <= 0 Then
-            Return True
+            Return False
         Else
 
             strKey = String.Empty
