@@ -275,10 +275,13 @@ Public Class ClsITOPEP013
             '-------------------
             Return False
         End Try
-        ' The reader is closed whether or not conversion succeeds. An exception thrown inside
-        ' LPblnConvert leaves this method before the close.
-        blnCnvt = LPblnConvert(rd, dsTemp)
-        rd.Close()
+        ' The reader is closed whether or not conversion succeeds, including when LPblnConvert
+        ' throws.
+        Try
+            blnCnvt = LPblnConvert(rd, dsTemp)
+        Finally
+            rd.Close()
+        End Try
         If Not blnCnvt Then
             '----追加 2005.1.21------------------------------
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsITOPEP013)
@@ -739,11 +742,11 @@ Public Class ClsITOPEP013
 
         Dim strBufferKSH As String
 
-        ' The slip trailer matches rows by ADD_KBN and the file trailer by UPD_KBN. Every non-null
+        ' The slip trailer matches rows by FIL_NUM1 and the file trailer by UPD_KBN. Every non-null
         ' trailer column is copied onto all matching header and detail rows. No match shows a
         ' message and returns False, which stops the conversion.
         If blnD Then
-            strBufferKSH = "SJH_ADD_KBN = '" & lngCount.ToString & "'"
+            strBufferKSH = "SJH_FIL_NUM1 = '" & lngCount.ToString & "'"
         Else
             strBufferKSH = "SJH_UPD_KBN = '" & lngCount.ToString & "'"
         End If
@@ -778,7 +781,7 @@ Public Class ClsITOPEP013
         Next
 
         If blnD Then
-            strBufferKSH = "SJM_ADD_KBN = '" & lngCount.ToString & "'"
+            strBufferKSH = "SJM_FIL_NUM1 = '" & lngCount.ToString & "'"
         Else
             strBufferKSH = "SJM_UPD_KBN = '" & lngCount.ToString & "'"
         End If
@@ -1528,7 +1531,11 @@ Public Class ClsITOPEP013
 
             Else
                 '1品目はDBに見出が存在しないこと
-                strBuffer = "SELECT COUNT(*) FROM ITTSJH WHERE" & strBuffer
+                strBuffer = "SELECT COUNT(*) FROM ITTSJH WHERE" & _
+                            "      SJH_TRI_CD = " & LPstrEditSQL(drK("SJH_TRI_CD"), True) & _
+                            " AND SJH_MSE_CD = " & LPstrEditSQL(drK("SJH_MSE_CD"), True) & _
+                            " AND SJH_SYA_CD = " & LPstrEditSQL(drK("SJH_SYA_CD"), True) & _
+                            " AND SJH_DEN_NO = " & LPstrEditSQL(drK("SJH_DEN_NO"), True)
 
                 With ITO99Z.p_ITZ09D
                     .OpenReader(.p_oleRdr, strBuffer)
@@ -1611,6 +1618,7 @@ Public Class ClsITOPEP013
                 Next
 
             Else
+                blnRet = False
                 drK.Item("SJH_FIL_NUM3") = lngCnt
                 For ixI = 0 To drM.GetUpperBound(0)
                     drM(ixI).Item("SJM_FIL_NUM3") = lngCnt
