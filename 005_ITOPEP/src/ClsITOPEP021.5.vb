@@ -486,7 +486,7 @@ NEXT_SEKYU:
                     SAIcountBEFOR = 0
                 End If
                 drcDenTemp(JOKYOUCD)("SJH_FIL_NUM4") = editsai(SAIcount, SAIcountBEFOR)
-                SAIcountBEFOR = SAIcount
+                SAIcountBEFOR = CInt(drcDenTemp(JOKYOUCD)("SJH_FIL_NUM4"))
                 strBeforDenNO = strDenNo
             Next
             strDenNo = String.Empty
