@@ -150,10 +150,11 @@ Partial Public Class ClsITOPEP021
 
 		'会員名の取得
 		wk_intI_NM = InStr(CType(clcDetail.Item("txtKaiinNM" & CStr(wk_intIDX)), ITYP.ClsITY011).Text, ":")
-		' The name text must contain a colon. Only the part before the first colon is kept, so
-		' "Taro:123" gives InStr 5 and Mid(…, 1, 4) = "Taro". With no colon InStr gives 0, and Mid
-		' with length -1 raises an exception.
-		wk_strKaiNM = Mid(CType(clcDetail.Item("txtKaiinNM" & CStr(wk_intIDX)), ITYP.ClsITY011).Text, 1, wk_intI_NM - 1)
+		' When the name text contains a colon, only the part before the first colon is kept, so
+		' "Taro:123" gives InStr 5 and Mid(…, 1, 4) = "Taro". With no colon InStr gives 0, and the
+		' whole text is kept.
+		wk_strKaiNM = CType(clcDetail.Item("txtKaiinNM" & CStr(wk_intIDX)), ITYP.ClsITY011).Text
+		If wk_intI_NM > 0 Then wk_strKaiNM = Mid(wk_strKaiNM, 1, wk_intI_NM - 1)
 
 		'項目入力フォーム表示
 		wk_objForm = New ClsITOPEP022(ITZ99Z, ITO99Z, wk_strDenNO, wk_strKaiNM)
