@@ -396,6 +396,10 @@ Partial Public Class ClsITOPEP022
             CType(clcDetail.Item("txtNouhinCD" & intI.ToString), ClsITY011).Visible = True
             CType(clcDetail.Item("txtFree" & intI.ToString), ClsITY011).Visible = True
 
+            CType(clcDetail.Item("lblKSuryo" & intI.ToString), Label).ForeColor = CType(clcDetail.Item("lblSSuryo" & intI.ToString), Label).ForeColor
+            CType(clcDetail.Item("lblKTanisu" & intI.ToString), Label).ForeColor = CType(clcDetail.Item("lblSTanisu" & intI.ToString), Label).ForeColor
+            CType(clcDetail.Item("lblKGenka" & intI.ToString), Label).ForeColor = CType(clcDetail.Item("lblSGenka" & intI.ToString), Label).ForeColor
+
             ' Slot intI shows row intI - 1 + (intStartRow - 1). With intStartRow = 3, slot 1 shows
             ' row 2.
             drcDenA = drcDenTemp(intI - 1 + (intStartRow - 1))
