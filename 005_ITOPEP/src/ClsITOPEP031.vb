@@ -159,7 +159,7 @@ Public Class ClsITOPEP031
         '------------------------------------------------------------------------------------------------------------------------------
 
         '設定ファイルのクローズ
-        Call ITZ99Z.p_ITZ09E.DropConfData("ITOPEP", "ITOPEP05", "ITOPEP05")
+        Call ITZ99Z.p_ITZ09E.DropConfData("ITOPEP", "ITOPEP03", "ITOPEP03")
 
         'ログ出力
         Call ITZ99Z.p_ITZ09F.WriteOPHistory(2, _
@@ -360,7 +360,11 @@ Public Class ClsITOPEP031
         Me.Cursor = Cursors.WaitCursor
 
         '伝票ファイルヘッダ情報オープン
-        Call LP_CreateDataSet()
+        If Not LP_CreateDataSet() Then
+            objSwriter.Close()
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
         dsTemp = dsTemp
 
         ' The file ID selects the configuration (FSJFMT or CSJFMT), and strFormat switches the
@@ -395,7 +399,7 @@ Public Class ClsITOPEP031
 
         ' Runs whether or not the export succeeded. The create methods close the writer as well.
         objSwriter.Close()
-        Call ITZ99Z.p_ITZ09E.DropConfData("", "", "FSJFMT")
+        Call ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
         Me.Cursor = Cursors.Default
 
     End Sub
@@ -427,6 +431,7 @@ Public Class ClsITOPEP031
         strSQL = strSQL & " COUNT(*) " & vbNewLine
         strSQL = strSQL & " FROM  ITTSJH" & vbNewLine
         strSQL = strSQL & " WHERE ITTSJH.SJH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbNewLine
+        strSQL = strSQL & " AND ITTSJH.SJH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbNewLine
         strSQL = strSQL & " AND ITTSJH.SJH_DEL_F = 0" & vbNewLine
 
         If rdoJusin.Checked Then
@@ -480,12 +485,12 @@ Public Class ClsITOPEP031
     ''' <summary>
     ''' Loads one flat table, ITTSJHM, with one row per slip line, each row carrying its header
     ''' columns. Rows are limited to the current chain and vendor and the chosen date filter.
-    ''' Exceptions are shown in a message box, and the caller carries on regardless.
+    ''' Exceptions are shown in a message box and False is returned.
     ''' </summary>
     Private Function LP_CreateDataSet() As Boolean
         '------------------------------------------------------------------------------------------------------------------------------
         ' 機能      : 伝票データ取得処理
-        ' 返り値    : False
+        ' 返り値    : True : 取得成功 / False : 取得失敗
         ' 機能説明  : 画面の指定条件をもとに伝票ヘッダ・明細データを取得する
         ' 備考      : 
         '------------------------------------------------------------------------------------------------------------------------------
@@ -614,9 +619,10 @@ Public Class ClsITOPEP031
             strSQL = strSQL & "         ,SJM_GYO_NO" & vbNewLine
 
             dsTemp = Nothing
-            Call Me.ITO99Z.p_ITZ09D.OpenDataSet(dsTemp, "ITTSJHM", strSQL)
+            Return Me.ITO99Z.p_ITZ09D.OpenDataSet(dsTemp, "ITTSJHM", strSQL)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return False
         End Try
 
     End Function
@@ -877,8 +883,8 @@ Public Class ClsITOPEP031
             ' 128: pending 64 plus new 32 gives 96, which stays pending. Pending 64 plus new 64
             ' gives 128, which is appended, padded and written at once, and the buffer comes back
             ' empty. Pending 100 plus new 40 gives 140, so the 100 is padded to 128 and written,
-            ' and an empty buffer is returned. When nothing is pending and the record alone
-            ' reaches 128, control falls through to the MULTIREC handling below.
+            ' and the new record is returned as the pending buffer. When nothing is pending and
+            ' the record alone reaches 128, control falls through to the MULTIREC handling below.
             If i > intBaseLen Then
                 'まだ書き込みのある場合は、今回作成分はラインが異なるため、
                 '書き込みを優先するのでには書き込み作成済みファイルへ書き込み
@@ -887,7 +893,7 @@ Public Class ClsITOPEP031
                     '書き込みを行う
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
-                    strOld = String.Empty
+                    strOld = strNew
                     Return strOld
                 End If
 
@@ -936,7 +942,7 @@ Public Class ClsITOPEP031
                             '前回作成分を書き込む
                             strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                             objSwriter.WriteLine(strOld)
-                            strOld = String.Empty
+                            strOld = strNew
 
                             Return strOld
                         End If
@@ -976,7 +982,7 @@ Public Class ClsITOPEP031
                         '前回作成分を書き込む
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
 
                         Return strOld
                     End If
@@ -1150,7 +1156,7 @@ Public Class ClsITOPEP031
                     Else
                         If recData.strUsage = "YES" Then
                             '必須項目のエラーチェック
-                            If IsDBNull(recData.strIdent) Then
+                            If recData.strIdent = String.Empty Then
                                 Call ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", Me.Text)
                                 blnRet = False
                                 GoTo EXIT_PROC
@@ -1492,9 +1498,9 @@ EXIT_PROC:
                     objSwriter.NewLine = Chr(10)
                 Case "TAB"
                     'TAB
-                    strIdtLine = Chr(9)
+                    objSwriter.NewLine = Chr(9)
                 Case Else
-                    strIdtLine = ""
+                    objSwriter.NewLine = ""
             End Select
 
             '************************************************************************
