@@ -175,9 +175,9 @@ Public Class ClsITOPEP041
 							' method reads its table layout from strSchemaPath. Only the first
 							' matching config row is used.
 							If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ary) Then
-								strREPORT = ary(0).Item("VALUE")
 								'ファイル名が空でない場合
-								If Not IsDBNull(strREPORT) Then
+								If Not IsDBNull(ary(0).Item("VALUE")) Then
+									strREPORT = ary(0).Item("VALUE")
                                     '値がある場合、スキーマパス＋ファイル名でスキーマファイルフルパス名取得
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, CType(strREPORT, String))
 								End If
@@ -201,9 +201,9 @@ Public Class ClsITOPEP041
 							strReportPath = String.Empty
 							''レポートファイルフルパス名取得
 							If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ary) Then
-								strREPORT = ary(0).Item("VALUE")
 								'ファイル名が空でない場合
-								If Not IsDBNull(strREPORT) Then
+								If Not IsDBNull(ary(0).Item("VALUE")) Then
+									strREPORT = ary(0).Item("VALUE")
 									'値がある場合、レポートパス＋ファイル名でレポートファイルフルパス名取得
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, CType(strREPORT, String))
 								End If
@@ -374,9 +374,9 @@ Public Class ClsITOPEP041
             strReportPath = String.Empty
             ''レポートファイルフルパス名取得
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ary) Then
-                strREPORT = ary(0).Item("VALUE")
                 'ファイル名が空でない場合
-                If Not IsDBNull(strREPORT) Then
+                If Not IsDBNull(ary(0).Item("VALUE")) Then
+                    strREPORT = ary(0).Item("VALUE")
                     '値がある場合、レポートパス＋ファイル名でレポートファイルフルパス名取得
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, CType(strREPORT, String))
                 End If
