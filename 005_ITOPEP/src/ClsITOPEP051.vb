@@ -434,7 +434,7 @@ Public Class ClsITOPEP051
                 tempDR("RA032_GYO_NO") = drcDen(i)("SJM_GYO_NO") '明細行番号
                 tempDR("RA032_JAN_CD") = drcDen(i)("SJM_JAN_CD") 'JANコード
                 tempDR("RA032_SHO_KBN") = drcDen(i)("SJM_SHO_KBN") '商品区分
-                tempDR("RA032_SHO_NM") = drcDen(i)("NYM_SHO_NM") '商品名
+                tempDR("RA032_SHO_NM") = IIf(IsDBNull(drcDen(i)("NYM_SHO_NM")), drcDen(i)("SJM_SHO_NM"), drcDen(i)("NYM_SHO_NM")) '商品名
                 tempDR("RA032_SJM_SU") = drcDen(i)("SJM_SU")  '数量　ヘッダ
                 tempDR("RA032_SJM_GEN_TAN") = drcDen(i)("SJM_GEN_TAN") '単価ヘッダ
                 tempDR("RA032_SJM_GEN_GAK") = drcDen(i)("SJM_GEN_GAK") '原価額　ヘッダ
