@@ -464,7 +464,11 @@ Public Class ClsITOPEP098
                             clcPara(ctlPara & intDetCnt.ToString).ReadOnly = Not CBool(foundRows(intCnt).Item("Value"))
                             clcPara(ctlPara & intDetCnt.ToString).TabStop = CBool(foundRows(intCnt).Item("Value"))
                         Catch ex As Exception
-                            clcPara(ctlPara & intDetCnt.ToString).Enabled = CBool(foundRows(intCnt).Item("Value"))
+                            Try
+                                clcPara(ctlPara & intDetCnt.ToString).Enabled = CBool(foundRows(intCnt).Item("Value"))
+                            Catch ex2 As Exception
+
+                            End Try
                         End Try
                     Next
 
