@@ -93,13 +93,15 @@ Public Class Form1
         '
         '所得した情報を商品マスタ会社別へ書き込む
         '
-        fl = SetShoMdb()
-
-        Me.Cursor = Cursors.Default
-        Me.Button1.Enabled = True
-        Me.Button2.Enabled = True
-        Me.TextBox1.ReadOnly = False
-        Me.LinkLabel1.Enabled = True
+        Try
+            fl = SetShoMdb()
+        Finally
+            Me.Cursor = Cursors.Default
+            Me.Button1.Enabled = True
+            Me.Button2.Enabled = True
+            Me.TextBox1.ReadOnly = False
+            Me.LinkLabel1.Enabled = True
+        End Try
 
         If fl = False Then
             Exit Sub
@@ -566,6 +568,7 @@ Public Class Form1
                     If .p_oleRdr.Read Then
                         If (.GetInt(.p_oleRdr, "CNT") > 0) Then
                             If (MsgBox("既に商品マスタに登録があります。すべて削除してから登録を行いますが、よろしいですか？", MsgBoxStyle.YesNo, Me.Text) = vbNo) Then
+                                .p_oleRdr.Close()
                                 Return False
                             End If
                         End If
@@ -656,6 +659,9 @@ Public Class Form1
             If moveflg = False Then
                 '登録対象が全て空だった場合もコミットする必要がないのでエラー表示
                 MsgBox("商品マスタ登録に失敗しました" & vbCrLf & vbCrLf & "登録または更新対象のレコードが存在しませんでした" & vbCrLf & "入力ファイルを見直してください", MsgBoxStyle.Exclamation, Me.Text)
+                If rdoDeleIn.Checked = True Or rdoUpdate.Checked = True Then
+                    MyDBCtl.RollbackTrans()
+                End If
                 Return False
             End If
         End If
