@@ -227,6 +227,10 @@ Public Class clsPrint
                             If objPrSelect.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 
                                 '初期化
+                                If Me.rptTemp IsNot Nothing Then
+                                    Me.rptTemp.Close()
+                                    Me.rptTemp.Dispose()
+                                End If
                                 Me.rptTemp = New ReportDocument
 
                                 'レポートファイルロード
@@ -261,7 +265,7 @@ Public Class clsPrint
                                     End If
 
                                     '標準用紙の場合はそのまま設定しとく
-                                    If Not IsNumeric(Me.crvPrtOpt.PaperSize) Then
+                                    If Not IsNumeric(Me.crvPrtOpt.PaperSize.ToString()) Then
                                         Me.crvPrtOpt.PaperSize = objPrSelect.PrintDocument1.DefaultPageSettings.PaperSize.Kind()
                                     End If
 
@@ -331,6 +335,10 @@ Public Class clsPrint
 
             ' Every call loads the report file again and rebinds the dataset, replacing any
             ' options set on the previous document.
+            If Me.rptTemp IsNot Nothing Then
+                Me.rptTemp.Close()
+                Me.rptTemp.Dispose()
+            End If
             Me.rptTemp = New ReportDocument
 
             'レポートファイルロード
@@ -472,7 +480,7 @@ Public Class clsPrint
         Dim crPaperSize As System.Drawing.Printing.PaperSize
         Dim crPaperSource As System.Drawing.Printing.PaperSource
 
-        Dim reReportDoc As New ReportDocument           'レポートオブジェクト保持
+        Dim reReportDoc As ReportDocument           'レポートオブジェクト保持
 
         Dim dlgRet As System.Windows.Forms.DialogResult
 
@@ -932,7 +940,7 @@ Public Class clsPrint
                 '用紙サイズ(標準)
                 wkValue = Me.GnXml.getValue(c_PRINTSETTING, Me.strReportID, "PAPERSIZE")
 
-                If Not IsNumeric(Me.crvPrtOpt.PaperSize) Then
+                If Not IsNumeric(Me.crvPrtOpt.PaperSize.ToString()) Then
                     Select Case wkValue
                         Case "A4"
                             Me.crvPrtOpt.PaperSize = CrystalDecisions.Shared.PaperSize.PaperA4
