@@ -179,7 +179,7 @@ Public Class clsV7Print
 
                     Case 2      'プリンタ選択
 
-                        Dim PrinterSelection As clsPrinterSelection
+                        Dim PrinterSelection As clsPrinterSelection = Nothing
 
                         Try
                             PrinterSelection = New clsPrinterSelection
@@ -190,10 +190,12 @@ Public Class clsV7Print
 
                                 ' The report is reloaded from file, so the options applied earlier
                                 ' are dropped before the printer choice is applied.
+                                Dim rptOld As ReportDocument = rptTemp
                                 rptTemp = New ReportDocument
                                 rptTemp.Load(strRptFile)
                                 rptTemp.SetDataSource(printOutDataSet)
                                 crv.ReportSource = rptTemp
+                                If rptOld IsNot Nothing Then rptOld.Close() : rptOld.Dispose()
                                 '印刷オプションの取得
                                 crvPrtOpt = crv.ReportSource.PrintOptions
 
@@ -212,7 +214,7 @@ Public Class clsV7Print
                                         crvPrtOpt.PaperOrientation = PaperOrientation.Portrait
                                     End If
                                     '印刷用紙を設定
-                                    If Not IsNumeric(crvPrtOpt.PaperSize) Then
+                                    If Not IsNumeric(crvPrtOpt.PaperSize.ToString()) Then
                                         crvPrtOpt.PaperSize = PrinterSelection.PrintDocument1.DefaultPageSettings.PaperSize.Kind
                                     End If
                                     '給紙方法(自動給紙)
@@ -247,6 +249,8 @@ Public Class clsV7Print
 
                         Catch ex As Exception
                             MsgBox(ex.Message.ToString + vbCrLf + ex.StackTrace.ToString, MsgBoxStyle.Critical, "プリンタ選択")
+                        Finally
+                            If PrinterSelection IsNot Nothing Then PrinterSelection.Dispose()
                         End Try
 
                 End Select
@@ -265,6 +269,7 @@ Public Class clsV7Print
         Try
 
             'レポートオブジェクトを生成
+            Dim rptOld As ReportDocument = rptTemp
             rptTemp = New ReportDocument
 
             'レポートファイルをフルパスで指定
@@ -275,6 +280,7 @@ Public Class clsV7Print
 
             'プレビュー表示
             crv.ReportSource = rptTemp
+            If rptOld IsNot Nothing Then rptOld.Close() : rptOld.Dispose()
 
             '印刷オプションの取得
             crvPrtOpt = crv.ReportSource.PrintOptions
@@ -747,7 +753,7 @@ Public Class clsV7Print
 
                 '印刷用紙設定パターン
                 strTmp = GnXml.getValue(c_PRINTSETTING, strReportID, "PAPERSIZE")
-                If Not IsNumeric(crvPrtOpt.PaperSize) Then
+                If Not IsNumeric(crvPrtOpt.PaperSize.ToString()) Then
                     Select Case strTmp
                         Case "A4" : crvPrtOpt.PaperSize = CrystalDecisions.Shared.PaperSize.PaperA4
                         Case "A3" : crvPrtOpt.PaperSize = CrystalDecisions.Shared.PaperSize.PaperA3
