@@ -146,6 +146,7 @@ Public Class ClsITF000
                 End Try
 
         End Select
+        If Not frm Is Nothing Then frm.Dispose()
         ' This runs only after the modal screen or the tool has ended, so only one screen can be
         ' started from the menu at a time.
         Me.Enabled = True
