@@ -195,15 +195,15 @@ Public Class ClsITF010
         Next
 
 
-        ' When the CFTRN data could not be read, the form stays blank and the first save creates
-        ' the table.
-        If intXML = -1 Then
-            Exit Sub
-        End If
         ' In the "T" environment the protocol is fixed to the first entry and cannot be changed.
         If ITZ99Z.p_strSysEnv = "T" Then
             cbo_PRT_NO.SelectedIndex = 1
             cbo_PRT_NO.Enabled = False
+        End If
+        ' When the CFTRN data could not be read, the other fields stay blank and the first save
+        ' creates the table.
+        If intXML = -1 Then
+            Exit Sub
         End If
 
 
@@ -506,6 +506,10 @@ Public Class ClsITF010
                 objFrm = New ClsITF014(ITZ99Z, ITF099)
                 objFrm.ShowDialog()
         End Select
+
+        If Not objFrm Is Nothing Then
+            objFrm.Dispose()
+        End If
 
     End Sub
 #End Region
