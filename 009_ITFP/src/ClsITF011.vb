@@ -209,9 +209,9 @@ Public Class ClsITF011
         Me.chkCAFlg.Checked = False
         Me.chkPRXFlg.Checked = False
 
-        ' No type 2 row exists yet, so the connection address comes from the system CONIP setting
-        ' instead.
-        If ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Select("CF011_DAT_KBN = '2'").GetLength(0) = 0 Then
+        ' The connection file was not loaded, or no type 2 row exists yet, so the connection
+        ' address comes from the system CONIP setting instead.
+        If intXML = -1 OrElse ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Select("CF011_DAT_KBN = '2'").GetLength(0) = 0 Then
             If ITZ99Z.p_ITZ09E.GetConfInfo("CONIP", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drWK) = True Then
                 Me.txtConIp.Text = drWK(0).Item("VALUE")
                 ' With no type 2 row and only a single row in the file, the system address is all
@@ -269,6 +269,7 @@ Public Class ClsITF011
                         ' A type 2 row applies only when both the vendor code and the chain code
                         ' match the current session.
                         If .Rows(ii).Item("CF011_TRI_CD") <> ITZ99Z.p_strVenderCD Or .Rows(ii).Item("CF011_SYA_CD") <> ITZ99Z.p_strChainCD Then Continue For
+                        If txtConIp.Text = String.Empty Then txtConIp.Text = .Rows(ii).Item("CF011_CON_IP")
                         Me.txtUId.Text = .Rows(ii).Item("CF011_UID")
                         Me.txtMID.Text = .Rows(ii).Item("CF011_MID")
                         Me.txtYID.Text = .Rows(ii).Item("CF011_YID")
@@ -429,6 +430,7 @@ Public Class ClsITF011
                     ' Type 0 rows keep only the shared connection, proxy and log settings. The
                     ' per-vendor credential and certificate fields are blanked.
                     Case Is = 0
+                        If .Rows(ii).Item("CF011_SYA_CD") <> ITZ99Z.p_strChainCD Then Continue For
                         .Rows(ii).Item("CF011_CON_IP") = txtConIp.Text
                         .Rows(ii).Item("CF011_DAT_KBN") = "0"
                         .Rows(ii).Item("CF011_SYA_CD") = ITZ99Z.p_strChainCD
@@ -454,8 +456,8 @@ Public Class ClsITF011
                         .Rows(ii).Item("CF011_BAS_FLG") = String.Empty
                         .Rows(ii).Item("CF011_BAS_UID") = String.Empty
                         .Rows(ii).Item("CF011_BAS_PWD") = String.Empty
-                        intUPD += 1
-                        If intUPD = 2 Then Exit For
+                        intUPD = intUPD Or 1
+                        If intUPD = 3 Then Exit For
                     Case Is = 1
 
                     Case Is = 2
@@ -498,8 +500,8 @@ Public Class ClsITF011
                             .Rows(ii).Item("CF011_BAS_PWD") = String.Empty
                         End If
 
-                        intUPD += 1
-                        If intUPD = 2 Then Exit For
+                        intUPD = intUPD Or 2
+                        If intUPD = 3 Then Exit For
                     Case Is = 9
 
                 End Select
@@ -509,8 +511,8 @@ Public Class ClsITF011
 
         dtMain = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM)
 
-        ' A new type 2 row is appended whenever fewer than two rows were updated above.
-        If intUPD < 2 Then
+        ' A new type 2 row is appended when no type 2 row was updated above.
+        If (intUPD And 2) = 0 Then
             drWK = dtMain.NewRow()
 
             drWK("CF011_CON_IP") = txtConIp.Text
