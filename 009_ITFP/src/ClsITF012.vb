@@ -567,6 +567,7 @@ Partial Public Class ClsITF012
         Dim frmITF019 As Form
         frmITF019 = New ITFP.ClsITF019(ITZ99Z, ITF099, 2)
         frmITF019.ShowDialog()
+        frmITF019.Dispose()
 
         'ファイル情報設定画面で門出していたデータを反映するために再読込
         If ITZ99Z.p_ITZ09E.GetConfFile("", "", c_XmlNM) = True Then
