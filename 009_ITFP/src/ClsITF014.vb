@@ -304,7 +304,10 @@ Public Class ClsITF014
     Private Sub LinkLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
                                 Handles lnk_ROS3_teigi_PATH.Click
 
-        Dim strPath As String
+        Dim strPath As String = ""
+        If Trim(txt_ROS3_teigi.Text) <> "" Then
+            strPath = System.IO.Path.GetDirectoryName(Trim(txt_ROS3_teigi.Text))
+        End If
 
         ctlDlg.InitialDirectory = ITZ99Z.Combine(strPath, "")
         ctlDlg.Filter = "設定ファイル (*.conf)|*.conf|すべてのファイル (*.*)|*.*"
