@@ -140,6 +140,7 @@ Public Class ClsITF019
             If .GetConfFile("ITFP", "ITF01", "CLSITF019") = False Then
                 Me.Close()
                 Me.Dispose()
+                Exit Sub
             Else
                 ' コントロールのスタイル情報をデータベースから設定
                 .SetFrmProp(MyBase.Name, _
@@ -728,6 +729,9 @@ Public Class ClsITF019
             wStr_SR_KBN = "2"
         End If
 
+        wTantoCode = Trim(Me.cbo_File_ID.Text.Split(":")(0))
+        wTantoCode = ITZ99Z.p_ITZ09A.LeftB(wTantoCode, 8)
+
         With ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM)
             For IdxCnt = 0 To .Rows.Count - 1
                 '該当データの情報を更新
@@ -735,7 +739,7 @@ Public Class ClsITF019
                    .Rows(IdxCnt)("CF019_TRI_CD") = ITZ99Z.p_strVenderCD And
                    .Rows(IdxCnt)("CF019_SR_KBN") = wStr_SR_KBN And
                    .Rows(IdxCnt)("CF019_PRT_NO") = CStr(Prt_NO) And
-                   .Rows(IdxCnt)("CF019_FILE_ID") = Trim(Me.cbo_File_ID.Text.Split(":")(0)) Then
+                   .Rows(IdxCnt)("CF019_FILE_ID") = wTantoCode Then
 
                     .Rows(IdxCnt)("CF019_DATA_NM") = Trim(Me.txt_DATA_NM.Text)
                     .Rows(IdxCnt)("CF019_REC_SIZE") = Trim(Me.num_REC_SIZE.Text)
