@@ -61,7 +61,7 @@ Public Class ClsITF031
         '---------------------------------------------------------------------
         'フォームロード時処理
         '---------------------------------------------------------------------
-        If ITZ99Z.p_ITZ09E.GetConfFile("ITEF", "ITF03") = True Then
+        If ITZ99Z.p_ITZ09E.GetConfFile("ITFP", "ITF03") = True Then
             With ITZ99Z.p_ITZ09E
                 ' Form properties are applied only when the ITF03 settings were read.
                 Call .SetFrmProp(Me.Name, Me, .p_dsFuncConf.Tables("ITF03"))
