@@ -636,7 +636,7 @@ Partial Class ClsITF041
         Me.chkDMUsg.Location = New System.Drawing.Point(216, 163)
         Me.chkDMUsg.Name = "chkDMUsg"
         Me.chkDMUsg.Size = New System.Drawing.Size(16, 16)
-        Me.chkDMUsg.TabIndex = 2
+        Me.chkDMUsg.TabIndex = 22
         Me.chkDMUsg.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'chkHOUsg
