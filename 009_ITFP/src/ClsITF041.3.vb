@@ -503,6 +503,11 @@ Partial Public Class ClsITF041
             ' example, entry X:01 in fixed mode gives strFileID F01 and a file name of F01
             ' followed by c_MLT.
             strtemp = Split(strFileType, ":")
+            If strtemp.Length < 2 Then
+                FLG_CTL = "KEY"
+                Call LP_SetDisplayStatus()
+                Return False
+            End If
             If rdoFix.Checked = True Then
                 strFileID = "F" & strtemp(1)
             Else
