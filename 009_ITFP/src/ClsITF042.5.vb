@@ -493,7 +493,7 @@ Partial Public Class ClsITF042
                         .wk_NAME = setSortList.wk_NAME
                         .wk_NAMEFLG = setSortList.wk_NAMEFLG
                         .wk_NAMEID = setSortList.wk_NAMEID
-                        .wk_NAMEFLG = setSortList.wk_NAMEIDFLG
+                        .wk_NAMEIDFLG = setSortList.wk_NAMEIDFLG
                         .wk_POS = setSortList.wk_POS
                         .wk_POSFLG = setSortList.wk_POSFLG
                         .wk_LEN = setSortList.wk_LEN
