@@ -414,8 +414,8 @@ Partial Public Class ClsITF042
         '---20101127
         cITZ99Z.p_ITZ09D.p_oleCon.Close()
         cITZ99Z.p_ITZ09D = Nothing
-        ' With OUT_DBPATH blank, cITZ99Z.p_ITZ09D stays Nothing, so entries with blnTB(i) = True
-        ' need a non-blank path.
+        ' With OUT_DBPATH blank or missing, cITZ99Z.p_ITZ09D stays Nothing: there is no user DB,
+        ' and entries with blnTB(i) = True are skipped.
         If Trim(strVALUE) = String.Empty Then
         Else
             'ユーザーＤＢ（ｏｕｔｄｂ）をオープンする
@@ -434,7 +434,7 @@ Partial Public Class ClsITF042
             If Trim(strTB(i)) <> "" Then
                 'ADD 2011.08.31 テーブルが指定されていない場合は何もしない
                 If blnTB(i) Then
-                    If cITZ99Z.p_ITZ09D.GetMDBTableInfo(strTB(i), udtMDBTabl) Then
+                    If Not cITZ99Z.p_ITZ09D Is Nothing AndAlso cITZ99Z.p_ITZ09D.GetMDBTableInfo(strTB(i), udtMDBTabl) Then
                         For j = udtMDBTabl.GetLowerBound(0) To udtMDBTabl.GetUpperBound(0)
                             ' intSetIndex starts at 0 and is raised before use, so entries start
                             ' at index 1 and slot 0 is left as the caller passed it. Two tables of
