@@ -220,7 +220,7 @@ Public Class ClsITF052
             ' Exceptions raised outside the table loop's own Try, such as while reading the
             ' configuration, reach the Catch below. The transaction export then returns False, and
             ' master data is not exported.
-            Call ExportOutSideData()
+            If ExportOutSideData() = False Then Return False
             Return True
         Catch ex As Exception
             ' Only the message is logged, and the caller gets False.
@@ -423,6 +423,11 @@ Public Class ClsITF052
             ITO99Z = Nothing
             Return True
         End If
+        ' Every Key3 blank names no table, so there is nothing to export.
+        If icnt = 0 Then
+            ITO99Z = Nothing
+            Return True
+        End If
 
         'オープン
         ITO99Z = New ITOP.ClsITO99Z()
@@ -465,8 +470,6 @@ Public Class ClsITF052
 
         Try
 
-            ' If every Key3 is blank, st_table is still Nothing here. The error that raises is
-            ' caught below and shown as a message box.
             For ii = st_table.GetLowerBound(0) To st_table.GetUpperBound(0)
                 If Trim(st_table(ii)) <> "" Then
                     strSQL = ""
@@ -483,9 +486,11 @@ Public Class ClsITF052
                 End If
             Next
         Catch ex As Exception
-            ' Errors in the table loop are only shown to the user, not logged. The remaining
-            ' tables are skipped, and the method still returns True.
+            ' Errors in the table loop are shown to the user and logged. The remaining
+            ' tables are skipped, and the method returns False.
             MsgBox(ex.ToString)
+            ITZ99Z.WriteLog("ClsITF052", "ExportOutSideData", ex.Message)
+            RETURNDATA = False
         End Try
         '約の接続は閉じておく
         ITO99Z.p_ITZ09D.p_oleCon.Close()
