@@ -303,10 +303,10 @@ Public Class ClsITOPCP011
                                     End If
                                 End If
                             End If
-                            '仕入明細リスト
+                            '仕入合計リスト
                             '  【機能】   チェックの付いている帳票を作成し、印刷をする
                             'プルーフリストがチェックされていていろいろな条件がTrueの時イメージファイルを作成
-                            If chkMeisai.Checked And Cls2.blnPrinted Then
+                            If chkGokei.Checked And Cls2.blnPrinted Then
                                 'イメージファイル名の決定
                                 LPstrMakeIsanSQL()
                                 'プルーフリストのパス名コントロールファイル文字列格納
@@ -326,8 +326,8 @@ Public Class ClsITOPCP011
                                     ''   ●●●　テスト用　●●●
                                     Exit Try
                                 End If
-                                ' In the detail list, a missing schema or an empty result ends the
-                                ' whole handler. The proof and total lists, by contrast, only show
+                                ' In the total list, a missing schema or an empty result ends the
+                                ' whole handler. The proof and detail lists, by contrast, only show
                                 ' a message and carry on.
                                 If LPblnCreateIsanDS(strSQL) = False Then    'ＤＳ取得,ＤＳ作成
                                     Exit Try
@@ -357,7 +357,7 @@ Public Class ClsITOPCP011
                                     Cls014.PrintReport()
                                 End If
                             End If
-                            '仕入合計リスト
+                            '仕入明細リスト
                             '  【機能】   チェックの付いている帳票を作成し、印刷をする
                             'プルーフリストがチェックされていていろいろな条件がTrueの時イメージファイルを作成
                             If chkMeisai.Checked And Cls2.blnPrinted Then
@@ -603,6 +603,7 @@ Public Class ClsITOPCP011
                     .p_oleRdr = Nothing
                 Catch
                 End Try
+                Return False
 
             End If
 
@@ -974,11 +975,13 @@ Public Class ClsITOPCP011
         ' confirmation is shown. The printed lists follow the checkbox values loaded from the
         ' function config above, and the mode follows rdoRereceive as it stands, since only the
         ' checkboxes are set from config here.
-        Me.btnStart_Click(New Object, New System.EventArgs)
-
-        ' The connection opened for the scheduled run is closed after the whole receive and print
-        ' sequence returns.
-        ITO99Z.p_ITZ09D.p_oleCon.Close()
+        Try
+            Me.btnStart_Click(New Object, New System.EventArgs)
+        Finally
+            ' The connection opened for the scheduled run is closed after the whole receive and print
+            ' sequence ends, whether it returns or fails.
+            ITO99Z.p_ITZ09D.p_oleCon.Close()
+        End Try
 
     End Function
 
