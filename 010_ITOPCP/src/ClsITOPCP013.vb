@@ -216,13 +216,15 @@ Public Class ClsITOPCP013
             Exit Function
         End Try
 
-        If Not LPblnConvert(strRd, dsTemp) Then
+        Try
+            If Not LPblnConvert(strRd, dsTemp) Then
+                ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsITOPCP013)
+                ImportData = False
+                Exit Function
+            End If
+        Finally
             strRd.Close()
-            ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsITOPCP013)
-            ImportData = False
-            Exit Function
-        End If
-        strRd.Close()
+        End Try
 
 
         p_blnContainsData = True
@@ -530,7 +532,7 @@ Public Class ClsITOPCP013
         strWork = strWork & "  AND SKG_KEIJO = " & LPstrEditSQL(drInput("SKG_KEIJO"), False)
         strWork = strWork & " AND SkG_DAT_KBN2 = " & LPstrEditSQL(drInput("SkG_DAT_KBN2"), True)
         strWork = strWork & " AND SkG_DEN_NO = " & LPstrEditSQL(drInput("SkG_DEN_NO"), True)
-        strWork = strWork & " AND SkG_NOU_DT = " & LPstrEditSQL(drInput("SkG_NOU_DT"), False)      '設定値が固定DBNull
+        strWork = strWork & " AND SkG_NOU_DT = " & LPstrEditSQL(drInput("SkG_NOU_DT"), False, True, "''")      '設定値が固定DBNull
         strWork = strWork & " AND SkG_SEI_CD = " & LPstrEditSQL(drInput("SkG_SEI_CD"), True)
         strWork = strWork & " AND SkG_MSE_CD = " & LPstrEditSQL(drInput("SkG_MSE_CD"), True)
 
@@ -615,7 +617,7 @@ Public Class ClsITOPCP013
             strSQL = strSQL & " AND SKM_KEIJO = " & LPstrEditSQL(drKSH(intKSH)("SKG_KEIJO"), False)
             strSQL = strSQL & " AND SkM_DAT_KBN2 = " & LPstrEditSQL(drKSH(intKSH)("SkG_DAT_KBN2"), True)
             strSQL = strSQL & " AND SkM_DEN_NO = " & LPstrEditSQL(drKSH(intKSH)("SkG_DEN_NO"), True)
-            strSQL = strSQL & " AND SkM_NOU_DT = " & LPstrEditSQL(drKSH(intKSH)("SkG_NOU_DT"), False)    '設定値が固定DBNull
+            strSQL = strSQL & " AND ISNULL(SkM_NOU_DT, '') = " & LPstrEditSQL(drKSH(intKSH)("SkG_NOU_DT"), True)    '設定値が固定DBNull
             strSQL = strSQL & " AND SkM_SEI_CD = " & LPstrEditSQL(drKSH(intKSH)("SkG_SEI_CD"), True)
             strSQL = strSQL & " AND SkM_MSE_CD = " & LPstrEditSQL(drKSH(intKSH)("SkG_MSE_CD"), True)
             drKSM = ds.Tables(c_STROKKSM).Select(strSQL, "SKM_DEN_GYO")
@@ -1020,7 +1022,7 @@ Public Class ClsITOPCP013
             strSQL = "     SKM_TRI_CD = " & LPstrEditSQL(drHTmp("SKG_TRI_CD"), True)
             strSQL = strSQL & " AND SKM_SEI_CD = " & LPstrEditSQL(drHTmp("SKG_SEI_CD"), True)
             strSQL = strSQL & " AND SKM_MSE_CD = " & LPstrEditSQL(drHTmp("SKG_MSE_CD"), True)
-            strSQL = strSQL & " AND SKM_NOU_DT = " & LPstrEditSQL(drHTmp("SKG_NOU_DT"), False)    '設定値が固定DBNull
+            strSQL = strSQL & " AND ISNULL(SKM_NOU_DT, '') = " & LPstrEditSQL(drHTmp("SKG_NOU_DT"), True)    '設定値が固定DBNull
             strSQL = strSQL & " AND SKM_DEN_NO = " & LPstrEditSQL(drHTmp("SKG_DEN_NO"), True)
             strSQL = strSQL & " AND SKM_DAT_KBN2 = " & LPstrEditSQL(drHTmp("SKG_DAT_KBN2"), True)
             strSQL = strSQL & " AND SKM_KEIJO = " & LPstrEditSQL(drHTmp("SKG_KEIJO"), False)
@@ -1091,7 +1093,7 @@ Public Class ClsITOPCP013
             strSQL = "     SKM_TRI_CD = " & LPstrEditSQL(drHTmp("SKG_TRI_CD"), True)
             strSQL = strSQL & " AND SKM_SEI_CD = " & LPstrEditSQL(drHTmp("SKG_SEI_CD"), True)
             strSQL = strSQL & " AND SKM_MSE_CD = " & LPstrEditSQL(drHTmp("SKG_MSE_CD"), True)
-            strSQL = strSQL & " AND SKM_NOU_DT = " & LPstrEditSQL(drHTmp("SKG_NOU_DT"), False)     '設定値がNULL
+            strSQL = strSQL & " AND ISNULL(SKM_NOU_DT, '') = " & LPstrEditSQL(drHTmp("SKG_NOU_DT"), True)     '設定値がNULL
             strSQL = strSQL & " AND SKM_DEN_NO = " & LPstrEditSQL(drHTmp("SKG_DEN_NO"), True)
             strSQL = strSQL & " AND SKM_DAT_KBN2 = " & LPstrEditSQL(drHTmp("SKG_DAT_KBN2"), True)
             strSQL = strSQL & " AND SKM_KEIJO = " & LPstrEditSQL(drHTmp("SKG_KEIJO"), False)
@@ -1539,7 +1541,7 @@ EndProc:
         For Each dr In dt.Rows
             str = "      SKM_JYU_DT = " & LPstrEditSQL(dr("SKG_JYU_DT"), True)
             str = str & " AND SKM_TRI_CD = " & LPstrEditSQL(dr("SKG_TRI_CD"), True)
-            str = str & " AND SKM_NOU_DT = " & LPstrEditSQL(dr("SKG_NOU_DT"), False)
+            str = str & " AND ISNULL(SKM_NOU_DT, '') = " & LPstrEditSQL(dr("SKG_NOU_DT"), True)
             str = str & " AND SKM_DEN_NO = " & LPstrEditSQL(dr("SKG_DEN_NO"), True)
             dr1 = dtt.Select(str, "SKM_DEN_GYO")
             For n As Integer = 0 To dr1.GetUpperBound(0)
@@ -1609,13 +1611,13 @@ EndProc:
 
 
                 strD = "  SKM_TRI_CD = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_TRI_CD"), True)
-                strD = strD & " AND SKM_NOU_DT = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_NOU_DT"), False)
+                strD = strD & " AND ISNULL(SKM_NOU_DT, '') = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_NOU_DT"), True)
                 strD = strD & " AND SKM_DEN_NO = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_DEN_NO"), True)
 
                 drA = dtt.Select(strD, "SKM_DEN_GYO")
                 If drA.GetUpperBound(0) >= 0 Then
                     strD = "  SKM_TRI_CD = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_TRI_CD"), True)
-                    strD = strD & " AND SKM_NOU_DT = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_NOU_DT"), False)
+                    strD = strD & " AND ISNULL(SKM_NOU_DT, '') = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_NOU_DT"), True)
                     strD = strD & " AND SKM_DEN_NO = " & LPstrEditSQL(drDTemp(intLpCnt)("SKG_DEN_NO"), True)
 
                     drA = dtt.Select(strD, "SKM_DEN_GYO")
