@@ -114,6 +114,8 @@ Public Class ClsITOPCP031
                                             ITZ99Z.p_ITZ09C.GetFormName(Me), _
                                             ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
 
+        MyBase.OnClosed(e)
+
     End Sub
 
     '============================================================================
@@ -152,8 +154,8 @@ Public Class ClsITOPCP031
                         Dim strPath As String = ""
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", _
                                                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) Then
-                            strPath = dr(0).Item("VALUE")
-                            If IsDBNull(strPath) = False Then
+                            If IsDBNull(dr(0).Item("VALUE")) = False Then
+                                strPath = dr(0).Item("VALUE")
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strPath)
                             End If
                         End If
@@ -176,8 +178,8 @@ Public Class ClsITOPCP031
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", _
                                                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) Then
-                            strPath = dr(0).Item("VALUE")
-                            If IsDBNull(strPath) = False Then
+                            If IsDBNull(dr(0).Item("VALUE")) = False Then
+                                strPath = dr(0).Item("VALUE")
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
                             End If
                         End If
@@ -196,6 +198,7 @@ Public Class ClsITOPCP031
                             End If
 
                             'resource解放
+                            itzReport.Dispose()
                             itzReport = Nothing
                         End If
 
@@ -314,8 +317,8 @@ Public Class ClsITOPCP031
         ' This resolves the report path on its own and prints whatever dsTemp holds from the last
         ' load.
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) Then
-            strPath = dr(0).Item("VALUE")
-            If IsDBNull(strPath) = False Then
+            If IsDBNull(dr(0).Item("VALUE")) = False Then
+                strPath = dr(0).Item("VALUE")
                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
             End If
         End If
@@ -325,13 +328,17 @@ Public Class ClsITOPCP031
         End If
 
         Dim ITZ014 As New ITZP.ClsITZ014(ITZ99Z)
-        Call ITZ014.PrepareReport(strReportPath, strReportID, dsTemp)
+        Try
+            Call ITZ014.PrepareReport(strReportPath, strReportID, dsTemp)
 
-        If ITZ014.PrintReport() = False Then
-            Return False
-        Else
-            Return True
-        End If
+            If ITZ014.PrintReport() = False Then
+                Return False
+            Else
+                Return True
+            End If
+        Finally
+            ITZ014.Dispose()
+        End Try
     End Function
 
     '============================================================================
