@@ -476,6 +476,10 @@ Public Class ClsITOPCP041
 				End If
 			Catch objException As Exception
 				'例外が発生
+				If Not .p_oleRdr Is Nothing Then
+					.p_oleRdr.Close()
+					.p_oleRdr = Nothing
+				End If
 				MsgBox(objException.ToString)
 				'ログ出力
 				ITZ99Z.WriteLog(Me.Text, "LPblnCreateDS", objException.Message)
