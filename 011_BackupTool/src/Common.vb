@@ -304,6 +304,7 @@ Module Common
                 Select Case db.Execute(sql)
                     Case 0
                         db.CommitTrans()
+                        WriteHistory = True
                     Case Else
                         MsgBox(db.ERR_MSG)
                 End Select
