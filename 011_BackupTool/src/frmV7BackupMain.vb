@@ -129,15 +129,16 @@ Public Class FrmV7BackupMain
 
                 '復元前バックアップ作成
                 Dim autoBackup As New CsAutoBackup()
-                ' 9 is treated as failure. A 0 result is not checked on restore.
-                If autoBackup.Backup(BackupPath, False, True) = 9 Then
+                ' 9 is treated as failure. A 0 result means no pre-restore backup was made.
+                Dim bkResult As Integer = autoBackup.Backup(BackupPath, False, True)
+                If bkResult = 9 Then
                     MsgBox("復元前バックアップ処理にエラーが発生しました", MsgBoxStyle.Exclamation, "復元前バックアップエラー")
                     WriteHistory("復元処理異常終了 : ﾊﾞｰｼﾞｮﾝ " & version)
                     Exit Try
                 End If
 
                 '復元前バックアップが1を超えていた場合、古いファイルを削除
-                If DelFileFlag = True Then
+                If DelFileFlag = True AndAlso bkResult <> 0 Then
                     File.Delete(DelFilePath)
                 End If
 
@@ -164,7 +165,7 @@ Public Class FrmV7BackupMain
                 End If
 
                 'ファイルコピー処理
-                If Restore(DeCompDir, autoBackup.MakeFileName) = False Then
+                If Restore(DeCompDir, If(bkResult = 0, String.Empty, autoBackup.MakeFileName)) = False Then
                     MsgBox("復元処理に失敗しました", MsgBoxStyle.Exclamation, "復元処理エラー")
                     WriteHistory("復元処理異常終了 : ﾊﾞｰｼﾞｮﾝ " & version)
                     Exit Try
@@ -567,8 +568,7 @@ Public Class FrmV7BackupMain
             'プロセス名の取得
             ps = Process.GetProcessesByName(psName)
 
-            ' When several processes share the name, only the one whose Id was read last is
-            ' killed.
+            ' When several processes share the name, each of them is killed.
             If ps.Length = 0 Then
                 '該当プロセス名(inf)が存在しない場合の処理
                 Return False
@@ -577,10 +577,10 @@ Public Class FrmV7BackupMain
                 For Each itmImgPS As Process In ps
                     psID = itmImgPS.Id
 
+                    'PSIDよりプロセスを保持し、killメソッドを実行
+                    Process.GetProcessById(psID).Kill()
                 Next
 
-                'PSIDよりプロセスを保持し、killメソッドを実行
-                Process.GetProcessById(psID).Kill()
                 Return True
             End If
 
