@@ -41,6 +41,7 @@ Public Class clsBelnedexDeliveryListXSD
             Dim delvLineNo As Integer = 1
 
             Dim newDr As DataRow = Nothing
+            Dim groupFirstDr As DataRow = Nothing
             Dim prevOrgCode As String = String.Empty
             Dim currentOrgCode As String = String.Empty
             Dim sKariTradeNumber As String = String.Empty
@@ -93,6 +94,7 @@ Public Class clsBelnedexDeliveryListXSD
                         fncds.setObj2DrNoNull(newDr, "TRADE_NUMBER_COUNT", rowno)
                         fncds.setObj2DrNoNull(newDr, "PAGE", putpage)
                         .Rows.Add(newDr)
+                        groupFirstDr = newDr
 
                         ' Only the first record of each group adds to the pack total.
                         decTotal += GetDecimalItem(sDr("OL_EXTRA_NUM1"), 0)
@@ -102,11 +104,11 @@ Public Class clsBelnedexDeliveryListXSD
                         rowno += 1
 
                         If trade_num <= 5 Then
-                            ' Finds the current line by destination, category and line number,
+                            ' Uses the current line of this group,
                             ' then writes the next slot.
-                            .Select("OL_FINL_DELV_CD = '" & prevOL_FINL_DELV_CD & "' AND OL_MAJOR_CATEG = '" & prevOL_MAJOR_CATEG & "' AND DELV_LINE_NO = " & delvLineNo)(0).Item("TRADE_NUMBER_" & trade_num.ToString) = sKariTradeNumber
+                            newDr.Item("TRADE_NUMBER_" & trade_num.ToString) = sKariTradeNumber
                             .AcceptChanges()
-                            .Select("OL_FINL_DELV_CD = '" & prevOL_FINL_DELV_CD & "' AND OL_MAJOR_CATEG = '" & prevOL_MAJOR_CATEG & "' AND DELV_LINE_NO = 1")(0).Item("TRADE_NUMBER_COUNT") = rowno
+                            groupFirstDr.Item("TRADE_NUMBER_COUNT") = rowno
                             .AcceptChanges()
                         Else
                             trade_num = 1
@@ -138,7 +140,7 @@ Public Class clsBelnedexDeliveryListXSD
                             fncds.setObj2DrNoNull(newDr, "PAGE", putpage)
                             .Rows.Add(newDr)
 
-                            .Select("OL_FINL_DELV_CD = '" & prevOL_FINL_DELV_CD & "' AND OL_MAJOR_CATEG = '" & prevOL_MAJOR_CATEG & "' AND DELV_LINE_NO = 1")(0).Item("TRADE_NUMBER_COUNT") = rowno
+                            groupFirstDr.Item("TRADE_NUMBER_COUNT") = rowno
                             .AcceptChanges()
                         End If
                     End If
