@@ -429,10 +429,10 @@ Public Class FrmBasePrintOut
                 End If
             End If
             If cboWhere9.Visible Then
+                scr.setComboBoxItem(strRadioName, cboWhere9, Nothing)
                 If cboWhere9.TextMode = 2 Then
                     cboWhere9.MySorted(1)
                 End If
-                scr.setComboBoxItem(strRadioName, cboWhere9, Nothing)
                 If cboWhere10.Visible Then
                     For i As Integer = 0 To cboWhere9.Items.Count - 1
                         cboWhere10.Items.Add(cboWhere9.Items(i))
@@ -516,6 +516,8 @@ Public Class FrmBasePrintOut
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
+        MyBase.OnClosing(e)
+        If e.Cancel Then Exit Sub
         '操作履歴(画面終了)
         Info.setProcHistory(DISPLAY_NAME, "画面終了", 0)
 
@@ -543,6 +545,15 @@ Public Class FrmBasePrintOut
         cboWhere9.setLeaveEvent(False)
         cboWhere10.setLeaveEvent(False)
 
+    End Sub
+
+    ''' <summary>
+    ''' 画面が閉じた後の処理
+    ''' </summary>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Protected Overrides Sub OnClosed(ByVal e As EventArgs)
+        MyBase.OnClosed(e)
 
         MyBase.Dispose()
     End Sub
