@@ -354,10 +354,10 @@ Partial Public Class FrmV7BasePrintOut
             End If
 
             If cboWhere9.Visible Then
+                scr.setComboBoxItem(strRadioName, cboWhere9, Nothing)
                 If cboWhere9.TextMode = 2 Then
                     cboWhere9.MySorted(1)
                 End If
-                scr.setComboBoxItem(strRadioName, cboWhere9, Nothing)
 
                 If cboWhere10.Visible Then
                     Dim j As Integer
@@ -425,6 +425,10 @@ Partial Public Class FrmV7BasePrintOut
     End Sub
     '終了処理
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
+        MyBase.OnClosing(e)
+        If e.Cancel Then
+            Exit Sub
+        End If
         'プロシージャ履歴
         Info.setProcHistory(DISPLAY_NAME, "画面終了", 0)
         ' Leave handling is turned off on every condition box while the controls still exist,
@@ -449,9 +453,12 @@ Partial Public Class FrmV7BasePrintOut
         cboWhere8.setLeaveEvent(False)
         cboWhere9.setLeaveEvent(False)
         cboWhere10.setLeaveEvent(False)
+
+
+    End Sub
+    Protected Overrides Sub OnFormClosed(ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        MyBase.OnFormClosed(e)
         Me.Dispose()
-
-
     End Sub
     '印刷処理
     Private Sub ctlToolBar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ctlToolBar.ButtonClick
