@@ -681,7 +681,7 @@ Public Class clsBelnedex_WeekOrderPlanList
             If Strings.Len(originalDec) > 3 Then
                 If Strings.Len(originalDec) > 6 Then
                     comFunc.setObj2DrNoNull(InputDr, "ORIGNL_PRICE_3", Right(originalDec, 3))
-                    comFunc.setObj2DrNoNull(InputDr, "ORIGNL_PRICE_2", Right(originalDec, 3))
+                    comFunc.setObj2DrNoNull(InputDr, "ORIGNL_PRICE_2", Mid(originalDec, Strings.Len(originalDec) - 5, 3))
                     comFunc.setObj2DrNoNull(InputDr, "ORIGNL_PRICE_1", Mid(originalDec, 1, Strings.Len(originalDec) - 6))
                 Else
                     comFunc.setObj2DrNoNull(InputDr, "ORIGNL_PRICE_3", Right(originalDec, 3))
@@ -697,7 +697,7 @@ Public Class clsBelnedex_WeekOrderPlanList
                 ' and SELL_PRICE_2 = "1".
                 If Strings.Len(sellDec) > 6 Then
                     comFunc.setObj2DrNoNull(InputDr, "SELL_PRICE_3", Right(sellDec, 3))
-                    comFunc.setObj2DrNoNull(InputDr, "SELL_PRICE_2", Right(sellDec, 3))
+                    comFunc.setObj2DrNoNull(InputDr, "SELL_PRICE_2", Mid(sellDec, Strings.Len(sellDec) - 5, 3))
                     comFunc.setObj2DrNoNull(InputDr, "SELL_PRICE_1", Mid(sellDec, 1, Strings.Len(sellDec) - 6))
                 Else
                     comFunc.setObj2DrNoNull(InputDr, "SELL_PRICE_3", Right(sellDec, 3))
@@ -1239,7 +1239,7 @@ Public Class clsBelnedex_WeekOrderPlanList
                 ReadRowCode = comFunc.DB2String(readDr("OPD_ORDER_ITEM_CD"))
 
                 '新しいデータの場合、新しいデータに追加
-                If LastRowCode <> ReadRowCode Then
+                If LastRowCode <> ReadRowCode OrElse ReadSellerCode <> LastSellerCode Then
                     If LastRowCode <> String.Empty Then
                         PrintDataSet.Tables(0).Rows.Add(newXsdDr)
 
