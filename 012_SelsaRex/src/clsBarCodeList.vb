@@ -103,11 +103,14 @@ Public Class clsBarCodeList
 
                 '商品バーコード作成
                 Dim bcCtrl As New BarCodeControl
-                ' Errors inside CreateBarCodeFile are shown but not rethrown, so the image below
-                ' is still taken from the control as it stands.
+                ' Errors inside CreateBarCodeFile are shown and rethrown, so no image is taken
+                ' for a rejected code.
                 CreateBarCodeFile(bcCtrl, strOldColdKey)
                 ms.SetLength(0)
-                bcCtrl.GetBarCodeImage(System.Drawing.Imaging.ImageFormat.Bmp).Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+                Using bcImg As System.Drawing.Image = bcCtrl.GetBarCodeImage(System.Drawing.Imaging.ImageFormat.Bmp)
+                    bcImg.Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+                End Using
+                bcCtrl.Dispose()
                 ' ToArray returns a new array, so each row keeps its own bytes after the stream is
                 ' cleared.
                 imgByte = ms.ToArray
@@ -162,6 +165,7 @@ Public Class clsBarCodeList
 
         Catch ex As Exception
             MsgBox("バーコード読取り表出力エラー:" + ex.Message + vbCrLf + ex.StackTrace)
+            Throw
         End Try
     End Sub
 

@@ -15,7 +15,7 @@ namespace AdvanceSoftware.VBBarCode4
 
     public enum Rotate { Rotate0 = 0, Rotate90 = 1, Rotate180 = 2, Rotate270 = 3 }
 
-    public class BarCodeControl
+    public class BarCodeControl : IDisposable
     {
         public bool RePaint { get; set; } = true;
         public BarCodeType Type { get; set; } = BarCodeType.Code39;
@@ -64,6 +64,9 @@ namespace AdvanceSoftware.VBBarCode4
             }
             return bmp;
         }
+
+        /// <summary>The component is a control; nothing is held here.</summary>
+        public void Dispose() { }
 
         private float ToPixels(float v, float dpi)
         {
