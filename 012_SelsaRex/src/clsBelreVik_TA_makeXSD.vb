@@ -72,6 +72,8 @@ Public Class clsBelreVik_TA_makeXSD
         Dim wkOD_DIFF_QUANT As Decimal = 0      '数量差異
         Dim wkOD_ORDER_QUANT As Decimal = 0     '発注数量
         Dim wkOD_SHIP_QUANT As Decimal = 0      '出荷数量
+        Dim wkOD_ORDER_QUANT_TOTAL As Decimal = 0   '発注数量合計
+        Dim wkOD_SHIP_QUANT_TOTAL As Decimal = 0    '出荷数量合計
         Dim wkOD_ORIGNL_PRICE As Decimal = 0    '原単価
         Dim wkOD_PACK_QUANT As Decimal = 0      'パック数
         Dim wkOD_AMOUNT_ORIGNL_PRICE As Decimal = 0     '原価金額
@@ -157,14 +159,14 @@ Public Class clsBelreVik_TA_makeXSD
                         wkBaiKin_TOTAL = CheckMaxValue(wkBaiKin_TOTAL, 999999999)
                         wkBaiKin_TOTAL_tei = CheckMaxValue(wkBaiKin_TOTAL_tei, 999999999)
                         'set data to XSD
-                        Num_Int_Dec(wkOD_ORDER_QUANT, decWk, LenWk, 1)
+                        Num_Int_Dec(wkOD_ORDER_QUANT_TOTAL, decWk, LenWk, 1)
                         Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_INT", decWk)
                         If LenWk > 0 Then
                             Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_DEC", LenWk)
                         End If
 
-                        If wkOD_SHIP_QUANT > 0 Then
-                            Num_Int_Dec(wkOD_SHIP_QUANT, decWk, LenWk, 1)
+                        If wkOD_SHIP_QUANT_TOTAL > 0 Then
+                            Num_Int_Dec(wkOD_SHIP_QUANT_TOTAL, decWk, LenWk, 1)
                             Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_TEI_INT", decWk)
                             If LenWk > 0 Then
                                 Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_TEI_DEC", LenWk)
@@ -175,7 +177,7 @@ Public Class clsBelreVik_TA_makeXSD
                             Call Dsf.setObj2DrNoNull(DtWk, "COL_GYO_TOTAL", LineIndx)
                         End If
 
-                        If wkOD_SHIP_QUANT > 0 Then
+                        If wkOD_SHIP_QUANT_TOTAL > 0 Then
                             If wkGenKin_TOTAL <> wkGenKin_TOTAL_tei Then
                                 Call Dsf.setObj2DrNoNull(DtWk, "COL_GEN_GAK_TOTAL_TEI", wkGenKin_TOTAL_tei)
                             End If
@@ -203,6 +205,8 @@ Public Class clsBelreVik_TA_makeXSD
                         wkOD_AMOUNT_ORIGNL_PRICE_BK = 0  ' 金額　原単価
                         wkOD_AMOUNT_SELL_PRICE_BK = 0    ' 金額  売単価
                         wkOD_ORDER_QUANT = 0
+                        wkOD_ORDER_QUANT_TOTAL = 0
+                        wkOD_SHIP_QUANT_TOTAL = 0
                         wkOD_DIFF_QUANT = 0
                         wkOD_FOODSERVICE_CLAIM_CD = ""
                         LineIndx = 0
@@ -377,6 +381,7 @@ Public Class clsBelreVik_TA_makeXSD
                 Call Dsf.setObj2DrNoNull(DtWk, "COL_SIZE_CACE_B_" & Trim(Str(LineCnt)), GetDecimalItem(newRowDR("OD_ORDER_UNIT_QUANT")))
 
                 wkOD_ORDER_QUANT = GetDecimalItem(newRowDR("OD_ORDER_QUANT"))
+                wkOD_ORDER_QUANT_TOTAL = wkOD_ORDER_QUANT_TOTAL + wkOD_ORDER_QUANT
                 Num_Int_Dec(wkOD_ORDER_QUANT, decWk, LenWk, 1)
                 Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_INT_" & Trim(Str(LineCnt)), decWk)
                 If LenWk > 0 Then
@@ -385,6 +390,7 @@ Public Class clsBelreVik_TA_makeXSD
 
                 '出荷数量
                 wkOD_SHIP_QUANT = GetDecimalItem(newRowDR("OD_SHIP_QUANT"))
+                wkOD_SHIP_QUANT_TOTAL = wkOD_SHIP_QUANT_TOTAL + wkOD_SHIP_QUANT
 
                 ' Shipped quantity columns are filled only where the shipment differs from the
                 ' order.
@@ -491,14 +497,14 @@ Public Class clsBelreVik_TA_makeXSD
             wkBaiKin_TOTAL = CheckMaxValue(wkBaiKin_TOTAL, 999999999)
             wkBaiKin_TOTAL_tei = CheckMaxValue(wkBaiKin_TOTAL_tei, 999999999)
             'set data to XSD
-            Num_Int_Dec(wkOD_ORDER_QUANT, decWk, LenWk, 1)
+            Num_Int_Dec(wkOD_ORDER_QUANT_TOTAL, decWk, LenWk, 1)
             Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_INT", decWk)
             If LenWk > 0 Then
                 Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_DEC", LenWk)
             End If
 
-            If wkOD_SHIP_QUANT > 0 Then
-                Num_Int_Dec(wkOD_SHIP_QUANT, decWk, LenWk, 1)
+            If wkOD_SHIP_QUANT_TOTAL > 0 Then
+                Num_Int_Dec(wkOD_SHIP_QUANT_TOTAL, decWk, LenWk, 1)
                 Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_TEI_INT", decWk)
                 If LenWk > 0 Then
                     Call Dsf.setObj2DrNoNull(DtWk, "COL_SU_TOTAL_TEI_DEC", LenWk)
@@ -509,7 +515,7 @@ Public Class clsBelreVik_TA_makeXSD
                 Call Dsf.setObj2DrNoNull(DtWk, "COL_GYO_TOTAL", LineIndx)
             End If
 
-            If wkOD_SHIP_QUANT > 0 Then
+            If wkOD_SHIP_QUANT_TOTAL > 0 Then
                 If wkGenKin_TOTAL <> wkGenKin_TOTAL_tei Then
                     Call Dsf.setObj2DrNoNull(DtWk, "COL_GEN_GAK_TOTAL_TEI", wkGenKin_TOTAL_tei)
                 End If
