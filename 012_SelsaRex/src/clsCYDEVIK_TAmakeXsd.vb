@@ -364,7 +364,7 @@ Public Class clsCYDEVIK_TAmakeXsd
                     End If
 
                     ' カウンターに加算
-                    int_total_Gyou += colCnt
+                    int_total_Gyou += 1
                 End If
 
                 'ケース（上段）
@@ -469,6 +469,7 @@ Public Class clsCYDEVIK_TAmakeXsd
             Next
 
             ' 最終レコードのデータセットをパートテーブルに設定
+            If rowCnt > 0 Then
             ValOrder.setObj2DrNoNull(drOut, "COL_GEN_GAK_TOTAL", CheckMaxValue(dec_total_GenkaKin, 999999999)) ' 原価金額の集計
             If flg_setBaika = True Then
                 ValOrder.setObj2DrNoNull(drOut, "COL_BAI_GAK_TOTAL", CheckMaxValue(dec_total_BaikaKin, 999999999)) ' 売価金額の集計
@@ -496,6 +497,7 @@ Public Class clsCYDEVIK_TAmakeXsd
             End If
             If OutputSw Then
                 PrintDataSet.Tables(0).Rows.Add(drOut)
+            End If
             End If
 
             PrintDataSet.AcceptChanges()
