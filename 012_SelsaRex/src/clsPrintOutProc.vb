@@ -120,7 +120,9 @@ Public Class clsPrintOutProc
                 Return False
             End If
             ' Code lists load only after both file checks pass.
-            setInitCodeList()
+            If setInitCodeList() = False Then
+                Return False
+            End If
         Catch ex As Exception
             ERR_MSG = "帳票印刷初期化の読込みに失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace
             Return False
@@ -352,31 +354,32 @@ Public Class clsPrintOutProc
                 ForkeyPDR = forDT.NewRow()
                 PDr = paraParentDs.Tables(0).Rows(i)
                 For j = 0 To paraParentDs.Tables(0).Columns.Count - 1
-                    NewDR.Item(paraParentDs.Tables(0).Columns(j)) = PDr.Item(paraParentDs.Tables(0).Columns(j))
+                    NewDR.Item(paraParentDs.Tables(0).Columns(j).ColumnName) = PDr.Item(paraParentDs.Tables(0).Columns(j))
 
-                    ForkeyPDR.Item(paraParentDs.Tables(0).Columns(j)) = PDr.Item(paraParentDs.Tables(0).Columns(j))
+                    ForkeyPDR.Item(paraParentDs.Tables(0).Columns(j).ColumnName) = PDr.Item(paraParentDs.Tables(0).Columns(j))
 
 
                 Next
 
                 ' The key match compares as quoted text, whatever the column type.
                 ForkeyCDR = paraChildDs.Tables(0).Select(paraChildKeyColumn & "='" & PDr.Item(paraParentKeyColumn) & "' ")
-                If ForkeyCDR.Length >= 0 Then
+                If ForkeyCDR.Length = 0 Then
                     forDT.Rows.Add(NewDR)
                 Else
                     For k = 0 To ForkeyCDR.Length - 1
+                        NewDR = forDT.NewRow
+                        NewDR.ItemArray = ForkeyPDR.ItemArray
                         For j = 0 To paraChildDs.Tables(0).Columns.Count - 1
-                            NewDR.Item(paraChildDs.Tables(0).Columns(j)) = ForkeyCDR(k).Item(paraChildDs.Tables(0).Columns(j))
-                            forDT.Rows.Add(NewDR)
-                            NewDR = ForkeyPDR
+                            NewDR.Item(paraChildDs.Tables(0).Columns(j).ColumnName) = ForkeyCDR(k).Item(paraChildDs.Tables(0).Columns(j))
                         Next
+                        forDT.Rows.Add(NewDR)
                     Next
                 End If
 
 
 
             Next
-            printDs = New DataSet
+            forDS.Tables.Add(forDT)
             Return convDS2XSD(forDS)
         Catch ex As Exception
             ERR_MSG = "スキーマへのデータ変換失敗" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace
@@ -472,6 +475,7 @@ Public Class clsPrintOutProc
             ' same prepare, then preview or print, then read the flag order.
             If info.CHAIN_BMS_SYSTEM = 7 Then
                 Dim frmV7Print As New clsV7Print(printDs, strRptFile, strSettingFile, strReportID)
+                Try
                 ' The report must prepare successfully before preview or print.
                 If frmV7Print.PrepareReport(False) = False Then
                     ERR_MSG = "印刷処理失敗"
@@ -487,10 +491,13 @@ Public Class clsPrintOutProc
                 End If
                 ' The flag is read before Dispose so the form's print result is not lost.
                 blnPrintOutFlg = frmV7Print.PrintOutFlg
+                Finally
                 frmV7Print.Dispose()
+                End Try
                 frmV7Print = Nothing
             Else
                 Dim frmPrint As New clsPrint(printDs, strRptFile, strSettingFile, strReportID)
+                Try
                 If frmPrint.PrepareReport(False) = False Then
                     ERR_MSG = "印刷処理失敗"
                     Return False
@@ -504,7 +511,9 @@ Public Class clsPrintOutProc
                     End If
                 End If
                 blnPrintOutFlg = frmPrint.PrintOutFlg
+                Finally
                 frmPrint.Dispose()
+                End Try
                 frmPrint = Nothing
             End If
 
@@ -595,7 +604,7 @@ Public Class clsPrintOutProc
                 Return strValue
             End If
             Dim fetchCodeList As clsCodeListXml
-            Dim strRtn As String
+            Dim strRtn As String = strValue
             fetchCodeList = CodeListHash(strCodeListKey)
             ' Only modes 1 and 2 do a lookup. They differ in the numeric argument (11 or 1)
             ' passed with ":" as the separator.
