@@ -191,7 +191,7 @@ Public Class clsSEIYU_22LineXsd
 
                 ' One printed line per new destination. Further records for the same destination
                 ' add to its existing row and take no line.
-                If tmp_Wk_FinlDelvCd <> tmp_FinlDelvCd Then
+                If bOutFlg OrElse tmp_Wk_FinlDelvCd <> tmp_FinlDelvCd Then
                     ' 改行したよな
                     tmp_OutLines += 1
                 End If
