@@ -310,13 +310,16 @@ Public Class clsTALNEZA_TA_makeXSD
 
 
                 If Not inDsp_SU.Equals(inDsp_SU_T) Then
-                    ' Only buyer "0001" gets a recomputed sell amount, floored and capped like the
-                    ' original amount.
+                    ' The sell amount is recomputed and capped with the same rounding as the
+                    ' original amount; only buyer "0001" prints it on the line.
                     If strBUYER_CD = "0001" Then
 
                         curRowBaiKaKingaku = RoundingProc(inDsp_SU_T * inDsp_BAI_T, 0)
                         curRowBaiKaKingaku = CheckMaxValue(curRowBaiKaKingaku, 999999999)
                         fdsData.setObj2DrNoNull(outDr, "BAIKA_KINGAKU_UPPER_" + iGyo.ToString, curRowBaiKaKingaku)
+                    Else
+                        curRowBaiKaKingaku = RoundingProc(inDsp_SU_T * inDsp_BAI_T, 1)
+                        curRowBaiKaKingaku = CheckMaxValue(curRowBaiKaKingaku, 999999999)
                     End If
                 Else
                     ' As on the original side, matching quantities carry the stored sell amount
