@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Collections.Generic
 Imports WeldeVio
 Imports WeldeVio.ClsFuncDataSet
 Imports WeldeVio.clsCodeListXml
@@ -56,12 +57,13 @@ Public Class clsTORLERENDeliveryDetailsListXSD
 
             'DB Gets DataSet
             Dim arReadRows() As DataRow
-            ' Sort starts with the group key fields in key order so that rows of one group are
-            ' adjacent.
+            ' Sort starts with the group key fields in key order, and rows of one group are then
+            ' gathered so that they are adjacent.
             arReadRows = paraDs.Tables(0).Select("", _
                                                  "OL_FINL_DELV_DATE, OL_DELV_SERVICE_CD, OL_BUYER_CD, OL_SELLER_CD, " & _
                                                  "OL_DIRCT_DELV_CD, OL_FINL_DELV_CD, OL_DELV_SHIP_NUMBER, OD_ITEM_NAME, OL_SUB_MAJOR_CATEG, " & _
                                                  "OD_DETAIL_CATEG, OL_TRADE_NUMBER, OD_LINE_NO")
+            arReadRows = GroupAdjacent(arReadRows, CFds)
 
             'First Loop begin
             For Each rowofData As DataRow In arReadRows
@@ -72,10 +74,8 @@ Public Class clsTORLERENDeliveryDetailsListXSD
                 BarCtrl = New AdvanceSoftware.VBBarCode4.BarCodeControl()
                 ' Group key uses the full direct delivery code but only the first 4 characters of
                 ' the final delivery code. Groups break only when consecutive keys differ, so this
-                ' relies on the sort above.
-                Nowitem_desc = CFds.DB2String(rowofData.Item("OL_FINL_DELV_DATE")) & ":" & CFds.DB2String(rowofData.Item("OL_DELV_SERVICE_CD")) _
-                                & ":" & CFds.DB2String(rowofData.Item("OL_BUYER_CD")) & ":" & CFds.DB2String(rowofData.Item("OL_SELLER_CD")) & ":" & _
-                                CFds.DB2String(rowofData.Item("OL_DIRCT_DELV_CD")) & ":" & ChkFnlCd & ":" & CFds.DB2String(rowofData.Item("OL_DELV_SHIP_NUMBER"))
+                ' relies on the ordering above.
+                Nowitem_desc = GetGroupKey(CFds, rowofData)
 
                 ''レコード区分が変わる時に集計を行う
                 If Lastitem_desc.Equals(String.Empty) = False Then
@@ -136,8 +136,11 @@ Public Class clsTORLERENDeliveryDetailsListXSD
                 ' One stream is reused, so it is truncated first. Otherwise each image would
                 ' contain the bytes of earlier rows.
                 ms.SetLength(0)
-                BarCtrl.GetBarCodeImage(System.Drawing.Imaging.ImageFormat.Bmp).Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+                Using img As System.Drawing.Image = BarCtrl.GetBarCodeImage(System.Drawing.Imaging.ImageFormat.Bmp)
+                    img.Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+                End Using
                 b = ms.ToArray()
+                BarCtrl.Dispose()
 
                 Call CFds.setObj2DrNoNull(row1, "BARCODE_IMAGE", b)
 
@@ -219,6 +222,31 @@ Public Class clsTORLERENDeliveryDetailsListXSD
         Catch ex As Exception
             Return 0
         End Try
+    End Function
+
+    Private Function GetGroupKey(ByVal CFds As ClsFuncDataSet, ByVal r As DataRow) As String
+        Return CFds.DB2String(r.Item("OL_FINL_DELV_DATE")) & ":" & CFds.DB2String(r.Item("OL_DELV_SERVICE_CD")) _
+                & ":" & CFds.DB2String(r.Item("OL_BUYER_CD")) & ":" & CFds.DB2String(r.Item("OL_SELLER_CD")) & ":" & _
+                CFds.DB2String(r.Item("OL_DIRCT_DELV_CD")) & ":" & Left(CFds.DB2String(r.Item("OL_FINL_DELV_CD")), 4) & ":" & _
+                CFds.DB2String(r.Item("OL_DELV_SHIP_NUMBER"))
+    End Function
+
+    Private Function GroupAdjacent(ByVal rows() As DataRow, ByVal CFds As ClsFuncDataSet) As DataRow()
+        Dim groups As New Dictionary(Of String, List(Of DataRow))()
+        Dim order As New List(Of String)()
+        For Each r As DataRow In rows
+            Dim key As String = GetGroupKey(CFds, r)
+            If Not groups.ContainsKey(key) Then
+                groups.Add(key, New List(Of DataRow)())
+                order.Add(key)
+            End If
+            groups(key).Add(r)
+        Next
+        Dim result As New List(Of DataRow)(rows.Length)
+        For Each key As String In order
+            result.AddRange(groups(key))
+        Next
+        Return result.ToArray()
     End Function
 
     Private Sub CreateBarCodeFile(ByRef barCtrl As AdvanceSoftware.VBBarCode4.BarCodeControl, ByVal itemCode As String)
