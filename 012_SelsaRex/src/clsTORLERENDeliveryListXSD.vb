@@ -159,13 +159,13 @@ Public Class clsTORLERENDeliveryListXSD
 
                         '次が別直送の場合
                         If PreStr <> strDelvDirct Then
-                            ' Hashtable.Add throws on a repeated key, so all rows sharing a key
-                            ' must be adjacent; the sort above is what keeps them together.
-                            hsFinNum.Add(PreStr, Page)
+                            ' A shortened key can recur after other keys, so its page count is
+                            ' stored by assignment and picked up again when the key comes back.
+                            hsFinNum(PreStr) = Page
 
-                            ' Page restarts only on a key change; pages split by the 60 limit keep
-                            ' counting within the same key.
-                            Page = 0
+                            ' On a key change Page continues from that key's earlier count (0 for a new
+                            ' key); pages split by the 60 limit keep counting within the same key.
+                            Page = GetIntegerItem(hsFinNum(strDelvDirct))
                         End If
                     End If
                     PreStr = strDelvDirct
@@ -208,15 +208,20 @@ Public Class clsTORLERENDeliveryListXSD
                         ' The stream is reused, so it is emptied first to keep the earlier image's
                         ' bytes out of the buffer.
                         stream.SetLength(0)
-                        bCode.GetBarCodeImage(ImageFormat.Bmp).Save(stream, ImageFormat.Bmp)
+                        Using img As System.Drawing.Image = bCode.GetBarCodeImage(ImageFormat.Bmp)
+                            img.Save(stream, ImageFormat.Bmp)
+                        End Using
                         buf = stream.ToArray
                         func.setObj2DrNoNull(dr, "BARCODE_IMAGE_1", buf)
 
                         CreateBarCodeFile(bCode, strbarCode)
                         stream.SetLength(0)
-                        bCode.GetBarCodeImage(ImageFormat.Bmp).Save(stream, ImageFormat.Bmp)
+                        Using img As System.Drawing.Image = bCode.GetBarCodeImage(ImageFormat.Bmp)
+                            img.Save(stream, ImageFormat.Bmp)
+                        End Using
                         buf = stream.ToArray
                         func.setObj2DrNoNull(dr, "BARCODE_IMAGE_2", buf)
+                        bCode.Dispose()
                     End If
                     '個口別納品明細書（ダイエー）
                     If strRptID = REPORTID_2 Then
@@ -264,7 +269,7 @@ Public Class clsTORLERENDeliveryListXSD
                 Page = Page + 1
                 func.setObj2DrNoNull(dr, "PAGE", Page)
                 PrintDataSet.Tables(0).Rows.Add(dr)
-                hsFinNum.Add(PreStr, Page)
+                hsFinNum(PreStr) = Page
             End If
             ' TOTAL_PAGE is filled in afterwards, because a key's page count is known only when
             ' its last page is closed.
