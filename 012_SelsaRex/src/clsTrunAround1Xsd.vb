@@ -319,8 +319,10 @@ Public Class clsTrunAround1Xsd
 
             Next
             ' The last slip is never followed by an index change, so it is added here. With no
-            ' input rows drPrint is still Nothing, Rows.Add throws, and the Catch returns False.
-            PrintDataSet.Tables(0).Rows.Add(drPrint)
+            ' input rows there is no slip to add, and the empty print table is returned.
+            If intDetailCnt > 0 Then
+                PrintDataSet.Tables(0).Rows.Add(drPrint)
+            End If
             ' AcceptChanges marks every added row as unchanged before the data set is handed to
             ' the caller.
             PrintDataSet.AcceptChanges()
