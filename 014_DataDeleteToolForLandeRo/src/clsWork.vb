@@ -46,22 +46,25 @@ Public Class clsWork
     Public Function GetiTERANInstallCount() As Integer
         Try
             Dim regPath As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall"
-            Dim rk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath, False)
+            Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath, False)
             Dim retVal As Integer = 0
 
             ' Only exact DisplayName matches are counted, and the second name uses a full-width
             ' slash. Subkeys with no DisplayName are skipped. Any failure, including a missing
             ' Uninstall key, returns 0, which Main reports as not installed.
             For Each skName As String In rk.GetSubKeyNames
-                Dim strDisplayName As String = CStr(Registry.LocalMachine.OpenSubKey(regPath & System.IO.Path.DirectorySeparatorChar & skName, False).GetValue("DisplayName"))
+                Using sk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath & System.IO.Path.DirectorySeparatorChar & skName, False)
+                Dim strDisplayName As String = CStr(sk.GetValue("DisplayName"))
                 If strDisplayName Is Nothing = False Then
                     If strDisplayName = "quateRen" OrElse strDisplayName = "quateRen／AE" Then
                         retVal += 1
                     End If
                 End If
+                End Using
             Next skName
 
             Return retVal
+            End Using
         Catch ex As Exception
             Return 0
         End Try
