@@ -109,8 +109,8 @@ Public Class frmMain
 
 
         Catch ex As Exception
-            Throw New Exception("予期せぬエラーが発生しました。" & ControlChars.CrLf & _
-                                ex.Message)
+            MsgBox("予期せぬエラーが発生しました。" & ControlChars.CrLf & _
+                   ex.Message, MsgBoxStyle.Critical, "受注データ削除ツール")
         End Try
 
     End Sub
