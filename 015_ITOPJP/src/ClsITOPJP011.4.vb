@@ -1401,7 +1401,7 @@ Partial Public Class ClsITOPJP011
         'numBaitan5
         '
         Me.numBaitan5.AutoSize = False
-        Me.numBaitan5.DecimalPlace = 0
+        Me.numBaitan5.DecimalPlace = 2
         Me.numBaitan5.FormatText = "#,###.##"
         Me.numBaitan5.HighlightText = True
         Me.numBaitan5.ImeMode = System.Windows.Forms.ImeMode.Off
