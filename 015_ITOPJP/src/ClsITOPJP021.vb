@@ -290,6 +290,11 @@ Public Class ClsITOPJP021
 
                     drMsG = dsTempM.Tables(dsNameM).Select(SqlMsg, "KSM_GYO_NO")
 
+                    If drMsG.Length = 0 Then
+                        '明細が存在しない場合
+                        Continue For
+                    End If
+
                     For Y = 0 To drMsG.GetUpperBound(0)
 
                         If TranCode = "0" Then      'データが存在しない場合
