@@ -249,15 +249,16 @@ Public Class ClsITOPJP032
 					tempDR.Item("PJ031_ZEI_RITU") = .GetDouble(.p_oleRdr, "SKH_FIL_NUM1") '消費税率
 					
 					
-					' Here the match uses HSI, MSE and NTS codes (plus tax class and rate from
-					' 201910) but not SEI_CD. Every non-matching partner checked writes zeros, and
+					' Here the match uses SEI, HSI, MSE and NTS codes (plus tax class and rate from
+					' 201910). Every non-matching partner checked writes zeros, and
 					' Exit For keeps the first match. A row with no match keeps zeros.
 					For RADR = 0 To HSI_CD.Length - 1
 						'相手先をチェックする(20250610)
 						SKY_DT = .GetString(.p_oleRdr, "SKH_SKY_DT")
 						'処理年月から、28日以降かの判定をおこないクエリを実行する(20250610)
 						If SKY_DT >= "201910" Then
-							If HSI_CD(RADR) = .GetString(.p_oleRdr, "SKH_HSI_CD") And _
+							If SEI_CD(RADR) = .GetString(.p_oleRdr, "SKH_SEI_CD") And _
+								 HSI_CD(RADR) = .GetString(.p_oleRdr, "SKH_HSI_CD") And _
 								 MSE_CD(RADR) = .GetString(.p_oleRdr, "SKH_MSE_CD") And _
 								 NTS_CD(RADR) = .GetString(.p_oleRdr, "SKH_NTS_CD") And _
 								 FIL_CHR1(RADR) = .GetString(.p_oleRdr, "SKH_FIL_CHR1") And _
@@ -275,7 +276,8 @@ Public Class ClsITOPJP032
 								tempDR.Item("PJ031_SUM_AKAGAK") = 0     '赤金額
 							End If
 						Else
-							If HSI_CD(RADR) = .GetString(.p_oleRdr, "SKH_HSI_CD") And _
+							If SEI_CD(RADR) = .GetString(.p_oleRdr, "SKH_SEI_CD") And _
+								 HSI_CD(RADR) = .GetString(.p_oleRdr, "SKH_HSI_CD") And _
 								 MSE_CD(RADR) = .GetString(.p_oleRdr, "SKH_MSE_CD") And _
 								 NTS_CD(RADR) = .GetString(.p_oleRdr, "SKH_NTS_CD") Then
 								tempDR.Item("PJ031_SUM_KURODEN") = SUM_KURO_DEN(RADR)  '黒伝票数
