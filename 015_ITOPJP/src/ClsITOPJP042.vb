@@ -306,7 +306,7 @@ lblEnd:
                         GoTo lblExit
                     ElseIf strRecTMP.strUsage = "YES" Then
                         '識別子設定なし
-                        If IsDBNull(strRecTMP.strIdent) Then
+                        If strRecTMP.strIdent = String.Empty Then
                             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", "ClsITOPJP042")
                             blnRet = False
                             GoTo lblExit
@@ -352,9 +352,9 @@ lblEnd:
                     Case "MIXEDREC"
                         If Not IsDBNull(dRec(intIDX).Item("VALUE")) Then strRecTMP.strMixedRec = dRec(intIDX).Item("VALUE")
                     Case "RECLEN"
-                        ' In FIXED format a non-numeric RECLEN becomes 0, which the
+                        ' A non-numeric RECLEN becomes 0, which in FIXED format the
                         ' required-length check then rejects for a used record.
-                        If Me.strFormat = "FIXED" And IsNumeric(dRec(intIDX).Item("VALUE")) = False Then
+                        If IsNumeric(dRec(intIDX).Item("VALUE")) = False Then
                             strRecTMP.intRecLen = 0
                         Else
                             strRecTMP.intRecLen = CInt(dRec(intIDX).Item("VALUE"))
@@ -614,6 +614,7 @@ lblExit:
             ITZ99Z.WriteLog(New String() {"ClsPRISATRO022", "CreateSndFile", "送信ファイルパス=" & Me.strFileName, ex.Message})
             Return False
         End Try
+        Try
 
         '◆送信ファイル書込処理
         drwWork = dsTemp.Tables(0).Select()
@@ -731,8 +732,10 @@ lblExit:
             Me.objSwriter.WriteLine(strOld)
         End If
 
-        '２－１－４．送信ファイルクローズ
-        Me.objSwriter.Close()
+        Finally
+            '２－１－４．送信ファイルクローズ
+            Me.objSwriter.Close()
+        End Try
         Return True
     End Function
 
@@ -773,6 +776,7 @@ lblExit:
             ITZ99Z.WriteLog(New String() {"ClsITOPJP042", "CreateSndFileCSV", "送信ファイルパス=" & Me.strFileName, ex.Message})
             Return False
         End Try
+        Try
 
         '◆送信ファイル書込処理
         drwWork = dsTemp.Tables(0).Select()
@@ -862,8 +866,10 @@ lblExit:
             Me.objSwriter.WriteLine(strData)
         End If
 
-        '２－１－４．送信ファイルクローズ
-        Me.objSwriter.Close()
+        Finally
+            '２－１－４．送信ファイルクローズ
+            Me.objSwriter.Close()
+        End Try
         Return True
     End Function
 
@@ -900,7 +906,7 @@ lblExit:
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
                     strOld = String.Empty
-                    Return strOld
+                    Return LP_WriteRecords(strOld, strNew, paraStruct, strOldMixed)
                 ElseIf intLenB = intBaseLen Then
                     '丁度の場合は、データ設定後、改行する
                     If strOld = String.Empty Then    '処理①
@@ -958,6 +964,7 @@ lmp_ConOnly01:
 lmp_ConOnly02:
                 '判定前のレコードがNOだったら処理を抜ける
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
             Return strOld
         End If
 
@@ -973,10 +980,11 @@ lmp_ConOnly02:
                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                 objSwriter.WriteLine(strOld)
                 strOld = String.Empty
-                Return strOld
+                Return LP_WriteRecords(strOld, strNew, paraStruct, strOldMixed)
             ElseIf intLenB = intBaseLen Then
                 '丁度の場合は、データ設定後、改行する
                 If strOld = String.Empty Then
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Return strOld
                 End If
                 strOld = strOld & strNew
@@ -1114,6 +1122,10 @@ lmp_ConOnly02:
 
         Catch ex As Exception
             ' Any exception returns False, which makes ControlProc roll back.
+            If ITO99Z IsNot Nothing AndAlso CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleRdr IsNot Nothing Then
+                CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleRdr.Close()
+                CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleRdr = Nothing
+            End If
             MsgBox(ex.ToString)
             Return False
         End Try
