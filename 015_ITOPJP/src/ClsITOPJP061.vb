@@ -61,7 +61,7 @@ Public Class ClsITOPJP061
         If ITZ99Z.p_ITZ09E.GetConfFile("ITOPJP", c_STRMODCONF, c_STRMODCONF) = True Then
             ITZ99Z.p_ITZ09E.SetFrmProp(Me.Name, Me, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
-            ' Disp runs only when the configuration loads, and it is the only place strNow is set.
+            ' Disp runs when the configuration loads and again before the confirm; it is the only place strNow is set.
             Call Disp()
             Me.lblName.Text = "※請求データの確定を行なうと、全ての送信済の請求データが確定されます。" & vbCrLf & "確定した請求データは、数量等の訂正処理、請求データの作成処理等を行なうことが出来ませんので、ご注意ください。"
         End If
@@ -114,6 +114,7 @@ Public Class ClsITOPJP061
                 MsgBox("確定対象のデータがありません")
             Else
                 '請求データ確定
+                Call Disp()
                 If Update_SkyDB() = False Then
                     MsgBox("請求データが正常に確定されませんでした")
                     ' Rows already changed by the first update are not reverted here.
@@ -193,8 +194,7 @@ Public Class ClsITOPJP061
             strSQL = ""
             strSQL = "  UPDATE ITTSKH SET "
             strSQL = strSQL & " SKH_SKY_FLG = " & 2 & vbCrLf
-            ' strNow is set once when the screen loads, so every row gets the load time, not the
-            ' click time.
+            ' strNow is set again just before this update runs, so every row gets the click time.
             strSQL = strSQL & ",SKH_SKK_DT = '" & strNow & "'" & vbCrLf
             strSQL = strSQL & " WHERE SKH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
             strSQL = strSQL & " AND   SKH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
