@@ -82,10 +82,10 @@ Public Class ClsITOPJP098
         Dim strNum() As String
 
         i = CDec(dblPara)
-        ' A Decimal keeps its scale, so 1.0 gives "1.0" and counts as having a decimal part.
+        ' A Decimal keeps its scale, so 1.0 gives "1.0", but only a nonzero fraction counts.
         strNum = i.ToString().Split(".")
 
-        If strNum.GetLength(0) > 1 Then
+        If i <> Decimal.Truncate(i) Then
             ' Îª ».
             IsExistDecimal = True
         Else
@@ -422,7 +422,10 @@ Public Class ClsITOPJP098
                             clcPara.Item(ctlPara & j.ToString).ReadOnly = Not (CBool(drw(i).Item("Value")))
                             clcPara.Item(ctlPara & j.ToString).TabStop = CBool(drw(i).Item("Value"))
                         Catch
-                            clcPara.Item(ctlPara & j.ToString).Enabled = CBool(drw(i).Item("Value"))
+                            Try
+                                clcPara.Item(ctlPara & j.ToString).Enabled = CBool(drw(i).Item("Value"))
+                            Catch
+                            End Try
                         End Try
                     Next
                 Case "TEXT"
