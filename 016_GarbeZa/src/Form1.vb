@@ -38,8 +38,8 @@ Partial Class Form1
     Dim finl_delv_code As String
     Dim box_quant As String
     ''' <summary>
-    ''' These two totals are form fields and keep their values between clicks. They return to zero
-    ''' only after a file has been read to the end.
+    ''' These two totals are form fields. They return to zero at the start of every run and after
+    ''' a file has been read to the end.
     ''' </summary>
     Dim box_quant_page As Integer = 0
     Dim box_quant_all As Integer = 0
@@ -111,6 +111,8 @@ Partial Class Form1
             Dim i As Integer
 
             iRecCount = 1
+            box_quant_page = 0
+            box_quant_all = 0
 
             ' Undone in the Finally block, which also runs for every Exit Sub inside this Try.
             Cursor = Cursors.WaitCursor
