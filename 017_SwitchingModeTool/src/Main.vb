@@ -148,7 +148,7 @@ Module Main
             ' Each subkey under this HKLM key describes one installed program.
             Const UNINSTAL_REG_KEY As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall"
             ' レジストリキーを開く
-            Dim regKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
+            Using regKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
                                             UNINSTAL_REG_KEY, False)
 
             Dim DISPLAY_NAME_SET As String = "quateRen／AE"
@@ -157,8 +157,11 @@ Module Main
             'サブキー名の配列を取得
             For Each subKeyName As String In regKey.GetSubKeyNames()
                 ' Each entry is opened read-only. Entries with no DisplayName value are skipped.
-                Dim DisplayName As String = CType(Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
-                                                    UNINSTAL_REG_KEY & Path.DirectorySeparatorChar & subKeyName, False).GetValue("DisplayName"), String)
+                Dim DisplayName As String
+                Using subKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
+                                                    UNINSTAL_REG_KEY & Path.DirectorySeparatorChar & subKeyName, False)
+                    DisplayName = CType(subKey.GetValue("DisplayName"), String)
+                End Using
                 'DisplayNameの値は登録されているか？
                 If DisplayName IsNot Nothing Then
                     ' The comparison is exact and case-sensitive, and includes the full-width
@@ -168,6 +171,7 @@ Module Main
                     End If
                 End If
             Next
+            End Using
 
             Return False
 
@@ -187,7 +191,7 @@ Module Main
             Const QUATEREN_REG_KEY As String = "SOFTWARE\FIP\QUATEREN"
             ' If the key is missing, regKey is Nothing and GetValue throws. The catch turns that
             ' into an empty string.
-            Dim regKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(QUATEREN_REG_KEY, False)
+            Using regKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(QUATEREN_REG_KEY, False)
 
             'iTERANインストールフォルダ
             Dim DefaultInstallDir As String = CType(regKey.GetValue("INSTALL_DIR"), String)
@@ -199,6 +203,7 @@ Module Main
             End If
 
             Return DefaultInstallDir
+            End Using
         Catch ex As Exception
             Return String.Empty
         End Try
