@@ -200,6 +200,7 @@ Partial Public Class ClsITOPD000
     ''' </summary>
     ''' <param name="e">[IN]ｲﾍﾞﾝﾄ情報</param>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
+        MyBase.OnClosed(e)
         '表示ファイル定義情報の開放(Conf, XML, TBL)
         ITZ99Z.p_ITZ09E.DropConfData(c_CLSID)
         ITZ99Z.p_ITZ09F.WriteOPHistory(3, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & c_Finish)
