@@ -259,7 +259,7 @@ Public Class ClsITOPD022
                     End If
 
                     If structRecXX.strUsage = "YES" Then
-                        If IsDBNull(structRecXX.strIdent) Then
+                        If structRecXX.strIdent = String.Empty Then
                             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", "ClsITOPD022")
                             Return False
                         ElseIf strFormat = "FIXED" And structRecXX.intRecLen = 0 Then
@@ -309,9 +309,9 @@ Public Class ClsITOPD022
                             structRecXX.strMixedRec = rowsConf(intCounter).Item("VALUE")
                         End If
                     Case "RECLEN"
-                        ' Under FIXED a non-numeric RECLEN is stored as 0, so the check reports it
+                        ' A non-numeric RECLEN is stored as 0, so under FIXED the check reports it
                         ' as missing.
-                        If strFormat = "FIXED" And Not IsNumeric(rowsConf(intCounter).Item("VALUE")) Then
+                        If Not IsNumeric(rowsConf(intCounter).Item("VALUE")) Then
                             structRecXX.intRecLen = 0
                         Else
                             structRecXX.intRecLen = rowsConf(intCounter).Item("VALUE")
@@ -507,6 +507,8 @@ Public Class ClsITOPD022
             Return False
         End Try
 
+        Try
+
 
         '------------------------------------------------------------------------
         '発注書ファイル編集
@@ -625,7 +627,9 @@ Public Class ClsITOPD022
         End If
 
         '発注書ファイル書込
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
 
@@ -747,6 +751,8 @@ Public Class ClsITOPD022
             ITZ99Z.WriteLog("ClsITOPD022", "CreateSndFile", "送信ファイルパス=" & strFileName, ex.Message)
             Return False
         End Try
+
+        Try
 
         '------------------------------------------------------------------------
         '発注書ファイル編集
@@ -1073,8 +1079,9 @@ Public Class ClsITOPD022
             objSwriter.WriteLine(strBuff)
         End If
 
-
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
 
@@ -1109,7 +1116,7 @@ Public Class ClsITOPD022
                     If strOld <> String.Empty Then
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf intTmp = intBaseLen Then
@@ -1168,7 +1175,7 @@ Public Class ClsITOPD022
                     If strOld <> String.Empty Then
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf intTmp = intBaseLen Then
