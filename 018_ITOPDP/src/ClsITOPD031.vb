@@ -65,7 +65,7 @@ Partial Public Class ClsITOPD031
         Me.Refresh()
         'フォームロード処理ーログ
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, _
-                                       ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
+                                       ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "開始")
     End Sub
 
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
@@ -106,7 +106,7 @@ Partial Public Class ClsITOPD031
 
         'フォームクローズ処理ーログ
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, _
-                                       strProcName, strProcName & "開始")
+                                       strProcName, strProcName & "終了")
     End Sub
 
     Private Sub LP_SetDisplayStatus()
@@ -219,8 +219,9 @@ Partial Public Class ClsITOPD031
                                 CType(o, ClsITZ014).PrintReport()
                             End If
                         End If
-                        ' Only the success path clears o. The Dispose below therefore runs only
-                        ' when PrepareReport returned False.
+                        ' The success path disposes o here and clears it. The Dispose below therefore
+                        ' runs only when PrepareReport returned False.
+                        CType(o, Component).Dispose()
                         o = Nothing
                 End Select
 
@@ -496,12 +497,18 @@ Partial Public Class ClsITOPD031
             Dim o As New ClsITZ014(ITZ99Z)
             Dim bln As Boolean
             bln = o.PrepareReport(strReportPath, strReportID, CType(dsTemp, DataSet))
+            If bln = False Then
+                ITZ99Z.p_ITZ09C.ShowMsgBox(3, Nothing, Me.Text)
+                o.Dispose()
+                Return False
+            End If
 
             '印刷を行う
             bln = o.PrintReport()
+            o.Dispose()
 
         Else
-            ITZ99Z.p_ITZ09C.ShowMsgBox(4, Nothing, Me.Text)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(3, Nothing, Me.Text)
             Return False
         End If
 
