@@ -253,8 +253,9 @@ Public Class ClsITOPD041
                     End If
                 End If
 
-                ' The success path clears the reference here. The Dispose below therefore only
+                ' The success path disposes and clears the reference here. The Dispose below therefore only
                 ' runs when PrepareReport failed.
+                CType(objITZ014, ClsITZ014).Dispose()
                 objITZ014 = Nothing
 
         End Select
@@ -466,7 +467,7 @@ Public Class ClsITOPD041
                     drCur("RC042_M_FIL_NUM4") = .GetDouble(.p_oleRdr, "M_FIL_N2")
 
                     'モール出力日付
-                    If .p_oleRdr("M_FIL_N1") = 0 Then
+                    If IsDBNull(.p_oleRdr("M_FIL_N1")) OrElse .p_oleRdr("M_FIL_N1") = 0 Then
                         drCur("RC042_M_FIL_CHR1") = ""
                     Else
                         drCur("RC042_M_FIL_CHR1") = ITZ99Z.p_ITZ09B.EditDateSrash(CStr(.p_oleRdr("M_FIL_N1")))
