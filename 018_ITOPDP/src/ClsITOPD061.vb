@@ -268,9 +268,9 @@ Public Class ClsITOPD061
                 'システムコン−フアィルよりターゲットのパス情報を取得する
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drowa) = True Then
                     'DataRow(パスコード)よりデータを取得
-                    wrkFileName = drowa(0)("VALUE")
                     'パスが取得できた場合は、真のターゲットパスを作成する
-                    If IsDBNull(wrkFileName) = False Then
+                    If IsDBNull(drowa(0)("VALUE")) = False Then
+                        wrkFileName = drowa(0)("VALUE")
                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, wrkFileName)
                     End If
                 End If
@@ -279,9 +279,9 @@ Public Class ClsITOPD061
                 'システムコン−フアィルよりターゲットのパス情報を取得する
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drowa) = True Then
                     'DataRow(パスコード)よりデータを取得
-                    wrkFileName = drowa(0)("VALUE")
                     'パスが取得できた場合は、真のターゲットパスを作成する
-                    If IsDBNull(wrkFileName) = False Then
+                    If IsDBNull(drowa(0)("VALUE")) = False Then
+                        wrkFileName = drowa(0)("VALUE")
                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, wrkFileName)
                     End If
                 End If
@@ -325,8 +325,9 @@ Public Class ClsITOPD061
                         End Select
                     End If
 
-                    ' The success path clears the reference here, so the Dispose below runs only
-                    ' when PrepareReport failed.
+                    ' The success path disposes and clears the reference here, so the Dispose below
+                    ' runs only when PrepareReport failed.
+                    CType(wrkObject, ITZP.ClsITZ014).Dispose()
                     wrkObject = Nothing
                 End If
 
