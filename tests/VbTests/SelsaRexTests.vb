@@ -373,4 +373,51 @@ Public Class SelsaRexTests
         End Try
     End Sub
 
+    ' 生鮮週間発注書(サンプルチェーン 9999 のスキーマとコードリスト): 同じ商品でも発注元キーが変われば新しいページの行になり、
+    ' 7桁以上の単価は3桁ずつに分ける
+    <Fact>
+    Public Sub WeekOrderPlanStartsAPageForEachSellerAndSplitsLongPrices()
+        Dim conf As String = Path.Combine(ToolTest.RepoApp, "conf", "9999")
+        Dim src As New DataSet
+        Dim t As DataTable = src.Tables.Add("ORDER_PLAN")
+        For Each c As String In {"OPL_SELLER_CD", "OPL_SELLER_NAME", "OPL_SCHEDULED_START_DATE", "OPL_DATA_CREATE_DATE", "OPL_FINL_DELV_CD", "OPL_FREE",
+                                 "OPL_GOODS_CATEG_CD", "OPL_DELV_SERVICE_CD", "OPD_ORDER_ITEM_CD", "OPD_ITEM_NAME", "OPD_ITEM_SPEC_KANA", "OPD_ORDER_QUANT",
+                                 "OPD_ORDER_UNIT", "OPD_ORDER_UNIT_CD", "OPD_ORIGNL_PRICE", "OPD_SELL_PRICE"}
+            t.Columns.Add(c)
+        Next
+        t.Rows.Add("S1", "発注元1", "20240101", "20231225", "F1", "", "", "01", "I1", "品1", "", "5", "1", "", "1234567", "7654321")
+        t.Rows.Add("S2", "発注元2", "20240101", "20231225", "F1", "", "", "01", "I1", "品1", "", "3", "1", "", "100", "200")
+        Dim list As New clsBelnedex_WeekOrderPlanList
+        list.CodeListFile = Path.Combine(conf, "CODE_EDIBasicMessage.xml")
+        Dim printDs As DataSet = Nothing
+        Assert.True(within(Function() list.setXsd(src, Path.Combine(ToolTest.RepoApp, "xsd", "9999", "ORDER_PLAN_WEEK_LIST.xsd"), printDs)))
+        Dim rows As DataRowCollection = printDs.Tables(0).Rows
+        Assert.Equal(2, rows.Count)
+        Assert.Equal({"S1", "S2"}, {CStr(rows(0)("OPL_SELLER_CD")), CStr(rows(1)("OPL_SELLER_CD"))})
+        Assert.Equal({"1", "2"}, {CStr(rows(0)("PAGE_NO")), CStr(rows(1)("PAGE_NO"))})
+        Assert.Equal({"1", "234", "567"}, {CStr(rows(0)("ORIGNL_PRICE_1")), CStr(rows(0)("ORIGNL_PRICE_2")), CStr(rows(0)("ORIGNL_PRICE_3"))})
+        Assert.Equal({"7", "654", "321"}, {CStr(rows(0)("SELL_PRICE_1")), CStr(rows(0)("SELL_PRICE_2")), CStr(rows(0)("SELL_PRICE_3"))})
+    End Sub
+
+    ' 得意先専用納品書: 納品先・分類・発注者ごとに出荷番号を5つずつ並べる(同じ納品先・分類の別の発注者は別の行)
+    <Fact>
+    Public Sub BelnedexDeliveryListKeepsEachBuyersShipmentsOnItsOwnLine()
+        Dim print As New DataSet
+        Dim p As DataTable = print.Tables.Add("PRINT")
+        For Each c As String In {"OL_FINL_DELV_CD", "OL_MAJOR_CATEG", "OL_BUYER_NAME", "DELV_LINE_NO", "TOTAL_TRADE_NUMBER_COUNT", "TRADE_NUMBER_COUNT",
+                                 "TRADE_NUMBER_1", "TRADE_NUMBER_2", "TRADE_NUMBER_3", "TRADE_NUMBER_4", "TRADE_NUMBER_5", "PAGE", "TOTAL_PACK_COUNT"}
+            p.Columns.Add(c)
+        Next
+        Dim src As New DataSet
+        Dim t As DataTable = src.Tables.Add("ORDER")
+        For Each c As String In {"OL_FINL_DELV_CD", "OL_MAJOR_CATEG", "OL_BUYER_NAME", "OL_SHIP_NUMBER", "OL_EXTRA_NUM1"}
+            t.Columns.Add(c)
+        Next
+        t.Rows.Add("F1", "M1", "A", "1001", "1")
+        t.Rows.Add("F1", "M1", "B", "2001", "1")
+        t.Rows.Add("F1", "M1", "B", "2002", "1")
+        Assert.True(within(Function() New clsBelnedexDeliveryListXSD().setXsd(src, "", print)))
+        Assert.Equal({"A|1|1001|", "B|2|2001|2002"}, p.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r("OL_BUYER_NAME"), r("TRADE_NUMBER_COUNT"), r("TRADE_NUMBER_1"), r("TRADE_NUMBER_2"))).ToArray)
+    End Sub
+
 End Class
