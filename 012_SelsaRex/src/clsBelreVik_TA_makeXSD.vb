@@ -490,8 +490,11 @@ Public Class clsBelreVik_TA_makeXSD
 
             Next
             ' This repeats the key-break flush for the last slip, so any change to the block
-            ' above must be mirrored here. With an empty input table DtWk is still Nothing, so
-            ' this flush ends in the Catch and setXsd returns False.
+            ' above must be mirrored here. With an empty input table there is no slip, and the
+            ' empty print table is returned.
+            If DtWk Is Nothing Then
+                Return True
+            End If
             wkGenKin_TOTAL = CheckMaxValue(wkGenKin_TOTAL, 999999999)
             wkGenKin_TOTAL_tei = CheckMaxValue(wkGenKin_TOTAL_tei, 999999999)
             wkBaiKin_TOTAL = CheckMaxValue(wkBaiKin_TOTAL, 999999999)
