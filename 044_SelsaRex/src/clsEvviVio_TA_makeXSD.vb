@@ -474,6 +474,11 @@ Public Class clsEvviVio_TA_makeXSD
 
             Next
 
+            ' With no input rows there is no slip to close.
+            If RecData Is Nothing Then
+                Return True
+            End If
+
             'NOTE: 小数点以下・以上の処理
             total_OrderWeight = CheckMaxValue(total_OrderWeight, 999999999)
             total_SyukaWeight = CheckMaxValue(total_SyukaWeight, 999999999)
