@@ -175,9 +175,9 @@ Partial Public Class CreateCreditSaleData
                 & "ON AL.AL_INDEX = AD.AD_INDEX) " _
                 & "LEFT JOIN [SELECT RD.RD_CHAIN_CD, RL.RL_ADD_TRADE_NUMBER, " _
                 & "RD.RD_ADD_LINE_NO, IIf(RD.RD_TRANS_OWNERSHIP_DATE Is Null,0,RD.RD_TRANS_OWNERSHIP_DATE) AS RD_TRANS_OWNERSHIP_DATE, " _
-                & "IIf(Sum(RD.RD_ORIGNL_PRICE) Is Null,0,Sum(RD.RD_ORIGNL_PRICE)) AS RD_ORIGNL_PRICE, " _
+                & "IIf(Max(RD.RD_ORIGNL_PRICE) Is Null,0,Max(RD.RD_ORIGNL_PRICE)) AS RD_ORIGNL_PRICE, " _
                 & "IIf(Sum(RD.RD_AMOUNT_ORIGNL_PRICE) Is Null,0,Sum(RD.RD_AMOUNT_ORIGNL_PRICE)) AS RD_AMOUNT_ORIGNL_PRICE, " _
-                & "IIf(Sum(RD.RD_SELL_PRICE) Is Null,0,Sum(RD.RD_SELL_PRICE)) AS RD_SELL_PRICE, " _
+                & "IIf(Max(RD.RD_SELL_PRICE) Is Null,0,Max(RD.RD_SELL_PRICE)) AS RD_SELL_PRICE, " _
                 & "IIf(Sum(RD.RD_AMOUNT_SELL_PRICE) Is Null,0,Sum(RD.RD_AMOUNT_SELL_PRICE)) AS RD_AMOUNT_SELL_PRICE, " _
                 & "IIf(Sum(RD.RD_ITEM_TAX) Is Null,0,Sum(RD.RD_ITEM_TAX)) AS RD_ITEM_TAX, " _
                 & "IIf(Sum(RD.RD_RET_QUANT) Is Null,0,Sum(RD.RD_RET_QUANT)) AS RD_RET_QUANT " _
