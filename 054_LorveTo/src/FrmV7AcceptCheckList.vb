@@ -391,7 +391,9 @@ Public Class FrmV7AcceptCheckList
             Me.GrpWhereAdd.Focus()
 
             Me.AddWHash = Me.scr.getComboSQLWhere(Me.GrpWhereAdd.Name)
-            ' The combo conditions are joined with the period currently in the text boxes.
+            ' The combo conditions are joined with the period of the last search.
+            txtDateFrom.Text = strSearchFrom
+            txtDateTo.Text = strSearchTo
             Me.scr.setDBWhereHashWithTextBoxFromTo(txtDateFrom, txtDateTo, AddWHash)
 
             ListDataDataRowAry = Nothing
@@ -490,6 +492,7 @@ Public Class FrmV7AcceptCheckList
             ' Cleared before the checks so that an earlier stopped search does not block this one.
             ' The caller reads it after return.
             Me.exitFlg = False
+            ds = New DataSet
             For jj As Integer = 1 To 2
                 DbRow = Nothing
                 If jj = 1 Then
@@ -1293,10 +1296,10 @@ Public Class FrmV7AcceptCheckList
                             Case 9
                                 If intDiffQuant = True Then
                                     CType(.Cells(DgvRowHeaderTxt & "7"), GrapeCity.Win.MultiRow.Cell).Style.ForeColor = Color.Red
-                                    CType(.Cells(DgvRowHeaderTxt & "9"), GrapeCity.Win.MultiRow.Cell).Style.ForeColor = Color.Red
+                                    CType(.Cells(DgvRowHeaderTxt & "8"), GrapeCity.Win.MultiRow.Cell).Style.ForeColor = Color.Red
                                 End If
                                 If intDiffPrice = True Then
-                                    CType(.Cells(DgvRowHeaderTxt & "8"), GrapeCity.Win.MultiRow.Cell).Style.ForeColor = Color.Red
+                                    CType(.Cells(DgvRowHeaderTxt & "9"), GrapeCity.Win.MultiRow.Cell).Style.ForeColor = Color.Red
                                     CType(.Cells(DgvRowHeaderTxt & "10"), GrapeCity.Win.MultiRow.Cell).Style.ForeColor = Color.Red
                                 End If
                         End Select
