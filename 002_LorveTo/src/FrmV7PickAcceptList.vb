@@ -276,6 +276,8 @@ Public Class FrmV7PickAcceptList
             Me.AddWHash = scr.getComboSQLWhere(Me.GrpWhereAdd.Name)
 
             ' 期間の条件を追加する
+            txtDateFrom.Text = strSearchFrom
+            txtDateTo.Text = strSearchTo
             scr.setDBWhereHashWithTextBoxFromTo(txtDateFrom, txtDateTo, AddWHash)
 
             Me.ListDataDataRowAry = Nothing
