@@ -366,6 +366,8 @@ Public Class FrmV7AcceptReturnList
             End If
 
             '日付の条件をセット 
+            txtDateFrom.Text = strSearchFrom
+            txtDateTo.Text = strSearchTo
             scr.setDBWhereHashWithTextBoxFromTo(txtDateFrom, txtDateTo, AddWHash)
 
             ListDataDataRowAry = Nothing
