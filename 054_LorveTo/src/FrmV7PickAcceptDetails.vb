@@ -317,7 +317,7 @@ Public Class FrmV7PickAcceptDetails
 
             Dim templateCellStr As String = "Txt_Cell"
             Dim i As Integer = 0
-            For Each dr As DataRow In dtDetailInfo.Rows
+            For Each dr As DataRow In DetailsDataDataRowAry
                 i = 0
                 Dim row_cntrl As Row = GcMultiRow1.Rows(rc)
                 ' At most six slots per page. Cells 13+3i and 14+3i are the shipped and accepted
