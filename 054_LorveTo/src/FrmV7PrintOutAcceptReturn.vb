@@ -95,7 +95,7 @@ Public Class FrmV7PrintOutAcceptReturn
 
             Else
                 'その他のデータセットはMyBase定義のもので作成()
-                MyBase.makePrintDataSet(printProc)
+                If MyBase.makePrintDataSet(printProc) = False Then Return False
 
             End If
             Return True
@@ -134,7 +134,7 @@ Public Class FrmV7PrintOutAcceptReturn
                 printProc.setXsdDsFromXsdDs(XsdDS)
             Else
                 'その他のデータセットはMyBase定義のもので作成()
-                MyBase.makeXsdDs(printProc)
+                If MyBase.makeXsdDs(printProc) = False Then Return False
             End If
 
             Return True
