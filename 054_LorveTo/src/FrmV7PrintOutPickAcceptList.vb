@@ -47,9 +47,8 @@ Public Class FrmV7PrintOutPickAcceptList
     Public Overrides Function makeXsdDs(ByRef printProc As SelsaRex.clsPrintOutProc) As Boolean
         Try
             'その他のデータセットはMyBase定義のもので作成()
-            MyBase.makeXsdDs(printProc)
+            If MyBase.makeXsdDs(printProc) = False Then Return False
 
-            ' Only an exception from the base call makes this return False.
             Return True
 
         Catch ex As Exception
