@@ -37,7 +37,7 @@ Public Class FrmPrintOutAcceptReturn
 		' A failure while building the dataset is shown with its stack trace and returned as
 		' False rather than thrown.
 		Try
-			MyBase.makeXsdDs(printProc)
+			If MyBase.makeXsdDs(printProc) = False Then Return False
 			Return True
 
 		Catch ex As Exception
