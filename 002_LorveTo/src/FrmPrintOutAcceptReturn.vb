@@ -57,7 +57,7 @@ Public Class FrmPrintOutAcceptReturn
         ' Any exception while building the schema is shown to the user with its message and stack
         ' trace. It is then reported as False rather than thrown.
         Try
-            MyBase.makeXsdDs(printProc)
+            If MyBase.makeXsdDs(printProc) = False Then Return False
             Return True
         Catch ex As Exception
             MsgBox("帳票出力に失敗しました:データセット作成失敗" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
