@@ -29,6 +29,7 @@ Public Class FrmV7AcceptCorrectDataOutput
     End Sub
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         Call Display()
+        MyBase.OnLoad(e)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
