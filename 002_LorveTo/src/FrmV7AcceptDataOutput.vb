@@ -28,6 +28,7 @@ Public Class FrmV7AcceptDataOutput
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         '初期処理
         Call Display()
+        MyBase.OnLoad(e)
 
     End Sub
 
