@@ -29,6 +29,7 @@ Partial Class frmAcceptDataOutput
 
         '画面表示部品の設定を行う
         Display()
+        MyBase.OnLoad(e)
 
     End Sub
 
