@@ -24,6 +24,7 @@ Public Class frmCreditSaleDataOutput
 
         'レイアウトを行う
         Display()
+        MyBase.OnLoad(e)
 
     End Sub
 
