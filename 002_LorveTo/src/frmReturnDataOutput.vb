@@ -26,6 +26,7 @@ Public Class frmReturnDataOutput
 
         'warningを非表示にするため別名の関数にて実行
         Display()
+        MyBase.OnLoad(e)
 
     End Sub
 
