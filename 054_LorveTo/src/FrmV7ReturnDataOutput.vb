@@ -37,6 +37,7 @@ Public Class FrmV7ReturnDataOutput
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
 
         Me.Display()
+        MyBase.OnLoad(e)
 
     End Sub
 
