@@ -306,6 +306,25 @@ Public Class LorveToTests
         Assert.Equal(0, Query("SELECT RL_INDEX FROM RETURN_LIST WHERE RL_CREDITSALE_DATE IS NULL").Rows.Count)
     End Sub
 
+    ' 受領の行に付く返品のうち、売掛に計上済みの返品（H001、2 個）は明細の返品数に入れない。
+    ' 未計上の返品 H002（1 個、単価 100）だけがヘッダと同じく入る。
+    <Fact>
+    Public Sub CreditSaleDetailCountsOnlyUnbookedReturns()
+        SeedShipAndAccept(8, 800)
+        Exec("UPDATE ACCEPT_DETAILS SET AD_TRANS_OWNERSHIP_DATE = 20261201")
+        For Each v As String In New String() {"'R1','H001',2,'2026/12/02 10:00:00'", "'R2','H002',1,NULL"}
+            Dim f As String() = v.Split(","c)
+            Exec("INSERT INTO RETURN_LIST (RL_INDEX, RL_CHAIN_CD, RL_PAYER_CD, RL_BUYER_CD, RL_TRADE_NUMBER, RL_ADD_TRADE_NUMBER, RL_FINL_DELV_CD, RL_CLAIM_CD, RL_SELLER_CD, RL_TRANS_OWNERSHIP_DATE, " &
+                 "RL_QUANT_TOTAL, RL_CREDITSALE_DATE) VALUES (" & f(0) & ",'9999','P1','B1'," & f(1) & ",'T001','F1','U01','S1',20261201," & f(2) & "," & f(3) & ")")
+            Exec("INSERT INTO RETURN_DETAILS (RD_INDEX, RD_CHAIN_CD, RD_TRADE_NUMBER, RD_LINE_NO, RD_ADD_LINE_NO, RD_TRANS_OWNERSHIP_DATE, RD_RET_QUANT, RD_ORIGNL_PRICE) VALUES (" &
+                 f(0) & ",'9999'," & f(1) & ",'1','1','20261201'," & f(2) & ",100)")
+        Next
+        Dim c As New LorveTo.CreateCreditSaleData(info)
+        Assert.True(c.CreateData(), c.ERRMSG)
+        Assert.Equal(1D, CDec(Query("SELECT CL_QUANT_TOTAL_RETURN FROM CREDITSALE_LIST").Rows(0)(0)))
+        Assert.Equal("1,100", String.Join(",", Query("SELECT CD_RETURN_QUANT, CD_ORIGNL_PRICE_RETURN FROM CREDITSALE_DETAILS").Rows.Cast(Of DataRow).Single.ItemArray.Select(Function(o) CDec(o))))
+    End Sub
+
     ' 返品の印刷（FrmPrintOutAcceptReturn）：返品一覧表の帳票ボタンで、計上日の期間の返品明細をプレビューする。
     <Fact>
     Public Sub ReturnPrintPreviewsTheReturnsOfThePeriod()
