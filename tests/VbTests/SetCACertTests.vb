@@ -31,4 +31,32 @@ Public Class SetCACertTests
         End Try
     End Sub
 
+    ''' <summary>置き場のフォルダ名に root があっても、ファイル名に ROOT のない証明書はルートストアに入れない</summary>
+    <Fact>
+    Public Sub AFolderNamedRootDoesNotMakeTheCertificateARoot()
+        Dim dir As String = ToolTest.NewTempDir("rootcerts")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SetCACert.exe"), Path.Combine(dir, "SetCACert.exe"))
+        Dim der As Byte() = Convert.FromBase64String(TestCer)
+        File.WriteAllBytes(Path.Combine(dir, "t11ca.cer"), der)
+        Dim cert As New X509Certificate2(der)
+        Dim ca As New X509Store(StoreName.CertificateAuthority, StoreLocation.LocalMachine), root As New X509Store(StoreName.Root, StoreLocation.LocalMachine)
+        Try
+            Dim p As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "SetCACert.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim outText As String = p.StandardOutput.ReadToEnd()
+            Assert.True(p.WaitForExit(60000))
+            Assert.True(p.ExitCode = 0, outText)
+            root.Open(OpenFlags.ReadWrite)
+            Assert.False(root.Certificates.Contains(cert), outText)
+            ca.Open(OpenFlags.ReadWrite)
+            Assert.True(ca.Certificates.Contains(cert), outText)
+        Finally
+            For Each s As X509Store In {ca, root}
+                s.Open(OpenFlags.ReadWrite)
+                If s.Certificates.Contains(cert) Then s.Remove(cert)
+                s.Close()
+            Next
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
 End Class
