@@ -403,8 +403,8 @@ Public Class FrmV7MapSetCSVIn
                     'ドラッグ先の位置指定
                     tmpAfterNodeIndex = TreeView2.Nodes.IndexOf(ptTarget)
                     TreeView1.Nodes.Remove(myTreeNode)
-                    ' A drop on the first node or on empty space appends at the end.
-                    If tmpAfterNodeIndex > 0 Then
+                    ' A drop on empty space appends at the end.
+                    If tmpAfterNodeIndex >= 0 Then
                         TreeView2.Nodes.Insert(tmpAfterNodeIndex, myTreeNode)
                     Else
                         TreeView2.Nodes.Add(myTreeNode)
