@@ -558,8 +558,8 @@ Public Class FrmV7MapSetFixInDetails
 
                 target = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
 
-                ' IndexOf gives -1 when no node is under the pointer. Only an index above 0
-                ' inserts, so a drop on the first node or on empty space appends to the end.
+                ' IndexOf gives -1 when no node is under the pointer. An index of 0 or more
+                ' inserts, so only a drop on empty space appends to the end.
                 dropToNodeIndex = TreeView1.Nodes.IndexOf(dropToNode)
 
                 'ドロップしたノードを元のTreeViewから削除する
@@ -571,7 +571,7 @@ Public Class FrmV7MapSetFixInDetails
                 'Clone()していないので、同一オブジェクトが複数の
                 '場所に存在することはなく、オブジェクトは１つ
 
-                If dropToNodeIndex > 0 Then
+                If dropToNodeIndex >= 0 Then
                     TreeView1.Nodes.Insert(dropToNodeIndex, target)
                 Else
                     TreeView1.Nodes.Add(target)
@@ -637,7 +637,7 @@ Public Class FrmV7MapSetFixInDetails
                     'ドロップしたノードを目的のTreeViewに追加する
                     'Clone()していないので、同一オブジェクトが複数の
                     '場所に存在することはなく、オブジェクトは１つ
-                    If dropToNodeIndex > 0 Then
+                    If dropToNodeIndex >= 0 Then
                         TreeView2.Nodes.Insert(dropToNodeIndex, target)
                     Else
                         TreeView2.Nodes.Add(target)
