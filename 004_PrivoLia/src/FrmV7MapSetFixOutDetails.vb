@@ -475,9 +475,9 @@ Public Class FrmV7MapSetFixOutDetails
                 Dim idx As Integer = 0
                 idx = Me.TreeView1.Nodes.IndexOf(nd)
                 Me.TreeView2.Nodes.Remove(TargetNode1)
-                ' An index above 0 inserts before the target node. Dropping onto the first node or
-                ' onto empty space (index 0 or -1) appends at the end.
-                If idx > 0 Then '　：前へ(1～)
+                ' An index of 0 or more inserts before the target node. Dropping onto empty space
+                ' (index -1) appends at the end.
+                If idx >= 0 Then '　：前へ(1～)
                     Me.TreeView1.Nodes.Insert(idx, TargetNode1)
                 Else '　：後ろへ（０)
                     Me.TreeView1.Nodes.Add(TargetNode1)
@@ -524,7 +524,7 @@ Public Class FrmV7MapSetFixOutDetails
                 '>  Treeviewから消さないので、下の階層へは下げない
                 If TargetNode2.Text.IndexOf(c_SPACE_NAME) >= 0 Then
                 Else
-                    If idx > 0 Then '　：前へ(1～)
+                    If idx >= 0 Then '　：前へ(1～)
                         Me.TreeView2.Nodes.Insert(idx, TargetNode2)
                     Else '　：後ろへ（０)
                         Me.TreeView2.Nodes.Add(TargetNode2)
