@@ -516,12 +516,12 @@ Public Class FrmV7MapSetShipV2CSVIn
                 Else
                     ' ドロップ先ノードのインデックス
                     index = 0
-                    ' A drop on blank space (-1) or on the first node (0) appends at the end.
+                    ' A drop on blank space (-1) appends at the end.
                     index = Me.TreeView2.Nodes.IndexOf(targetNode)
                     Me.TreeView1.Nodes.Remove(dragNode)                     ' 元の場所からも除去
 
                     ' 無事にレベルが取得できたのであれば，それを保持する
-                    If index > 0 Then
+                    If index >= 0 Then
                         Me.TreeView2.Nodes.Insert(index, dragNode)
                     Else
                         Me.TreeView2.Nodes.Add(dragNode)
