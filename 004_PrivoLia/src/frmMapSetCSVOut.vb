@@ -347,14 +347,13 @@ Public Class frmMapSetCSVOut
                 nd = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), _
                     TreeNode)
                 Dim n1 As Integer = 0
-                ' IndexOf returns -1 when no node is under the drop point. That case and a drop on
-                ' the first node both append to the end; any other target inserts the node before
-                ' the target.
+                ' IndexOf returns -1 when no node is under the drop point. That case appends to
+                ' the end; any other target inserts the node before the target.
                 n1 = TreeView1.Nodes.IndexOf(tmpnd)
                 ' The dragged node is removed from the excluded list before it is inserted here,
                 ' because a node cannot belong to two collections at once.
                 Me.TreeView2.Nodes.Remove(nd)
-                If n1 > 0 Then
+                If n1 >= 0 Then
                     Me.TreeView1.Nodes.Insert(n1, nd)
                 Else
                     Me.TreeView1.Nodes.Add(nd)
@@ -378,10 +377,10 @@ Public Class frmMapSetCSVOut
                     TreeNode)
                 Dim n1 As Integer = 0
                 n1 = TreeView2.Nodes.IndexOf(tmpnd)
-                ' Same rule as the layout list. A drop on empty space or on the first node
-                ' appends, and the node is removed from the layout list first.
+                ' Same rule as the layout list. A drop on empty space appends, and the node is
+                ' removed from the layout list first.
                 Me.TreeView1.Nodes.Remove(nd)
-                If n1 > 0 Then
+                If n1 >= 0 Then
                     Me.TreeView2.Nodes.Insert(n1, nd)
                 Else
                     Me.TreeView2.Nodes.Add(nd)
