@@ -378,9 +378,8 @@ Public Class frmMapSetFixOutDetails
                 targetIndex = 0
                 targetIndex = TreeView1.Nodes.IndexOf(currentNode)
                 TreeView2.Nodes.Remove(selnode)
-                ' A drop on the first node, or on empty space (IndexOf gives -1), appends at the
-                ' end.
-                If targetIndex > 0 Then
+                ' A drop on empty space (IndexOf gives -1) appends at the end.
+                If targetIndex >= 0 Then
                     TreeView1.Nodes.Insert(targetIndex, selnode)
                 Else
                     TreeView1.Nodes.Add(selnode)
@@ -420,7 +419,7 @@ Public Class frmMapSetFixOutDetails
                 ' Blanks dropped here vanish instead of being listed.
                 If selnode.Text.IndexOf(c_SPACE_NAME) >= 0 Then
                 Else
-                    If targetIndex > 0 Then
+                    If targetIndex >= 0 Then
                         TreeView2.Nodes.Insert(targetIndex, selnode)
                     Else
                         TreeView2.Nodes.Add(selnode)
