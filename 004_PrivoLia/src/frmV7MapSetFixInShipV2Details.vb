@@ -458,9 +458,9 @@ Public Class frmV7MapSetFixInShipV2Details
 
         '左側なら左側のリストから削除しリストへ追加
         TreeView2.Nodes.Remove(nodeCurrent)
-        ' A target index of 0, or -1 when dropped on empty space, appends to the end. A dropped
-        ' node never lands at the top position.
-        If nodeIndex > 0 Then
+        ' A target index of -1, when dropped on empty space, appends to the end. Any other
+        ' target inserts the node before it.
+        If nodeIndex >= 0 Then
           TreeView1.Nodes.Insert(nodeIndex, nodeCurrent)
         Else
           TreeView1.Nodes.Add(nodeCurrent)
@@ -508,7 +508,7 @@ Public Class frmV7MapSetFixInShipV2Details
         If nodeCurrent.Text.IndexOf(c_SPACE_NAME) >= 0 Then
 
         Else
-          If nodeIndex > 0 Then
+          If nodeIndex >= 0 Then
             TreeView2.Nodes.Insert(nodeIndex, nodeCurrent)
           Else
             TreeView2.Nodes.Add(nodeCurrent)
