@@ -951,8 +951,7 @@ Public Class FrmV7MapSetFixInDetails
 
     ''' <summary>
     ''' Rewrites the selected node's whole entry from the controls and then repacks, so a new length
-    ''' shifts every later field's start. With no node selected, the lookup throws and the form
-    ''' closes.
+    ''' shifts every later field's start. With no node selected, nothing is done.
     ''' </summary>
     Private Sub txtLength_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
@@ -960,6 +959,7 @@ Public Class FrmV7MapSetFixInDetails
             Dim h As New Hashtable
 
             '値変更があったときは必ずRecordInHashをいじる
+            If TreeView1.SelectedNode Is Nothing Then Exit Sub
 
             setNewDetailInfo(TreeView1.SelectedNode.Text, _
                              CType(txtLength.ValueText, Integer), _
@@ -1053,7 +1053,7 @@ Public Class FrmV7MapSetFixInDetails
             Next
 
 
-            If CType(seedbase, Decimal) > txtRecLen.ValueText Then
+            If CType(seedbase - 1, Decimal) > txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & ControlChars.CrLf & _
                        "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
