@@ -917,6 +917,7 @@ Partial Public Class FrmV7MapSetFixInPackingDetails
 	Private Sub txtLength_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 		Try
 			Dim TmpInfo As New Hashtable
+			If TreeView1.SelectedNode Is Nothing Then Exit Sub
 
 			setNewInDetailInfo(TreeView1.SelectedNode.Text, Convert.ToInt32(txtLength.ValueText), Convert.ToInt32(txtStart.ValueText), cboAttribute.SelectedIndex, Convert.ToInt32(txtFewLen.ValueText))
 			SortDetailInfo()
@@ -977,7 +978,7 @@ Partial Public Class FrmV7MapSetFixInPackingDetails
 					DataLen = TmpInfo.Item(c_ColStart) + TmpInfo.Item(c_ColLen)
 				End If
 			Next
-			If DataLen > txtRecLen.ValueText Then
+			If DataLen - 1 > txtRecLen.ValueText Then
 				MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
 				Return False
 			End If
