@@ -914,7 +914,7 @@ Public Class FrmV7MapSetFixOutDetails
 
             ' Compared with the record length of the record info, which is read-only on this
             ' screen.
-            If recLen > Me.txtRecLen.ValueText Then
+            If recLen - 1 > Me.txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbNewLine & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
