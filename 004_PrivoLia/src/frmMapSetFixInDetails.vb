@@ -965,6 +965,7 @@ Public Class frmMapSetFixInDetails
             ' Rewrites the whole entry from the controls and then renumbers, so a new length
             ' shifts every later start. The start read from txtStart is replaced by
             ' SortDetailInfo.
+            If TreeView1.SelectedNode Is Nothing Then Exit Sub
             setNewDetailInfo(TreeView1.SelectedNode.Text, _
             Convert.ToInt32(txtLength.ValueText), _
             Convert.ToInt32(txtStart.ValueText), _
@@ -1044,7 +1045,7 @@ Public Class frmMapSetFixInDetails
 
             Next
 
-            If BasicLen > txtRecLen.ValueText Then
+            If BasicLen - 1 > txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & ControlChars.CrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
@@ -1120,7 +1121,7 @@ Public Class frmMapSetFixInDetails
             If answer = MsgBoxResult.Yes Then
 
                 ' Puts the snapshot back and rebuilds both trees and RecordInHash from it.
-                ixml.MyDs = ixmlCopyDs
+                ixml.MyDs = ixmlCopyDs.Copy
                 makeTreeView()
                 Me.Refresh()
                 Exit Sub
