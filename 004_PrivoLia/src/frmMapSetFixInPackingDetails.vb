@@ -945,7 +945,8 @@ Public Class frmMapSetFixInPackingDetails
             Dim hashLayoutIn As Hashtable = New Hashtable     'レイアウト詳細情報用ハッシュテーブル
 
             ' The entry is rebuilt from all four boxes, and then all start bytes after it shift.
-            ' With no node selected, this throws and the form closes.
+            ' With no node selected, nothing is done.
+            If Me.TreeView1.SelectedNode Is Nothing Then Exit Sub
             Call setNewInDetailInfo(Me.TreeView1.SelectedNode.Text, Convert.ToInt32(Me.txtLength.ValueText), Convert.ToInt32(Me.txtStart.ValueText), Me.cboAttribute.SelectedIndex, Convert.ToInt32(Me.txtFewLen.ValueText))
             'レイアウト開始位置を再計算
             SortDetailInfo()
