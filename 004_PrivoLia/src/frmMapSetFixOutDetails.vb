@@ -708,8 +708,6 @@ Public Class frmMapSetFixOutDetails
         Dim OutputDr As DataRow
         Dim recorddr As DataRow
         Try
-            ' All detail rows of this record are cleared, then rewritten from TreeView1.
-            oxml.setRecordDetailClear(RecordNo)
             Dim itemCount As Integer = 1
             Dim MaxLen As Integer = 0
             Dim nodeTree As TreeNode
@@ -733,6 +731,8 @@ Public Class frmMapSetFixOutDetails
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+            ' All detail rows of this record are cleared, then rewritten from TreeView1.
+            oxml.setRecordDetailClear(RecordNo)
             ' The identifier and blanks are not stored as detail rows. Blanks come back from the
             ' gaps between starts when the screen is reloaded.
             For Each nodeTree In TreeView1.Nodes
