@@ -814,9 +814,9 @@ Public Class frmV7MapSetFixInShipV2Details
   End Sub
 
   Private Sub txtLength_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' Rebuilds the entry from all four controls. With no node selected this throws and the form
-    ' closes.
+    ' Rebuilds the entry from all four controls. With no node selected nothing is done.
     Try
+      If TreeView1.SelectedNode Is Nothing Then Exit Sub
       '長さけ変更あればレイアウト更新
       setNewInDetailInfo(TreeView1.SelectedNode.Text, CInt(txtLength.ValueText), CInt(txtStart.ValueText), cboAttribute.SelectedIndex, CInt(txtFewLen.ValueText))
       SortDetailInfo()
