@@ -67,6 +67,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
                         "入出力定義ファイルが存在しませんでした", _
                          MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
 
             ' Record lengths can only follow the basic record length through
@@ -100,6 +101,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
             If setFixInputInfo() = False Then
                 '処理が失敗した場合処理を終了
                 Me.Dispose()
+                Exit Sub
             End If
             ' This runs after setFixInputInfo and overrides the Enabled state it set from the
             ' must-use flag for these three records.
@@ -170,6 +172,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
                         "入力定義ファイルが存在しませんでした", _
                          MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             '基本情報設定
@@ -191,6 +194,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
                 MsgBox("画面の作成に失敗しました" & vbCrLf & _
                         "入力定義ファイル内にレコード情報が定義されていませんでした", MsgBoxStyle.OkOnly)
                 Me.Close()
+                Return False
             End If
 
             Dim intNo As Integer
@@ -411,7 +415,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
                         ' Cancel reloads the screen from the saved user file and rebuilds the
                         ' control collection.
                         IsReloading = True
-                        setFixInputInfo()
+                        If setFixInputInfo() Then Me.ChangeFlg = False
                         IsReloading = False
                         CheckBox1.Enabled = False
                         CheckBox2.Enabled = False
@@ -581,7 +585,7 @@ Partial Public Class FrmV7MapSetInPackingStruct
         Try
             ' Pushes the current screen values into ixml first, because the details form receives
             ' the same ixml and must see the edits that have not been saved yet.
-            Call setRecordInfo()
+            If setRecordInfo() = False Then Exit Sub
             ' The record number is the last character of the button name, e.g. "Button5" gives 5.
             ' This works only while there are at most nine buttons.
             Dim intRNo As Integer = CInt(DirectCast(sender, System.Windows.Forms.Button).Name.Substring(DirectCast(sender, System.Windows.Forms.Button).Name.Length - 1))
