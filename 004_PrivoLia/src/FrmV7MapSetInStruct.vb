@@ -107,6 +107,7 @@ Public Class FrmV7MapSetInStruct
             If Not setFixInputInfo() Then
 
                 Me.Dispose()
+                Exit Sub
 
             End If
 
@@ -193,6 +194,7 @@ Public Class FrmV7MapSetInStruct
                 MsgBox("画面起動に失敗しました" & vbCrLf & _
                     "入力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             txtBasicLength.Text = ixml.getFixBasicRecordLength
@@ -508,9 +510,12 @@ Public Class FrmV7MapSetInStruct
                     'やめるとき
                     If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
                         ' Cancel reloads from the user file, so the screen returns to the last
-                        ' saved state, not to the default definition. A box unchecked during the
-                        ' reload raises the not-used prompt.
-                        Call setFixInputInfo()
+                        ' saved state, not to the default definition. The record boxes are locked
+                        ' again as in OnLoad.
+                        If setFixInputInfo() Then ChangeFlg = False
+                        For i As Integer = 1 To 7
+                            DirectCast(cllCtl("CheckBox" & i.ToString), Windows.Forms.CheckBox).Enabled = False
+                        Next
                     Else
                         Exit Sub
                     End If
@@ -609,8 +614,8 @@ Public Class FrmV7MapSetInStruct
     Private Function SaveRecordInfo() As Boolean
         Try
             ixml.setSave()
-            ' ChangeFlg is set only after a layout editor closes and cleared only here. Edits
-            ' typed on this screen alone do not raise the discard prompt.
+            ' ChangeFlg is set only after a layout editor closes and cleared here and by a cancel.
+            ' Edits typed on this screen alone do not raise the discard prompt.
             ChangeFlg = False
             Return True
         Catch ex As Exception
@@ -644,7 +649,7 @@ Public Class FrmV7MapSetInStruct
 
             ' Screen values are copied into ixml first so the layout editor sees the current,
             ' unsaved identifiers and lengths. Nothing is written to the file here.
-            Call setRecordInfo()
+            If Not setRecordInfo() Then Exit Sub
 
             ' The record number is the last character of the button's name, so Button1 to Button7
             ' give 1 to 7. A two-digit suffix would give only its last digit.
