@@ -198,6 +198,7 @@ Public Class FrmV7MapSetOutStruct
                 MsgBox("画面起動に失敗しました" & vbCrLf _
                      & "入力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             '--- セット 
@@ -478,8 +479,8 @@ Public Class FrmV7MapSetOutStruct
 #Region " ツールバー・キー操作 "
 
     Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
-        ' ChangeFlg is set only after a layout editor has been opened, and it is cleared only by a
-        ' successful save.
+        ' ChangeFlg is set only after a layout editor has been opened, and it is cleared by a
+        ' successful save or a cancel.
         If ChangeFlg = True Then
             If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
             Else
@@ -513,8 +514,13 @@ Public Class FrmV7MapSetOutStruct
                         MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
 
                         ' Cancel rebuilds oxml from the user file, which drops unsaved edits made
-                        ' here and in the layout editors.
-                        setFixInputInfo()
+                        ' here and in the layout editors. The record boxes are locked again as in
+                        ' OnLoad.
+                        If setFixInputInfo() Then ChangeFlg = False
+                        For Each no As Integer In New Integer() {1, 2, 3, 4, 6, 7}
+                            CType(cllCtl("CheckBox" & no.ToString), CheckBox).Enabled = False
+                        Next
+                        If Not (DataKey = "SHI" AndAlso (Info.CHAIN_MODE = 22001 OrElse Info.CHAIN_MODE = 24001)) Then CheckBox5.Enabled = False
 
                     Else
                         Exit Sub
@@ -625,7 +631,7 @@ Public Class FrmV7MapSetOutStruct
         Try
             ' Current screen values go into oxml first, because the layout editor receives that
             ' same oxml object.
-            setRecordInfo()
+            If setRecordInfo() = False Then Exit Sub
             ' The record number is the last character of the button name, so Button1..Button7 map
             ' to 1..7. A name ending in two digits would yield only its last digit.
             Dim ii As Integer = CInt(CType(sender, Button).Name.Substring(CType(sender, Button).Name.Length - 1))
@@ -683,9 +689,9 @@ Public Class FrmV7MapSetOutStruct
                 Case Keys.F10 'ブランク
 
                     Return True
-                ' F12 closes directly, without the unsaved-edit prompt that ToolBar1 shows.
+                ' F12 closes through ToolBar1, with its unsaved-edit prompt.
                 Case Keys.F12 '終了
-                    Me.Close()
+                    ToolBar1_ButtonClick(ToolBar1, Nothing)
                     Return True
                 Case Else
                     Return MyBase.ProcessCmdKey(msg, keyData)
