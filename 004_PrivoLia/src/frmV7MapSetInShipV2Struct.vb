@@ -116,6 +116,7 @@ Public Class FrmV7MapSetInShipV2Struct
             If Not setFixInputInfo() Then
                 ' Dispose rather than Close is used when loading the definition fails.
                 Me.Dispose()
+                Exit Sub
             End If
 
             ' 見出し部の設定
@@ -608,11 +609,10 @@ Public Class FrmV7MapSetInShipV2Struct
                     '条件クリアボタンが押されたとき
                     Return (True)
 
-                ' F12 closes directly, without the unsaved-changes prompt that the toolbar close
-                ' button shows.
+                ' F12 closes through the toolbar close button, with its unsaved-changes prompt.
                 Case Keys.F12
                     '画面を閉じる
-                    Me.Close()
+                    ToolBar1_ButtonClick(ToolBar1, Nothing)
                     Return (True)
                 Case Else
                     'Returnを押してタブで移動
