@@ -559,13 +559,14 @@ Public Class FrmV7MapSetCSVIn
         Try
             '閉じるときに保存されていないデータが無いかどうか判定
             If ChangeFlg = True Then
-                ' Answering No closes without saving, and nothing here cancels the close.
+                ' Answering No closes without saving. A failed save cancels the close.
                 If MsgBox("設定が変更されています" & vbCrLf & "設定を保存しますか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
                     SaveInfo()
                 End If
             End If
         Catch ex As Exception
             MsgBox("予期せぬエラーが発生しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            e.Cancel = True
         End Try
     End Sub
 
