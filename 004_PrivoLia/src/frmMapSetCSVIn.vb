@@ -494,8 +494,7 @@ Public Class frmMapSetCSVIn
         End Try
     End Sub
     ''' <summary>
-    ''' Closing by any route offers to save unsaved moves. Cancel is never set, so the form closes
-    ''' even when the save fails.
+    ''' Closing by any route offers to save unsaved moves. A failed save cancels the close.
     ''' </summary>
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
         Try
@@ -508,6 +507,7 @@ Public Class frmMapSetCSVIn
         Catch ex As Exception
             MsgBox("予期せぬエラーが発生しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, _
                    MsgBoxStyle.Exclamation, Me.Text)
+            e.Cancel = True
         End Try
     End Sub
 End Class
