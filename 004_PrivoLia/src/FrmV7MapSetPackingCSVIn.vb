@@ -921,7 +921,8 @@ Public Class FrmV7MapSetPackingCSVIn
     ''' <remarks></remarks>
     Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
         Try
-            ' If the answer is No, the changes are discarded and the form closes.
+            ' If the answer is No, the changes are discarded and the form closes. A failed save
+            ' cancels the close.
             If ChangeFlg = True Then
                 If (MsgBox("設定が変更されています" & vbCrLf & "設定を保存しますか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Me.Text)) = MsgBoxResult.Yes Then
                     'TreeView上のデータを入力定義XMLに転記
@@ -932,6 +933,7 @@ Public Class FrmV7MapSetPackingCSVIn
             MsgBox("予期せぬエラーが発生しました" & vbCrLf _
                                          & ex.Message & vbCrLf _
                                          & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            e.Cancel = True
         End Try
     End Sub
 #End Region
