@@ -176,6 +176,7 @@ Public Class frmMapSetPackingCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf & "ユーザ定義ファイルが存在しませんでした" & InputUserFile, _
                 MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             Dim dataset1 As DataSet = New DataSet()
@@ -675,8 +676,8 @@ Public Class frmMapSetPackingCSVIn
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
         Try
 
-            ' Closing is never cancelled: the user can only choose whether to save, and a failed
-            ' save is reported here.
+            ' The user can only choose whether to save. A failed save is reported here and
+            ' cancels the close.
             If ChangeFlg = True Then
                 Dim msgresult As MsgBoxResult
                 msgresult = MsgBox("設定が変更されています" & vbCrLf & "設定を保存しますか？", _
@@ -690,6 +691,7 @@ Public Class frmMapSetPackingCSVIn
         Catch ex As Exception
             MsgBox("予期せぬエラーが発生しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, _
             MsgBoxStyle.Exclamation, Me.Text)
+            e.Cancel = True
         End Try
 
     End Sub
