@@ -90,6 +90,7 @@ Public Class FrmV7MapSetCSVOut
                 MsgBox("画面起動に失敗しました" & ControlChars.CrLf & _
                     "入出力定義ファイルが存在しません", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             '=========================================================
 
@@ -185,6 +186,7 @@ Public Class FrmV7MapSetCSVOut
                     "ユーザ定義ファイルが存在しませんでした" & InputUserFile, _
                     MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             ' The "PTB" data key reads its column list through a different getter from all other
