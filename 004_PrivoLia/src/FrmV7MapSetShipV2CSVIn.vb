@@ -202,6 +202,7 @@ Public Class FrmV7MapSetShipV2CSVIn
                 Call MsgBox("画面起動に失敗しました" & vbCrLf & _
                             "ユーザ定義ファイルが存在しませんでした" & InputUserFile, MsgBoxStyle.Exclamation, Me.DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             Dim ixmlInfoDs As New DataSet()
