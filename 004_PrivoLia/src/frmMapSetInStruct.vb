@@ -181,6 +181,7 @@ Partial Public Class frmMapSetInStruct
       If ixml.initInputXml() = False Then
         MsgBox("画面起動に失敗しました" & vbCrLf & "入力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
         Me.Close()
+        Return False
       End If
 
       '基本情報、共通をセット
@@ -202,6 +203,7 @@ Partial Public Class frmMapSetInStruct
       If ixml.getRecordInfoDrAry(AryDr) = False Then
         MsgBox("画面の作成に失敗しました" & vbCrLf & "入力定義ファイル内にレコード情報が定義されていませんでした")
         Me.Close()
+        Return False
       End If
       'レコードのNOからコントロールをセット
       For intKey As Integer = 0 To AryDr.Length - 1
