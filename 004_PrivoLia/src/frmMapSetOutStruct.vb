@@ -42,6 +42,7 @@ Partial Public Class frmMapSetOutStruct
     ''' in this form's fields close without the discard prompt.
     ''' </summary>
     Private ChangeFlg As Boolean = False
+    Private blnReloading As Boolean = False '読込中フラグ
 
     ''' <summary>
     ''' Maps each grp2 child's Name to the control, so rows can be reached as "txtIdent" &amp; n
@@ -219,6 +220,7 @@ Partial Public Class frmMapSetOutStruct
             If oxml.initOutputXml() = False Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             '基本情報設定
@@ -238,6 +240,7 @@ Partial Public Class frmMapSetOutStruct
             If oxml.getRecordInfoDrAry(drsRecInfo) = False Then
                 MsgBox("画面の作成に失敗しました" & vbCrLf & "入力定義ファイル内にレコード情報が定義されていませんでした")
                 Me.Close()
+                Return False
             End If
 
             ' The row number stored in the file chooses the screen row, not the array
@@ -256,7 +259,9 @@ Partial Public Class frmMapSetOutStruct
                 If oxml.getRecordInfoUserUsed(drsRecInfo(rowNum)) > 0 Then
                     CType(cllCtl("CheckBox" & recInfoNo.ToString), System.Windows.Forms.CheckBox).Checked = True
                 Else
+                    blnReloading = True
                     CType(cllCtl("CheckBox" & recInfoNo.ToString), System.Windows.Forms.CheckBox).Checked = False
+                    blnReloading = False
                 End If
                 '必須使用フラグによるコントロール設定
                 If oxml.getRecordInfoUsedMust(drsRecInfo(rowNum)) > 0 Then
@@ -292,6 +297,7 @@ Partial Public Class frmMapSetOutStruct
         Dim strRecName As String
 
         Try
+            If blnReloading Then Return True
 
             Select Case intRecNo
                 Case 1
@@ -533,9 +539,8 @@ Partial Public Class frmMapSetOutStruct
 
                     ' Cancel reloads from the user file, so anything not yet saved is dropped.
                     ' Setting the base length fires txtRecInfo_TextChanged, but the stored
-                    ' record lengths are written after it and replace its values. ChangeFlg is
-                    ' not reset here.
-                    setFixInputInfo()
+                    ' record lengths are written after it and replace its values.
+                    If setFixInputInfo() Then ChangeFlg = False
 
             End Select
 
@@ -640,7 +645,7 @@ Partial Public Class frmMapSetOutStruct
 
             ' The editor gets oxml itself, so the current screen values are pushed into it
             ' first and the editor's changes are saved with this form's next save.
-            setRecordInfo()
+            If setRecordInfo() = False Then Exit Sub
 
             ' The row number is the last character of the button name, for example "Button7"
             ' gives 7. This works only while rows stay single-digit.
