@@ -33,6 +33,7 @@ Public Class frmMapSetInPackingStruct
     ''' checkbox changes and the layout buttons.
     ''' </summary>
     Private ChangeFlg As Boolean = False    '起動フラグ
+    Private blnReloading As Boolean = False '読込中フラグ
 
     ''' <summary>
     ''' Controls of grp2 keyed by Name, so each row is found as prefix plus record number, e.g.
@@ -171,6 +172,7 @@ Public Class frmMapSetInPackingStruct
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入力定義ファイルが存在しませんでした", MsgBoxStyle.Exclamation, _
                       DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
             '基本情報コントロールに値を当てはめる
             txtBasicLength.Text = ixml.getFixBasicRecordLength()
@@ -191,6 +193,7 @@ Public Class frmMapSetInPackingStruct
             Else
                 MsgBox("画面の作成に失敗しました" & vbCrLf & "入力定義ファイル内にレコード情報が定義されていませんでした", MsgBoxStyle.OkOnly)
                 Me.Close()
+                Return False
             End If
             Dim cnt As Integer
             Dim RecNo As Integer
@@ -327,7 +330,7 @@ Public Class frmMapSetInPackingStruct
                 Case 3
                     ' Records 3 and 5 can't both be unused. The first one unchecked is allowed,
                     ' and the second is refused.
-                    If CheckBox5.Checked = False Then
+                    If Not blnReloading AndAlso CheckBox5.Checked = False Then
                         MsgBox(SELECT_ERR_MSG, _
                                MsgBoxStyle.Exclamation, _
                                SELECT_TITLE)
@@ -337,7 +340,7 @@ Public Class frmMapSetInPackingStruct
                         Exit Sub
                     End If
                 Case 5
-                    If CheckBox3.Checked = False Then
+                    If Not blnReloading AndAlso CheckBox3.Checked = False Then
                         MsgBox(SELECT_ERR_MSG, _
                                MsgBoxStyle.Exclamation, _
                                SELECT_TITLE)
@@ -346,7 +349,7 @@ Public Class frmMapSetInPackingStruct
                     End If
             End Select
 
-            If setNotUsedRecord(intTag) Then
+            If blnReloading OrElse setNotUsedRecord(intTag) Then
             Else
                 ' Reverting here also raises this handler again with the box checked, which
                 ' restores the row's controls.
@@ -410,8 +413,13 @@ Public Class frmMapSetInPackingStruct
                 Case 1  '取消
                     If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.Yes Then
                         ' Cancel re-reads the user file into a new ixml, dropping changes held in
-                        ' memory.
-                        setFixInputInfo()
+                        ' memory. Boxes 1, 2 and 4 are locked again as in OnLoad.
+                        blnReloading = True
+                        If setFixInputInfo() Then ChangeFlg = False
+                        blnReloading = False
+                        CheckBox1.Enabled = False
+                        CheckBox2.Enabled = False
+                        CheckBox4.Enabled = False
                     Else
                         Exit Sub
                     End If
@@ -542,7 +550,7 @@ Public Class frmMapSetInPackingStruct
         Try
             ' Screen values are copied into ixml before the detail dialog opens, so the dialog
             ' starts from the current unsaved values.
-            setRecordInfo()
+            If setRecordInfo() = False Then Exit Sub
             '押されたボタンのNo取得
             Dim intRecno As Integer
             ' The record number is the last character of the button name, e.g. "Button3" gives 3.
