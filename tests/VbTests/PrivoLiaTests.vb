@@ -603,4 +603,28 @@ Public Class PrivoLiaTests
         Assert.Equal(New String() {"PTB_ITEM_CD", "PTB_ITEM_NAME", "PTB_PRICE", "BN01", "BI01", "PN01", "PI01"}, used.ToArray)
     End Sub
 
+    ' ---- 038 から開くレイアウト設定画面 ----
+
+    ' CSV 取込レイアウト画面: 外した項目を先頭の項目の上にドロップすると先頭に入る (末尾ではない)
+    <Fact>
+    Public Sub CsvImportMappingScreenDropOnTheFirstItemPutsItFirst()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        File.Copy(Path.Combine(AppMdbDir(), "..", "conf", "9999", "DISP_mapV7SetCSV.xml"), Path.Combine(info.DIR_CHAIN_XML, "DISP_mapV7SetCSV.xml"))
+        Using frm As New FrmV7MapSetCSVIn(info, "ITM")
+            frm.Show()
+            Application.DoEvents()
+            Dim used As TreeView = CType(frm.Controls.Find("TreeView1", True)(0), TreeView)
+            used.SelectedNode = used.Nodes(2)
+            CType(frm.Controls.Find("btnToR", True)(0), Button).PerformClick()
+            Dim node As TreeNode = CType(frm.Controls.Find("TreeView2", True)(0), TreeView).Nodes(0)
+            Dim r As Rectangle = used.Nodes(0).Bounds
+            Dim pt As Point = used.PointToScreen(New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+            Dim drop As New DragEventArgs(New DataObject(node), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move)
+            GetType(FrmV7MapSetCSVIn).GetMethod("TreeView1_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {used, drop})
+            Assert.Equal(New String() {"納品日", "商品コード", "数量", "品名"}, used.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+            frm.Close()
+        End Using
+    End Sub
+
 End Class
