@@ -168,14 +168,18 @@ Public Class clsV7InputAutoItemMaster
             End If
             Return (vInput.InsertParentCount)
         Catch ex As Exception
-            ' If vInput or dr is still Nothing because the failure came early, this throws and the
+            ' If vInput is still Nothing because the failure came early, this throws and the
             ' history entry is skipped. The original exception is still rethrown.
             Try
-                vInput.DBRollBack()
+                ' No transaction is open before DBTransaction, and the rollback then throws.
+                Try
+                    vInput.DBRollBack()
+                Catch exr As Exception
+                End Try
                 HistoryObj.registInOutHistoryNotDBE(0,
                                                     0,
                                                     DataID,
-                                                    CType(dr.Length, Long),
+                                                    CType(If(dr Is Nothing, 0, dr.Length), Long),
                                                     vInput.InsertParentCount,
                                                     vInput.InsertChildCount,
                                                     vInput.UpdateParentCount,
