@@ -534,11 +534,15 @@ RecGalrovikMsgEnd:
     '**************************************************************************
     Public Function DataInputOnlineForFixedFile(ByVal strFile As String, ByVal ChainMode As Integer) As Boolean
         Try
+            intInputType = 0
+            strInputFile = strFile
+
             Select Case ChainMode
                 ' Only mode 3 is supported. Any other mode throws, is recorded in history, and
                 ' returns False.
                 Case 3
                     '専用取込
+                    strDataID = System.IO.Path.GetFileName(strFile).Substring(0, 3)
                     Dim Input20020 As New clsFixedFileInput(DBECTL, strChainCode, strUserCode, strXmlDir, HistoryObj)
                     Input20020.insertDate = Me.insertDate
 
