@@ -1594,7 +1594,7 @@ Public Class clsInputProc
             log.DEBUG("[IN_DBcommit]--- 親テーブルコミット完了")
 
             If RelationUsedFlg Then
-                If strParentDBEName = strChildDBEName Then
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBcommit]--- 子が親と同じエンジンのため、コミットは行わない")
                 Else
                     If Not ChildDBE.engineTransCommit Then
@@ -1628,7 +1628,7 @@ Public Class clsInputProc
             log.DEBUG("[IN_DBRollBack]--- 親テーブルロールバック完了")
 
             If RelationUsedFlg Then
-                If strParentDBEName = strChildDBEName Then
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBRollBack]--- 子が親と同じエンジンのため、ロールバックは行わない")
                 Else
                     If Not ChildDBE.engineTransRollBack Then
