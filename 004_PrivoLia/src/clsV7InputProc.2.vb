@@ -265,9 +265,10 @@ Partial Public Class clsV7InputProc
                             End If
                         Case 2                                '-- 日付('YYYY/MM/DD'の場合) --'
                             ' Attribute 2 only has to be parseable by CDate, which follows the
-                            ' current culture; the parsed date is discarded. Unlike attributes 1
-                            ' and 9, a blank value is not skipped, so it fails here.
+                            ' current culture; the parsed date is discarded. As with attributes 1
+                            ' and 9, a blank value is skipped.
                             Try
+                                If ObjectStr = String.Empty Then Exit Try
                                 Dim tmpDate As Date = CDate(ObjectStr)      '-- いったん日付に変換 --'
 
                             Catch ex As System.Exception
@@ -456,8 +457,9 @@ TOP_NEXT_RECORD:
                             End If
                         Case 2                                '-- 日付('YYYY/MM/DD'の場合) --'
                             ' Attribute 2 only has to be parseable by CDate, which follows the
-                            ' current culture. A blank value is not skipped and fails.
+                            ' current culture. A blank value is skipped.
                             Try
+                                If ObjectStr = String.Empty Then Exit Try
                                 Dim tmpDate As Date = CDate(ObjectStr)      '-- いったん日付に変換 --'
 
                             Catch ex As System.Exception
