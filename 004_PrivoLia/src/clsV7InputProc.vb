@@ -631,11 +631,9 @@ Partial Public Class clsV7InputProc
                                     limitDs = DirectCast(ItemLimitDBDsHash(LimitGroupName), DataSet)
                                     limitDr = limitDs.Tables(0).Select("")
                                     For tblc As Integer = 0 To limitDr.Length - 1
-                                        ' Values are added as the column's own objects, including
-                                        ' DBNull. checkItemLimit looks up a String with
-                                        ' ArrayList.Contains, which relies on Equals, so only
-                                        ' string values here can match.
-                                        LimitValueAry.Add(limitDr(tblc)(LimitColumn))
+                                        ' Values are added as text, as checkItemLimit looks up a
+                                        ' String with ArrayList.Contains, which relies on Equals.
+                                        LimitValueAry.Add(limitDr(tblc)(LimitColumn).ToString)
                                     Next
                                 Else
                                     Throw New IT2InOutException("ItemLimitに使用していないDBグループ名が使用されています")
