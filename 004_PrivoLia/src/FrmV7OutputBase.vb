@@ -171,6 +171,7 @@ Public Class FrmV7OutputBase
                 ' filter used for retrieval is built again in getOutData.
                 If HHash.Keys.Count = 0 Then
                     If MsgBox("出力条件が指定されていません。" & vbNewLine & "対象の全データが出力されますがよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "出力条件検査") = MsgBoxResult.No Then
+                        result = False
                         OutPutProc = False
                         Exit Function
                     End If
@@ -293,6 +294,8 @@ Public Class FrmV7OutputBase
                         Me.Activate()
                         MsgBox("ファイル出力処理にてエラーが発生しました", MsgBoxStyle.Exclamation, Me.Text)
                         result = False
+                        OutPutProc = False
+                        Exit Function
                     End If
                 Case 2
                     '固定長出力
@@ -313,6 +316,8 @@ Public Class FrmV7OutputBase
                         Me.Activate()
                         MsgBox("ファイル出力処理にてエラーが発生しました", MsgBoxStyle.Exclamation, Me.Text)
                         result = False
+                        OutPutProc = False
+                        Exit Function
                     End If
                 Case Else
 
