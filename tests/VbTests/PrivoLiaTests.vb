@@ -627,4 +627,42 @@ Public Class PrivoLiaTests
         End Using
     End Sub
 
+    ' --- 出力・取込の直し ---
+
+    ' 値札の出力: 繰返しのない値札 (最初の索引) があっても後の値札を出し、印字が先の値札もバーコードを 1 回目に置く
+    <Fact>
+    Public Sub PriceTagExportKeepsTagsWithoutLoopsAndPrintFirst()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("ITEM")
+        Assert.True(eng.engineStart(True))
+        Dim today As String = Now.ToString("yyyy/MM/dd HH:mm:ss")
+        For Each sql As String In {
+            "INSERT INTO PRICETAG_BASIS VALUES ('P0','" & CHAIN & "','0001','C0','商品０',50,'" & today & "')",
+            "INSERT INTO PRICETAG_BASIS VALUES ('P1','" & CHAIN & "','0001','C1','商品１',100,'" & today & "')",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P1',1,'1',NULL,NULL,'PR1','印字1')",
+            "INSERT INTO PRICETAG_LOOP VALUES ('P1',2,'0','4901','JAN1',NULL,NULL)"}
+            Assert.Equal(0, eng.executeSQL(sql))
+        Next
+        WritePriceTagDefinition(info.DIR_CHAIN_XML)
+        File.WriteAllText(Path.Combine(dir, "SCHEDULE_OUTPUT.xml"),
+            "<SCHEDULE_OUTPUT><SCHEDULE><DATA_ID>PTB</DATA_ID><DISP>DISP_PTB_OUT</DISP><RECVDATE>PTB_RECV_DATE</RECVDATE></SCHEDULE></SCHEDULE_OUTPUT>")
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_PTB_OUT.xml"),
+            "<DISP><TITLE><TITLE_NAME>値札データ出力</TITLE_NAME></TITLE><DBCONTROL><USE_ENGINE>ITEM</USE_ENGINE></DBCONTROL>" &
+            "<EXTRA><EXTRANAME>ENGINE_NAME</EXTRANAME><EXTRAVALUE>ITEM</EXTRAVALUE></EXTRA>" &
+            "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>PRICETAG_BASIS</EXTRAVALUE></EXTRA></DISP>")
+        Dim outFile As String = Path.Combine(dir, "PTB.txt")
+        Using frm As New FrmV7OutputBase(info)
+            Assert.True(frm.SetScheduler("PTB", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
+            frm.rdoCsv.Checked = True
+            Dim ok As Boolean
+            frm.OutPutProc(ok)
+            Assert.True(ok)
+            Assert.Empty(answer.Titles)
+        End Using
+        Assert.Equal(New String() {"""C0"",""商品０"",50,"""","""","""","""","""",""""",
+                                   """C1"",""商品１"",100,""4901"",""JAN1"","""","""",""PR1"",""印字1"""},
+                     File.ReadAllLines(outFile, SJIS))
+    End Sub
+
 End Class
