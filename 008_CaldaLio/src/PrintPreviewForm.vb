@@ -208,11 +208,11 @@ Public Class clsPrint
 
                     Case 2
 
+                        Dim objPrSelect As clsPrinterSelection = Nothing
 
                         Try
 
                             'プリンタ選択
-                            Dim objPrSelect As clsPrinterSelection
                             Dim crvPgMargin As Object
 
                             'ユーザが設定している印刷オブジェクトと同じ値を設定しとく
@@ -311,6 +311,8 @@ Public Class clsPrint
                             MsgBox(ex.Message.ToString & vbCrLf & ex.StackTrace.ToString, _
                                    MsgBoxStyle.Critical, "プリンタ選択")
 
+                        Finally
+                            If objPrSelect IsNot Nothing Then objPrSelect.Dispose()
                         End Try
 
                 End Select
