@@ -207,13 +207,13 @@ Public Class ClsITF010
             End If
         Next varTextBox
 
+        ' In environment "T" the protocol is fixed to index 1 (HTTPS) and cannot be changed.
+        If ITZ99Z.p_strSysEnv = "T" Then
+            cbo_PRT_NO.SelectedIndex = 1
+            cbo_PRT_NO.Enabled = False
+        End If
         ' When intXML is -1, nothing is loaded and focus is not moved.
         If intXML <> -1 Then
-            ' In environment "T" the protocol is fixed to index 1 (HTTPS) and cannot be changed.
-            If ITZ99Z.p_strSysEnv = "T" Then
-                cbo_PRT_NO.SelectedIndex = 1
-                cbo_PRT_NO.Enabled = False
-            End If
 
             '端末１の情報を先に表示します。
             dr = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Select( _
@@ -562,6 +562,7 @@ Public Class ClsITF010
                 'POPUP画面を起動する
                 frmITF011 = New ITFP.ClsITF011(ITZ99Z, ITF099)
                 frmITF011.ShowDialog()
+                frmITF011.Dispose()
 
             Case 2
                 Dim frmITF012 As ITFP.ClsITF012
@@ -569,6 +570,7 @@ Public Class ClsITF010
                 'POPUP画面を起動する
                 frmITF012 = New ITFP.ClsITF012(ITZ99Z, ITF099)
                 frmITF012.ShowDialog()
+                frmITF012.Dispose()
 
             Case 3
                 Dim frmITF013 As ITFP.ClsITF013
@@ -576,6 +578,7 @@ Public Class ClsITF010
                 'POPUP画面を起動する
                 frmITF013 = New ITFP.ClsITF013(ITZ99Z, ITF099)
                 frmITF013.ShowDialog()
+                frmITF013.Dispose()
 
             Case 4
                 Dim frmITF014 As ITFP.ClsITF014
@@ -583,6 +586,7 @@ Public Class ClsITF010
                 'POPUP画面を起動する
                 frmITF014 = New ITFP.ClsITF014(ITZ99Z, ITF099)
                 frmITF014.ShowDialog()
+                frmITF014.Dispose()
 
             Case 5
 
