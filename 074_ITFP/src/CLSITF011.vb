@@ -248,9 +248,9 @@ Public Class ClsITF011
         Me.chkCAFlg.Checked = False
         Me.chkPRXFlg.Checked = False
 
-        ' No row with data type 2 means this is a first-time setup. The relay IP is then taken
-        ' from CONIP in the system parameters.
-        If ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Select("CF011_DAT_KBN = '2'").Length = 0 Then
+        ' No file loaded, or no row with data type 2, means this is a first-time setup. The relay
+        ' IP is then taken from CONIP in the system parameters.
+        If intXML = -1 OrElse ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Select("CF011_DAT_KBN = '2'").Length = 0 Then
             ' 新規の場合はデフォルトでパラメタファイルよりＩＰアドレスを取得する
             If ITZ99Z.p_ITZ09E.GetConfInfo("CONIP", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drITZ09EKEY) Then
                 Me.txtConIp.Text = drITZ09EKEY(0)("VALUE")
@@ -314,6 +314,7 @@ Public Class ClsITF011
                     ' match the current user.
                     If ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_TRI_CD") <> ITZ99Z.p_strVenderCD Or _
                                             ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_SYA_CD") <> ITZ99Z.p_strChainCD Then Continue For
+                    If txtConIp.Text = String.Empty Then txtConIp.Text = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_CON_IP")
 
                     Me.txtUId.Text = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_UID")
                     Me.txtMID.Text = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_MID")
@@ -474,6 +475,7 @@ Public Class ClsITF011
             ' Data type is read as an integer here but written back as text.
             Select Case CInt(dtPARAM.Rows(intCNT)("CF011_DAT_KBN"))
                 Case 0
+                    If dtPARAM.Rows(intCNT)("CF011_SYA_CD") <> ITZ99Z.p_strChainCD Then Continue For
                     dtPARAM.Rows(intCNT)("CF011_CON_IP") = txtConIp.Text
                     ' The type 0 row carries connection, proxy and log settings only. Its user and
                     ' authentication fields are emptied because they live in the type 2 row.
@@ -505,8 +507,8 @@ Public Class ClsITF011
                     dtPARAM.Rows(intCNT)("CF011_BAS_UID") = String.Empty
                     dtPARAM.Rows(intCNT)("CF011_BAS_PWD") = String.Empty
 
-                    intPRMFLG = intPRMFLG + 1
-                    If intPRMFLG = 2 Then Exit For
+                    intPRMFLG = intPRMFLG Or 1
+                    If intPRMFLG = 3 Then Exit For
 
                 Case 2
                     ' Rows of other vendors or chains are left untouched.
@@ -554,14 +556,14 @@ Public Class ClsITF011
                         dtPARAM.Rows(intCNT)("CF011_BAS_PWD") = String.Empty
                     End If
 
-                    intPRMFLG = intPRMFLG + 1
-                    If intPRMFLG = 2 Then Exit For
+                    intPRMFLG = intPRMFLG Or 2
+                    If intPRMFLG = 3 Then Exit For
                 Case Else
             End Select
         Next
 
         '作成されていない場合の処理2007/10/22
-        If intPRMFLG < 2 Then
+        If (intPRMFLG And 2) = 0 Then
             drNewRow = dtPARAM.NewRow()
             drNewRow("CF011_CON_IP") = txtConIp.Text
             drNewRow("CF011_DAT_KBN") = "2"
