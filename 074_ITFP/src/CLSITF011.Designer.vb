@@ -545,8 +545,8 @@ Partial Class ClsITF011
         Me.numPrxPrt.FormatText = Nothing
         Me.numPrxPrt.HighlightText = True
         Me.numPrxPrt.Location = New System.Drawing.Point(120, 48)
-        Me.numPrxPrt.MaxLength = 4
-        Me.numPrxPrt.MaxValue = New Decimal(New Integer() {65536, 0, 0, 0})
+        Me.numPrxPrt.MaxLength = 5
+        Me.numPrxPrt.MaxValue = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.numPrxPrt.MinValue = New Decimal(New Integer() {0, 0, 0, 0})
         Me.numPrxPrt.Name = "numPrxPrt"
         Me.numPrxPrt.Size = New System.Drawing.Size(50, 20)
