@@ -494,6 +494,7 @@ Public Class ClsITF012
             LP_DataSaveProc()
             With New ClsITF019(ITZ99Z, ITF099, 2)
                 .ShowDialog()
+                .Dispose()
             End With
             ' LP_DataSaveProc dropped the table before the dialog opened. Reloading it here keeps
             ' intXML and the rows in step for a later save from the toolbar.
