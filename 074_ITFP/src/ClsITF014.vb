@@ -305,7 +305,10 @@ Partial Public Class ClsITF014
     '   機能：lnk_ROS3_teigi_PATHクリック処理
     '---------------------------------------------------------------------------------------
     Private Sub LinkLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lnk_ROS3_teigi_PATH.Click
-        Dim strInitDir As String
+        Dim strInitDir As String = ""
+        If Trim(txt_ROS3_teigi.Text) <> "" Then
+            strInitDir = System.IO.Path.GetDirectoryName(Trim(txt_ROS3_teigi.Text))
+        End If
 
         ctlDlg.InitialDirectory = ITZ99Z.Combine(strInitDir, String.Empty)
 
