@@ -730,7 +730,7 @@ SET_ERROR:
                wrkDt.Rows(intCnt).Item("CF019_TRI_CD") = ITZ99Z.p_strVenderCD And _
                wrkDt.Rows(intCnt).Item("CF019_SR_KBN") = strSndRcv And _
                wrkDt.Rows(intCnt).Item("CF019_PRT_NO") = CType(Prt_NO, String) And _
-               wrkDt.Rows(intCnt).Item("CF019_FILE_ID") = Trim(Me.cbo_File_ID.Text.Split(":")(0)) Then
+               wrkDt.Rows(intCnt).Item("CF019_FILE_ID") = ITZ99Z.p_ITZ09A.LeftB(Trim(Me.cbo_File_ID.Text.Split(":")(0)), 8) Then
 
                 wrkDt.Rows(intCnt).Item("CF019_DATA_NM") = Trim(Me.txt_DATA_NM.Text)
                 wrkDt.Rows(intCnt).Item("CF019_REC_SIZE") = Trim(Me.num_REC_SIZE.Text)
