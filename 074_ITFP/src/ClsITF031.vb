@@ -55,7 +55,7 @@ Partial Public Class ClsITF031
         tbbPreview.Enabled = False
 
         'フォームプロパティを取得
-        If ITZ99Z.p_ITZ09E.GetConfFile("ITEF", "ITF03") = True Then
+        If ITZ99Z.p_ITZ09E.GetConfFile("ITFP", "ITF03") = True Then
             With ITZ99Z.p_ITZ09E
                 '読み込んだXMLを完成したDatasetに変換後,フォームプロパティセット
                 .SetFrmProp(Me.Name, Me, .p_dsFuncConf.Tables("ITF03"))
