@@ -528,7 +528,7 @@ Partial Public Class ClsITF042
                         .wk_NAME = sTmp.wk_NAME
                         .wk_NAMEFLG = sTmp.wk_NAMEFLG
                         .wk_NAMEID = sTmp.wk_NAMEID
-                        .wk_NAMEFLG = sTmp.wk_NAMEIDFLG
+                        .wk_NAMEIDFLG = sTmp.wk_NAMEIDFLG
                         .wk_POS = sTmp.wk_POS
                         .wk_POSFLG = sTmp.wk_POSFLG
                         .wk_LEN = sTmp.wk_LEN
