@@ -454,6 +454,11 @@ Partial Public Class ClsITF041
 
         If pr_blnMultiData = True Then
             Dim astr() As String = Split(CboDataKind.Text, ":")
+            If astr.Length < 2 Then
+                FLG_CTL = "KEY"
+                Call LP_SetDisplayStatus()
+                Return False
+            End If
             If rdoFix.Checked = True Then
                 ' astr(1) is the text between the first and second colon of the selected item.
                 ' This relies on an item being selected and on its display name holding no colon.
@@ -487,7 +492,7 @@ Partial Public Class ClsITF041
             End If
         End With
 
-        ' This always returns True, whether or not a file was found or loaded.
+        ' This returns True whether or not a file was found or loaded.
         Return True
 
     End Function
