@@ -407,7 +407,7 @@ Partial Public Class ClsITF042
                     '--------------------------------------------------------------
                     '中間の場合
                     '--------------------------------------------------------------
-                    If dbOUT.p_ITZ09D.GetMDBTableInfo(strTB(ii), drowTB) Then
+                    If Not dbOUT.p_ITZ09D Is Nothing AndAlso dbOUT.p_ITZ09D.GetMDBTableInfo(strTB(ii), drowTB) Then
 
 
                         'データが存在する場合のみ
