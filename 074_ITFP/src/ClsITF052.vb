@@ -233,7 +233,7 @@ Public Class ClsITF052
 			End If
 
 			'outside
-			ExportOutSideData()
+			If ExportOutSideData() = False Then Return False
 
 			Return True
 		Catch ex As Exception
@@ -376,8 +376,7 @@ Public Class ClsITF052
 
 	'outside Trn出力
 	Public Function ExportOutSideData() As Boolean
-		' Nothing in this function sets this to False, so the function returns True on every
-		' path. Table errors only reach the user through the message box.
+		' A table error sets this to False, so the function returns False.
 		Dim dblException As Boolean = True
 		Dim objITO99Z As ITOP.ClsITO99Z
 		Dim strDBPath, tmpStr As String
@@ -423,6 +422,11 @@ Public Class ClsITF052
 				End If
 			Next i
 		Else
+			objITO99Z = Nothing
+			Return True
+		End If
+		' Every Key3 blank names no table, so there is nothing to export.
+		If c = 0 Then
 			objITO99Z = Nothing
 			Return True
 		End If
@@ -484,6 +488,8 @@ Public Class ClsITF052
 			' Any failure ends the loop, so the remaining tables are not exported. Files
 			' already written stay on disk.
 			MsgBox(ex.ToString)
+			ITZ99Z.WriteLog("ClsITF052", "ExportOutSideData", ex.Message)
+			dblException = False
 		End Try
 
 		' Closes the external connection after the loop ends, whether or not a table failed.
