@@ -105,4 +105,36 @@ Public Class CaldaLioTests
         End Try
     End Sub
 
+    ' V7 の画面 (clsV7Print) のプレビュー: 設定ファイルに保存した用紙 (A3) がレポートに入る
+    Private Class V7PreviewProbe
+        Inherits CaldaLio.clsV7Print
+        Public Sub New(ds As DataSet, rpt As String, setting As String, id As String)
+            MyBase.New(ds, rpt, setting, id)
+        End Sub
+        Public ReadOnly Property Options As PrintOptions
+            Get
+                Return CType(crv.ReportSource, ReportDocument).PrintOptions
+            End Get
+        End Property
+    End Class
+
+    <Fact>
+    Public Sub V7PrepareReportAppliesTheSavedPaperSize()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Directory.CreateDirectory(dir)
+        Dim rpt As String = Path.Combine(dir, "R1.rpt")
+        File.WriteAllText(rpt, "R1")
+        Dim setting As String = Path.Combine(dir, "GN.xml")
+        Dim gn As New WeldeVio.clsGeneralXml(setting)
+        gn.initWriteXml()
+        gn.setNewData("PRINTSETTING", "R1", "PAPERSIZE", "A3")
+        gn.xmlFileMake()
+        Dim ds As New DataSet
+        ds.Tables.Add("T").Columns.Add("A")
+        Using frm As New V7PreviewProbe(ds, rpt, setting, "R1")
+            Assert.True(frm.PrepareReport(False))
+            Assert.Equal(PaperSize.PaperA3, frm.Options.PaperSize)
+        End Using
+    End Sub
+
 End Class
