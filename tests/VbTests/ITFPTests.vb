@@ -520,4 +520,39 @@ Public Class ITFPTests
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobDataKinds))
     End Sub
 
+    ' HTTPS (ClsITF011) を、別チェーン 7777 の接続の行 (区分 0) もある CFHTTPS で保存する: 7777 の行は残り、取引先の行 (区分 2) ができる
+    Private Shared Sub JobHttpsTwoChains()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Drive(seen, New Dictionary(Of String, Action(Of Form)))
+                              Using f As New ITFP.ClsITF011(Session(), New ITFP.ClsITF099)
+                                  f.Show()
+                                  Dim enc As ComboBox = CType(IT1PartApp.Ctl(f, "cboGetEncodNM"), ComboBox)
+                                  enc.SelectedIndex = enc.FindString("932:")
+                                  CType(IT1PartApp.Ctl(f, "cboDelimit"), ComboBox).SelectedIndex = 1
+                                  CType(IT1PartApp.Ctl(f, "chkBASFlg"), CheckBox).Checked = True
+                                  Enter(f, "txtConIp=http://127.0.0.1/edi/", "txtUId=U1", "txtYID=Y1", "txtMID=M1", "txtPswd=P1", "txtBasUid=B1", "txtBasPwd=BP")
+                                  Press(f, 1)
+                              End Using
+                              tmr.Stop()
+                              Dim ds As New DataSet
+                              ds.ReadXml(Path.Combine(root, "conf", "8888", "CFHTTPS.xml"))
+                              Return String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("CF011_DAT_KBN") & "/" & r("CF011_SYA_CD") & "/" & r("CF011_TRI_CD") & "/" & r("CF011_CON_IP") & "/" & r("CF011_UID")))
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub HttpsSettingsKeepTheOtherChainsRow()
+        Dim root As String = IT1PartApp.Make("")
+        Dim conf As String = Path.Combine(root, "conf", "8888", "CFHTTPS.xml")
+        Dim ds As New DataSet
+        ds.ReadXml(conf)
+        Dim other As DataRow = ds.Tables(0).Rows.Add(ds.Tables(0).Rows(0).ItemArray)
+        other("CF011_SYA_CD") = "7777" : other("CF011_CON_IP") = "http://127.0.0.2/edi/"
+        ds.WriteXml(conf)
+        Assert.Equal("0/8888//http://127.0.0.1/edi//,0/7777//http://127.0.0.2/edi//,2/8888/111111/http://127.0.0.1/edi//U1",
+                     IT1PartApp.Run(root, AddressOf JobHttpsTwoChains))
+    End Sub
+
 End Class
