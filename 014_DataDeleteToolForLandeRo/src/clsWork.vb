@@ -30,12 +30,13 @@ Public Class clsWork
             Dim regPath As String = "SOFTWARE\EVRIFEN\QUATEREN"
             ' A missing key leaves rk as Nothing. That exception and any read failure both return
             ' an empty string, which Main treats as no registry entry.
-            Dim rk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath, False)
+            Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath, False)
             Dim result As String = CStr(rk.GetValue("INSTALL_DIR"))
             If result Is Nothing Then
                 result = String.Empty
             End If
             Return result
+            End Using
         Catch ex As Exception
             Return String.Empty
         End Try
