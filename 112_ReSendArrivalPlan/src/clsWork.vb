@@ -40,7 +40,7 @@ Public Class clsWork
             Dim regSubKey As String = "SOFTWARE\FIP\QUATEREN"
             ' OpenSubKey returns Nothing when the key is absent. GetValue then throws and the
             ' Catch returns an empty string, the same result as a missing INSTALL_DIR value.
-            Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey, False)
+            Using regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey, False)
 
             'レジストリからiTERANのインストールフォルダを取得
             Dim installDir As String = CType(regkey.GetValue("INSTALL_DIR"), String)
@@ -51,6 +51,7 @@ Public Class clsWork
             End If
 
             Return installDir
+            End Using
 
         Catch ex As Exception
             Return String.Empty
@@ -101,7 +102,7 @@ Public Class clsWork
 
         Try
             Dim regSubKey As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall"
-            Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey, False)
+            Using regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey, False)
             Dim instaledCount As Integer = 0
 
             ' A missing Uninstall key, or any subkey that cannot be read, throws and makes the
@@ -109,8 +110,10 @@ Public Class clsWork
             Dim keyNames As String() = regkey.GetSubKeyNames()
             For Each keyName As String In keyNames
 
-                Dim nextkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey + Path.DirectorySeparatorChar + keyName, False)
-                Dim dispName As String = CType(nextkey.GetValue("DisplayName"), String)
+                Dim dispName As String
+                Using nextkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey + Path.DirectorySeparatorChar + keyName, False)
+                    dispName = CType(nextkey.GetValue("DisplayName"), String)
+                End Using
 
                 'dispNameがnothingの時がある
                 If dispName IsNot Nothing Then
@@ -126,6 +129,7 @@ Public Class clsWork
             Next
 
             Return instaledCount
+            End Using
 
         Catch ex As Exception
 
