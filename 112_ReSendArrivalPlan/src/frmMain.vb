@@ -119,8 +119,8 @@ Public Class frmMain
             MsgBox(strMsg, MsgBoxStyle.OKOnly Or MsgBoxStyle.Information, "完了")
 
         Catch ex As Exception
-            Throw New Exception("予期せぬエラーが発生しました。" & vbCrLf & _
-                                ex.Message)
+            MsgBox("予期せぬエラーが発生しました。" & vbCrLf & _
+                   ex.Message, MsgBoxStyle.OKOnly Or MsgBoxStyle.Critical, "入荷予定再送信ツール")
         End Try
 
     End Sub
