@@ -1165,6 +1165,7 @@ Public Class ClsITOPD022
                         End If
                     End If
                 End If
+                If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
             End If
         Else
             ' A non-mixable record that allows several per line fills the line by the same length
@@ -1186,6 +1187,7 @@ Public Class ClsITOPD022
                         strOld = String.Empty
                         Return strOld
                     End If
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 Else
                     strOld = strOld & strNew
                     Return strOld
