@@ -289,7 +289,7 @@ Public Class ClsITOPD022
                         End If
                         '【ELSEでのレコード長チェックは不要（複数レコードで使用可能性があるため）】
                         If clsNew.strUsage = "YES" Then
-                            If IsDBNull(clsNew.strIdent) Then
+                            If clsNew.strIdent = String.Empty Then
                                 '（番組マスタ;レコード識別子が未入力）
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", "ClsITOPD022")
                                 Return False
@@ -346,9 +346,9 @@ Public Class ClsITOPD022
                         Case "MIXEDREC"
                             If Not IsDBNull(drs(i)("VALUE")) Then clsNew.strMixedRec = drs(i)("VALUE")
                         Case "RECLEN"
-                            ' In FIXED format, a non-numeric length becomes 0, which the
+                            ' A non-numeric length becomes 0, which in FIXED format the
                             ' record-length check then rejects.
-                            If Me.strFormat = "FIXED" And Not IsNumeric(drs(i)("VALUE")) Then
+                            If Not IsNumeric(drs(i)("VALUE")) Then
                                 clsNew.intRecLen = 0
                             Else
                                 clsNew.intRecLen = CInt(drs(i)("VALUE"))
@@ -658,6 +658,7 @@ Public Class ClsITOPD022
             ITZ99Z.WriteLog("ClsITOPD022", "CreateSndFile", "送信ファイルパス=" & strFileName, ex.Message)
             Return False
         End Try
+        Try
 
         'ヘッダー行を編集
         Dim drs() As DataRow = dsTemp.Tables(0).Select()
@@ -981,7 +982,9 @@ Public Class ClsITOPD022
             Me.objSwriter.WriteLine(strRec1)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
 
@@ -1010,6 +1013,7 @@ Public Class ClsITOPD022
             ITZ99Z.WriteLog("ClsITOPD022", "CreateSndFileCSV", "送信ファイルパス=" & strFileName, ex.Message)
             Return False
         End Try
+        Try
 
         'ヘッダー行を編集
         Dim drEntity As DataRow
@@ -1125,7 +1129,9 @@ Public Class ClsITOPD022
             objSwriter.WriteLine(strRec)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
         Return True
 
 
@@ -1184,7 +1190,7 @@ Public Class ClsITOPD022
                     'レコード長にゼロパディング（基本レコード長に満たない場合のみ）
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
-                    strOld = String.Empty
+                    strOld = strNew
                     Return strOld
                 End If
 
@@ -1210,6 +1216,7 @@ Public Class ClsITOPD022
 
             ' This point is reached only when the buffer is empty and strNew alone is at least
             ' intBaseLen bytes long. Every other mixed case has already returned above.
+            objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
             If paraStruct.strMultiRec = "YES" Then
                 ' ''複数レコードの場合
 
@@ -1263,7 +1270,7 @@ Public Class ClsITOPD022
                     'レコード長にゼロパディング（基本レコード長に満たない場合のみ）
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
-                    strOld = String.Empty
+                    strOld = strNew
                 End If
                 Return strOld
 
@@ -1276,6 +1283,8 @@ Public Class ClsITOPD022
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
                     strOld = String.Empty
+                Else
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 End If
 
             Else
