@@ -767,7 +767,7 @@ Public Class ClsITOPJP051
                     Else
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf intLen = intBaseLen Then
@@ -825,6 +825,7 @@ Public Class ClsITOPJP051
                     End If
                 End If
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
         Else
             '単レコード時のレコード長による処理
             If paraStruct.strMultiRec = "YES" Then
@@ -837,12 +838,12 @@ Public Class ClsITOPJP051
                     Else
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf intLen = intBaseLen Then
                     If strOld = String.Empty Then
-                        '   再処理のため処理を行わない
+                        objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Else
                         strOld += strNew
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
@@ -991,7 +992,7 @@ Public Class ClsITOPJP051
                             End If
                             If objStruct.strUsage = "YES" Then
                                 '//使用する場合には識別子を定義なしの場合にはFalseコール
-                                If IsDBNull(CObj(objStruct.strIdent)) = True Then
+                                If objStruct.strIdent = String.Empty Then
                                     Call ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", Me.Text)
                                     blnRet = False
                                     Exit For
@@ -1047,7 +1048,7 @@ Public Class ClsITOPJP051
                                 End If
                             Case "RECLEN"
                                 '//レコード長
-                                If strFormat = "FIXED" And IsNumeric(rowSimmer(intIdx).Item("VALUE")) = False Then
+                                If IsNumeric(rowSimmer(intIdx).Item("VALUE")) = False Then
                                     objStruct.intRecLen = 0
                                 Else
                                     objStruct.intRecLen = rowSimmer(intIdx).Item("VALUE")
