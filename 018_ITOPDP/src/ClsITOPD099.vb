@@ -677,7 +677,10 @@ Public Class ClsITOPD099
                             clcPara.Item(ctlPara & j.ToString).ReadOnly = Not CBool(drwCTL(i).Item("Value"))
                             clcPara.Item(ctlPara & j.ToString).TabStop = CBool(drwCTL(i).Item("Value"))
                         Catch
-                            clcPara.Item(ctlPara & j.ToString).Enabled = CBool(drwCTL(i).Item("Value"))
+                            Try
+                                clcPara.Item(ctlPara & j.ToString).Enabled = CBool(drwCTL(i).Item("Value"))
+                            Catch
+                            End Try
                         End Try
                     Next
                 Case "TEXT"
