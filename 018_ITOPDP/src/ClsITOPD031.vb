@@ -169,8 +169,8 @@ Partial Public Class ClsITOPD031
                         ' The configured REPORT value is joined to the base report path. If the
                         ' path stays empty, message 3 is shown below.
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drRec) = True Then
-                            StrTemp = CStr(drRec(0)("VALUE"))
-                            If IsDBNull(StrTemp) = False Then
+                            If IsDBNull(drRec(0)("VALUE")) = False Then
+                                StrTemp = CStr(drRec(0)("VALUE"))
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, StrTemp)
                             End If
                         End If
@@ -178,8 +178,8 @@ Partial Public Class ClsITOPD031
                         'スキーマパスの取得
                         strSchemaPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drRec) = True Then
-                            StrTemp = CStr(drRec(0)("VALUE"))
-                            If IsDBNull(StrTemp) = False Then
+                            If IsDBNull(drRec(0)("VALUE")) = False Then
+                                StrTemp = CStr(drRec(0)("VALUE"))
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, StrTemp)
                             End If
                         End If
