@@ -190,16 +190,16 @@ Public Class ClsITOPD041
                 ' either is checked. A missing report gives message 3 and a missing schema
                 ' gives message 4.
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drChoice) = True Then
-                    strChoRepPath = CStr(drChoice(0)("VALUE"))
-                    If IsDBNull(strChoRepPath) = False Then
+                    If IsDBNull(drChoice(0)("VALUE")) = False Then
+                        strChoRepPath = CStr(drChoice(0)("VALUE"))
                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strChoRepPath)
                     End If
                 End If
 
                 strSchemaPath = String.Empty
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drChoice) = True Then
-                    strChoRepPath = CStr(drChoice(0)("VALUE"))
-                    If IsDBNull(strChoRepPath) = False Then
+                    If IsDBNull(drChoice(0)("VALUE")) = False Then
+                        strChoRepPath = CStr(drChoice(0)("VALUE"))
                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strChoRepPath)
                     End If
                 End If
