@@ -201,8 +201,8 @@ Public Class ClsITOPJP031
                         'スキーマファイル名を取得
                         Me.strSchemaPath = String.Empty
                         If Me.ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), DR) Then
-                            vntReportName = CStr(DR(0).Item("VALUE"))
-                            If Not IsDBNull(vntReportName) Then
+                            If Not IsDBNull(DR(0).Item("VALUE")) Then
+                                vntReportName = CStr(DR(0).Item("VALUE"))
                                 Me.strSchemaPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strSchemaPath, vntReportName)
                             End If
                         End If
@@ -233,8 +233,8 @@ Public Class ClsITOPJP031
                         'レポート設定ファイルの取得
                         Me.strReportPath = String.Empty
                         If Me.ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), DR) Then
-                            vntReportName = CStr(DR(0).Item("VALUE"))
-                            If Not IsDBNull(vntReportName) Then
+                            If Not IsDBNull(DR(0).Item("VALUE")) Then
+                                vntReportName = CStr(DR(0).Item("VALUE"))
                                 Me.strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, vntReportName)
                             End If
                         End If
@@ -281,8 +281,8 @@ Public Class ClsITOPJP031
             'レポート設定ファイルの取得
             Me.strReportPath = String.Empty
             If Me.ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), companies) Then
-                vntReportName = CStr(companies(0).Item("VALUE"))
-                If Not IsDBNull(vntReportName) Then
+                If Not IsDBNull(companies(0).Item("VALUE")) Then
+                    vntReportName = CStr(companies(0).Item("VALUE"))
                     Me.strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, vntReportName)
                 End If
             End If
