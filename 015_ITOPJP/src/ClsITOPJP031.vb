@@ -251,6 +251,7 @@ Public Class ClsITOPJP031
                             Else
                                 obj.PrintReport()
                             End If
+                            obj.Dispose()
                             obj = Nothing
                         End If
 
@@ -296,9 +297,10 @@ Public Class ClsITOPJP031
             obj = New ITZP.ClsITZ014(Me.ITZ99Z)
             obj.PrepareReport(Me.strReportPath, strReportID, Me.dsTemp)
             If Not obj.PrintReport() Then
-
+                obj.Dispose()
                 Return False
             Else
+                obj.Dispose()
                 Return True
             End If
 
