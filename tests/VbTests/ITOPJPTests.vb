@@ -70,6 +70,15 @@ Public Class ITOPJPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCreate).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub BillingDataSkipsASlipWithoutLines()
+        ' 明細の無い伝票 D0000 は写さず、続く D0001 の請求を作る
+        Dim sql As String = KSH.Replace("'D0001'", "'D0000'") & KSH & KSM(1, "490123456789", 10, 120, "1200")
+        Assert.Equal({"D0001/202612/20261210/80/1200/1200/1/0/N1", "1/4901234567894/10/120/1200/2/202612",
+                      "2026年12月度の請求データを作成しました"},
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCreate).Split(CChar(vbLf)))
+    End Sub
+
     ' 請求データ確定 (061): 送信済 (SKY_FLG 1) の請求を確定 (2) にし、元の伝票 (KSH_FIL_NUM1) も確定にする
     Private Shared Sub JobConfirm()
         ITOPTestApp.Answer(Function()
