@@ -102,6 +102,46 @@ Public Class ITOPDPTests
                       "D0001/1/4901234567890/10/10/120/1200", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
+    ' 納品リスト (041): 選んだ納品日の出荷確定済の伝票をプレビューする。明細の無い伝票も LEFT JOIN で残る
+    Private Shared Sub JobDeliveryList()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
+                               Dim seen As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 300}
+                               AddHandler tmr.Tick, Sub()
+                                                        Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                        If top Is Nothing Then Exit Sub
+                                                        seen.Add(top.Name & If(top.Name = "", " " & ITFPTests.MsgText(top), ""))
+                                                        top.DialogResult = DialogResult.Cancel
+                                                    End Sub
+                               tmr.Start()
+                               Using frm As New ITOPDP.ClsITOPD041(s, New ITOPDP.ClsITOPD099(s), 1, ito)
+                                   frm.Show()
+                                   ITOPTestApp.Ctl(frm, "cboSyoriDate").Text = "2026/12/10"
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryListPreviewsASlipWithoutLines()
+        Dim root As String = ITOPTestApp.MakeApp("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_FIL_NUM1,DNH_FIL_NUM4,DNH_DEL_F) " &
+                                                 "VALUES ('8888','B1','G1','M1','V1',20261210,'D0001',0,20261210,'2026/12/09 10:00:00',0,0,0);" & vbLf)
+        For Each d As String In {"rpt", "xsd"}
+            Directory.CreateDirectory(Path.Combine(root, d, "8888"))
+            For Each f As String In Directory.GetFiles(Path.Combine(IT1PartApp.Repo(), "app", d, "8888"))
+                File.Copy(f, Path.Combine(root, d, "8888", Path.GetFileName(f)))
+            Next
+        Next
+        Assert.Equal("ClsITZ014", ITOPTestApp.RunInApp(root, AddressOf JobDeliveryList))
+    End Sub
+
     ' 出荷確定 (011): メーカー・納品日・店・時刻・出荷日・荷降場所を順に選んで一覧を出し、選んだ伝票に出荷確定日時と箱数・原価合計を入れる
     Private Shared Sub JobConfirm()
         ITOPTestApp.Answer(Function()
