@@ -149,6 +149,7 @@ Public Class ClsITOPKP000
 #Region "終了時処理"
     '終了後
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
+        MyBase.OnClosed(e)
 
         'コンフィグデータの破棄
         ITZ99Z.p_ITZ09E.DropConfData("ITOPKP")
