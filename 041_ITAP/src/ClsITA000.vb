@@ -325,6 +325,7 @@ Public Class ClsITA000
     ''' </summary>
     ''' <remarks></remarks>
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
+        MyBase.OnClosed(e)
         '操作履歴の記録
         ITZ99Z.p_ITZ09F.WriteOPHistory(3,
                                        ITZ99Z.p_strChainCD,
