@@ -368,6 +368,7 @@ Partial Public Class ClsITA001
     End Sub
 
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
+        MyBase.OnClosed(e)
 
         ' This is written on every close, whether or not the matching start entry was written in
         ' OnLoad.
