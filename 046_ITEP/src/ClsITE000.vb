@@ -113,6 +113,7 @@ Public Class ClsITE000
     End Sub
 
     Protected Overrides Sub OnClosed(e As System.EventArgs)
+        MyBase.OnClosed(e)
 
         '=============================================================================
         With ITZ99Z.p_ITZ09E
