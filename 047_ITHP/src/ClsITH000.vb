@@ -126,6 +126,7 @@ Public Class ClsITH000
     End Sub
 
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
+        MyBase.OnClosed(e)
 
         '操作履歴の書込(終了)
         ITZ99Z.p_ITZ09F.WriteOPHistory(3, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, _
