@@ -89,6 +89,7 @@ Public Class ClsITOPIP000
     End Sub
 
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
+        MyBase.OnClosed(e)
 
         ' Drops the configuration under the same "ITOPIP" key that OnLoad loaded; the two keys
         ' must stay equal.
