@@ -146,6 +146,7 @@ Partial Public Class ClsITX091
     ''' The log runs after the restore, so it records the original codes.
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
+        MyBase.OnClosed(e)
 
         Me.ITZ99Z.p_strChainCD = orgChainCD
         Me.ITZ99Z.p_strVenderCD = orgVenderCD
