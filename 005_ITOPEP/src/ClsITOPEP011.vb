@@ -874,9 +874,13 @@ Public Class ClsITOPEP011
         ' This must come after the new database object is set, because it is built on
         ' ITO99Z.p_ITZ09D.
         ITO99Z.p_ITZ09G = New ITOP.ClsITO09G(ITO99Z.p_ITZ09D, ITO99Z.p_strChainCD, ITO99Z.p_strVenderCD)
-        btnStart_Click(New System.Object, New System.EventArgs)
-        ' The output database connection is closed once the scheduled run returns.
-        ITO99Z.p_ITZ09D.p_oleCon.Close()
+        Try
+            btnStart_Click(New System.Object, New System.EventArgs)
+        Finally
+            ' The output database connection is closed once the scheduled run ends, whether it
+            ' returns or fails.
+            ITO99Z.p_ITZ09D.p_oleCon.Close()
+        End Try
 
     End Function
     'INSERT END 2015/5/21
