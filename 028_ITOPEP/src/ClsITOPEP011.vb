@@ -180,7 +180,7 @@ Public Class ClsITOPEP011
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
 
         ' Returns before the form is locked, so nothing needs undoing on No.
-        If ITZ99Z.p_ITZ09C.ShowMsgBox(94, c_Msg, c_Kakunin) = MsgBoxResult.No Then Return
+        If Not sche_flg AndAlso ITZ99Z.p_ITZ09C.ShowMsgBox(94, c_Msg, c_Kakunin) = MsgBoxResult.No Then Return
 
         ''「開始」後は「処理を行っています」というメッセージを表示
         Me.Cursor = Cursors.WaitCursor
@@ -364,7 +364,7 @@ Public Class ClsITOPEP011
                                 Dim ITZ014 As New ITZP.ClsITZ014(ITZ99Z) ''// 印刷機能拡張
                                 ' The dataset printed here is the one built by ClsITOPEP051, not
                                 ' this form's dsTemp.
-                                ITZ014.PrepareReport(strReportPath, strReportID, ClsITOPEP051.dsTemp)
+                                ITZ014.PrepareReport(strReportPath, strReportID2, ClsITOPEP051.dsTemp)
                                 If ITZ014.PrintReport = False Then
                                     GoTo EXIT_BUTTON_CLICK
                                 End If
@@ -580,7 +580,7 @@ EXIT_BUTTON_CLICK:
                     .p_oleRdr = Nothing
                 Catch ex As Exception
                 End Try
-                LPblnCreateDS = True
+                LPblnCreateDS = False
 
             End If
 
@@ -701,8 +701,8 @@ EXIT_BUTTON_CLICK:
 
     ''' <summary>
     ''' Runs the receive without a user click. It loads the saved checkbox states, builds ITO99Z
-    ''' from ITZ99Z's settings on the OUT_DBPATH database, then calls btnStart_Click, which still
-    ''' asks for confirmation.
+    ''' from ITZ99Z's settings on the OUT_DBPATH database, then calls btnStart_Click, which skips
+    ''' the confirmation for this run.
     ''' </summary>
     Function sche_dateGet() As String
         sche_flg = True
@@ -760,10 +760,13 @@ EXIT_BUTTON_CLICK:
 
         ITO99Z.p_ITZ09G = New ITOP.ClsITO09G(CType(ITO99Z.p_ITZ09D, ITOP.ClsITO09D), ITO99Z.p_strChainCD, ITO99Z.p_strVenderCD)
 
-        btnStart_Click(New Object(), New System.EventArgs())
-
-        ' Closes the connection opened for the OUT_DBPATH database after the receive finishes.
-        ITO99Z.p_ITZ09D.p_oleCon.Close()
+        Try
+            btnStart_Click(New Object(), New System.EventArgs())
+        Finally
+            ' Closes the connection opened for the OUT_DBPATH database after the receive ends,
+            ' whether it returns or fails.
+            ITO99Z.p_ITZ09D.p_oleCon.Close()
+        End Try
 
     End Function
 
