@@ -162,6 +162,8 @@ Public Class ClsITOPEP012
                 objSWriterRec = New System.IO.StreamWriter(strOutDir, False, System.Text.Encoding.GetEncoding("Shift_JIS"))
             End If
         Catch ex As Exception
+            If Not objSReader Is Nothing Then objSReader.Close()
+            If Not objSWriter Is Nothing Then objSWriter.Close()
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, ex.Message, "ClsITOPEP012")
             ITZ99Z.WriteLog("ClsITOPEP012", "SplitData", ex.Message)
             Return False
@@ -183,11 +185,11 @@ Public Class ClsITOPEP012
             Loop
         Else
             If strIdtLine = vbCrLf Then
-                strLineRecord = strLineRecord.Replace(vbCrLf, vbCr)
-                strIdtLine = vbCr
+                strLineRecord = strLineRecord.Replace(vbCrLf, vbLf)
+                strIdtLine = vbLf
             End If
             ' Split takes one Char, so only the first character of strIdtLine is used; CRLF is
-            ' folded to CR first so no LF is left at the start of each record.
+            ' folded to LF first, so data with LF-only line ends splits the same way.
             aryRec = strLineRecord.Split(CType(strIdtLine, Char))
         End If
         objSReader.Close()
@@ -258,6 +260,7 @@ Public Class ClsITOPEP012
                 ' front and drops it, and passes stop when the rest is blank or starts with
                 ' Chr(0). A CSV line takes one pass.
                 Do
+                    lngBuffLen = intMixedRecLen
 
                     'レコード毎１パスの処理
                     For intRecCi = 1 To aryCol.Count
@@ -279,9 +282,13 @@ Public Class ClsITOPEP012
                             ' bounds still use the configured records.
                             Dim aryCol(0) As String
                             aryCol = strLineRecord.Split(","c)
-                            ' intIdtPos is a 1-based column number, and a line with fewer columns
-                            ' throws here. Surrounding double quotes are trimmed before matching.
-                            strIdtRec = aryCol(intIdtPos - 1)
+                            ' intIdtPos is a 1-based column number; a line with fewer columns
+                            ' has no identifier. Surrounding double quotes are trimmed before matching.
+                            If aryCol.Length >= intIdtPos Then
+                                strIdtRec = aryCol(intIdtPos - 1)
+                            Else
+                                strIdtRec = String.Empty
+                            End If
                             strIdtRec = strIdtRec.Trim("""")
                         Else
                             strIdtRec = ITZ99Z.p_ITZ09A.MidB(strLineRecord, intIdtPos, intIdtLen)
@@ -366,9 +373,9 @@ Public Class ClsITOPEP012
 
         '構造体のＩＤキーごとのソート
         Dim dr() As DataRow = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(strFileID).Select("", "KEY2 ASC")
-        ' With zero or one row this returns True with aryCol empty, skipping every check below.
+        ' With zero or one row the table cannot hold the required settings and is rejected.
         If dr.GetUpperBound(0) <= 0 Then
-            Return True
+            Return False
         End If
 
         Dim strRECID As String = String.Empty
