@@ -237,12 +237,15 @@ Public Class ClsITOPEP013
             Return False
         End Try
         'IN/OUT変換
-        If Not (LPblnConvert(objReadStr, dsTemp)) Then
-            ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsITOPEP013)
-            Return False
-        End If
-        'ファイルクローズ
-        objReadStr.Close()
+        Try
+            If Not (LPblnConvert(objReadStr, dsTemp)) Then
+                ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsITOPEP013)
+                Return False
+            End If
+        Finally
+            'ファイルクローズ
+            objReadStr.Close()
+        End Try
         '取り込み0件チェック
         p_blnContainsData = True
         ' Counts the header rows built by LPblnSetWork. A file with no detail lines, or whose
@@ -565,8 +568,8 @@ Public Class ClsITOPEP013
         Dim drKSM As DataRow
         Dim strFilter As String = Nothing
         If blnD = True Then
-            ' The value is compared as text. For example, lngCount 3 gives SJH_ADD_KBN = '3'.
-            strFilter = "SJH_ADD_KBN = '" & lngCount.ToString() & "'"
+            ' The value is compared as text. For example, lngCount 3 gives SJH_FIL_NUM1 = '3'.
+            strFilter = "SJH_FIL_NUM1 = '" & lngCount.ToString() & "'"
         Else
             strFilter = "SJH_UPD_KBN = '" & lngCount.ToString() & "'"
         End If
@@ -584,7 +587,7 @@ Public Class ClsITOPEP013
                 Next dc
             Next lngReadIndex
             If blnD = True Then
-                strFilter = "SJM_ADD_KBN = '" & lngCount.ToString() & "'"
+                strFilter = "SJM_FIL_NUM1 = '" & lngCount.ToString() & "'"
             Else
                 strFilter = "SJM_UPD_KBN = '" & lngCount.ToString() & "'"
             End If
@@ -1411,7 +1414,11 @@ Public Class ClsITOPEP013
                 End If
             Else
                 '新規時のエラー重複チェック
-                strSQL = "SELECT COUNT(*) FROM ITTSJH WHERE" & strFilter
+                strSQL = "SELECT COUNT(*) FROM ITTSJH WHERE" & _
+                            "      SJH_TRI_CD = " & LPstrEditSQL(drW("SJH_TRI_CD"), True) & _
+                            " AND SJH_MSE_CD = " & LPstrEditSQL(drW("SJH_MSE_CD"), True) & _
+                            " AND SJH_SYA_CD = " & LPstrEditSQL(drW("SJH_SYA_CD"), True) & _
+                            " AND SJH_DEN_NO = " & LPstrEditSQL(drW("SJH_DEN_NO"), True)
                 With ITO99Z.p_ITZ09D
                     '数え
                     .OpenReader(.p_oleRdr, strSQL)
@@ -1475,6 +1482,7 @@ NEXT_DENPYO:
                     drtest(intCounter)("SJM_FIL_CHR3") = drW("SJH_TEI_FLG")      '訂正フラグ　セット 2012/10/02
                 Next
             Else
+                blnContainErr = False
                 drW("SJH_FIL_NUM3") = lngFilNum3
                 For intCounter = 0 To drtest.GetUpperBound(0)
                     drtest(intCounter)("SJM_FIL_NUM3") = lngFilNum3
