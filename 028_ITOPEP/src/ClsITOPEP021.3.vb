@@ -447,7 +447,7 @@ Partial Public Class ClsITOPEP021
                 ' first row keeps a status.
                 drcDenTemp(dlbStartIndex).Item("SJH_FIL_NUM4") = editsai(intNewSai, intOldSai)
 
-                intOldSai = intNewSai
+                intOldSai = drcDenTemp(dlbStartIndex).Item("SJH_FIL_NUM4")
                 strOldKey = strNewKey
 
             Next
