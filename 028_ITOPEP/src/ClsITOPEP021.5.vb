@@ -77,8 +77,10 @@ Partial Public Class ClsITOPEP021
         'wk_strTaiKBN = 先頭からコロンの手前まで
         wk_intStartByte = InStr(CType(clcDetail.Item("txtKaiinNM" & wk_intPos.ToString), ITYP.ClsITY011).Text, ":")
         ' InStr is 1-based and returns the colon's position, so the length is that position minus
-        ' one. For "AB:Name" the colon is at 3, and the category code is "AB".
-        wk_strTaiKBN = Mid(CType(clcDetail.Item("txtKaiinNM" & wk_intPos.ToString), ITYP.ClsITY011).Text, 1, wk_intStartByte - 1)
+        ' one. For "AB:Name" the colon is at 3, and the category code is "AB". With no colon the
+        ' whole text is kept.
+        wk_strTaiKBN = CType(clcDetail.Item("txtKaiinNM" & wk_intPos.ToString), ITYP.ClsITY011).Text
+        If wk_intStartByte > 0 Then wk_strTaiKBN = Mid(wk_strTaiKBN, 1, wk_intStartByte - 1)
 
         Dim objITOPEP022 As New ITOPEP.ClsITOPEP022(ITZ99Z, ITO99Z, wk_strDenNO, wk_strTaiKBN)
         ' ShowDialog blocks here until the detail dialog closes, so this list stays disabled for
