@@ -138,6 +138,10 @@ Partial Public Class ClsITOPEP022
             CType(clcDetail("txtNouhinCD" & intLoopCnt.ToString()), ITYP.ClsITY011).Visible = True
             CType(clcDetail("txtFree" & intLoopCnt.ToString()), ITYP.ClsITY011).Visible = True
 
+            CType(clcDetail("lblKSuryo" & intLoopCnt.ToString()), Label).ForeColor = CType(clcDetail("lblSSuryo" & intLoopCnt.ToString()), Label).ForeColor
+            CType(clcDetail("lblKTanisu" & intLoopCnt.ToString()), Label).ForeColor = CType(clcDetail("lblSTanisu" & intLoopCnt.ToString()), Label).ForeColor
+            CType(clcDetail("lblKGenka" & intLoopCnt.ToString()), Label).ForeColor = CType(clcDetail("lblSGenka" & intLoopCnt.ToString()), Label).ForeColor
+
             'テーブルバインド
             With drcDenTemp.Item(intLoopCnt - 1 + (intStartRow - 1))
 
