@@ -171,7 +171,7 @@ Public Class ClsITOPEP031
 #Region " フォーム「 OnClosedイベント 」の処理  (private 子ﾌｫｰﾑから) "
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
         '2008.2.22_팝업화-----------------→
-        ITZ99Z.p_ITZ09E.DropConfData("ITOPEP", "ITOPEP05", "ITOPEP05")
+        ITZ99Z.p_ITZ09E.DropConfData("ITOPEP", "ITOPEP03", "ITOPEP03")
         '----------------------←
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, _
                 ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, _
@@ -354,7 +354,11 @@ Public Class ClsITOPEP031
                 '2009.06.08 パフォーマンス UPD 캐쉬 START
                 Me.Cursor = Cursors.WaitCursor
                 ' The dataset is loaded once and then used by whichever writer runs.
-                LP_CreateDataSet()
+                If Not LP_CreateDataSet() Then
+                    objSwriter.Close()
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
                 Me.dsTemp = Me.dsTemp
                 '2009.06.08 パフォーマンス UPD 캐쉬 END
 
@@ -389,7 +393,7 @@ Public Class ClsITOPEP031
                 '-----------------------
                 '解放
                 '-----------------------
-                ITZ99Z.p_ITZ09E.DropConfData("", "", "FSJFMT")
+                ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
                 ' The wait cursor is restored only on this path; the earlier exits never set it.
                 Me.Cursor = Cursors.Default
 
@@ -439,6 +443,7 @@ Public Class ClsITOPEP031
         strSQL = strSQL & " COUNT(*) " & vbNewLine
         strSQL = strSQL & " FROM  ITTSJH" & vbNewLine
         strSQL = strSQL & " WHERE ITTSJH.SJH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbNewLine
+        strSQL = strSQL & " AND ITTSJH.SJH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbNewLine
         strSQL = strSQL & " AND ITTSJH.SJH_DEL_F = 0" & vbNewLine
         If rdoJusin.Checked = True Then
             '検索有り
@@ -648,13 +653,14 @@ Public Class ClsITOPEP031
 
 
             '2009.06.08 パフォーマンス UPD 캐쉬 START
-            ITO99Z.p_ITZ09D.OpenDataSet(Me.dsTemp, "ITTSJHM", strSQL)
+            Return ITO99Z.p_ITZ09D.OpenDataSet(Me.dsTemp, "ITTSJHM", strSQL)
             '2009.06.08 パフォーマンス UPD 캐쉬 END
 
         Catch ex As Exception
             '#2303 Ver.3 2015/10/09 UPDATE START-------------------------------------------------
             MsgBox(ex.ToString)
             '#2303 Ver.3 2015/10/09 UPDATE E N D-------------------------------------------------
+            Return False
         End Try
 
     End Function
@@ -903,7 +909,7 @@ Public Class ClsITOPEP031
                     If strOld <> String.Empty Then
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                     'ちょっと＝
@@ -951,7 +957,7 @@ Public Class ClsITOPEP031
                         If strOld <> String.Empty Then
                             strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                             objSwriter.WriteLine(strOld)
-                            strOld = String.Empty
+                            strOld = strNew
                             Return strOld
                         End If
                         'ちょっと＝
@@ -980,7 +986,7 @@ Public Class ClsITOPEP031
                 If strOld <> String.Empty Then
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
-                    strOld = String.Empty
+                    strOld = strNew
                     Return strOld
                 End If
                 'ちょっと＝
@@ -1132,7 +1138,7 @@ Public Class ClsITOPEP031
                             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード使用有無未設定", Me.Text)
                             GoTo EXIT_PROC
                         ElseIf rec.strUsage = "YES" Then
-                            If IsDBNull(rec.strIdent) Then
+                            If rec.strIdent = String.Empty Then
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", Me.Text)
                                 GoTo EXIT_PROC
                             End If
@@ -1436,9 +1442,9 @@ EXIT_PROC:
                 Case "LF"
                     objSwriter.NewLine = Chr(10)
                 Case "TAB"
-                    strIdtLine = Chr(9)
+                    objSwriter.NewLine = Chr(9)
                 Case Else
-                    strIdtLine = ""
+                    objSwriter.NewLine = ""
             End Select
 
             strOutData = String.Empty
