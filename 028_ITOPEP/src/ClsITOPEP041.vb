@@ -192,8 +192,8 @@ Public Class ClsITOPEP041
                                                       "SCHEMA", _
                                                       ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                                       rows) Then
-                            strDataName = rows(0)("VALUE")
-                            If Not IsDBNull(strDataName) Then
+                            If Not IsDBNull(rows(0)("VALUE")) Then
+                                strDataName = rows(0)("VALUE")
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strDataName)
                             End If
                         End If
@@ -222,8 +222,8 @@ Public Class ClsITOPEP041
                                                       "REPORT", _
                                                       ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                                       rows) Then
-                            strDataName = rows(0)("VALUE")
-                            If Not IsDBNull(strDataName) Then
+                            If Not IsDBNull(rows(0)("VALUE")) Then
+                                strDataName = rows(0)("VALUE")
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strDataName)
                             End If
                         End If
@@ -395,8 +395,8 @@ Public Class ClsITOPEP041
             'レポートファイルの存在確認
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rows) Then
-                strDataName = rows(0)("VALUE")
-                If Not IsDBNull(strDataName) Then
+                If Not IsDBNull(rows(0)("VALUE")) Then
+                    strDataName = rows(0)("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strDataName)
                 End If
             End If
