@@ -253,7 +253,7 @@ Public Class ClsITOPEP051
 				'商品区分
 				tempDR("RA032_SHO_KBN") = drcDen(i).Item("SJM_SHO_KBN")
 				'商品名
-				tempDR("RA032_SHO_NM") = drcDen(i).Item("NYM_SHO_NM")
+				tempDR("RA032_SHO_NM") = IIf(IsDBNull(drcDen(i).Item("NYM_SHO_NM")), drcDen(i).Item("SJM_SHO_NM"), drcDen(i).Item("NYM_SHO_NM"))
 				'数量
 				tempDR("RA032_SJM_SU") = drcDen(i).Item("SJM_SU")
 				'原単価
