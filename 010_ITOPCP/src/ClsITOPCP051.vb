@@ -345,7 +345,7 @@ Public Class ClsITOPCP051
 		End If
 		Call objSwriter.Close()
 
-		Call ITZ99Z.p_ITZ09E.DropConfData("", "", "FIYFMT")
+		Call ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
 		'カーソルを元に戻す
 		Me.Cursor = Cursors.Default
 
@@ -973,7 +973,7 @@ Multi_Shori2:
 						GoTo Exit_Proc
 					ElseIf objStruct.strUsage = "YES" Then
 						'レコード識別子
-						If IsDBNull(objStruct.strIdent) = True Then
+						If objStruct.strIdent = String.Empty Then
 							Call ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
 							 "設定ファイル不備_レコード識別子未設定", Me.Text)
 							blnRet = False
@@ -1310,9 +1310,9 @@ Exit_Proc:
 				Case "LF"
 					objSwriter.NewLine = Chr(10)
 				Case "TAB"
-					strIdtLine = Chr(9)
+					objSwriter.NewLine = Chr(9)
 				Case Else
-					strIdtLine = ""
+					objSwriter.NewLine = ""
 			End Select
 
 
