@@ -246,10 +246,10 @@ Public Class ITOPEPTests
     End Sub
 
     ' 仕入実績ファイル (サンプルチェーンの TSJFMT: 伝票ヘッダ DH と明細 DM) の、伝票 1 件・明細 2 行の中身 (取引先は 6 桁)
-    Private Shared Function Received(ByVal root As String) As String
-        Return "DH111111M120261205D0000001S0010000001560".PadRight(60) & vbCrLf &
-               "DM0149012345678900001000000120".PadRight(60) & vbCrLf &
-               "DM0249012345678910000300000120".PadRight(60) & vbCrLf
+    Private Shared Function Received(ByVal root As String, Optional ByVal lineEnd As String = vbCrLf) As String
+        Return "DH111111M120261205D0000001S0010000001560".PadRight(60) & lineEnd &
+               "DM0149012345678900001000000120".PadRight(60) & lineEnd &
+               "DM0249012345678910000300000120".PadRight(60) & lineEnd
     End Function
 
     ' 仕入実績受信 (011 の開始): 全銀TCP で受け (012)、分けて (ClsITOPEP012.SplitData)、固定長の伝票ヘッダ / 明細を設定のレイアウトで取り込む (013)
@@ -289,6 +289,20 @@ Public Class ITOPEPTests
         ITOPTestApp.OutDb(root)
         ' 確認に「はい」: 受信の履歴にレコード 3 件、新規 (訂正フラグ 00) の伝票 1 件 (チェーンは取り込み側で補う)・明細 2 行が出力用 DB に入る。
         ' 明細の原価金額 = 原単価 x 数量
+        Assert.Equal({"1/3", "8888/111111/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
+    End Sub
+
+    ' 改行が LF だけの受信ファイル (設定は CRLF) も行ごとに分けて取り込む
+    <Fact>
+    Public Sub ReceiveSplitsAFileWithLfLineEnds()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "2", "TSJFMT", "TSJRCV"))
+        Directory.CreateDirectory(Path.Combine(host, "RECV"))
+        File.WriteAllText(Path.Combine(host, "RECV/TSJRCV.dt0"), Received(root, vbLf), Text.Encoding.GetEncoding("Shift_JIS"))
+        ITOPTestApp.OutDb(root)
         Assert.Equal({"1/3", "8888/111111/M1/20261205/D0000001/00", "01/4901234567890/10/1200", "02/4901234567891/3/360", "仕入実績受信処理を開始します", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITOPTestApp.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
     End Sub
