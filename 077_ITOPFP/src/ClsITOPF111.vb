@@ -420,9 +420,13 @@ Public Class ClsITOPF111
 
         ' Runs the normal receive path; sche_flg is already True here, so the confirmation box is
         ' skipped.
-        btnStart_Click(New Object, New EventArgs)
-        ' Closes the chain database connection opened above once the run finishes.
-        CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleCon.Close()
+        Try
+            btnStart_Click(New Object, New EventArgs)
+        Finally
+            ' Closes the chain database connection opened above once the run ends, whether it
+            ' returns or fails.
+            CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleCon.Close()
+        End Try
 
         Return ret
 
