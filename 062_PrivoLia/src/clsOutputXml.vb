@@ -287,7 +287,7 @@ Public Class clsOutputXml
             ' Renumbers the rows found in the range consecutively from csvNoRangeHead, in the
             ' order Select returns them, since no sort is requested. For example, head 10 with
             ' three matches gives 010, 011 and 012. Changes are neither committed nor saved.
-            DrRec = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & csvNoRangeHead & "' and CSV_NO <= '" & csvNoRangeEnd & "'")
+            DrRec = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & Format(csvNoRangeHead, "000") & "' and CSV_NO <= '" & Format(csvNoRangeEnd, "000") & "'")
             If IsNothing(DrRec) Then Return False
             For intCount As Integer = 0 To DrRec.Length - 1
                 DrRec(intCount).Item(c_CSV_NO) = Format((csvNoRangeHead + intCount), "000")
@@ -300,7 +300,7 @@ Public Class clsOutputXml
     Public Function getLoopCsvNoUnUse(ByVal csvNoRangeHead As Integer, ByVal csvNoRangeEnd As Integer, ByVal userNoSet As Integer, ByVal unUsedCsvNo As Integer) As Boolean
         Try
             Dim DrRec As DataRow()
-            DrRec = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & csvNoRangeHead & "' and CSV_NO <= '" & csvNoRangeEnd & "'")
+            DrRec = Xmlds.Tables(c_OUTPUT_COLUMN).Select("OUTPUT_TYPE='0' and USER_NO_SET = '" & userNoSet & "' and CSV_NO >= '" & Format(csvNoRangeHead, "000") & "' and CSV_NO <= '" & Format(csvNoRangeEnd, "000") & "'")
             If IsNothing(DrRec) Then Return False
             For intCount As Integer = 0 To DrRec.Length - 1
                 ' Same selection as getLoopCsvNo, but numbering starts at unUsedCsvNo. For
@@ -924,11 +924,12 @@ Public Class clsOutputXml
             AryList = geCsvNoAndNoSet()
 
             For intCount As Integer = 0 To AryList.Count - 1
-                ' Only the first RECORD_DETAILS row carrying each such CSV_NO is removed. Further
-                ' rows with the same number stay.
+                ' Every RECORD_DETAILS row carrying each such CSV_NO is removed.
                 Dim arydr As DataRow() = Xmlds.Tables(c_RECORD_DETAILS).Select("CSV_NO='" & Format(AryList(intCount), "000") & "'")
                 If Not IsNothing(arydr) AndAlso arydr.Length > 0 Then
-                    Xmlds.Tables(c_RECORD_DETAILS).Rows.Remove(arydr(0))
+                    For Each dr As DataRow In arydr
+                        Xmlds.Tables(c_RECORD_DETAILS).Rows.Remove(dr)
+                    Next
                 End If
             Next
         Catch ex As Exception
