@@ -177,8 +177,8 @@ Public Class clsInputProc
             XmlUserFixedFile = XmlReader.getDataUsrFixFile(DefineDr)
 
             XmlDefaultFile = System.IO.Path.Combine(strXmlDir, XmlDefaultFile)
-            XmlUserFile = System.IO.Path.Combine(strXmlDir, XmlUserFile)
-            XmlUserFixedFile = System.IO.Path.Combine(strXmlDir, XmlUserFixedFile)
+            If XmlUserFile <> String.Empty Then XmlUserFile = System.IO.Path.Combine(strXmlDir, XmlUserFile)
+            If XmlUserFixedFile <> String.Empty Then XmlUserFixedFile = System.IO.Path.Combine(strXmlDir, XmlUserFixedFile)
 
             ' For ProcType above 0, a missing user definition file is created as a copy of the
             ' default. Later edits to the user file are not overwritten.
@@ -1210,6 +1210,7 @@ Public Class clsInputProc
             Dim ChildRows() As DataRow
             Dim AutoSumColHash As Hashtable = ixml.getAutoSumCol
             For Idx As Integer = 0 To ParentRows.Length - 1
+                ObjCount = 0
                 '入力処理番号（恒常コード）を追加
                 ParentRows(Idx).Item(ParentDBE.getChainCodeDBColumn(ixml.getParentTable)) = strChainCode
 
@@ -1267,7 +1268,7 @@ Public Class clsInputProc
                             hasDuplicate = True
 
                         Case 1, 2
-
+                            hasUpdate = True
                             'delete条件をつくる
                             ObjCount = ParentDBE.executeSQL("DELETE FROM " & ixml.getParentTable & " " & SQLWhere)
                             ' A DELETE result other than 0 is counted as a failed update, the same
@@ -1333,8 +1334,6 @@ Public Class clsInputProc
                                 Next
                             End If
 
-                            '更新可を設定
-                            hasUpdate = True
                             'UPDATEモード
                             hasCommon = True
                     End Select
@@ -1343,9 +1342,7 @@ Public Class clsInputProc
 
                 If hasUpdate = True Then
                     If RelationUsedFlg = True Then
-                        ' ObjCount is not reset for each row. It holds the latest result assigned
-                        ' above, which in insert mode comes from an earlier row's write, and
-                        ' children are written only while it is 0.
+                        ' ObjCount holds this row's delete results; children are written only while it is 0.
                         If ObjCount = 0 Then
 
                             RelationWhere = ixml.getChildSEQcol & " = '" & _
@@ -1802,7 +1799,7 @@ Public Class clsInputProc
         Dim i As Integer
         Dim tmpItem As DataRow
         Try
-
+            If IsNothing(MustCheckAryLst) Then Return True
             For i = 0 To MustCheckAryLst.Count - 1
 
                 ' The empty field is overwritten with c_NO_VALUE. The array is the one held in
@@ -1843,6 +1840,7 @@ Public Class clsInputProc
 
             ' Checking stops at the first limited field that fails, so at most one limit message
             ' is added per row.
+            If IsNothing(LimitCheckAryLst) Then Return True
             For i As Integer = 0 To LimitCheckAryLst.Count - 1
                 'CSV記載のデータ取得
                 CsvData = paraCSVAry(CInt(LimitCheckAryLst.Item(i)) - 1)
@@ -2104,6 +2102,7 @@ Public Class clsInputProc
                 groupTableName = SXML.getTableName(checkSQLID)
                 ' Chain and user code filters are added only when the definition asks for them.
                 ' Without either, the plain SELECT from the SQL definition is used.
+                SQLSelectWhere.Clear()
                 If ixml.getLimitChainWhere(ChkColSearchMulti(chkIdx)) = True Then
                     SQLSelectWhere.Add(SingleDBE.getChainCodeDBColumn(groupTableName), strChainCode)
                 End If
@@ -2211,7 +2210,7 @@ Public Class clsInputProc
 
                                 limitDr = .Tables(0).Select("")
                                 For rcd As Integer = 0 To limitDr.Length - 1
-                                    valueArray.Add(limitDr(rcd).Item(strLimitTmp))
+                                    valueArray.Add(limitDr(rcd).Item(strLimitTmp).ToString)
                                 Next
                             End With
 
@@ -2251,14 +2250,13 @@ Public Class clsInputProc
     End Function
 
     ''' <summary>
-    ''' When no DB group is defined, this returns before getLimitKey. ItemLimitHash then stays
-    ''' Nothing and checkItemLimit accepts every value, including fixed-value and code-list limits.
+    ''' When no DB group is defined, fixed-value and code-list limits are still loaded by getLimitKey.
     ''' </summary>
     Private Function setItemLimitData() As Boolean
         Try
 
             'SELECT文のデータを持つHASHの生成
-            If setGroupDBDataset() = False Then Return False
+            If setGroupDBDataset() = False Then log.DEBUG("[IN_SET_ITEM_LIMIT]--- DBグループは定義されていません")
 
             'LimitTable
             If getLimitKey() = False Then Return False
@@ -2286,8 +2284,7 @@ Public Class clsInputProc
 
                 vAry = DirectCast(ItemLimitHash(strLimitKey), ArrayList)
 
-                ' ArrayList.Contains uses Equals, so the CSV text matches only an equal string. A
-                ' DB value read as the number 5 does not match "5".
+                ' ArrayList.Contains uses Equals, so the CSV text matches only an equal string.
                 If vAry.Contains(strValue) = False Then
                     Return False
                 End If
@@ -2556,7 +2553,7 @@ Public Class clsInputProc
                 ' The parent error count is the number of rows mapped into ParentDs, or the
                 ' non-blank line count when nothing was mapped. The child error count is always
                 ' the line count.
-                ErrParentCount = ParentDs.Tables(0).Rows.Count
+                ErrParentCount = If(IsNothing(ParentDs), 0, ParentDs.Tables(0).Rows.Count)
                 If ErrParentCount = 0 Then
                     ErrParentCount = InsertCSVCount
                 End If
