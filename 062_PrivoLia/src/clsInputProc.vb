@@ -1944,9 +1944,9 @@ Public Class clsInputProc
                                 End If
 
                             Case 2      '日付
-                                ' Unlike types 1 and 9, an empty value fails here because CDate
-                                ' cannot convert an empty string.
+                                ' As with types 1 and 9, an empty value is not checked.
                                 Try
+                                    If strTmp = String.Empty Then Exit Try
                                     Dim DummyDate As Date
                                     DummyDate = CDate(strTmp)
                                 Catch ex As Exception
