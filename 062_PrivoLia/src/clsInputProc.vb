@@ -1191,9 +1191,8 @@ Public Class clsInputProc
             log.DEBUG("親テーブルトランザクションを開始しました")
 
             If RelationUsedFlg = True Then
-                ' The child transaction is skipped when both engines use the same database path.
-                ' Commit and rollback skip the child when the engine names match, so the two tests
-                ' must agree for a given configuration.
+                ' The child transaction is skipped when both engines use the same database path,
+                ' as are the child commit and rollback.
                 If ParentDBE.strDBPath <> ChildDBE.strDBPath Then
                     If ChildDBE.engineTransStart() = False Then
                         Throw New Exception("InsertDB:子トランザクション開始失敗" & ChildDBE.ERR_MSG)
@@ -1725,11 +1724,11 @@ Public Class clsInputProc
             End If
             log.DEBUG("[IN_DBcommit]--- 親テーブルコミット完了")
 
-            ' When the child shares the parent's engine, the parent commit also covers the child
+            ' When the child shares the parent's database, the parent commit also covers the child
             ' rows.
             If RelationUsedFlg = True Then
                 'エンジン名が違う場合、コミット処理を行う
-                If strParentDBEName = strChildDBEName Then
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBcommit]--- 子が親と同じエンジンのため、コミットは行わない")
                 Else
                     If ChildDBE.engineTransCommit = False Then
@@ -1763,7 +1762,7 @@ Public Class clsInputProc
 
             If RelationUsedFlg = True Then
                 'エンジン名が違う場合、ロールバック処理を行う
-                If strParentDBEName = strChildDBEName Then
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBRollBack]--- 子が親と同じエンジンのため、ロールバックは行わない")
                 Else
                     If ChildDBE.engineTransRollBack = False Then
