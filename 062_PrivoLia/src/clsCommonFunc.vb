@@ -336,7 +336,7 @@ Public Class clsCommonFunc
             ' The tail starts after the inserted byte count, so the insert overwrites bytes
             ' instead of shifting them and the byte length stays the same. Example: ("ABCDEF",
             ' "xy", 2) gives ABxyEF.
-            strBackward = RightB(strTarget, LenB(strTarget) - intInsertStart - LenB(strInsertString))
+            strBackward = RightB(strTarget, Math.Max(0, LenB(strTarget) - intInsertStart - LenB(strInsertString)))
 
             Return bforward & strInsertString & strBackward
         Catch ex As Exception
