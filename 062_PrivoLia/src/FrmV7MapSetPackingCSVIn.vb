@@ -103,6 +103,7 @@ Public Class FrmV7MapSetPackingCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入出力定義ファイルが存在しません", _
                        MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, DISPLAY_NAME)
                 Me.Close()
+                Exit Sub
             End If
             'データ種、データ名の取得
             IOxml.getInOutDefineDr(IoDr, Me.DataKey, 1, 1)
@@ -181,12 +182,14 @@ Public Class FrmV7MapSetPackingCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf & "ユーザ定義ファイルが存在しませんでした" & InputUserFile, _
                        MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             Dim tmpDs As New DataSet
             tmpDs = ixml.MyDs.Copy()
             Dim ary As New ArrayList
             ary = GetOtherMustInfo(tmpDs)
+            If ary Is Nothing Then ary = New ArrayList
 
             ' GetUseRecordInfo fills this table with Hashtable.Add, which throws on a key already
             ' present, so the table is emptied before each reload.
@@ -778,8 +781,7 @@ Public Class FrmV7MapSetPackingCSVIn
 
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
         Try
-            ' e.Cancel is never set, so the form closes whether the user answers No or the save
-            ' fails.
+            ' If the answer is No, the form closes. A failed save cancels the close.
             If ChangeFlg = True Then
                 If MsgBox("設定が変更されています" & vbCrLf & "設定を保存しますか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Me.Text) = MsgBoxResult.Yes Then
                     'データ更新
@@ -789,6 +791,7 @@ Public Class FrmV7MapSetPackingCSVIn
 
         Catch ex As Exception
             MsgBox("予期せぬエラーが発生しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Me.Text)
+            e.Cancel = True
         End Try
     End Sub
 
