@@ -83,7 +83,7 @@ Public Class frmMapSetPackingCSVIn
             If IOxml.initReadXml(info.DIR_CHAIN_XML) = False Then
                 MsgBox("画面起動に失敗しました" & vbCrLf & "入出力定義ファイルが存在しません", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
-
+                Exit Sub
             End If
 
             '入出力定義からデータを取得
@@ -171,7 +171,7 @@ Public Class frmMapSetPackingCSVIn
                 MsgBox("画面起動に失敗しました" & vbCrLf & "ユーザ定義ファイルが存在しませんでした" & _
                  InputUserFile, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
-
+                Return False
             End If
 
 
@@ -179,9 +179,9 @@ Public Class frmMapSetPackingCSVIn
             tmpds = ixml.MyDs.Copy
             Dim extKeysInfo As ArrayList = New ArrayList
             ' Names listed in INPUT_DATA_MUST are shown as required even when the item's own must
-            ' flag is 0. If that table is missing, this returns Nothing. The first item whose must
-            ' flag is not 1 then fails at Contains, and the whole load fails.
+            ' flag is 0. If that table is missing, no extra names are required.
             extKeysInfo = GetOtherMustInfo(tmpds)
+            If extKeysInfo Is Nothing Then extKeysInfo = New ArrayList
 
             hKeyword.Clear()
             tnc1.Clear()
@@ -781,8 +781,8 @@ Public Class frmMapSetPackingCSVIn
 
             If ChangeFlg Then
 
-                ' Only Yes and No are offered and e.Cancel is never set, so the form always
-                ' closes. An exception from SaveInfo is shown here and the close still goes on.
+                ' Only Yes and No are offered. An exception from SaveInfo is shown here and
+                ' cancels the close.
                 Select Case (MsgBox("設定が変更されています" & vbCrLf & "設定を保存しますか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Text))
                     Case MsgBoxResult.Yes
                         SaveInfo()
@@ -794,7 +794,7 @@ Public Class frmMapSetPackingCSVIn
         Catch ex As Exception
 
             MsgBox("予期せぬエラーが発生しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
-
+            e.Cancel = True
         End Try
 
     End Sub
