@@ -68,7 +68,7 @@ Partial Public Class clsV7InputProc
                 Dim selSQL_child As String = "SELECT * FROM " & ixml.getChildTable & strWhere
 
                 '子テーブルデータ取得
-                ChildDBE.getDataDataSet(ChildDBDs, ixml.getChildTable, selSQL_child)
+                If Not ChildDBE.getDataDataSet(ChildDBDs, ixml.getChildTable, selSQL_child) Then Throw New Exception("InsertDB:子テーブル既存データ取得に失敗しました" & ChildDBE.ERR_MSG)
 
             End If
 
@@ -235,7 +235,7 @@ Partial Public Class clsV7InputProc
             If RelationUsedFlg Then
                 'オンラインエントリではパラレルトランザクション処理を行っているため
                 'パラメータチェック
-                If strParentDBEName = strChildDBEName Then
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBcommit]--- 子が親と同じエンジンのため、コミットは行わない")
                 Else
                     'コミット
@@ -277,7 +277,7 @@ Partial Public Class clsV7InputProc
         Try
             log.DEBUG("[IN_DBRollBack]--- ロールバック処理開始")
 
-            ' Rollback follows the same order and engine-name check as DBCommit.
+            ' Rollback follows the same order and path check as DBCommit.
             If Not ParentDBE.engineTransRollBack() Then
                 Throw New Exception("InsertDBRollBack:親ロールバック処理" & ParentDBE.ERR_MSG)
             Else
@@ -287,7 +287,7 @@ Partial Public Class clsV7InputProc
             If RelationUsedFlg Then
 
                 'パラメータチェック
-                If strParentDBEName = strChildDBEName Then
+                If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBRollBack]--- 子が親と同じエンジンのため、ロールバックは行わない")
                 Else
                     'ロールバック
