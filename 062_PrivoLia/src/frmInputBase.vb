@@ -332,7 +332,7 @@ Public Class frmInputBase
 
 #Region "参照"
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        If txtInFile.Text = "" Then
+        If txtInFile.Text <> "" Then
             OpenFileDialog1.FileName = txtInFile.Text
         End If
         OpenFileDialog1.ShowDialog()
