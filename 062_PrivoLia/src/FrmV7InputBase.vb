@@ -438,9 +438,8 @@ Public Class FrmV7InputBase
           Handles LinkLabel1.LinkClicked
 
         '入力ファイルのパス（初回表示時のみ）
-        If Me.txtInFile.Text = "" Then
-            ' Clears the dialog's FileName when the box is empty. Otherwise the dialog keeps its
-            ' last selection.
+        If Me.txtInFile.Text <> "" Then
+            ' The dialog starts from the entered path. Otherwise it keeps its last selection.
             Me.OpenFileDialog1.FileName = Me.txtInFile.Text
         End If
 
