@@ -388,14 +388,14 @@ Public Class FrmV7MapSetFixInDetails
 
                 DragNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
 
-                ' IndexOf gives -1 when the drop is not on a node. Only a drop on a node after the
-                ' first inserts there; any other drop appends to the end.
+                ' IndexOf gives -1 when the drop is not on a node. A drop on a node inserts there;
+                ' any other drop appends to the end.
                 ItemIndex = Me.TreeView1.Nodes.IndexOf(DropNode)
                 ' Removing through a tree's node collection detaches the node from whichever tree
                 ' holds it. A drag within TreeView1 therefore also lifts the node before it is
                 ' reinserted.
                 Me.TreeView2.Nodes.Remove(DragNode)
-                If ItemIndex > 0 Then
+                If ItemIndex >= 0 Then
                     Me.TreeView1.Nodes.Insert(ItemIndex, DragNode)
                 Else
                     Me.TreeView1.Nodes.Add(DragNode)
@@ -435,7 +435,7 @@ Public Class FrmV7MapSetFixInDetails
 
                 Me.TreeView1.Nodes.Remove(DragNode)
                 If DragNode.Text.IndexOf(c_SPACE_NAME) < 0 Then
-                    If ItemIndex > 0 Then
+                    If ItemIndex >= 0 Then
                         Me.TreeView2.Nodes.Insert(ItemIndex, DragNode)
                     Else
                         Me.TreeView2.Nodes.Add(DragNode)
