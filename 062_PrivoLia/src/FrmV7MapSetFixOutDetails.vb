@@ -566,13 +566,13 @@ Public Class FrmV7MapSetFixOutDetails
                 target = CType(sender, TreeView).GetNodeAt(nodeDropPos)
                 dragNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
 
-                ' IndexOf returns -1 when no node is under the cursor. Both -1 and 0 append at the
-                ' end; any other index inserts in front of the target node.
+                ' IndexOf returns -1 when no node is under the cursor. -1 appends at the end; any
+                ' other index inserts in front of the target node.
                 Index = TreeView1.Nodes.IndexOf(target)
 
                 '項目を移動
                 Me.TreeView2.Nodes.Remove(dragNode)
-                If Index > 0 Then
+                If Index >= 0 Then
                     '結合した先に項目がある場合
                     Me.TreeView1.Nodes.Insert(Index, dragNode)
 
@@ -628,7 +628,7 @@ Public Class FrmV7MapSetFixOutDetails
                 If dragNode.Text.IndexOf(Me.c_SPACE_NAME) < 0 Then
                     '空白項目は設定に戻さない
 
-                    If Index > 0 Then
+                    If Index >= 0 Then
                         '結合した先に項目がある場合
                         Me.TreeView2.Nodes.Insert(Index, dragNode)
 
