@@ -444,11 +444,10 @@ Public Class frmMapSetFixInDetails
 
                 targetnodeindex = 0
 
-                ' IndexOf gives -1 when the drop is not on a node. Because the test is > 0, a drop
-                ' on the first node also appends at the end.
+                ' IndexOf gives -1 when the drop is not on a node, and the node is appended at the end.
                 targetnodeindex = TreeView1.Nodes.IndexOf(targetNode)
                 TreeView2.Nodes.Remove(movingNode)
-                If targetnodeindex > 0 Then
+                If targetnodeindex >= 0 Then
                     TreeView1.Nodes.Insert(targetnodeindex, movingNode)
                 Else
                     TreeView1.Nodes.Add(movingNode)
@@ -488,7 +487,7 @@ Public Class frmMapSetFixInDetails
                 TreeView1.Nodes.Remove(movingNode)
                 ' Fillers are dropped entirely, not moved to TreeView2.
                 If movingNode.Text.IndexOf(c_SPACE_NAME) < 0 Then
-                    If targetnodeindex > 0 Then
+                    If targetnodeindex >= 0 Then
                         TreeView2.Nodes.Insert(targetnodeindex, movingNode)
                     Else
                         TreeView2.Nodes.Add(movingNode)
