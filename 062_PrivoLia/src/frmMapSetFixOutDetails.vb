@@ -406,12 +406,11 @@ Public Class frmMapSetFixOutDetails
                 Dim MoveNode As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
 
                 Dim intDropIndex As Integer = 0
-                ' IndexOf returns -1 for a drop on empty space. Only an index above 0 inserts; -1
-                ' or the first node appends at the end.
+                ' IndexOf returns -1 for a drop on empty space, which appends at the end.
                 intDropIndex = TreeView1.Nodes.IndexOf(DropNode)
 
                 TreeView2.Nodes.Remove(MoveNode)
-                If intDropIndex > 0 Then
+                If intDropIndex >= 0 Then
                     TreeView1.Nodes.Insert(intDropIndex, MoveNode)
                 Else
                     TreeView1.Nodes.Add(MoveNode)
@@ -449,7 +448,7 @@ Public Class frmMapSetFixOutDetails
                 ' Fillers dropped here are discarded, as with the exclude button.
                 If MoveNode.Text.IndexOf(c_SPACE_NAME) < 0 Then
 
-                    If intDropIndex > 0 Then
+                    If intDropIndex >= 0 Then
                         TreeView2.Nodes.Insert(intDropIndex, MoveNode)
                     Else
                         TreeView2.Nodes.Add(MoveNode)
