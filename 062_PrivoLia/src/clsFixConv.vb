@@ -6,8 +6,7 @@ Imports WeldeVio.clsCommonLib
 ''' <summary>
 ''' Converts between a hierarchical fixed-length file and CSV using XML layouts. Record numbers 1 to
 ''' 7 map to tables A to G and to InsDs columns A_DATA to G_DATA. Use a new instance per conversion:
-''' FixDatailCount and FixDatailDataAry are never reset, and the conversion steps release RecDs and
-''' InsDs.
+''' the conversion steps release RecDs and InsDs.
 ''' </summary>
 Public Class clsFixConv
     Private strErrMsg As String
@@ -312,9 +311,9 @@ Public Class clsFixConv
     ''' rows into RecDs, and outputFix writes it. Returns False with ERR_MSG set on failure.
     ''' </summary>
     Public Function Csv2Fix(ByVal strOutFile As String) As Boolean
+        Dim sr As StreamReader = Nothing
         Try
 
-            Dim sr As StreamReader
             Dim csvSplitAry() As String
             Dim strCsvTmp As String
             Dim RecCnt As Integer = 0
@@ -422,6 +421,7 @@ Public Class clsFixConv
 
         Catch exp As Exception
             ERR_MSG = exp.Message + ":" + exp.StackTrace
+            If sr IsNot Nothing Then sr.Close()
             Csv2Fix = False
         End Try
     End Function
@@ -444,11 +444,11 @@ Public Class clsFixConv
 
             End If
 
-            ' csvSplit is filled in place and not cleared between rows. A column whose record is
-            ' DBNull in this row keeps the value from the previous row.
+            ' csvSplit is filled in place and cleared for each row.
             For i As Integer = 0 To InsDs.Tables(0).Rows.Count - 1
 
                 strAllData = String.Empty
+                Array.Clear(csvSplit, 0, csvSplit.Length)
 
                 Rcd = InsDs.Tables(0).Rows(i)
 
@@ -1634,6 +1634,8 @@ Public Class clsFixConv
             End If
 
             ReDim Me.RecUsedFlg(8)
+            FixDatailCount = 0
+            FixDatailDataAry = Nothing
 
             ' The CSV is written next to the input as the input path plus "_tmp.CSV"; callers read
             ' the path from strOutputFile.
