@@ -50,6 +50,11 @@ Public Class clsFixedFileInput
     ''' The last index handed out by getIndexNo, compared against the next one.
     ''' </summary>
     Private BeforeIndexNo As String
+    ''' <summary>
+    ''' True when forCKinputShipment started the engine itself. Only then is it stopped after the
+    ''' shipment import, as the connection is shared with the engines of the same DB_KEY.
+    ''' </summary>
+    Private ShipEngineStarted As Boolean
 
     Public Sub New(ByRef paraDBECTL As clsDBEngineCtl, _
                     ByVal paraChainCode As String, _
@@ -70,7 +75,7 @@ Public Class clsFixedFileInput
     ''' <summary>
     ''' Dispatches on the first three letters of the file name, without regard to case. A name
     ''' shorter than three characters makes Substring throw. Returns what the import method returns,
-    ''' except for CKS, which always returns 0.
+    ''' except for CKS, which returns 0 or -1.
     ''' </summary>
     Public Function InputFileForCKFile(ByVal strFile As String) As Integer
         Try
@@ -107,10 +112,28 @@ Public Class clsFixedFileInput
                     Return Me.forCKinputSalePlanStore(strFile)
 
                 Case "CKS"      '納品
-                    ' The shipment method's return value is ignored. CKS callers always get 0, and
-                    ' none of the insert counters are changed for a shipment file.
-                    Me.forCKinputShipment(strFile)
-
+                    ' A failed or empty shipment file returns -1. None of the insert counters are
+                    ' changed for a shipment file.
+                    Dim shipRet As Integer
+                    ShipEngineStarted = False
+                    Try
+                        shipRet = Me.forCKinputShipment(strFile)
+                    Catch ex As Exception
+                        Try
+                            engine.engineTransRollBack()
+                        Catch rbEx As Exception
+                            log.ERR(rbEx.Message)
+                        End Try
+                        Try
+                            If ShipEngineStarted Then engine.engineStop()
+                        Catch stopEx As Exception
+                        End Try
+                        Throw
+                    End Try
+                    If shipRet <> 0 OrElse InRecordCount <= 0 Then
+                        If ErrMsg = "" AndAlso ErrAryLst IsNot Nothing AndAlso ErrAryLst.Count > 0 Then ErrMsg = ErrAryLst(0)
+                        Return -1
+                    End If
                     Try
 
                         ' forCKinputShipment opens a transaction on the shared engine and never
@@ -120,6 +143,11 @@ Public Class clsFixedFileInput
 
                     Catch ex As Exception
                         MsgBox("入荷予定データのUターン処理で失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical)
+                    Finally
+                        Try
+                            If ShipEngineStarted Then engine.engineStop()
+                        Catch stopEx As Exception
+                        End Try
                     End Try
 
                     Return 0
@@ -1524,6 +1552,7 @@ Public Class clsFixedFileInput
                 If engine.engineStart(True) = False Then
                     Throw New Exception(engine.ERR_MSG)
                 End If
+                ShipEngineStarted = True
                 log.DEBUG("--- CKDATA1エンジンを起動しました")
             Else
                 log.DEBUG("--- CKDATA1エンジンは既に起動しています")
@@ -1594,10 +1623,9 @@ Public Class clsFixedFileInput
                         engine.makeDataRowUpdate(dr1, "ORDER_LIST_UPDATE_FOR_DS")
                         Dim sqlstr2 As String = sqlE.makeSQLUpdate(dr1, updateHT2, whereHT, optionHT, "")
                         Dim t1 As Integer = engine.executeSQL(sqlstr2)
-                        ' A failed update only shows the SQL in a message box. The loop goes on,
-                        ' and the rows already updated stay in the open transaction.
+                        ' A failed update throws, so the caller rolls the transaction back.
                         If t1 <> 0 Then
-                            MsgBox("更新失敗" & vbCrLf & sqlstr2)
+                            Throw New Exception("更新失敗" & vbCrLf & sqlstr2 & vbCrLf & engine.ERR_MSG)
                         End If
                     Else
                         lineDBctl.p_oleRdr.Close()
@@ -1631,7 +1659,7 @@ Public Class clsFixedFileInput
                     Dim sqlstr As String = sqlE.makeSQLUpdate(dr1, updateHT, whereHT2, optionHT, "")
                     Dim t1 As Integer = engine.executeSQL(sqlstr)
                     If t1 <> 0 Then
-                        MsgBox("更新失敗" & vbCrLf & sqlstr)
+                        Throw New Exception("更新失敗" & vbCrLf & sqlstr & vbCrLf & engine.ERR_MSG)
                     End If
 
                 End If
