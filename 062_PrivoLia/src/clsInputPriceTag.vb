@@ -258,6 +258,7 @@ Public Class clsInputPriceTag
                         Else
                             ErrAryLst.Add("受信データに不備があります。CSV項目数エラー" & ControlChars.CrLf _
                             & "実際の配列数=" & splitString.Length & "計算値=" & s)
+                            intInCount += 1
                         End If
                         ' This counts every line read, including rejected ones, unlike NewIndex.
                         intIndexConsecutive = intIndexConsecutive + 1
@@ -283,6 +284,8 @@ Public Class clsInputPriceTag
                     Throw New Exception("トランザクション開始失敗" & engine.ERR_MSG)
                 End If
                 log.DEBUG("トランザクションを開始しました")
+                tmpPubDsBasis = rstBasis
+                tmpPubDsLoop = rstLoop
                 Dim SearchResultBasis() As DataRow = tmpPubDsBasis.Tables(0).Select()
                 Dim SearchResultLoop() As DataRow
                 Dim isDupLast As Boolean
@@ -384,7 +387,7 @@ Public Class clsInputPriceTag
         Finally
             ' The engine is stopped on every exit, including early returns after the transaction
             ' has started.
-            engine.engineStop()
+            If Not IsNothing(engine) Then engine.engineStop()
         End Try
     End Function
     Private Function getMaxIndex() As Decimal
