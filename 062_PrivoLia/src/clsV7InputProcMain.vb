@@ -72,6 +72,7 @@ Public Class clsV7InputProcMain
             strDataID = DataID
             intInputType = InputType
             strInputFile = strFile
+            ErrMsg = ""
             Input = New clsV7InputProc(info)
             Input.InputFile2MemCsv(strFile, DataID, InputType)
             If Input.checkMemCsvInputData() = False Then
@@ -358,7 +359,10 @@ Public Class clsV7InputProcMain
                             Next
                             engine.engineTransCommit()
                         Catch ex As Exception
-                            engine.engineTransRollBack()
+                            Try
+                                engine.engineTransRollBack()
+                            Catch
+                            End Try
                             CreateGalrovikLogFile("Exception")
                             GalrovikInvDelErrFlag = 1
                             CreateErrFile()
@@ -436,11 +440,11 @@ GalrovikNext:
             End Select
             Return True
         Catch iex As IT2InOutException
-            RecHistory(iex.Message)
+            RecHistory(iex.Message, 0, 0, 0, 0, 0, 0, 0, 9)
             ErrMsg = iex.Message
             Return False
         Catch ex As Exception
-            RecHistory(ex.Message)
+            RecHistory(ex.Message, 0, 0, 0, 0, 0, 0, 0, 9)
             ErrMsg = ex.Message
             Return False
         End Try
@@ -488,7 +492,9 @@ GalrovikNext:
             Return True
         Catch ex As Exception
             ErrMsg = Mid(ex.Message, 1, 255)
-            RecHistory(Mid(ErrMsg, 1, 255), calssInputPriceTag.intInCount, 0, 0, 0, 0, calssInputPriceTag.intInCount, calssInputPriceTag.intInCount, 9)
+            Dim lngInCount As Long = 0
+            If calssInputPriceTag IsNot Nothing Then lngInCount = calssInputPriceTag.intInCount
+            RecHistory(Mid(ErrMsg, 1, 255), lngInCount, 0, 0, 0, 0, lngInCount, lngInCount, 9)
             Return False
         End Try
     End Function
