@@ -422,8 +422,11 @@ GalrovikNext:
     ''' </summary>
     Public Function DataInputOnlineForFixedFile(strFile As String, ChainMode As Integer) As Boolean
         Try
+            intInputType = 0
+            strInputFile = strFile
             Select Case ChainMode
                 Case 3
+                    strDataID = System.IO.Path.GetFileName(strFile).Substring(0, 3)
                     Dim objInputCK As New clsFixedFileInput(DBECTL, strChainCode, strUserCode, strXmlDir, HistoryObj)
                     objInputCK.insertDate = Me.insertDate
                     insertDenCount = objInputCK.InputFileForCKFile(strFile)
