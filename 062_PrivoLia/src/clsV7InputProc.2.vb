@@ -216,10 +216,10 @@ Partial Public Class clsV7InputProc
                                 End If
                             End If
                         End If
-                    ' Unlike the numeric and YYYYMMDD cases, an empty value is not allowed
-                    ' here, since CDate cannot convert it.
+                    ' As in the numeric and YYYYMMDD cases, an empty value is not checked.
                     Case 2  '日付（YYYY/MM/DD）
                         Try
+                            If inputData = String.Empty Then Exit Try
                             Dim dtCheck As Date = CDate(inputData)
                         Catch ex As Exception
                             ErrAryLst.Add(paraDataCount.ToString & "行目:" & ixml.getItemName(ItemInfoDrAry(idx)) & "の入力日付が正しくありません")
@@ -393,10 +393,11 @@ Partial Public Class clsV7InputProc
                         End If
                     Case 2  '日付（YYYY/MM/DD）
                         Try
+                            If inputData = String.Empty Then Exit Try
                             Dim dtCheck As Date = CDate(inputData)
                         Catch ex As Exception
-                            ' The date format of this case is left to CDate, so an empty value
-                            ' fails here too.
+                            ' The date format of this case is left to CDate; an empty value is
+                            ' not checked.
                             ErrList.Add(paraDataCount.ToString & "行目:" & inXml.getItemName(ItemInfoDrAry(idx)) & "の入力日付が正しくありません")
                             Return False
                         End Try
