@@ -665,4 +665,18 @@ Public Class PrivoLiaTests
                      File.ReadAllLines(outFile, SJIS))
     End Sub
 
+    ' 旧取込 (clsInputProcMain、062 の clsInputProc): 任意の日付項目 (属性 2) が空の行も格納する
+    <Fact>
+    Public Sub ClassicImportStoresARowWithABlankOptionalDate()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim def As String = Path.Combine(info.DIR_CHAIN_XML, "IN_ITM_DEF.xml")
+        File.WriteAllText(def, File.ReadAllText(def).Replace("<ITEM_ATTRIBUTE>9</ITEM_ATTRIBUTE>", "<ITEM_ATTRIBUTE>2</ITEM_ATTRIBUTE>"))
+        Dim csv As String = Path.Combine(dir, "item.csv")
+        File.WriteAllText(csv, """A001"",12,,""商品Ａ""" & vbCrLf & """B002"",3,2024/01/05,""ﾊﾝｶｸ""" & vbCrLf, SJIS)
+        Dim main As New clsInputProcMain(info.DBECTL, CHAIN, "0001", info.DIR_CHAIN_XML, CType(info.HISTORY_OBJECT, IT2History.clsRegistHistory))
+        Assert.True(main.DataInputFile("ITM", 1, csv), main.ErrMsg)
+        Assert.Equal(2, ItemRows(info).Rows.Count)
+    End Sub
+
 End Class
