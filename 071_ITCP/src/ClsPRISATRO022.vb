@@ -253,7 +253,7 @@ ControlProc_End:
                 If structWork.strUsage = "YES" Then
 
                     '識別子未設定の場合
-                    If IsDBNull(structWork.strIdent) Then
+                    If structWork.strIdent = String.Empty Then
                         ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", "ClsPRISATRO022")
                         GoTo LP_GetConfigInfo_Err
                     End If
@@ -314,9 +314,9 @@ ControlProc_End:
 
                     'レコード長の場合
                 Case "RECLEN"
-                    ' In FIXED format a non-numeric record length becomes 0, which then fails the
+                    ' A non-numeric record length becomes 0, which in FIXED format then fails the
                     ' length check for a used record.
-                    If strFormat = "FIXED" And IsNumeric(Rec_Aiset(intCount).Item("VALUE")) = False Then
+                    If IsNumeric(Rec_Aiset(intCount).Item("VALUE")) = False Then
                         structWork.intRecLen = 0
                     Else
                         structWork.intRecLen = Rec_Aiset(intCount).Item("VALUE")

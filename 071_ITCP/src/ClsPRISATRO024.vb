@@ -297,7 +297,7 @@ Public Class ClsPRISATRO024
                             GoTo LP_End
                         End If
                         If Struct.strUsage = "YES" Then
-                            If IsDBNull(Struct.strIdent) Then
+                            If Struct.strIdent = String.Empty Then
                                 '設定ファイル不備
                                 'エラー時
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
@@ -353,10 +353,9 @@ Public Class ClsPRISATRO024
                                 Struct.strMixedRec = aryRow(intRow)("VALUE")
                             End If
                         Case "RECLEN"
-                            ' Under FIXED, a non-numeric RECLEN becomes 0 and is rejected by the
-                            ' length check. In other formats the value is converted directly and
-                            ' must be numeric.
-                            If strFormat = "FIXED" And IsNumeric(aryRow(intRow)("VALUE")) = False Then
+                            ' A non-numeric RECLEN becomes 0; under FIXED it is rejected by the
+                            ' length check.
+                            If IsNumeric(aryRow(intRow)("VALUE")) = False Then
                                 Struct.intRecLen = 0
                             Else
                                 Struct.intRecLen = aryRow(intRow)("VALUE")
