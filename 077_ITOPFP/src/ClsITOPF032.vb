@@ -274,7 +274,7 @@ Public Class ClsITOPF032
                             GoTo LP_END
                         Else
                             If recDum.strUsage = "YES" Then
-                                If IsDBNull(recDum.strIdent) Then
+                                If recDum.strIdent = String.Empty Then
                                     ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", "ClsITOPF032")
                                     LP_GetConfigInfo = False
                                     GoTo LP_END
@@ -332,9 +332,9 @@ Public Class ClsITOPF032
                                 recDum.strMixedRec = CStr(AryComn(i).Item("VALUE"))
                             End If
                         Case "RECLEN"
-                            ' In FIXED format a non-numeric RECLEN becomes 0, which validation
-                            ' then rejects. In other formats the value goes to CInt unchecked.
-                            If strFormat = "FIXED" And Not IsNumeric(AryComn(i).Item("VALUE")) Then
+                            ' A non-numeric RECLEN becomes 0, which validation then rejects in
+                            ' FIXED format.
+                            If Not IsNumeric(AryComn(i).Item("VALUE")) Then
                                 recDum.intRecLen = 0
                             Else
                                 recDum.intRecLen = CInt(AryComn(i).Item("VALUE"))

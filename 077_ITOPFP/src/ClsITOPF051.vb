@@ -1039,7 +1039,7 @@ RET:
                                 GoTo LP_END
                             End If
                             If csSt.strUsage = "YES" Then
-                                If IsDBNull(csSt.strIdent) Then
+                                If csSt.strIdent = String.Empty Then
                                     Call ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定" _
                                                                    , Me.Text)
                                     blnRet = False
@@ -1101,8 +1101,7 @@ RET:
                                 End If
                             Case "RECLEN"
                                 'レコードレイアウトが固定長でVALUEが数値でない場合はレコード長をヌルにする
-                                If strFormat = "FIXED" And _
-                                    IsNumeric(drF(i).Item("VALUE")) = False Then
+                                If IsNumeric(drF(i).Item("VALUE")) = False Then
                                     csSt.intRecLen = 0
                                 Else
                                     csSt.intRecLen = drF(i).Item("VALUE")

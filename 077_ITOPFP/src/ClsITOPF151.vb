@@ -864,7 +864,7 @@ LABEL2:
                         GoTo LABEL_END
                     End If
                     If structRecord.strUsage = "YES" Then
-                        If IsDBNull(structRecord.strIdent) Then
+                        If structRecord.strIdent = String.Empty Then
                             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", Me.Text)
                             blnRet = False
                             GoTo LABEL_END
@@ -914,10 +914,9 @@ LABEL2:
                             structRecord.strMixedRec = objRecords(intRp).Item("VALUE")
                         End If
                     Case "RECLEN"
-                        ' This reads the field strFormat set by Button_Click, not the strFMT
-                        ' parameter. A non-numeric length becomes 0, so the missing-length check
-                        ' reports it.
-                        If strFormat = "FIXED" And Not IsNumeric(objRecords(intRp).Item("VALUE")) Then
+                        ' A non-numeric length becomes 0, so the missing-length check reports it
+                        ' in FIXED format.
+                        If Not IsNumeric(objRecords(intRp).Item("VALUE")) Then
                             structRecord.intRecLen = 0
                         Else
                             structRecord.intRecLen = objRecords(intRp).Item("VALUE")
