@@ -778,7 +778,7 @@ Public Class ClsITA072
                         Else
                             If objStruct.strUsage = "YES" Then
                                 ' レコード識別子必須（ＮＵＥＬＬ設定不可）
-                                If IsDBNull(objStruct.strIdent) = True Then
+                                If objStruct.strIdent = String.Empty Then
                                     Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
                                                                   "設定ファイル不備_レコード識別子未設定", _
                                                                   Me.Text)
@@ -1572,7 +1572,7 @@ LP_EXIT:
                         Else
                             If objStruct.strUsage = "YES" Then
                                 ' レコード識別子必須（ＮＵＥＬＬ設定不可）
-                                If IsDBNull(objStruct.strIdent) = True Then
+                                If objStruct.strIdent = String.Empty Then
                                     Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
                                                                   "設定ファイル不備_レコード識別子未設定", _
                                                                   Me.Text)

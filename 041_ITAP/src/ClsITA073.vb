@@ -1537,7 +1537,7 @@ DisplayErr:
                                 GoTo LP_Exit
                             Else
                                 If recrecord.strUsage = "YES" Then
-                                    If IsDBNull(recrecord.strIdent) Then
+                                    If recrecord.strIdent = String.Empty Then
                                         '*   SpecificationMSG91
                                         ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", Me.Text)
                                         GoTo LP_Exit
