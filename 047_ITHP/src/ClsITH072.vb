@@ -967,7 +967,7 @@ Public Class ClsITH072
                         GoTo LP_EXIT
                     ElseIf objCol.strUsage = "YES" Then
                         '使われているときに必要なパラメーターを読んでいるかどうか
-                        If IsDBNull(objCol.strIdent) Then
+                        If objCol.strIdent = String.Empty Then
                             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", Me.Text)
                             blnRet = False
                             GoTo LP_EXIT
