@@ -1475,7 +1475,7 @@ LP_EndProc:
                         GoTo LP_EndProc
                     Else
                         If udtRecInfo.strUsage = "YES" Then
-                            If IsDBNull(udtRecInfo.strIdent) Then               'レコード識別子未設定
+                            If udtRecInfo.strIdent = String.Empty Then          'レコード識別子未設定
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", Me.Text)
                                 GoTo LP_EndProc
                             End If
@@ -1522,9 +1522,9 @@ LP_EndProc:
                             udtRecInfo.strMixedRec = rows(i)("VALUE")
                         End If
                     Case "RECLEN"                                               'レコード長
-                        ' For FIXED a non-numeric length becomes 0, and the completeness check
+                        ' A non-numeric length becomes 0, and for FIXED the completeness check
                         ' then reports it as missing.
-                        If strFMT = "FIXED" And Not (IsNumeric(rows(i)("VALUE"))) Then
+                        If Not (IsNumeric(rows(i)("VALUE"))) Then
                             udtRecInfo.intRecLen = Nothing
                         Else
                             udtRecInfo.intRecLen = rows(i)("VALUE")
