@@ -250,7 +250,7 @@ Public Class ClsITOPIP022
                             Return False
                         End If
                         If typRecInf.strUsage = "YES" Then
-                            If IsDBNull(typRecInf.strIdent) Then
+                            If typRecInf.strIdent = String.Empty Then
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", "ClsITOPIP022")
                                 Return False
                             End If
@@ -301,9 +301,9 @@ Public Class ClsITOPIP022
                                 typRecInf.strMixedRec = aryFileCol(intInd).Item("VALUE")
                             End If
                         Case "RECLEN"
-                            ' For FIXED, a non-numeric length becomes 0 and fails the length
-                            ' check; in other formats the value is converted as it stands.
-                            If strFormat = "FIXED" And IsNumeric(aryFileCol(intInd).Item("VALUE")) = False Then
+                            ' A non-numeric length becomes 0; for FIXED it fails the length
+                            ' check.
+                            If IsNumeric(aryFileCol(intInd).Item("VALUE")) = False Then
                                 typRecInf.intRecLen = 0
                             Else
                                 typRecInf.intRecLen = aryFileCol(intInd).Item("VALUE")
