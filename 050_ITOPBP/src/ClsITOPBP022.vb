@@ -204,7 +204,7 @@ Public Class ClsITOPBP022
 					End If
 					If structFH.strUsage = "YES" Then
 						'識別子チェック
-						If IsDBNull(structFH.strIdent) Then
+						If structFH.strIdent = String.Empty Then
 							ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_レコード識別子未設定", "ClsITOPBP022")
 							blnRet = False
 							GoTo EXIT_PROC
@@ -254,9 +254,8 @@ Public Class ClsITOPBP022
 							structFH.strMixedRec = CStr(drw(i).Item("VALUE"))
 						End If
 					Case "RECLEN"
-						' Under FIXED a non-numeric length becomes 0 and is then rejected.
-						' Otherwise the value goes straight to CInt and must be numeric.
-						If strFormat = "FIXED" And Not IsNumeric(drw(i).Item("VALUE")) Then
+						' A non-numeric length becomes 0; under FIXED it is then rejected.
+						If Not IsNumeric(drw(i).Item("VALUE")) Then
 							structFH.intRecLen = 0
 						Else
 							structFH.intRecLen = CInt(drw(i).Item("VALUE"))
