@@ -693,8 +693,8 @@ Public Class ClsPRISATRO021
         strSchemaFile = ""
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strKeyName, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) = True Then
             'スキーマパス名を取得する
-            strSchemaPath = dr(0)("VALUE")
-            If IsDBNull(strSchemaPath) = False Then
+            If IsDBNull(dr(0)("VALUE")) = False Then
+                strSchemaPath = dr(0)("VALUE")
                 strSchemaFile = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchemaPath)
             End If
         End If
@@ -844,8 +844,8 @@ Public Class ClsPRISATRO021
         strSchemaFile = ""
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strKeyName, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) = True Then
             'スキーマパス名を取得する
-            strSchemaPath = dr(0)("VALUE")
-            If IsDBNull(strSchemaPath) = False Then
+            If IsDBNull(dr(0)("VALUE")) = False Then
+                strSchemaPath = dr(0)("VALUE")
                 strSchemaFile = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchemaPath)
             End If
         End If

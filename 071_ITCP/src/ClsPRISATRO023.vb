@@ -2073,8 +2073,8 @@ Public Class ClsPRISATRO023
         '------------------------------------------------------------
         strSCHEMA_NM = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRPTID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), arrDr) Then
-            strSaved = arrDr(0).Item("VALUE")
-            If IsDBNull(strSaved) = False Then
+            If IsDBNull(arrDr(0).Item("VALUE")) = False Then
+                strSaved = arrDr(0).Item("VALUE")
                 strSCHEMA_NM = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSaved)
             End If
         End If

@@ -262,8 +262,8 @@ Public Class ClsPRISATRO025
                                                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) Then
                             ' Only the first config row that matches REPORT/RPTITC032/SCHEMA is
                             ' used.
-                            strReportFilename = dr(0)("VALUE")
-                            If Not IsDBNull(strReportFilename) Then
+                            If Not IsDBNull(dr(0)("VALUE")) Then
+                                strReportFilename = dr(0)("VALUE")
                                 'スキーマーパス生成
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strReportFilename)
                             End If
@@ -286,8 +286,8 @@ Public Class ClsPRISATRO025
                                 ' from the REPORT key instead of SCHEMA.
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, _
                                                                 "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) Then
-                                    strReportFilename = dr(0)("VALUE")
-                                    If Not IsDBNull(strReportFilename) Then
+                                    If Not IsDBNull(dr(0)("VALUE")) Then
+                                        strReportFilename = dr(0)("VALUE")
                                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strReportFilename)
                                     End If
                                 End If
@@ -503,8 +503,8 @@ Public Class ClsPRISATRO025
                                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) Then
             ' The schema name is read again here, separately from btnStart_Click. The first
             ' matching row is used.
-            strNm = dr(0)("VALUE")
-            If Not IsDBNull(strNm) Then
+            If Not IsDBNull(dr(0)("VALUE")) Then
+                strNm = dr(0)("VALUE")
                 'スキーマーパス生成
                 strSchema = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strNm)
             End If

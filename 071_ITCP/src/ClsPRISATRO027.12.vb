@@ -55,8 +55,8 @@ Partial Public Class ClsPRISATRO027
         ' combined with the common schema folder.
         Dim drSchema() As DataRow = Nothing
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", C_RPT_ID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSchema) Then
-            strFile = CType(drSchema(0).Item("VALUE"), String)
-            If Not IsDBNull(strFile) Then
+            If Not IsDBNull(drSchema(0).Item("VALUE")) Then
+                strFile = CType(drSchema(0).Item("VALUE"), String)
                 strFileP = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFile)
             End If
         End If

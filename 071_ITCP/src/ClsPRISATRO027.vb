@@ -359,8 +359,8 @@ Partial Public Class ClsPRISATRO027
             ' The data has already been committed at this point. Returning False because a report
             ' setting is missing does not undo the save.
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr2) Then
-                strYOUHI = dr2(0).Item("VALUE")
-                If Not (IsDBNull(strYOUHI)) Then
+                If Not (IsDBNull(dr2(0).Item("VALUE"))) Then
+                    strYOUHI = dr2(0).Item("VALUE")
                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strYOUHI)
                 End If
             End If
@@ -381,8 +381,8 @@ Partial Public Class ClsPRISATRO027
             strReportPath = String.Empty
             Dim dr1 As DataRow()
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr1) Then
-                strYOUHI = dr1(0).Item("VALUE")
-                If Not (IsDBNull(strYOUHI)) Then
+                If Not (IsDBNull(dr1(0).Item("VALUE"))) Then
+                    strYOUHI = dr1(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strYOUHI)
                 End If
             End If

@@ -190,8 +190,8 @@ Public Class ClsPRISATRO031
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", Me.strReportID, "REPORT", _
                                                   ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTemp) = True Then
                             'レポートパスを取得
-                            strReportName = CStr(drTemp(0).Item("VALUE"))
-                            If IsDBNull(strReportName) = False Then
+                            If IsDBNull(drTemp(0).Item("VALUE")) = False Then
+                                strReportName = CStr(drTemp(0).Item("VALUE"))
                                 Me.strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strReportName)
                             End If
                         End If
@@ -200,8 +200,8 @@ Public Class ClsPRISATRO031
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", Me.strReportID, "SCHEMA", _
                                                   ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTemp) = True Then
                             'スキーマパスを取得
-                            strReportName = CStr(drTemp(0).Item("VALUE"))
-                            If IsDBNull(strReportName) = False Then
+                            If IsDBNull(drTemp(0).Item("VALUE")) = False Then
+                                strReportName = CStr(drTemp(0).Item("VALUE"))
                                 Me.strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strReportName)
                             End If
                         End If

@@ -198,8 +198,8 @@ Public Class ClsPRISATRO041
                     ' strReportID. A missing entry leaves the path empty, and the checks below
                     ' stop with message 3 or 4 before any query runs.
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drMSG) = True Then
-                        strTMP = drMSG(0)("VALUE")
-                        If Not IsDBNull(strTMP) Then
+                        If Not IsDBNull(drMSG(0)("VALUE")) Then
+                            strTMP = drMSG(0)("VALUE")
                             strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTMP)
                         End If
                     End If
@@ -207,8 +207,8 @@ Public Class ClsPRISATRO041
                     strSchemaPath = String.Empty
 
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drMSG) = True Then
-                        strTMP = drMSG(0)("VALUE")
-                        If Not IsDBNull(strTMP) Then
+                        If Not IsDBNull(drMSG(0)("VALUE")) Then
+                            strTMP = drMSG(0)("VALUE")
                             strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTMP)
                         End If
                     End If

@@ -211,8 +211,8 @@ Public Class ClsPRISATRO042
                             ' The report path is the base report path combined with the configured
                             ' VALUE. If no entry exists the path stays empty and the click ends
                             ' with message 3 below.
-                            strValue = drList(0)("VALUE")
-                            If IsDBNull(strValue) = False Then
+                            If IsDBNull(drList(0)("VALUE")) = False Then
+                                strValue = drList(0)("VALUE")
                                 'レポートファイルパス編集処理
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
                             End If
@@ -221,8 +221,8 @@ Public Class ClsPRISATRO042
                         'スキーマファイルを編集（基本パス＋個別パス）
                         strSchemaPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drList) = True Then
-                            strValue = drList(0)("VALUE")
-                            If IsDBNull(strValue) = False Then
+                            If IsDBNull(drList(0)("VALUE")) = False Then
+                                strValue = drList(0)("VALUE")
                                 'スキーマファイルパス編集処理
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
                             End If

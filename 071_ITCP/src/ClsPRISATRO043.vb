@@ -149,15 +149,15 @@ Public Class ClsPRISATRO043
                             strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drResult) = True Then
                                 ' Only the first matching configuration row is used.
-                                strReportSetting = CType(drResult(0)("VALUE"), String)
-                                If IsDBNull(strReportSetting) = False Then
+                                If IsDBNull(drResult(0)("VALUE")) = False Then
+                                    strReportSetting = CType(drResult(0)("VALUE"), String)
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strReportSetting)
                                 End If
                             End If
                             strSchemaPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drResult) = True Then
-                                strReportSetting = CType(drResult(0)("VALUE"), String)
-                                If IsDBNull(strReportSetting) = False Then
+                                If IsDBNull(drResult(0)("VALUE")) = False Then
+                                    strReportSetting = CType(drResult(0)("VALUE"), String)
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strReportSetting)
                                 End If
                             End If

@@ -253,8 +253,8 @@ Public Class ClsPRISATRO081
                                                          "SCHEMA", _
                                                           ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSchema) = True Then
 
-                                strTemp = drSchema(0)("VALUE")
-                                If Not IsDBNull(strTemp) Then
+                                If Not IsDBNull(drSchema(0)("VALUE")) Then
+                                    strTemp = drSchema(0)("VALUE")
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTemp)
                                 End If
                             End If
@@ -296,8 +296,8 @@ Public Class ClsPRISATRO081
                             strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", i, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSchema) = True Then
 
-                                strTemp = drSchema(0)("VALUE")
-                                If Not IsDBNull(strTemp) Then
+                                If Not IsDBNull(drSchema(0)("VALUE")) Then
+                                    strTemp = drSchema(0)("VALUE")
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTemp)
                                 End If
                             End If
@@ -1064,8 +1064,8 @@ CONTINUE_NEXT:
                                            "REPORT", _
                                             ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSchema) = True Then
 
-                strTemp = drSchema(0)("VALUE")
-                If Not IsDBNull(strTemp) Then
+                If Not IsDBNull(drSchema(0)("VALUE")) Then
+                    strTemp = drSchema(0)("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTemp)
                 End If
             End If
