@@ -436,8 +436,8 @@ Partial Public Class ClsITOPF021
                 '帳票定義のレポートファイル、スキーマ名を所得
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strFLDNM, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drcCONFINFO) Then
 
-                    strFILENM = drcCONFINFO(0)("VALUE")
-                    If Not IsDBNull(strFILENM) Then
+                    If Not IsDBNull(drcCONFINFO(0)("VALUE")) Then
+                        strFILENM = drcCONFINFO(0)("VALUE")
                         strSCHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFILENM)
                     End If
                 End If

@@ -249,8 +249,8 @@ Public Class ClsITOPF031
                 Dim drcSysConf() As DataRow
                 Dim strSchemaPath As String
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strFormCD, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drcSysConf) Then
-                    Dim strSchema As String = CType(drcSysConf(0)("VALUE"), String)
-                    If Not IsDBNull(strSchema) Then
+                    If Not IsDBNull(drcSysConf(0)("VALUE")) Then
+                        Dim strSchema As String = CType(drcSysConf(0)("VALUE"), String)
                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchema)
                     End If
                 End If
@@ -411,8 +411,8 @@ Public Class ClsITOPF031
         Dim iLoop As Integer = 0
         strSchemaPath = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strFormCD, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drcSysConf) Then
-            strSchema = CType(drcSysConf(0)("VALUE"), String)
-            If Not IsDBNull(strSchema) Then
+            If Not IsDBNull(drcSysConf(0)("VALUE")) Then
+                strSchema = CType(drcSysConf(0)("VALUE"), String)
                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchema)
             End If
         End If

@@ -182,8 +182,8 @@ Public Class ClsITOPF041
 
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", _
                             ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-                            strVALUE = tmpDR(0).Item("VALUE")
-                            If Not IsDBNull(strVALUE) Then
+                            If Not IsDBNull(tmpDR(0).Item("VALUE")) Then
+                                strVALUE = tmpDR(0).Item("VALUE")
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strVALUE)
                             End If
                         End If
@@ -219,8 +219,8 @@ Public Class ClsITOPF041
                         strReportPath = String.Empty
                         Dim tmpDR1 As DataRow()
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR1) = True Then
-                            strVALUE = tmpDR1(0).Item("VALUE")
-                            If Not IsDBNull(strVALUE) Then
+                            If Not IsDBNull(tmpDR1(0).Item("VALUE")) Then
+                                strVALUE = tmpDR1(0).Item("VALUE")
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strVALUE)
                             End If
                         End If
@@ -264,8 +264,8 @@ Public Class ClsITOPF041
             strReportPath = String.Empty
             Dim tmpDR1 As DataRow()
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR1) = True Then
-                strVALUE = tmpDR1(0).Item("VALUE")
-                If Not IsDBNull(strVALUE) Then
+                If Not IsDBNull(tmpDR1(0).Item("VALUE")) Then
+                    strVALUE = tmpDR1(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strVALUE)
                 End If
             End If
@@ -303,8 +303,8 @@ Public Class ClsITOPF041
             strReportPath = String.Empty
             Dim tmpDR1 As DataRow()
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR1) = True Then
-                strVALUE = tmpDR1(0).Item("VALUE")
-                If Not IsDBNull(strVALUE) Then
+                If Not IsDBNull(tmpDR1(0).Item("VALUE")) Then
+                    strVALUE = tmpDR1(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strVALUE)
                 End If
             End If

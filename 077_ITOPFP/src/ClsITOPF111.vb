@@ -187,8 +187,8 @@ Public Class ClsITOPF111
                         '仕入リストのコンフィグを取得
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drConfs) Then
                             'スキーマ名を取得
-                            strValue = CStr(drConfs(0).Item("VALUE"))
-                            If Not IsDBNull(strValue) Then
+                            If Not IsDBNull(drConfs(0).Item("VALUE")) Then
+                                strValue = CStr(drConfs(0).Item("VALUE"))
 
                                 'スキーマパスを再構築
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
@@ -208,8 +208,8 @@ Public Class ClsITOPF111
                                 strReportPath = String.Empty
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drConfs) Then
                                     'レポート名を取得
-                                    strValue = CStr(drConfs(0).Item("VALUE"))
-                                    If Not IsDBNull(strValue) Then
+                                    If Not IsDBNull(drConfs(0).Item("VALUE")) Then
+                                        strValue = CStr(drConfs(0).Item("VALUE"))
                                         'レポートパスを再構築
                                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
 

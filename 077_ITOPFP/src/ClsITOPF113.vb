@@ -242,8 +242,8 @@ Public Class ClsITOPF113
             'add 2007/02/19 for プルーフリスト出力 & report file name の取得
             strSchemaPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), retsDR) = True Then    'add 2006.02.13
-                paraFilePath = retsDR(0).Item("VALUE")
-                If Not IsDBNull(paraFilePath) Then
+                If Not IsDBNull(retsDR(0).Item("VALUE")) Then
+                    paraFilePath = retsDR(0).Item("VALUE")
                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, paraFilePath)
                 End If
             End If 'add 2006.02.14
@@ -271,8 +271,8 @@ Public Class ClsITOPF113
 
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), retsDR) = True Then    'add 2006.02.13
-                paraFilePath = retsDR(0).Item("VALUE")
-                If Not IsDBNull(paraFilePath) Then
+                If Not IsDBNull(retsDR(0).Item("VALUE")) Then
+                    paraFilePath = retsDR(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, paraFilePath)
                 End If
             End If 'add 2006.02.14

@@ -168,9 +168,9 @@ Partial Public Class ClsITOPF141
                         strSchemaPath = String.Empty
 
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strPrintAreaArray) Then
-                            strPrinterName = strPrintAreaArray(0).Item("VALUE")
 
-                            If Not (IsDBNull(strPrinterName)) Then
+                            If Not (IsDBNull(strPrintAreaArray(0).Item("VALUE"))) Then
+                                strPrinterName = strPrintAreaArray(0).Item("VALUE")
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strPrinterName)
                             End If
                         End If
@@ -202,8 +202,8 @@ Partial Public Class ClsITOPF141
                         Me.Enabled = False
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strPrintAreaArray) Then
-                            strPrinterName = strPrintAreaArray(0).Item("VALUE")
-                            If Not (IsDBNull(strPrinterName)) Then
+                            If Not (IsDBNull(strPrintAreaArray(0).Item("VALUE"))) Then
+                                strPrinterName = strPrintAreaArray(0).Item("VALUE")
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPrinterName)
                             End If
                         End If
@@ -239,8 +239,8 @@ Partial Public Class ClsITOPF141
             'プレビューコントロールのプロパティにDATASETを設定
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strPrinterArray) Then
-                strPrinterName = strPrinterArray(0).Item("VALUE")
-                If Not (IsDBNull(strPrinterName)) Then
+                If Not (IsDBNull(strPrinterArray(0).Item("VALUE"))) Then
+                    strPrinterName = strPrinterArray(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPrinterName)
                 End If
             End If
