@@ -185,8 +185,8 @@ Public Class CLSITOPIP031
                             'レポートファイルのパス取得
                             strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSource) Then
-                                strValue = drSource(0)("VALUE")
-                                If Not IsDBNull(strValue) Then
+                                If Not IsDBNull(drSource(0)("VALUE")) Then
+                                    strValue = drSource(0)("VALUE")
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
                                 End If
                             End If
@@ -194,8 +194,8 @@ Public Class CLSITOPIP031
                             'スキーマファイルのパス取得
                             strSchemaPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSource) Then
-                                strValue = drSource(0)("VALUE")
-                                If Not IsDBNull(strValue) Then
+                                If Not IsDBNull(drSource(0)("VALUE")) Then
+                                    strValue = drSource(0)("VALUE")
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
                                 End If
                             End If

@@ -204,16 +204,16 @@ Partial Public Class CLSITOPIP041
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID_NOU, "REPORT", _
                                                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSub) Then
 
-                            strDetail_path = CType(drSub(0)("VALUE"), String)
-                            If Not IsDBNull(strDetail_path) Then
+                            If Not IsDBNull(drSub(0)("VALUE")) Then
+                                strDetail_path = CType(drSub(0)("VALUE"), String)
                                 strReportPath_NOU = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strDetail_path)
                             End If
                         End If
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID_KOGUTI, "REPORT", _
                                                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSub) Then
 
-                            strDetail_path = CType(drSub(0)("VALUE"), String)
-                            If Not IsDBNull(strDetail_path) Then
+                            If Not IsDBNull(drSub(0)("VALUE")) Then
+                                strDetail_path = CType(drSub(0)("VALUE"), String)
                                 strReportPath_KOGUTI = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strDetail_path)
                             End If
                         End If
@@ -223,16 +223,16 @@ Partial Public Class CLSITOPIP041
                         If rboNou_List.Checked = True Then
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID_NOU, "REPORT", _
                                                             ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSub) Then
-                                strDetail_path = CType(drSub(0)("VALUE"), String)
-                                If Not IsDBNull(strDetail_path) Then
+                                If Not IsDBNull(drSub(0)("VALUE")) Then
+                                    strDetail_path = CType(drSub(0)("VALUE"), String)
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strDetail_path)
                                 End If
                             End If
                         ElseIf rboKo_List.Checked = True Then
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID_KOGUTI, "REPORT", _
                                                             ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSub) Then
-                                strDetail_path = CType(drSub(0)("VALUE"), String)
-                                If Not IsDBNull(strDetail_path) Then
+                                If Not IsDBNull(drSub(0)("VALUE")) Then
+                                    strDetail_path = CType(drSub(0)("VALUE"), String)
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strDetail_path)
                                 End If
                             End If
@@ -244,8 +244,8 @@ Partial Public Class CLSITOPIP041
                         ' the detail list's report ID.
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID_NOU, "SCHEMA", _
                                                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSub) Then
-                            strDetail_path = CType(drSub(0)("VALUE"), String)
-                            If Not IsDBNull(strDetail_path) Then
+                            If Not IsDBNull(drSub(0)("VALUE")) Then
+                                strDetail_path = CType(drSub(0)("VALUE"), String)
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strDetail_path)
                             End If
                         End If

@@ -587,8 +587,8 @@ Public Class ClsITOPIP021
 
         'システム情報の取得
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRPTID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drsyscon) Then
-            strValue = drsyscon(0).Item("VALUE")
-            If Not IsDBNull(strValue) Then
+            If Not IsDBNull(drsyscon(0).Item("VALUE")) Then
+                strValue = drsyscon(0).Item("VALUE")
                 strXMLSchemaname = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
             End If
         End If

@@ -155,8 +155,8 @@ Public Class ClsITOPIP051
 
                                 ' This assumes that when GetConfInfo returns True, at least one
                                 ' row comes back with a VALUE column.
-                                strReportFname = CStr(drArray(0)("VALUE"))
-                                If Not IsDBNull(strReportFname) Then
+                                If Not IsDBNull(drArray(0)("VALUE")) Then
+                                    strReportFname = CStr(drArray(0)("VALUE"))
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strReportFname)
                                 End If
                             End If
@@ -169,8 +169,8 @@ Public Class ClsITOPIP051
                                                                     ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                                                     drArray) = True Then
 
-                                strReportFname = CStr(drArray(0)("VALUE"))
-                                If Not IsDBNull(strReportFname) Then
+                                If Not IsDBNull(drArray(0)("VALUE")) Then
+                                    strReportFname = CStr(drArray(0)("VALUE"))
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strReportFname)
                                 End If
                             End If
