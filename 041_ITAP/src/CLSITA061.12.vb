@@ -65,8 +65,8 @@ Partial Public Class ClsITA061
         ITZ99Z.p_ITZ09E.GetConfFile("ITAP")
         strSHEMA = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRpNam, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drMAXR) Then
-            strFil = drMAXR(0).Item("VALUE")
-            If Not IsDBNull(strFil) Then
+            If Not IsDBNull(drMAXR(0).Item("VALUE")) Then
+                strFil = drMAXR(0).Item("VALUE")
                 strSHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFil)
             End If
         End If

@@ -42,8 +42,8 @@ Partial Public Class ClsITA013
                     drHist) = True Then
             ' Only the first matching configuration row is used, and a True result from
             ' GetConfInfo is taken to mean at least one row was returned.
-            strWork = CStr(drHist(0).Item("VALUE"))
-            If IsDBNull(strWork) = False Then
+            If IsDBNull(drHist(0).Item("VALUE")) = False Then
+                strWork = CStr(drHist(0).Item("VALUE"))
                 '実行環境に合わせてパス作成
                 strSchema = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strWork)
             End If
@@ -259,8 +259,8 @@ Partial Public Class ClsITA013
                     "SCHEMA", _
                     ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                     drHist) = True Then
-            strWork = CStr(drHist(0).Item("VALUE"))
-            If IsDBNull(strWork) = False Then
+            If IsDBNull(drHist(0).Item("VALUE")) = False Then
+                strWork = CStr(drHist(0).Item("VALUE"))
                 '実行環境に合わせてパス作成
                 strSchema = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strWork)
             End If

@@ -61,8 +61,8 @@ Partial Public Class ClsITA013
 
         'INIファイルよりスキーマーパスを取得
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportName, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowsConf) Then
-            strSwapText = rowsConf(0)("VALUE")
-            If Not IsDBNull(strSwapText) Then
+            If Not IsDBNull(rowsConf(0)("VALUE")) Then
+                strSwapText = rowsConf(0)("VALUE")
                 ' The configured schema file name is joined to the base schema path. If the config
                 ' has no entry, the path stays empty and the next check stops here.
                 strSchemaPath = ITZ99Z.Combine(Me.ITZ99Z.p_strSchemaPath, strSwapText)

@@ -68,8 +68,8 @@ Partial Public Class ClsITA013
 
         '帳票処理制御ファイルよりXMLスキーマファイルのフルパス名を取得 
         If Me.ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", PROGRAM_ID, "SCHEMA", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryD13_OK) Then
-            strSP_ID = aryD13_OK(0).Item("VALUE")
-            If Not IsDBNull(strSP_ID) Then
+            If Not IsDBNull(aryD13_OK(0).Item("VALUE")) Then
+                strSP_ID = aryD13_OK(0).Item("VALUE")
                 strXmlSchema = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSP_ID)
             End If
         End If
@@ -326,8 +326,8 @@ Partial Public Class ClsITA013
 
         '帳票処理制御ファイルよりXMLスキーマファイルのフルパス名を取得 
         If Me.ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", PROGRAM_ID, "SCHEMA", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryD13_OK) Then
-            strSP_ID = aryD13_OK(0).Item("VALUE")
-            If Not IsDBNull(strSP_ID) Then
+            If Not IsDBNull(aryD13_OK(0).Item("VALUE")) Then
+                strSP_ID = aryD13_OK(0).Item("VALUE")
                 strXmlSchema = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSP_ID)
             End If
         End If

@@ -62,8 +62,8 @@ Partial Public Class ClsITA013
         'リストスキーマの読込
         strXMLStyle = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", PRC_strRptID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drOKDNX) Then
-            Dim XMLStyle As String = CStr(drOKDNX(0).Item("VALUE"))
-            If Not IsDBNull(XMLStyle) Then
+            If Not IsDBNull(drOKDNX(0).Item("VALUE")) Then
+                Dim XMLStyle As String = CStr(drOKDNX(0).Item("VALUE"))
                 strXMLStyle = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, XMLStyle)
             End If
         End If

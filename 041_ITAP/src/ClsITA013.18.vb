@@ -99,9 +99,9 @@ Partial Public Class ClsITA013
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRptName, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drDEN_MOX) = True Then
 
             'DNSCHEMAに相対パスでファイル名が入ってくる
-            strCYCLE = CStr(drDEN_MOX(0)("VALUE"))
 
-            If Not IsDBNull(strCYCLE) Then
+            If Not IsDBNull(drDEN_MOX(0)("VALUE")) Then
+                strCYCLE = CStr(drDEN_MOX(0)("VALUE"))
                 strDNSCHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strCYCLE)
             End If
         End If

@@ -58,8 +58,8 @@ Partial Public Class ClsITA013
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", C_RPTID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                        dtRows) Then
 
-            strWork = dtRows(0)("VALUE")
-            If Not IsDBNull(strWork) Then
+            If Not IsDBNull(dtRows(0)("VALUE")) Then
+                strWork = dtRows(0)("VALUE")
                 strSCHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strWork)
             End If
 

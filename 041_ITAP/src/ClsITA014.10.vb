@@ -63,8 +63,8 @@ Partial Public Class ClsITA014
         strSchemaFile = String.Empty
         '種Ｆ　帳票スキーマパス　-> アプリの下
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", Schema_Active, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), myrows) Then
-            strRp05B = myrows(0)("VALUE")
-            If Not IsDBNull(strRp05B) Then
+            If Not IsDBNull(myrows(0)("VALUE")) Then
+                strRp05B = myrows(0)("VALUE")
                 strSchemaFile = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strRp05B)
             End If
         End If

@@ -485,8 +485,8 @@ ErrExit:
 
         ' Reportのｽｷｰﾏ取得
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", RPTNAME_COLUMNLIST, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSchema) = True Then
-            Dim strSchema As String = drSchema(0).Item("VALUE")
-            If IsDBNull(strSchema) = False Then
+            If IsDBNull(drSchema(0).Item("VALUE")) = False Then
+                Dim strSchema As String = drSchema(0).Item("VALUE")
                 RPTITA003SCHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchema)
             End If
         End If

@@ -62,8 +62,8 @@ Partial Public Class ClsITA014
                                         drsSYSCONF _
                                         ) Then '検索成功の場合 
             'データセットの取得 
-            strTmp = CStr(drsSYSCONF(0).Item("VALUE"))
-            If Not IsDBNull(strTmp) Then
+            If Not IsDBNull(drsSYSCONF(0).Item("VALUE")) Then
+                strTmp = CStr(drsSYSCONF(0).Item("VALUE"))
                 strSCHEMA_PATH = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTmp)
             End If
         End If

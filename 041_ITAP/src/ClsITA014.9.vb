@@ -54,8 +54,8 @@ Partial Public Class ClsITA014
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", LSTR_REPORT_ID, "SCHEMA", _
                 ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), OLEDBRet_Data) = True Then
             ' The schema path is the configured file name joined to the shared schema folder.
-            LSTR_VALUE = OLEDBRet_Data(0).Item("VALUE")
-            If IsDBNull(LSTR_VALUE) = False Then
+            If IsDBNull(OLEDBRet_Data(0).Item("VALUE")) = False Then
+                LSTR_VALUE = OLEDBRet_Data(0).Item("VALUE")
                 LSTR_SCHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, LSTR_VALUE)
             End If
         End If
@@ -371,8 +371,8 @@ Partial Public Class ClsITA014
         '２．９．スキーマー取得
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", LSTR_REPORT_ID, "SCHEMA", _
                 ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), OLEDBRet_Data) = True Then
-            LSTR_VALUE = OLEDBRet_Data(0).Item("VALUE")
-            If IsDBNull(LSTR_VALUE) = False Then
+            If IsDBNull(OLEDBRet_Data(0).Item("VALUE")) = False Then
+                LSTR_VALUE = OLEDBRet_Data(0).Item("VALUE")
                 LSTR_SCHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, LSTR_VALUE)
             End If
         End If

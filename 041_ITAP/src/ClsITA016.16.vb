@@ -32,9 +32,9 @@ Partial Public Class ClsITA016
             '取得する
             Dim strSQL As String
             ' Only the first matching settings row is used.
-            strSQL = drconf(0)("VALUE")
 
-            If IsDBNull(strSQL) = False Then
+            If IsDBNull(drconf(0)("VALUE")) = False Then
+                strSQL = drconf(0)("VALUE")
                 'スキーマパスに該当するファイルを取得する
                 strSYMPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSQL)
             End If
@@ -95,9 +95,9 @@ Partial Public Class ClsITA016
             'iTUNES情報設定ファイルのタグ名(SCHEMA)に該当するデータのVALUEを
             '取得する
             Dim strSchema As String
-            strSchema = drconf(0)("VALUE")
 
-            If IsDBNull(strSchema) = False Then
+            If IsDBNull(drconf(0)("VALUE")) = False Then
+                strSchema = drconf(0)("VALUE")
                 'スキーマパスに該当するファイルを取得する
                 strSYMPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchema)
             End If

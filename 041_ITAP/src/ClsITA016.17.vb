@@ -83,9 +83,8 @@ Partial Public Class ClsITA016
         ' chosen layout name.
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", REPORTName, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dr) = True Then
 
-            strSchemaName = CStr(dr(0).Item("VALUE"))
-
-            If IsDBNull(strSchemaName) = False Then
+            If IsDBNull(dr(0).Item("VALUE")) = False Then
+                strSchemaName = CStr(dr(0).Item("VALUE"))
 
                 'スキーマパスを取得
                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchemaName)

@@ -104,8 +104,8 @@ Partial Public Class ClsITA022 : Inherits System.Windows.Forms.Form
 
         strSchemafile = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRptID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowSCF) = True Then
-            strValue = CStr(rowSCF(0)("VALUE"))
-            If IsDBNull(strValue) = False Then
+            If IsDBNull(rowSCF(0)("VALUE")) = False Then
+                strValue = CStr(rowSCF(0)("VALUE"))
                 strSchemafile = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
             End If
         End If

@@ -77,11 +77,10 @@ Partial Public Class ClsITA022
                                           Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                           drsSubConf) Then
 
-            strFileName = drsSubConf(0).Item("VALUE")
-
             ' An empty schema path after this block means no message was shown yet; the check
             ' below shows CLSITA013 and returns False before any data is read.
-            If IsDBNull(strFileName) = False Then
+            If IsDBNull(drsSubConf(0).Item("VALUE")) = False Then
+                strFileName = drsSubConf(0).Item("VALUE")
                 strReportSchema = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strSchemaPath, strFileName)
             End If
         End If

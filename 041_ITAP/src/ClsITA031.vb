@@ -177,8 +177,8 @@ Public Class ClsITA031
                         ' Only the first matching config row is used. The same report ID selects
                         ' both the SCHEMA entry and the REPORT entry.
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-                            CheckStr = CType(tmpDR(0)("VALUE"), String)
-                            If IsDBNull(CheckStr) = False Then
+                            If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                                CheckStr = CType(tmpDR(0)("VALUE"), String)
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, CheckStr)
                             End If
                         End If
@@ -205,8 +205,8 @@ Public Class ClsITA031
                         'Report出力
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-                            CheckStr = CType(tmpDR(0)("VALUE"), String)
-                            If IsDBNull(CheckStr) = False Then
+                            If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                                CheckStr = CType(tmpDR(0)("VALUE"), String)
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, CheckStr)
                             End If
                         End If
@@ -588,8 +588,8 @@ Public Class ClsITA031
             'Report出力
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-                CheckStr = CType(tmpDR(0)("VALUE"), String)
-                If IsDBNull(CheckStr) = False Then
+                If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                    CheckStr = CType(tmpDR(0)("VALUE"), String)
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, CheckStr)
                 End If
             End If
@@ -627,8 +627,8 @@ Public Class ClsITA031
             'Report出力
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRPID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-                CheckStr = CType(tmpDR(0)("VALUE"), String)
-                If IsDBNull(CheckStr) = False Then
+                If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                    CheckStr = CType(tmpDR(0)("VALUE"), String)
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, CheckStr)
                 End If
             End If

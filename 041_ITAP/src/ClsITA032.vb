@@ -143,8 +143,8 @@ Public Class ClsITA032
                             strSchemaPath = String.Empty
                             Dim aryConfInfo() As DataRow
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryConfInfo) = True Then
-                                strTmp = aryConfInfo(0).Item("VALUE")
-                                If IsDBNull(strTmp) = False Then
+                                If IsDBNull(aryConfInfo(0).Item("VALUE")) = False Then
+                                    strTmp = aryConfInfo(0).Item("VALUE")
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTmp)
                                 End If
                             End If
@@ -162,8 +162,8 @@ Public Class ClsITA032
                             Me.Enabled = False
                             strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryConfInfo) = True Then
-                                strTmp = aryConfInfo(0).Item("VALUE")
-                                If IsDBNull(strTmp) = False Then
+                                If IsDBNull(aryConfInfo(0).Item("VALUE")) = False Then
+                                    strTmp = aryConfInfo(0).Item("VALUE")
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTmp)
                                 End If
                             End If
@@ -317,8 +317,8 @@ ITA032Exit:
             strReportPath = String.Empty
             Dim aryConfInfo() As DataRow
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryConfInfo) = True Then
-                strTmp = aryConfInfo(0).Item("VALUE")
-                If IsDBNull(strTmp) = False Then
+                If IsDBNull(aryConfInfo(0).Item("VALUE")) = False Then
+                    strTmp = aryConfInfo(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTmp)
                 End If
             End If
@@ -348,8 +348,8 @@ ITA032Exit:
             strReportPath = String.Empty
             Dim aryConfInfo() As DataRow
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRPID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryConfInfo) = True Then
-                strTmp = aryConfInfo(0).Item("VALUE")
-                If IsDBNull(strTmp) = False Then
+                If IsDBNull(aryConfInfo(0).Item("VALUE")) = False Then
+                    strTmp = aryConfInfo(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTmp)
                 End If
             End If

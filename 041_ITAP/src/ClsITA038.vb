@@ -226,8 +226,10 @@ Public Class ClsITA038
                         ' The schema path must be resolved before LPblnCreateDS, which reads the
                         ' schema from strSchemaPath.
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Rows) Then
-                            strPath = Rows(0).Item("VALUE")
-                            If Not IsDBNull(strPath) Then strSchemaPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strSchemaPath, strPath)
+                            If Not IsDBNull(Rows(0).Item("VALUE")) Then
+                                strPath = Rows(0).Item("VALUE")
+                                strSchemaPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strSchemaPath, strPath)
+                            End If
                         End If
 
                         If strSchemaPath = String.Empty Then
@@ -246,8 +248,10 @@ Public Class ClsITA038
                         Me.Enabled = False
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Rows) Then
-                            strPath = Rows(0).Item("VALUE")
-                            If Not IsDBNull(strPath) Then strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, strPath)
+                            If Not IsDBNull(Rows(0).Item("VALUE")) Then
+                                strPath = Rows(0).Item("VALUE")
+                                strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, strPath)
+                            End If
                         End If
 
                         'レポートファイルPATH取得処理
@@ -432,8 +436,10 @@ ctlToolBar_ButtonClick_END:
             'レポートファイルPATH取得処理
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rows) Then
-                strPath = rows(0).Item("VALUE")
-                If Not IsDBNull(strPath) Then strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, strPath)
+                If Not IsDBNull(rows(0).Item("VALUE")) Then
+                    strPath = rows(0).Item("VALUE")
+                    strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, strPath)
+                End If
             End If
 
             If strReportPath = String.Empty Then

@@ -162,9 +162,8 @@ Public Class ClsITA039
                             ' the schema from it.
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTSHTDNRAs) Then
 
-                                strKey = CStr(drTSHTDNRAs(0).Item("VALUE"))
-
-                                If Not IsDBNull(strKey) Then
+                                If Not IsDBNull(drTSHTDNRAs(0).Item("VALUE")) Then
+                                    strKey = CStr(drTSHTDNRAs(0).Item("VALUE"))
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strKey)
                                 End If
                             End If
@@ -183,9 +182,8 @@ Public Class ClsITA039
                             strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTSHTDNRAs) Then
 
-                                strKey = CStr(drTSHTDNRAs(0).Item("VALUE"))
-
-                                If Not IsDBNull(strKey) Then
+                                If Not IsDBNull(drTSHTDNRAs(0).Item("VALUE")) Then
+                                    strKey = CStr(drTSHTDNRAs(0).Item("VALUE"))
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strKey)
                                 End If
                             End If
@@ -454,9 +452,8 @@ Public Class ClsITA039
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTSHTDNRAs) Then
 
-                strKey = CStr(drTSHTDNRAs(0).Item("VALUE"))
-
-                If Not IsDBNull(strKey) Then
+                If Not IsDBNull(drTSHTDNRAs(0).Item("VALUE")) Then
+                    strKey = CStr(drTSHTDNRAs(0).Item("VALUE"))
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strKey)
                 End If
             End If

@@ -223,8 +223,8 @@ Public Class ClsITA041
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRptID, "SCHEMA", _
                                                                ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                                                dr) Then
-                                    strFieldKey = CStr(dr(0).Item("VALUE"))
-                                    If Not IsDBNull(strFieldKey) Then
+                                    If Not IsDBNull(dr(0).Item("VALUE")) Then
+                                        strFieldKey = CStr(dr(0).Item("VALUE"))
                                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFieldKey)
                                     End If
                                 End If
@@ -280,8 +280,8 @@ Public Class ClsITA041
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRptID, "REPORT", _
                                                                ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                                                dr) Then
-                                    strFieldKey = CStr(dr(0).Item("VALUE"))
-                                    If Not IsDBNull(strFieldKey) Then
+                                    If Not IsDBNull(dr(0).Item("VALUE")) Then
+                                        strFieldKey = CStr(dr(0).Item("VALUE"))
                                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFieldKey)
                                     End If
                                 End If
@@ -933,8 +933,8 @@ Public Class ClsITA041
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRptID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                          dr) Then
-                strFieldKey = CStr(dr(0).Item("VALUE"))
-                If Not IsDBNull(strFieldKey) Then
+                If Not IsDBNull(dr(0).Item("VALUE")) Then
+                    strFieldKey = CStr(dr(0).Item("VALUE"))
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFieldKey)
                 End If
             End If

@@ -253,8 +253,8 @@ Public Class ClsITA043
                         ' cross-store list uses RptITA044.
                         strSchemaPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strConfRow) Then
-                            strPath = CType(strConfRow(0)("VALUE"), String)
-                            If Not IsDBNull(strPath) Then
+                            If Not IsDBNull(strConfRow(0)("VALUE")) Then
+                                strPath = CType(strConfRow(0)("VALUE"), String)
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strPath)
                             End If
                         End If
@@ -290,8 +290,8 @@ Public Class ClsITA043
 
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strConfRow) Then
-                            strPath = CType(strConfRow(0)("VALUE"), String)
-                            If Not IsDBNull(strPath) Then
+                            If Not IsDBNull(strConfRow(0)("VALUE")) Then
+                                strPath = CType(strConfRow(0)("VALUE"), String)
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
                             End If
                         End If
@@ -336,8 +336,8 @@ Public Class ClsITA043
                         strReportID = strReportID4
                         strSchemaPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strConfRow) Then
-                            strPath = CType(strConfRow(0)("VALUE"), String)
-                            If Not IsDBNull(strPath) Then
+                            If Not IsDBNull(strConfRow(0)("VALUE")) Then
+                                strPath = CType(strConfRow(0)("VALUE"), String)
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strPath)
                             End If
                         End If
@@ -354,8 +354,8 @@ Public Class ClsITA043
                         strReportID = strReportID4
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strConfRow) Then
-                            strPath = CType(strConfRow(0)("VALUE"), String)
-                            If Not IsDBNull(strPath) Then
+                            If Not IsDBNull(strConfRow(0)("VALUE")) Then
+                                strPath = CType(strConfRow(0)("VALUE"), String)
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
                             End If
                         End If
@@ -850,8 +850,8 @@ Last:
 
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), strConfRow) Then
-                strPath = CType(strConfRow(0)("VALUE"), String)
-                If Not IsDBNull(strPath) Then
+                If Not IsDBNull(strConfRow(0)("VALUE")) Then
+                    strPath = CType(strConfRow(0)("VALUE"), String)
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
                 End If
             End If

@@ -235,8 +235,8 @@ Public Class ClsITA044
                         ' The schema path must be set before LPblnCreateDS or LPblnCreateDS_YOKO
                         ' runs, because both of them read it into dsTemp.
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strOutCsvFileID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ValueReDR) = True Then
-                            strFileName = ValueReDR(0)("VALUE")
-                            If Not IsDBNull(strFileName) Then
+                            If Not IsDBNull(ValueReDR(0)("VALUE")) Then
+                                strFileName = ValueReDR(0)("VALUE")
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFileName)
                             End If
                         End If
@@ -288,9 +288,9 @@ Public Class ClsITA044
                         '　 ドリルダウン画面側にて実施してください。
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strOutCsvFileID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ValueReDR) = True Then
-                            strFileName = ValueReDR(0)("VALUE")
                             '取得出来た場合は、帳票パスにファイル名をセットする
-                            If Not IsDBNull(strFileName) Then
+                            If Not IsDBNull(ValueReDR(0)("VALUE")) Then
+                                strFileName = ValueReDR(0)("VALUE")
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFileName)
                             End If
                         End If
@@ -858,9 +858,9 @@ Public Class ClsITA044
             '　 遠隔地ドリルダウン画面側にて実施してください。
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strOutCsvFileID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ValueReDR) = True Then
-                strFileName = ValueReDR(0)("VALUE")
                 '取得出来た場合は、帳票パスにファイル名をセットする
-                If Not IsDBNull(strFileName) Then
+                If Not IsDBNull(ValueReDR(0)("VALUE")) Then
+                    strFileName = ValueReDR(0)("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFileName)
                 End If
             End If

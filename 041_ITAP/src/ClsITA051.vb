@@ -222,8 +222,8 @@ Public Class ClsITA051
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportId, "SCHEMA", _
                                                 ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryBox) Then
 
-                        strValue = CStr(aryBox(0)("VALUE"))
-                        If Not IsDBNull(strValue) Then
+                        If Not IsDBNull(aryBox(0)("VALUE")) Then
+                            strValue = CStr(aryBox(0)("VALUE"))
                             strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
                         End If
                     End If
@@ -266,8 +266,8 @@ Public Class ClsITA051
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportId, "REPORT", _
                                             ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryBox) Then
 
-                        strValue = CStr(aryBox(0)("VALUE"))
-                        If Not IsDBNull(strValue) Then
+                        If Not IsDBNull(aryBox(0)("VALUE")) Then
+                            strValue = CStr(aryBox(0)("VALUE"))
                             strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
                         End If
 
@@ -1639,8 +1639,8 @@ Public Class ClsITA051
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportId, "REPORT", _
                                     ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), aryIni) Then
 
-                strIniValue = CStr(aryIni(0)("VALUE"))
-                If Not IsDBNull(strIniValue) Then
+                If Not IsDBNull(aryIni(0)("VALUE")) Then
+                    strIniValue = CStr(aryIni(0)("VALUE"))
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strIniValue)
                 End If
 

@@ -209,8 +209,8 @@ Public Class ClsITA053
                         '各環境のスキーマファイル名を取得
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strOutput, "SCHEMA", _
                                   ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rCode) Then
-                            strwork = rCode(0).Item("VALUE")
-                            If IsDBNull(strwork) = False Then
+                            If IsDBNull(rCode(0).Item("VALUE")) = False Then
+                                strwork = rCode(0).Item("VALUE")
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strwork)
                             End If
                         End If
@@ -242,8 +242,8 @@ Public Class ClsITA053
                         '該当レポート名からレポート名を取得
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strOutput, "REPORT", _
                                   ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rCode) Then
-                            strwork = rCode(0).Item("VALUE")
-                            If IsDBNull(strwork) = False Then
+                            If IsDBNull(rCode(0).Item("VALUE")) = False Then
+                                strwork = rCode(0).Item("VALUE")
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strwork)
                             End If
                         End If
@@ -872,8 +872,8 @@ Public Class ClsITA053
             '該当レポート名からレポート名を取得
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strOutput, "REPORT", _
                       ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rCode) Then
-                strwork = rCode(0).Item("VALUE")
-                If IsDBNull(strwork) = False Then
+                If IsDBNull(rCode(0).Item("VALUE")) = False Then
+                    strwork = rCode(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strwork)
                 End If
             End If

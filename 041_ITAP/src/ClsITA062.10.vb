@@ -76,8 +76,8 @@ Partial Public Class ClsITA062
         strSchemaPath = String.Empty
         'スキーマPathの設定
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportId, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Repaddr) Then
-            objPath = Repaddr(0)("VALUE")
-            If Not IsDBNull(objPath) Then
+            If Not IsDBNull(Repaddr(0)("VALUE")) Then
+                objPath = Repaddr(0)("VALUE")
                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, objPath)
             End If
         End If

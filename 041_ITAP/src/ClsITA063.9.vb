@@ -82,8 +82,8 @@ Partial Public Class ClsITA063
         With ITZ99Z.p_ITZ09E
             If .GetConfInfo("REPORT", strPrintName, "SCHEMA", .p_dsSysConf.Tables(0), drMAXROWS) Then
                 Dim strTemp As String
-                strTemp = CType(drMAXROWS(0)("VALUE"), String)
-                If Not IsDBNull(strTemp) Then
+                If Not IsDBNull(drMAXROWS(0)("VALUE")) Then
+                    strTemp = CType(drMAXROWS(0)("VALUE"), String)
                     strPATH = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTemp)
                 End If
             End If

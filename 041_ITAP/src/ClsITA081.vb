@@ -536,8 +536,8 @@ Err_:
                 strSchemaPath = String.Empty
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", _
                                 ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drReportPath) = True Then
-                    strMsg = drReportPath(0).Item("VALUE")
-                    If Not IsDBNull(strMsg) Then
+                    If Not IsDBNull(drReportPath(0).Item("VALUE")) Then
+                        strMsg = drReportPath(0).Item("VALUE")
                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strMsg)
                     End If
                 End If
@@ -555,8 +555,8 @@ Err_:
                 strReportPath = String.Empty
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", _
                                 ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drReportPath) = True Then
-                    strMsg = drReportPath(0).Item("VALUE")
-                    If Not IsDBNull(strMsg) Then
+                    If Not IsDBNull(drReportPath(0).Item("VALUE")) Then
+                        strMsg = drReportPath(0).Item("VALUE")
                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strMsg)
                     End If
                 End If

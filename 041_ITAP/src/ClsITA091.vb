@@ -292,8 +292,8 @@ Public Class ClsITA091
                         strSchemaPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", _
                             strRptID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), DR) = True Then
-                            strTemp = CStr(DR(0)("VALUE"))
-                            If IsDBNull(strTemp) = False Then
+                            If IsDBNull(DR(0)("VALUE")) = False Then
+                                strTemp = CStr(DR(0)("VALUE"))
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTemp)
                             End If
                         End If
@@ -364,8 +364,8 @@ Public Class ClsITA091
                         strReportPath = String.Empty
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", _
                             strRptID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), DR) = True Then
-                            strTemp = CStr(DR(0)("VALUE"))
-                            If IsDBNull(strTemp) = False Then
+                            If IsDBNull(DR(0)("VALUE")) = False Then
+                                strTemp = CStr(DR(0)("VALUE"))
                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTemp)
                             End If
                         End If
@@ -1488,8 +1488,8 @@ Public Class ClsITA091
             strReportPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", _
                 strRptID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), DR) = True Then
-                strTemp = CStr(DR(0)("VALUE"))
-                If IsDBNull(strTemp) = False Then
+                If IsDBNull(DR(0)("VALUE")) = False Then
+                    strTemp = CStr(DR(0)("VALUE"))
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTemp)
                 End If
             End If

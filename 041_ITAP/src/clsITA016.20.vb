@@ -37,8 +37,8 @@ Partial Public Class ClsITA016
         ds = New DataSet
         strSchemaPath = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", rptentity, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), ref_Row) = True Then
-            strXMLPath = ref_Row(0).Item("VALUE")
-            If IsDBNull(strXMLPath) = False Then
+            If IsDBNull(ref_Row(0).Item("VALUE")) = False Then
+                strXMLPath = ref_Row(0).Item("VALUE")
                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strXMLPath)
             End If
         End If

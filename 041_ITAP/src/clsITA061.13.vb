@@ -106,8 +106,8 @@ Partial Public Class ClsITA061
         strReportPath = String.Empty
 
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strTitl_RPT, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drowConf) = True Then
-            strReportName = drowConf(0)("VALUE")
-            If IsDBNull(strReportName) = False Then
+            If IsDBNull(drowConf(0)("VALUE")) = False Then
+                strReportName = drowConf(0)("VALUE")
                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strReportName)
             End If
         End If

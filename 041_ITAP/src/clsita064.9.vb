@@ -185,8 +185,8 @@ Partial Public Class CLSITA064
         ITZ99Z.p_ITZ09E.GetConfFile("ITAP")
         Di = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportNm, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rows) = True Then
-            strXMLSCHEMA = CStr(rows(0)("VALUE"))
-            If Not IsDBNull(strXMLSCHEMA) Then
+            If Not IsDBNull(rows(0)("VALUE")) Then
+                strXMLSCHEMA = CStr(rows(0)("VALUE"))
                 Di = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strXMLSCHEMA)
             End If
         End If
