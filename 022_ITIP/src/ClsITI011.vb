@@ -266,8 +266,8 @@ Public Class ClsITI011
                             ' When GetConfInfo succeeds, its first row is taken as the one holding
                             ' the value.
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Rows) Then
-                                strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
-                                If Not IsDBNull(strSchemaFileName) Then
+                                If Not IsDBNull(Rows(0).Item("VALUE")) Then
+                                    strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchemaFileName)
                                 End If
                             End If
@@ -289,8 +289,8 @@ Public Class ClsITI011
                                     strReportPath = String.Empty
 
                                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Rows) Then
-                                        strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
-                                        If Not IsDBNull(strSchemaFileName) Then
+                                        If Not IsDBNull(Rows(0).Item("VALUE")) Then
+                                            strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
                                             strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strSchemaFileName)
                                         End If
                                     End If
@@ -331,8 +331,8 @@ Public Class ClsITI011
                             ' replaced from here on.
                             strSchemaPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID2, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Rows) Then
-                                strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
-                                If Not IsDBNull(strSchemaFileName) Then
+                                If Not IsDBNull(Rows(0).Item("VALUE")) Then
+                                    strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchemaFileName)
                                 End If
                             End If
@@ -352,8 +352,8 @@ Public Class ClsITI011
                                     strReportPath = String.Empty
 
                                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID2, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), Rows) Then
-                                        strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
-                                        If Not IsDBNull(strSchemaFileName) Then
+                                        If Not IsDBNull(Rows(0).Item("VALUE")) Then
+                                            strSchemaFileName = CType(Rows(0).Item("VALUE"), String)
                                             strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strSchemaFileName)
                                         End If
                                     End If

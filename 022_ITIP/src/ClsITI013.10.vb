@@ -401,8 +401,8 @@ Partial Public Class ClsITI013
         strXmlPath = String.Empty
         Dim draArr() As DataRow
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strXmlFileName, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), draArr) = True Then
-            Dim strResult As String = draArr(0)("VALUE")
-            If Not IsDBNull(strResult) Then
+            If Not IsDBNull(draArr(0)("VALUE")) Then
+                Dim strResult As String = draArr(0)("VALUE")
                 strXmlPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strResult)
             End If
         End If

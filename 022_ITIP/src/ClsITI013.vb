@@ -278,8 +278,8 @@ Partial Public Class ClsITI013
                         "SCHEMA", _
                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                         arDR) Then
-                svPath = arDR(0).Item("VALUE")
-                If Not IsDBNull(svPath) Then
+                If Not IsDBNull(arDR(0).Item("VALUE")) Then
+                    svPath = arDR(0).Item("VALUE")
                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, svPath)
                 End If
             End If
@@ -303,8 +303,8 @@ Partial Public Class ClsITI013
                         "REPORT", _
                         ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                         arDR) Then
-                svPath = arDR(0).Item("VALUE")
-                If Not IsDBNull(svPath) Then
+                If Not IsDBNull(arDR(0).Item("VALUE")) Then
+                    svPath = arDR(0).Item("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, svPath)
                 End If
             End If

@@ -387,8 +387,8 @@ Partial Public Class ClsITI021
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", _
                                                            ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                                            aryConfInfo) = True Then
-                                strFileName = CType(aryConfInfo(0).Item("VALUE"), String)
-                                If IsDBNull(strFileName) = False Then
+                                If IsDBNull(aryConfInfo(0).Item("VALUE")) = False Then
+                                    strFileName = CType(aryConfInfo(0).Item("VALUE"), String)
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFileName)
                                 End If
                             End If
@@ -410,8 +410,8 @@ Partial Public Class ClsITI021
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", _
                                                                ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), _
                                                                aryConfInfo) = True Then
-                                    strFileName = CType(aryConfInfo(0).Item("VALUE"), String)
-                                    If IsDBNull(strFileName) = False Then
+                                    If IsDBNull(aryConfInfo(0).Item("VALUE")) = False Then
+                                        strFileName = CType(aryConfInfo(0).Item("VALUE"), String)
                                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFileName)
                                     End If
                                 End If
