@@ -1145,8 +1145,8 @@ Public Class ClsITTMR000
                                 ' The schema path joins the p_strSchemaPath built from DTDPATH in
                                 ' the timer handler.
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI012", "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drEach) Then
-                                    strScheduleErr = drEach(0).Item("VALUE")
-                                    If IsDBNull(strScheduleErr) = False Then
+                                    If IsDBNull(drEach(0).Item("VALUE")) = False Then
+                                        strScheduleErr = drEach(0).Item("VALUE")
                                         objITI011.strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strScheduleErr)
                                     End If
                                 End If
@@ -1164,8 +1164,8 @@ Public Class ClsITTMR000
 
                                 objITI011.strReportPath = String.Empty
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI012", "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drEach) Then
-                                    strScheduleErr = drEach(0).Item("VALUE")
-                                    If IsDBNull(strScheduleErr) = False Then
+                                    If IsDBNull(drEach(0).Item("VALUE")) = False Then
+                                        strScheduleErr = drEach(0).Item("VALUE")
                                         objITI011.strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strScheduleErr)
                                     End If
                                 End If
@@ -1197,8 +1197,8 @@ Public Class ClsITTMR000
 
                                 ' Same checks as the first report, for RPTITI013.
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI013", "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drEach) Then
-                                    strScheduleErr = drEach(0).Item("VALUE")
-                                    If IsDBNull(strScheduleErr) = False Then
+                                    If IsDBNull(drEach(0).Item("VALUE")) = False Then
+                                        strScheduleErr = drEach(0).Item("VALUE")
                                         objITI011.strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strScheduleErr)
                                     End If
                                 End If
@@ -1214,8 +1214,8 @@ Public Class ClsITTMR000
 
                                 objITI011.strReportPath = String.Empty
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI013", "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drEach) Then
-                                    strScheduleErr = drEach(0).Item("VALUE")
-                                    If IsDBNull(strScheduleErr) = False Then
+                                    If IsDBNull(drEach(0).Item("VALUE")) = False Then
+                                        strScheduleErr = drEach(0).Item("VALUE")
                                         objITI011.strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strScheduleErr)
                                     End If
                                 End If
