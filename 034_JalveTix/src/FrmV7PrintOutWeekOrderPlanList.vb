@@ -39,7 +39,7 @@ Public Class FrmV7PrintOutWeekOrderPlanList
 
             Else
                 '通常の出力
-                Call MyBase.makeXsdDs(printProc)
+                If MyBase.makeXsdDs(printProc) = False Then Return False
             End If
 
             Return True
