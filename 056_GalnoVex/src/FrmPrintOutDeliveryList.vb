@@ -26,7 +26,7 @@ Partial Public Class FrmPrintOutDeliveryList
     Public Overrides Function makeXsdDs(ByRef printProc As SelsaRex.clsPrintOutProc) As Boolean
 
         Try
-            MyBase.makeXsdDs(printProc)
+            If MyBase.makeXsdDs(printProc) = False Then Return False
 
             makeXsdDs = True
 

@@ -45,7 +45,7 @@ Public Class FrmPrintOutOrderList
     ''' </summary>
     Public Overrides Function makeXsdDs(ByRef printProc As SelsaRex.clsPrintOutProc) As Boolean
         Try
-            Call MyBase.makeXsdDs(printProc)
+            If MyBase.makeXsdDs(printProc) = False Then Return False
             Return True
         Catch ex As Exception
             MsgBox("帳票出力に失敗しました:データセット作成失敗" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, _
