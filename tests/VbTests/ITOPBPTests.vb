@@ -210,6 +210,16 @@ Public Class ITOPBPTests
                      ITBPTests.RunInApp(root, AddressOf JobExportFixed, root).Split(CChar(vbLf)))
     End Sub
 
+    ' 出荷する FJRFMT で使うレコード DM (後に DT・FT が続く) の識別子を空にすると、設定不備で止まり明細を書かない
+    <Fact>
+    Public Sub ExportStopsWhenAUsedRecordHasNoIdentifier()
+        Dim root As String = MakeApp("1")
+        Dim conf As String = Path.Combine(root, "conf/8888/FJRFMT.xml")
+        File.WriteAllText(conf, File.ReadAllText(conf).Replace("<VALUE>DM</VALUE>", "<VALUE />"))
+        Assert.Equal({"MSG 設定ファイル不備_レコード識別子未設定,MSG データ出力に失敗しました。", ""},
+                     ITBPTests.RunInApp(root, AddressOf JobExportFixed, root).Split(CChar(vbLf)))
+    End Sub
+
     ' 受領リストのプレビュー: 範囲の受領が伝票ごとに帳票のデータになる (印刷しないので発行日時は付かない)
     Private Shared Sub JobList()
         ITOP8.Answer(Function(seen)
