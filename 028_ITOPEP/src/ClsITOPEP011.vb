@@ -257,8 +257,8 @@ Public Class ClsITOPEP011
                     ''// レポート定義ファイルの取得チェック
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), r) Then
                         ' When GetConfInfo returns True, r is expected to hold at least one row.
-                        str = r(0).Item("VALUE")
-                        If Not IsDBNull(str) Then
+                        If Not IsDBNull(r(0).Item("VALUE")) Then
+                            str = r(0).Item("VALUE")
                             ''// レポート定義ファイルの取得
                             strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, str)
                         End If
@@ -277,8 +277,8 @@ Public Class ClsITOPEP011
                             ''帳票のスキーマファイルの取得チェック
                             strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), r) Then
-                                str = r(0).Item("VALUE")
-                                If Not IsDBNull(str) Then
+                                If Not IsDBNull(r(0).Item("VALUE")) Then
+                                    str = r(0).Item("VALUE")
                                     ''// 帳票定義ファイルの取得
                                     strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, str)
                                 End If
@@ -326,8 +326,8 @@ Public Class ClsITOPEP011
 
                     ''// レポート定義ファイルの取得チェック
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID2, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), r) Then
-                        str = r(0).Item("VALUE")
-                        If Not IsDBNull(str) Then
+                        If Not IsDBNull(r(0).Item("VALUE")) Then
+                            str = r(0).Item("VALUE")
                             ''// レポート定義ファイルの取得
                             strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, str)
                         End If
@@ -349,8 +349,8 @@ Public Class ClsITOPEP011
                             ''帳票のスキーマファイルの取得チェック
                             strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID2, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), r) Then
-                                str = r(0).Item("VALUE")
-                                If Not IsDBNull(str) Then
+                                If Not IsDBNull(r(0).Item("VALUE")) Then
+                                    str = r(0).Item("VALUE")
                                     ''// 帳票定義ファイルの取得
                                     strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, str)
                                 End If

@@ -102,8 +102,8 @@ Public Class ClsITOPEP051
 						strSchemaPath = String.Empty
 						'スキーマ情報の取得
 						If Me.ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), foundRows) Then
-							strSchema = foundRows(0).Item("VALUE")
-							If Not IsDBNull(strSchema) Then
+							If Not IsDBNull(foundRows(0).Item("VALUE")) Then
+								strSchema = foundRows(0).Item("VALUE")
 								strSchemaPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strSchemaPath, strSchema)
 							End If
 						End If
@@ -118,8 +118,8 @@ Public Class ClsITOPEP051
 							Me.Enabled = False
 							strReportPath = String.Empty
 							If Me.ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), foundRows) Then
-								strSchema = foundRows(0).Item("VALUE")
-								If Not IsDBNull(strSchema) Then
+								If Not IsDBNull(foundRows(0).Item("VALUE")) Then
+									strSchema = foundRows(0).Item("VALUE")
 									strReportPath = Me.ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, strSchema)
 								End If
 							End If
@@ -391,8 +391,8 @@ Public Class ClsITOPEP051
 		If Not IsNothing(dsTemp) Then
 			strReportPath = String.Empty
 			If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", Me.ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), foundRows) Then
-				strResult = foundRows(0).Item("VALUE")
-				If Not IsDBNull(strResult) Then
+				If Not IsDBNull(foundRows(0).Item("VALUE")) Then
+					strResult = foundRows(0).Item("VALUE")
 					strReportPath = ITZ99Z.Combine(Me.ITZ99Z.p_strReportPath, strResult)
 				End If
 			End If
