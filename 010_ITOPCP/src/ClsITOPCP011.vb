@@ -253,8 +253,8 @@ Public Class ClsITOPCP011
                                 Me.strSchemaPath = String.Empty
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowsConfInfo) Then
                                     '   ●●●　テスト用　●●●
-                                    strValue = rowsConfInfo(0).Item("VALUE")
-                                    If IsDBNull(strValue) = False Then
+                                    If IsDBNull(rowsConfInfo(0).Item("VALUE")) = False Then
+                                        strValue = rowsConfInfo(0).Item("VALUE")
                                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
                                     End If
                                     '   ●●●　テスト用　●●●
@@ -271,8 +271,8 @@ Public Class ClsITOPCP011
                                         strReportPath = String.Empty
                                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowsConfInfo) Then
                                             '   ●●●　テスト用　●●●
-                                            strValue = rowsConfInfo(0).Item("VALUE")
-                                            If IsDBNull(strValue) = False Then
+                                            If IsDBNull(rowsConfInfo(0).Item("VALUE")) = False Then
+                                                strValue = rowsConfInfo(0).Item("VALUE")
                                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
                                             End If
                                             '   ●●●　テスト用　●●●
@@ -313,8 +313,8 @@ Public Class ClsITOPCP011
                                 Me.strSchemaPath = String.Empty
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID2, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowsConfInfo) Then
                                     '   ●●●　テスト用　●●●
-                                    strValue = rowsConfInfo(0).Item("VALUE")
-                                    If IsDBNull(strValue) = False Then
+                                    If IsDBNull(rowsConfInfo(0).Item("VALUE")) = False Then
+                                        strValue = rowsConfInfo(0).Item("VALUE")
                                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
                                     End If
                                     '   ●●●　テスト用　●●●
@@ -337,8 +337,8 @@ Public Class ClsITOPCP011
                                 strReportPath = String.Empty
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID2, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowsConfInfo) Then
                                     '   ●●●　テスト用　●●●
-                                    strValue = rowsConfInfo(0).Item("VALUE")
-                                    If IsDBNull(strValue) = False Then
+                                    If IsDBNull(rowsConfInfo(0).Item("VALUE")) = False Then
+                                        strValue = rowsConfInfo(0).Item("VALUE")
                                         strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
                                     End If
                                     '   ●●●　テスト用　●●●
@@ -367,8 +367,8 @@ Public Class ClsITOPCP011
                                 Me.strSchemaPath = String.Empty
                                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID3, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowsConfInfo) Then
                                     '   ●●●　テスト用　●●●
-                                    strValue = rowsConfInfo(0).Item("VALUE")
-                                    If IsDBNull(strValue) = False Then
+                                    If IsDBNull(rowsConfInfo(0).Item("VALUE")) = False Then
+                                        strValue = rowsConfInfo(0).Item("VALUE")
                                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
                                     End If
                                     '   ●●●　テスト用　●●●
@@ -385,8 +385,8 @@ Public Class ClsITOPCP011
                                         strReportPath = String.Empty
                                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID3, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rowsConfInfo) Then
                                             '   ●●●　テスト用　●●●
-                                            strValue = rowsConfInfo(0).Item("VALUE")
-                                            If IsDBNull(strValue) = False Then
+                                            If IsDBNull(rowsConfInfo(0).Item("VALUE")) = False Then
+                                                strValue = rowsConfInfo(0).Item("VALUE")
                                                 strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
                                             End If
                                             '   ●●●　テスト用　●●●

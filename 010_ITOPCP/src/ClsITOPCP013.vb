@@ -269,8 +269,8 @@ Public Class ClsITOPCP013
             strSchemaPath = String.Empty
             If Not ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTemp) Then
             Else
-                strTemp = drTemp(0)("VALUE")
-                If Not IsDBNull(strTemp) Then
+                If Not IsDBNull(drTemp(0)("VALUE")) Then
+                    strTemp = drTemp(0)("VALUE")
                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTemp)
                 End If
             End If
@@ -298,8 +298,8 @@ Public Class ClsITOPCP013
             strReportPath = String.Empty
             If Not ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTemp) Then
             Else
-                strTemp = drTemp(0)("VALUE")
-                If Not IsDBNull(strTemp) Then
+                If Not IsDBNull(drTemp(0)("VALUE")) Then
+                    strTemp = drTemp(0)("VALUE")
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strTemp)
                 End If
             End If
@@ -1505,8 +1505,8 @@ EndProc:
         strSchemaPath = String.Empty
         If Not ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drTemp) Then
         Else
-            strTemp = drTemp(0)("VALUE")
-            If Not IsDBNull(strTemp) Then
+            If Not IsDBNull(drTemp(0)("VALUE")) Then
+                strTemp = drTemp(0)("VALUE")
                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strTemp)
             End If
         End If
