@@ -263,8 +263,8 @@ Public Class ClsITOPEP011
                     '2002.07.26 追加
                     strSchemaPath = String.Empty
                     If .p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", .p_ITZ09E.p_dsSysConf.Tables(0), rta_dr) Then
-                        strMsg = rta_dr(0)("VALUE")
-                        If Not IsDBNull(strMsg) Then
+                        If Not IsDBNull(rta_dr(0)("VALUE")) Then
+                            strMsg = rta_dr(0)("VALUE")
                             strSchemaPath = .Combine(.p_strSchemaPath, strMsg)
                         End If
                     End If
@@ -278,8 +278,8 @@ Public Class ClsITOPEP011
 
                             strReportPath = String.Empty
                             If .p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", .p_ITZ09E.p_dsSysConf.Tables(0), rta_dr) Then
-                                strMsg = rta_dr(0)("VALUE")
-                                If Not IsDBNull(strMsg) Then
+                                If Not IsDBNull(rta_dr(0)("VALUE")) Then
+                                    strMsg = rta_dr(0)("VALUE")
                                     strReportPath = .Combine(.p_strReportPath, strMsg)
                                 End If
                             End If
@@ -317,8 +317,8 @@ Public Class ClsITOPEP011
                     '2002.07.26 追加
                     strSchemaPath = String.Empty
                     If .p_ITZ09E.GetConfInfo("REPORT", strReportID2, "SCHEMA", .p_ITZ09E.p_dsSysConf.Tables(0), rta_dr) Then
-                        strMsg = rta_dr(0)("VALUE")
-                        If Not IsDBNull(strMsg) Then
+                        If Not IsDBNull(rta_dr(0)("VALUE")) Then
+                            strMsg = rta_dr(0)("VALUE")
                             strSchemaPath = .Combine(.p_strSchemaPath, strMsg)
                         End If
                     End If
@@ -339,8 +339,8 @@ Public Class ClsITOPEP011
 
                         strReportPath = String.Empty
                         If .p_ITZ09E.GetConfInfo("REPORT", strReportID2, "REPORT", .p_ITZ09E.p_dsSysConf.Tables(0), rta_dr) Then
-                            strMsg = rta_dr(0)("VALUE")
-                            If Not IsDBNull(strMsg) Then
+                            If Not IsDBNull(rta_dr(0)("VALUE")) Then
+                                strMsg = rta_dr(0)("VALUE")
                                 strReportPath = .Combine(.p_strReportPath, strMsg)
                             End If
                         End If
