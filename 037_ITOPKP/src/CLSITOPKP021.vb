@@ -156,9 +156,9 @@ Public Class ClsITOPKP021
                     strSchemaPath = String.Empty
 
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSyaSet) Then
-                        strValue = CStr(drSyaSet(0)("VALUE"))
 
-                        If Not IsDBNull(strValue) Then
+                        If Not IsDBNull(drSyaSet(0)("VALUE")) Then
+                            strValue = CStr(drSyaSet(0)("VALUE"))
                             'スキーマファイルパス生成
                             strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strValue)
                         End If
@@ -186,9 +186,9 @@ Public Class ClsITOPKP021
                     strReportPath = String.Empty
 
                     If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSyaSet) Then
-                        strValue = CStr(drSyaSet(0)("VALUE"))
 
-                        If Not IsDBNull(strValue) Then
+                        If Not IsDBNull(drSyaSet(0)("VALUE")) Then
+                            strValue = CStr(drSyaSet(0)("VALUE"))
                             'レポートファイル（帳票本紙）パス生成
                             strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strValue)
                         End If
@@ -752,9 +752,9 @@ Public Class ClsITOPKP021
             strReportPath = String.Empty
 
             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strReportID, "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drSetting) Then
-                REPORT = CStr(drSetting(0)("VALUE"))
 
-                If Not IsDBNull(REPORT) Then
+                If Not IsDBNull(drSetting(0)("VALUE")) Then
+                    REPORT = CStr(drSetting(0)("VALUE"))
                     'レポートファイル（帳票本紙）パス生成
                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, REPORT)
                 End If

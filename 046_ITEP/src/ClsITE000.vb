@@ -212,9 +212,9 @@ Public Class ClsITE000
                                            "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables.Item(0), rowSel) Then
 
                     ' Only the first row returned for the key is used.
-                    strFile = rowSel(0).Item("VALUE")
 
-                    If Not IsDBNull(strFile) Then
+                    If Not IsDBNull(rowSel(0).Item("VALUE")) Then
+                        strFile = rowSel(0).Item("VALUE")
                         strRptPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFile)
                     End If
                 End If
@@ -223,9 +223,8 @@ Public Class ClsITE000
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITE012", _
                                     "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables.Item(0), rowSel) Then
 
-                    strFile = rowSel(0).Item("VALUE")
-
-                    If Not IsDBNull(strFile) Then
+                    If Not IsDBNull(rowSel(0).Item("VALUE")) Then
+                        strFile = rowSel(0).Item("VALUE")
                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFile)
                     End If
                 End If
@@ -256,9 +255,8 @@ Public Class ClsITE000
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITE022", _
                                            "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables.Item(0), rowSel) Then
 
-                    strFile = rowSel(0).Item("VALUE")
-
-                    If Not IsDBNull(strFile) Then
+                    If Not IsDBNull(rowSel(0).Item("VALUE")) Then
+                        strFile = rowSel(0).Item("VALUE")
                         strRptPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFile)
                     End If
                 End If
@@ -267,9 +265,8 @@ Public Class ClsITE000
                 If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITE022", _
                                     "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables.Item(0), rowSel) Then
 
-                    strFile = rowSel(0).Item("VALUE")
-
-                    If Not IsDBNull(strFile) Then
+                    If Not IsDBNull(rowSel(0).Item("VALUE")) Then
+                        strFile = rowSel(0).Item("VALUE")
                         strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFile)
                     End If
                 End If
@@ -308,9 +305,8 @@ Public Class ClsITE000
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITE023", _
                                                    "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables.Item(0), rowSel) Then
 
-                            strFile = rowSel(0).Item("VALUE")
-
-                            If Not IsDBNull(strFile) Then
+                            If Not IsDBNull(rowSel(0).Item("VALUE")) Then
+                                strFile = rowSel(0).Item("VALUE")
                                 strRptPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strFile)
                             End If
                         End If
@@ -319,9 +315,8 @@ Public Class ClsITE000
                         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITE023", _
                                             "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables.Item(0), rowSel) Then
 
-                            strFile = rowSel(0).Item("VALUE")
-
-                            If Not IsDBNull(strFile) Then
+                            If Not IsDBNull(rowSel(0).Item("VALUE")) Then
+                                strFile = rowSel(0).Item("VALUE")
                                 strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strFile)
                             End If
                         End If

@@ -204,10 +204,9 @@ Public Class CLSITOPBP011
                                                           , dtConf:=ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0) _
                                                           , drAry:=drwSCONF) Then
 
-                                strPath = CType(drwSCONF(0).Item("VALUE"), String)
-
                                 ''''帳票パス情報が設定されているか？
-                                If Not IsDBNull(strPath) Then
+                                If Not IsDBNull(drwSCONF(0).Item("VALUE")) Then
+                                    strPath = CType(drwSCONF(0).Item("VALUE"), String)
                                     ''レポート帳票サーバパス設定
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
                                 End If
@@ -220,10 +219,9 @@ Public Class CLSITOPBP011
                                                           , dtConf:=ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0) _
                                                           , drAry:=drwSCONF) Then
 
-                                strPath = CType(drwSCONF(0).Item("VALUE"), String)
-
                                 ''''帳票パス情報が設定されているか？
-                                If Not IsDBNull(strPath) Then
+                                If Not IsDBNull(drwSCONF(0).Item("VALUE")) Then
+                                    strPath = CType(drwSCONF(0).Item("VALUE"), String)
                                     ''レポート帳票サーバパス設定
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
                                 End If
@@ -236,10 +234,9 @@ Public Class CLSITOPBP011
                                                           , dtConf:=ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0) _
                                                           , drAry:=drwSCONF) Then
 
-                                strPath = CType(drwSCONF(0).Item("VALUE"), String)
-
                                 ''''帳票パス情報が設定されているか？
-                                If Not IsDBNull(strPath) Then
+                                If Not IsDBNull(drwSCONF(0).Item("VALUE")) Then
+                                    strPath = CType(drwSCONF(0).Item("VALUE"), String)
                                     ''レポート帳票サーバパス設定
                                     strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strPath)
                                 End If
@@ -256,10 +253,9 @@ Public Class CLSITOPBP011
                                                           , dtConf:=ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0) _
                                                           , drAry:=drwSCONF) Then
 
-                                strPath = CType(drwSCONF(0).Item("VALUE"), String)
-
                                 ''''帳票パス情報が設定されているか？
-                                If Not IsDBNull(strPath) Then
+                                If Not IsDBNull(drwSCONF(0).Item("VALUE")) Then
+                                    strPath = CType(drwSCONF(0).Item("VALUE"), String)
                                     ''レポート帳票サーバパス設定
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strPath)
                                 End If
@@ -272,10 +268,9 @@ Public Class CLSITOPBP011
                                                           , dtConf:=ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0) _
                                                           , drAry:=drwSCONF) Then
 
-                                strPath = CType(drwSCONF(0).Item("VALUE"), String)
-
                                 ''''帳票パス情報が設定されているか？
-                                If Not IsDBNull(strPath) Then
+                                If Not IsDBNull(drwSCONF(0).Item("VALUE")) Then
+                                    strPath = CType(drwSCONF(0).Item("VALUE"), String)
                                     ''レポート帳票サーバパス設定
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strPath)
                                 End If
@@ -288,10 +283,9 @@ Public Class CLSITOPBP011
                                                           , dtConf:=ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0) _
                                                           , drAry:=drwSCONF) Then
 
-                                strPath = CType(drwSCONF(0).Item("VALUE"), String)
-
                                 ''''帳票パス情報が設定されているか？
-                                If Not IsDBNull(strPath) Then
+                                If Not IsDBNull(drwSCONF(0).Item("VALUE")) Then
+                                    strPath = CType(drwSCONF(0).Item("VALUE"), String)
                                     ''レポート帳票サーバパス設定
                                     strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strPath)
                                 End If
