@@ -258,9 +258,9 @@ Partial Public Class ClsITI013
                             stcRecord.strMixedRec = draArr(intCnt)("VALUE")
                         End If
                     Case "RECLEN"
-                        ' In FIXED format a non-numeric length is stored as 0, so the check at the
-                        ' end of the record reports it as unset.
-                        If p_strFormat = "FIXED" And IsNumeric(draArr(intCnt)("VALUE")) = False Then
+                        ' A non-numeric length is stored as 0, so the check at the end of the record
+                        ' reports it as unset in FIXED format.
+                        If IsNumeric(draArr(intCnt)("VALUE")) = False Then
                             stcRecord.intRecLen = 0
                         Else
                             stcRecord.intRecLen = draArr(intCnt)("VALUE")

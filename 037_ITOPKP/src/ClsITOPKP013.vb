@@ -1281,9 +1281,9 @@ Public Class ClsITOPKP013
                                 str.strMixedRec = drConf(i).Item("VALUE")
                             End If
                         Case "RECLEN"
-                            ' For FIXED files a non-numeric length becomes 0, which the usage
-                            ' check then rejects for a used record.
-                            If p_strFormat = "FIXED" And Not IsNumeric(drConf(i).Item("VALUE")) Then
+                            ' A non-numeric length becomes 0, which the usage check then rejects
+                            ' for a used record of a FIXED file.
+                            If Not IsNumeric(drConf(i).Item("VALUE")) Then
                                 str.intRecLen = 0
                             Else
                                 str.intRecLen = drConf(i).Item("VALUE")

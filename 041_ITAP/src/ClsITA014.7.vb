@@ -269,9 +269,9 @@ Partial Public Class ClsITA014
                             udtRecordInf.strMixedRec = drArray(i).Item("VALUE")
                         End If
                     Case "RECLEN"       ' レコード長( Con_FixedLenがTrueの場合有効 )
-                        ' In FIXED format a non-numeric RECLEN is stored as 0, so the group check
-                        ' then reports a missing record length.
-                        If p_strFormat = "FIXED" And Not IsNumeric(drArray(i).Item("VALUE")) Then
+                        ' A non-numeric RECLEN is stored as 0, so the group check then reports a
+                        ' missing record length in FIXED format.
+                        If Not IsNumeric(drArray(i).Item("VALUE")) Then
                             udtRecordInf.intRecLen = 0
                         Else
                             udtRecordInf.intRecLen = drArray(i).Item("VALUE")

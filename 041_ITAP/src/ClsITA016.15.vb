@@ -458,7 +458,7 @@ Partial Public Class ClsITA016
 
                     Case "RECLEN"
                         '========================2010.02.04 MOD START================================
-                        If p_strFormat = "FIXED" And Not IsNumeric(drSend(I).Item("VALUE")) Then
+                        If Not IsNumeric(drSend(I).Item("VALUE")) Then
                             rec.intRecLen = 0
                         Else
                             rec.intRecLen = drSend(I).Item("VALUE")

@@ -326,7 +326,7 @@ Partial Public Class ClsPRISATRO027
                     End If
                 ElseIf strWK = "RECLEN" Then    '@'ÉåÉRÅ[Éhí∑
                     '2001/05/11 í«â¡
-                    If p_strFormat = "FIXED" And Not IsNumeric(drowAry(i).Item("VALUE")) Then
+                    If Not IsNumeric(drowAry(i).Item("VALUE")) Then
                         structRecdc.intRecLen = 0
                     Else
                         structRecdc.intRecLen = drowAry(i).Item("VALUE") '@'ÉåÉRÅ[Éhí∑

@@ -1099,9 +1099,9 @@ Public Class ClsITOPF113
                                 recinf.strMixedRec = dr(index).Item("VALUE")
                             End If
                         Case "RECLEN"
-                            ' For FIXED files a non-numeric length counts as unset and is rejected
-                            ' as missing.
-                            If p_strFormat = "FIXED" And IsNumeric(dr(index).Item("VALUE")) = False Then
+                            ' A non-numeric length counts as unset, and a FIXED file rejects it as
+                            ' missing.
+                            If IsNumeric(dr(index).Item("VALUE")) = False Then
                                 recinf.intRecLen = 0
                             Else
                                 recinf.intRecLen = dr(index).Item("VALUE")
