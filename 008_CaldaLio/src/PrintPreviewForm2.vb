@@ -385,7 +385,6 @@ Public Class clsV7Print
     '戻り値:　ページ設定ダイアログの結果
     '==============================================================
     Private Function EditPageConfig() As Windows.Forms.DialogResult
-        Dim rptDoc As New ReportDocument
         Dim dlgResult As Windows.Forms.DialogResult
 
         ' A new PrintDocument is used each time, so the dialog starts from the printer defaults
