@@ -482,8 +482,6 @@ Public Class clsPrint
         Dim crPaperSize As System.Drawing.Printing.PaperSize
         Dim crPaperSource As System.Drawing.Printing.PaperSource
 
-        Dim reReportDoc As ReportDocument           'レポートオブジェクト保持
-
         Dim dlgRet As System.Windows.Forms.DialogResult
 
         '初期化　Lrptは標準コントロールにない為新しく生成
