@@ -608,7 +608,6 @@ Public Class FrmV7AcceptCheckDetails
                     Next
 
                     drs = tmpDs2.Tables(Me.DataTBName2).Select(row_c)
-                    c_index = c
                     For i As Integer = 0 To drs.Length - 1
 
                         ' Every match except the last gets its own appended copy of the left row.
