@@ -27,7 +27,7 @@ Public Class FrmV7AcceptCheckList
     Private colPrice As String = "DIFF_PRICE"
     Private colDiffDate As String = "DIFF_DATE"
     ''' <summary>
-    ''' Period of the last normal search, put back on a re-search.
+    ''' Period of the last normal search, put back on a re-search and on a combo filter.
     ''' </summary>
     Private strSearchFrom As String = String.Empty
     Private strSearchTo As String = String.Empty
