@@ -618,13 +618,8 @@ Partial Public Class FrmV7MapSetInPackingStruct
                 Case Keys.F10
                     Return True
                 Case Keys.F12
-                    ' F12 closes the form, asking first while editing, as the close toolbar button does.
-                    If Me.ChangeFlg Then
-                        If MsgBox("編集中です。編集内容を破棄して終了してもよろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text) = MsgBoxResult.No Then
-                            Return True
-                        End If
-                    End If
-                    Me.Close() '終了
+                    ' F12 closes through the close toolbar button, with its prompt while editing.
+                    ToolBar1_ButtonClick(ToolBar1, Nothing) '終了
                     Return True
                 Case Else
                     Return MyBase.ProcessCmdKey(msg, keyData)
