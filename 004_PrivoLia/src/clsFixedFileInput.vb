@@ -105,8 +105,8 @@ Public Class clsFixedFileInput
 
     ''' <summary>
     ''' Returns whatever the handler returns: the number of headers or rows stored, 0 or -1 when the
-    ''' file yields no records, or -1 on an invalid record layout. CKS always returns 0. Counters
-    ''' and flags are reset first so that they describe only this file.
+    ''' file yields no records, or -1 on an invalid record layout. CKS returns 0, or -1 for a failed
+    ''' or empty file. Counters and flags are reset first so that they describe only this file.
     ''' </summary>
     Public Function InputFileForCKFile(ByVal strFile As String) As Integer
         Try
@@ -139,9 +139,9 @@ Public Class clsFixedFileInput
                     Return forCKinputSalePlanStore(strFile)
                 Case "CKS"
                     ' forCKinputShipment leaves its updates in an open transaction on engine, and
-                    ' they are committed here. A commit failure is shown in a message box, and the
-                    ' call still returns 0. The counters and InsertResult stay at 0 for this file
-                    ' type.
+                    ' they are committed here. A failed or empty shipment file returns -1. A commit
+                    ' failure is shown in a message box, and the call still returns 0. The counters
+                    ' and InsertResult stay at 0 for this file type.
                     Dim shipRet As Integer
                     ShipEngineStarted = False
                     Try
