@@ -1727,7 +1727,7 @@ Public Class clsInputProc
             ' When the child shares the parent's database, the parent commit also covers the child
             ' rows.
             If RelationUsedFlg = True Then
-                'エンジン名が違う場合、コミット処理を行う
+                'DBパスが違う場合、コミット処理を行う
                 If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBcommit]--- 子が親と同じエンジンのため、コミットは行わない")
                 Else
@@ -1761,7 +1761,7 @@ Public Class clsInputProc
             log.DEBUG("[IN_DBRollBack]--- 親テーブルロールバック完了")
 
             If RelationUsedFlg = True Then
-                'エンジン名が違う場合、ロールバック処理を行う
+                'DBパスが違う場合、ロールバック処理を行う
                 If ParentDBE.strDBPath = ChildDBE.strDBPath Then
                     log.DEBUG("[IN_DBRollBack]--- 子が親と同じエンジンのため、ロールバックは行わない")
                 Else
