@@ -477,9 +477,9 @@ Public Class FrmV7MapSetFixOutDetails
                 Me.TreeView2.Nodes.Remove(TargetNode1)
                 ' An index of 0 or more inserts before the target node. Dropping onto empty space
                 ' (index -1) appends at the end.
-                If idx >= 0 Then '　：前へ(1～)
+                If idx >= 0 Then '　：前へ(0～)
                     Me.TreeView1.Nodes.Insert(idx, TargetNode1)
-                Else '　：後ろへ（０)
+                Else '　：後ろへ（-1)
                     Me.TreeView1.Nodes.Add(TargetNode1)
                 End If
                 '> 入るインデントでなかった場合、Detail情報をHashへ移る
@@ -524,9 +524,9 @@ Public Class FrmV7MapSetFixOutDetails
                 '>  Treeviewから消さないので、下の階層へは下げない
                 If TargetNode2.Text.IndexOf(c_SPACE_NAME) >= 0 Then
                 Else
-                    If idx >= 0 Then '　：前へ(1～)
+                    If idx >= 0 Then '　：前へ(0～)
                         Me.TreeView2.Nodes.Insert(idx, TargetNode2)
-                    Else '　：後ろへ（０)
+                    Else '　：後ろへ（-1)
                         Me.TreeView2.Nodes.Add(TargetNode2)
                     End If
                 End If
