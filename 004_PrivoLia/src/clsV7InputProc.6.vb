@@ -765,13 +765,13 @@ Partial Public Class clsV7InputProc
                                     If ReArr.Length = 0 Then
                                         '子テーブルに存在しない
                                         If intPorC <> 2 Then
-                                        Me.ErrAryLst.Add("親" & i.ToString & "行目の子" & j.ToString & "行目のデータは既存データがありません")
+                                            Me.ErrAryLst.Add("親" & i.ToString & "行目の子" & j.ToString & "行目のデータは既存データがありません")
 
-                                        If Me.InsertChildCount > 0 Then Me.InsertChildCount -= 1
-                                        Me.ErrChildCount += 1
+                                            If Me.InsertChildCount > 0 Then Me.InsertChildCount -= 1
+                                            Me.ErrChildCount += 1
 
-                                        blnChildInsertFlg = False
-                                        blnErrFlg = True
+                                            blnChildInsertFlg = False
+                                            blnErrFlg = True
                                         End If
 
                                     Else   '子テーブルに存在して子テーブルを更新する時、それに紐付く子テーブルを更新（旧データを削除）する
