@@ -1113,8 +1113,8 @@ Public Class FrmV7OutputBase
             ' in slot 01, so num starts at 1.
             OutRow = sourDs.Tables(0).Rows(0)
             BrInx = sourDs.Tables(0).Rows(0)("PTB_INDEX")
-            ' A first row with no loop type fills no loop slot. A LEFT
-            ' JOIN gives such a row when a basis record has no loop rows.
+            ' A first row with no loop type fills no loop slot. A LEFT JOIN gives such a row when a
+            ' basis record has no loop rows.
             If System.DBNull.Value Is sourDs.Tables(0).Rows(0)("PTL_LOOP_TYPE") Then
                 psID = String.Empty
             Else
