@@ -430,6 +430,26 @@ Public Class PrivoLiaTests
         Next
     End Sub
 
+    ' 値札の出力 (048 のスケジューラの道): 出力定義・画面定義を置き、前日以降の値札を CSV に書いてその行を返す
+    Private Shared Function ExportPriceTags(ByVal info As IT2ShareInfo.clsShareInfo, ByVal dir As String) As String()
+        WritePriceTagDefinition(info.DIR_CHAIN_XML)
+        File.WriteAllText(Path.Combine(dir, "SCHEDULE_OUTPUT.xml"),
+            "<SCHEDULE_OUTPUT><SCHEDULE><DATA_ID>PTB</DATA_ID><DISP>DISP_PTB_OUT</DISP><RECVDATE>PTB_RECV_DATE</RECVDATE></SCHEDULE></SCHEDULE_OUTPUT>")
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_PTB_OUT.xml"),
+            "<DISP><TITLE><TITLE_NAME>値札データ出力</TITLE_NAME></TITLE><DBCONTROL><USE_ENGINE>ITEM</USE_ENGINE></DBCONTROL>" &
+            "<EXTRA><EXTRANAME>ENGINE_NAME</EXTRANAME><EXTRAVALUE>ITEM</EXTRAVALUE></EXTRA>" &
+            "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>PRICETAG_BASIS</EXTRAVALUE></EXTRA></DISP>")
+        Dim outFile As String = Path.Combine(dir, "PTB.txt")
+        Using frm As New FrmV7OutputBase(info)
+            Assert.True(frm.SetScheduler("PTB", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
+            frm.rdoCsv.Checked = True
+            Dim ok As Boolean
+            frm.OutPutProc(ok)
+            Assert.True(ok)
+        End Using
+        Return File.ReadAllLines(outFile, SJIS)
+    End Function
+
     ' 値札の出力: 基本と繰返し (バーコード・印字) を一行にまとめ、繰返し回数まで空欄で埋める
     <Fact>
     Public Sub PriceTagExportJoinsTheLoopRowsIntoOneLine()
@@ -450,26 +470,11 @@ Public Class PrivoLiaTests
             "INSERT INTO PRICETAG_LOOP VALUES ('P3',1,'0','4904','JAN4',NULL,NULL)"}
             Assert.Equal(0, eng.executeSQL(sql))
         Next
-        WritePriceTagDefinition(info.DIR_CHAIN_XML)
-        File.WriteAllText(Path.Combine(dir, "SCHEDULE_OUTPUT.xml"),
-            "<SCHEDULE_OUTPUT><SCHEDULE><DATA_ID>PTB</DATA_ID><DISP>DISP_PTB_OUT</DISP><RECVDATE>PTB_RECV_DATE</RECVDATE></SCHEDULE></SCHEDULE_OUTPUT>")
-        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_PTB_OUT.xml"),
-            "<DISP><TITLE><TITLE_NAME>値札データ出力</TITLE_NAME></TITLE><DBCONTROL><USE_ENGINE>ITEM</USE_ENGINE></DBCONTROL>" &
-            "<EXTRA><EXTRANAME>ENGINE_NAME</EXTRANAME><EXTRAVALUE>ITEM</EXTRAVALUE></EXTRA>" &
-            "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>PRICETAG_BASIS</EXTRAVALUE></EXTRA></DISP>")
-        Dim outFile As String = Path.Combine(dir, "PTB.txt")
-        Using frm As New FrmV7OutputBase(info)
-            Assert.True(frm.SetScheduler("PTB", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
-            frm.rdoCsv.Checked = True
-            Dim ok As Boolean
-            frm.OutPutProc(ok)
-            Assert.True(ok)
-            ' P1 のバーコードは 3 件で繰返し 2 回を超える
-            Assert.Equal(New String() {"値札データ出力:繰返し回数を超えるデータが存在しました"}, answer.Titles.ToArray)
-        End Using
         Assert.Equal(New String() {"""C1"",""商品１"",100,""4901"",""JAN1"",""4902"",""JAN2"",""PR1"",""印字1""",
                                    """C2"",""商品２"",200,""4903"",""JAN3"","""","""","""","""""},
-                     File.ReadAllLines(outFile, SJIS))
+                     ExportPriceTags(info, dir))
+        ' P1 のバーコードは 3 件で繰返し 2 回を超える
+        Assert.Equal(New String() {"値札データ出力:繰返し回数を超えるデータが存在しました"}, answer.Titles.ToArray)
     End Sub
 
     ' 020 の受信: 受信ファイル名の先頭 3 文字がデータ ID、初期定義で取り込む
@@ -644,25 +649,10 @@ Public Class PrivoLiaTests
             "INSERT INTO PRICETAG_LOOP VALUES ('P1',2,'0','4901','JAN1',NULL,NULL)"}
             Assert.Equal(0, eng.executeSQL(sql))
         Next
-        WritePriceTagDefinition(info.DIR_CHAIN_XML)
-        File.WriteAllText(Path.Combine(dir, "SCHEDULE_OUTPUT.xml"),
-            "<SCHEDULE_OUTPUT><SCHEDULE><DATA_ID>PTB</DATA_ID><DISP>DISP_PTB_OUT</DISP><RECVDATE>PTB_RECV_DATE</RECVDATE></SCHEDULE></SCHEDULE_OUTPUT>")
-        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_PTB_OUT.xml"),
-            "<DISP><TITLE><TITLE_NAME>値札データ出力</TITLE_NAME></TITLE><DBCONTROL><USE_ENGINE>ITEM</USE_ENGINE></DBCONTROL>" &
-            "<EXTRA><EXTRANAME>ENGINE_NAME</EXTRANAME><EXTRAVALUE>ITEM</EXTRAVALUE></EXTRA>" &
-            "<EXTRA><EXTRANAME>DATA_OUT_TABLE</EXTRANAME><EXTRAVALUE>PRICETAG_BASIS</EXTRAVALUE></EXTRA></DISP>")
-        Dim outFile As String = Path.Combine(dir, "PTB.txt")
-        Using frm As New FrmV7OutputBase(info)
-            Assert.True(frm.SetScheduler("PTB", outFile, Now.AddDays(-1).ToString("yyyy/MM/dd")))
-            frm.rdoCsv.Checked = True
-            Dim ok As Boolean
-            frm.OutPutProc(ok)
-            Assert.True(ok)
-            Assert.Empty(answer.Titles)
-        End Using
         Assert.Equal(New String() {"""C0"",""商品０"",50,"""","""","""","""","""",""""",
                                    """C1"",""商品１"",100,""4901"",""JAN1"","""","""",""PR1"",""印字1"""},
-                     File.ReadAllLines(outFile, SJIS))
+                     ExportPriceTags(info, dir))
+        Assert.Empty(answer.Titles)
     End Sub
 
     ' 旧取込 (clsInputProcMain、062 の clsInputProc): 任意の日付項目 (属性 2) が空の行も格納する
