@@ -219,10 +219,6 @@ Partial Public Class ClsITOPD031
                                 CType(o, ClsITZ014).PrintReport()
                             End If
                         End If
-                        ' The success path disposes o here and clears it. The Dispose below therefore
-                        ' runs only when PrepareReport returned False.
-                        CType(o, Component).Dispose()
-                        o = Nothing
                 End Select
 
                 Enabled = True

@@ -253,11 +253,6 @@ Public Class ClsITOPD041
                     End If
                 End If
 
-                ' The success path disposes and clears the reference here. The Dispose below therefore only
-                ' runs when PrepareReport failed.
-                CType(objITZ014, ClsITZ014).Dispose()
-                objITZ014 = Nothing
-
         End Select
 
         '画面項目に対する整理

@@ -324,11 +324,6 @@ Public Class ClsITOPD061
                                 End If
                         End Select
                     End If
-
-                    ' The success path disposes and clears the reference here, so the Dispose below
-                    ' runs only when PrepareReport failed.
-                    CType(wrkObject, ITZP.ClsITZ014).Dispose()
-                    wrkObject = Nothing
                 End If
 
         End Select
