@@ -79,12 +79,9 @@ Public Class ClsITOPJP098
     Friend Function IsExistDecimal(ByVal dblPara As Decimal) As Boolean
 
         Dim i As Decimal
-        Dim strNum() As String
 
         i = CDec(dblPara)
-        ' A Decimal keeps its scale, so 1.0 gives "1.0", but only a nonzero fraction counts.
-        strNum = i.ToString().Split(".")
-
+        ' Only a nonzero fraction counts: 1.0 (a Decimal that keeps its scale) has none.
         If i <> Decimal.Truncate(i) Then
             ' Îª ».
             IsExistDecimal = True
