@@ -31,11 +31,11 @@ Public Class clsWork
             ' A missing key leaves rk as Nothing. That exception and any read failure both return
             ' an empty string, which Main treats as no registry entry.
             Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath, False)
-            Dim result As String = CStr(rk.GetValue("INSTALL_DIR"))
-            If result Is Nothing Then
-                result = String.Empty
-            End If
-            Return result
+                Dim result As String = CStr(rk.GetValue("INSTALL_DIR"))
+                If result Is Nothing Then
+                    result = String.Empty
+                End If
+                Return result
             End Using
         Catch ex As Exception
             Return String.Empty
@@ -48,23 +48,23 @@ Public Class clsWork
         Try
             Dim regPath As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall"
             Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath, False)
-            Dim retVal As Integer = 0
+                Dim retVal As Integer = 0
 
-            ' Only exact DisplayName matches are counted, and the second name uses a full-width
-            ' slash. Subkeys with no DisplayName are skipped. Any failure, including a missing
-            ' Uninstall key, returns 0, which Main reports as not installed.
-            For Each skName As String In rk.GetSubKeyNames
-                Using sk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath & System.IO.Path.DirectorySeparatorChar & skName, False)
-                Dim strDisplayName As String = CStr(sk.GetValue("DisplayName"))
-                If strDisplayName Is Nothing = False Then
-                    If strDisplayName = "quateRen" OrElse strDisplayName = "quateRen／AE" Then
-                        retVal += 1
-                    End If
-                End If
-                End Using
-            Next skName
+                ' Only exact DisplayName matches are counted, and the second name uses a full-width
+                ' slash. Subkeys with no DisplayName are skipped. Any failure, including a missing
+                ' Uninstall key, returns 0, which Main reports as not installed.
+                For Each skName As String In rk.GetSubKeyNames
+                    Using sk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath & System.IO.Path.DirectorySeparatorChar & skName, False)
+                        Dim strDisplayName As String = CStr(sk.GetValue("DisplayName"))
+                        If strDisplayName Is Nothing = False Then
+                            If strDisplayName = "quateRen" OrElse strDisplayName = "quateRen／AE" Then
+                                retVal += 1
+                            End If
+                        End If
+                    End Using
+                Next skName
 
-            Return retVal
+                Return retVal
             End Using
         Catch ex As Exception
             Return 0

@@ -151,26 +151,26 @@ Module Main
             Using regKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
                                             UNINSTAL_REG_KEY, False)
 
-            Dim DISPLAY_NAME_SET As String = "quateRen／AE"
+                Dim DISPLAY_NAME_SET As String = "quateRen／AE"
 
-            ' DisplayNameキーの値を取得
-            'サブキー名の配列を取得
-            For Each subKeyName As String In regKey.GetSubKeyNames()
-                ' Each entry is opened read-only. Entries with no DisplayName value are skipped.
-                Dim DisplayName As String
-                Using subKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
-                                                    UNINSTAL_REG_KEY & Path.DirectorySeparatorChar & subKeyName, False)
-                    DisplayName = CType(subKey.GetValue("DisplayName"), String)
-                End Using
-                'DisplayNameの値は登録されているか？
-                If DisplayName IsNot Nothing Then
-                    ' The comparison is exact and case-sensitive, and includes the full-width
-                    ' slash in the expected name.
-                    If DisplayName = DISPLAY_NAME_SET Then
-                        Return True
+                ' DisplayNameキーの値を取得
+                'サブキー名の配列を取得
+                For Each subKeyName As String In regKey.GetSubKeyNames()
+                    ' Each entry is opened read-only. Entries with no DisplayName value are skipped.
+                    Dim DisplayName As String
+                    Using subKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
+                                                        UNINSTAL_REG_KEY & Path.DirectorySeparatorChar & subKeyName, False)
+                        DisplayName = CType(subKey.GetValue("DisplayName"), String)
+                    End Using
+                    'DisplayNameの値は登録されているか？
+                    If DisplayName IsNot Nothing Then
+                        ' The comparison is exact and case-sensitive, and includes the full-width
+                        ' slash in the expected name.
+                        If DisplayName = DISPLAY_NAME_SET Then
+                            Return True
+                        End If
                     End If
-                End If
-            Next
+                Next
             End Using
 
             Return False
@@ -193,16 +193,16 @@ Module Main
             ' into an empty string.
             Using regKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(QUATEREN_REG_KEY, False)
 
-            'iTERANインストールフォルダ
-            Dim DefaultInstallDir As String = CType(regKey.GetValue("INSTALL_DIR"), String)
+                'iTERANインストールフォルダ
+                Dim DefaultInstallDir As String = CType(regKey.GetValue("INSTALL_DIR"), String)
 
-            ' A key with no INSTALL_DIR value yields Nothing. Converting it to empty lets callers
-            ' compare only against String.Empty.
-            If DefaultInstallDir Is Nothing Then
-                DefaultInstallDir = String.Empty
-            End If
+                ' A key with no INSTALL_DIR value yields Nothing. Converting it to empty lets callers
+                ' compare only against String.Empty.
+                If DefaultInstallDir Is Nothing Then
+                    DefaultInstallDir = String.Empty
+                End If
 
-            Return DefaultInstallDir
+                Return DefaultInstallDir
             End Using
         Catch ex As Exception
             Return String.Empty

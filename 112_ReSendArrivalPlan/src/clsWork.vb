@@ -42,15 +42,15 @@ Public Class clsWork
             ' Catch returns an empty string, the same result as a missing INSTALL_DIR value.
             Using regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey, False)
 
-            'レジストリからiTERANのインストールフォルダを取得
-            Dim installDir As String = CType(regkey.GetValue("INSTALL_DIR"), String)
+                'レジストリからiTERANのインストールフォルダを取得
+                Dim installDir As String = CType(regkey.GetValue("INSTALL_DIR"), String)
 
-            'インストールフォルダが取得できなかった場合は空文字を返す（レジストリの登録が無かった等）
-            If installDir Is Nothing Then
-                installDir = String.Empty
-            End If
+                'インストールフォルダが取得できなかった場合は空文字を返す（レジストリの登録が無かった等）
+                If installDir Is Nothing Then
+                    installDir = String.Empty
+                End If
 
-            Return installDir
+                Return installDir
             End Using
 
         Catch ex As Exception
@@ -103,32 +103,32 @@ Public Class clsWork
         Try
             Dim regSubKey As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall"
             Using regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey, False)
-            Dim instaledCount As Integer = 0
+                Dim instaledCount As Integer = 0
 
-            ' A missing Uninstall key, or any subkey that cannot be read, throws and makes the
-            ' whole count 0. Main reads that as not installed.
-            Dim keyNames As String() = regkey.GetSubKeyNames()
-            For Each keyName As String In keyNames
+                ' A missing Uninstall key, or any subkey that cannot be read, throws and makes the
+                ' whole count 0. Main reads that as not installed.
+                Dim keyNames As String() = regkey.GetSubKeyNames()
+                For Each keyName As String In keyNames
 
-                Dim dispName As String
-                Using nextkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey + Path.DirectorySeparatorChar + keyName, False)
-                    dispName = CType(nextkey.GetValue("DisplayName"), String)
-                End Using
+                    Dim dispName As String
+                    Using nextkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey + Path.DirectorySeparatorChar + keyName, False)
+                        dispName = CType(nextkey.GetValue("DisplayName"), String)
+                    End Using
 
-                'dispNameがnothingの時がある
-                If dispName IsNot Nothing Then
-                    'インストールされているプログラム名がiTERANかiTERANAEならば、インストールしている数を増やす
-                    If dispName = "quateRen" OrElse dispName = "quateRen／AE" Then
-                        ' The match is exact and case-sensitive, and the AE name uses a full-width
-                        ' slash. With both products installed the count is 2, but Main only tests
-                        ' for 0.
-                        instaledCount = instaledCount + 1
+                    'dispNameがnothingの時がある
+                    If dispName IsNot Nothing Then
+                        'インストールされているプログラム名がiTERANかiTERANAEならば、インストールしている数を増やす
+                        If dispName = "quateRen" OrElse dispName = "quateRen／AE" Then
+                            ' The match is exact and case-sensitive, and the AE name uses a full-width
+                            ' slash. With both products installed the count is 2, but Main only tests
+                            ' for 0.
+                            instaledCount = instaledCount + 1
+                        End If
                     End If
-                End If
 
-            Next
+                Next
 
-            Return instaledCount
+                Return instaledCount
             End Using
 
         Catch ex As Exception
