@@ -420,9 +420,9 @@ Public Class ClsITOPEP031
         Return True
     End Function
     ''' <summary>
-    ''' Counts undeleted slips of the current vendor that match the date filter. It shows a message
-    ''' and returns False when the count is 0, when no row comes back, or when the reader cannot be
-    ''' opened.
+    ''' Counts undeleted slips of the current chain and vendor that match the date filter. It shows
+    ''' a message and returns False when the count is 0, when no row comes back, or when the reader
+    ''' cannot be opened.
     ''' </summary>
     Private Function LP_DataCheckProc() As Boolean
         Dim strSQL As String
