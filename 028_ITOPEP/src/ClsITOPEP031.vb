@@ -394,7 +394,7 @@ Public Class ClsITOPEP031
                 '解放
                 '-----------------------
                 ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
-                ' The wait cursor is restored only on this path; the earlier exits never set it.
+                ' The exits before the dataset load never set the wait cursor.
                 Me.Cursor = Cursors.Default
 
 
