@@ -978,8 +978,8 @@ Public Class ClsITOPCP011
         Try
             Me.btnStart_Click(New Object, New System.EventArgs)
         Finally
-            ' The connection opened for the scheduled run is closed after the whole receive and print
-            ' sequence ends, whether it returns or fails.
+            ' The connection opened for the scheduled run is closed after the whole receive and
+            ' print sequence ends, whether it returns or fails.
             ITO99Z.p_ITZ09D.p_oleCon.Close()
         End Try
 

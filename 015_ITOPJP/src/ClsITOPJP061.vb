@@ -61,7 +61,8 @@ Public Class ClsITOPJP061
         If ITZ99Z.p_ITZ09E.GetConfFile("ITOPJP", c_STRMODCONF, c_STRMODCONF) = True Then
             ITZ99Z.p_ITZ09E.SetFrmProp(Me.Name, Me, ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_STRMODCONF))
 
-            ' Disp runs when the configuration loads and again before the confirm; it is the only place strNow is set.
+            ' Disp runs when the configuration loads and again before the confirm; it is the only
+            ' place strNow is set.
             Call Disp()
             Me.lblName.Text = "※請求データの確定を行なうと、全ての送信済の請求データが確定されます。" & vbCrLf & "確定した請求データは、数量等の訂正処理、請求データの作成処理等を行なうことが出来ませんので、ご注意ください。"
         End If

@@ -283,7 +283,8 @@ Public Class ClsITOPEP012
                             Dim aryCol(0) As String
                             aryCol = strLineRecord.Split(","c)
                             ' intIdtPos is a 1-based column number; a line with fewer columns
-                            ' has no identifier. Surrounding double quotes are trimmed before matching.
+                            ' has no identifier. Surrounding double quotes are trimmed before
+                            ' matching.
                             If aryCol.Length >= intIdtPos Then
                                 strIdtRec = aryCol(intIdtPos - 1)
                             Else
