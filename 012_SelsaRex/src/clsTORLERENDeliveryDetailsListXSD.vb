@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Collections.Generic
 Imports WeldeVio
 Imports WeldeVio.ClsFuncDataSet
 Imports WeldeVio.clsCodeListXml
