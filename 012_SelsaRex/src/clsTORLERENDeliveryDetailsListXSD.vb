@@ -62,7 +62,7 @@ Public Class clsTORLERENDeliveryDetailsListXSD
                                                  "OL_FINL_DELV_DATE, OL_DELV_SERVICE_CD, OL_BUYER_CD, OL_SELLER_CD, " & _
                                                  "OL_DIRCT_DELV_CD, OL_FINL_DELV_CD, OL_DELV_SHIP_NUMBER, OD_ITEM_NAME, OL_SUB_MAJOR_CATEG, " & _
                                                  "OD_DETAIL_CATEG, OL_TRADE_NUMBER, OD_LINE_NO")
-            arReadRows = GroupAdjacent(arReadRows, CFds)
+            arReadRows = arReadRows.GroupBy(Function(r) GetGroupKey(CFds, r)).SelectMany(Function(g) g).ToArray()
 
             'First Loop begin
             For Each rowofData As DataRow In arReadRows
@@ -228,24 +228,6 @@ Public Class clsTORLERENDeliveryDetailsListXSD
                 & ":" & CFds.DB2String(r.Item("OL_BUYER_CD")) & ":" & CFds.DB2String(r.Item("OL_SELLER_CD")) & ":" & _
                 CFds.DB2String(r.Item("OL_DIRCT_DELV_CD")) & ":" & Left(CFds.DB2String(r.Item("OL_FINL_DELV_CD")), 4) & ":" & _
                 CFds.DB2String(r.Item("OL_DELV_SHIP_NUMBER"))
-    End Function
-
-    Private Function GroupAdjacent(ByVal rows() As DataRow, ByVal CFds As ClsFuncDataSet) As DataRow()
-        Dim groups As New Dictionary(Of String, List(Of DataRow))()
-        Dim order As New List(Of String)()
-        For Each r As DataRow In rows
-            Dim key As String = GetGroupKey(CFds, r)
-            If Not groups.ContainsKey(key) Then
-                groups.Add(key, New List(Of DataRow)())
-                order.Add(key)
-            End If
-            groups(key).Add(r)
-        Next
-        Dim result As New List(Of DataRow)(rows.Length)
-        For Each key As String In order
-            result.AddRange(groups(key))
-        Next
-        Return result.ToArray()
     End Function
 
     Private Sub CreateBarCodeFile(ByRef barCtrl As AdvanceSoftware.VBBarCode4.BarCodeControl, ByVal itemCode As String)
