@@ -461,7 +461,7 @@ Partial Public Class ClsITF041
             End If
             If rdoFix.Checked = True Then
                 ' astr(1) is the text between the first and second colon of the selected item.
-                ' This relies on an item being selected and on its display name holding no colon.
+                ' This relies on the item's display name holding no colon.
                 ' For example, with Key1 "01" and Fix chosen, the file ID becomes "F01".
                 strFileID = "F" + astr(1)
             Else
