@@ -432,6 +432,15 @@ Public Class ITFPTests
         Assert.Equal("画面内容を設定ファイルに保存します。宜しいですか|True|ZTCP|3/TNYFMT/1/0|SHUKKA", IT1PartApp.Run(root, AddressOf JobZtcp))
     End Sub
 
+    ' HTTPS (ClsITF011) の入力: 文字コード 932、区切り CRLF、BASIC 認証、接続先 url と取引先の ID・パスワード
+    Private Shared Sub HttpsEntries(ByVal f As Form, ByVal url As String)
+        Dim enc As ComboBox = CType(IT1PartApp.Ctl(f, "cboGetEncodNM"), ComboBox)
+        enc.SelectedIndex = enc.FindString("932:")
+        CType(IT1PartApp.Ctl(f, "cboDelimit"), ComboBox).SelectedIndex = 1 ' TJYFMT の IDTLINE (CRLF)
+        CType(IT1PartApp.Ctl(f, "chkBASFlg"), CheckBox).Checked = True
+        Enter(f, "txtConIp=" & url, "txtUId=U1", "txtYID=Y1", "txtMID=M1", "txtPswd=P1", "txtBasUid=B1", "txtBasPwd=BP")
+    End Sub
+
     ' HTTPS (ClsITF011: データ部文字コードの一覧は CLSITF011.xml の行、接続はチェーンの CFHTTPS の行) と送受信ファイル (取引先の行が無いので
     ' チェーンの DUMMY の行を出す) を保存し、その設定でこのマシンの HTTP サーバー (ITBPTests.Serve) に送る
     Private Shared Sub JobHttps()
@@ -448,11 +457,7 @@ Public Class ITFPTests
                               Try
                                   Return SaveAndSend(1, New Dictionary(Of String, Action(Of Form)) From {
                                       {"ClsITF011", Sub(f)
-                                                        Dim enc As ComboBox = CType(IT1PartApp.Ctl(f, "cboGetEncodNM"), ComboBox)
-                                                        enc.SelectedIndex = enc.FindString("932:")
-                                                        CType(IT1PartApp.Ctl(f, "cboDelimit"), ComboBox).SelectedIndex = 1 ' TJYFMT の IDTLINE (CRLF)
-                                                        CType(IT1PartApp.Ctl(f, "chkBASFlg"), CheckBox).Checked = True
-                                                        Enter(f, "txtConIp=" & url, "txtUId=U1", "txtYID=Y1", "txtMID=M1", "txtPswd=P1", "txtBasUid=B1", "txtBasPwd=BP")
+                                                        HttpsEntries(f, url)
                                                         IT1PartApp.Invoke(f, "btnFILE_Click", Nothing, EventArgs.Empty)
                                                         Press(f, 1)
                                                     End Sub},
@@ -528,11 +533,7 @@ Public Class ITFPTests
                               Dim tmr As Timer = Drive(seen, New Dictionary(Of String, Action(Of Form)))
                               Using f As New ITFP.ClsITF011(Session(), New ITFP.ClsITF099)
                                   f.Show()
-                                  Dim enc As ComboBox = CType(IT1PartApp.Ctl(f, "cboGetEncodNM"), ComboBox)
-                                  enc.SelectedIndex = enc.FindString("932:")
-                                  CType(IT1PartApp.Ctl(f, "cboDelimit"), ComboBox).SelectedIndex = 1
-                                  CType(IT1PartApp.Ctl(f, "chkBASFlg"), CheckBox).Checked = True
-                                  Enter(f, "txtConIp=http://127.0.0.1/edi/", "txtUId=U1", "txtYID=Y1", "txtMID=M1", "txtPswd=P1", "txtBasUid=B1", "txtBasPwd=BP")
+                                  HttpsEntries(f, "http://127.0.0.1/edi/")
                                   Press(f, 1)
                               End Using
                               tmr.Stop()
