@@ -1100,7 +1100,7 @@ RET:
                                     csSt.strMixedRec = drF(i).Item("VALUE")
                                 End If
                             Case "RECLEN"
-                                'レコードレイアウトが固定長でVALUEが数値でない場合はレコード長をヌルにする
+                                'VALUEが数値でない場合はレコード長をヌルにする
                                 If IsNumeric(drF(i).Item("VALUE")) = False Then
                                     csSt.intRecLen = 0
                                 Else
