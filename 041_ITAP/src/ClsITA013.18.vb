@@ -99,7 +99,6 @@ Partial Public Class ClsITA013
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strRptName, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drDEN_MOX) = True Then
 
             'DNSCHEMAに相対パスでファイル名が入ってくる
-
             If Not IsDBNull(drDEN_MOX(0)("VALUE")) Then
                 strCYCLE = CStr(drDEN_MOX(0)("VALUE"))
                 strDNSCHEMA = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strCYCLE)

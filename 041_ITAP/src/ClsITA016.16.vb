@@ -32,7 +32,6 @@ Partial Public Class ClsITA016
             '取得する
             Dim strSQL As String
             ' Only the first matching settings row is used.
-
             If IsDBNull(drconf(0)("VALUE")) = False Then
                 strSQL = drconf(0)("VALUE")
                 'スキーマパスに該当するファイルを取得する
