@@ -352,7 +352,7 @@ Public Class ClsITOPCP011
                                 Else
                                     '帳票の作成
                                     Dim Cls014 As New ITZP.ClsITZ014(ITZ99Z)
-                                    Cls014.PrepareReport(strReportPath, strReportID, dsTemp)
+                                    Cls014.PrepareReport(strReportPath, strReportID2, dsTemp)
                                     'レポートの印刷
                                     Cls014.PrintReport()
                                 End If
@@ -399,7 +399,7 @@ Public Class ClsITOPCP011
                                         Else
                                             '帳票の作成
                                             Dim Cls014 As New ITZP.ClsITZ014(ITZ99Z)
-                                            Cls014.PrepareReport(strReportPath, strReportID, dsTemp)        'RA011
+                                            Cls014.PrepareReport(strReportPath, strReportID3, dsTemp)        'RA011
                                             'レポートの印刷
                                             Cls014.PrintReport()
                                         End If
