@@ -65,13 +65,8 @@ Public Class ClsITOPEP098
 
     Public Function IsExistDecimal(ByVal dblPara As Decimal) As Boolean
 
-        Dim strBuff() As String
-
-        ' Relies on ToString using "." as the decimal separator. Decimal keeps its scale, so a
-        ' whole value held with a scale, such as 1.0, still returns True.
-        strBuff = dblPara.ToString.Split(Convert.ToChar("."))
-
-        If strBuff.GetLength(0) > 1 Then
+        ' Only a nonzero fraction counts: 1.0 (a Decimal that keeps its scale) has none.
+        If dblPara <> Decimal.Truncate(dblPara) Then
             Return True
         Else
             Return False
