@@ -364,7 +364,6 @@ Public Class clsProcRecv
                                                 commInfo.RESULT(commCnt).LEVEL = 9
                                                 clsInput.level = 9
                                                 commInfo.RESULT(commCnt).ERR_MESSAGE = "ファイル出力処理にて例外エラー発生：" & vbNewLine & "ファイル出力場所に同名のファイルが10000ファイル以上存在します。"
-                                                Info.HISTORY_OBJECT.registInOutHistoryNotDBE(9, 1, System.IO.Path.GetFileName(fileFullPath).Substring(0, 5).ToUpper, 0, fileFullPath, "異常終了：ファイル出力例外エラー", 9)
                                                 ' Caught by the handler below, which shows the
                                                 ' messages and records the failure.
                                                 Throw New Exception("ファイル出力場所に同名のファイルが10000ファイル以上存在します。" & vbNewLine & "ファイルを削除または移動後に接続先にて再セット後、受信してください。")
@@ -617,6 +616,14 @@ Public Class clsProcRecv
                 Return 0
             End If
         Catch ex As Exception
+            Try
+                If ProcDisp IsNot Nothing Then
+                    ProcDisp.DisplayEndProc()
+                    ProcDisp = Nothing
+                End If
+                File.Delete(Info.DIR_WK & RunInOut)
+            Catch ex2 As Exception
+            End Try
             MsgBox("予期せぬエラーが発生しました" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
             If Info.CHAIN_MODE = 99901 Then
                 MsgBox("受信結果画面（通信履歴）／出力ファイルなどで受信ファイル数、及び内容が正しいかご確認ください" & vbNewLine & _
@@ -626,6 +633,12 @@ Public Class clsProcRecv
                        "当エラーが表示された場合、必ず受信ファイル数及び内容のご確認をお願いします" & vbNewLine & _
                        "確認頂けない場合、正常に運用できない可能性があります", MsgBoxStyle.Critical, "受信時例外エラー")
             End If
+            Try
+                GNxml.setEditValue(Info.USER_CODE, c_RECOV_COMMUNICATION, "INPUT_ERR")
+                GNxml.xmlFileMake()
+            Catch ex3 As Exception
+            End Try
+            Return -1
         Finally
             ' Runs on every exit, including the early returns 9900, 9999, 1000, 1 and -1, so the
             ' checkpoint file exists only while a receive is in progress.
