@@ -324,7 +324,7 @@ Public Class clsJXClientCtl
 
         Try
             'ステータスファイルの場所、status.sts
-            strSTSFilePath = IO.Path.Combine(strInstallDir, c_status)
+            strSTSFilePath = IO.Path.Combine(strInstallDir, c_status & c_ExtensionSTS)
             If IO.File.Exists(strSTSFilePath) = False Then
                 ' Codes 27910 to 27913 and 27999 come from this class, not the client, and tell
                 ' which part of the status file was missing.
@@ -440,7 +440,7 @@ Public Class clsJXClientCtl
                             recvFileInfo(intCounter).CommEndTime = New IO.FileInfo(RecvFiles(intCounter)).CreationTime
                             recvFileInfo(intCounter).FilePath = RecvFiles(intCounter)
                             recvFileInfo(intCounter).ErrMsg = ""
-                            recvFileInfo(intCounter).ResultCode = c_RecvErrCode & AllResultCode
+                            recvFileInfo(intCounter).ResultCode = c_RecvOKCode & AllResultCode
                             recvFileInfo(intCounter).FileSize = New IO.FileInfo(RecvFiles(intCounter)).Length
                         Next
                     End If
@@ -567,7 +567,7 @@ Public Class clsJXClientCtl
                     sendFileInfo(0).CommEndTime = New IO.FileInfo(SendFiles(0)).CreationTime
                     sendFileInfo(0).FilePath = SendFiles(0)
                     sendFileInfo(0).ErrMsg = ""
-                    sendFileInfo(0).ResultCode = c_SendErrCode & AllResultCode
+                    sendFileInfo(0).ResultCode = c_SendOKCode & AllResultCode
                     sendFileInfo(0).FileSize = New IO.FileInfo(SendFiles(0)).Length
 
                 Case "010" To "999"

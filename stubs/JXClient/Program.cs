@@ -3,7 +3,7 @@
 // remote\send（送ったデータが着く所）の間でファイルを動かすだけ。
 // 入力: data\param\parameter.dat（mode=10 受信 / 20 送信）。
 // 出力: 受信は remote\receive のファイルを data\receive\ok へ、送信は data\send\request のファイルを remote\send と data\send\ok へ。
-// 結果: data\sts\status（returnCode / count / errorCount / serverNo）、Shift_JIS。通信エラーは無い（returnCode 000）。
+// 結果: data\sts\status.sts（returnCode / count / errorCount / serverNo）、Shift_JIS。通信エラーは無い（returnCode 000）。
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -55,7 +55,7 @@ static class Program
         }
         string sts = Path.Combine(dir, "data", "sts");
         Directory.CreateDirectory(sts);
-        File.WriteAllText(Path.Combine(sts, "status"),
+        File.WriteAllText(Path.Combine(sts, "status.sts"),
             "returnCode=000\r\ncount=" + count + "\r\nerrorCount=0\r\nserverNo=" + (param.ContainsKey("serverNo") ? param["serverNo"] : "") + "\r\n", sjis);
         return 0;
     }

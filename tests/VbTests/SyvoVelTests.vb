@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' JX-Client の制御（SyvoVel.clsJXClientCtl）: parameter.dat を書き、JX_Module.exe（stubs/JXClient）を動かし、
-' data\sts\status と受信・送信フォルダから結果を読む
+' data\sts\status.sts と受信・送信フォルダから結果を読む
 Public Class SyvoVelTests
 
     Private Shared Function NewInstall() As String
