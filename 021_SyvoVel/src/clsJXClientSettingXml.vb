@@ -187,6 +187,7 @@ Public Class clsJXClientSettingXml
             ' Save runs only after all six nodes are found, so a missing node leaves the file
             ' untouched.
             Coparety_XmlDocument.Save(strEnvFilePath)
+            Return True
         Catch ex As Exception
             Throw ex
         End Try
@@ -606,10 +607,10 @@ Public Class clsJXClientSettingXml
                 Throw New Exception("ユーザ情報の編集処理にて、ユーザの設定情報がありませんでした。")
             End If
 
-            ' Any occurrence of "HTTPS", in any case, sets ServerCertFlg. The scheme given back by
-            ' getEndPointUrl depends on this test, because the stored EndPointUri no longer holds
-            ' a scheme.
-            If strEndPoint.ToUpper.IndexOf("HTTPS") >= 0 Then
+            ' An endpoint starting with "https://", in any case, sets ServerCertFlg. The scheme
+            ' given back by getEndPointUrl depends on this test, because the stored EndPointUri
+            ' no longer holds a scheme.
+            If strEndPoint.ToUpper.StartsWith("HTTPS://") Then
                 blnServerCert = True
             Else
                 blnServerCert = False
@@ -618,7 +619,7 @@ Public Class clsJXClientSettingXml
             nnBasicSetting.SelectSingleNode(xmlPath).InnerXml = blnServerCert.ToString.ToLower
             xmlPath = c_EndPointUri
             Dim selectSingleNode As System.Xml.XmlNode = nnBasicSetting.SelectSingleNode(xmlPath)
-            Dim pos As Integer = strEndPoint.IndexOf("//") + 2
+            Dim pos As Integer = If(strEndPoint.IndexOf("//") >= 0, strEndPoint.IndexOf("//") + 2, 0)
             Dim XMLText As String = strEndPoint.Substring(pos)
             selectSingleNode.InnerXml = XMLText
 
@@ -882,7 +883,7 @@ Public Class clsJXClientSettingXml
             ' The counter becomes this instance's server number plus one, padded to three digits:
             ' "401" gives "402". It is based on strJXCServerNo, not on the value currently stored
             ' in the registry.
-            setRegistSetNo(Format(intSetNo, "000"))
+            Return setRegistSetNo(Format(intSetNo, "000"))
 
         Catch ex As Exception
             Throw ex
