@@ -88,7 +88,7 @@ Public Class ClsITI011
 
     ''' <summary>
     ''' LPblnCreateDS sets this to "ON" when the proof list finds no rows, and LPblnCreateIsanDS
-    ''' then skips its own empty-data message. Nothing in this class sets it back.
+    ''' then skips its own empty-data message. btnStart_Click clears it at the start of each run.
     ''' </summary>
     Dim strMsgFLG As String
 
@@ -235,6 +235,7 @@ Public Class ClsITI011
             Me.Cursor = Cursors.WaitCursor
             Me.Enabled = False
 
+            strMsgFLG = ""
             ITZ013 = New ClsITI012(ITZ99Z, ITI099)
             ITZ013.strFileID = c_ReceiveFileNM
             ' When re-receive is selected, the download object is told this is a re-receive.
@@ -301,6 +302,8 @@ Public Class ClsITI011
 
                                         ' Leaves the method here, so the statement below is never
                                         ' attempted and the code at LBL_END does not run.
+                                        Me.Cursor = Cursors.Default
+                                        Me.Enabled = True
                                         Exit Sub
 
                                     Else
@@ -367,7 +370,7 @@ Public Class ClsITI011
 
                                         rpt2 = New ITZP.ClsITZ014(ITZ99Z)
 
-                                        rpt2.PrepareReport(strReportPath, strReportID, dsTemp)
+                                        rpt2.PrepareReport(strReportPath, strReportID2, dsTemp)
 
                                         rpt2.PrintReport()
 
@@ -1131,7 +1134,7 @@ LBL_END:
                     .p_oleRdr.Close() : .p_oleRdr = Nothing
 
                     ' Stays silent when the proof list already showed the no-data message in this
-                    ' form's lifetime, but still returns False.
+                    ' run, but still returns False.
                     If lngCount = 0 Then
                         If strMsgFLG <> "ON" Then   '#2014/04/14
                             ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, Me.Text)
