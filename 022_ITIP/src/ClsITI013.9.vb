@@ -278,10 +278,10 @@ Partial Public Class ClsITI013
             dr("KSH_FIL_CHR2") = dr("KSH_NNS_CD")
             dr("KSH_FIL_CHR3") = dr("KSH_NOS_NM")
 
-            If Trim(dr("KSH_NNS_CD")) = "" Then
+            If Trim(dr("KSH_NNS_CD") & String.Empty) = "" Then
                 dr("KSH_NNS_CD") = dr("KSH_SEI_CD")
             End If
-            If Trim(dr("KSH_NOS_NM")) = "" Then
+            If Trim(dr("KSH_NOS_NM") & String.Empty) = "" Then
                 dr("KSH_NOS_NM") = dr("KSH_MSE_NM")
             End If
 
