@@ -216,12 +216,14 @@ Partial Public Class ClsITI013
         '============================================
         '１． 「LPblnConvert」関数を呼び出す
         '============================================
-        blnResult = LPblnConvert(swStream, dsTemp)
-
-        '============================================
-        '２．Closeにてリソースを開放する
-        '============================================
-        swStream.Close()
+        Try
+            blnResult = LPblnConvert(swStream, dsTemp)
+        Finally
+            '============================================
+            '２．Closeにてリソースを開放する
+            '============================================
+            swStream.Close()
+        End Try
 
         If blnResult = False Then
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsITI013)
