@@ -136,7 +136,8 @@ Partial Public Class ClsITI021
                     Case c_STRNOMI
                         intTo = cboNouhinFrom.Text
                     Case c_STRIZEN
-                        intTo = 0
+                        intTo = intFrom
+                        intFrom = 0
                     Case c_STRIKOU
                         intTo = 99999999
                     Case Else
