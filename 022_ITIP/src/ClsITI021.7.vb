@@ -266,7 +266,7 @@ Partial Public Class ClsITI021
                 Else
                     ' Date and total colours are set whenever SSH_SJN_DT has a value, even when
                     ' the S labels were blanked above.
-                    If drRow("SSH_TCY_DT") <> drRow("SSH_SJU_DT") Then
+                    If drRow("SSH_TCY_DT") & "" <> drRow("SSH_SJU_DT") & "" Then
                         CType(clcDetail("lblSNouhinDT" & intRow.ToString()), System.Windows.Forms.Label).ForeColor = System.Drawing.Color.Red
                         CType(clcDetail("lblKNouhinDT" & intRow.ToString()), System.Windows.Forms.Label).ForeColor = System.Drawing.Color.Red
                     Else
