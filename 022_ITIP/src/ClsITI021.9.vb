@@ -271,6 +271,10 @@ Partial Public Class ClsITI021
                 ITZ09DClass.p_oleRdr = Nothing
             End If
         Catch ex As Exception
+            If ITZ09DClass.p_oleRdr IsNot Nothing Then
+                ITZ09DClass.p_oleRdr.Close()
+                ITZ09DClass.p_oleRdr = Nothing
+            End If
             MsgBox(ex.ToString)
             ITZ99Z.WriteLog(Me.Text, "LPblnCreateDS", ex.Message)
             Return False
@@ -455,8 +459,6 @@ Partial Public Class ClsITI021
         Else
             intStartRow = ctlVScrollBar.Value
         End If
-
-        intStartRow = ctlVScrollBar.Value
 
         'イベントの定義抹消
         LPsubSetEvent(False)
