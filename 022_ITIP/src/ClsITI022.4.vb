@@ -311,6 +311,7 @@ Partial Public Class ClsITI022
             CType(clcDetail("txtYoteibi" + intRowCnt.ToString()), ClsITY011).Visible = True
             CType(clcDetail("txtNouhinCD" + intRowCnt.ToString()), ClsITY011).Visible = True
             CType(clcDetail("txtNouhinkekka" + intRowCnt.ToString()), ClsITY011).Visible = True
+            CType(clcDetail("txtFree" + intRowCnt.ToString()), ClsITY011).Visible = True
             '納品結果,2011/11/28 ADD End---------------------------------------------------------------------------
 
             'テンポラリ更新
