@@ -67,7 +67,8 @@ Public Class clsClaimCreate
                         '非表示フラグ用のファイルを作成する(\WK\runcrs)
                         Call createRunFile(info.DIR_WK & RunCrs)
                         'プロセスが起動する
-                        System.Diagnostics.Process.Start(info.DIR_BIN_NEW & NewDispExe, "2")
+                        Using DispProc As System.Diagnostics.Process = System.Diagnostics.Process.Start(info.DIR_BIN_NEW & NewDispExe, "2")
+                        End Using
                         Exit Try
                     Catch ex As Exception
                         Exit Try
