@@ -36,6 +36,8 @@ Public Class ExDataGridColorTextColumn
     ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, _
     ByVal rowNum As Integer, ByVal backBrush As System.Drawing.Brush, _
     ByVal foreBrush As System.Drawing.Brush, ByVal alignToRight As Boolean)
+        Dim newForeBrush As Brush = Nothing
+        Dim newBackBrush As Brush = Nothing
         Try
             Dim obj As Object = GetColumnValueAtRow(source, rowNum) '取得欄位值
             ' Nothing and DBNull cells keep the brushes passed in.
@@ -44,16 +46,21 @@ Public Class ExDataGridColorTextColumn
                 ' type, e.g. Integer 1 does not match Long 1.
                 If _valueAry.Contains(obj) Then
                     If Not (IsNothing(_colorForeAry.Item(_valueAry.IndexOf(obj)))) Then
-                        foreBrush = New SolidBrush(_colorForeAry.Item(_valueAry.IndexOf(obj)))  '設定前景色
+                        newForeBrush = New SolidBrush(_colorForeAry.Item(_valueAry.IndexOf(obj)))  '設定前景色
+                        foreBrush = newForeBrush
                     End If
                     If Not (IsNothing(_colorBackAry.Item(_valueAry.IndexOf(obj)))) Then
-                        backBrush = New SolidBrush(_colorBackAry.Item(_valueAry.IndexOf(obj)))  '設定背景色
+                        newBackBrush = New SolidBrush(_colorBackAry.Item(_valueAry.IndexOf(obj)))  '設定背景色
+                        backBrush = newBackBrush
                     End If
                 End If
             End If
             MyBase.Paint(g, bounds, source, rowNum, backBrush, foreBrush, alignToRight)
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not newForeBrush Is Nothing Then newForeBrush.Dispose()
+            If Not newBackBrush Is Nothing Then newBackBrush.Dispose()
         End Try
     End Sub
 End Class
