@@ -283,7 +283,7 @@ Public Class FrmV7NeoCommSettingForITRN
             If txtURL.Text = String.Empty Then
                 MsgBox(lblURL.Text & "が入力されていません", MsgBoxStyle.Exclamation, Me.Text)
                 Return 1
-            ElseIf IO.File.Exists(IO.Path.Combine(IO.Path.Combine(IO.Path.Combine(LOG.getMyPath, "..\conf"), ChainCode), "commEditBan.xml")) AndAlso txtURL.Text.IndexOf(DefaultURL) < 0 Then
+            ElseIf IO.File.Exists(IO.Path.Combine(IO.Path.Combine(IO.Path.Combine(LOG.getMyPath, "..\conf"), ChainCode), "commEditBan.xml")) AndAlso Not txtURL.Text.StartsWith(DefaultURL) Then
                 MsgBox(lblURL.Text & "に指定されたＵＲＬへの変更はできません" & vbCrLf & _
                         "[" & DefaultURL & "]で始まる" & lblURL.Text & "のみ保存可能です" & vbCrLf & _
                         "※ＴＦ６Ｇ以外への接続には[接続ＶＡＮ指定なしパターンファイル]をご利用ください", MsgBoxStyle.Exclamation, Me.Text)
