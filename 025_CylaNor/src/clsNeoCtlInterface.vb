@@ -654,6 +654,7 @@ Public Class clsNeoCtlInterface
                         If NeoAnyDefineRec.FlowName = "" Then
                             setErrorMsg("Neo連携要求受信データＩＤがNeo変換定義に登録されていません")
                             RecvFileInfo.AnySuccess = False
+                            RecvFileInfo.FileProcSuccess = False
                             boolResult = False
                         Else
 
@@ -665,8 +666,8 @@ Public Class clsNeoCtlInterface
 
                             ' AnyTran sets AnySuccess and the start and end times. Its exit
                             ' code is mapped below to per-file NeoResultCode values.
-                            RecvProcRtn = AnyTran(RecvFileInfo, FlowID)
-                            Select Case RecvProcRtn
+                            Dim AnyProcRtn As Integer = AnyTran(RecvFileInfo, FlowID)
+                            Select Case AnyProcRtn
                                 Case 0
                                     '正常時
                                     RecvFileInfo.NeoResultCode = "22001"
@@ -776,9 +777,8 @@ Public Class clsNeoCtlInterface
 RecvEnd:
             LOG.out(clsLogger.PROCEDURE, "受信処理終了")
 
-            ' RecuProcResult is non-zero only in the exit-code-2 path with files. RecvProcRtn
-            ' is reused for every AnyTran call, so after conversion ran this returns the last
-            ' converted file's exit code, not the communication tool's.
+            ' RecuProcResult is non-zero only in the exit-code-2 path with files. Otherwise
+            ' this returns the communication tool's exit code held in RecvProcRtn.
             If RecuProcResult <> 0 Then
                 Return RecuProcResult
             Else
@@ -940,7 +940,10 @@ RecvEnd:
             CommEndDate = Now
 
             SendFileInfo.CommEndDate = CommEndDate
-            SendFileInfo.FileDataID = NeoCtlInfo.PR_RecvDataID
+            SendFileInfo.FileDataID = NeoCtlInfo.PR_SendDataID
+
+            '通信WorkINFO DELL
+            NeoSetting.deleteCommInfoWork2Setting(NeoCtlInfo.PR_User)
 
             '送信処理fileへ代入
             Select Case SendProcRtn
