@@ -174,9 +174,11 @@ Public Class clsNeoSetInterface
     Public Sub copyCommInfoWork2Setting(ByVal strCommInfoWorkFilePath As String)
         ' Read-only flags are cleared first because File.Delete fails on a read-only file. Only
         ' .xml files directly in Settings\JX are deleted, and the Work subfolder is not searched.
-        ' Afterwards the folder holds just the copied definition. If the copy fails, the folder is
-        ' left with no definition. Errors are shown in a message box and then rethrown.
+        ' Afterwards the folder holds just the copied definition. If the Work file is missing,
+        ' nothing is deleted; if the copy fails otherwise, the folder is left with no definition.
+        ' Errors are shown in a message box and then rethrown.
         Try
+            If Not File.Exists(strCommInfoWorkFilePath) Then Throw New FileNotFoundException(strCommInfoWorkFilePath)
             Me.RemoveReadonlyAttribute(getNeoCommInfoDir)
 
             '通信情報ディレクトリ（結局はSettingディレクトリ）内のファイルを一旦全て削除
@@ -285,7 +287,7 @@ Public Class clsNeoSetInterface
             For i As Integer = 0 To files.Length - 1
                 Dim xml As New clsNeoSetXml(neoInfoWrk)                   ''xmlアクセス用構造体
                 xml.AnalysisCommXml(files(i))                    ''通信設定情報構造体へ解析
-                If URL & userURI & userSpec & selfURI & selfSpec = neoInfoWrk.HostURL & neoInfoWrk.UserURI & neoInfoWrk.UserSpecification & neoInfoWrk.SelfURI & neoInfoWrk.SelfSpecification Then
+                If URL = neoInfoWrk.HostURL AndAlso userURI = neoInfoWrk.UserURI AndAlso userSpec = neoInfoWrk.UserSpecification AndAlso selfURI = neoInfoWrk.SelfURI AndAlso selfSpec = neoInfoWrk.SelfSpecification Then
                     UserID = neoInfoWrk.User
                     Return False
                 End If
