@@ -152,9 +152,11 @@ Public Class frmNeoCommSetting
     '*****************************************************************
     Public Overridable Sub saveButtonAction()
         Try
+            If InputCheck() <> 0 Then
+                Exit Sub
+            End If
             NeoProc = New clsNeoSetInterface(NeoInfo)
             NeoProc.setNeoAllSettingInfo()
-            InputCheck()
 
         Catch ex As Exception
             Throw ex
