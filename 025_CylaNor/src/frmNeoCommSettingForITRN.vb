@@ -328,8 +328,9 @@ Public Class frmNeoCommSettingForITRN
         Try
             'データ種詳細設定画面呼び出し
             '情報設定（情報先渡し）
-            Dim defDlg As New frmNeoDataSettingForITRN(NeoInfo)
-            defDlg.ShowDialog()
+            Using defDlg As New frmNeoDataSettingForITRN(NeoInfo)
+                defDlg.ShowDialog()
+            End Using
         Catch ex As Exception
             MsgBox("想定外エラーが発生しました。(" & ex.Message & ")" & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical, Me.Text)
         End Try
