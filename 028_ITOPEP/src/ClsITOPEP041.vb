@@ -271,6 +271,7 @@ Public Class ClsITOPEP041
 
         With ITO99Z.p_ITZ09D
             If .OpenReader(.p_oleRdr, strSQL) Then
+                Try
                 While .p_oleRdr.Read
                     tempDR = dsTemp.Tables(0).NewRow
                     tempDR.Item("RA032_RCV_DT") = .GetString(.p_oleRdr, "SJH_ADD_DT")
@@ -305,15 +306,17 @@ Public Class ClsITOPEP041
                     tempDR.Item("RA032_NYH_DEN_NO") = ""
                     ' Runs one name lookup per row. The result depends only on the current chain
                     ' and vendor codes, so every row gets the same vendor name.
-                    tempDR.Item("RA032_TRI_NM") = GET_TRI_NM().ToString '取引先名
+                    tempDR.Item("RA032_TRI_NM") = GET_TRI_NM() & "" '取引先名
                     i = i + 1
                     dsTemp.Tables(0).Rows.Add(tempDR)
                 End While
 
                 ' The reader is closed and cleared before the empty check, so it is released
                 ' whether or not rows were found.
+                Finally
                 .p_oleRdr.Close()
                 .p_oleRdr = Nothing
+                End Try
 
                 '対象データがなかった場合のエラーチェック
                 If i = 0 Then
