@@ -131,8 +131,8 @@ Public Class clsPrivanoCommProc
             End If
 
             drResultRow = dsResult.Tables(0).NewRow
-            ' hh is the 12-hour clock, and the trailing y appends the year without its century.
-            drResultRow("PROC_DATE") = Format(Now, "yyyyMMddhhmmssy")
+            ' HH is the 24-hour clock.
+            drResultRow("PROC_DATE") = Format(Now, "yyyyMMddHHmmss")
             drResultRow("PROC_RESULT") = strResult
             drResultRow("PROC_CODE") = strResultCode
             drResultRow("DATA_ID") = strDataKind
@@ -174,10 +174,10 @@ Public Class clsPrivanoCommProc
                 Return "9003"
             End If
 
-            ' The name is the data kind plus day, 12-hour time and year digit. Two copies of one
+            ' The name is the data kind plus full date and 24-hour time. Two copies of one
             ' kind within a second get the same name, and File.Copy without overwrite then throws.
             ' WorkDir\data (the receive folder of the other protocols and of the import) must already exist.
-            Dim strDataFileName As String = strDataKind & Format(Now, "ddhhmmssy")
+            Dim strDataFileName As String = strDataKind & Format(Now, "yyyyMMddHHmmss")
             Dim strCopyFilePath As String = Path.Combine(Path.Combine(WorkDir, "data"), strDataFileName)
 
             File.Copy(strFilePath, strCopyFilePath)
