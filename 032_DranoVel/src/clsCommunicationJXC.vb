@@ -132,6 +132,7 @@ Public Class clsCommunicationJXC
             ' Default code once files have arrived. A failing file below replaces it with its
             ' own code, and the last failing file wins.
             ComInfo.R_PROC_END_CODE = "22100"
+            ComInfo.R_PROC_ERR_FLG = True
 
             For i As Integer = 0 To recvData.Length - 1
 
@@ -229,6 +230,7 @@ Public Class clsCommunicationJXC
                 ComInfo.R_PROC_ERR_FLG = False
                 ComInfo.R_PROC_END_CODE = cldResult(0).ResultCode
             Else
+                ComInfo.R_PROC_ERR_FLG = True
                 ComInfo.R_PROC_END_CODE = "24100"
             End If
 
