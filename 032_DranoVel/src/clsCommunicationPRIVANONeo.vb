@@ -109,6 +109,7 @@ Public Class clsCommunicationPRIVANONeo
                     fileRes = CType(NeoCtlInfo.fileResultAryLst(i), clsNeoCtlInfo.FILE_RESULT)
                     'ファイル情報設定
                     result = Nothing
+                    newFileName = Nothing
 
                     ' Received files are copied to wk\data under the data ID plus file number,
                     ' so ID "CAM" with FileNo 3 gives "CAM3". Copies overwrite, so when more
