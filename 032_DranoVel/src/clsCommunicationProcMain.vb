@@ -192,8 +192,8 @@ Public Class clsCommunicationProcMain
 
             'プロトコル毎に初期化
             Dim myRcd As Integer
-            ' A nonzero init code is only written to history here. R_PROC_ERR_FLG keeps the True
-            ' set at the top, and the display thread is still created.
+            ' A nonzero init code is written to history and clears R_PROC_ERR_FLG, and the display
+            ' thread is still created.
             Select Case ComInfo.P_PROTOCOL
                 Case "JX_PRIVANO"
 
@@ -201,6 +201,7 @@ Public Class clsCommunicationProcMain
                     CommPrivano = New clsCommunicatoinACMSlite(ComInfo)
                     myRcd = CommPrivano.initPrivano()
                     If myRcd <> 0 Then
+                        ComInfo.R_PROC_ERR_FLG = False
                         If blnHistoryRecFlg = True Then
                             If ComInfo.P_RCV_SND = "SND" Then
                                 HistoryObj.registCommunicationHistoryNotDBE("JX_PRIVANO", Now, Now, 2, "", 0, "", 0, myRcd, 9)
@@ -214,6 +215,7 @@ Public Class clsCommunicationProcMain
                     CommJXC = New clsCommunicationJXC(ComInfo)
                     myRcd = CommJXC.initJxc()
                     If myRcd <> 0 Then
+                        ComInfo.R_PROC_ERR_FLG = False
                         If blnHistoryRecFlg = True Then
                             If ComInfo.P_RCV_SND = "SND" Then
                                 HistoryObj.registCommunicationHistoryNotDBE("JX_ARGO", Now, Now, 2, "", 0, "", 0, myRcd, 9)
@@ -228,6 +230,7 @@ Public Class clsCommunicationProcMain
                     CommNeo = New clsCommunicationPRIVANONeo(ComInfo)
                     myRcd = CommNeo.initNeo()
                     If myRcd <> 0 Then
+                        ComInfo.R_PROC_ERR_FLG = False
                         If blnHistoryRecFlg = True Then
                             If ComInfo.P_RCV_SND = "SND" Then
                                 HistoryObj.registCommunicationHistoryNotDBE("JX_NEO", Now, Now, 2, "", 0, "", 0, myRcd, 9)
@@ -327,6 +330,7 @@ Public Class clsCommunicationProcMain
         ' True selects the in-process display thread. False, set when NewDisplay.xml exists,
         ' selects the external display program and the RunCom marker file.
         Dim ErrFlg As Boolean = True  '表示スレッド使用フラグ
+        Dim DispStarted As Boolean = False
         Try
             '受信処理開始
             log.DEBUG("[RCV]:受信処理開始")
@@ -361,6 +365,7 @@ Public Class clsCommunicationProcMain
                     ' begins. Send waits 2000 ms.
                     System.Threading.Thread.Sleep(1000) 'デッドロック防止用
                 End If
+                DispStarted = True
             End If
 
             '通信毎に処理を変更
@@ -475,6 +480,7 @@ Public Class clsCommunicationProcMain
                     '表示スレッドの停止
                     DispThread.DisplayEndProc()
                 End If
+                DispStarted = False
             End If
 
 
@@ -489,10 +495,25 @@ Public Class clsCommunicationProcMain
             Return ComInfo
 
         Catch ex As Exception
+            '表示スレッド停止
+            If DispStarted = True Then
+                If ErrFlg = False Then
+                    Try
+                        System.IO.File.Delete(WkDir & RunCom)
+                    Catch ex3 As Exception
+                    End Try
+                Else
+                    Try
+                        DispThread.DisplayEndProc()
+                    Catch ex3 As Exception
+                    End Try
+                End If
+            End If
+
             '履歴へ書込み
             If blnHistoryRecFlg = True Then
                 Try
-                    HistoryObj.registEndCommunicationNotDBE(KeyID, 0, "", 0, "9999", 9)
+                    HistoryObj.registCommunicationHistoryNotDBE(ComInfo.P_PROTOCOL, ComInfo.R_PROC_START_DATE, Now, 0, "", 0, "", 0, "9999", 9)
                 Catch ex2 As Exception
                     'Historyエラーはインフラ系の問題なのでエラーメッセージを加工しない
                     MsgBox("履歴の書込みに失敗しました", MsgBoxStyle.Exclamation, "communicationErr")
@@ -518,16 +539,16 @@ Public Class clsCommunicationProcMain
 
 
         ' R_PROC_START_DATE is not reset here, so send history carries the start time set in
-        ' initComm. Any exception in this method is swallowed by the empty Catch below, and the
-        ' function then returns Nothing, so callers must handle a Nothing result.
+        ' initComm. Any exception in this method is reported through R_PROC_ERR_FLG and
+        ' R_PROC_ERR_MSG by the Catch below, and ComInfo is returned.
+        Dim ErrFlg As Boolean = True  '表示スレッド使用フラグ
+        Dim DispStarted As Boolean = False
         Try
             '送信処理開始
             log.DEBUG("[SND]:送信処理開始")
             log.DEBUG("[SND]:ユーザコード-" & ComInfo.P_USER_CODE)
             log.DEBUG("[SND]:通信プロトコル-" & ComInfo.P_PROTOCOL)
             log.DEBUG("[SND]:データ種-" & ComInfo.P_DATA_KIND)
-
-            Dim ErrFlg As Boolean = True  '表示スレッド使用フラグ
 
             '表示スレッド開始
             Dim ConfDir As String
@@ -546,6 +567,7 @@ Public Class clsCommunicationProcMain
                     Call DispThread.DisplayStartProc()
                     System.Threading.Thread.Sleep(2000) 'デッドロック防止用
                 End If
+                DispStarted = True
             End If
 
 
@@ -619,6 +641,7 @@ Public Class clsCommunicationProcMain
                     '表示スレッドの停止
                     Call DispThread.DisplayEndProc()
                 End If
+                DispStarted = False
             End If
 
             '戻り値を設定
@@ -626,7 +649,24 @@ Public Class clsCommunicationProcMain
 
             Return ComInfo
         Catch ex As Exception
+            '表示スレッド停止
+            If DispStarted = True Then
+                If ErrFlg = False Then
+                    Try
+                        System.IO.File.Delete(WkDir & RunCom)
+                    Catch ex3 As Exception
+                    End Try
+                Else
+                    Try
+                        Call DispThread.DisplayEndProc()
+                    Catch ex3 As Exception
+                    End Try
+                End If
+            End If
             'エラー処理を抜ける
+            ComInfo.R_PROC_ERR_MSG = "想定外エラー：" & ex.Message & vbCrLf & ex.StackTrace
+            ComInfo.R_PROC_ERR_FLG = False
+            Return ComInfo
         End Try
     End Function
 
@@ -716,8 +756,8 @@ Public Class clsCommunicationProcMain
 
             'ファイル情報を直接設定する
             myMessage.FILE_PATH = System.IO.Path.GetFullPath(strDataFile)
-            ' FileInfo.Length throws if the file does not exist. SendCommunication then swallows
-            ' the exception and returns Nothing.
+            ' FileInfo.Length throws if the file does not exist. SendCommunication then reports
+            ' it through the error flag and message.
             myMessage.FILE_SIZE = New System.IO.FileInfo(strDataFile).Length
             ' The data kind comes from the value stored in initComm, not from the file name as on
             ' receive.
