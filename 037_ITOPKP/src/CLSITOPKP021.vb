@@ -109,7 +109,7 @@ Public Class ClsITOPKP021
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
 
         ' DataSet破棄
-        ITZ99Z.p_ITZ09E.DropConfData("ITOPKP", "ITOPKP02")
+        ITZ99Z.p_ITZ09E.DropConfData("ITOPKP", "ITOPKP021")
 
         'ＯＰ稼動状況SET
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(CType(Me, System.Windows.Forms.Form)), ITZ99Z.p_ITZ09C.GetFormName(CType(Me, System.Windows.Forms.Form)) & "終了")
@@ -555,6 +555,9 @@ Public Class ClsITOPKP021
                         ' phone, in that order.
                         Dim ArrySIIRE As New ArrayList
                         ArrySIIRE = GET_SIIRE_INFO()
+                        If ArrySIIRE Is Nothing OrElse ArrySIIRE.Count < 4 Then
+                            ArrySIIRE = New ArrayList(New String() {"", "", "", ""})
+                        End If
 
                         Me.tempDR("PK001_TWL_TRI_NM") = ArrySIIRE(0)
 
