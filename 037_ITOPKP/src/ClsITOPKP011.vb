@@ -130,6 +130,7 @@ Public Class ClsITOPKP011
                                     ITZ99Z.p_ITZ09C.GetFormName(Me), _
                                     ITZ99Z.p_ITZ09C.GetFormName(Me) & c_Finish)
 
+        MyBase.OnClosed(e)
     End Sub
 
     ''' <summary>
