@@ -472,7 +472,9 @@ Public Class FrmV7SetupChain
                 ' Only a Yes here writes the new period, and the same Yes also starts the cleanup
                 ' below.
                 If result = DialogResult.Yes Then
-                    Call DataSaving()
+                    If Not DataSaving() Then
+                        Exit Sub
+                    End If
                 End If
             End If
 
@@ -741,15 +743,11 @@ Public Class FrmV7SetupChain
                         rdoOut.Enabled = True
                 End Select
 
-                If IOxml.getDataUsrFile(row) = String.Empty Then
-                    rdoCSV.Enabled = False
-                Else
+                If IOxml.getDataUsrFile(row) <> String.Empty Then
                     rdoCSV.Enabled = True
                 End If
 
-                If IOxml.getDataUsrFixFile(row) = String.Empty Then
-                    rdoFix.Enabled = False
-                Else
+                If IOxml.getDataUsrFixFile(row) <> String.Empty Then
                     rdoFix.Enabled = True
                 End If
 
@@ -835,12 +833,12 @@ Public Class FrmV7SetupChain
     '入力処理区画を選択時、設定可にする
     Private Sub rdoIn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoIn.CheckedChanged
         If rdoIn.Checked Then
-            Button1.Enabled = True
+            Button2.Enabled = True
         End If
     End Sub
     Private Sub rdoOut_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoOut.CheckedChanged
         If rdoOut.Checked Then
-            Button1.Enabled = True
+            Button2.Enabled = True
         End If
     End Sub
 #End Region
@@ -909,6 +907,7 @@ Public Class FrmV7SetupChain
 
             '印字準備
             If Not frm.PrepareReport(True) Then
+                frm.Dispose()
                 '親フォームをenableにし、カーソルを通常の状態にする
                 Me.Enabled = True
                 Me.Cursor = Cursors.Default
@@ -1000,6 +999,7 @@ Public Class FrmV7SetupChain
 
             '印字準備
             If Not frm.PrepareReport(True) Then
+                frm.Dispose()
                 '親フォームをenableにし、カーソルを通常の状態にする
                 Me.Enabled = True
                 Me.Cursor = Cursors.Default
