@@ -648,6 +648,7 @@ Public Class FrmV7SetupCommon
                     ' Compacts into a sibling file, e.g. "quateren.mdb" to "quateren.tmp", so the
                     ' original stays as it is until the copy has been checked.
                     Dim strToDB As String = Path.ChangeExtension(strFromDB, ".tmp")
+                    If File.Exists(strToDB) Then File.Delete(strToDB)
 
                     Dim strFromMDBName As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFromDB
                     Dim strToMDBName As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strToDB
