@@ -241,7 +241,7 @@ Partial Class FrmV7SetupUser
         Me.rdbCondition3.Name = "rdbCondition3"
         Me.rdbCondition3.Size = New System.Drawing.Size(312, 24)
         Me.rdbCondition3.TabIndex = 5
-        Me.rdbCondition3.Text = "最終納品先納品日"
+        Me.rdbCondition3.Text = "iTERANファイル入力機能使用"
         '
         'Label6
         '
