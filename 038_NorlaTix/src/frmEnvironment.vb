@@ -205,7 +205,9 @@ Partial Public Class frmEnvironment
 
     Private Sub ctlToolBar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ctlToolBar_Exit.ButtonClick
         '内容をXMLに書き込む
-        DataSaving()
+        If DataSaving() = False Then
+            Exit Sub
+        End If
 
         Me.Close()
     End Sub
@@ -356,6 +358,7 @@ Partial Public Class frmEnvironment
 
                 If gnrl_SHIP.xmlFileMake() = False Then
                     MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_SHIP.ERR_MSG, MsgBoxStyle.Exclamation, Me.TabPage3.Text)
+                    Exit Sub
                 End If
             Else
                 MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_SHIP.ERR_MSG, MsgBoxStyle.Exclamation, Me.TabPage3.Text)
@@ -492,14 +495,17 @@ Partial Public Class frmEnvironment
                 End If
                 If gnrl_TestKbn.setEditValue(Info.USER_CODE, "TEST_FLG", strTestKbn) = False Then
                     MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                    Exit Sub
                 End If
 
 
                 If gnrl_TestKbn.xmlFileMake() = False Then
                     MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                    Exit Sub
                 End If
             Else
                 MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                Exit Sub
             End If
             MsgBox("保存が完了しました", MsgBoxStyle.Information, Me.Text)
 
@@ -579,7 +585,7 @@ Partial Public Class frmEnvironment
                 If blnAutoDelete Then
                     rdbAutoDelYes.Checked = True
                 Else
-                    rdbScheduleNo.Checked = True
+                    rdbAutoDelNo.Checked = True
                 End If
                 ' Worked example: "start" selects rdbStart. "END", any other text or an empty
                 ' value all select rdbEnd.
