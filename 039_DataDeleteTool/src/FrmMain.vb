@@ -1378,8 +1378,8 @@ Public Class FrmMain
                 '削除するバックアップフォルダを決定する
                 For Each strDir As String In dirFiles
 
-                    If IsNothing(dtCreateDate) OrElse dtCreateDate < System.IO.Directory.GetCreationTime(strBackupParentPath) Then
-                        dtCreateDate = System.IO.Directory.GetCreationTime(strBackupParentPath)
+                    If strOldPath.Equals(String.Empty) OrElse dtCreateDate > System.IO.Directory.GetCreationTime(strDir) Then
+                        dtCreateDate = System.IO.Directory.GetCreationTime(strDir)
                         strOldPath = strDir
                     End If
 
@@ -1538,6 +1538,10 @@ Public Class FrmMain
                         cnTMP.Close()
                     Catch ex As Exception
                         '一時ファイルが開けないため、元のファイルは差し替えない
+                        Try
+                            System.IO.File.Delete(strTempMDBName)
+                        Catch
+                        End Try
                         ErrMsg = "最適化後ファイルが開けませんでした。" & vbCrLf & _
                                 "最適化処理中にデータベースが破損した可能性があるため元に戻しました。" & vbCrLf & _
                                 ex.Message
