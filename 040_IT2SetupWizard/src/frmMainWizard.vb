@@ -1132,10 +1132,10 @@ Public Class frmMainWizard
                             Case "JX_ARGO", ""
                                 '通信設定マスタコピー不要(複写元通信プロトコルから特に処理なし)
                         End Select
-                        ' Step 2 counts as done whichever protocol branch ran. That includes a
-                        ' failed PRIVANO copy and an unknown protocol value, which passes through the
-                        ' Select without action.
-                        blnRed2 = True
+                        ' Step 2 counts as done only when a communication copy succeeded.
+                        If Not strMsg1 = String.Empty Then
+                            blnRed2 = True
+                        End If
 
                         ' Copies SHIPMENT_TYPE and PACKING_CREATE_CONDITION of the source company
                         ' to the new one in GN_SHIPMENT_PACKING.xml.
@@ -1151,11 +1151,8 @@ Public Class frmMainWizard
                                                                         vbNewLine & _
                                                                         "※後続の複写処理は継続されます。" & vbNewLine & _
                                                                         "複写結果はこの後表示されるダイアログの内容を確認してください。", MsgBoxStyle.Exclamation, "出荷機能設定複写エラー")
-                            ' Returning here skips the summary dialog, the step 3 to 6 marks and
-                            ' the move to step 7. Mode stays 1 and the step-1 panel remains,
-                            ' although the new company is already registered and info.USER_CODE
-                            ' points to it.
-                            Exit Sub
+                            ' Processing continues to the summary dialog and step 7, with step 5
+                            ' left unmarked.
                         End If
 
                         '2011/11/10 acms関連は他環境と同じく複写先XMLも作成
@@ -1172,8 +1169,7 @@ Public Class frmMainWizard
                                                          "引き続き、初期導入ウィザードに従って設定してください。", MsgBoxStyle.Information, DISPLAY_NAME)
 
                         ' Steps 2 and 5 turn red only when their copy produced a message line.
-                        ' blnRed5 is set only on a shipping copy success, while blnRed2 was
-                        ' already set above.
+                        ' blnRed2 and blnRed5 are set above only when their copy succeeded.
                         If Not strMsg1 = String.Empty Then
                             lblMarkM2.Visible = True
                             lblMarkM2.ForeColor = System.Drawing.Color.Red
@@ -1573,7 +1569,7 @@ Public Class frmMainWizard
 
         Catch ex As Exception
             MsgBox("ユーザ名称の取得に失敗しました" & vbCrLf & ex.Message.ToString() & vbCrLf & ex.StackTrace.ToString(), MsgBoxStyle.Critical, DISPLAY_NAME)
-            Return False
+            Return String.Empty
         End Try
 
     End Function
