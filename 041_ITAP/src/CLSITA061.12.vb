@@ -84,7 +84,7 @@ Partial Public Class ClsITA061
         Dim strSQL As String
         Dim intI As Integer
         ' When intKinouMode is not 0, no queries run here. dtDNH, dtDNM and (for mode 2) dtTRI
-        ' must already hold data, because Rows(0) is read below without a check.
+        ' must already be loaded, and dtDNH must hold a row, because its Rows(0) is read below.
         If intKinouMode = 0 Then
             '伝票ヘッダー情報
             strSQL = "SELECT * " & vbCrLf
@@ -104,6 +104,11 @@ Partial Public Class ClsITA061
             dtDNH = dsDenpyo.Tables("ITTDNH").Copy
 
             '伝票行情報
+            If dtDNH.Rows.Count = 0 Then
+                'エラーメッセージ表示
+                ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, "CLSITA061")
+                Return False
+            End If
             dr005 = dtDNH.Rows(0)
             strSQL = "SELECT * " & vbCrLf
             strSQL = strSQL & "FROM ITTDNM" & vbCrLf
@@ -150,7 +155,7 @@ Partial Public Class ClsITA061
         '新伝区分別処理
         Select Case ITZ99Z.p_intChainMod
             Case 2 '2:新伝
-                drTAR = dtTRI.Rows(0)
+                If dtTRI.Rows.Count > 0 Then drTAR = dtTRI.Rows(0)
         End Select
 
         ' One report row is built per slip line, and the header fields are repeated on every row.
@@ -193,8 +198,8 @@ Partial Public Class ClsITA061
                 Case 2 '2:新伝
                     ' For new-style slips, the second and third supplier lines come from the
                     ' trading-partner master (kana name and phone) instead of the slip header.
-                    dr002.Item("RA05A_TRI_NM2") = drTAR.Item("TRI_TRI_KANA")
-                    dr002.Item("RA05A_TRI_NM3") = drTAR.Item("TRI_TEL")
+                    dr002.Item("RA05A_TRI_NM2") = If(drTAR Is Nothing, String.Empty, drTAR.Item("TRI_TRI_KANA"))
+                    dr002.Item("RA05A_TRI_NM3") = If(drTAR Is Nothing, String.Empty, drTAR.Item("TRI_TEL"))
                 Case Else
                     dr002.Item("RA05A_TRI_NM2") = dr005.Item("DNH_TRI_NM2")
                     dr002.Item("RA05A_TRI_NM3") = dr005.Item("DNH_TRI_NM3")
