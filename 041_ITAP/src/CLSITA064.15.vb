@@ -203,7 +203,9 @@ Partial Public Class CLSITA064
             ITZ99Z.p_ITZ09D.CommitTrans()
 
         Catch Exc As Exception
+            ITZ99Z.p_ITZ09D.RollbackTrans()
             MsgBox("更新処理に失敗しました。" & Exc.ToString())
+            Return False
         End Try
 
         Return True
