@@ -322,6 +322,11 @@ Partial Public Class CLSITA064
                 '採番した番号の１つ前をMAX番号として最後までループ(1回目)------
                 For intCnt = intDenNo + 1 To intDenMax
                     strDenNo = Format(intCnt, strDenFMT)
+                    If ITZ99Z.p_intChainMod = 3 Then
+                        strDenNo = Format(intCnt, "000000")
+                        strDenNo = strDenNo.Substring(strDenNo.Length - 6)
+                        strDenNo = strDenNo & LPstrGetCheckDigit_peldenix(strDenNo)
+                    End If
                     If Not LPblnIsExistDenNo(strDenNo) Then
                         LPstrGetAutoNumber = strDenNo
                         Exit Function
@@ -337,6 +342,11 @@ Partial Public Class CLSITA064
                 '0~ 採番した番号(2回目) : 2回目以降55555->0 でない場合、1回目の検索番号と重複するカウントも検索している
                 For intCnt = intDenMin To intDenNo
                     strDenNo = Format(intCnt, strDenFMT)
+                    If ITZ99Z.p_intChainMod = 3 Then
+                        strDenNo = Format(intCnt, "000000")
+                        strDenNo = strDenNo.Substring(strDenNo.Length - 6)
+                        strDenNo = strDenNo & LPstrGetCheckDigit_peldenix(strDenNo)
+                    End If
                     If Not LPblnIsExistDenNo(strDenNo) Then
                         LPstrGetAutoNumber = strDenNo
                         Exit Function
