@@ -241,7 +241,11 @@ Public Class ClsITA011
 
 
             If Me.ITZ99Z.p_strVersion = "NSK" Then
-                If LPblnImportData_NSK(cls012.strOutfileName, cls012.lngCMHNO) = False Then
+                If cls012 Is Nothing Then
+                    If LPblnImportData_NSK(cls015.strOutfileName, cls015.lngCMHNO) = False Then
+
+                    End If
+                ElseIf LPblnImportData_NSK(cls012.strOutfileName, cls012.lngCMHNO) = False Then
 
                 End If
             Else
@@ -334,6 +338,7 @@ L0:
             clsProof.dsTemp = dsTempProof
 
             If clsProof.PrintReport() = False Then
+                clsProof.Dispose()
                 Return False
             End If
 
