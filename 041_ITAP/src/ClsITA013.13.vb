@@ -186,7 +186,7 @@ Partial Public Class ClsITA013
                     End If
                 Case "USAGE"
                     If IsDBNull(drConf(intConf)("VALUE")) = True Then
-                        recData.strIdent = String.Empty
+                        recData.strUsage = String.Empty
                     Else
                         recData.strUsage = drConf(intConf)("VALUE")
                     End If
@@ -199,10 +199,9 @@ Partial Public Class ClsITA013
                         recData.strMixedRec = drConf(intConf)("VALUE")
                     End If
                 Case "RECLEN"
-                    ' Under FIXED a non-numeric length becomes 0, which the record length
+                    ' A non-numeric length becomes 0, which under FIXED the record length
                     ' check then rejects.
-                    If p_strFormat = "FIXED" And _
-                       IsNumeric(drConf(intConf)("VALUE")) = False Then
+                    If IsNumeric(drConf(intConf)("VALUE")) = False Then
                         recData.intRecLen = 0
                     Else
                         recData.intRecLen = drConf(intConf)("VALUE")
