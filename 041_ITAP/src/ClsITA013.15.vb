@@ -192,7 +192,7 @@ Partial Public Class ClsITA013
         strBurCode = String.Empty
 
         'SELECT OKDNH
-        dtAccessRows = dsTemp.Tables("OKDNH").Select("DNH_DAT_KBN <> ''", "DNH_TRI_CD,DNH_DAT_KBN,DNH_NOU_DT,DNH_MSE_CD,DNH_DEN_NO")
+        dtAccessRows = dsTemp.Tables("OKDNH").Select("DNH_DAT_KBN <> ''", "DNH_TRI_CD,DNH_NOU_DT,DNH_MSE_CD,DNH_DAT_KBN,DNH_DEN_NO")
         For Each row In dtAccessRows
 
             strBefBurCode = strBurCode
