@@ -196,11 +196,12 @@ Partial Public Class ClsITA013
         ' Must be reset. Otherwise the first row start in the second pass would add the first
         ' pass's last row again, and a row already in the table cannot be added twice.
         intFLG = 0
+        strtri_cd_wrk = String.Empty
 
         ' #2324　2012/06/26　四国対応
         'データセットのテーブル（出荷予定）を元にテーブルを作成
         aryD13_OK = dsTemp.Tables("OKDNH").Select("DNH_DAT_KBN <> ''", _
-                                                     "DNH_TRI_CD,DNH_DAT_KBN,DNH_NOU_DT")
+                                                     "DNH_TRI_CD,DNH_NOU_DT")
         For i = 0 To aryD13_OK.Length - 1
 
             'ＰＫ切り替えセット
