@@ -41,8 +41,8 @@ Partial Public Class ClsITA013
             drws = dtt.Select(strWhere, "DNM_FIL_CHR2")
 
             strSEL = "      DNH_SYA_CD = '" & (drw("DNH_SYA_CD")) & "'"
-            strSEL = strSEL & " AND DNH_BST_CD = '" & (drw("DNH_SYA_CD")) & "'"
-            strSEL = strSEL & " AND DNH_GRP_CD = '" & (drw("DNH_MSE_CD")) & "'"
+            strSEL = strSEL & " AND DNH_BST_CD = '" & (drw("DNH_BST_CD")) & "'"
+            strSEL = strSEL & " AND DNH_GRP_CD = '" & (drw("DNH_GRP_CD")) & "'"
             strSEL = strSEL & " AND DNH_MSE_CD = '" & (drw("DNH_MSE_CD")) & "'"
             strSEL = strSEL & " AND DNH_TRI_CD = '" & (drw("DNH_TRI_CD")) & "'"
             strSEL = strSEL & " AND DNH_NOU_DT = " & (drw("DNH_NOU_DT"))
