@@ -198,7 +198,7 @@ Partial Public Class ClsITA013
                 strSQL = strSQL & LPstrEditUpdSQL(blnIns, "DNM_JAN_CD", "SHO_JAN_CD", drM, True, True)
                 Select Case ITZ99Z.p_intChainMod
                     Case 9
-                        strSQL = strSQL & LPstrEditUpdSQL(blnIns, "DNM_SHO_CD", "SHO_HSH_CD", drM, True, True)
+                        strSQL = strSQL & LPstrEditUpdSQL(blnIns, "DNM_HSH_CD", "SHO_SHO_CD", drM, True, True)
                     Case Else
                         strSQL = strSQL & LPstrEditUpdSQL(blnIns, "DNM_SHO_CD", "SHO_SHO_CD", drM, True, True)
                 End Select
