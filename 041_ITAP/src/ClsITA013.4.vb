@@ -350,7 +350,7 @@ Partial Public Class ClsITA013
                 strSQL &= LPstrEditUpdSQL(ERRFlg, "DNM_TANI", "SHO_TANI", drM, True, True)              '単位（袋、箱など）
                 strSQL &= LPstrEditUpdSQL(ERRFlg, "DNM_GEN_TAN", "SHO_GEN_TAN", drM, False, True)      '掛け原単価
                 strSQL &= LPstrEditUpdSQL(ERRFlg, "DNM_BAI_TAN", "SHO_BAI_TAN", drM, False, True)      '売上単価
-                strSQL &= LPstrEditUpdSQL(ERRFlg, "DNM_OPT_TAN", "SHO_OPT_TAN", drM, False, True)      '油外単価
+                strSQL &= LPstrEditUpdSQL(ERRFlg, "DNM_HTN_SU", "SHO_OPT_TAN", drM, False, True)       '油外単価
                 strSQL &= LPstrEditUpdSQL(ERRFlg, "DNH_BUN_CD", "SHO_BUN_CD", drH, True, True)          '分類コード
                 strSQL &= LPstrEditUpdSQL(ERRFlg, "DNM_FIL_CHR3", "SHO_FIL_CHR1", drM, True, True)      'フィラー  文字  1
                 '
