@@ -112,13 +112,16 @@ Partial Public Class ClsITA013
             Return False
         End Try
 
-        If Not LPblnConvert(rd, dsTemp) Then
-            rd.Close()
+        Try
+            If Not LPblnConvert(rd, dsTemp) Then
+                rd.Close()
 
-            ITZ99Z.p_ITZ09C.ShowMsgBox(91, "データの取込処理を中止しました", "CLSITA013")
-            Return False
-        End If
-        rd.Close()
+                ITZ99Z.p_ITZ09C.ShowMsgBox(91, "データの取込処理を中止しました", "CLSITA013")
+                Return False
+            End If
+        Finally
+            rd.Close()
+        End Try
         p_blnContainsData = True
 
         ' A file with no slip headers returns False with p_blnContainsData cleared, so the caller
