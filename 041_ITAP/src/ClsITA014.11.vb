@@ -132,14 +132,14 @@ Partial Public Class ClsITA014
                         ' On a key change, the current detail line becomes the first line of a new
                         ' group and carries every header field. Later lines in the same group get
                         ' blanks.
-                        If intWK_NOU_DT <> da(intCnt).Item("DSH_NOU_DT") _
-                            Or intWK_HAT_DT <> da(intCnt).Item("DSH_HAT_DT") _
+                        If intWK_NOU_DT <> IIf(IsDBNull(da(intCnt).Item("DSH_NOU_DT")), 0, da(intCnt).Item("DSH_NOU_DT")) _
+                            Or intWK_HAT_DT <> IIf(IsDBNull(da(intCnt).Item("DSH_HAT_DT")), 0, da(intCnt).Item("DSH_HAT_DT")) _
                             Or strWK_HSI_CD <> da(intCnt).Item("DSH_HSI_CD") _
                             Or strWK_MSE_CD <> da(intCnt).Item("DSH_MSE_CD") _
                             Or strWK_NOS_CD <> da(intCnt).Item("DSH_NOS_CD") Then
 
-                            intWK_NOU_DT = da(intCnt).Item("DSH_NOU_DT")            '納品日
-                            intWK_HAT_DT = da(intCnt).Item("DSH_HAT_DT")            '発注日
+                            intWK_NOU_DT = IIf(IsDBNull(da(intCnt).Item("DSH_NOU_DT")), 0, da(intCnt).Item("DSH_NOU_DT"))            '納品日
+                            intWK_HAT_DT = IIf(IsDBNull(da(intCnt).Item("DSH_HAT_DT")), 0, da(intCnt).Item("DSH_HAT_DT"))            '発注日
                             strWK_HSI_CD = da(intCnt).Item("DSH_HSI_CD")            '品単位コード
                             strWK_MSE_CD = da(intCnt).Item("DSH_MSE_CD")            '見積コード
                             strWK_NOS_CD = da(intCnt).Item("DSH_NOS_CD")            '納品書コード
@@ -259,16 +259,16 @@ Partial Public Class ClsITA014
 
                         ' In normal mode SEI_NM and MSE_NM are part of the group key, matching the
                         ' longer sort order chosen above.
-                        If intWK_NOU_DT <> da(intCnt).Item("DSH_NOU_DT") _
-                            Or intWK_HAT_DT <> da(intCnt).Item("DSH_HAT_DT") _
+                        If intWK_NOU_DT <> IIf(IsDBNull(da(intCnt).Item("DSH_NOU_DT")), 0, da(intCnt).Item("DSH_NOU_DT")) _
+                            Or intWK_HAT_DT <> IIf(IsDBNull(da(intCnt).Item("DSH_HAT_DT")), 0, da(intCnt).Item("DSH_HAT_DT")) _
                             Or strWK_HSI_CD <> da(intCnt).Item("DSH_HSI_CD") _
                             Or strWK_MSE_CD <> da(intCnt).Item("DSH_MSE_CD") _
                             Or WK_SEI_NM <> da(intCnt).Item("DSH_SEI_NM") _
                             Or WK_MSE_NM <> da(intCnt).Item("DSH_MSE_NM") _
                             Or strWK_NOS_CD <> da(intCnt).Item("DSH_NOS_CD") Then
 
-                            intWK_NOU_DT = da(intCnt).Item("DSH_NOU_DT")           '納品日
-                            intWK_HAT_DT = da(intCnt).Item("DSH_HAT_DT")           '発注日
+                            intWK_NOU_DT = IIf(IsDBNull(da(intCnt).Item("DSH_NOU_DT")), 0, da(intCnt).Item("DSH_NOU_DT"))           '納品日
+                            intWK_HAT_DT = IIf(IsDBNull(da(intCnt).Item("DSH_HAT_DT")), 0, da(intCnt).Item("DSH_HAT_DT"))           '発注日
                             strWK_HSI_CD = da(intCnt).Item("DSH_HSI_CD")           '品単位コード
                             strWK_MSE_CD = da(intCnt).Item("DSH_MSE_CD")           '見積コード
                             WK_SEI_NM = da(intCnt).Item("DSH_SEI_NM")
