@@ -206,12 +206,12 @@ Partial Public Class ClsITA014
         ' DBNull DSH_SEI_CD into an empty string, so this column is always a quoted string and
         ' never NULL. Single quotes are doubled for the SQL literal, so the value AB'C is
         ' written as 'AB''C'.
-        sVB &= ENT & ", '" & Replace(CStr(IIf(IsDBNull(drUpdated("DSH_NOS_CD")) Or drUpdated("DSH_NOS_CD") = "", drUpdated("DSH_SEI_CD") & "", drUpdated("DSH_NOS_CD"))), "'", "''") & "'"     '名称情報-納車区型式コード（指定がない場合型式コードを設定）
+        sVB &= ENT & ", '" & Replace(CStr(IIf(IsDBNull(drUpdated("DSH_NOS_CD")) OrElse drUpdated("DSH_NOS_CD") = "", drUpdated("DSH_SEI_CD") & "", drUpdated("DSH_NOS_CD"))), "'", "''") & "'"     '名称情報-納車区型式コード（指定がない場合型式コードを設定）
         sVB = sVB & ENT & ", " & LPstrEditSQL(drUpdated!DSH_NOS_KANA, True, True, "")   '名称情報-納車先名前用カナ
         ' Same rule as the delivery code: an empty or DBNull DSH_NOS_NM falls back to
         ' DSH_MSE_NM. The result is always quoted with single quotes doubled, and is never
         ' NULL.
-        sVB &= ENT & ", '" & Replace(CStr(IIf(IsDBNull(drUpdated("DSH_NOS_NM")) Or drUpdated("DSH_NOS_NM") = "", drUpdated("DSH_MSE_NM") & "", drUpdated("DSH_NOS_NM"))), "'", "''") & "'"     '名称情報-納車先名名（指定がない場合メーカー名を設定）
+        sVB &= ENT & ", '" & Replace(CStr(IIf(IsDBNull(drUpdated("DSH_NOS_NM")) OrElse drUpdated("DSH_NOS_NM") = "", drUpdated("DSH_MSE_NM") & "", drUpdated("DSH_NOS_NM"))), "'", "''") & "'"     '名称情報-納車先名名（指定がない場合メーカー名を設定）
         sVB = sVB & ENT & ", " & LPstrEditSQL(drUpdated!DSH_TNO_KBN, True, True, "")    '通信欄情報-通信欄_納車区分
         sVB = sVB & ENT & ", " & LPstrEditSQL(drUpdated!DSH_TNS_JUS, True, True, "")    '通信欄情報-通信欄_住所
         sVB = sVB & ENT & ", " & LPstrEditSQL(drUpdated!DSH_TNS_TEL, True, True, "")    '通信欄情報-通信欄_電話番号
