@@ -172,7 +172,9 @@ Partial Public Class ClsITA014
                         If dblCHK_NOU_DT <> .GetString(.p_oleRdr, strVALUE) Then
                             dblCHK_NOU_DT = .GetString(.p_oleRdr, strVALUE)
                             intSHUKAZU = intSHUKAZU + 1
-                            intHIKAZU = 0
+                            intHIKAZU = 1
+                            strChkSeq1 = .GetString(.p_oleRdr, "DSH_NOS_CD")
+                            strChkSeq2 = .GetString(.p_oleRdr, "DSH_HSI_CD")
                             strCHK_SEI_CD = ""
                             strJAN2_CD = ""
                             strFROM = ""
@@ -305,8 +307,8 @@ Partial Public Class ClsITA014
                         End If
                         ' The group-1 counter compares the raw DSH_NOS_CD without the DSH_SEI_CD
                         ' fallback, and it advances when that or DSH_HSI_CD changes from the
-                        ' previous row. intHIKAZU is reset at each delivery-date change, but
-                        ' strChkSeq1 and strChkSeq2 are not.
+                        ' previous row. intHIKAZU, strChkSeq1 and strChkSeq2 are reset at each
+                        ' delivery-date change.
                         If strChkSeq1 <> .GetString(.p_oleRdr, "DSH_NOS_CD") Or strChkSeq2 <> .GetString(.p_oleRdr, "DSH_HSI_CD") Then
 
                             strChkSeq1 = .GetString(.p_oleRdr, "DSH_NOS_CD")
@@ -368,6 +370,10 @@ Partial Public Class ClsITA014
                 End If
 
             Catch ex As Exception
+                If .p_oleRdr IsNot Nothing Then
+                    .p_oleRdr.Close()
+                    .p_oleRdr = Nothing
+                End If
                 MsgBox(ex.ToString)
 
                 'イベントログ出力 
