@@ -154,6 +154,7 @@ Partial Public Class ClsITA014
                             Nouhin_SeqNo += 1
                             Buppin_SeqNo = 0
                             LPTR_DSM_JAN_CD = ""
+                            LSTR_OLD_DSM_JAN_CD = ""
                         End If
 
 
