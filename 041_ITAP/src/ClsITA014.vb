@@ -109,6 +109,7 @@ Partial Public Class ClsITA014
         '-------------------------------------------------
         'コンバート
         '-------------------------------------------------
+        Try
         If LPblnConvert(objStreamReader, dsTemp) = False Then
             ' The reader is closed on both the failure and success paths, before any message or
             ' database work.
@@ -119,6 +120,10 @@ Partial Public Class ClsITA014
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "データの取込処理を中止しました", "CLSITA014")
             Return False
         End If
+        Catch
+            objStreamReader.Close()
+            Throw
+        End Try
         'StreamReaderオブジェクトを閉じる
         objStreamReader.Close()
 
