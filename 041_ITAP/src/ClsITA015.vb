@@ -146,6 +146,12 @@ Public Class ClsITA015
 
         LP_Rule = Nothing
 
+        If strIdtLine = String.Empty And intRdBuf <= 0 Then
+            '設定ファイル不備
+            ITZ99Z.p_ITZ09C.ShowMsgBox(91, "振分設定ファイルのレコード長が正しくありません", "ClsITA015")
+            Return False
+        End If
+
         '個数だけ配列を作成
         '先頭項目がRecode 
         ReDim strMlFileKey(strFileCount)
@@ -290,6 +296,7 @@ Public Class ClsITA015
                 LP_objSW(i) = New System.IO.StreamWriter(LP_WKFilepath, False, System.Text.Encoding.GetEncoding("Shift_JIS"))
             Next
         Catch ex As Exception
+            LP_CloseStreams(LP_objSR, LP_objSW)
             Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, ex.Message, "CLSITA015")
             ITZ99Z.WriteLog("CLSITA015", "SplitData", ex.Message)
             Return False
@@ -391,6 +398,14 @@ Public Class ClsITA015
         Return True
     End Function
 
+    Private Sub LP_CloseStreams(ByVal paraSR As System.IO.StreamReader, ByVal paraSW() As System.IO.StreamWriter)
+        If paraSR IsNot Nothing Then paraSR.Close()
+        If paraSW Is Nothing Then Return
+        For Each LP_SW As System.IO.StreamWriter In paraSW
+            If LP_SW IsNot Nothing Then LP_SW.Close()
+        Next
+    End Sub
+
     ''' <summary>
     ''' レコード情報の読込
     ''' </summary>
@@ -477,7 +492,9 @@ Public Class ClsITA015
                     LP_RecInfo = Nothing
                     LP_RecInfo = New strRec
                 End If
-                LP_RecInfo.wk_RecID = LP_Rows(i)("KEY2")
+                If LP_RecInfo.wk_RecID = String.Empty Then
+                    LP_RecInfo.wk_RecID = LP_Rows(i)("KEY2")
+                End If
                 Select Case LP_Rows(i)("KEY3")
                     Case "IDENT"
                         LP_RecInfo.wk_Ident = LP_Rows(i)("VALUE")
@@ -680,6 +697,7 @@ Public Class ClsITA015
             LP_Source2 = LP_WKFilepath2
 
         Catch ex As Exception
+            LP_CloseStreams(LP_objSR, LP_objSW)
             Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, ex.Message, "CLSITA015")
             ITZ99Z.WriteLog("CLSITA015", "SplitData", ex.Message)
             Return False
@@ -770,6 +788,9 @@ Public Class ClsITA015
         If blnCnetPkDataFlg = True Then
             If ITZ99Z.p_ITZ09E.GetConfInfo("PKGDATA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), LP_Rows) = True Then
                 LP_RcvPkgDataPath = LP_Rows(0).Item("VALUE")
+            Else
+                Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, "受信データの格納先が設定されていません", "ClsITA015")
+                Return False
             End If
 
             '元ファイルの退避
