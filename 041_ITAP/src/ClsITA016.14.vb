@@ -237,7 +237,7 @@ Partial Public Class ClsITA016
 				End With
 			End If
 			'Ý‚¦‚½ƒL[‚ªÄÞ°À‚É‘¶Ý‚·‚éê‡A‰Æ‚
-			If lngCntL > 0 Then
+			If lngCntL > 0 AndAlso LPdr("SHH_DEL_F") = 0 Then
 				' The filters are rebuilt because SEL_ITM_Shiharai now holds the COUNT query.
 				SEL_ITM_Shiharai = "      SHH_SYA_CD = " & LPstrEditSQL(LPdr("SHH_SYA_CD"))
 				SEL_ITM_Shiharai = SEL_ITM_Shiharai & " AND SHH_TRI_CD = " & LPstrEditSQL(LPdr("SHH_TRI_CD"))
@@ -290,6 +290,11 @@ Partial Public Class ClsITA016
 				End If
 			Next intCnt
 
+			SEL_MSE_Shiharai = "      SHT_SYA_CD = " & LPstrEditSQL(LPdr("SHH_SYA_CD"))
+			SEL_MSE_Shiharai = SEL_MSE_Shiharai & " AND SHT_TRI_CD = " & LPstrEditSQL(LPdr("SHH_TRI_CD"))
+			SEL_MSE_Shiharai = SEL_MSE_Shiharai & " AND SHT_KIKAN_ST = " & LPstrEditSQL(LPdr("SHH_KIKAN_ST"), False)
+			SEL_MSE_Shiharai = SEL_MSE_Shiharai & " AND SHT_KIKAN_ED = " & LPstrEditSQL(LPdr("SHH_KIKAN_ED"), False)
+			LPdrs = ds.Tables("ITTSHT").Select(SEL_MSE_Shiharai)
 			For intCnt = 0 To LPdrs.GetUpperBound(0)
 				SEL_MSE_Shiharai = "      SHT_SYA_CD = " & LPstrEditSQL(LPdrs(intCnt)("SHT_SYA_CD"))
 				SEL_MSE_Shiharai = SEL_MSE_Shiharai & " AND SHT_TRI_CD = " & LPstrEditSQL(LPdrs(intCnt)("SHT_TRI_CD"))
