@@ -293,7 +293,7 @@ Partial Public Class ClsITA016
                         If Not LPblnConvData(strRec, objConfDT, drDT) Then
                             Return False
                         End If
-                        If Not LPblnSetWork_Jyuryo(drWork, ds.Tables("ITTJRH"), lngHeadCnt) Then
+                        If Not LPblnUpdWork_Jyuryo(drDT, ds.Tables("ITTJRH"), lngHeadCnt, True) Then
                             Return False
                         End If
                     End If
@@ -302,8 +302,8 @@ Partial Public Class ClsITA016
                         If Not LPblnConvData(strRec, objConfFT, drFT) Then
                             Return False
                         End If
-                        ' Weight records have no slip trailer update, so this file trailer is the
-                        ' only place the stored rows are updated after being written.
+                        ' File trailers update the stored rows by file count, as slip trailers
+                        ' do by header count.
                         If Not LPblnUpdWork_Jyuryo(drFT, ds.Tables("ITTJRH"), lngFileCnt, False) Then
                             Return False
                         End If
