@@ -63,19 +63,19 @@ Partial Public Class ClsITA016
         Next
         '未入力項目に以下、スペースを編集
         If IsDBNull(drAdd.Item("JRH_SYA_CD")) = True Then
-            drAdd.Item("DNH_SYA_CD") = String.Empty
+            drAdd.Item("JRH_SYA_CD") = String.Empty
         End If
         If IsDBNull(drAdd.Item("JRH_MSE_CD")) = True Then
-            drAdd.Item("DNH_MSE_CD") = String.Empty
+            drAdd.Item("JRH_MSE_CD") = String.Empty
         End If
         If IsDBNull(drAdd.Item("JRH_TRI_CD")) = True Then
-            drAdd.Item("DNH_TRI_CD") = String.Empty
+            drAdd.Item("JRH_TRI_CD") = String.Empty
         End If
         If IsDBNull(drAdd.Item("JRH_NOU_DT")) = True Then
-            drAdd.Item("DNH_NOU_DT") = 0
+            drAdd.Item("JRH_NOU_DT") = 0
         End If
         If IsDBNull(drAdd.Item("JRH_DEN_NO")) = True Then
-            drAdd.Item("DNH_DEN_NO") = String.Empty
+            drAdd.Item("JRH_DEN_NO") = String.Empty
         End If
         '追加区分を編集
         drAdd.Item("JRH_ADD_KBN") = lngD
