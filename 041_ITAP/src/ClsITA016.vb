@@ -245,10 +245,12 @@ Partial Public Class ClsITA016
             ' Returns before PrcEnd, so earlier commits also stay in place here.
             If LPblnGetConfigInfo(p_strFileID(lngnum)) = False Then
                 srFile.Close()
+                If ITO99Z.p_ITZ09D IsNot Nothing Then ITO99Z.p_ITZ09D.p_oleCon.Close()
                 Return False
             End If
 
             ' A new database object on OUT_DBPATH is built for every file that gets this far.
+            If ITO99Z.p_ITZ09D IsNot Nothing Then ITO99Z.p_ITZ09D.p_oleCon.Close()
             ITO99Z.p_ITZ09D = New ITOP.ClsITO09D(strPath, False)
             ITO99Z.p_strDBPath = strPath
             ITO99Z.p_ITZ09G = New ITOP.ClsITO09G(CType(ITO99Z.p_ITZ09D, ITOP.ClsITO09D), ITO99Z.p_strChainCD, ITO99Z.p_strVenderCD)
