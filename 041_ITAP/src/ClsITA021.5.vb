@@ -68,11 +68,12 @@ Partial Public Class ClsITA021
         SQLstr &= "AND    ITTDNH.DNH_SYA_CD  = ITTDNM.DNM_SYA_CD" & vbNewLine
         SQLstr &= "WHERE  ITTDNH.DNH_SYA_CD = '" & ITZ99Z.p_ITZ09A.ReSNGL(ITZ99Z.p_strChainCD) & "'" & vbNewLine
         SQLstr &= "AND    ITTDNH.DNH_TRI_CD = '" & ITZ99Z.p_ITZ09A.ReSNGL(ITZ99Z.p_strVenderCD) & "'" & vbNewLine
-        ' Only slips that have a receive date, have no DNH_SHS_DT and are not flagged deleted are
-        ' returned.
+        ' Only slips that have a receive date, have no DNH_SHS_DT, are not flagged deleted and
+        ' have at least one detail row are returned.
         SQLstr &= "AND    ITTDNH.DNH_RCV_DT IS NOT NULL" & vbNewLine
         SQLstr &= "AND    ITTDNH.DNH_SHS_DT IS NULL" & vbNewLine
         SQLstr &= "AND    ITTDNH.DNH_DEL_F = 0" & vbNewLine
+        SQLstr &= "AND    ITTDNM.DNM_DEN_NO IS NOT NULL" & vbNewLine
 
         If cboNouhin.Text.Trim <> String.Empty Then
             ' The date text is split on "/" and its three parts are joined into one number,
