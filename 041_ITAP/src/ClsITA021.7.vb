@@ -687,11 +687,11 @@ Partial Public Class ClsITA021
         '出荷日に関してはDNMにも展開
         Select Case dtpTemp.Name
             Case "dtpNouhinbi" & 1 To "dtpNouhinbi" & 6
-                ' The date is stored as yyyyMMdd in this row and in every load-time row with the
+                ' The date is stored as yyyyMMdd in this row and in every edited row with the
                 ' same slip number.
                 drTemp.Item("DNH_TNH_DT") = Format(dtpTemp.Value, "yyyyMMdd")
                 strDen = CType(drTemp("DNM_DEN_NO"), String)
-                For Each drLoop In drcDen
+                For Each drLoop In drcDenTemp
                     If drLoop("DNM_DEN_NO") = strDen Then
                         drLoop("DNH_TNH_DT") = Format(dtpTemp.Value, "yyyyMMdd")
                     End If
