@@ -450,6 +450,11 @@ Partial Public Class ClsITA022
 
         Catch ex As Exception
             MsgBox("更新処理に失敗しました。" & ex.ToString())
+            Try
+                ITZ99Z.p_ITZ09D.RollbackTrans()
+            Catch
+            End Try
+            Return False
         End Try
         Return True
 
