@@ -1389,7 +1389,7 @@ Partial Public Class ClsITA022
         '
         'numBaitan5
         '
-        Me.numBaitan5.DecimalPlace = 0
+        Me.numBaitan5.DecimalPlace = 2
         Me.numBaitan5.FormatText = "#,###.##"
         Me.numBaitan5.HighlightText = True
         Me.numBaitan5.ImeMode = System.Windows.Forms.ImeMode.Off
@@ -1405,7 +1405,7 @@ Partial Public Class ClsITA022
         '
         'numGentan5
         '
-        Me.numGentan5.DecimalPlace = 0
+        Me.numGentan5.DecimalPlace = 2
         Me.numGentan5.FormatText = "#,###.##"
         Me.numGentan5.HighlightText = True
         Me.numGentan5.ImeMode = System.Windows.Forms.ImeMode.Off
