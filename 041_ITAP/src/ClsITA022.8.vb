@@ -594,6 +594,7 @@ Partial Public Class ClsITA022
             ITZ99Z.WriteLog(Me.Text, "LPsubPrint", ex.Message)
 
         Finally
+            If frmITA051 IsNot Nothing AndAlso Not frmITA051.IsDisposed Then frmITA051.Dispose()
             ctlToolBar.Enabled = True
 
         End Try
