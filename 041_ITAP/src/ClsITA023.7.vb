@@ -373,9 +373,9 @@ Partial Public Class ClsITA023
         ' --- マップ数
         Dim intAryCount As Integer = -1
         For Each drcTemp In drcDenTemp
-            If strHinban <> drcTemp("DNM_SHO_KKK") _
-            Or strComment <> drcTemp("DNM_SHO_NM") _
-            Or intCount >= 6 Then
+            If strHinban <> drcTemp("DNM_SHO_KKK").ToString _
+            Or strComment <> drcTemp("DNM_SHO_NM").ToString _
+            Or intCount >= 6 Or intAryCount < 0 Then
 
                 intAryCount = intAryCount + 1
 
@@ -385,12 +385,13 @@ Partial Public Class ClsITA023
                 ' --- リストの生成
                 lstMap(intAryCount) = New SortedList
 
-                strHinban = CType(drcTemp("DNM_SHO_KKK"), String)
-                strComment = CType(drcTemp("DNM_SHO_NM"), String)
-                If intCount >= 6 Then
+                If intCount >= 6 AndAlso strHinban = drcTemp("DNM_SHO_KKK").ToString _
+                AndAlso strComment = drcTemp("DNM_SHO_NM").ToString Then
                     lstMap(intAryCount).Add("Hinban", "")
                     lstMap(intAryCount).Add("Comment", "")
                 Else
+                    strHinban = drcTemp("DNM_SHO_KKK").ToString
+                    strComment = drcTemp("DNM_SHO_NM").ToString
                     lstMap(intAryCount).Add("Hinban", strHinban)
                     lstMap(intAryCount).Add("Comment", strComment)
                 End If
