@@ -563,7 +563,7 @@ Partial Public Class ClsITA023
             Case "numSuryoAF"
 
                 '数量
-                If drnTarget("DNM_SU") <> numTmp.ValueText Then blnChange = True
+                If IsDBNull(drnTarget("DNM_SU")) OrElse drnTarget("DNM_SU") <> numTmp.ValueText Then blnChange = True
                 drnTarget("DNM_SU") = numTmp.ValueText
 
                 '発注単位数
