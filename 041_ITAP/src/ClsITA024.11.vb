@@ -471,7 +471,9 @@ Partial Public Class ClsITA024
                         " AND DSM_GYO_NO =" & drwDenTO.Item("DSM_GYO_NO")
 
             Dim arrDr() As DataRow = dsDen.Tables("DEN").Copy.Select(strWhere)
-            dtDen.Rows.Add(arrDr)
+            For Each drwSel As DataRow In arrDr
+                dtDen.ImportRow(drwSel)
+            Next
 
             ' 製造日(製番)の場合ここで製番入力呼出
             intDsp = LPintGetDisplayIndex(btnBody.Name).ToString
