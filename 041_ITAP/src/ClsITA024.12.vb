@@ -240,6 +240,8 @@ Partial Public Class ClsITA024
         strNSMQL = strNSMQL _
                  & vbNewLine & "AND   DSM_BST_CD  = " & LPstrEditSQL(drOrigin("DSM_BST_CD"), True, False)
         strNSMQL = strNSMQL _
+                 & vbNewLine & "AND   DSM_SEI_CD  = " & LPstrEditSQL(drOrigin("DSM_SEI_CD"), True, False)
+        strNSMQL = strNSMQL _
                  & vbNewLine & "AND   DSM_MSE_CD  = " & LPstrEditSQL(drOrigin("DSM_MSE_CD"), True, False)
         strNSMQL = strNSMQL _
                  & vbNewLine & "AND   DSM_TRI_CD  = " & LPstrEditSQL(drOrigin("DSM_TRI_CD"), True, False)
