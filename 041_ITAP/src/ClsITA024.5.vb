@@ -580,7 +580,7 @@ Partial Public Class ClsITA024
         Me.numSuryoAF5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.numSuryoAF5.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
         Me.numTanisu5.AutoSize = False
-        Me.numTanisu5.DecimalPlace = 2
+        Me.numTanisu5.DecimalPlace = 0
         Me.numTanisu5.FormatText = "#,###"
         Me.numTanisu5.HighlightText = True
         Me.numTanisu5.Location = New System.Drawing.Point(844, 326)
