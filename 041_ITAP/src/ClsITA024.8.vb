@@ -218,9 +218,9 @@ Partial Public Class ClsITA024
 			' lines scrolled out of view.
 			For intLoop = 1 To drcDenTemp.Count
 				datRow = drcDenTemp.Item(intLoop - 1)
-				decTeisu = decTeisu + datRow.Item("DSM_TEI_SU")
-				decGenkin = decGenkin + datRow.Item("DSM_TEI_GNK")
-				decBaikin = decBaikin + datRow.Item("DSM_TEI_BIK")
+				decTeisu = decTeisu + IIf(IsDBNull(datRow.Item("DSM_TEI_SU")), 0, datRow.Item("DSM_TEI_SU"))
+				decGenkin = decGenkin + IIf(IsDBNull(datRow.Item("DSM_TEI_GNK")), 0, datRow.Item("DSM_TEI_GNK"))
+				decBaikin = decBaikin + IIf(IsDBNull(datRow.Item("DSM_TEI_BIK")), 0, datRow.Item("DSM_TEI_BIK"))
 				If Not IsDBNull(datRow.Item("DSH_SHK_DT")) Then bolSyukkazumi = True
 			Next intLoop
 
