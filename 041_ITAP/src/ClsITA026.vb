@@ -785,11 +785,11 @@ Public Class ClsITA026
                 drDSSTemp2 = drcDSSTemp.Item(intIndex)
 
                 ' Scans every row of this line, including rows that are off screen.
-                If Val(drDSSTemp2.Item("DSS_GYO_NO") = intGyo And _
+                If Val(drDSSTemp2.Item("DSS_GYO_NO")) = intGyo And _
                         (drDSSTemp2.Item("DSS_DEN_NO") & "") = strDen And _
                         (drDSSTemp2.Item("DSS_SEI_CD") & "") = strSei And _
                         Val(drDSSTemp2.Item("DSS_NOU_DT")) = intNou And _
-                        (drDSSTemp2.Item("DSS_REN_NO") & "") = strRen) Then
+                        (drDSSTemp2.Item("DSS_REN_NO") & "") = strRen Then
 
                     ' blnWarmSeizou stays True only when every row of the line has no dates and a
                     ' zero quantity.
@@ -1106,6 +1106,7 @@ Public Class ClsITA026
                 drDSSTemp.Item("DSS_SU") = CType(sender, ClsITY012).ValueText
 
                 drDSSTemp.Item("DSS_STN_SU") = CType(clcDetail.Item("numTanisu" & strRow), ClsITY012).ValueText
+                blnChange = True
                 LPsubSum()
         End Select
 
@@ -1121,6 +1122,7 @@ Public Class ClsITA026
         Dim intDataCurrentIndex As Integer
 
         If CType(sender, ClsITY011).ReadOnly = True Then Return
+        blnChange = True
 
         Select Case CType(sender, Control).Name
             Case "txtSeizoubi1" To "txtSeizoubi" & 9.ToString
@@ -1245,7 +1247,9 @@ Public Class ClsITA026
         drDSSTmp = drcDSSTemp.Item(intDataIndex)
         ' Pieces per unit is read back from the header label. A value of zero gives zero units
         ' instead of dividing.
-        dblIrisu = CType(lblIrisu.Text, Double)
+        If lblIrisu.Text.Length <> 0 Then
+            dblIrisu = CType(lblIrisu.Text, Double)
+        End If
         dblSuryo = CType(clcDetail.Item("numSuryo" & strDispIndex), ClsITY012).ValueText
         If dblIrisu = 0 Then
             dblTanisu = 0
@@ -1273,12 +1277,14 @@ Public Class ClsITA026
         '   備考:スクロールバー操作により１行だけ移動する
         '-------------------------------------------------------------------------------
         '入力された内容のチェックを行う
+        Dim blnChangeTmp As Boolean = blnChange
         If LPblnCheckDetail(False) = False Then
             Call LPsubSetEvent(False)
             ctlVScrollBar.Value = intStartRow
             Call LPsubSetEvent(True)
             Exit Sub
         End If
+        blnChange = blnChangeTmp
         ' intStartRow changes only after the check, because the check finds its rows through it.
         intStartRow = ctlVScrollBar.Value
         '行選択値更新
@@ -1431,11 +1437,11 @@ Public Class ClsITA026
             drDSSTmp = drcDSSTemp.Item(intIndex)
             ' Flags are collected over all rows of this line and shown in a single confirmation at
             ' the end.
-            If Val(drDSSTmp.Item("DSS_GYO_NO") = intGyo And _
+            If Val(drDSSTmp.Item("DSS_GYO_NO")) = intGyo And _
                     (drDSSTmp.Item("DSS_DEN_NO") & "") = strDen And _
                     (drDSSTmp.Item("DSS_SEI_CD") & "") = strSei And _
                     Val(drDSSTmp.Item("DSS_NOU_DT")) = intNou And _
-                    (drDSSTmp.Item("DSS_REN_NO") & "") = strRen) Then
+                    (drDSSTmp.Item("DSS_REN_NO") & "") = strRen Then
 
 
                 If IsDBNull(drDSSTmp.Item("DSS_SEI_DT")) Then
