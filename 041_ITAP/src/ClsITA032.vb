@@ -175,6 +175,7 @@ Public Class ClsITA032
 
                                 If ctlToolBar.Buttons.IndexOf(e.Button) = 3 Then
                                     ITZ014.ShowDialog()
+                                    ITZ014.Dispose()
                                 Else
                                     ITZ014.PrintReport()
                                 End If
@@ -210,6 +211,7 @@ ITA032Exit:
         oleRdr = ITZ99Z.p_ITZ09D
 
         If oleRdr.OpenReader(oleRdr.p_oleRdr, strSQL) = True Then
+            Try
             While oleRdr.p_oleRdr.Read = True
                 tempDR = dsTemp.Tables(0).NewRow()
 
@@ -285,8 +287,10 @@ ITA032Exit:
                 i = i + 1
                 dsTemp.Tables(0).Rows.Add(tempDR)
             End While
+            Finally
             oleRdr.p_oleRdr.Close()
             oleRdr.p_oleRdr = Nothing
+            End Try
 
             If i = 0 Then
                 ITZ99Z.p_ITZ09C.ShowMsgBox(10, , Me.Text)
