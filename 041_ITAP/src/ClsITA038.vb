@@ -318,13 +318,13 @@ ctlToolBar_ButtonClick_END:
                     tempDR("RA038_SYA_NM") = .GetString(.p_oleRdr, "DNH_SYA_NM")        '社名
                     ' DNH_TNH_DT holds an eight-digit yyyyMMdd number. Zero means no date and
                     ' prints as blank.
-                    If .p_oleRdr("DNH_TNH_DT") = 0 Then
+                    If IsDBNull(.p_oleRdr("DNH_TNH_DT")) OrElse .p_oleRdr("DNH_TNH_DT") = 0 Then
                         tempDR("RA038_NOU_DT") = ""                                     '納品日
                     Else
                         tempDR("RA038_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CType(.p_oleRdr("DNH_TNH_DT"), String))       '納品日
                     End If
                     ' Same rule as the delivery date: zero prints as blank.
-                    If .p_oleRdr("DNH_HAT_DT") = 0 Then
+                    If IsDBNull(.p_oleRdr("DNH_HAT_DT")) OrElse .p_oleRdr("DNH_HAT_DT") = 0 Then
                         tempDR("RA038_HAT_DT") = ""                                     '発注年月日
                     Else
                         tempDR("RA038_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CType(.p_oleRdr("DNH_HAT_DT"), String))       '発注年月日
@@ -612,9 +612,9 @@ ctlToolBar_ButtonClick_END:
         '2005.07.28 UPDATE END
         strSQL += ""
 
-        ' DNH_TEL_DT here is the formatted alias, so orders are sorted by day and then by delivery
+        ' The first key is DNH_TEL_DT formatted as a day, so orders are sorted by day and then by delivery
         ' date, store, slip and line.
-        strSQL += " order by DNH_TEL_DT,ITTDNH.DNH_TNH_DT,ITTDNH.DNH_MSE_CD,ITTDNH.DNH_DEN_NO,ITTDNM.DNM_GYO_NO " & vbCrLf
+        strSQL += " order by Format(ITTDNH.DNH_TEL_DT,'yyyy/MM/dd'),ITTDNH.DNH_TNH_DT,ITTDNH.DNH_MSE_CD,ITTDNH.DNH_DEN_NO,ITTDNM.DNM_GYO_NO " & vbCrLf
 
     End Function
 #End Region
