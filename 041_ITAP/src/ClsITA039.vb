@@ -205,6 +205,7 @@ Public Class ClsITA039
                                     '直接印刷
                                     objReport.PrintReport()
                                 End If
+                                objReport.Dispose()
                                 objReport = Nothing
                             End If
 
@@ -371,6 +372,7 @@ Public Class ClsITA039
 
             With ITZ99Z.p_ITZ09D
                 If .OpenReader(.p_oleRdr, strSQL) Then
+                  Try
 
                     ' Rows arrive ordered by shop and then product, so the shop slot is
                     ' searched only when the shop code changes. intMseNo keeps the matched
@@ -407,8 +409,10 @@ Public Class ClsITA039
                             End If
                         Next
                     End While
+                  Finally
                     .p_oleRdr.Close()
                     .p_oleRdr = Nothing
+                  End Try
                 Else
                     Try
                         .p_oleRdr.Close()
