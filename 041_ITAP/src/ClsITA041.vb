@@ -502,6 +502,11 @@ Public Class ClsITA041
                 ' before the form is disabled.
                 MsgBox(ex.ToString)
 
+                If Not .p_oleRdr Is Nothing Then
+                    .p_oleRdr.Close()
+                    .p_oleRdr = Nothing
+                End If
+
                 Call ITZ99Z.WriteLog(Me.Text, "LPblnCreateDS", ex.Message)
 
                 Return False
@@ -1580,21 +1585,20 @@ Public Class ClsITA041
         End If
         strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbNewLine
 
-        ' Here the receive date is compared by day only (yyyy/MM/dd). The print queries compare
-        ' the full timestamp, so this update covers every order received on that day that passes
-        ' the other conditions.
+        ' Here the receive date is compared by the full timestamp, the same as the print queries,
+        ' so this update covers the selected timestamp and not the whole day.
         If rdoJyusin.Checked = True Then
             Select Case ITZ99Z.p_ITZ09E.GetConfInfo("OPTION", "ClsITA041", "TARGET", ITZ99Z.p_ITZ09E.p_dsFuncConf.Tables("ITA04"), dr)
                 Case True
                     Select Case CStr(dr(0).Item("Value"))
                         Case 1
-                            strSQL = strSQL & " and (Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd') = "
-                            strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd')" & vbNewLine
-                            strSQL = strSQL & " or Format(ITTDNH.DNH_TEL_DT,'yyyy/MM/dd') = "
-                            strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd'))" & vbNewLine
+                            strSQL = strSQL & " and (Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd hh:mm:ss') = "
+                            strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss')" & vbNewLine
+                            strSQL = strSQL & " or Format(ITTDNH.DNH_TEL_DT,'yyyy/MM/dd hh:mm:ss') = "
+                            strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss'))" & vbNewLine
                         Case Else
-                            strSQL = strSQL & " and Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd') = "
-                            strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd')" & vbNewLine
+                            strSQL = strSQL & " and Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd hh:mm:ss') = "
+                            strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss')" & vbNewLine
                     End Select
             End Select
         Else
