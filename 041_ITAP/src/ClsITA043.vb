@@ -494,6 +494,7 @@ Last:
                     Return False
                 End If
             Catch ex As Exception
+                If Not stmReader Is Nothing Then stmReader.Close()
                 MsgBox(ex.ToString())
                 ITZ99Z.WriteLog(Me.Text, "LPblnCreateDS", ex.Message)
                 Return False
@@ -631,11 +632,10 @@ Last:
         dsTemp = New DataSet
         dsTemp.ReadXmlSchema(strSchemaPath)
 
-        ITZ99Z.p_ITZ09D.OpenDataSet(emptydsTemp, "DENPYO", strSQL)
-        dtTemp = emptydsTemp.Tables("DENPYO").Copy()
-
         With ITZ99Z.p_ITZ09D
             Try
+                ITZ99Z.p_ITZ09D.OpenDataSet(emptydsTemp, "DENPYO", strSQL)
+                dtTemp = emptydsTemp.Tables("DENPYO").Copy()
                 dsRr = dtTemp.Select()
                 ' Rows arrive in the ORDER BY of LPstrMakeSQL_YOKO. The break test below assumes
                 ' that all stores of one product key are adjacent.
@@ -1145,6 +1145,8 @@ Last:
             Case 3
                 strSQL = strSQL & " GROUP BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_SHO_CD,ITTDNH.DNH_MSE_CD,DNH_FIL_NUM2 " & vbCrLf
                 strSQL = strSQL & " ,ITTDNH.DNH_DEN_NO " & vbCrLf
+            Case Else
+                strSQL = strSQL & " GROUP BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_SHO_CD,ITTDNH.DNH_MSE_CD,DNH_FIL_NUM2 " & vbCrLf
         End Select
         ' This ordering keeps all stores of one product key together, which the break test in
         ' LPblnCreateDS_YOKO relies on.
@@ -1277,16 +1279,16 @@ Last:
             If ITZ99Z.p_ITZ09E.GetConfInfo("OPTION", "ClsITA043", "TARGET", ITZ99Z.p_ITZ09E.p_dsFuncConf.Tables("ITA04"), strConfrow) Then
                 If CStr(strConfrow(0)("Value")) = 1 Then
 
-                    strSQL = strSQL & " and (Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd') = "
-                    strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd')" & vbCrLf
+                    strSQL = strSQL & " and (Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd hh:mm:ss') = "
+                    strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss')" & vbCrLf
 
-                    strSQL = strSQL & " or Format(ITTDNH.DNH_TEL_DT,'yyyy/MM/dd') = "
-                    strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd'))" & vbCrLf
+                    strSQL = strSQL & " or Format(ITTDNH.DNH_TEL_DT,'yyyy/MM/dd hh:mm:ss') = "
+                    strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss'))" & vbCrLf
 
                 Else
 
-                    strSQL = strSQL & " and Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd') = "
-                    strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd')" & vbCrLf
+                    strSQL = strSQL & " and Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd hh:mm:ss') = "
+                    strSQL = strSQL & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss')" & vbCrLf
                 End If
             End If
 
