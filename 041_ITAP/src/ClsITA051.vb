@@ -1763,6 +1763,7 @@ Public Class ClsITA051
                 aryDate(intLoop1) = New Object
                 aryDate(intLoop1) = oleDB2.GetString(oleDB2.p_oleRdr, "TEL_DT")
             Loop
+            oleDB2.p_oleRdr.Close()
         End If
         oleDB2 = Nothing
 
