@@ -951,6 +951,7 @@ Public Class ClsITA052
 
         strSQL = strSQL & " WHERE ITTDSH.DSH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
         strSQL = strSQL & " AND ITTDSH.DSH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
+        strSQL = strSQL & " AND ITTDSH.DSH_DNH_KBN = '0' " & vbCrLf
 
         '受注形態によって抽出条件を追加
         If rdoOnline.Checked = True Then
@@ -969,8 +970,9 @@ Public Class ClsITA052
 
         '抽出条件の追加
         If Not Trim(cboSei.Text) = "" Then
-            ' Unlike the select, the member co-op filter here matches the code only, not the name.
+            ' As in the select, the member co-op filter here matches both the code and the name.
             strSQL = strSQL & " AND ITTDSH.DSH_HSI_CD = '" & ITZ09A.ReSNGL(Trim(cboSei.Text.Split(":")(0))) & "'" & vbCrLf
+            strSQL = strSQL & " AND ITTDSH.DSH_SEI_NM = '" & ITZ09A.ReSNGL(Trim(cboSei.Text.Split(":")(1))) & "'" & vbCrLf
         End If
 
         If Not Trim(cboZyusinFrom.Text) = "" Then
