@@ -786,8 +786,10 @@ Public Class ClsITA053
 
         If rdoJyusin.Checked = True Then
             '受信日が指定されている場合
-            strUpd = strUpd + " and Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd') = "
-            strUpd = strUpd + "Format(CDATE('" & CDate(Me.cboJyusin.Text) & "'),'yyyy/MM/dd')" & vbNewLine
+            strUpd = strUpd + " and (Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd hh:mm:ss') = "
+            strUpd = strUpd + "Format(CDATE('" & CDate(Me.cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss')" & vbNewLine
+            strUpd = strUpd + " or Format(ITTDNH.DNH_TEL_DT,'yyyy/MM/dd hh:mm:ss') = "
+            strUpd = strUpd + "Format(CDATE('" & CDate(Me.cboJyusin.Text) & "'),'yyyy/MM/dd hh:mm:ss'))" & vbNewLine
 
         End If
 
@@ -1016,6 +1018,8 @@ Public Class ClsITA053
                     strConbiItem(ctlcnt) = .GetString(.p_oleRdr, "TEL_DT")   '//日付挿入
 L_NEXTREAD:
                 End While
+                .p_oleRdr.Close()
+                .p_oleRdr = Nothing
             End If
         End With
 
