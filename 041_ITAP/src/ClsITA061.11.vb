@@ -82,6 +82,7 @@ Partial Public Class ClsITA061
 					strSQL &= "AND   SAI_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf	'cƃR[h
 	
 				Case Else
+					strSQL = String.Empty
 				End Select
 				' The check-digit flag applies to one save only and must be set again before the
 				' next one.
@@ -96,7 +97,7 @@ Partial Public Class ClsITA061
 				strSQL &= "WHERE SAI_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf	'`F[Ncode
 				strSQL &= "AND   SAI_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf	'cƃR[h
 			End If
-			If Not ITZ99Z.p_ITZ09D.Execute(strSQL) Then
+			If strSQL <> String.Empty AndAlso Not ITZ99Z.p_ITZ09D.Execute(strSQL) Then
 				ITZ99Z.p_ITZ09D.RollbackTrans()
 				return False
 			End If
@@ -357,8 +358,10 @@ Partial Public Class ClsITA061
 		strSQL &= "AND    MSE_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
 		strSQL &= "AND    MSE_MSE_CD = '" & ITZ99Z.p_ITZ09A.ReSNGL(MSE_CD) & "'" & vbCrLf
 		With ITZ99Z.p_ITZ09D
-			' The OpenReader result is ignored here. A missing row returns an empty string.
-			.OpenReader(.p_oleRdr,strSQL)
+			' A failed read or a missing row returns an empty string.
+			If Not .OpenReader(.p_oleRdr,strSQL) Then
+				Return String.Empty
+			End If
 			If Not .p_oleRdr.Read Then
 				.p_oleRdr.Close()
 				Return String.Empty
@@ -441,10 +444,10 @@ Partial Public Class ClsITA061
 		' The Finally block turns the toolbar back on on every path, including the early Exit Sub.
 		ctlToolBar.Enabled = False
 		Try
-			Dim ita051 As New ClsITA051(ITZ99Z, ITA099)
-			ita051.dsTemp = ds
-			If Not ita051.PrintReport() Then Exit Sub
-			ita051.Dispose()
+			Using ita051 As New ClsITA051(ITZ99Z, ITA099)
+				ita051.dsTemp = ds
+				If Not ita051.PrintReport() Then Exit Sub
+			End Using
 			' The slip print update runs only after PrintReport succeeds.
 			print_denUpdate()
 		Catch ex As Exception
