@@ -199,6 +199,7 @@ Partial Public Class ClsITA061
             End If
         Catch oExcept As Exception
             MsgBox("更新処理に失敗しました。" & oExcept.ToString)
+            Return False
         End Try
 
         Return True
