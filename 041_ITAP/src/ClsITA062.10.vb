@@ -280,12 +280,11 @@ Partial Public Class ClsITA062
                 dsMrow("RA05B_YOBI3") = ""                                  '予備項目３
 
                 ds.Tables(0).Rows.Add(dsMrow)
+                ' Only rows added for printing are counted, so the zero check below fires when
+                ' nothing was printed.
+                cntDSM = cntDSM + 1
 
             End If
-            ' This counts every detail row, including those skipped for a blank JAN code. The zero
-            ' check below therefore fires only when the slip has no detail rows at all, not when
-            ' nothing was printed.
-            cntDSM = cntDSM + 1
         Next
 
         '2010/02/25 追加-------------------------------------------------------------
