@@ -121,6 +121,7 @@ NoneData:
         dataMitumori("DSM_SHO_CD") = ""         'ITMSHO
         dataMitumori("DSM_HSH_CD") = ""         'ITMSHO
         dataMitumori("DSM_SHO_KANA") = ""       'ITMSHO
+        dataMitumori("DSM_SHO_NM") = ""         'ITMSHO
         dataMitumori("DSM_IRO_KANA") = ""       'ITMSHO
         dataMitumori("DSM_SIZ_KANA") = ""       'ITMSHO
         dataMitumori("DSM_IRISU") = 0           'ITMSHO
