@@ -437,7 +437,7 @@ Partial Public Class ClsITA062
         End If
 
         If Not LPblnCheckInput(txtFree2, False, False) Then
-            sltKey.Add("txtFree2", lblFree1.Text)
+            sltKey.Add("txtFree2", lblFree2.Text)
             blnRtn = False
         End If
 
