@@ -483,6 +483,7 @@ Partial Public Class ClsITA062
         ITZ99Z.p_ITZ09C.ReleaseCtlError(txtBstNM)
         ITZ99Z.p_ITZ09C.ReleaseCtlError(txtRenNo)
         ITZ99Z.p_ITZ09C.ReleaseCtlError(txtBun)
+        ITZ99Z.p_ITZ09C.ReleaseCtlError(txtKDenKbn)
         ITZ99Z.p_ITZ09C.ReleaseCtlError(txtHattyubi)
         ITZ99Z.p_ITZ09C.ReleaseCtlError(txtNouhinbi)
         ITZ99Z.p_ITZ09C.ReleaseCtlError(txtSyukabi)
