@@ -704,6 +704,7 @@ Partial Public Class ClsITA062
     '---------------------------------------------------------------------------------------
     Private Sub LPsubPrint()
         Dim dsPrint As DataSet
+        Dim itxPrint As ClsITA052 = Nothing
 
         '印刷用伝票データセット生成
         If LPblnCreateDSDenpyo(dsPrint) = False Then
@@ -716,11 +717,13 @@ Partial Public Class ClsITA062
 
         ' Finally re-enables the toolbar on every exit from the Try, including the Exit Sub paths.
         Try
-            Dim itxPrint As New ClsITA052(ITZ99Z, ITA099)
+            itxPrint = New ClsITA052(ITZ99Z, ITA099)
 
             itxPrint.dsTemp = dsPrint
 
             If itxPrint.PrintReport = False Then
+                itxPrint.Dispose()
+
                 Exit Sub
             End If
 
@@ -740,6 +743,7 @@ Partial Public Class ClsITA062
         Catch ex As Exception
             ' Exceptions are only logged, and the user gets no message from this handler.
             ITZ99Z.WriteLog(Me.Text, "LPsubPrint", ex.Message)
+            If itxPrint IsNot Nothing Then itxPrint.Dispose()
         Finally
             ctlToolBar.Enabled = True
         End Try
