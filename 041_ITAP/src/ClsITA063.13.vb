@@ -334,7 +334,13 @@ Partial Public Class ClsITA063
             End If
             ITZ99Z.p_ITZ09D.CommitTrans()
         Catch ex As Exception
+            Try
+                ITZ99Z.p_ITZ09D.RollbackTrans()
+            Catch
+            End Try
             MsgBox("更新処理に失敗しました。" & ex.ToString)
+            print_denUpdate = False
+            Exit Function
         End Try
 
         print_denUpdate = True
