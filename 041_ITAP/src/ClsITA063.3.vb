@@ -1008,7 +1008,7 @@ Partial Public Class ClsITA063
         'numBaitan5
         '
         Me.numBaitan5.AutoSize = False
-        Me.numBaitan5.DecimalPlace = 0
+        Me.numBaitan5.DecimalPlace = 2
         Me.numBaitan5.FormatText = "#,###.##"
         Me.numBaitan5.HighlightText = True
         Me.numBaitan5.ImeMode = System.Windows.Forms.ImeMode.Off
@@ -1025,7 +1025,7 @@ Partial Public Class ClsITA063
         'numGentan5
         '
         Me.numGentan5.AutoSize = False
-        Me.numGentan5.DecimalPlace = 0
+        Me.numGentan5.DecimalPlace = 2
         Me.numGentan5.FormatText = "#,###.##"
         Me.numGentan5.HighlightText = True
         Me.numGentan5.ImeMode = System.Windows.Forms.ImeMode.Off
