@@ -71,12 +71,12 @@ Partial Public Class ClsITA063
         End If
         '// 請求取引先CD
         If LPblnCheckInput(txt_SEI_TRI_CD, False, False) = False Then
-            scReqData.Add("txt_SEI_TRI_CD", Me.txt_SEI_TRI_CD.Text)
+            scReqData.Add("txt_SEI_TRI_CD", Me.lblSEI_TRI_CD.Text)
             blnRet = False
         End If
         '// GLN CD
         If LPblnCheckInput(txt_GLN_CD, False, False) = False Then
-            scReqData.Add("txt_GLN_CD", Me.txt_GLN_CD.Text)
+            scReqData.Add("txt_GLN_CD", Me.lblGLN_CD.Text)
             blnRet = False
         End If
         '// 自由項目1
