@@ -82,7 +82,8 @@ Partial Public Class ClsITA063
 		' The free-number search runs first from just after the counter up to the maximum, then
 		' wraps from the minimum back to the counter.
 		For lngCnt = lngDenNo + 1 To lngMax
-			strDenNo = Format(lngCnt, strFmt)
+			strDenNo = Format(lngCnt Mod 100000, "00000")
+			strDenNo &= LPstrGetCheckDigit_cydevik(strDenNo)
 			If Not LPblnIsExistDenNo(strDenNo) Then
 				Return strDenNo
 			End If
@@ -93,7 +94,8 @@ Partial Public Class ClsITA063
 			lngDenNo = lngMax
 		End If
 		For lngCnt = lngMin To lngDenNo
-			strDenNo = Format(lngCnt, strFmt)
+			strDenNo = Format(lngCnt Mod 100000, "00000")
+			strDenNo &= LPstrGetCheckDigit_cydevik(strDenNo)
 			If Not LPblnIsExistDenNo(strDenNo) Then
 				Return strDenNo
 			End If
@@ -506,20 +508,23 @@ Partial Public Class ClsITA063
 		Dim dsDenpyo As DataSet
 		If LPblnCreateDSDenpyo(dsDenpyo) Then
 			ctlToolBar.Enabled = False
+			Dim frmITA051 As ClsITA051 = Nothing
 			Try
-				Dim frmITA051 As New ClsITA051(ITZ99Z, ITA099)
+				frmITA051 = New ClsITA051(ITZ99Z, ITA099)
 				frmITA051.dsTemp = dsDenpyo
 				If Not frmITA051.PrintReport() Then
 					' Exit Sub still runs Finally, so the toolbar is re-enabled.
 					Exit Sub
 				End If
-				frmITA051.Dispose()
 				' The slip update runs only after a successful print.
 				print_denUpdate()
 			Catch ex As Exception
 				' Print errors are only written to the log and are not shown to the user.
 				ITZ99Z.WriteLog(New String() {Text, "LPsubPrint", ex.Message})
 			Finally
+				If frmITA051 IsNot Nothing Then
+					frmITA051.Dispose()
+				End If
 				ctlToolBar.Enabled = True
 			End Try
 		End If
