@@ -127,6 +127,10 @@ Partial Public Class ClsITA063
         '======================
         '発注伝票ヘッダー部作成
         '======================
+        If dtDenHeader.Rows.Count = 0 Then
+            Call ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, "CLSITA063")
+            Return False
+        End If
         drDenHeader = dtDenHeader.Rows(0)
 
 
