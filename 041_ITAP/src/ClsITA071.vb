@@ -282,7 +282,10 @@ Public Class ClsITA071
             If ImportData.CreateDSProof(dsTempProof) = False Then GoTo lblExit
             oITA031 = New ITAP.ClsITA031(ITZ99Z, ITA099)
             oITA031.dsTemp = dsTempProof
-            If oITA031.PrintReport = False Then GoTo lblExit
+            If oITA031.PrintReport = False Then
+                oITA031.Dispose()
+                GoTo lblExit
+            End If
 
             oITA031.Dispose()
         End If
@@ -349,7 +352,10 @@ Public Class ClsITA071
             If ImportData.CreateDSDenpyo(dsTempDenpyo) = False Then GoTo lblExit
             Dim oITA051 As New ITAP.ClsITA051(ITZ99Z, ITA099)
             oITA051.dsTemp = dsTempDenpyo
-            If oITA051.PrintReport = False Then GoTo lblExit
+            If oITA051.PrintReport = False Then
+                oITA051.Dispose()
+                GoTo lblExit
+            End If
             If ImportData.LPblnUpdDNH("DEN") = False Then
                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "伝票発行日時の更新に失敗しました。", Me.Text)
                 oITA051.Dispose()
