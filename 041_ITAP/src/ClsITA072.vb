@@ -326,8 +326,8 @@ Public Class ClsITA072
         Me.objSwriter.Close()
 
         '後処理
-        ITZ99Z.p_ITZ09E.DropConfData("", "", "FIYFMT")
-        ITZ99Z.p_ITZ09E.DropConfData("", "", "TJYFMT")
+        ITZ99Z.p_ITZ09E.DropConfData("", "", "FJYFMT")
+        ITZ99Z.p_ITZ09E.DropConfData("", "", "CJYFMT")
 
         Cursor = System.Windows.Forms.Cursors.Default
 
@@ -585,12 +585,13 @@ Public Class ClsITA072
                         objSwriter.WriteLine(strOld)
                         strOld = String.Empty
                     End If
+                    strOld = strOld & strNew
                     LP_WriteRecords = strOld
                 Else
                     ' レコード長＝基本レコード長の場合は、出力する。
                     If intChkLen = intBaseLen Then
+                        strOld = strOld & strNew
                         If strOld <> String.Empty Then
-                            strOld = strOld & strNew
                             '前の長さに足りない場合には、0で補充
                             strOld = Me.ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                             objSwriter.WriteLine(strOld)
@@ -617,12 +618,13 @@ Public Class ClsITA072
                     objSwriter.WriteLine(strOld)
                     strOld = String.Empty
                 End If
+                strOld = strOld & strNew
                 LP_WriteRecords = strOld
             Else
                 ' レコード長＝基本レコード長の場合は、出力する。
                 If intChkLen = intBaseLen Then
+                    strOld = strOld & strNew
                     If strOld <> String.Empty Then
-                        strOld = strOld & strNew
                         '前の長さに足りない場合には、0で補充
                         strOld = Me.ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
@@ -1095,7 +1097,7 @@ LP_EXIT:
         ' Set at the start of every output run.
         Me.datEnd = Now()
 
-        ' Here only CRLF, CR and LF change the writer. For TAB or any other value, the writer
+        ' Here only CRLF, CR, LF and TAB change the writer. For any other value, the writer
         ' keeps its default NewLine, which is CRLF on Windows.
         Select Case Me.strIdtLine
             Case "CRLF"
@@ -1105,7 +1107,7 @@ LP_EXIT:
             Case "LF"
                 objSwriter.NewLine = vbLf
             Case "TAB"
-                Me.strIdtLine = vbTab
+                objSwriter.NewLine = vbTab
             Case Else
                 Me.strIdtLine = ""
         End Select
