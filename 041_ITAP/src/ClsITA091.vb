@@ -378,6 +378,7 @@ Public Class ClsITA091
                             CType(objPrintObj, ClsITZ014).PrepareReport(strReportPath, strRptID, dsTemp)
                             If ctlToolBar.Buttons.IndexOf(e.Button) = 2 Then
                                 CType(objPrintObj, Form).ShowDialog()
+                                CType(objPrintObj, Form).Dispose()
                                 ' Issue times are written only when p_ITZ014_IsPrinted is True and
                                 ' the selection is unissued or both. A re-issue print never
                                 ' changes any stamp.
@@ -523,14 +524,14 @@ Public Class ClsITA091
                             ' header columns. Example: one block holding slip S1 with two lines
                             ' and slip S2 with one line gives GRP1/GRP2/ZYU_MAI of 1/0/1, 1/0/0
                             ' and 1/1/1.
-                            If intNOU_DT <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT") Or _
-                            intHAT_DT <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT") Or _
+                            If intNOU_DT <> Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT")) Or _
+                            intHAT_DT <> Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT")) Or _
                             strHSI_CD <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HSI_CD") Or _
                             strMSE_CD <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_MSE_CD") Or _
                             strSEI_CD <> strNOS_CD Then
 
-                                intNOU_DT = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT")        '      納品日
-                                intHAT_DT = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT")        '      発注日
+                                intNOU_DT = CInt(Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT")))        '      納品日
+                                intHAT_DT = CInt(Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT")))        '      発注日
 
                                 strHSI_CD = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HSI_CD")      '      配信識別コード
                                 strMSE_CD = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_MSE_CD")      '店コード
@@ -633,16 +634,16 @@ Public Class ClsITA091
                         ' separate blocks, and the SQL adds both names to the sort for the same
                         ' reason.
                         Case Else
-                            If intNOU_DT <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT") Or _
-                            intHAT_DT <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT") Or _
+                            If intNOU_DT <> Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT")) Or _
+                            intHAT_DT <> Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT")) Or _
                             strHSI_CD <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HSI_CD") Or _
                             strMSE_CD <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_MSE_CD") Or _
                             strSEI_NM <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_SEI_NM") Or _
                             strMSE_NM <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_MSE_NM") Or _
                             strSEI_CD <> strNOS_CD Then
 
-                                intNOU_DT = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT")        '      納品日
-                                intHAT_DT = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT")        '      発注日
+                                intNOU_DT = CInt(Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOU_DT")))        '      納品日
+                                intHAT_DT = CInt(Val(ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HAT_DT")))        '      発注日
 
                                 strHSI_CD = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HSI_CD")      '      配信識別コード
                                 strMSE_CD = ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_MSE_CD")      '店コード
@@ -869,6 +870,7 @@ Public Class ClsITA091
                         intGROUP2_KBN = 0            '単位番号
 
                         strJAN_CD = ""               'JANコード
+                        strKEY_F = ""
                         strNOS_CD = ""                '      納品センターコード
                         strHSI_CD = ""                '条件項目用_配信識別コード
                         strMSE_CD = ""                '      店コード
@@ -980,7 +982,7 @@ Public Class ClsITA091
                         End If
                     End If
 
-                    ' strKEY_F tracks the JAN code apart from strJAN_CD and is not cleared on a
+                    ' strKEY_F tracks the JAN code apart from strJAN_CD and is cleared on a
                     ' date change. The unit number thus counts consecutive distinct JAN codes
                     ' within a sheet.
                     If strKEY_F <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSM_JAN_CD") Then
@@ -1115,6 +1117,8 @@ Public Class ClsITA091
                         strHSI_CD = ""               '      配信識別コード
                         strMSE_CD = ""               '      店コード
                         strJAN_CD = ""               '      JANコード
+                        strNOS_CD = ""
+                        strGRP_HSI_CD = ""
                         strMSG = ""                  '      新着メッセージ
                         strNSK_MSG = ""              '      入力メッセージ
                     End If
@@ -1229,7 +1233,7 @@ Public Class ClsITA091
 
                     ' The unit number rises when the raw DSH_NOS_CD or DSH_HSI_CD changes, not
                     ' when the store changes. Several stores under one centre therefore share a
-                    ' unit number. Unlike the store trackers, these two trackers are not cleared
+                    ' unit number. Like the store trackers, these two trackers are cleared
                     ' on a date change.
                     If strNOS_CD <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_NOS_CD") Or _
                        strGRP_HSI_CD <> ITZ09D.GetString(ITZ09D.p_oleRdr, "DSH_HSI_CD") Then
@@ -1702,12 +1706,12 @@ Public Class ClsITA091
         '会員生協
         If Trim(Me.cboSeiKai.Text) <> "" Then
             ' The co-op entry is split at ":". The first part is matched to DSH_HSI_CD and the
-            ' second to DSH_SEI_NM, each passed through ReSNGL. The entry must contain a colon,
-            ' since part 1 is read.
+            ' second to DSH_SEI_NM, each passed through ReSNGL. Without a colon the second
+            ' part is empty.
             LPstrMakeSQL_ZsnPru = LPstrMakeSQL_ZsnPru & " AND ITTDSH.DSH_HSI_CD = '" _
             & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(0))) & "'" & vbCrLf
             LPstrMakeSQL_ZsnPru = LPstrMakeSQL_ZsnPru & " AND ITTDSH.DSH_SEI_NM = '" _
-            & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(1))) & "'" & vbCrLf
+            & ITZ09A.ReSNGL(Trim((Me.cboSeiKai.Text & ":").Split(":"c)(1))) & "'" & vbCrLf
         End If
 
         '受信日時
@@ -1951,7 +1955,7 @@ Public Class ClsITA091
             LPstrMakeSQL_PIK = LPstrMakeSQL_PIK & " AND ITTDSH.DSH_HSI_CD = '" _
             & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(0))) & "'" & vbCrLf
             LPstrMakeSQL_PIK = LPstrMakeSQL_PIK & " AND ITTDSH.DSH_SEI_NM = '" _
-            & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(1))) & "'" & vbCrLf
+            & ITZ09A.ReSNGL(Trim((Me.cboSeiKai.Text & ":").Split(":"c)(1))) & "'" & vbCrLf
         End If
 
         '受信日時
@@ -2188,7 +2192,7 @@ Public Class ClsITA091
             LPstrMakeSQL_NOU_BUP = LPstrMakeSQL_NOU_BUP & " AND ITTDSH.DSH_HSI_CD = '" _
             & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(0))) & "'" & vbCrLf
             LPstrMakeSQL_NOU_BUP = LPstrMakeSQL_NOU_BUP & " AND ITTDSH.DSH_SEI_NM = '" _
-            & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(1))) & "'" & vbCrLf
+            & ITZ09A.ReSNGL(Trim((Me.cboSeiKai.Text & ":").Split(":"c)(1))) & "'" & vbCrLf
         End If
 
         '受信日時
@@ -2402,7 +2406,7 @@ Public Class ClsITA091
             strSQL = strSQL & " AND ITTDSH.DSH_HSI_CD = '" _
             & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(0))) & "'" & vbCrLf
             strSQL = strSQL & " AND ITTDSH.DSH_SEI_NM = '" _
-            & ITZ09A.ReSNGL(Trim(Me.cboSeiKai.Text.Split(":"c)(1))) & "'" & vbCrLf
+            & ITZ09A.ReSNGL(Trim((Me.cboSeiKai.Text & ":").Split(":"c)(1))) & "'" & vbCrLf
         End If
 
         '受信日時
@@ -2496,6 +2500,14 @@ Public Class ClsITA091
         End If
 
         strSQL = strSQL & " AND ITTDSH.DSH_DEL_F = 0 " & vbCrLf
+
+        If Me.rdoSizi.Checked Then
+            If Me.rdoNouhin.Checked Then
+                strSQL = strSQL & " and ITTDSH.DSH_NMH_KBN = '0' " & vbCrLf
+            ElseIf Me.rdoBupin.Checked Then
+                strSQL = strSQL & " and ITTDSH.DSH_BJH_KBN = '0' " & vbCrLf
+            End If
+        End If
 
         ' DSM_HYM_KBN "0" is required for picking lists and goods receipts, as in their queries.
         ' For those lists it also keeps header rows without detail from being stamped through the
