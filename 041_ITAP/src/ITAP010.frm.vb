@@ -701,7 +701,7 @@ Partial Public Class ClsITA025
                                 drTemp.Item("DSH_USO_NM") = drWork.Item("USO_USO_NM")
                             End If
 
-                            txtRenrakusaki.Text = drWork.Item("USO_USO_REN")
+                            txtRenrakusaki.Text = CStr(IIf(IsDBNull(drWork.Item("USO_USO_REN")), String.Empty, drWork.Item("USO_USO_REN")))
                         End If
 
 
