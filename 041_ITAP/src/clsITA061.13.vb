@@ -144,6 +144,13 @@ Partial Public Class ClsITA061
             ' Copy detaches the working table from dsDenpyo, so later reloads do not change it.
             dtDNH = dsDenpyo.Tables("ITTDNH").Copy
 
+            If dtDNH.Rows.Count = 0 Then
+                Call ITZ99Z.p_ITZ09C.ShowMsgBox(EITZ09CMBtype.MSG_DENPYO_NONE, _
+                                                , _
+                                                "CLSITA061")
+                Return False
+            End If
+
             Drow = dtDNH.Rows(0)
 
             'SQL文設定
