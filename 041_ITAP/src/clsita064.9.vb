@@ -99,8 +99,9 @@ Partial Public Class CLSITA064
         ' The toolbar stays disabled for the whole print. Finally turns it back on on every exit
         ' path, including the early exit.
         ctlToolBar.Enabled = False
+        Dim rptMeisai As ClsITA051 = Nothing
         Try
-            Dim rptMeisai As New ClsITA051(ITZ99Z, ITA099)
+            rptMeisai = New ClsITA051(ITZ99Z, ITA099)
 
             'レポート印刷
             rptMeisai.dsTemp = dsWk
@@ -109,12 +110,13 @@ Partial Public Class CLSITA064
             If Not rptMeisai.PrintReport() Then
                 Exit Sub
             End If
-            rptMeisai.Dispose()
             print_denUpdate()
         Catch ex As Exception
-            ' Errors are logged and not rethrown, so the caller cannot tell that printing failed.
+            ' Errors are logged and shown to the user, but not rethrown, so the caller cannot tell that printing failed.
             ITZ99Z.WriteLog(Me.Text, "LPsubPrint", ex.Message)
+            ITZ99Z.p_ITZ09C.ShowMsgBox(91, ex.Message, Me.Text)
         Finally
+            If rptMeisai IsNot Nothing Then rptMeisai.Dispose()
             ctlToolBar.Enabled = True
         End Try
     End Sub
@@ -223,7 +225,11 @@ Partial Public Class CLSITA064
             dtDNH = dsDenpyo.Tables("ITTDNH").Copy
 
 
-            ' An empty result throws here, because no header row exists.
+            ' With no header row there is nothing to print, so message 10 is shown.
+            If dtDNH.Rows.Count = 0 Then
+                ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, "CLSITA064")
+                Exit Function
+            End If
             rowDNHTempINPUT = dtDNH.Rows(0)
 
             sql = "SELECT * " & vbCrLf
