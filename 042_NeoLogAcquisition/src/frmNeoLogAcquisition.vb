@@ -34,14 +34,14 @@ Public Class frmNeoLogAcquisition
                 Exit Sub
             End If
             '0確認
-            If term = 0 Then
+            If term <= 0 Then
                 MsgBox("ログ取得期間に[0]は設定できません。", MsgBoxStyle.Exclamation, "入力検査")
                 Exit Sub
             End If
 
             Dim logFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), logFileName)
             Dim rootPath As String = Directory.GetParent( _
-                   System.Reflection.Assembly.GetCallingAssembly.Location).FullName
+                   System.Reflection.Assembly.GetExecutingAssembly.Location).FullName
             ' The root is the parent of the executable's folder. getFileList builds all its source
             ' folders from that same parent, and tar runs with this root as the current directory.
             rootPath = Path.GetFullPath(Path.Combine(rootPath, (".."))) '実行フォルダから親フォルダを取得
@@ -57,6 +57,8 @@ Public Class frmNeoLogAcquisition
             If CompressionFile(rootPath, logFile, logList) = True Then
                 '処理が全て終わった場合、メッセージで終了通知
                 MsgBox("ログ出力が完了しました", MsgBoxStyle.Information, "完了")
+            Else
+                MsgBox("ログファイルの圧縮に失敗しました", MsgBoxStyle.Critical, "ログ取得エラー")
             End If
         Catch ex As Exception
             MsgBox("ログ取得時にエラー発生" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical, "ログ取得エラー")
@@ -177,9 +179,10 @@ Public Class frmNeoLogAcquisition
                 'ディレクトリが存在する場合
                 getFolderFileList(files, neoPath_Settings)
             End If
-            ' This entry is added without an existence check, so the list always holds at least
-            ' this path.
-            files.Add(neoPath_Systemsetting)
+            ' This entry is added only when the file exists.
+            If File.Exists(neoPath_Systemsetting) = True Then
+                files.Add(neoPath_Systemsetting)
+            End If
             If Directory.Exists(neoPath_wk_data) = True Then
                 'ディレクトリが存在する場合
                 getFolderFileList(files, neoPath_wk_data)
@@ -241,7 +244,9 @@ Public Class frmNeoLogAcquisition
                     Next
                 Next
                 ' conf is collected only when the job folder exists.
-                getFolderFileList(files, Path_conf)
+                If Directory.Exists(Path_conf) = True Then
+                    getFolderFileList(files, Path_conf)
+                End If
             End If
             If Directory.Exists(Path_logs) = True Then
                 'ディレクトリが存在する場合
