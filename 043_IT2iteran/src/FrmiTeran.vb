@@ -616,6 +616,7 @@ Partial Public Class FrmiTeran
             Me.NewSystem.setUserName("")
 
         Catch ex As Exception
+            MsgBox("利用会社登録処理に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, ProgramName)
         End Try
     End Sub
 
@@ -671,6 +672,7 @@ Partial Public Class FrmiTeran
             Me.ClickFlg = False
 
         Catch ex As Exception
+            Me.ClickFlg = False
             MsgBox("画面表示に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, ProgramName)
         End Try
     End Sub
@@ -758,11 +760,12 @@ Partial Public Class FrmiTeran
             Select Case keyData
                 Case Keys.F12
                     Me.Close()
+                    Return True
             End Select
 
-            ' Returning True for every key marks it handled, so no command key reaches the
-            ' base class or the focused control. Only F12 has an action.
-            Return True
+            ' Only F12 has an action and is marked handled; every other key is passed to the
+            ' base class.
+            Return MyBase.ProcessCmdKey(msg, keyData)
 
         Catch ex As Exception
             MsgBox("画面処理に失敗しました" & vbCrLf & _
@@ -799,6 +802,7 @@ Partial Public Class FrmiTeran
             Next intCount
 
         Catch ex As Exception
+            MsgBox("ウィザード処理に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, ProgramName)
         End Try
     End Sub
 
