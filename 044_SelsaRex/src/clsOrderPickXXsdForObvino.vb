@@ -239,6 +239,11 @@ Public Class clsOrderPickXXsdForObvino
 
             Next
 
+            ' With no source rows there is nothing to print, so the output table stays empty.
+            If intTtlCnt = 0 Then
+                Return True
+            End If
+
             '一行目以外
             If intLineCnt >= 16 Then
                 'データセット追加
