@@ -604,6 +604,16 @@ Public Class ClsITE011
                             Return False
                         Else
                             'このフラグをもとにInsertかUpdateが判定される
+                            If ITZ99Z.p_intChainMod = CInt("3") Then
+                                strSHO_CD2 = Me.cbo_KEY1.Text
+                                If strSHO_CD2.Length = 7 Then
+                                    Me.txt_SHO_KBN.Text = "P"
+                                ElseIf strSHO_CD2.Length = 8 Or strSHO_CD2.Length = 13 Then
+                                    Me.txt_SHO_KBN.Text = "J"
+                                Else
+                                    Me.txt_SHO_KBN.Text = ""
+                                End If
+                            End If
                             .p_oleRdr.Close()
                             Return True
                         End If
@@ -723,6 +733,7 @@ Public Class ClsITE011
                 Else
                     '取得できなかった場合
                     .p_oleRdr.Close()
+                    FLG_LD = ""
                     ' When no row exists, only NEW may go on. Chain mode 3 derives its code kind
                     ' from the raw key 1 text in the same way.
                     If FLG_MODE = "NEW" Then
@@ -798,17 +809,17 @@ Public Class ClsITE011
         ' combo feeds each one changes with the unique key.
         Select Case ITZ99Z.SHO_UNIQUE_KEY
             Case "JAN_CD"
-                strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY1.Text) & "',"
+                strSQL = strSQL & "'" & strSHO_CD & "',"
                 strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY2.Text) & "',"
                 strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY3.Text) & "',"
             Case "SHO_CD"
                 strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY2.Text) & "',"
-                strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY1.Text) & "',"
+                strSQL = strSQL & "'" & strSHO_CD & "',"
                 strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY3.Text) & "',"
             Case "HSH_CD"
                 strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY2.Text) & "',"
                 strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY3.Text) & "',"
-                strSQL = strSQL & "'" & ITE099.SQEdit(cbo_KEY1.Text) & "',"
+                strSQL = strSQL & "'" & strSHO_CD & "',"
             Case Else
 
         End Select
@@ -1150,14 +1161,18 @@ Public Class ClsITE011
                         Me.cbo_KEY1.Items.Clear()
                         Me.cbo_KEY1.Items.AddRange(strView.Clone())
                         Select Case ITZ99Z.p_intChainMod
-                            ' On reload, the 9-character cap for chain modes 2 and 9 is applied
-                            ' only when the unique key is HSH_CD.
+                            ' On reload, chain modes 2 and 9 cap key 1 at 9 characters, as in
+                            ' OnLoad.
                             Case 2, 9
                                 Me.cbo_KEY1.MaxLength = 9
                             Case Else
                                 Me.cbo_KEY1.MaxLength = 20
                         End Select
 
+                End Select
+                Select Case ITZ99Z.p_intChainMod
+                    Case 2, 9
+                        Me.cbo_KEY1.MaxLength = 9
                 End Select
             Case "cbo_KEY2"
                 Select Case ITZ99Z.SHO_UNIQUE_KEY
