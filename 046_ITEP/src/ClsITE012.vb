@@ -189,8 +189,8 @@ Public Class ClsITE012
                         If LP_DataCheckProc() = False Then Exit Sub
                         Dim mc As New Collection
                         ' MaxLength limits typing only. Text taken from a list item can be longer.
-                        ' Registration stores the whole combo text as the code (see
-                        ' LP_InsertProc), so anything over 8 characters is refused here.
+                        ' Registration stores the combo text before any colon as the code (see
+                        ' LP_InsertProc), and whole text over 8 characters is refused here.
                         If Me.cbo_KEY1.Text.Length > 8 Then
                             ITZ99Z.p_ITZ09C.ReleaseCtlError(Me.cbo_KEY1)
                             Me.cbo_KEY1.Tag = "日生協商品コードは８桁まで入力可能です"
@@ -462,7 +462,7 @@ Public Class ClsITE012
             strSQL = strSQL & "'" & ITE099.SQEdit(Me.txt_KEY3.Text) & "',"
         End If
         '商品コード
-        strSQL = strSQL & "'" & ITE099.SQEdit(Me.cbo_KEY1.Text) & "',"
+        strSQL = strSQL & "'" & ITE099.SQEdit(Me.cbo_KEY1.Text.Split(New Char() {":"c})(0)) & "',"
         '伝票商品コード
         strSQL = strSQL & "'" & Space(20) & "',"
         '品名・規格
