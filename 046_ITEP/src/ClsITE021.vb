@@ -14,8 +14,8 @@ Public Class ClsITE021
     ''' </summary>
     Private FLG_MODE As String = ""          ' 'NEW','UPDATE','DELETE'
     ''' <summary>
-    ''' "" means the row read is live (MSE_DEL_F = 0). "LD" means the row read is soft-deleted. It
-    ''' is assigned only when LP_DataReadProc actually reads a row.
+    ''' "" means the row read is live (MSE_DEL_F = 0) or no row was found. "LD" means the row read
+    ''' is soft-deleted. It is assigned each time LP_DataReadProc queries successfully.
     ''' </summary>
     Private FLG_LD As String = ""               ' ''内部データ存在せず,'LD'内部データ存在/2001.9.4
 
@@ -466,6 +466,7 @@ Public Class ClsITE021
                     End If
                 Else
                     '※ＤＢ登録データＮＧ
+                    FLG_LD = ""
                     .p_oleRdr.Close()
                     '新規処理ならＯＫ
                     If FLG_MODE = "NEW" Then
@@ -537,7 +538,7 @@ Public Class ClsITE021
                     If intPos = 0 Then intPos = Len(Trim(cbo_KEY2.Text)) + 1
                     strMSE_CD = ITE099.SQEdit(Mid(Trim(cbo_KEY2.Text), 1, intPos - 1))
 
-                    strSQL = strSQL & "'" & ITE099.SQEdit(strMSE_CD) & "',"
+                    strSQL = strSQL & "'" & strMSE_CD & "',"
                 Case Else
                     strSQL = strSQL & "'" & strKEY_CD & "',"
             End Select
