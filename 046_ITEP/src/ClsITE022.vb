@@ -114,6 +114,7 @@ Public Class ClsITE022
             Else
                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "店グループ情報の使用有無が特定できません", Me.Text)
                 Me.Close()
+                Exit Sub
             End If
         End With
 
@@ -443,6 +444,7 @@ Public Class ClsITE022
                     End If
                 Else
                     .p_oleRdr.Close()
+                    FLG_LD = ""
                     If FLG_MODE = "NEW" Then Return True
                     Return False
                 End If
@@ -514,7 +516,7 @@ Public Class ClsITE022
                 If intPos = 0 Then intPos = Len(Trim(Me.cbo_KEY2.Text)) + 1
                 Me.strMSE_CD = ITE099.SQEdit(Mid(Trim(Me.cbo_KEY2.Text), 1, intPos - 1))
 
-                strSQL &= "'" & ITE099.SQEdit(Me.strMSE_CD) & "',"
+                strSQL &= "'" & Me.strMSE_CD & "',"
             Else
                 '店マスタの場合
                 strSQL &= "'" & strGRPCD & "',"
