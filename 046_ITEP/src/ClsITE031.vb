@@ -504,6 +504,7 @@ Public Class ClsITE031
                     End If
                 Else
                     .p_oleRdr.Close()
+                    FLG_LD = ""
                     If FLG_MODE = "NEW" Then
                         Return True
                     Else
@@ -558,7 +559,7 @@ Public Class ClsITE031
         strSql = strSql & "'1'," & vbCrLf
         strSql = strSql & "'" & ITE099.SQEdit(ITZ99Z.p_strChainCD) & "'," & vbCrLf
         strSql = strSql & "'" & ITE099.SQEdit(ITZ99Z.p_strVenderCD) & "'," & vbCrLf
-        strSql = strSql & "'" & ITE099.SQEdit(Trim(Me.cbo_BST_CD.Text)) & "'," & vbCrLf
+        strSql = strSql & "'" & strBST_CD & "'," & vbCrLf
         strSql = strSql & "'" & ITE099.SQEdit(Trim(Me.txt_BST_NM.Text)) & "'," & vbCrLf
         strSql = strSql & "'" & ITE099.SQEdit(Trim(Me.txt_BST_KANA.Text)) & "'," & vbCrLf
         strSql = strSql & "'" & ITE099.SQEdit(Trim(Me.txt_PST_CD.Text)) & "'," & vbCrLf
@@ -670,7 +671,7 @@ Public Class ClsITE031
         If FLG_JOHO = "BU" Then
             strSql = strSql & " AND   BST_BST_CD = '" & strBST_CD & "'"
             strSql = strSql & " AND   BST_DATA_KBN = '1'"
-        ElseIf "SYA" Then
+        ElseIf FLG_JOHO = "SYA" Then
             strSql = strSql & " AND   BST_DATA_KBN = '0'"
         End If
         If ITZ99Z.p_ITZ09D.Execute(CStr(strSql)) = True Then
@@ -705,7 +706,7 @@ Public Class ClsITE031
                     End If
                 End If
                 '半角英数（数値）入力チェック（入力されている場合のみ有効）
-                If Not CBool(Len(Trim(strBST_CD)) = ITZ99Z.p_ITZ09A.LenB(Trim(strBST_CD))) Then
+                If Not CBool(Len(Split(Trim(Me.cbo_BST_CD.Text), ":")(0)) = ITZ99Z.p_ITZ09A.LenB(Split(Trim(Me.cbo_BST_CD.Text), ":")(0))) Then
                     Me.cbo_BST_CD.Tag = "半角入力のみです。"
                     clError.Add(Me.cbo_BST_CD)
                 End If
