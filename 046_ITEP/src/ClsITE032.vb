@@ -65,6 +65,7 @@ Public Class ClsITE032
                 Else
                     ITZ99Z.p_ITZ09C.ShowMsgBox(91, "部支店情報の使用有無が特定できません", Me.Text)
                     Me.Close()
+                    Exit Sub
                 End If
 
                 Call LP_InitForm()
@@ -376,6 +377,7 @@ Public Class ClsITE032
 
             Else
                 .p_oleRdr.Close()
+                FLG_LD = ""
 
                 If FLG_MODE = "NEW" Then
                     Return True
