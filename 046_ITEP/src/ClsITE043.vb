@@ -96,10 +96,10 @@ Public Class ClsITE043
                 Return False
             End If
 
+            Dim stRead As StreamReader = Nothing
             Try
                 Dim datas As String()
                 Dim intCnt As Integer
-                Dim stRead As StreamReader
 
                 ' The file is opened twice: once here to count its lines, and again below to parse
                 ' it.
@@ -133,13 +133,14 @@ Public Class ClsITE043
                                          "ファイル名=" & ITE099.strFilePath, _
                                          e.Message})
                 Return False
+            Finally
+                If Not stRead Is Nothing Then stRead.Close()
             End Try
 
             ' OPENTEXT関数使用不可 -> ストリームで対応
             Try
                 'ダウンロードデータの更新
                 Dim strBuff As String
-                Dim stRead As StreamReader
 
                 stRead = New StreamReader(ITE099.strFilePath, System.Text.Encoding.GetEncoding("Shift_JIS"))
 
@@ -193,6 +194,8 @@ Public Class ClsITE043
                                          "ファイル名=" & ITE099.strFilePath, _
                                          e.Message})
                 Return False
+            Finally
+                If Not stRead Is Nothing Then stRead.Close()
             End Try
 
             Return True
@@ -293,7 +296,6 @@ Public Class ClsITE043
         With ITZ99Z
             ' Each row gets its own transaction, committed or rolled back below, so the file is
             ' not imported all-or-nothing.
-            .p_ITZ09D.BeginTrans()
 
             strSql = "UPDATE ITMSHO SET " & vbCrLf
 
@@ -346,6 +348,7 @@ Public Class ClsITE043
                     strSql = strSql & " AND  SHO_HSH_CD = '" & LP_SqlStr(paraRow("SHO_HSH_CD")) & "'"
             End Select
 
+            .p_ITZ09D.BeginTrans()
             If .p_ITZ09D.Execute(strSql) Then
                 .p_ITZ09D.CommitTrans()
                 Return True
@@ -386,7 +389,6 @@ Public Class ClsITE043
 
         With ITZ99Z
             '新規マスタ追加
-            .p_ITZ09D.BeginTrans()
 
             ' This INSERT has no column list, so the 24 values below must follow the ITMSHO column
             ' order exactly. Adding or reordering a table column breaks this statement.
@@ -418,6 +420,7 @@ Public Class ClsITE043
             strSql = strSql & "'" & strNow & "'," & vbCrLf
             strSql = strSql & "0)" & vbCrLf
 
+            .p_ITZ09D.BeginTrans()
             If .p_ITZ09D.Execute(strSql) Then
                 .p_ITZ09D.CommitTrans()
                 Return True
@@ -493,6 +496,8 @@ Public Class ClsITE043
                                          "ファイル名=" & ITE099.strFilePath, _
                                          e.Message})
                 Return False
+            Finally
+                If Not stRead Is Nothing Then stRead.Close()
             End Try
 
             Try
