@@ -602,6 +602,7 @@ Public Class ClsITE051
                 End If
             Else
                 .p_oleRdr.Close()
+                FLG_LD = ""
 
                 ' With no row, only NEW may go on. Update and delete send the user to the initial
                 ' setup screen.
@@ -772,7 +773,7 @@ Public Class ClsITE051
                 strSQL = strSQL & "AND   BST_TRI_CD = '" & strTRI_CD & "'"
 
                 If .OpenReader(.p_oleRdr, strSQL) = False Then
-
+                    .RollbackTrans()
                     Return False
                 End If
                 ' An active base row for this code is kept. The transaction commits with no
@@ -810,6 +811,7 @@ Public Class ClsITE051
                 strSQL = strSQL & "AND   BST_TRI_CD = '0000000000' "
 
                 If .OpenReader(.p_oleRdr, strSQL) = False Then
+                    .RollbackTrans()
                     Return False
                 End If
 
