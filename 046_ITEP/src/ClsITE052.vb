@@ -571,6 +571,7 @@ Public Class ClsITE052
 
             Else
                 .p_oleRdr.Close()
+                Me.FLG_LD = ""
 
                 'レコードが見つからない場合、登録モードで有ればTrue無ければメッセージを表示しFalseを返す
                 If Me.FLG_MODE = "NEW" Then
@@ -705,7 +706,7 @@ Public Class ClsITE052
                 strSql = strSql & "AND   BST_TRI_CD = '" & strTRI_CD & "'"
 
                 If .OpenReader(.p_oleRdr, strSql) = False Then
-                    Return False
+                    GoTo ROLLBACK
                 End If
 
                 'データ有り
@@ -742,7 +743,7 @@ Public Class ClsITE052
                 strSql = strSql & "AND   BST_TRI_CD = '0000000000' "
 
                 If .OpenReader(.p_oleRdr, strSql) = False Then
-                    Return False
+                    GoTo ROLLBACK
                 End If
 
                 ' An empty strSql marks "no template row found", and the insert and template
