@@ -650,6 +650,7 @@ PROC_RETURN:
                 ' With no row, only NEW succeeds. UPDATE and DELETE show message 91 here, and the
                 ' toolbar then shows message 10 as well.
                 .p_oleRdr.Close()
+                FLG_LD = ""
                 If FLG_MODE = "NEW" Then
                     Return True
                 Else
@@ -785,7 +786,7 @@ PROC_RETURN:
                 .p_oleRdr.Close()
 
                 If FLG_LD = "LD" Then
-                    strSQL = "DELETE ITTDNH.* FROM ITMBST "
+                    strSQL = "DELETE ITMBST.* FROM ITMBST "
                     strSQL = strSQL & " WHERE BST_SYA_CD = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
                     strSQL = strSQL & " AND   BST_TRI_CD = '" & strTRI_CD & "';"
                     If .Execute(strSQL) = False Then
