@@ -51,8 +51,8 @@ Public Class ClsITE061
     ' モードフラグ（""初期,"NEW"新規登録,"UPDATE"更新,"DELETE"削除）
     Private FLG_MODE As String = ""
     ''' <summary>
-    ''' "LD" when the row last read had a nonzero delete flag, otherwise empty. It is only set when
-    ''' a row is found.
+    ''' "LD" when the row last read had a nonzero delete flag, otherwise empty. It is cleared when
+    ''' no row is found.
     ''' </summary>
     Private FLG_LD As String = ""
 
@@ -489,6 +489,7 @@ LP_EXIT:
 
                 Else
                     .p_oleRdr.Close()
+                    FLG_LD = ""
                     ' A missing row is expected for NEW and is an error for the other modes.
                     If FLG_MODE = "NEW" Then
                         LP_DataReadProc = True
@@ -535,7 +536,7 @@ LP_EXIT:
         sqlSTR = sqlSTR & "'" & ITZ99Z.p_strVenderCD & "',"
         '会員生協コード
         '会員生協コンボボックスの文字列のSE対応
-        sqlSTR = sqlSTR & "'" & ITE099.SQEdit(Me.cbo_NSK_CD.Text) & "',"
+        sqlSTR = sqlSTR & "'" & ITE099.SQEdit(Me.cbo_NSK_CD.Text.Split(":")(0)) & "',"
         '社コード
         sqlSTR = sqlSTR & "'" & ITE099.SQEdit(Me.txt_SYA_CD.Text) & "',"
         '社名
