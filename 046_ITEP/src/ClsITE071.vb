@@ -422,6 +422,7 @@ Partial Public Class ClsITE071
                 Else
 
                     .p_oleRdr.Close()
+                    FLG_LD = ""
 
                     'データが存在しない
                     If FLG_MODE = "NEW" Then
