@@ -421,7 +421,7 @@ Public Class ClsITH071
                     Else
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf intLen = intBaseLen Then
@@ -481,10 +481,13 @@ Public Class ClsITH071
                 Else
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
-                    strOld = String.Empty
+                    strOld = strNew
                 End If
             ElseIf intLen = intBaseLen Then
                 If strOld = String.Empty Then
+                    strOld = ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen)
+                    objSwriter.WriteLine(strOld)
+                    strOld = String.Empty
                 Else
                     strOld = strOld & strNew
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
