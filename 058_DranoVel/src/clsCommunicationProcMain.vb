@@ -150,9 +150,9 @@ Public Class clsCommunicationProcMain
                 Case "JX_PRIVANO"
                     CommPrivano = New clsCommunicatoinACMSlite(ComInfo)
                     Dim ret As Integer = CommPrivano.initPrivano()
-                    ' A nonzero init return only writes a history row. R_PROC_ERR_FLG is not
-                    ' changed here, so initComm still returns with it True.
+                    ' A nonzero init return writes a history row and clears R_PROC_ERR_FLG.
                     If ret <> 0 Then
+                        ComInfo.R_PROC_ERR_FLG = False
                         If blnHistoryRecFlg = True Then
                             If ComInfo.P_RCV_SND = "SND" Then
                                 HistoryObj.registCommunicationHistoryNotDBE("JX_PRIVANO", Now, Now, 2, "", 0, "", 0, ret, 9, -1)
@@ -166,6 +166,7 @@ Public Class clsCommunicationProcMain
                     CommJXC = New clsCommunicationJXC(ComInfo)
                     Dim ret As Integer = CommJXC.initJxc()
                     If ret <> 0 Then
+                        ComInfo.R_PROC_ERR_FLG = False
                         If blnHistoryRecFlg = True Then
                             If ComInfo.P_RCV_SND = "SND" Then
                                 HistoryObj.registCommunicationHistoryNotDBE("JX_ARGO", Now, Now, 2, "", 0, "", 0, ret, 9, -1)
@@ -178,6 +179,7 @@ Public Class clsCommunicationProcMain
                     CommNeo = New clsCommunicationPRIVANONeo(ComInfo)
                     Dim ret As Integer = CommNeo.initNeo()
                     If ret <> 0 Then
+                        ComInfo.R_PROC_ERR_FLG = False
                         If blnHistoryRecFlg = True Then
                             If ComInfo.P_RCV_SND = "SND" Then
                                 HistoryObj.registCommunicationHistoryNotDBE("JX_NEO", Now, Now, 2, "", 0, "", 0, ret, 9, -1)
@@ -404,7 +406,7 @@ Public Class clsCommunicationProcMain
 
             If blnHistoryRecFlg = True Then
                 Try
-                    HistoryObj.registEndCommunicationNotDBE(strChainCode, 0, "", 0, "9999", 9)
+                    HistoryObj.registCommunicationHistoryNotDBE(ComInfo.P_PROTOCOL, ComInfo.R_PROC_START_DATE, Now, 0, "", 0, "", 0, "9999", 9, -1)
                 Catch er As Exception
                     MsgBox("履歴の書込みに失敗しました", MsgBoxStyle.Exclamation, "communicationErr")
                 End Try
@@ -423,8 +425,7 @@ Public Class clsCommunicationProcMain
 #Region "送信処理"
     ''' <summary>
     ''' The start date is not reset here, so history rows use the time recorded by initComm. An
-    ''' exception outside the protocol call is swallowed and the function returns Nothing, so
-    ''' callers must check for Nothing before reading the result.
+    ''' exception outside the protocol call is reported through R_PROC_ERR_FLG and R_PROC_ERR_MSG.
     ''' </summary>
     Public Function SendCommunication(ByVal strSendDataFile As String, _
                                 Optional dispFlg As Boolean = False) As clsCommunicationInfo
@@ -524,6 +525,9 @@ Public Class clsCommunicationProcMain
         Catch ex As Exception
             If dispFlg AndAlso CpRacFile Then DispThread.DisplayEndProc()
             If dispFlg AndAlso Not CpRacFile Then System.IO.File.Delete(WkDir & RunCom)
+            ComInfo.R_PROC_ERR_MSG = "想定外エラー：" & ex.Message & vbCrLf & ex.StackTrace
+            ComInfo.R_PROC_ERR_FLG = False
+            Return ComInfo
         End Try
     End Function
 
@@ -601,7 +605,7 @@ Public Class clsCommunicationProcMain
             CommResult = New clsCommunicationInfo.COMM_RESULT
             CommResult.FILE_PATH = System.IO.Path.GetFullPath(strDataFile)
             ' The file is only recorded, not copied. A missing file throws FileNotFoundException
-            ' here, which SendCommunication swallows.
+            ' here, which SendCommunication reports through the error flag.
             CommResult.FILE_SIZE = New System.IO.FileInfo(strDataFile).Length
             CommResult.FILE_DATA_KIND = ComInfo.P_DATA_KIND
             CommResult.ERR_FLG = True
