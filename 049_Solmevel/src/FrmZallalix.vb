@@ -465,6 +465,8 @@ Public Class FrmZallalix
             NewSystem.setUserName("")
 
         Catch ex As System.Exception
+            MsgBox("利用会社登録処理に失敗しました" _
+            & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, ProgramName)
         End Try
     End Sub
     'Toolーボタン　上「各種操作」
@@ -510,6 +512,7 @@ Public Class FrmZallalix
             ClickFlg = False
 
         Catch ex As System.Exception
+            ClickFlg = False
             MsgBox("画面表示に失敗しました" _
             & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, ProgramName)
         End Try
