@@ -130,7 +130,8 @@ Partial Public Class CreateCreditSaleData
                     Try
                         createRunFile(info.DIR_WK & RunCrs)   '引数２で起動されることを示すファイル作成
                         '新表示処理コマンド起動
-                        System.Diagnostics.Process.Start(info.DIR_BIN_NEW & NewDispExe, "2")
+                        Using DispProc As System.Diagnostics.Process = System.Diagnostics.Process.Start(info.DIR_BIN_NEW & NewDispExe, "2")
+                        End Using
                     Catch ex As Exception
                         ' 引数２でのコマンドライン起動ができない場合
                     End Try
