@@ -132,4 +132,29 @@ Public Class BrariLioTests
         End Try
     End Sub
 
+    ' PSTN 受信 (99901) で取込が例外になる (名前が 5 文字に満たない受信ファイル): 正常 (0) ではなく -1、再開印 INPUT_ERR
+    <Fact>
+    Public Sub PstnImportExceptionIsNoSuccess()
+        Dim info = NewInfo("FILE")
+        info.CHAIN_MODE = 99901
+        Dim dataDir As String = Path.Combine(Path.GetDirectoryName(GetType(DranoVel.clsCommunicationProcMain).Assembly.Location), "..", "wk", "data")
+        Directory.CreateDirectory(dataDir)
+        For Each f In Directory.GetFiles(dataDir) : File.Delete(f) : Next
+        File.WriteAllText(Path.Combine(dataDir, "ORD1"), "x")
+        Dim frm As New BrariLio.FrmV7Receive(info)
+        Try
+            Using ans As New DialogAnswerer
+                Dim ok As Boolean = True
+                frm.SetScheduler()
+                Assert.Equal(-1, frm.ReceiveProc(False, "", ok))
+                Assert.False(ok)
+            End Using
+            Assert.Contains("INPUT_ERR", File.ReadAllText(Path.Combine(info.DIR_CHAIN_XML, "RECOV_POINT.xml")))
+        Finally
+            frm.Dispose()
+            CType(info.HISTORY_DBCTL_OBJECT, TelteVik.clsdbctl).DBClose()
+            Directory.Delete(dataDir, True)
+        End Try
+    End Sub
+
 End Class
