@@ -44,4 +44,17 @@ Public Class SyvoVelTests
         Assert.Equal("ship", File.ReadAllText(remote(0)))
     End Sub
 
+    ' 正常に終わった受信・送信の結果コードは受信正常 22・送信正常 24 を頭に付ける
+    <Fact>
+    Public Sub SuccessfulRunsCarryTheOkResultCodes()
+        Dim dir As String = NewInstall()
+        File.WriteAllText(Path.Combine(dir, "remote", "receive", "ORD0001"), "order")
+        Dim ctl As New SyvoVel.clsJXClientCtl(dir)
+        Assert.Equal("22000", ctl.runReceive("401", "401")(0).ResultCode)
+        Dim sendFile As String = Path.Combine(dir, "..", "ship.txt")
+        File.WriteAllText(sendFile, "ship")
+        ctl.SendDataCopySet(sendFile, "01")
+        Assert.Equal("24000", ctl.runSend("401", "401", "01")(0).ResultCode)
+    End Sub
+
 End Class
