@@ -328,4 +328,26 @@ Public Class DranoVelTests
         End Try
     End Sub
 
+    ' 送信が例外になる (送るファイルが無い): Nothing ではなく誤りの印と文言を返す
+    <Fact>
+    Public Sub SendOfAMissingFileReportsTheError()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("FILE"))
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        db.DBOpen()
+        Try
+            Dim proc As New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            Assert.True(proc.initComm("SND", "ORD").R_PROC_ERR_FLG)
+            Dim info As DranoVel.clsCommunicationInfo = proc.SendCommunication(Path.Combine(root, "ORD_none.txt"), False)
+            Assert.False(info.R_PROC_ERR_FLG)
+            Assert.NotEqual("", info.R_PROC_ERR_MSG)
+        Finally
+            db.DBClose()
+        End Try
+    End Sub
+
 End Class
