@@ -244,7 +244,7 @@ Partial Public Class ClsITI013
                         End If
                     Case "USAGE"
                         If IsDBNull(draArr(intCnt)("VALUE")) Then
-                            stcRecord.strIdent = String.Empty
+                            stcRecord.strUsage = String.Empty
                         Else
                             stcRecord.strUsage = draArr(intCnt)("VALUE")
                         End If
