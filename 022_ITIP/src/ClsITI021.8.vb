@@ -404,6 +404,7 @@ Partial Public Class ClsITI021
                                 ' The form stays disabled while the report is prepared. Every exit
                                 ' below that can be reached must enable it again.
                                 Me.Enabled = False
+                                Try
 
                                 '帳票実体用スキーマのパスの取得
                                 strReportPath = String.Empty
@@ -436,7 +437,9 @@ Partial Public Class ClsITI021
                                     obj.PrintReport()
                                 End If
 
-                                Me.Enabled = True
+                                Finally
+                                    Me.Enabled = True
+                                End Try
                             End If
                     End Select
                 End If
