@@ -1509,7 +1509,7 @@ LP_EndProc:
                         End If
                     Case "USAGE"                                                'レコード使用有無
                         If IsDBNull(rows(i)("VALUE")) Then
-                            udtRecInfo.strIdent = String.Empty
+                            udtRecInfo.strUsage = String.Empty
                         Else
                             udtRecInfo.strUsage = rows(i)("VALUE")
                         End If

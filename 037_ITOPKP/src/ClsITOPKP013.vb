@@ -1266,7 +1266,7 @@ Public Class ClsITOPKP013
                             End If
                         Case "USAGE"
                             If IsDBNull(drConf(i).Item("VALUE")) Then
-                                str.strIdent = String.Empty
+                                str.strUsage = String.Empty
                             Else
                                 str.strUsage = drConf(i).Item("VALUE")
                             End If
