@@ -1840,7 +1840,7 @@ Public Class ClsITOPEP013
                             End If
                         Case "USAGE"
                             If IsDBNull(dr(intCount).Item("VALUE")) Then
-                                rc.strIdent = String.Empty
+                                rc.strUsage = String.Empty
                             Else
                                 rc.strUsage = CStr(dr(intCount).Item("VALUE"))
                             End If

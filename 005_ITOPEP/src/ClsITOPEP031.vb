@@ -1201,7 +1201,7 @@ Public Class ClsITOPEP031
                     Case "USAGE"
                         '利用有無
                         If IsDBNull(aryRecDef(i)("VALUE")) Then
-                            recData.strIdent = String.Empty
+                            recData.strUsage = String.Empty
                         Else
                             recData.strUsage = aryRecDef(i)("VALUE")
                         End If

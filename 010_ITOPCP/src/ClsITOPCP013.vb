@@ -1328,7 +1328,7 @@ Public Class ClsITOPCP013
 
                     Case "USAGE"
                         If IsDBNull(drTemp(intLpCnt)("VALUE")) Then
-                            stcRec.strIdent = String.Empty
+                            stcRec.strUsage = String.Empty
                         Else
                             stcRec.strUsage = drTemp(intLpCnt)("VALUE")
                         End If

@@ -1022,7 +1022,7 @@ Multi_Shori2:
 						'レコード使用有無の読込
 						If IsDBNull(aryRows(intLoopCnt).Item("VALUE")) = True Then
 							'３、実行種別がレコード使用有無の場合
-							objStruct.strIdent = String.Empty
+							objStruct.strUsage = String.Empty
 						Else
 							objStruct.strUsage = aryRows(intLoopCnt).Item("VALUE")
 						End If

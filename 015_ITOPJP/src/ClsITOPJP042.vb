@@ -343,7 +343,7 @@ lblEnd:
                         End If
                     Case "USAGE"
                         If IsDBNull(dRec(intIDX).Item("VALUE")) Then
-                            strRecTMP.strIdent = String.Empty
+                            strRecTMP.strUsage = String.Empty
                         Else
                             strRecTMP.strUsage = dRec(intIDX).Item("VALUE")
                         End If

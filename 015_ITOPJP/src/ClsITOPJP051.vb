@@ -1031,7 +1031,7 @@ Public Class ClsITOPJP051
                             Case "USAGE"
                                 '//レコード使用有無
                                 If IsDBNull(rowSimmer(intIdx).Item("VALUE")) Then
-                                    objStruct.strIdent = String.Empty
+                                    objStruct.strUsage = String.Empty
                                 Else
                                     objStruct.strUsage = rowSimmer(intIdx).Item("VALUE")
                                 End If

@@ -296,7 +296,7 @@ Public Class ClsITOPD022
                         End If
                     Case "USAGE"
                         If IsDBNull(rowsConf(intCounter).Item("VALUE")) Then
-                            structRecXX.strIdent = String.Empty
+                            structRecXX.strUsage = String.Empty
                         Else
                             structRecXX.strUsage = rowsConf(intCounter).Item("VALUE")
                         End If

@@ -1175,7 +1175,7 @@ Public Class ClsITOPEP031
                             End If
                         Case "USAGE"
                             If IsDBNull(drConf(i)("VALUE")) Then
-                                rec.strIdent = String.Empty
+                                rec.strUsage = String.Empty
                             Else
                                 rec.strUsage = drConf(i)("VALUE")
                             End If

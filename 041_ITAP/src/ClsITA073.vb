@@ -1575,7 +1575,7 @@ DisplayErr:
                                 End If
                             Case "USAGE"
                                 If IsDBNull(rowInf(intCnt).Item("VALUE")) Then
-                                    recrecord.strIdent = String.Empty
+                                    recrecord.strUsage = String.Empty
                                 Else
                                     recrecord.strUsage = CType(rowInf(intCnt).Item("VALUE"), String)
                                 End If

@@ -1010,7 +1010,7 @@ Public Class ClsITH072
                         End If
                     Case "USAGE"
                         If IsDBNull(aryRetCol(intl)("VALUE")) Then
-                            objCol.strIdent = String.Empty
+                            objCol.strUsage = String.Empty
                         Else
                             objCol.strUsage = aryRetCol(intl)("VALUE")
                         End If

@@ -241,7 +241,7 @@ Public Class ClsITOPBP022
 						' A null USAGE leaves strUsage empty, which fails the usage check when the
 						' group closes.
 						If IsDBNull(drw(i).Item("VALUE")) Then
-							structFH.strIdent = String.Empty
+							structFH.strUsage = String.Empty
 						Else
 							structFH.strUsage = CStr(drw(i).Item("VALUE"))
 						End If

@@ -293,7 +293,7 @@ ControlProc_End:
                     '使用有無の場合
                 Case "USAGE"
                     If IsDBNull(Rec_Aiset(intCount).Item("VALUE")) Then
-                        structWork.strIdent = String.Empty
+                        structWork.strUsage = String.Empty
                     Else
                         structWork.strUsage = Rec_Aiset(intCount).Item("VALUE")
                     End If

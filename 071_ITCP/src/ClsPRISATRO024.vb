@@ -340,7 +340,7 @@ Public Class ClsPRISATRO024
                             End If
                         Case "USAGE"
                             If IsDBNull(aryRow(intRow)("VALUE")) = True Then
-                                Struct.strIdent = String.Empty
+                                Struct.strUsage = String.Empty
                             Else
                                 Struct.strUsage = aryRow(intRow)("VALUE")
                             End If

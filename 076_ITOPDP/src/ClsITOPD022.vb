@@ -336,7 +336,7 @@ Public Class ClsITOPD022
                             End If
                         Case "USAGE"
                             If IsDBNull(drs(i)("VALUE")) Then
-                                clsNew.strIdent = String.Empty
+                                clsNew.strUsage = String.Empty
                             Else
                                 clsNew.strUsage = drs(i)("VALUE")
                             End If

@@ -319,7 +319,7 @@ Public Class ClsITOPF032
                             End If
                         Case "USAGE"
                             If IsDBNull(AryComn(i).Item("VALUE")) Then
-                                recDum.strIdent = String.Empty
+                                recDum.strUsage = String.Empty
                             Else
                                 recDum.strUsage = AryComn(i).Item("VALUE")
                             End If

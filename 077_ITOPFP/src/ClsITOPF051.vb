@@ -1085,7 +1085,7 @@ RET:
                                 End If
                             Case "USAGE"
                                 If IsDBNull(drF(i).Item("VALUE")) Then
-                                    csSt.strIdent = String.Empty
+                                    csSt.strUsage = String.Empty
                                 Else
                                     csSt.strUsage = drF(i).Item("VALUE")
                                 End If

@@ -1086,7 +1086,7 @@ Public Class ClsITOPF113
                             End If
                         Case "USAGE"
                             If IsDBNull(dr(index).Item("VALUE")) Then
-                                recinf.strIdent = String.Empty
+                                recinf.strUsage = String.Empty
                             Else
                                 recinf.strUsage = dr(index).Item("VALUE")
                             End If

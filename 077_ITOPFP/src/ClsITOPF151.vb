@@ -901,7 +901,7 @@ LABEL2:
                         End If
                     Case "USAGE"
                         If IsDBNull(objRecords(intRp).Item("VALUE")) Then
-                            structRecord.strIdent = String.Empty
+                            structRecord.strUsage = String.Empty
                         Else
                             structRecord.strUsage = objRecords(intRp).Item("VALUE")
                         End If

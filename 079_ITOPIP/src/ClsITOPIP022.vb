@@ -288,7 +288,7 @@ Public Class ClsITOPIP022
                             ' A null USAGE leaves strUsage empty, so the record is rejected when
                             ' it closes.
                             If IsDBNull(aryFileCol(intInd).Item("VALUE")) Then
-                                typRecInf.strIdent = String.Empty
+                                typRecInf.strUsage = String.Empty
                             Else
                                 typRecInf.strUsage = aryFileCol(intInd).Item("VALUE")
                             End If
