@@ -812,6 +812,9 @@ LBL_END:
                 End If
 
             Catch ex As Exception
+                If .p_oleRdr IsNot Nothing Then
+                    .p_oleRdr.Close() : .p_oleRdr = Nothing
+                End If
                 ' Shows the full exception, logs only its message, and reports failure to the
                 ' caller.
                 MsgBox(ex.ToString)
@@ -1147,6 +1150,9 @@ LBL_END:
                 End If
 
             Catch ex As Exception
+                If .p_oleRdr IsNot Nothing Then
+                    .p_oleRdr.Close() : .p_oleRdr = Nothing
+                End If
                 MsgBox(ex.ToString)
                 ' Logged under the name "LPblnCreateDS", the same as the proof-list load.
                 ITZ99Z.WriteLog(Me.Text, "LPblnCreateDS", ex.Message)
