@@ -192,6 +192,7 @@ Public Class ClsITI011
         ITZ99Z.p_ITZ09E.DropConfData(c_ITIP, c_ITI01)
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) + c_Finish)
 
+        MyBase.OnClosed(e)
     End Sub
 
     ''' <summary>

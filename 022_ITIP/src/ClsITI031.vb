@@ -168,6 +168,7 @@ Partial Public Class ClsITI031
         '行操作ログ設定
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
 
+        MyBase.OnClosed(e)
     End Sub
 #End Region
 

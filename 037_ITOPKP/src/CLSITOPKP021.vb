@@ -114,6 +114,7 @@ Public Class ClsITOPKP021
         'ＯＰ稼動状況SET
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(CType(Me, System.Windows.Forms.Form)), ITZ99Z.p_ITZ09C.GetFormName(CType(Me, System.Windows.Forms.Form)) & "終了")
 
+        MyBase.OnClosed(e)
     End Sub
 
 
