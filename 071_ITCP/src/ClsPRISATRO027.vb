@@ -260,8 +260,12 @@ Partial Public Class ClsPRISATRO027
 		End Try
 
 		'データ収集、データベース登録処理
-		Dim blnConvert As Boolean = LPblnConvert(rd, dsTemp)
-		rd.Close()
+		Dim blnConvert As Boolean
+		Try
+			blnConvert = LPblnConvert(rd, dsTemp)
+		Finally
+			rd.Close()
+		End Try
 
 		If Not blnConvert Then
 			ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsPRISATRO027)

@@ -189,10 +189,14 @@ Public Class ClsITOPF113
             Exit Function
         End Try
         '一時DSにコンバート
-        Dim blnConv As Boolean = LPblnConvert(rd, dsTemp)
-        ' The file is closed before the checks and before the database work. Nothing later reads
-        ' it.
-        rd.Close()
+        Dim blnConv As Boolean
+        Try
+            blnConv = LPblnConvert(rd, dsTemp)
+        Finally
+            ' The file is closed before the checks and before the database work. Nothing later reads
+            ' it.
+            rd.Close()
+        End Try
         If blnConv = False Then
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG2, c_STRClsITOPF113)
             ImportData = False
