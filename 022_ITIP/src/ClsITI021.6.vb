@@ -136,6 +136,7 @@ Partial Public Class ClsITI021
             If G_strNouhinTo <> String.Empty Then
                 Dim strkeep As String = G_strNouhinTo
                 Dim intNouhin As Integer
+                Dim dblNouhinFrom As Double = Val(cboNouhinFrom.Text)
                 ' Upper bound of the range. のみ reuses the From value, so the range is one day. 以降
                 ' uses 99999999 as an open upper end. Any other text is taken as the end value.
                 ' CInt throws on non-numeric text, while Val elsewhere turns it into 0.
@@ -143,7 +144,8 @@ Partial Public Class ClsITI021
                     Case c_STRNOMI
                         intNouhin = CInt(cboNouhinFrom.Text)
                     Case c_STRIZEN
-                        intNouhin = 0
+                        intNouhin = dblNouhinFrom
+                        dblNouhinFrom = 0
                     Case c_STRIKOU
                         intNouhin = 99999999
                     Case Else
@@ -152,12 +154,12 @@ Partial Public Class ClsITI021
                 Select Case strWhere
                     Case "1"
                         ' Worked example: From 100 with 以降 gives BETWEEN 100 AND 99999999.
-                        strSQL += "AND ITTSSH.SSH_TCY_DT BETWEEN " & Val(cboNouhinFrom.Text) & " AND " & intNouhin & ControlChars.CrLf
+                        strSQL += "AND ITTSSH.SSH_TCY_DT BETWEEN " & dblNouhinFrom & " AND " & intNouhin & ControlChars.CrLf
                     Case "2"
-                        strSQL += "AND ITTSSH.SSH_SJU_DT BETWEEN " & Val(cboNouhinFrom.Text) & " AND " & intNouhin & ControlChars.CrLf
+                        strSQL += "AND ITTSSH.SSH_SJU_DT BETWEEN " & dblNouhinFrom & " AND " & intNouhin & ControlChars.CrLf
                     Case "3"
-                        strSQL += "AND ( ITTSSH.SSH_TCY_DT BETWEEN " & Val(cboNouhinFrom.Text) & " AND " & intNouhin & ControlChars.CrLf
-                        strSQL += "OR    ITTSSH.SSH_SJU_DT BETWEEN " & Val(cboNouhinFrom.Text) & " AND " & intNouhin & ")" & ControlChars.CrLf
+                        strSQL += "AND ( ITTSSH.SSH_TCY_DT BETWEEN " & dblNouhinFrom & " AND " & intNouhin & ControlChars.CrLf
+                        strSQL += "OR    ITTSSH.SSH_SJU_DT BETWEEN " & dblNouhinFrom & " AND " & intNouhin & ")" & ControlChars.CrLf
                 End Select
 
             Else
