@@ -291,4 +291,48 @@ Public Class ITIPTests
                       "データの取り込みが完了しました。 伝票件数 = 1", "データの取り込みが完了しました。 伝票件数 = 1"},
                      ITBPTests.RunInApp(root, AddressOf JobImportListDetail, data).Split(CChar(vbLf)))
     End Sub
+
+    ' 仕入計上承認 (ClsITI021) の納品日: From に伝票の日付、To に「以前」で、その日までの伝票が一覧に出る
+    Private Shared Sub JobListBefore()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "T00001"
+            s.p_ITZ09E.p_strChainID = "8888"
+            s.p_ITZ09E.GetConfFile()
+            s.p_ITZ09G = New ITZP.ClsITZ09G(s.p_ITZ09D, s.p_strChainCD, s.p_strVenderCD)
+            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
+            s.p_ITZ09E.GetConfFile("ITIP")
+            Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099) With {.p_strFileID = "TIYFMT", .p_strFormat = "FIXED", .p_intCMHNO = 71,
+                                                                         .p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))}
+            imp.ImportData()
+            seen.Clear()
+            Using frm As New ITIP.ClsITI021(s, New ITIP.ClsITI099)
+                frm.Show()
+                Dim cboFrom As ComboBox = CType(frm.Controls.Find("cboNouhinFrom", True)(0), ComboBox)
+                cboFrom.SelectedIndex = cboFrom.Items.Count - 1
+                Dim cboTo As ComboBox = CType(frm.Controls.Find("cboNouhinTo", True)(0), ComboBox)
+                cboTo.SelectedIndex = cboTo.Items.IndexOf("以前")
+                out.Add(cboFrom.Text & " " & cboTo.Text & " " & frm.Controls.Find("txtDenNo1", True)(0).Text)
+                frm.Close()
+            End Using
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString)
+        End Try
+        tm.Stop()
+        out.AddRange(seen)
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub ListShowsTheSlipsOnOrBeforeTheDeliveryDate()
+        Dim root As String = MakeApp("3")
+        Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
+        File.WriteAllText(data,
+            "DHB001T00001S001261201DEN0000171N0011200NOUNYU    020261130 " & vbCrLf &
+            "DM01490123456789000010000012000001071                       " & vbCrLf)
+        Assert.Equal("20261130 以前 DEN00001", ITBPTests.RunInApp(root, AddressOf JobListBefore, data))
+    End Sub
 End Class
