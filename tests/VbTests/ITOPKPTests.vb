@@ -99,6 +99,7 @@ Public Class ITOPKPTests
                          IO.File.WriteAllLines(file, {"DV1      1" & "20261101" & "20261130" & "0000001800", "M0001" & Blocks}, Text.Encoding.GetEncoding("Shift_JIS"))
                          Dim imp As New ITOPKP.ClsITOPKP013(s, ito) With {.p_strFileID = "TPAFMT", .p_strFormat = "FIXED", .p_strFilePath = file}
                          imp.ImportData()
+                         If IO.File.Exists(Path.Combine(ITOP8.Root(), "wk", "nosupplier")) Then ITOP8.Exec(s, "DELETE FROM ITMTRI")
                          seen.Clear()
                          Using frm As New ITOPKP.ClsITOPKP021(s, ito)
                              frm.Show()
@@ -118,6 +119,15 @@ Public Class ITOPKPTests
     Public Sub StatementPreviewsTheDaysPayments()
         Dim root As String = MakeApp("1")
         Assert.Equal("ClsITZ014|取引先/100-0001/000000000001/店12345/1500;取引先/100-0001/000000000002/店12345/300",
+                     ITBPTests.RunInApp(root, AddressOf JobStatement, root))
+    End Sub
+
+    ' 取込の後で取引先マスタに仕入先の行が無くなっても、プレビューは仕入先の項目を空にして出す
+    <Fact>
+    Public Sub StatementPreviewsWithoutTheSupplierRow()
+        Dim root As String = MakeApp("1")
+        File.WriteAllText(Path.Combine(root, "wk", "nosupplier"), "")
+        Assert.Equal("ClsITZ014|//000000000001/店12345/1500;//000000000002/店12345/300",
                      ITBPTests.RunInApp(root, AddressOf JobStatement, root))
     End Sub
 
