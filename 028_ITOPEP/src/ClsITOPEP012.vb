@@ -113,9 +113,15 @@ Public Class ClsITOPEP012
             strToFile = System.IO.Path.Combine(System.IO.Path.Combine( _
                                                 System.IO.Path.GetDirectoryName(strInFileName), "backup"), _
                                                System.IO.Path.GetFileName(strInFileName))
-            ' File.Move throws if the backup folder is missing or already holds a file of that
-            ' name. By then the processed file is already written.
-            System.IO.File.Move(strFromFile, strToFile)
+            ' File.Move fails if the backup folder is missing or already holds a file of that
+            ' name; the error is shown and False returned, though the processed file is written.
+            Try
+                System.IO.File.Move(strFromFile, strToFile)
+            Catch ex As Exception
+                ITZ99Z.p_ITZ09C.ShowMsgBox(91, ex.Message, "ClsITOPEP012")
+                ITZ99Z.WriteLog("ClsITOPEP012", "BiginDownload", ex.Message)
+                Return False
+            End Try
         End If
 
         Return True
