@@ -97,7 +97,11 @@ Public Class ClsITOPEP051
 						LPstrMakeSQL()
 
 						'出力表当データの件数を取得
-						If Not GET_DEN_FLG(strSQL) Then Exit Sub
+						If Not GET_DEN_FLG(strSQL) Then
+							'該当データなし
+							ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, CType(Me, System.Windows.Forms.Form).Text)
+							Exit Sub
+						End If
 
 						strSchemaPath = String.Empty
 						'スキーマ情報の取得
@@ -135,6 +139,7 @@ Public Class ClsITOPEP051
 								Else
 									objReport.PrintReport()
 								End If
+								objReport.Dispose()
 								objReport = Nothing
 							End If
 						End If
