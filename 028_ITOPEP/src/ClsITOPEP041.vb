@@ -243,6 +243,7 @@ Public Class ClsITOPEP041
                             Else
                                 objReport.PrintReport()
                             End If
+                            objReport.Dispose()
                             objReport = Nothing
                         End If
                 End Select
