@@ -225,6 +225,7 @@ Public Class ClsITOPEP041
 									'印刷
 									Call .PrintReport()
 								End If
+								.Dispose()
 							End With
 
                     End Select

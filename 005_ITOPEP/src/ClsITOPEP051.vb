@@ -295,6 +295,7 @@ Public Class ClsITOPEP051
 
                         ' 印刷プレビュー
                         cntObject.ShowDialog()
+                        cntObject.Dispose()
                         cntObject = Nothing
 
                 End Select
