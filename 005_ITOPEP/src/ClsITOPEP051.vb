@@ -190,6 +190,7 @@ Public Class ClsITOPEP051
                         '======SSH伝票から数件取得
                         If GET_DEN_FLG(strSQL) = False Then
                             '更新データが無い場合
+                            ITZ99Z.p_ITZ09C.ShowMsgBox(10, , Me.Text)
                             Exit Sub
                         End If
 
@@ -253,6 +254,7 @@ Public Class ClsITOPEP051
                         '======SSH伝票から数件取得
                         If GET_DEN_FLG(strSQL) = False Then
                             '更新データが無い場合
+                            ITZ99Z.p_ITZ09C.ShowMsgBox(10, , Me.Text)
                             Exit Sub
                         End If
                         ' スキーマのパスを取得
