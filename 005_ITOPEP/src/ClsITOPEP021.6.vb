@@ -469,6 +469,9 @@ Partial Public Class ClsITOPEP021
         G_strSimeDT_TO = cboSimeDT_TO.Text.Trim
 
         G_strNEWKEY = G_strSimeDT & G_strKaiin & G_strJoukyo & G_strDenpyoNO & G_strSimeDT_TO
+        If G_strNEWKEY <> "" Then
+            G_strNEWKEY = G_strSimeDT & vbTab & G_strKaiin & vbTab & G_strJoukyo & vbTab & G_strDenpyoNO & vbTab & G_strSimeDT_TO
+        End If
 
     End Sub
 
