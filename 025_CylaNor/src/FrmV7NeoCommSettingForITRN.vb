@@ -462,8 +462,9 @@ Public Class FrmV7NeoCommSettingForITRN
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
-            Dim FrmV8NeoSetData As New FrmV7NeoDataSettingForITRN(NeoInfo)
-            FrmV8NeoSetData.ShowDialog()
+            Using FrmV8NeoSetData As New FrmV7NeoDataSettingForITRN(NeoInfo)
+                FrmV8NeoSetData.ShowDialog()
+            End Using
         Catch ex As Exception
             MsgBox("想定外エラーが発生しました。(" & ex.Message & ")" & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical, Me.Text)
         End Try
