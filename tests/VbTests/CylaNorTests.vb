@@ -21,7 +21,7 @@ Public Class CylaNorTests
     End Sub
 
     ' 利用者 u01 の設定: 受信 ORD01（BMS バージョンなし = 変換なし）を recv フォルダで受ける
-    Private Shared Function SaveUser(ByVal dir As String) As CylaNor.clsNeoSetInfo
+    Private Shared Function SaveUser(ByVal dir As String, Optional ByVal bmsVersion As String = "") As CylaNor.clsNeoSetInfo
         Dim info As New CylaNor.clsNeoSetInfo
         info.InstallFolder = dir
         info.SystemName = "ITRN"
@@ -34,9 +34,13 @@ Public Class CylaNorTests
         info.ProxyServer = "127.0.0.1:8080" : info.ProxyUser = "pu" : info.ProxyPass = "pp"
         info.SSLCertUsed = False : info.SSLCertFilePath = "" : info.SSLCertPass = ""
         Dim rd As New CylaNor.clsNeoSetInfo.RECEIVE_DEFINE
-        rd.RecvDataID = "ORD01" : rd.FormatType = "" : rd.DocumentType = "Order" : rd.BMSversion = ""
+        rd.RecvDataID = "ORD01" : rd.FormatType = "" : rd.DocumentType = "Order" : rd.BMSversion = bmsVersion
         rd.DataFileName = Path.Combine(dir, "recv", "ORD01")
         info.setReceiveDefine(rd)
+        Dim sd As New CylaNor.clsNeoSetInfo.SEND_DEFINE
+        sd.SendDataID = "INV01" : sd.FormatType = "" : sd.DocumentType = "Invoice" : sd.BMSversion = ""
+        sd.DataFileName = Path.Combine(dir, "send", "INV01")
+        info.setSendDefine(sd)
         Dim si As New CylaNor.clsNeoSetInterface(info)
         Assert.Equal(0, si.setNeoCommSettingInfo())
         Return info
@@ -117,6 +121,43 @@ Public Class CylaNorTests
         Assert.Equal("52199", ctl.RS_ResultCode)
         Assert.Equal(0, ctl.success)
         Assert.Equal(1L, ctl.RS_OKFileCount)
+    End Sub
+
+    ' 変換の定義 (フロー) が無い BMS バージョンの受信: 変換も写しもされないファイルは NG に数える
+    <Fact>
+    Public Sub ReceivedFileWithoutAFlowDefinitionCountsAsFailed()
+        Dim dir As String = NewInstall()
+        WriteTool(dir, "NeoJxClient.exe", "printf 'ABC' > """ & Path.Combine(dir, "recv", "ORD01.1.dat") & """" & vbLf & "exit 0")
+        SaveUser(dir, "V1")
+        Dim ctl = RunReceive(dir)
+
+        Assert.Equal(0, ctl.success)
+        Assert.Equal(0L, ctl.RS_OKFileCount)
+        Assert.Equal(1L, ctl.RS_NGFileCount)
+        Assert.False(CType(ctl.fileResultAryLst(0), CylaNor.clsNeoCtlInfo.FILE_RESULT).FileProcSuccess)
+    End Sub
+
+    ' 送信: 結果のデータ ID は送信データ ID、通信後は受信と同じく有効な通信設定 (Settings\JX) を消す
+    <Fact>
+    Public Sub SendRecordsTheSendDataIDAndClearsTheActiveSettings()
+        Dim dir As String = NewInstall()
+        WriteTool(dir, "NeoJxClient.exe", "exit 0")
+        SaveUser(dir)
+        Dim sendFile As String = Path.Combine(dir, "invoice.dat")
+        File.WriteAllText(sendFile, "INV")
+        Dim ctl As New CylaNor.clsNeoCtlInfo
+        ctl.InstallFolder = dir
+        ctl.SystemName = "ITRN"
+        ctl.DataFileFolder = Path.Combine(dir, "work")
+        ctl.ProcessType = CylaNor.clsNeoCtlInfo.PROCESS_TYPE.SENDONLY
+        ctl.PR_User = "u01"
+        ctl.PR_SendDataID = "INV01"
+        ctl.PR_SendDataFile = sendFile
+        Assert.Equal(0, New CylaNor.clsNeoCtlInterface(ctl).NeoRun())
+
+        Assert.Equal("24000", ctl.RS_ResultCode)
+        Assert.Equal("INV01", CType(ctl.fileResultAryLst(0), CylaNor.clsNeoCtlInfo.FILE_RESULT).FileDataID)
+        Assert.Empty(Directory.GetFiles(Path.Combine(dir, "Settings", "JX"), "*.xml"))
     End Sub
 
     ' 利用会社の設定 (ウィザード手順 2、FrmV7SetupUser) で ACMSlite Neo を選んで詳細設定: Neo の通信設定画面が開き、

@@ -360,4 +360,35 @@ Public Class ITOPEPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql.ToString), AddressOf JobCompare).Split(CChar(vbLf)))
     End Sub
 
+    ' 差異リスト (051) のプレビュー: 検収日の伝票の入荷予定が削除済みで出すものが無いと「該当するデータがありません。」
+    Private Shared Sub JobDifferenceListNoData()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITOPEP")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Using frm As New ITOPEP.ClsITOPEP051(s, ito)
+                                   frm.Show()
+                                   CType(ITOPTestApp.Ctl(frm, "rdoKenshu"), RadioButton).Checked = True
+                                   With CType(ITOPTestApp.Ctl(frm, "cboKenshu"), ComboBox) : .SelectedIndex = .Items.Count - 1 : End With
+                                   With CType(ITOPTestApp.Ctl(frm, "cboKenshu_TO"), ComboBox) : .SelectedIndex = .Items.Count - 1 : End With
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(vbLf, seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub DifferenceListWithNoMatchingSlipsSaysSo()
+        Dim sql As String =
+            "INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_TEI_FLG,SJH_ADD_DT,SJH_FIL_CHR1,SJH_GEN_KEI,SJH_DEL_F) VALUES ('8888','M1','V1','D0001',20261205,'00','2026/12/06 10:00:00','S001',1200,0);" & vbLf &
+            "INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_KEN_DT,SJM_SU,SJM_GEN_TAN,SJM_GEN_GAK,SJM_FIL_CHR1,SJM_DEL_F) VALUES ('8888','M1','V1','D0001','01',20261205,10,120,1200,'S001',0);" & vbLf &
+            "INSERT INTO ITTNYH (NYH_SYA_CD,NYH_MSE_CD,NYH_TRI_CD,NYH_DEN_NO,NYH_NYT_DT,NYH_FIL_CHR1,NYH_GEN_KEI,NYH_DEL_F) VALUES ('8888','M1','V1','D0001',20261205,'S001',1200,1);" & vbLf
+        Assert.Equal("該当するデータがありません。", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobDifferenceListNoData))
+    End Sub
+
 End Class
