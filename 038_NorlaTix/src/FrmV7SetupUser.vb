@@ -499,6 +499,7 @@ Public Class FrmV7SetupUser
 
                 If Not gnrl_TestKbn.setEditValue(Info.USER_CODE, "TEST_FLG_SHIP", str) Then
                     MsgBox("設定内容の保存に失敗しました" & vbCrLf & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, Me.Text)
+                    Exit Sub
                 End If
 
                 If rbTestKbn_3.Checked Then
@@ -511,13 +512,16 @@ Public Class FrmV7SetupUser
 
                 If Not gnrl_TestKbn.setEditValue(Info.USER_CODE, "TEST_FLG_CLAIM", str) Then
                     MsgBox("設定内容の保存に失敗しました" & vbCrLf & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, Me.Text)
+                    Exit Sub
                 End If
 
                 If Not gnrl_TestKbn.xmlFileMake() Then
                     MsgBox("設定内容の保存に失敗しました" & vbCrLf & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, Me.Text)
+                    Exit Sub
                 End If
             Else
                 MsgBox("設定内容の保存に失敗しました" & vbCrLf & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, Me.Text)
+                Exit Sub
             End If
 
             MsgBox("保存が完了しました", MsgBoxStyle.Information, Me.Text)
