@@ -224,10 +224,11 @@ Public Class frmEnvironment
 #End Region
 
     Private Sub ctlToolBar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ctlToolBar_Exit.ButtonClick
-        ' The return value is ignored. The form closes even after a validation message, and then
-        ' the first-tab and scheduler settings are not saved. This is the only place those
-        ' settings are written.
-        Call DataSaving()
+        ' This is the only place the first-tab and scheduler settings are written. After a
+        ' validation message the form stays open.
+        If DataSaving() = False Then
+            Exit Sub
+        End If
         Me.Close()
     End Sub
 
@@ -372,6 +373,7 @@ Public Class frmEnvironment
                 Else
                     If Me.gnrl_SHIP.xmlFileMake = False Then
                         MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_SHIP.ERR_MSG, MsgBoxStyle.Exclamation, Me.TabPage3.Text)
+                        Exit Sub
                     End If
                 End If
             Else
@@ -493,12 +495,15 @@ Public Class frmEnvironment
 
                 If gnrl_TestKbn.setEditValue(Info.USER_CODE, "TEST_FLG", strTestKbnDB) = False Then
                     MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                    Exit Sub
                 End If
                 If gnrl_TestKbn.xmlFileMake = False Then
                     MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                    Exit Sub
                 End If
             Else
                 MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                Exit Sub
             End If
 
             MsgBox("保存が完了しました", MsgBoxStyle.Information, Me.Text)
@@ -589,7 +594,7 @@ Public Class frmEnvironment
                 If blnAutoDel = True Then
                     rdbAutoDelYes.Checked = True
                 Else
-                    rdbScheduleNo.Checked = True
+                    rdbAutoDelNo.Checked = True
                 End If
 
                 ' A missing or unrecognised TIMING falls back to END, the same as the designer
