@@ -226,6 +226,7 @@ Public Class frmDBMaintenance
                     ' unchanged. Only a bare file name would be resolved under Info.DIR_MDB.
                     strMDBFile = System.IO.Path.Combine(Info.DIR_MDB, prmMDB(ii))
                     strTMPFile = System.IO.Path.ChangeExtension(strMDBFile, ".tmp")
+                    If System.IO.File.Exists(strTMPFile) Then System.IO.File.Delete(strTMPFile)
                     m_ConStringBase = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMDBFile
                     m_ConStringComp = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strTMPFile
 
@@ -1146,6 +1147,7 @@ Public Class frmDBMaintenance
 
                     strMDBFile = System.IO.Path.Combine(Info.DIR_MDB, prmMDB(ii))
                     strTMPFile = System.IO.Path.ChangeExtension(strMDBFile, ".tmp")
+                    If System.IO.File.Exists(strTMPFile) Then System.IO.File.Delete(strTMPFile)
                     m_ConStringBase = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strMDBFile
                     m_ConStringComp = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strTMPFile
 

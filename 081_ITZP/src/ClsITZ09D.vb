@@ -267,6 +267,7 @@ Public Class ClsITZ09D
 
         Try
             p_oleCon.Close()
+            If System.IO.File.Exists(strTmp) Then System.IO.File.Delete(strTmp)
             jroEngine.CompactDatabase(strOld, strNew)
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.Critical)
