@@ -423,6 +423,7 @@ Public Class ClsITE012
                     End If
                 Else
                     .p_oleRdr.Close()
+                    FLG_LD = ""
                     ' With no row, only NEW may go on, and commit will insert. UPDATE and DELETE
                     ' need an existing live row.
                     If FLG_MODE = "NEW" Then
