@@ -185,9 +185,9 @@ Partial Class ItemMasterForm
                 Dim Col As New Collection
 
                 ' ComboBox MaxLength limits only typed text, so a picked list entry can be longer
-                ' than 8 characters. NEW rejects it here because LP_InsertProc stores the whole
-                ' combo text as the key. Exit Sub leaves the form in key entry with FLG_MODE
-                ' already "NEW".
+                ' than 8 characters. NEW rejects whole text over 8 characters here, and
+                ' LP_InsertProc stores the text before any colon as the key. Exit Sub leaves the
+                ' form in key entry with FLG_MODE already "NEW".
                 If Me.cbo_KEY1.Text.Length > 8 Then
                     Context.p_ITZ09C.ReleaseCtlError(Me.cbo_KEY1)
                     Me.cbo_KEY1.Tag = "日生協商品コードは８桁まで入力可能です"
@@ -530,7 +530,7 @@ Exit_Click:
         End If
 
         '商品コード(共通)
-        strSQL = strSQL & "'" & Escaper.SQEdit(cbo_KEY1.Text) & "',"
+        strSQL = strSQL & "'" & Escaper.SQEdit(cbo_KEY1.Text.Split(CChar(":"))(0)) & "',"
 
         '商品コード(EDI)
         strSQL = strSQL & "'" & Space(20) & "',"
