@@ -102,6 +102,7 @@ Public Class ClsITE021
             Else
                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "店グループ情報の使用有無が特定できません", Me.Text)
                 Me.Close()
+                Exit Sub
             End If
         End With
         ' For values other than "YES" and "NO", neither combo is filled.

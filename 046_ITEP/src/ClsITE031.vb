@@ -87,6 +87,7 @@ Public Class ClsITE031
                 Else
                     ITZ99Z.p_ITZ09C.ShowMsgBox(91, "部支店情報の使用有無が特定できません", Me.Text)
                     Me.Close()
+                    Exit Sub
                 End If
 
                 .SetCtlProp(Me.Name, Me.lbl_ADD, .p_dsFuncConf.Tables("ITE03"))
