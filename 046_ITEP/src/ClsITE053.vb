@@ -768,7 +768,7 @@ PROC_RETURN:
                 strSQL = strSQL & "AND   BST_TRI_CD = '" & strTRI_CD & "'"
 
                 If .OpenReader(.p_oleRdr, strSQL) = False Then
-                    Return False
+                    GoTo ROLLBACK
                 End If
 
                 ' If an active branch row already exists for this code, the partner insert commits
@@ -801,7 +801,7 @@ PROC_RETURN:
                 strSQL = strSQL & "AND   BST_TRI_CD = '0000000000' "
 
                 If .OpenReader(.p_oleRdr, strSQL) = False Then
-                    Return False
+                    GoTo ROLLBACK
                 End If
 
                 strSQL = String.Empty
