@@ -426,6 +426,8 @@ Public Class ClsITH071
                     End If
                 ElseIf intLen = intBaseLen Then
                     If strOld = String.Empty Then
+                        objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
+                        Return strOld
                     Else
                         strOld = strOld & strNew
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
