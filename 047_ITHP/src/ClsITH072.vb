@@ -770,7 +770,7 @@ Public Class ClsITH072
                     If strOld <> String.Empty Then
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf intCheckLen = intBaseLen Then
@@ -781,6 +781,8 @@ Public Class ClsITH072
                         strOld = String.Empty
                         Return strOld
                     End If
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
+                    Return strOld
                 Else
                     strOld = strOld & strNew
                     Return strOld
@@ -828,7 +830,7 @@ Public Class ClsITH072
                     If strOld <> String.Empty Then
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf intCheckLen = intBaseLen Then
@@ -839,6 +841,7 @@ Public Class ClsITH072
                         strOld = String.Empty
                         Return strOld
                     End If
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 Else
                     strOld = strOld & strNew
                     Return strOld
