@@ -74,6 +74,36 @@ Public Class ITEPTests
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobItemSave))
     End Sub
 
+    ' 商品マスタ (ClsITE011): 削除済みの JAN を新規で復活させた後、行の無い JAN を新規で確定すると、その行が追加される (復活の印が残って更新に回らない)
+    Private Shared Sub JobItemReviveThenNew()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Driver(seen, Sub(f)
+                                                                  For Each jan As String In {"4900000000011", "4900000000028"}
+                                                                      IT1PartApp.Ctl(f, "cbo_KEY1").Text = jan
+                                                                      Press(f, 1)         ' 新規
+                                                                      IT1PartApp.Ctl(f, "cbo_KEY2").Text = "S" & jan.Substring(11)
+                                                                      IT1PartApp.Ctl(f, "cbo_KEY3").Text = "H" & jan.Substring(11)
+                                                                      IT1PartApp.Ctl(f, "txt_SHO_NM").Text = "品" & jan.Substring(11)
+                                                                      Press(f, 4)         ' 確定
+                                                                  Next
+                                                              End Sub)
+                              Using menu As New ITEP.ClsITE000(s)
+                                  menu.Show()
+                                  CType(IT1PartApp.Ctl(menu, "Button1"), Button).PerformClick()
+                              End Using
+                              tmr.Stop()
+                              Return ITOP8.Query(s, "SELECT SHO_JAN_CD, SHO_SHO_NM, SHO_DEL_F FROM ITMSHO ORDER BY SHO_JAN_CD")
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ItemMasterNewAfterARevivalInsertsTheNewCode()
+        Assert.Equal("4900000000011|品11|0;4900000000028|品28|0",
+                     IT1PartApp.Run(IT1PartApp.Make("INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_DEL_F) VALUES ('8888', '111111', '4900000000011', '旧', 1);"), AddressOf JobItemReviveThenNew))
+    End Sub
+
     ' NSK のサンプルチェーン 7777 (VERSION NSK、取引先の行あり): メニューのボタン 1-5 が NSK のマスタ (商品 012、会員生協 061、運送店 071、部支所 032、自社 052) を
     ' チェーンの画面設定の題名で開き、メッセージは出ない
     Private Shared Sub JobNskMenu()

@@ -177,6 +177,20 @@ Public Class NorlaTixTests
         Assert.Equal(Path.Combine("wk", "backupAt"), CStr(ds.Tables("Setting").Rows(0)("WkDir")))
     End Sub
 
+    ' 共通設定の最適化 (FrmV7SetupCommon.CompactMDB): 前回の失敗で残った CKORDER.tmp があっても最適化でき、.tmp は残らない
+    <Fact>
+    Public Sub SetupCommonCompactsDespiteALeftoverTemporaryFile()
+        Dim info = Session()
+        Exec(info, "SHIP", "DELETE FROM CK_ORDER_LIST")
+        Dim mdb As String = Path.Combine(info.DIR_MDB, "CKORDER.mdb")
+        File.Copy(mdb, Path.ChangeExtension(mdb, ".tmp"), True)
+        Using ans As New DialogAnswerer, frm As New NorlaTix.FrmV7SetupCommon(info, 2, 1)
+            Assert.True(frm.CompactMDB(New String() {mdb}))
+            Assert.Empty(ans.Texts)
+        End Using
+        Assert.False(File.Exists(Path.ChangeExtension(mdb, ".tmp")))
+    End Sub
+
     ' チェーン共通設定 (ウィザード手順 4、FrmV7SetupChain 4 頁): 商品マスタ自動登録の新規 / 更新を GN_SetupChain.xml に保存する
     <Fact>
     Public Sub SetupChainSavesTheItemAutoRegistration()
