@@ -469,6 +469,44 @@ Public Class ITAPTests
         Return Path.Combine(d, "app")
     End Function
 
+    ' Issue 68 group F
+    ' --- 受信データのピッキングリスト (ClsITA014.CreateDSPicking_M 店別 / CreateDSPicking_S 商品別): 納品日が変わるたびに
+    ' 納品日の中のグループ (GRP1) は 1 から数え直す。前の納品日の最後の行と同じ納品先・発信コード・JAN で始まる日も ---
+    Private Shared Sub JobPickingGroups()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   s.p_strSchemaPath = "..\xsd\8888"
+                   Dim c As New ITAP.ClsITA014(s, New ITAP.ClsITA099)
+                   ' 取り込んだ時刻 (ClsITA014 が作られた時刻) の伝票を読む
+                   GetType(ITAP.ClsITA014).GetField("strReceive", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(c, "2024/01/04 10:00:00")
+                   Dim r As New List(Of String)
+                   For Each m As String In {"CreateDSPicking_M", "CreateDSPicking_S"}
+                       Dim ds As DataSet = Nothing
+                       Dim args As Object() = {ds}
+                       Dim ok As Object = GetType(ITAP.ClsITA014).GetMethod(m).Invoke(c, args)
+                       ds = CType(args(0), DataSet)
+                       r.Add(ok & ":" & String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(x) x("RA043_GRP2_KBN") & "/" & x("RA043_GRP1_KBN"))))
+                   Next
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PickingGroupsRestartForEachDeliveryDate()
+        Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf
+        For Each d As String() In {({"0000101", "20240106"}), ({"0000102", "20240107"})}
+            sql &= "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_TNH_DT, DSH_DEN_NO, DSH_REN_NO, DSH_NOS_CD, DSH_HSI_CD, DSH_RCV_DT, DSH_DEL_F) " &
+                   "VALUES ('8888', 'V1', 'B', 'S1', 'M1', " & d(1) & ", " & d(1) & ", '" & d(0) & "', '1', 'N1', 'H1', '2024/01/04 10:00:00', 0);" & vbLf &
+                   "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_JAN_CD, DSM_SHO_CD, DSM_SU, DSM_HYM_KBN) " &
+                   "VALUES ('8888', 'V1', 'B', 'S1', 'M1', " & d(1) & ", '" & d(0) & "', '1', 1, '4900000000011', 'A-100', 5, '0');" & vbLf
+        Next
+        Dim root As String = MakeApp(sql)
+        Directory.CreateDirectory(Path.Combine(root, "xsd", "8888"))
+        File.Copy(Path.Combine(RepoApp(), "xsd", "8888", "RPTITA042.xsd"), Path.Combine(root, "xsd", "8888", "RPTITA042.xsd"))
+        ' 2 つの納品日 (GRP2 1, 2) の同じ納品先・同じ商品の伝票: どちらの日もグループ 1 から
+        Assert.Equal("True:1/1,2/1|True:1/1,2/1", RunInApp(root, AddressOf JobPickingGroups))
+    End Sub
+
 End Class
 
 ' 041 ITAP のメニュー (ClsITA001 / ClsITA000) と伝票入力・訂正の画面 (I3c)
