@@ -507,6 +507,36 @@ Public Class ITAPTests
         Assert.Equal("True:1/1,2/1|True:1/1,2/1", RunInApp(root, AddressOf JobPickingGroups))
     End Sub
 
+    ' --- 商品別の訂正 (ClsITA023): 6 店の商品のすぐ後の商品も、その行に規格と商品名が出る ---
+    Private Shared Sub JobProductAfterSixStores()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITAP")
+                               Using f As New ITAP.ClsITA023(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
+                                   Application.DoEvents()
+                                   Return String.Join("/", {"txtKKK1", "txtMiseCD61", "txtKKK2", "txtMiseCD12"}.Select(Function(n) ITOPTestApp.Ctl(f, n).Text))
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ProductAfterSixStoresKeepsItsSpecInProductCorrection()
+        Dim sql As String = ""
+        For i As Integer = 1 To 7
+            Dim kkk As String = If(i < 7, "K1", "K2")
+            sql &= "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_RCV_DT, DNH_DEL_F, DNH_MSE_NM, DNH_FIL_NUM1) VALUES ('8888', 'V1', 'B', 'G', 'M" & i & "', 20240106, '0000101', 0, 20240105, '2024/01/04', 0, '店', 0);" & vbLf &
+                   "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_CD, DNM_SHO_KKK, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU, DNM_GEN_TAN, DNM_BAI_TAN, DNM_GEN_GAK, DNM_BAI_GAK, DNM_UPD_KBN, DNM_TEI_SU, DNM_TEI_GNK, DNM_TEI_BIK, DNM_DAT_KBN) " &
+                   "VALUES ('8888', 'V1', 'B', 'G', 'M" & i & "', 20240106, '0000101', 0, 1, '4900000000011', 'S1', '" & kkk & "', 'りんご', 10, 10, 1, 100, 150, 1000, 1500, 1, 10, 1000, 1500, 0);" & vbLf
+        Next
+        ' 商品 S1 の規格 K1 の 6 店で 1 行目が埋まり、2 行目は規格 K2 (7 店目) の見出しから
+        Assert.Equal("K1/M6/K2/M7", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobProductAfterSixStores))
+    End Sub
+
 End Class
 
 ' 041 ITAP のメニュー (ClsITA001 / ClsITA000) と伝票入力・訂正の画面 (I3c)
