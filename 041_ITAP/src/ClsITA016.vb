@@ -282,6 +282,7 @@ Partial Public Class ClsITA016
                     End If
             End Select
 
+            Try
             Select Case p_strFileID(lngnum)
                 Case "TJYFMT"
                     blnConvertSw = LPblnConvert(srFile, dsTemp)
@@ -312,6 +313,10 @@ Partial Public Class ClsITA016
                         GoTo PrcEnd '中止の場合
                     End If
             End Select
+            Catch
+                srFile.Close()
+                Throw
+            End Try
 
             '対象ファイル　データ件数チェック
             Select Case p_strFileID(lngnum)
