@@ -580,6 +580,7 @@ Err_:
                     frmReport.PrintReport()
                 End If
 
+                frmReport.Dispose()
                 frmReport = Nothing
 
         End Select
