@@ -511,7 +511,8 @@ DisplayErr:
         ' effect. This call covers the CSV path and the path where the layout failed to load.
         objSwriter.Close()
 
-        Call ITZ99Z.p_ITZ09E.DropConfData("", "", "FIYFMT")
+        Call ITZ99Z.p_ITZ09E.DropConfData("", "", "FJYFMT")
+        Call ITZ99Z.p_ITZ09E.DropConfData("", "", "CJYFMT")
 
         '応答終了
         Cursor = Cursors.Default()
