@@ -1401,10 +1401,11 @@ DisplayErr:
                         objSwriter.WriteLine(strOld)
                         strOld = String.Empty
                     End If
+                    strOld = strOld & strNew
                     Return strOld
                 ElseIf intWork = intBaseLen Then
+                    strOld = strOld & strNew
                     If strOld <> String.Empty Then
-                        strOld = strOld & strNew
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
                         strOld = String.Empty
@@ -1424,10 +1425,11 @@ DisplayErr:
                     objSwriter.WriteLine(strOld)
                     strOld = String.Empty
                 End If
+                strOld = strOld & strNew
                 Return strOld
             ElseIf intWork = intBaseLen Then
+                strOld = strOld & strNew
                 If strOld <> String.Empty Then
-                    strOld = strOld & strNew
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
                     strOld = String.Empty
