@@ -1282,7 +1282,7 @@ DisplayErr:
             Case "LF"
                 objSwriter.NewLine = vbLf
             Case "TAB"
-                strIdtLine = vbTab
+                objSwriter.NewLine = vbTab
             Case Else
                 strIdtLine = ""
         End Select
