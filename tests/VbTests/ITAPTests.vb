@@ -469,6 +469,40 @@ Public Class ITAPTests
         Return Path.Combine(d, "app")
     End Function
 
+    ' Issue 68 group H
+    ' 固定長出力 (ClsITA072 / ClsITA073 の LP_WriteRecords): 複数レコードが基本長ちょうどなら 1 行に、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobMultiRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim r As New List(Of String)
+                               Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                               For Each t As Type In {GetType(ITAP.ClsITA072), GetType(ITAP.ClsITA073)}
+                                   Dim outFile As String = Path.Combine(ITOPTestApp.Root(), t.Name & ".dat")
+                                   Using f As Form = CType(Activator.CreateInstance(t, s, New ITAP.ClsITA099), Form)
+                                       Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
+                                       rec.GetType.GetField("strMultiRec").SetValue(rec, "YES")
+                                       rec.GetType.GetField("strMixedRec").SetValue(rec, "NO")
+                                       t.GetField("intBaseLen", bf).SetValue(f, 4)
+                                       Dim w As New StreamWriter(outFile, False, SJIS)
+                                       t.GetField("objSwriter", bf).SetValue(f, w)
+                                       Dim pending As String = ""
+                                       For Each rcd As String In {"ABCD", "EF", "GHI"}
+                                           pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "NO"}))
+                                       Next
+                                       w.Close()
+                                       r.Add(File.ReadAllText(outFile, SJIS).Replace(w.NewLine, "/") & "+" & pending)
+                                   End Using
+                               Next
+                               Return String.Join("|", r)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MultiRecordsOfTheBaseLengthAndPastItAreAllWritten()
+        Assert.Equal("ABCD/EF  /+GHI|ABCD/EF  /+GHI", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMultiRecords))
+    End Sub
+
     ' Issue 68 group F
     ' --- 受信データのピッキングリスト (ClsITA014.CreateDSPicking_M 店別 / CreateDSPicking_S 商品別): 納品日が変わるたびに
     ' 納品日の中のグループ (GRP1) は 1 から数え直す。前の納品日の最後の行と同じ納品先・発信コード・JAN で始まる日も ---
