@@ -228,7 +228,7 @@ Partial Public Class ClsITA013
                             End Select
 
 
-                            drOutput("RA044_YOBI2") = String.Empty
+                            If ITZ99Z.p_intChainMod <> 6 Then drOutput("RA044_YOBI2") = String.Empty
                             drOutput("RA044_YOBI3") = String.Empty
                             drOutput("RA044_GEN_TAN") = 0
                             drOutput("RA044_GEN_GAK") = 0
@@ -510,6 +510,7 @@ Partial Public Class ClsITA013
 
         If p_lngDenNEXTNo > p_lngDenMAX Then
             p_lngDenNEXTNo = p_lngDenMIN
+            p_lngDenENDNo = p_lngDenMIN + DCnt - 1
         End If
         If p_lngDenNEXTNo < p_lngDenMIN Then
             p_lngDenNEXTNo = p_lngDenMIN
