@@ -583,6 +583,7 @@ L0:
                             clsProof = New ClsITA031(Me.ITZ99Z, Me.ITA099)
                             clsProof.dsTemp = dsTempProof
                             If clsProof.PrintReport() = False Then
+                                clsProof.Dispose()
                                 Return False
                             End If
                             clsProof.Dispose()
@@ -599,6 +600,7 @@ L0:
                             clsProof = New ClsITA031(Me.ITZ99Z, Me.ITA099)
                             clsProof.dsTemp = dsTempProof
                             If clsProof.PrintReport("RptITA033") = False Then
+                                clsProof.Dispose()
                                 Return False
                             End If
                             clsProof.Dispose()
@@ -615,6 +617,7 @@ L0:
                             clsProof = New ClsITA031(Me.ITZ99Z, Me.ITA099)
                             clsProof.dsTemp = dsTempProof
                             If clsProof.PrintReport("RptITA034") = False Then
+                                clsProof.Dispose()
                                 Return False
                             End If
                             clsProof.Dispose()
@@ -633,6 +636,7 @@ L0:
                             clsProof = New ClsITA031(Me.ITZ99Z, Me.ITA099)
                             clsProof.dsTemp = dsTempProof
                             If clsProof.PrintReport("RptITA035") = False Then
+                                clsProof.Dispose()
                                 Return False
                             End If
                             clsProof.Dispose()
