@@ -469,6 +469,67 @@ Public Class ITAPTests
         Return Path.Combine(d, "app")
     End Function
 
+    ' Issue 68 group E
+    ' --- チェーンモード 8 の取り込みの伝票番号の空きの確認 (ClsITA013.Check_DenCnt_Joyful): 採番が最大で最小へ戻ると、範囲の終わりも最小から数える ---
+    Private Shared Sub JobDenRangeWrap()
+        Answer(Function()
+                   Dim imp As New ITAP.ClsITA013(Session(), New ITAP.ClsITA099) With {.p_lngDenNo = 9999, .p_lngDenMAX = 9999, .p_lngDenMIN = 1, .p_strDenFmt = "0000000"}
+                   Dim chk As Reflection.MethodInfo = GetType(ITAP.ClsITA013).GetMethod("Check_DenCnt_Joyful", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   Return chk.Invoke(imp, New Object() {2L}) & "|" & imp.strDen_ST & "-" & imp.strDen_ED
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SlipNumbersAfterTheMaximumAreCheckedFromTheMinimum()
+        Dim sql As String = "CREATE TABLE ITTDNH (DNH_SYA_CD TEXT, DNH_TRI_CD TEXT, DNH_DEN_NO TEXT);" & vbLf &
+                            "INSERT INTO ITTDNH VALUES ('8888', 'V1', '0005000');"
+        ' 9999 の次の 2 枚は 1 と 2: 5000 は使われていても空き
+        Assert.Equal("True|0000001-0000002", RunInApp(MakeApp(sql), AddressOf JobDenRangeWrap))
+    End Sub
+
+    ' --- ピッキングリスト (ClsITA013.CreateDSPicking_PLANT 店別 / CreateDSPicking_PLANT_SHO 商品別): データ区分の無い伝票と有る伝票 (A / B) が
+    ' 同じ取引先・納品日にあると、有る方 (X) の行は店ごとに一度ずつ、商品別でも作られる ---
+    Private Shared Sub JobPickingKinds()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   s.p_strSchemaPath = Path.Combine(Root(), "xsd", "8888")
+                   Dim imp As New ITAP.ClsITA013(s, New ITAP.ClsITA099)
+                   Dim tmp As New DataSet
+                   Dim h As DataTable = tmp.Tables.Add("OKDNH")
+                   For Each c As String In {"DNH_SYA_CD", "DNH_BST_CD", "DNH_GRP_CD", "DNH_MSE_CD", "DNH_TRI_CD", "DNH_DEN_NO", "DNH_DAT_KBN", "DNH_MSE_NM"}
+                       h.Columns.Add(c, GetType(String))
+                   Next
+                   h.Columns.Add("DNH_NOU_DT", GetType(Integer))
+                   Dim m As DataTable = tmp.Tables.Add("OKDNM")
+                   For Each c As String In {"DNM_SYA_CD", "DNM_BST_CD", "DNM_GRP_CD", "DNM_MSE_CD", "DNM_TRI_CD", "DNM_DEN_NO", "DNM_JAN_CD", "DNM_SHO_NM"}
+                       m.Columns.Add(c, GetType(String))
+                   Next
+                   m.Columns.Add("DNM_NOU_DT", GetType(Integer))
+                   m.Columns.Add("DNM_SU", GetType(Decimal))
+                   For Each d As String() In {({"M1", "001", "", "J1"}), ({"M1", "002", "A", "J2"}), ({"M2", "003", "A", "J3"}), ({"M1", "004", "B", "J4"})}
+                       h.Rows.Add("8888", "B", "G", d(0), "T1", d(1), d(2), "店" & d(0), 20240106)
+                       m.Rows.Add("8888", "B", "G", d(0), "T1", d(1), d(3), "品" & d(3), 20240106, 1D)
+                   Next
+                   GetType(ITAP.ClsITA013).GetField("dsTemp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(imp, tmp)
+                   Dim r As New List(Of String)
+                   Dim ds As DataSet = Nothing
+                   imp.CreateDSPicking_PLANT(ds)
+                   r.Add(String.Join(";", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(x) String.Join(",", {"RA042_DAT_KBN", "RA042_MSE_CD", "RA042_HD_CHR1", "RA042_HD_CHR2", "RA042_HD_CHR3"}.Select(Function(c) x(c).ToString())))))
+                   imp.CreateDSPicking_PLANT_SHO(ds)
+                   r.Add(String.Join(";", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(x) String.Join(",", {"RA042_DAT_KBN", "RA042_HD_CHR1", "RA042_HD_CHR2", "RA042_HD_CHR3"}.Select(Function(c) x(c).ToString())))))
+                   Return String.Join("|", r)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PickingListsTakeFlaggedSlipsOncePerStoreAndProduct()
+        Dim root As String = MakeApp("CREATE TABLE ITTDNH (DNH_SYA_CD TEXT);")
+        Directory.CreateDirectory(Path.Combine(root, "xsd", "8888"))
+        File.Copy(Path.Combine(RepoApp(), "xsd", "8888", "RPTITA042.xsd"), Path.Combine(root, "xsd", "8888", "RPTITA042.xsd"))
+        ' 店別: 区分無しの M1、X の M1 (A と B の 2 伝票)、X の M2。商品別: 区分無し J1、X の J2 / J3 / J4
+        Assert.Equal(",M1,J1,,;X,M1,J2,J4,;X,M2,J3,,|,J1,,;X,J2,J3,J4", RunInApp(root, AddressOf JobPickingKinds))
+    End Sub
+
     ' Issue 68 group H
     ' 固定長出力 (ClsITA072 / ClsITA073 の LP_WriteRecords): 複数レコードが基本長ちょうどなら 1 行に、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMultiRecords()
