@@ -41,7 +41,8 @@ Partial Public Class ClsITA063
         Me.num_OPTanK2 = New ITYP.ClsITY012
         Me.num_OPKin1 = New ITYP.ClsITY012
         Me.num_OPTanK1 = New ITYP.ClsITY012
-        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar
+        ' Mono では Minimum を後から上げると ValueChanged が起き、まだ組み立て前の画面の処理が走るので、作るときに与える
+        Me.ctlVScrollBar = New System.Windows.Forms.VScrollBar With {.Minimum = 1}
         Me.numSuryo1 = New ITYP.ClsITY012
         Me.lblFreeG = New System.Windows.Forms.Label
         Me.numFreeG6 = New ITYP.ClsITY012
