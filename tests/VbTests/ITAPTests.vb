@@ -846,6 +846,11 @@ Public Class ITAPPhoneOrderTests
         Entry(8)
     End Sub
 
+    ' チェーンモード 6 のメニューが開く ClsITA063 (店は生協マスタ ITMCOP から、伝票区分・分類・便の一覧はない)
+    Private Shared Sub JobEntry63()
+        Entry(6)
+    End Sub
+
     Private Shared Sub Entry(ByVal mode As Integer)
         ITOPTestApp.Answer(Function()
                                ' 業務の設定 (明細行数、伝票区分・分類・便の一覧) と機能の設定 (商品は JAN で選ぶ) はサンプルチェーンのもの
@@ -868,18 +873,19 @@ Public Class ITAPPhoneOrderTests
                                                     End Sub
                                tmr.Start()
                                Dim r As New List(Of String)
-                               Using f As Form = If(mode = 8, CType(New ITAP.CLSITA064(s, New ITAP.ClsITA099), Form), New ITAP.ClsITA061(s, New ITAP.ClsITA099))
+                               Using f As Form = If(mode = 8, CType(New ITAP.CLSITA064(s, New ITAP.ClsITA099), Form), If(mode = 6, CType(New ITAP.ClsITA063(s, New ITAP.ClsITA099), Form), New ITAP.ClsITA061(s, New ITAP.ClsITA099)))
                                    f.Show()
                                    Application.DoEvents()
                                    Dim bar As ToolBar = CType(ITOPTestApp.Ctl(f, "ctlToolBar"), ToolBar)
                                    Dim press As Action(Of Integer) = Sub(i) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(i))})
                                    Dim cbo As Func(Of String, ComboBox) = Function(n) CType(ITOPTestApp.Ctl(f, n), ComboBox)
+                                   Dim names As String() = If(mode = 6, {"cboMise", "cboShoCD1"}, {"cboMise", "cboDenKbn", "cboBunCD", "cboBin", "cboShoCD1"})
                                    press(1)                ' 新規 (番号は空欄: 自動採番)
                                    Application.DoEvents()
                                    r.Add(cbo("cboDen").Text)
-                                   ' 一覧: 店 (ITMMSE)、伝票区分・分類・便 (業務の設定)、商品 (ITMSHO)。先頭は空欄
-                                   r.Add(String.Join(",", {"cboMise", "cboDenKbn", "cboBunCD", "cboBin", "cboShoCD1"}.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
-                                   For Each n As String In {"cboMise", "cboDenKbn", "cboBunCD", "cboBin", "cboShoCD1"}
+                                   ' 一覧: 店 (ITMMSE、モード 6 は ITMCOP)、伝票区分・分類・便 (業務の設定)、商品 (ITMSHO)。先頭は空欄
+                                   r.Add(String.Join(",", names.Select(Function(n) String.Join("/", cbo(n).Items.Cast(Of Object).Select(Function(o) CStr(o).Trim())))))
+                                   For Each n As String In names
                                        cbo(n).SelectedIndex = 1
                                    Next
                                    CType(ITOPTestApp.Ctl(f, "numSuryo1"), ITYP.ClsITY012).ValueText = 5
@@ -915,6 +921,18 @@ Public Class ITAPPhoneOrderTests
         Assert.Equal("0000042|/0001:ｴｷﾏｴ,/01:通常,/0001:食品,/1:1便,/4900000000011:りんご|0001/0000042/  /01/ｴｷﾏｴ/ﾎﾝｼｬ/1/0|" &
                      "0001/0000042/1/4900000000011/りんご/5/500/750|42|伝票を印刷しますか？",
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(Sql), AddressOf JobEntry64))
+    End Sub
+
+    <Fact>
+    Public Sub PhoneOrderSlipOfChainMode6IsWrittenWithTheNextNumber()
+        ' 採番の書式は 000000 (6 桁) だけ: 41 の次の 42 を下 5 桁 00042 + チェックデジット 0 に。店は生協マスタ (ITMCOP) の本部・店
+        Dim sql63 As String = Sql.Replace("9999999, '0000000'", "999999, '000000'") & vbLf &
+            "INSERT INTO ITMCOP (COP_SYA_CD, COP_TRI_CD, COP_COP_CD, COP_HSI_CD, COP_HSI_NM, COP_MSE_CD, COP_MSE_NM, COP_DEL_F) VALUES ('8888', 'V1', '01', '0001', '東生協', '00002', '駅前店', 0);" & vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_TRI_KANA, TRI_DEL_F) VALUES ('8888', 'V1', '取引先', 'ﾄﾘﾋｷｻｷ', 0);"
+        ' 店コードは本部 0001 + 店 00002、伝票区分は既定の 00
+        Assert.Equal("000420|/01:東生協 : 駅前店,/4900000000011:りんご|000100002/000420/00//駅前店/チェーン/1/0|" &
+                     "000100002/000420/1/4900000000011/りんご/5/500/750|42|伝票を印刷しますか？",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql63), AddressOf JobEntry63))
     End Sub
 
 End Class
