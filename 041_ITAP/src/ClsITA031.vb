@@ -274,20 +274,20 @@ Public Class ClsITA031
                         Case 2
                             ' A stored 0 means no date and prints as blank. Any other value is
                             ' passed as its digit string to EditDateSrash.
-                            If .p_oleRdr("DNH_NOU_DT") = 0 Then
+                            If IsDBNull(.p_oleRdr("DNH_NOU_DT")) OrElse .p_oleRdr("DNH_NOU_DT") = 0 Then
                                 tempDR("RA032_NOU_DT") = ""
                             Else
                                 tempDR("RA032_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CType(.p_oleRdr("DNH_NOU_DT"), String))
                             End If
                         Case Else
-                            If .p_oleRdr("DNH_TNH_DT") = 0 Then
+                            If IsDBNull(.p_oleRdr("DNH_TNH_DT")) OrElse .p_oleRdr("DNH_TNH_DT") = 0 Then
                                 tempDR("RA032_NOU_DT") = ""
                             Else
                                 tempDR("RA032_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CType(.p_oleRdr("DNH_TNH_DT"), String))
                             End If
                     End Select
                     '発注日付
-                    If .p_oleRdr("DNH_HAT_DT") = 0 Then
+                    If IsDBNull(.p_oleRdr("DNH_HAT_DT")) OrElse .p_oleRdr("DNH_HAT_DT") = 0 Then
                         tempDR("RA032_HAT_DT") = ""
                     Else
                         tempDR("RA032_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CType(.p_oleRdr("DNH_HAT_DT"), String))
