@@ -496,6 +496,8 @@ Public Class ClsITA044
         Catch exp As Exception
             ' Any error while reading or filling rows is shown, logged and turned into False,
             ' which stops the print.
+            If Not ITZ09D.p_oleRdr Is Nothing Then ITZ09D.p_oleRdr.Close()
+            ITZ09D.p_oleRdr = Nothing
             MsgBox(exp.ToString)
             ITZ99Z.WriteLog(Me.Text, "LPblnCreateDS", exp.Message)
             Return False
@@ -576,7 +578,7 @@ Public Class ClsITA044
                         '品目名
                         strTmpCD = GetString(dr(intcnt)("NOU_DT")) & GetString(dr(intcnt)("JAN_CD")) & GetString(dr(intcnt)("SHO_KKK")) & GetString(dr(intcnt)("SHO_NM"))
                     Case 6
-                        strTmpCD = GetString(dr(intcnt)("GRP_CD")) & GetString(dr(intcnt)("NOU_DT")) & GetString(dr(intcnt)("NOU_DT")) & GetString(dr(intcnt)("JAN_CD")) & GetString(dr(intcnt)("SHO_KKK")) & GetString(dr(intcnt)("SHO_NM"))
+                        strTmpCD = GetString(dr(intcnt)("GRP_CD")) & GetString(dr(intcnt)("NOU_DT")) & GetString(dr(intcnt)("NOU_DT")) & GetString(dr(intcnt)("SHO_CD")) & GetString(dr(intcnt)("SHO_KKK")) & GetString(dr(intcnt)("SHO_NM"))
 
                     Case Else
                         '商品コード
@@ -660,21 +662,21 @@ Public Class ClsITA044
                                     ' The filter columns must match the GROUP BY in LPdtSUM_SU for
                                     ' the same mode. If no total row is found, RA044_SUM_SU stays
                                     ' unset. NOU_DT is numeric and goes in without quotes.
-                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND GRP_CD_SUM = '" & GetString(dr(intcnt)("GRP_CD")) & _
-                                                                "' AND SHO_NM_SUM = '" & GetString(dr(intcnt)("SHO_NM")) & "' AND HSH_CD_SUM = '" & GetString(dr(intcnt)("HSH_CD")) & "'")
+                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND GRP_CD_SUM = '" & Replace(GetString(dr(intcnt)("GRP_CD")), "'", "''") & _
+                                                                "' AND SHO_NM_SUM = '" & Replace(GetString(dr(intcnt)("SHO_NM")), "'", "''") & "' AND HSH_CD_SUM = '" & Replace(GetString(dr(intcnt)("HSH_CD")), "'", "''") & "'")
 
                                 Case 3
                                     ' Mode 3 compares SHO_CD_SUM with JAN_CD, because LPdtSUM_SU
                                     ' selects DNM_JAN_CD as SHO_CD_SUM in that mode.
-                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND SHO_CD_SUM = '" & GetString(dr(intcnt)("JAN_CD")) & _
-                                                                "' AND SHO_KKK_SUM = '" & GetString(dr(intcnt)("SHO_KKK")) & "' AND SHO_NM_SUM = '" & GetString(dr(intcnt)("SHO_NM")) & "'")
+                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND SHO_CD_SUM = '" & Replace(GetString(dr(intcnt)("JAN_CD")), "'", "''") & _
+                                                                "' AND SHO_KKK_SUM = '" & Replace(GetString(dr(intcnt)("SHO_KKK")), "'", "''") & "' AND SHO_NM_SUM = '" & Replace(GetString(dr(intcnt)("SHO_NM")), "'", "''") & "'")
                                 Case 6
-                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND GRP_CD_SUM = '" & GetString(dr(intcnt)("GRP_CD")) & _
-                                                                "' AND SHO_NM_SUM = '" & GetString(dr(intcnt)("SHO_NM")) & "' AND SHO_CD_SUM = '" & GetString(dr(intcnt)("SHO_CD")) & "'")
+                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND GRP_CD_SUM = '" & Replace(GetString(dr(intcnt)("GRP_CD")), "'", "''") & _
+                                                                "' AND SHO_NM_SUM = '" & Replace(GetString(dr(intcnt)("SHO_NM")), "'", "''") & "' AND SHO_CD_SUM = '" & Replace(GetString(dr(intcnt)("SHO_CD")), "'", "''") & "'")
 
                                 Case Else
-                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND SHO_CD_SUM = '" & GetString(dr(intcnt)("SHO_CD")) & _
-                                                                "' AND SHO_KKK_SUM = '" & GetString(dr(intcnt)("SHO_KKK")) & "' AND SHO_NM_SUM = '" & GetString(dr(intcnt)("SHO_NM")) & "'")
+                                    drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intcnt)("NOU_DT") & "AND SHO_CD_SUM = '" & Replace(GetString(dr(intcnt)("SHO_CD")), "'", "''") & _
+                                                                "' AND SHO_KKK_SUM = '" & Replace(GetString(dr(intcnt)("SHO_KKK")), "'", "''") & "' AND SHO_NM_SUM = '" & Replace(GetString(dr(intcnt)("SHO_NM")), "'", "''") & "'")
                             End Select
 
 
@@ -1285,9 +1287,7 @@ Public Class ClsITA044
         End If
 
         '出荷日が入っている場合は、納品日になってもデータ作成しない
-        If ITZ99Z.p_intChainMod = 6 Then
-            strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbCrLf
-        End If
+        strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbCrLf
 
         ' Only exact date matches are built here. Neither the before/after choice nor the maker
         ' code is applied in the cross layout.
@@ -1346,7 +1346,7 @@ Public Class ClsITA044
         ' LPblnCreateDS_YOKO opens a new row whenever the key changes.
         Select Case ITZ99Z.p_intChainMod
             Case 2
-                strSQL = strSQL & " ORDER BY ITTDNH.DNH_NOU_DT,ITTDNH.DNH_GRP_CD,ITTDNM.DNM_HSH_CD " & vbCrLf
+                strSQL = strSQL & " ORDER BY ITTDNH.DNH_NOU_DT,ITTDNH.DNH_GRP_CD,ITTDNM.DNM_HSH_CD,ITTDNM.DNM_SHO_NM,ITTDNH.DNH_MSE_CD " & vbCrLf
             Case 3
                 strSQL = strSQL & " ORDER BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_CD,DNH_FIL_NUM2,ITTDNH.DNH_MSE_CD " & vbCrLf
             Case 6
@@ -1419,6 +1419,7 @@ Public Class ClsITA044
         Else
             strSQL = strSQL & " and ITTDNH.DNH_PCK_DT IS NULL " & vbCrLf
         End If
+        strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbCrLf
 
         If rdoJyusin.Checked = True Then
             '-電話・ＦＡＸ受信フラグ参照によりSQL再構成
@@ -1490,56 +1491,16 @@ Public Class ClsITA044
         Dim strUpdDNH As String
         strUpdDNH = "update ITTDNH set "
         strUpdDNH = strUpdDNH & "DNH_PCK_DT = '" & strNow & "'"
-        strUpdDNH = strUpdDNH & " where ITTDNH.DNH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
-        strUpdDNH = strUpdDNH & " and ITTDNH.DNH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
 
-        If rdoReissue.Checked = True Then
-            strUpdDNH = strUpdDNH & " and ITTDNH.DNH_PCK_DT IS NOT NULL " & vbCrLf
+        ' The WHERE part of the print query is used, so only the printed slips are stamped.
+        Dim strSel As String
+        If rdoMseyoko.Checked = True Then
+            strSel = LPstrMakeSQL_YOKO()
+            strUpdDNH = strUpdDNH & Mid(strSel, InStr(strSel, " WHERE "), InStr(strSel, " GROUP BY ") - InStr(strSel, " WHERE ")) & vbCrLf
         Else
-            ' In the unissued case only slips without an issue time are stamped, so an earlier
-            ' stamp is never overwritten.
-            strUpdDNH = strUpdDNH & " and ITTDNH.DNH_PCK_DT IS NULL " & vbCrLf
+            strSel = LPstrMakeSQL()
+            strUpdDNH = strUpdDNH & Mid(strSel, InStr(strSel, " where "), InStr(strSel, " order by ") - InStr(strSel, " where ")) & vbCrLf
         End If
-
-        '出荷日が入っている場合は、納品日になってもデータ作成しない
-        strUpdDNH = strUpdDNH & " and ITTDNH.DNH_SHK_DT IS NULL " & vbCrLf
-
-        ' This condition uses only the date type and date. The before/after choice and the maker
-        ' code are not part of it.
-        If rdoJyusin.Checked = True Then
-            Dim ITZ09E As ClsITZ09E
-            Dim resultDR() As DataRow
-
-            ITZ09E = ITZ99Z.p_ITZ09E
-
-            '-電話・ＦＡＸ受信フラグ参照によりSQL再構成
-            If ITZ09E.GetConfInfo("OPTION", "ClsITA044", "TARGET", ITZ09E.p_dsFuncConf.Tables("ITA04"), resultDR) = True Then
-                If CStr(resultDR(0)("Value")) = 1 Then
-                    '-電話・ＦＡＸ受信日でも検索を行う場合
-                    strUpdDNH = strUpdDNH & " and (Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd') = "
-                    strUpdDNH = strUpdDNH & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd')" & vbCrLf
-                    strUpdDNH = strUpdDNH & " or Format(ITTDNH.DNH_TEL_DT,'yyyy/MM/dd') = "
-                    strUpdDNH = strUpdDNH & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd'))" & vbCrLf
-                Else
-                    '-電話・ＦＡＸ日付参照を行なわない場合
-                    strUpdDNH = strUpdDNH & " and Format(ITTDNH.DNH_RCV_DT,'yyyy/MM/dd') = "
-                    strUpdDNH = strUpdDNH & "Format(CDATE('" & CDate(cboJyusin.Text) & "'),'yyyy/MM/dd')" & vbCrLf
-                End If
-            End If
-
-        Else
-            '納品日(のみ）
-            '2007/02/08 仕様変更
-            Select Case ITZ99Z.p_intChainMod
-                Case 2
-                    strUpdDNH = strUpdDNH & " AND ITTDNH.DNH_NOU_DT = " & Format(CDate(cboNouhin.Text), "yyyyMMdd") & vbCrLf
-                Case Else
-                    strUpdDNH = strUpdDNH & " AND ITTDNH.DNH_TNH_DT = " & Format(CDate(cboNouhin.Text), "yyyyMMdd") & vbCrLf
-            End Select
-
-        End If
-
-        strUpdDNH = strUpdDNH & " AND ITTDNH.DNH_DEL_F = 0 " & vbCrLf
 
         If ITZ99Z.p_ITZ09D.Execute(strUpdDNH) = True Then
             Return True
