@@ -468,13 +468,13 @@ Public Class ClsITA031
                     End Select
                     '伝票発行日
                     tempDR("RA032_DEN_JH") = ""
-                    If .p_oleRdr("DNH_TNH_DT") = 0 Then
+                    If IsDBNull(.p_oleRdr("DNH_TNH_DT")) OrElse .p_oleRdr("DNH_TNH_DT") = 0 Then
                         tempDR("RA032_NOU_DT") = ""
                     Else
                         tempDR("RA032_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CType(.p_oleRdr("DNH_TNH_DT"), String))
                     End If
                     '発注日付
-                    If .p_oleRdr("DNH_HAT_DT") = 0 Then
+                    If IsDBNull(.p_oleRdr("DNH_HAT_DT")) OrElse .p_oleRdr("DNH_HAT_DT") = 0 Then
                         tempDR("RA032_HAT_DT") = ""
                     Else
                         tempDR("RA032_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CType(.p_oleRdr("DNH_HAT_DT"), String))

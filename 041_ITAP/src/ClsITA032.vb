@@ -224,12 +224,12 @@ ITA032Exit:
                 tempDR("RA032_DEN_JH") = ""
                 ' A DNH_TNH_DT of 0 prints as blank. Any other value is the yyyyMMdd number, shown
                 ' with slashes.
-                If oleRdr.p_oleRdr("DNH_TNH_DT") = 0 Then
+                If IsDBNull(oleRdr.p_oleRdr("DNH_TNH_DT")) OrElse oleRdr.p_oleRdr("DNH_TNH_DT") = 0 Then
                     tempDR("RA032_NOU_DT") = ""
                 Else
                     tempDR("RA032_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(oleRdr.p_oleRdr("DNH_TNH_DT"))
                 End If
-                If oleRdr.p_oleRdr("DNH_HAT_DT") = 0 Then
+                If IsDBNull(oleRdr.p_oleRdr("DNH_HAT_DT")) OrElse oleRdr.p_oleRdr("DNH_HAT_DT") = 0 Then
                     tempDR("RA032_HAT_DT") = ""
                 Else
                     tempDR("RA032_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(oleRdr.p_oleRdr("DNH_HAT_DT"))

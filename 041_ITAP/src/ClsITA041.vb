@@ -388,13 +388,13 @@ Public Class ClsITA041
                         ' Mode 2 takes the delivery date from DNH_NOU_DT and others from
                         ' DNH_TNH_DT. Zero prints as blank.
                         If ITZ99Z.p_intChainMod = 2 Then
-                            If .p_oleRdr("DNH_NOU_DT") = 0 Then
+                            If IsDBNull(.p_oleRdr("DNH_NOU_DT")) OrElse .p_oleRdr("DNH_NOU_DT") = 0 Then
                                 tempDR("RA042_NOU_DT") = ""
                             Else
                                 tempDR("RA042_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(.p_oleRdr("DNH_NOU_DT"))
                             End If
                         Else
-                            If .p_oleRdr("DNH_TNH_DT") = 0 Then
+                            If IsDBNull(.p_oleRdr("DNH_TNH_DT")) OrElse .p_oleRdr("DNH_TNH_DT") = 0 Then
                                 tempDR("RA042_NOU_DT") = ""
                             Else
                                 tempDR("RA042_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(.p_oleRdr("DNH_TNH_DT"))

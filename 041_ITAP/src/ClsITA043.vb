@@ -526,14 +526,14 @@ Last:
                             Case 2
                                 ' A delivery date of 0 prints as blank; any other yyyyMMdd value
                                 ' gets slashes added.
-                                If .p_oleRdr("DNH_NOU_DT") = 0 Then
+                                If IsDBNull(.p_oleRdr("DNH_NOU_DT")) OrElse .p_oleRdr("DNH_NOU_DT") = 0 Then
                                     tempDR("RA042_NOU_DT") = ""
                                 Else
                                     tempDR("RA042_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash _
                                         (CType(.p_oleRdr("DNH_NOU_DT"), String))
                                 End If
                             Case Else
-                                If .p_oleRdr("DNH_TNH_DT") = 0 Then
+                                If IsDBNull(.p_oleRdr("DNH_TNH_DT")) OrElse .p_oleRdr("DNH_TNH_DT") = 0 Then
                                     tempDR("RA042_NOU_DT") = ""
                                 Else
                                     tempDR("RA042_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash _

@@ -404,20 +404,20 @@ Public Class ClsITA044
                     ' DNH_TNH_DT. A stored 0 means no date and prints as empty text.
                     Select Case ITZ99Z.p_intChainMod
                         Case 2
-                            If ITZ09D.p_oleRdr("DNH_NOU_DT") = 0 Then
+                            If IsDBNull(ITZ09D.p_oleRdr("DNH_NOU_DT")) OrElse ITZ09D.p_oleRdr("DNH_NOU_DT") = 0 Then
                                 tempDR("RA042_NOU_DT") = ""
                             Else
                                 tempDR("RA042_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(ITZ09D.p_oleRdr("DNH_NOU_DT"))
                             End If
                         Case Else
-                            If ITZ09D.p_oleRdr("DNH_TNH_DT") = 0 Then
+                            If IsDBNull(ITZ09D.p_oleRdr("DNH_TNH_DT")) OrElse ITZ09D.p_oleRdr("DNH_TNH_DT") = 0 Then
                                 tempDR("RA042_NOU_DT") = ""
                             Else
                                 tempDR("RA042_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(ITZ09D.p_oleRdr("DNH_TNH_DT"))
                             End If
                     End Select
 
-                    If ITZ09D.p_oleRdr("DNH_HAT_DT") = 0 Then
+                    If IsDBNull(ITZ09D.p_oleRdr("DNH_HAT_DT")) OrElse ITZ09D.p_oleRdr("DNH_HAT_DT") = 0 Then
                         tempDR("RA042_HAT_DT") = ""
                     Else
                         tempDR("RA042_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(ITZ09D.p_oleRdr("DNH_HAT_DT"))
@@ -637,7 +637,7 @@ Public Class ClsITA044
                             tempDR("RA044_TRI_NM") = GetString(dr(intcnt)("TRI_NM"))
                     End Select
 
-                    If dr(intcnt)("NOU_DT") = 0 Then
+                    If IsDBNull(dr(intcnt)("NOU_DT")) OrElse dr(intcnt)("NOU_DT") = 0 Then
                         tempDR("RA044_NOU_DT") = String.Empty
                     Else
                         tempDR("RA044_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(dr(intcnt)("NOU_DT"))

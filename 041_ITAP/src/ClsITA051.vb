@@ -637,7 +637,7 @@ Public Class ClsITA051
                 tempDR("RA05A_MSE_CD") = oleDb.GetString(oleDb.p_oleRdr, "DNH_MSE_CD")          '店cxコード
                 tempDR("RA05A_TRI_CD") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_CD")          '取引先cxコード
                 '納品日
-                If oleDb.p_oleRdr("DNH_NOU_DT") = 0 Then
+                If IsDBNull(oleDb.p_oleRdr("DNH_NOU_DT")) OrElse oleDb.p_oleRdr("DNH_NOU_DT") = 0 Then
                     ' A zero delivery date prints blank.
                     tempDR("RA05A_NOU_DT") = ""
                 Else
@@ -661,7 +661,7 @@ Public Class ClsITA051
                 tempDR("RA05A_TRI_NM2") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_NM2")        '得意先rQ
                 tempDR("RA05A_TRI_NM3") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_NM3")        '得意先rR
                 '発注日
-                If oleDb.p_oleRdr("DNH_HAT_DT") = 0 Then
+                If IsDBNull(oleDb.p_oleRdr("DNH_HAT_DT")) OrElse oleDb.p_oleRdr("DNH_HAT_DT") = 0 Then
                     tempDR("RA05A_HAT_DT") = ""
                 Else
                     If blnWSHenkan = True Then
@@ -860,7 +860,7 @@ Public Class ClsITA051
                     tempDR("RA05C_MSE_CD") = oleDb.GetString(oleDb.p_oleRdr, "DNH_MSE_CD")          '店cxコード
                     tempDR("RA05C_TRI_CD") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_CD")          '取引先cxコード
 
-                    If oleDb.p_oleRdr("DNH_NOU_DT") = 0 Then
+                    If IsDBNull(oleDb.p_oleRdr("DNH_NOU_DT")) OrElse oleDb.p_oleRdr("DNH_NOU_DT") = 0 Then
                         tempDR("RA05C_NOU_DT") = ""
                     Else
                         If blnWSHenkan = True Then
@@ -883,7 +883,7 @@ Public Class ClsITA051
                     tempDR("RA05C_TRI_NM2") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_NM2")          '得意先rQ
                     tempDR("RA05C_TRI_NM3") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_NM3")          '得意先rR
 
-                    If oleDb.p_oleRdr("DNH_HAT_DT") = 0 Then
+                    If IsDBNull(oleDb.p_oleRdr("DNH_HAT_DT")) OrElse oleDb.p_oleRdr("DNH_HAT_DT") = 0 Then
                         tempDR("RA05C_HAT_DT") = ""
                     Else
                         If blnWSHenkan = True Then
@@ -1099,7 +1099,7 @@ Public Class ClsITA051
                     tempDR("RA05C_MSE_CD") = oleDb.GetString(oleDb.p_oleRdr, "DNH_MSE_CD")          '店cxコード
                     tempDR("RA05C_TRI_CD") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_CD")          '取引先cxコード
 
-                    If oleDb.p_oleRdr("DNH_NOU_DT") = 0 Then
+                    If IsDBNull(oleDb.p_oleRdr("DNH_NOU_DT")) OrElse oleDb.p_oleRdr("DNH_NOU_DT") = 0 Then
                         tempDR("RA05C_NOU_DT") = ""
                     Else
                         If blnWSHenkan = True Then
@@ -1122,7 +1122,7 @@ Public Class ClsITA051
                     tempDR("RA05C_TRI_NM2") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_NM2")          '得意先rQ
                     tempDR("RA05C_TRI_NM3") = oleDb.GetString(oleDb.p_oleRdr, "DNH_TRI_NM3")          '得意先rR
 
-                    If oleDb.p_oleRdr("DNH_HAT_DT") = 0 Then
+                    If IsDBNull(oleDb.p_oleRdr("DNH_HAT_DT")) OrElse oleDb.p_oleRdr("DNH_HAT_DT") = 0 Then
                         tempDR("RA05C_HAT_DT") = ""
                     Else
                         If blnWSHenkan = True Then

@@ -610,7 +610,7 @@ Public Class ClsITA053
                     ' A zero date prints blank. Otherwise it is shown as the stored value, or in
                     ' wareki when WSHENKAN is set. DNH_TNH_DT below is tested for null instead of
                     ' zero, and DNH_JTS_DT is never converted.
-                    If .p_oleRdr("DNH_NOU_DT") = 0 Then
+                    If IsDBNull(.p_oleRdr("DNH_NOU_DT")) OrElse .p_oleRdr("DNH_NOU_DT") = 0 Then
                         'データが０の場合
                         tempDR("RA05A_NOU_DT") = ""
                     Else
@@ -639,7 +639,7 @@ Public Class ClsITA053
                         tempDR("RA05A_TRI_NM2") = .GetString(.p_oleRdr, "DNH_TRI_NM2")
                         tempDR("RA05A_TRI_NM3") = .GetString(.p_oleRdr, "DNH_TRI_NM3")
                     End If
-                    If .p_oleRdr("DNH_HAT_DT") = 0 Then
+                    If IsDBNull(.p_oleRdr("DNH_HAT_DT")) OrElse .p_oleRdr("DNH_HAT_DT") = 0 Then
                         'データが０の場合
                         tempDR("RA05A_HAT_DT") = ""
                     Else
