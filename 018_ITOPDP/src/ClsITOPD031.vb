@@ -369,12 +369,12 @@ Partial Public Class ClsITOPD031
                 drData("RA032_DEN_JH") = ""
                 ' A zero date field means no date is set, and the report shows it blank. Nonzero
                 ' values are passed to EditDateSrash as text.
-                If ITZ99Z.p_ITZ09D.p_oleRdr("DNH_TNH_DT") = 0 Then
+                If IsDBNull(ITZ99Z.p_ITZ09D.p_oleRdr("DNH_TNH_DT")) OrElse ITZ99Z.p_ITZ09D.p_oleRdr("DNH_TNH_DT") = 0 Then
                     drData("RA032_NOU_DT") = ""
                 Else
                     drData("RA032_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CStr(ITZ99Z.p_ITZ09D.p_oleRdr("DNH_TNH_DT")))
                 End If
-                If ITZ99Z.p_ITZ09D.p_oleRdr("DNH_HAT_DT") = 0 Then    '発注年月日
+                If IsDBNull(ITZ99Z.p_ITZ09D.p_oleRdr("DNH_HAT_DT")) OrElse ITZ99Z.p_ITZ09D.p_oleRdr("DNH_HAT_DT") = 0 Then    '発注年月日
                     drData("RA032_HAT_DT") = ""
                 Else
                     drData("RA032_HAT_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(CStr(ITZ99Z.p_ITZ09D.p_oleRdr("DNH_HAT_DT")))
