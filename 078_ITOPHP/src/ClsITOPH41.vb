@@ -260,7 +260,7 @@ Public Class ClsITOPH41
                     tempDR("RA042_SYA_NM") = di0901.GetString(di0901.p_oleRdr, "DNH_SYA_NM")
                     ' A zero delivery date prints as blank; any other value goes through
                     ' EditDateSrash.
-                    If di0901.p_oleRdr("DNH_TNH_DT") = 0 Then
+                    If IsDBNull(di0901.p_oleRdr("DNH_TNH_DT")) OrElse di0901.p_oleRdr("DNH_TNH_DT") = 0 Then
                         tempDR("RA042_NOU_DT") = ""
                     Else
                         tempDR("RA042_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(di0901.p_oleRdr("DNH_TNH_DT"))
