@@ -464,7 +464,7 @@ Partial Public Class ClsITA024
         'numTanisu7
         '
         Me.numTanisu7.AutoSize = False
-        Me.numTanisu7.DecimalPlace = 2
+        Me.numTanisu7.DecimalPlace = 0
         Me.numTanisu7.FormatText = "#,###"
         Me.numTanisu7.HighlightText = True
         Me.numTanisu7.Location = New System.Drawing.Point(844, 452)
@@ -864,7 +864,7 @@ Partial Public Class ClsITA024
         'numTanisu4
         '
         Me.numTanisu4.AutoSize = False
-        Me.numTanisu4.DecimalPlace = 2
+        Me.numTanisu4.DecimalPlace = 0
         Me.numTanisu4.FormatText = "#,###"
         Me.numTanisu4.HighlightText = True
         Me.numTanisu4.Location = New System.Drawing.Point(844, 264)

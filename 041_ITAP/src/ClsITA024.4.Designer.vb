@@ -165,7 +165,7 @@ Partial Public Class ClsITA024
         'numTanisu6
         '
         Me.numTanisu6.AutoSize = False
-        Me.numTanisu6.DecimalPlace = 2
+        Me.numTanisu6.DecimalPlace = 0
         Me.numTanisu6.FormatText = "#,###"
         Me.numTanisu6.HighlightText = True
         Me.numTanisu6.Location = New System.Drawing.Point(844, 390)
@@ -571,7 +571,7 @@ Partial Public Class ClsITA024
         'numTanisu3
         '
         Me.numTanisu3.AutoSize = False
-        Me.numTanisu3.DecimalPlace = 2
+        Me.numTanisu3.DecimalPlace = 0
         Me.numTanisu3.FormatText = "#,###"
         Me.numTanisu3.HighlightText = True
         Me.numTanisu3.Location = New System.Drawing.Point(844, 202)
