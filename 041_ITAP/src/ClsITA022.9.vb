@@ -157,9 +157,8 @@ Partial Public Class ClsITA022
 
         ''取引先マスターから職責など取得
         Dim drTRI As DataRow = Nothing
-        ' Chain mode 2 needs at least one row in dtTRI.
         If Me.ITZ99Z.p_intChainMod = 2 Then
-            drTRI = dtTRI.Rows(0)
+            If dtTRI.Rows.Count > 0 Then drTRI = dtTRI.Rows(0)
         End If
 
 #End Region
@@ -197,8 +196,8 @@ Partial Public Class ClsITA022
             ' In chain mode 2 the second and third supplier name fields print the supplier
             ' master's TRI_TRI_KANA and TRI_TEL in place of the slip's own names.
             If Me.ITZ99Z.p_intChainMod = 2 Then
-                datRowsDNM.Item("RA05A_TRI_NM2") = drTRI.Item("TRI_TRI_KANA")     '職責
-                datRowsDNM.Item("RA05A_TRI_NM3") = drTRI.Item("TRI_TEL")          '電話番号
+                datRowsDNM.Item("RA05A_TRI_NM2") = If(drTRI Is Nothing, String.Empty, drTRI.Item("TRI_TRI_KANA"))     '職責
+                datRowsDNM.Item("RA05A_TRI_NM3") = If(drTRI Is Nothing, String.Empty, drTRI.Item("TRI_TEL"))          '電話番号
             Else
                 datRowsDNM.Item("RA05A_TRI_NM2") = datRowsDNH.Item("DNH_TRI_NM2")   '取引先名２
                 datRowsDNM.Item("RA05A_TRI_NM3") = datRowsDNH.Item("DNH_TRI_NM3")   '取引先名３
