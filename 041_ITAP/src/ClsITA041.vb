@@ -1357,13 +1357,8 @@ Public Class ClsITA041
         Else
             strSQL = strSQL & " and ITTDNH.DNH_PCK_DT IS NULL " & vbNewLine
         End If
-        'チェーン区分6の場合出荷の来ていないもの
-        '（このチェーンのみ出荷フラグがついてきます）
         '出荷されていないもの
-        Select Case ITZ99Z.p_intChainMod
-            Case 6
-                strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbNewLine
-        End Select
+        strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbNewLine
 
         If rdoJyusin.Checked = True Then
             Select Case ITZ99Z.p_ITZ09E.GetConfInfo("OPTION", "ClsITA041", "TARGET", ITZ99Z.p_ITZ09E.p_dsFuncConf.Tables("ITA04"), dr)
@@ -1499,6 +1494,7 @@ Public Class ClsITA041
         Else
             strSQL = strSQL & " and ITTDNH.DNH_PCK_DT IS NULL " & vbNewLine
         End If
+        strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbNewLine
 
         If rdoJyusin.Checked = True Then
             Select Case ITZ99Z.p_ITZ09E.GetConfInfo("OPTION", "ClsITA041", "TARGET", ITZ99Z.p_ITZ09E.p_dsFuncConf.Tables("ITA04"), dr)

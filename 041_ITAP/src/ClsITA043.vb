@@ -1110,6 +1110,7 @@ Last:
         Else
             strSQL = strSQL & " and ITTDNH.DNH_PCK_DT IS NULL " & vbCrLf
         End If
+        strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbCrLf
 
         If rdoJyusin.Checked Then
             Dim strConfrow() As DataRow
@@ -1203,6 +1204,7 @@ Last:
         Else
             strSQL = strSQL & " and ITTDNH.DNH_PCK_DT IS NULL " & vbCrLf
         End If
+        strSQL = strSQL & " and ITTDNH.DNH_SHK_DT IS NULL " & vbCrLf
 
 
         '受信日を選択した場合
