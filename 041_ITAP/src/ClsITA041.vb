@@ -609,7 +609,7 @@ Public Class ClsITA041
                             strKey = GetString(dr(intRecCnt).Item("GRP_CD")) _
                                         & GetString(dr(intRecCnt).Item("NOU_DT")) _
                                         & GetString(dr(intRecCnt).Item("NOU_DT")) _
-                                        & GetString(dr(intRecCnt).Item("JAN_CD")) _
+                                        & GetString(dr(intRecCnt).Item("SHO_CD")) _
                                         & GetString(dr(intRecCnt).Item("SHO_KKK")) _
                                         & GetString(dr(intRecCnt).Item("SHO_NM"))
 
@@ -1407,7 +1407,7 @@ Public Class ClsITA041
         ' how LPblnCreateDS_YOKO splits rows.
         Select Case ITZ99Z.p_intChainMod
             Case 2
-                strSQL = strSQL & " ORDER BY ITTDNH.DNH_NOU_DT,ITTDNH.DNH_GRP_CD,ITTDNM.DNM_HSH_CD " & vbNewLine
+                strSQL = strSQL & " ORDER BY ITTDNH.DNH_NOU_DT,ITTDNH.DNH_GRP_CD,ITTDNM.DNM_HSH_CD,ITTDNM.DNM_SHO_NM,ITTDNH.DNH_MSE_CD " & vbNewLine
             Case 3
                 strSQL = strSQL & " ORDER BY ITTDNH.DNH_TNH_DT,ITTDNH.DNH_URI_KBN,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbNewLine
             Case 6
