@@ -469,6 +469,26 @@ Public Class ITAPTests
         Return Path.Combine(d, "app")
     End Function
 
+    ' Issue 68 group G
+    ' 電話受注データ確認プルーフ (ClsITA038): 発注日 (DNH_HAT_DT) の無い伝票も、0 と同じく空欄でプレビューへ
+    <Fact>
+    Public Sub PhoneOrderProofPrintsASlipWithNoOrderDate()
+        Dim sql As String = ""
+        For Each d As String() In {({"0000101", "2024/01/04 10:00:00", "20240105", "20240101"}), ({"0000102", "2024/01/06 09:30:00", "20240107", "NULL"})}
+            sql &= "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_HAT_DT, DNH_RCV_DT, DNH_TEL_DT, DNH_DEL_F) " &
+                   "VALUES ('8888', 'V1', 'B', 'G', 'M1', " & d(2) & ", '" & d(0) & "', 0, " & d(2) & ", " & d(3) & ", '2024/01/04 10:00:00', '" & d(1) & "', 0);" & vbLf
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql)
+        For Each d As String In {"rpt", "xsd"}
+            Directory.CreateDirectory(Path.Combine(root, d, "8888"))
+            For Each f As String In Directory.GetFiles(Path.Combine(RepoApp(), d, "8888"))
+                File.Copy(f, Path.Combine(root, d, "8888", Path.GetFileName(f)))
+            Next
+        Next
+        Assert.Equal("電話受注データ確認プルーフ|,2024/01/06,2024/01/04|,2024/01/07,2024/01/05|ClsITZ014:電話受注データ確認プルーフ",
+                     ITOPTestApp.RunInApp(root, AddressOf JobPhoneProof))
+    End Sub
+
     ' Issue 68 group E
     ' --- チェーンモード 8 の取り込みの伝票番号の空きの確認 (ClsITA013.Check_DenCnt_Joyful): 採番が最大で最小へ戻ると、範囲の終わりも最小から数える ---
     Private Shared Sub JobDenRangeWrap()
