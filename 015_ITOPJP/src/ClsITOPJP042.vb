@@ -788,10 +788,10 @@ lblExit:
                 Me.objSwriter.NewLine = vbCr
             Case "LF"
                 Me.objSwriter.NewLine = vbLf
-            ' For TAB and unknown values only strIdtLine changes. NewLine keeps the StreamWriter
-            ' default, Environment.NewLine.
             Case "TAB"
-                Me.strIdtLine = vbTab
+                Me.objSwriter.NewLine = vbTab
+            ' For unknown values only strIdtLine changes. NewLine keeps the StreamWriter
+            ' default, Environment.NewLine.
             Case Else
                 Me.strIdtLine = ""
         End Select

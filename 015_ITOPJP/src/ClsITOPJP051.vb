@@ -302,7 +302,7 @@ Public Class ClsITOPJP051
         ' The writer functions close it themselves, and closing a StreamWriter a second time is
         ' harmless.
         objSwriter.Close()
-        ITZ99Z.p_ITZ09E.DropConfData("", "", "FIYFMT")
+        ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
         Me.Cursor = Cursors.Default
     End Sub
 #End Region
@@ -476,7 +476,7 @@ Public Class ClsITOPJP051
                 Case "LF"
                     objSwriter.NewLine = vbLf
                 Case "TAB"
-                    strIdtLine = vbTab
+                    objSwriter.NewLine = vbTab
                 Case Else
                     strIdtLine = ""
             End Select
