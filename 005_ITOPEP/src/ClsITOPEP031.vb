@@ -967,6 +967,7 @@ Public Class ClsITOPEP031
                     End If
                 End If
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
         Else
             '混在がゆるされない場合
             'レコード長を確認し、長ければ書き込みを行う
@@ -999,6 +1000,7 @@ Public Class ClsITOPEP031
 
                         Return strOld
                     End If
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 Else
                     'きてないとき、作成済みに今回を加える
                     strOld = strOld & strNew
