@@ -975,6 +975,7 @@ Public Class ClsITOPEP031
                     End If
                 End If
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
         ElseIf paraStruct.strMultiRec = "YES" Then
             ' MULTIREC YES without MIXEDREC packs by byte length with the same limits as above. It
             ' does not first flush on the previous record's MIXEDREC.
@@ -998,6 +999,7 @@ Public Class ClsITOPEP031
                     strOld = String.Empty
                     Return strOld
                 End If
+                objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
             Else
                 strOld = strOld & strNew
                 Return strOld
