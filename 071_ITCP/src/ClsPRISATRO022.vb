@@ -891,7 +891,7 @@ LP_GetConfigInfo_Err:
             Case "LF"
                 objSwriter.NewLine = vbLf
             Case "TAB"
-                strIdtLine = vbTab
+                objSwriter.NewLine = vbTab
             Case Else
                 strIdtLine = ""
         End Select
@@ -1025,7 +1025,7 @@ LP_GetConfigInfo_Err:
                 End If
                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                 objSwriter.WriteLine(strOld)
-                strOld = String.Empty
+                strOld = strNew
                 Return strOld
 
             ElseIf intLen = intBaseLen Then
@@ -1085,6 +1085,7 @@ PROC_MULTI_CHK:
                     End If
                 End If
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 
         Else
             '複数レコードのレコードの場合
@@ -1096,7 +1097,7 @@ PROC_MULTI_CHK:
                     End If
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
-                    strOld = String.Empty
+                    strOld = strNew
                     Return strOld
                 ElseIf intLen = intBaseLen Then
                     If strOld = String.Empty Then
@@ -1112,6 +1113,7 @@ PROC_MULTI_CHK:
                     Return strOld
                 End If
 PROC_EXIT:
+                If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 Return strOld
             Else
                 If strOld <> String.Empty Then

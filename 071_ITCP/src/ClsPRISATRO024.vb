@@ -1131,7 +1131,7 @@ LP_End:
             Case "LF"
                 objSwriter.NewLine = vbLf
             Case "TAB"
-                strIdtLine = vbTab
+                objSwriter.NewLine = vbTab
             Case Else
                 strIdtLine = String.Empty
         End Select
@@ -1281,7 +1281,7 @@ LP_End:
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
                         intCNH_CNT = intCNH_CNT + 1
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
 
                     End If
@@ -1327,7 +1327,6 @@ SkipNO2:
                         If lngRtn > intBaseLen Then
                             If strOld = String.Empty Then
                                 'データ作成中の場合
-                                ''エラー終了
                             Else
                                 ''書込み
                                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
@@ -1339,7 +1338,6 @@ SkipNO2:
                         ElseIf lngRtn = intBaseLen Then
                             If strOld = String.Empty Then
                                 'データ作成中の場合
-                                ''エラー終了
                             Else
                                 strOld = strOld & strNew
                                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
@@ -1355,6 +1353,10 @@ SkipNO2:
                         End If
                     End If
                 End If
+                If strOld = String.Empty Then
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
+                    intCNH_CNT = intCNH_CNT + 1
+                End If
 
             End If
         Else
@@ -1365,20 +1367,18 @@ SkipNO2:
                 If lngRtn > intBaseLen Then
                     If strOld = String.Empty Then
                         'データ作成中の場合
-                        ''エラー終了
                         GoTo SkipNO1
                     Else
                         ''書込み
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
                         intCNH_CNT = intCNH_CNT + 1
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 ElseIf lngRtn = intBaseLen Then
                     If strOld = String.Empty Then
                         'データ作成中の場合
-                        ''エラー終了
                         GoTo SkipNO1
                     Else
                         strOld = strOld & strNew
@@ -1394,6 +1394,8 @@ SkipNO2:
                     Return strOld
                 End If
 SkipNO1:
+                objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
+                intCNH_CNT = intCNH_CNT + 1
                 Return strOld
             Else
                 ' With MIXEDREC NO and MULTIREC NO the record never shares a line. Any pending
