@@ -869,7 +869,7 @@ LP_END:
             Case "LF"
                 objSwriter.NewLine = vbLf
             Case "TAB"
-                strIdtLine = vbTab
+                objSwriter.NewLine = vbTab
             Case Else
                 strIdtLine = ""
         End Select
@@ -1039,7 +1039,7 @@ LP_END:
                             ' 次の段落
                             strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                             objSwriter.WriteLine(strOld)
-                            strOld = String.Empty
+                            strOld = strNew
                             Return strOld
                         End If
                     Case Is = intBaseLen
@@ -1102,6 +1102,7 @@ LP_END:
                     End Select
                 End If
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
             '------経過レコード が単一レコードの場合---------------------------------------------------------
         ElseIf paraStruct.strMultiRec = "YES" Then
 
@@ -1113,11 +1114,12 @@ LP_END:
                     Else
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         Return strOld
                     End If
                 Case Is = intBaseLen
                     If strOld = String.Empty Then
+                        objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Else
                         '区切りの位置となるので出力
                         strOld = strOld + strNew

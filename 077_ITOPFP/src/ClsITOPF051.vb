@@ -422,7 +422,7 @@ Err:
         objSwriter.Close()
 
         '識別子ファイルのクリア
-        Call ITZ99Z.p_ITZ09E.DropConfData("", "", "FSKFMT")
+        Call ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
 
 
 
@@ -801,7 +801,7 @@ RET:
                     If strOld <> String.Empty Then
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
-                        strOld = String.Empty
+                        strOld = strNew
                         LP_WriteRecords = strOld
                         Exit Function
                     End If
@@ -864,6 +864,7 @@ RET:
                 End If
 
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 
         ElseIf paraStruct.strMultiRec = "YES" Then
 
@@ -876,11 +877,12 @@ RET:
                     objSwriter.WriteLine(strOld)
                     strOld = String.Empty
                 End If
+                strOld = strOld & strNew
                 LP_WriteRecords = strOld
                 Exit Function
             ElseIf intSum = intBaseLen Then
+                strOld = strOld & strNew
                 If strOld <> String.Empty Then
-                    strOld = strOld & strNew
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
                     strOld = String.Empty
@@ -1353,7 +1355,7 @@ LP_END:
                     objSwriter.NewLine = vbLf
 
                 Case "TAB"
-                    strIdtLine = vbTab
+                    objSwriter.NewLine = vbTab
 
                 Case Else
                     strIdtLine = ""

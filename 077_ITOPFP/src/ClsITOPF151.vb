@@ -326,7 +326,7 @@ Partial Public Class ClsITOPF151
             objSwriter.Close()
 
             'モジュールコンフィグ情報の開放
-            ITZ99Z.p_ITZ09E.DropConfData("", "", "FIYFMT")
+            ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
 
             '-カーソル制御-
             Cursor = System.Windows.Forms.Cursors.Default
@@ -665,7 +665,7 @@ Partial Public Class ClsITOPF151
                 Else
                     wData_ou1 = ITZ99Z.p_ITZ09A.RPadB(wData_ou1, intBaseLen)
                     objSwriter.WriteLine(wData_ou1)
-                    wData_ou1 = String.Empty
+                    wData_ou1 = strNew
                     Return wData_ou1
                 End If
 
@@ -720,6 +720,7 @@ LABEL1:
                     End If
                 End If
             End If
+            If wData_ou1 = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
         ElseIf paraStruct.strMultiRec = "YES" Then
             intLen = ITZ99Z.p_ITZ09A.LenB(wData_ou1) + ITZ99Z.p_ITZ09A.LenB(strNew)
             If intLen > intBaseLen Then
@@ -728,7 +729,7 @@ LABEL1:
                 Else
                     wData_ou1 = ITZ99Z.p_ITZ09A.RPadB(wData_ou1, intBaseLen)
                     objSwriter.WriteLine(wData_ou1)
-                    wData_ou1 = String.Empty
+                    wData_ou1 = strNew
                     Return wData_ou1
                 End If
             ElseIf intLen = intBaseLen Then
@@ -747,6 +748,7 @@ LABEL1:
             End If
 ' Reached only when the buffer was empty and the record alone fills or exceeds intBaseLen.
 LABEL2:
+            objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
             Return wData_ou1
         Else
             ' A record that is neither mixed nor multi-line always gets a line of its own. Pending
@@ -1159,11 +1161,11 @@ LABEL_END:
                     objSwriter.NewLine = vbCr
                 Case "LF"
                     objSwriter.NewLine = vbLf
-                ' Here TAB and any other value change strIdtLine instead of the writer. The writer
+                Case "TAB"
+                    objSwriter.NewLine = vbTab
+                ' Here any other value changes strIdtLine instead of the writer. The writer
                 ' keeps its default NewLine, so each CSV line still ends with the platform line
                 ' end.
-                Case "TAB"
-                    strIdtLine = vbTab
                 Case Else
                     strIdtLine = ""
             End Select
