@@ -1031,7 +1031,7 @@ Public Class ClsITOPD022
             Case "LF"
                 Me.objSwriter.NewLine = vbLf
             Case "TAB"
-                Me.strIdtLine = vbTab
+                Me.objSwriter.NewLine = vbTab
             Case Else
                 Me.strIdtLine = ""
         End Select
