@@ -523,10 +523,10 @@ Public Class ClsITOPD022
                 objSwriter.NewLine = vbCr
             Case "LF"
                 objSwriter.NewLine = vbLf
-            ' In CSV mode, TAB and unknown values only change strIdtLine. The writer keeps its
-            ' default NewLine, Environment.NewLine.
             Case "TAB"
-                strIdtLine = vbTab
+                objSwriter.NewLine = vbTab
+            ' In CSV mode, unknown values only change strIdtLine. The writer keeps its
+            ' default NewLine, Environment.NewLine.
             Case Else
                 strIdtLine = ""
         End Select
