@@ -729,10 +729,10 @@ EXIT_PROC:
 			Case "LF"
 				objSwriter.NewLine = vbLf
 			Case "TAB"
-				' For TAB and any other value only strIdtLine changes, and the writer keeps its
-				' default line ending.
-				strIdtLine = vbTab
+				objSwriter.NewLine = vbTab
 			Case Else
+				' For any other value only strIdtLine changes, and the writer keeps its
+				' default line ending.
 				strIdtLine = ""
 		End Select
 		strLine = String.Empty
@@ -887,7 +887,7 @@ EXIT_PROC:
 				' becomes empty.
 				lngLen = ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
 				' Over the base length, the pending text is padded and written on its own, and the
-				' pending text returned is empty.
+				' new record is returned as the pending text.
 				If lngLen > intBaseLen Then
 					If strOld = String.Empty Then
 						'一番目の処理
@@ -899,7 +899,7 @@ EXIT_PROC:
 						'基本レコード長を超える場合は新しいレコードを作る
 						strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
 						objSwriter.WriteLine(strOld)
-						strOld = String.Empty
+						strOld = strNew
 					End If
 					strWork = strOld
 				Else
@@ -912,6 +912,7 @@ EXIT_PROC:
 								'多数レコード許容するため、さらにもう一度判定
 								GoTo CHECK_MULTI
 							End If
+							objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 						Else
 							strOld = strOld & strNew
 							'基本レコードの場合は新しいレコードを作る
@@ -930,8 +931,8 @@ EXIT_PROC:
 			' The mixed branch also jumps here when the pending text is empty.
 			If paraStruct.strMultiRec = "YES" Then
 CHECK_MULTI:
-				' With empty pending text, a record at or over the base length is neither kept nor
-				' written here.
+				' With empty pending text, a record over the base length is neither kept nor
+				' written here, and one of exactly the base length is written alone.
 				lngLen = ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
 				'今回のレコードは混合不許可であるため、
 				'現在のパターンでは多数である場合のみ処理
@@ -943,13 +944,13 @@ CHECK_MULTI:
 					End If
 					strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
 					objSwriter.WriteLine(strOld)
-					strOld = String.Empty
+					strOld = strNew
 					strWork = strOld
 				Else
 					If lngLen = intBaseLen Then
 						'基本レコードの長さに達している
 						If strOld = String.Empty Then
-							'最初でのチェックであれば処理を行わない
+							objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 							GoTo NOTHING2
 						End If
 						strOld = strOld & strNew
