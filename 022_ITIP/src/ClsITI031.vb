@@ -580,7 +580,7 @@ LP_EndProc:
         '----------------------------------------------------------------
         'ファイル構成情報メモリテーブルをドロップする
         '----------------------------------------------------------------
-        ITZ99Z.p_ITZ09E.DropConfData("", "", "FIYFMT")
+        ITZ99Z.p_ITZ09E.DropConfData("", "", strFileID)
         Me.Cursor = Cursors.Default
 
     End Sub
@@ -1255,7 +1255,7 @@ LP_EndProc:
                 Return (strOld)
             End If
             intDataLen = ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
-            ' On overflow the pending text is written padded and an empty buffer is returned. When
+            ' On overflow the pending text is written padded and the new record is returned. When
             ' nothing is pending and the new record alone is at least intBaseLen long, control
             ' falls through to the MultiRec test below.
             If intDataLen > intBaseLen Then                                      'データ長チェック
@@ -1263,7 +1263,7 @@ LP_EndProc:
                 Else
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
-                    strOld = String.Empty                                       '退避レコードデータクリア
+                    strOld = strNew
                     Return strOld
                 End If
             ElseIf intDataLen = intBaseLen Then
@@ -1283,6 +1283,7 @@ LP_EndProc:
             End If
             ' Reached only when nothing was pending and the new record alone is at least
             ' intBaseLen long.
+            objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
             If paraStruct.strMultiRec = "YES" Then
                 If strOldMixed = "NO" Then
                     If Not strOld = String.Empty Then                               '退避レコードデータ前処理
@@ -1331,10 +1332,11 @@ LP_EndProc:
                 End If
                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                 objSwriter.WriteLine(strOld)
-                strOld = String.Empty                                           '退避レコードデータクリア
+                strOld = strNew
                 Return (strOld)
             ElseIf intDataLen = intBaseLen Then
                 If strOld = String.Empty Then
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Return (strOld)
                 End If
                 strOld = strOld & strNew
@@ -1737,7 +1739,7 @@ LP_EndProc:
             '桁数設定    ( 行区切で設定する改行コードに応じて、性能設計書の記録様式を変更する )
             '------------------------------------------------------------------------------------------------
             Select Case strIdtLine                                              '行区切で条件分岐
-                ' For TAB and unlisted values only strIdtLine changes here. NewLine keeps the
+                ' For unlisted values only strIdtLine changes here. NewLine keeps the
                 ' StreamWriter default, Environment.NewLine, so CSV records then end in CRLF on
                 ' Windows.
                 Case "CRLF"
@@ -1747,7 +1749,7 @@ LP_EndProc:
                 Case "LF"
                     objSwriter.NewLine = Chr(10)
                 Case "TAB"
-                    strIdtLine = ControlChars.Tab
+                    objSwriter.NewLine = ControlChars.Tab
                 Case Else
                     strIdtLine = ""
             End Select
