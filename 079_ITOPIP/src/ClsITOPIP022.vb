@@ -814,7 +814,7 @@ Public Class ClsITOPIP022
             Case "LF"
                 objSwriter.NewLine = vbLf
             Case "TAB"
-                strIdtLine = vbTab
+                objSwriter.NewLine = vbTab
             Case Else
                 strIdtLine = ""
         End Select
@@ -924,10 +924,11 @@ Public Class ClsITOPIP022
                         objSwriter.WriteLine(strOld)
                         strOld = String.Empty
                     End If
+                    strOld = strOld & strNew
                     Return strOld
                 ElseIf intWriteLen = intBaseLen Then
+                    strOld = strOld & strNew
                     If strOld <> String.Empty Then
-                        strOld = strOld & strNew
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
                         strOld = String.Empty
@@ -946,10 +947,11 @@ Public Class ClsITOPIP022
                 End If
                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                 objSwriter.WriteLine(strOld)
-                strOld = String.Empty
+                strOld = strNew
                 Return strOld
             ElseIf intWriteLen = intBaseLen Then
                 If strOld = String.Empty Then
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Return strOld
                 End If
                 strOld = strOld & strNew
