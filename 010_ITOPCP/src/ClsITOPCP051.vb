@@ -727,8 +727,8 @@ Public Class ClsITOPCP051
 					'レコードのサイズになったので書き込む。
 
 					If strOld = String.Empty Then
-						' With an empty buffer, a record that fills the line by itself is handled
-						' by the MULTIREC rules below instead of being written here.
+						' With an empty buffer, a record that fills the line by itself is written
+						' below, ahead of the MULTIREC rules, instead of here.
 						GoTo Vulerity_Check
 					Else
 						strOld = strOld & strNew
@@ -747,7 +747,7 @@ Public Class ClsITOPCP051
 						'バッファーのデータがあり
 						strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
 						Call objSwriter.WriteLine(strOld)
-						strOld = String.Empty
+						strOld = strNew
 						LP_WriteRecords = strOld
 						Exit Function
 					End If
@@ -758,6 +758,7 @@ Public Class ClsITOPCP051
 				End If
 			End If
 Vulerity_Check:
+			Call objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 			If paraStruct.strMultiRec = "YES" Then
 				If strOldMixed = "NO" Then
 					'混合レコード見。
@@ -817,6 +818,7 @@ Multi_Shori:
 				'レコードのサイズになったので書き込む。
 
 				If strOld = String.Empty Then
+					Call objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 				Else
 					strOld = strOld & strNew
 
@@ -834,7 +836,7 @@ Multi_Shori:
 					'バッファーのデータがあり
 					strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
 					Call objSwriter.WriteLine(strOld)
-					strOld = String.Empty
+					strOld = strNew
 					LP_WriteRecords = strOld
 					Exit Function
 				End If
