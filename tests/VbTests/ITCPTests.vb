@@ -95,6 +95,24 @@ Public Class ITCPTests
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
+    ' 明細を複数レコード (MULTIREC YES) にしても、2 行目の明細は前の行を書いた後で捨てられず、見出し 1 行・明細 2 行が書かれる
+    <Fact>
+    Public Sub ShipmentReportKeepsEveryDetailWhenDetailsAreMultiRecord()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        Dim fmt As String = Path.Combine(root, "conf/8888/TSYFMT.xml")
+        File.WriteAllText(fmt, File.ReadAllText(fmt).Replace("<KEY2>DM</KEY2><KEY3>MULTIREC</KEY3><VALUE>NO", "<KEY2>DM</KEY2><KEY3>MULTIREC</KEY3><VALUE>YES"))
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, '2024/01/05 10:00:00');" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_TAN, DNM_GEN_GAK) VALUES ('8888', 'B', 'G', 'M', 'V1', 20240106, '0000101', 0, '01', '4901', 'りんご', 12, 100, 1200);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_TAN, DNM_GEN_GAK) VALUES ('8888', 'B', 'G', 'M', 'V1', 20240106, '0000101', 0, '02', '4902', 'みかん', 3, 100, 300);" & vbLf)
+        Assert.StartsWith("True|0000101,2,sent", ITBPTests.RunInApp(root, AddressOf JobSendStd, root))
+        Assert.Equal({StdH("0000101"), StdD("01", "4901", "0000012", "りんご"), StdD("02", "4902", "0000003", "みかん")},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
     ' 8888 の出荷報告 (標準版) の見出しと明細 (部署 B・グループ G・店 M・取引先 V1・納品日 2024/01/06、原単価 100 の伝票)、行末の空白は除く
     Friend Shared Function StdH(ByVal den As String) As String
         Return "H" & Fixed(den & "~10", "00~2", "B~4", "G~4", "M~6", "V1~6", "20240106~8", "00000000~8")
