@@ -372,7 +372,7 @@ Public Class ClsITA039
 
             With ITZ99Z.p_ITZ09D
                 If .OpenReader(.p_oleRdr, strSQL) Then
-                  Try
+                    Try
 
                     ' Rows arrive ordered by shop and then product, so the shop slot is
                     ' searched only when the shop code changes. intMseNo keeps the matched
@@ -409,10 +409,10 @@ Public Class ClsITA039
                             End If
                         Next
                     End While
-                  Finally
+                    Finally
                     .p_oleRdr.Close()
                     .p_oleRdr = Nothing
-                  End Try
+                    End Try
                 Else
                     Try
                         .p_oleRdr.Close()
