@@ -103,12 +103,12 @@ Partial Public Class ClsITA061
             ' do not alter dtDNH.
             dtDNH = dsDenpyo.Tables("ITTDNH").Copy
 
-            '伝票行情報
             If dtDNH.Rows.Count = 0 Then
                 'エラーメッセージ表示
                 ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, "CLSITA061")
                 Return False
             End If
+            '伝票行情報
             dr005 = dtDNH.Rows(0)
             strSQL = "SELECT * " & vbCrLf
             strSQL = strSQL & "FROM ITTDNM" & vbCrLf

@@ -1276,8 +1276,8 @@ Public Class ClsITA026
         '   引数:なし
         '   備考:スクロールバー操作により１行だけ移動する
         '-------------------------------------------------------------------------------
-        '入力された内容のチェックを行う
         Dim blnChangeTmp As Boolean = blnChange
+        '入力された内容のチェックを行う
         If LPblnCheckDetail(False) = False Then
             Call LPsubSetEvent(False)
             ctlVScrollBar.Value = intStartRow
