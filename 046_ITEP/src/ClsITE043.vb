@@ -294,9 +294,6 @@ Public Class ClsITE043
 
         'データ更新処理
         With ITZ99Z
-            ' Each row gets its own transaction, committed or rolled back below, so the file is
-            ' not imported all-or-nothing.
-
             strSql = "UPDATE ITMSHO SET " & vbCrLf
 
             ' The configured key column is left out of SET because it is the one matched in WHERE,
@@ -348,6 +345,8 @@ Public Class ClsITE043
                     strSql = strSql & " AND  SHO_HSH_CD = '" & LP_SqlStr(paraRow("SHO_HSH_CD")) & "'"
             End Select
 
+            ' Each row gets its own transaction, committed or rolled back below, so the file is
+            ' not imported all-or-nothing.
             .p_ITZ09D.BeginTrans()
             If .p_ITZ09D.Execute(strSql) Then
                 .p_ITZ09D.CommitTrans()
@@ -389,7 +388,6 @@ Public Class ClsITE043
 
         With ITZ99Z
             '新規マスタ追加
-
             ' This INSERT has no column list, so the 24 values below must follow the ITMSHO column
             ' order exactly. Adding or reordering a table column breaks this statement.
             strSql = "INSERT INTO ITMSHO VALUES(" & vbCrLf
