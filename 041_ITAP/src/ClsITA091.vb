@@ -2285,9 +2285,9 @@ Public Class ClsITA091
             End If
         End If
 
-        ' Only this query reads the second option group. With rdoSizi it lists only rows with
-        ' DSH_NMH_KBN "0" for statements or DSH_BJH_KBN "0" for receipts. rdoZenken adds no
-        ' condition.
+        ' Only this query and LPblnUpdDSH read the second option group. With rdoSizi it lists
+        ' only rows with DSH_NMH_KBN "0" for statements or DSH_BJH_KBN "0" for receipts.
+        ' rdoZenken adds no condition.
         If Me.rdoSizi.Checked Then
             If Me.rdoNouhin.Checked Then
                 LPstrMakeSQL_NOU_BUP = LPstrMakeSQL_NOU_BUP & " and ITTDSH.DSH_NMH_KBN = '0' " & vbCrLf
