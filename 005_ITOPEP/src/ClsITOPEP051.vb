@@ -341,7 +341,7 @@ Public Class ClsITOPEP051
         dtDen = dsDen.Tables(c_STRSSH).Copy
         drcDen = dtDen.Rows
 
-        ' When no rows are found, the caller exits without a message.
+        ' When no rows are found, the caller shows message 10 and exits.
         If drcDen.Count = 0 Then
             Return False
         End If
