@@ -301,10 +301,10 @@ Public Class ClsITI011
                                         'レポートファイルが見つかりません
                                         ITZ99Z.p_ITZ09C.ShowMsgBox(5, Nothing, Me.Text)
 
-                                        ' Leaves the method here, so the statement below is never
-                                        ' attempted and the code at LBL_END does not run.
                                         Me.Cursor = Cursors.Default
                                         Me.Enabled = True
+                                        ' Leaves the method here, so the statement below is never
+                                        ' attempted and the code at LBL_END does not run.
                                         Exit Sub
 
                                     Else

@@ -312,9 +312,9 @@ Public Class ClsITOPEP041
                     dsTemp.Tables(0).Rows.Add(tempDR)
                 End While
 
+                Finally
                 ' The reader is closed and cleared before the empty check, so it is released
                 ' whether or not rows were found.
-                Finally
                 .p_oleRdr.Close()
                 .p_oleRdr = Nothing
                 End Try
