@@ -67,7 +67,7 @@ Public Class clsProcRecv
     ''' <summary>
     ''' Receives files, imports each one, and fills commInfo.RESULT with per-file counts, levels and
     ''' messages. Returns 9900 when the resume prompt is cancelled, 9999 when communication setup
-    ''' fails, 1000 when receiving fails with no files, and -1 on an exception during communication.
+    ''' fails, 1000 when receiving fails with no files, and -1 on an exception.
     ''' Otherwise returns 1 when nothing was received, 0 on success, 101 on import errors, 201 on
     ''' import warnings and 301 on both.
     ''' </summary>

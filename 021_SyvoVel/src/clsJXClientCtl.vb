@@ -51,7 +51,7 @@ Public Class clsJXClientCtl
     Private Const c_RecvOKCode As String = "22"
     ''' <summary>
     ''' c_RecvErrCode and c_SendErrCode are the prefixes put in front of the client's completion
-    ''' code in JXC_DATA_INFO.ResultCode for receive and send results.
+    ''' code in JXC_DATA_INFO.ResultCode for failed receive and send results.
     ''' </summary>
     Private Const c_RecvErrCode As String = "23"
     Private Const c_SendOKCode As String = "24"

@@ -20,7 +20,7 @@ Public Class CylaNorTests
         Process.Start("chmod", "+x """ & f & """").WaitForExit()
     End Sub
 
-    ' 利用者 u01 の設定: 受信 ORD01（BMS バージョンなし = 変換なし）を recv フォルダで受ける
+    ' 利用者 u01 の設定: 受信 ORD01（既定は BMS バージョンなし = 変換なし）を recv フォルダで受け、送信 INV01 を定義する
     Private Shared Function SaveUser(ByVal dir As String, Optional ByVal bmsVersion As String = "") As CylaNor.clsNeoSetInfo
         Dim info As New CylaNor.clsNeoSetInfo
         info.InstallFolder = dir
