@@ -326,7 +326,6 @@ Public Class clsCommunicationProcMain
     '                 2010/06/22 ARGOで複数ファイル受信対応 Argo20100622対応で合わせこみ修正
     '==========================================================================
     Public Function RecvCommunication(Optional ByVal dispFlg As Boolean = False) As clsCommunicationInfo
-        Dim KeyID As String           '履歴用キー
         ' True selects the in-process display thread. False, set when NewDisplay.xml exists,
         ' selects the external display program and the RunCom marker file.
         Dim ErrFlg As Boolean = True  '表示スレッド使用フラグ

@@ -258,8 +258,6 @@ Public Class clsCommunicationProcMain
 #Region "受信処理"
     Public Function RecvCommunication(Optional dispFlg As Boolean = False) As clsCommunicationInfo
 
-        Dim strChainCode As String
-
         Dim CpRacFile As Boolean = True
 
         Try
