@@ -469,7 +469,6 @@ Public Class ITAPTests
         Return Path.Combine(d, "app")
     End Function
 
-    ' Issue 68 group G
     ' 電話受注データ確認プルーフ (ClsITA038): 発注日 (DNH_HAT_DT) の無い伝票も、0 と同じく空欄でプレビューへ
     <Fact>
     Public Sub PhoneOrderProofPrintsASlipWithNoOrderDate()
@@ -489,7 +488,6 @@ Public Class ITAPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobPhoneProof))
     End Sub
 
-    ' Issue 68 group E
     ' --- チェーンモード 8 の取り込みの伝票番号の空きの確認 (ClsITA013.Check_DenCnt_Joyful): 採番が最大で最小へ戻ると、範囲の終わりも最小から数える ---
     Private Shared Sub JobDenRangeWrap()
         Answer(Function()
@@ -550,7 +548,6 @@ Public Class ITAPTests
         Assert.Equal(",M1,J1,,;X,M1,J2,J4,;X,M2,J3,,|,J1,,;X,J2,J3,J4", RunInApp(root, AddressOf JobPickingKinds))
     End Sub
 
-    ' Issue 68 group H
     ' 固定長出力 (ClsITA072 / ClsITA073 の LP_WriteRecords): 複数レコードが基本長ちょうどなら 1 行に、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMultiRecords()
         ITOPTestApp.Answer(Function()
@@ -584,7 +581,6 @@ Public Class ITAPTests
         Assert.Equal("ABCD/EF  /+GHI|ABCD/EF  /+GHI", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMultiRecords))
     End Sub
 
-    ' Issue 68 group F
     ' --- 受信データのピッキングリスト (ClsITA014.CreateDSPicking_M 店別 / CreateDSPicking_S 商品別): 納品日が変わるたびに
     ' 納品日の中のグループ (GRP1) は 1 から数え直す。前の納品日の最後の行と同じ納品先・発信コード・JAN で始まる日も ---
     Private Shared Sub JobPickingGroups()
