@@ -140,9 +140,9 @@ Public Class ClsITOPBP021
             Call ITZ99Z.p_ITZ09C.ShowMsgBox(92, "書式を指定してください。", Me.Text)
             Exit Sub
         End If
-        ' Compares the pickers' Text, not their Value, so this check follows the string order of
-        ' the displayed format.
-        If dtp_NOU_ST.Text > dtp_NOU_end.Text Then
+        ' Converts the pickers' Text to dates, so this check follows calendar order whatever the
+        ' displayed format.
+        If CDate(dtp_NOU_ST.Text) > CDate(dtp_NOU_end.Text) Then
             Call ITZ99Z.p_ITZ09C.ShowMsgBox(92, "開始日 <= 終了日を指定して下さい", Me.Text)
             Exit Sub
         End If
