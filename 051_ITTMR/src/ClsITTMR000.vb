@@ -163,9 +163,13 @@ Public Class ClsITTMR000
                 strSql = String.Empty
                 ' TIME is compared as text. This works because "HHmm" is always four zero-padded
                 ' digits, so text order matches time order. The lower bound is exclusive and the
-                ' upper bound inclusive, so a row runs in exactly one window. The window does not
-                ' wrap midnight: from "2359" to "0000" no row matches.
-                strSql = strSql & "TIME > '" & Format(datFrom, "HHmm") & "' and "
+                ' upper bound inclusive, so a row runs in exactly one window. When the window
+                ' wraps midnight, the two bounds are joined with "or".
+                If Format(datFrom, "HHmm") > Format(datNow, "HHmm") Then
+                    strSql = strSql & "TIME > '" & Format(datFrom, "HHmm") & "' or "
+                Else
+                    strSql = strSql & "TIME > '" & Format(datFrom, "HHmm") & "' and "
+                End If
                 strSql = strSql & "TIME <= '" & Format(datNow, "HHmm") & "' "
 
                 ' Rows are sorted by TIME so jobs run in their scheduled order.
@@ -174,6 +178,7 @@ Public Class ClsITTMR000
                 ' The timer is stopped only when at least one row is due. The jobs show message
                 ' boxes and print. With SynchronizingObject set, queued ticks could otherwise run
                 ' this handler again inside a running job.
+                Try
                 For wklngI = drTemp.GetLowerBound(0) To drTemp.GetUpperBound(0)
                     If wklngI = drTemp.GetLowerBound(0) Then
                         ' タイマーを停止
@@ -216,8 +221,8 @@ Public Class ClsITTMR000
 
                     ' p_strSchemaPath stays empty when DTDPATH is absent.
                     If ITZ99Z.p_ITZ09E.GetConfInfo("DTDPATH", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drEach) Then
-                        strScheduleErr = CStr(drEach(0).Item("VALUE"))
-                        If IsDBNull(strScheduleErr) = False Then
+                        If IsDBNull(drEach(0).Item("VALUE")) = False Then
+                            strScheduleErr = CStr(drEach(0).Item("VALUE"))
                             ITZ99Z.p_strSchemaPath = "..\" & strScheduleErr
                         End If
                     End If
@@ -225,8 +230,8 @@ Public Class ClsITTMR000
                     ' CHAIN_MOD_FLG defaults to 0 when it is absent. It selects the name columns
                     ' in LP_CreateDataSet and the branches in the jobs.
                     If ITZ99Z.p_ITZ09E.GetConfInfo("CHAIN_MOD_FLG", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drEach) Then
-                        strScheduleErr = CStr(drEach(0)("VALUE"))
-                        If IsDBNull(strScheduleErr) = False Then
+                        If IsDBNull(drEach(0)("VALUE")) = False Then
+                            strScheduleErr = CStr(drEach(0)("VALUE"))
                             ITZ99Z.p_intChainMod = CInt(strScheduleErr)
                         Else
                             ITZ99Z.p_intChainMod = 0
@@ -236,8 +241,8 @@ Public Class ClsITTMR000
                     End If
                     ' VERSION defaults to "STD". Only "NSK" takes the NSD path.
                     If ITZ99Z.p_ITZ09E.GetConfInfo("VERSION", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drEach) Then
-                        strScheduleErr = CStr(drEach(0).Item("VALUE"))
-                        If IsDBNull(strScheduleErr) = False Then
+                        If IsDBNull(drEach(0).Item("VALUE")) = False Then
+                            strScheduleErr = CStr(drEach(0).Item("VALUE"))
                             ITZ99Z.p_strVersion = strScheduleErr
                         Else
                             ITZ99Z.p_strVersion = "STD"
@@ -260,6 +265,19 @@ Public Class ClsITTMR000
                         blnSuccess = True
                     End If
                 Next
+                Catch
+                    If blnConnected = True Then
+                        'OLE-DBのコネクション・クローズ
+                        ITZ99Z.p_ITZ09D.p_oleCon.Close()
+                    End If
+                    ITZ99Z = Nothing
+                    ' As after a failed job, the next window starts now, so the rows of this
+                    ' batch are not run again.
+                    datFrom = Now()
+                    ' タイマーを開始
+                    Me.ctlTimer.Start()
+                    Throw
+                End Try
 
                 ' タイマーを開始
                 Me.ctlTimer.Start()
@@ -770,10 +788,12 @@ Public Class ClsITTMR000
                         objPRISATRO023.LP_CreateDataSetProof(objPRISATRO023.LP_CreateSQLProof())
                         MyClsPRISATRO081.dsTemp = objPRISATRO023.dsTempProof
                         If MyClsPRISATRO081.PrintReport() = False Then
+                            MyClsPRISATRO081.Dispose()
                             Return False
                         Else
                             If objPRISATRO023.LPblnUpdSSH() = False Then
                                 Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, "帳票発行日時の更新に失敗しました。", "出荷送信")
+                                MyClsPRISATRO081.Dispose()
                                 Return False
                             End If
                             MyClsPRISATRO081.Dispose()
@@ -1060,6 +1080,7 @@ Public Class ClsITTMR000
                                                     Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, "物品受領書発行日時の更新に失敗しました。", Me.Text)
                                                     'VS2008対応
                                                     MyClsITA091.Dispose()
+                                                    Return False
                                                 Else
                                                     MyClsITA091.Dispose()
                                                 End If
