@@ -15,8 +15,8 @@ Partial Public Class ClsITTMR011
     ''' Index 0 is a blank placeholder. btnAdd_Click treats it as "no file chosen". Every other
     ''' entry must be "ID:name" with a ":" separator.
     ''' </summary>
-    Private objBaf_R As Object()
-    Private objBaf_S As Object()
+    Private objBaf_R As Object() = New Object() {"          "}
+    Private objBaf_S As Object() = New Object() {"          "}
     '--------------------------------------------------
     ' クラス生成処理
     '      ITZ99Z     ☛共有情報保存用Ｃｌｓ
@@ -158,6 +158,7 @@ Partial Public Class ClsITTMR011
         ' The shared connection is closed only here, when the form closes.
         ITZ99Z.p_ITZ09D.p_oleCon.Close()
         ITZ99Z = Nothing
+        MyBase.OnClosed(e)
 
     End Sub
 
@@ -438,7 +439,7 @@ Partial Public Class ClsITTMR011
         objDataTable.AcceptChanges()
 
         'ファイルへ書き込み
-        dsTMR.WriteXml(ITZ99Z.p_ITZ09E.p_strXMLPath & "ITTMR.xml")
+        dsTMR.WriteXml(ITZ99Z.Combine(ITZ99Z.p_ITZ09E.p_strXMLPath, "ITTMR.xml"))
 
         Return True
     End Function
