@@ -374,9 +374,10 @@ Public Class FrmProc
             cInfo.WriteLog(".NET Framework インストールReleaseバージョン：" & dcmGetRelease, False)
             cInfo.WriteLog(".NET Framework 必要Releaseバージョン：" & dcmMinRelease, False)
 
-            ' The installed Release must be strictly greater than 393295 to count as present; an
-            ' equal value still triggers installation.
-            If dcmGetRelease <= dcmMinRelease Then
+            ' The installed Release must be at least 393295 to count as present; a lower value
+            ' triggers installation.
+            If dcmGetRelease < dcmMinRelease Then
+                hklmKey.Close()
                 cInfo.WriteLog(".NET Framework 4.6インストール必要", False)
                 Return False 'Framework4インストール必要
 
@@ -1114,7 +1115,7 @@ ByVal searchPattern As String, ByRef files As System.Collections.ArrayList)
             End If
 
             '通信設定がなければスキップ（TRI_CD＝DUMMY以外）
-            If dsHTTPS.Tables(0).Rows.Count <= 2 Then
+            If dsHTTPS.Tables(0).Rows.Count <= 1 Then
                 '通信設定なし　スキップ
                 cInfo.WriteLog("既存HTTPS通信設定ファイルに通信設定なし：" & strCFHTTPSXMLPath, False)
                 Return True
@@ -1226,6 +1227,7 @@ ByVal searchPattern As String, ByRef files As System.Collections.ArrayList)
             Dim strCFTRNXMLPath As String = System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(cInfo.InstallDirectory, "conf"), chainCode), strCFTRNXMLFile)
             ' This backup path depends on DIR_BACKUP, which FileCopyDir sets. The JX step must
             ' therefore stay after the file copy step in ProcMain.
+            If String.IsNullOrEmpty(DIR_BACKUP) Then MakeBackupDirectory(DIR_BACKUP)
             Dim strCFTRNXMLPathBak As String = System.IO.Path.Combine(System.IO.Path.Combine(DIR_BACKUP, "conf"), chainCode)
             Dim dsCFTRN As New DataSet
 
