@@ -421,9 +421,9 @@ Public Class FrmStart
             'バージョン比較
             xmlVer = CStr(ds.Tables("BASIC_INFO").Rows(0).Item("VERSION"))
 
-            ' The versions are compared as strings, not numbers. Any read failure (missing file,
+            ' The versions are compared part by part, numerically where both parts are numbers. Any read failure (missing file,
             ' no BASIC_INFO table, no rows) returns False, which shows the downgrade message.
-            If xmlVer > cInfo.SetXml.getVersion Then
+            If compareVersion(xmlVer, cInfo.SetXml.getVersion) > 0 Then
                 Return False
             Else
                 Return True
@@ -435,6 +435,21 @@ Public Class FrmStart
 
         End Try
 
+    End Function
+
+    Friend Shared Function compareVersion(ByVal a As String, ByVal b As String) As Integer
+        Dim pa() As String = a.Split("."c)
+        Dim pb() As String = b.Split("."c)
+        For i As Integer = 0 To Math.Min(pa.Length, pb.Length) - 1
+            Dim na As Integer
+            Dim nb As Integer
+            If Integer.TryParse(pa(i), na) AndAlso Integer.TryParse(pb(i), nb) Then
+                If na <> nb Then Return na.CompareTo(nb)
+            ElseIf pa(i) <> pb(i) Then
+                Return String.CompareOrdinal(pa(i), pb(i))
+            End If
+        Next
+        Return pa.Length.CompareTo(pb.Length)
     End Function
 #End Region
 
