@@ -64,7 +64,13 @@ Public Class FrmSuggestions
             End If
 
             cInfo.WriteLog("ユーザ設定機能情報取得開始", False)
-            GetUserFuncInfo()
+            If Not GetUserFuncInfo() Then
+                Dim dsFunc As DataSet = cInfo.SetXml.getSuggestInfo
+                If dsFunc.Tables.Contains("USER_FUNC") AndAlso dsFunc.Tables("USER_FUNC").Rows.Count > 0 Then
+                    ' The feature data is incomplete, so agreement and Next stay unavailable.
+                    chkAgree.Enabled = False
+                End If
+            End If
             cInfo.WriteLog("ユーザ設定機能情報取得終了", False)
 
             ' Each shown feature adds eight controls to the panel, so zero controls means no rows
@@ -585,6 +591,9 @@ Public Class FrmSuggestions
             End If
 
             sz = Nothing
+            sf.Dispose()
+            font.Dispose()
+            g.Dispose()
             sf = Nothing
             font = Nothing
 
