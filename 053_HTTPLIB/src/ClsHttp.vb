@@ -125,11 +125,14 @@ Public Class ClsHTTP
         Dim sw As StreamWriter
         Dim strbuf = String.Empty
         sr = New StreamReader(inFile, System.Text.Encoding.GetEncoding(inEncod))
-        sw = New StreamWriter(outFile, False, System.Text.Encoding.GetEncoding(outEncod))
-        strbuf = sr.ReadToEnd
-        sw.Write(strbuf)
-        sr.Close()
-        sw.Close()
+        Try
+            sw = New StreamWriter(outFile, False, System.Text.Encoding.GetEncoding(outEncod))
+            strbuf = sr.ReadToEnd
+            sw.Write(strbuf)
+            sw.Close()
+        Finally
+            sr.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -205,6 +208,8 @@ Public Class ClsHTTP
 
         Catch ex As System.Exception
             WriteLog(True, False, "CustomEncode", "文字コード変換処理に失敗", ex.Message)
+            objBinReader.Close()
+            objBinWriter.Close()
             Return False
         End Try
 
@@ -259,6 +264,7 @@ Public Class ClsHTTP
                 'レコードの検索
                 drDataRow = dtDataTable.Select(strWorkFilter)
 
+                bytWorkImput = bytInput(lngIndex)
                 If drDataRow.Length > 0 Then
                     bytWorkImput = Val("&H" & drDataRow(0).Item(strOutputCode))
                 End If
@@ -316,6 +322,7 @@ Public Class ClsHTTP
                 'レコードの検索
                 drDataRow = dtDataTable.Select(strWorkFilter)
 
+                bytWorkImput = bytInput(lngIndex)
                 If drDataRow.Length > 0 Then
                     bytWorkImput = Val("&H" & drDataRow(0).Item(strOutputCode))
                 End If
@@ -493,6 +500,7 @@ Public Class ClsHTTP
         Catch e As System.Net.WebException
             ' A non-success HTTP status arrives here as a WebException with Status ProtocolError.
             ' ExceptionStatus then holds that enum value, not the HTTP code.
+            If e.Response IsNot Nothing Then e.Response.Close()
             OutArg.ExceptionStatus = e.Status
             OutArg.ExceptionMsg = e.Message
             WriteLog(True, False, "LPblnCommunication", "レスポンスの取得に失敗", e.Message)
@@ -508,6 +516,7 @@ Public Class ClsHTTP
             OutArg.ExceptionStatus = e.Status
             OutArg.ExceptionMsg = e.Message
             WriteLog(True, False, "LPblnCommunication", "レスポンスストリームの取得に失敗", e.Message)
+            objWebRes.Close()
             Return (False)
         End Try
         WriteLog(False, True, "LPblnCommunication", "GetResponseStream完了")
@@ -516,15 +525,19 @@ Public Class ClsHTTP
         Dim rdr As BinaryReader
         Try
             rdr = New BinaryReader(reqStream)
-            ' ReadBytes is sized by Content-Length. A response without that header has
-            ' ContentLength -1, which makes ReadBytes throw ArgumentOutOfRangeException, and that
-            ' is not caught here. A stream that ends early yields fewer bytes.
-            bytReceive = rdr.ReadBytes(CInt(objWebRes.ContentLength))
+            ' ReadBytes is sized by Content-Length. A response without that header is read
+            ' until the stream ends. A stream that ends early yields fewer bytes.
+            If objWebRes.ContentLength < 0 Then
+                bytReceive = LPbytReadAll(rdr)
+            Else
+                bytReceive = rdr.ReadBytes(CInt(objWebRes.ContentLength))
+            End If
             reqStream.Close()
         Catch e As System.IO.IOException
             OutArg.ExceptionStatus = 999
             OutArg.ExceptionMsg = e.Message
             WriteLog(True, False, "LPblnCommunication", "レスポンスデータの取得に失敗", e.Message)
+            objWebRes.Close()
             Return (False)
         End Try
         WriteLog(False, True, "LPblnCommunication", "ReadBytes完了")
@@ -534,6 +547,16 @@ Public Class ClsHTTP
         WriteLog(False, False, "LPblnCommunication", "処理終了")
         Return (True)
 
+    End Function
+
+    Private Function LPbytReadAll(ByVal rdr As BinaryReader) As Byte()
+        Dim ms As New MemoryStream
+        Dim bytBuf As Byte() = rdr.ReadBytes(4096)
+        Do While bytBuf.Length > 0
+            ms.Write(bytBuf, 0, bytBuf.Length)
+            bytBuf = rdr.ReadBytes(4096)
+        Loop
+        Return ms.ToArray()
     End Function
 
     ''' <summary>
@@ -677,10 +700,16 @@ Public Class ClsHTTP
 
 
         Catch ex As System.IO.IOException
+            If fs IsNot Nothing Then fs.Close()
+            objWebRes.Close()
             OutArg.ExceptionStatus = 999
             OutArg.ExceptionMsg = ex.Message
             WriteLog(True, False, "HttpGetBulk", cmdNo, "レスポンスデータのファイル格納に失敗", ex.Message)
             Return (False)
+        Catch
+            If fs IsNot Nothing Then fs.Close()
+            objWebRes.Close()
+            Throw
         End Try
         '応答データをAPI領域に展開
         OutArg.Status = objWebRes.GetResponseHeader(x_status)
