@@ -715,13 +715,13 @@ Public Class FrmV7AcceptCheckDetails
 
             Dim strCell As String = "Txt_Cell"
 
-            For ctr As Integer = 0 To ds2.Tables(Me.DataTBName2).Rows.Count - 1
-                With ds2.Tables(Me.DataTBName2)
+            For ctr As Integer = 0 To Me.DetailsDataDataRowAry.Length - 1
+                With Me.DetailsDataDataRowAry(ctr)
 
                     ' Marks in red where shipped is not equal to received plus returned.
                     ' Quantities use cells 14, 16 and 18, amounts use 9, 11 and 13, and weights
-                    ' use 15, 17 and 19. Grid row ctr is taken to show ds2 row ctr.
-                    If .Rows(ctr).Item(tmpShipQuant) <> GetDecimalItem(.Rows(ctr).Item(tmpAcceptQuant) + .Rows(ctr).Item(tmpRetQuant)) Then
+                    ' use 15, 17 and 19. Grid row ctr shows the bound detail row ctr.
+                    If .Item(tmpShipQuant) <> GetDecimalItem(.Item(tmpAcceptQuant) + .Item(tmpRetQuant)) Then
 
                         GcMultiRow1.Rows(ctr).Cells(strCell & "14").Style.ForeColor = Color.Red
                         GcMultiRow1.Rows(ctr).Cells(strCell & "16").Style.ForeColor = Color.Red
@@ -729,7 +729,7 @@ Public Class FrmV7AcceptCheckDetails
 
                     End If
 
-                    If .Rows(ctr).Item(tmpShipAmount) <> GetDecimalItem(.Rows(ctr).Item(tmpAcceptAmount) + .Rows(ctr).Item(tmpRetAmount)) Then
+                    If .Item(tmpShipAmount) <> GetDecimalItem(.Item(tmpAcceptAmount) + .Item(tmpRetAmount)) Then
 
                         GcMultiRow1.Rows(ctr).Cells(strCell & "9").Style.ForeColor = Color.Red
                         GcMultiRow1.Rows(ctr).Cells(strCell & "11").Style.ForeColor = Color.Red
@@ -737,7 +737,7 @@ Public Class FrmV7AcceptCheckDetails
 
                     End If
 
-                    If .Rows(ctr).Item(tmpShipWeigth) <> GetDecimalItem(.Rows(ctr).Item(tmpAcceptWeigth) + .Rows(ctr).Item(tmpRetWeigth)) Then
+                    If .Item(tmpShipWeigth) <> GetDecimalItem(.Item(tmpAcceptWeigth) + .Item(tmpRetWeigth)) Then
 
                         GcMultiRow1.Rows(ctr).Cells(strCell & "15").Style.ForeColor = Color.Red
                         GcMultiRow1.Rows(ctr).Cells(strCell & "17").Style.ForeColor = Color.Red
@@ -784,7 +784,7 @@ Public Class FrmV7AcceptCheckDetails
         Try
             'DBEngine　のSQLID,DB名称を取得し、DBECTLクラスにてDBEngineを取得
             'SQLIDは１行目から取得情報をセットする
-            parSQLID = scr.getExtraValue(ex_SQLID & strFlg) + IIf(strFlg <> "1", "2", String.Empty)
+            parSQLID = scr.getExtraValue(ex_SQLID & strFlg)
 
             parDBEname = scr.getExtraValue(ex_DBEname & strFlg)
 
@@ -792,6 +792,8 @@ Public Class FrmV7AcceptCheckDetails
             If parSQLID = String.Empty Or parDBEname = String.Empty Then
                 Throw New Exception("画面制御システムエラー[DBデータ取得][SQLID定義エラー]")
             End If
+
+            parSQLID = parSQLID & IIf(strFlg <> "1", "2", String.Empty)
 
             parDBEngine = Info.DBECTL.getEngine(parDBEname)
         Catch ex As Exception
