@@ -368,6 +368,7 @@ Public Class clsPrivanoControl
 
             ' The counter restarts from 0, so the ReDim below grows the array from empty.
             Me.RecvFileCount = 0
+            Me.PrivanoResultFlg = True
 
             ' ACMS実行結果ファイルを読み込む
             If File.Exists(PrivanoResultFile) = False Then
@@ -518,7 +519,7 @@ Public Class clsPrivanoControl
             Dim strReadLogAry As New ArrayList                      'ログをArrayListに戻したもの
 
             ' Each [INS_PATH] is replaced with the install directory, followed directly by "jar\".
-            ' For the jar paths to be valid, the directory must end with a backslash. For example,
+            ' A backslash is added when the directory does not end with one. For example,
             ' "C:\ACMSlite\" gives "C:\ACMSlite\jar\lite_cl.jar".
             Dim strCpArg As String = "[INS_PATH];[INS_PATH]jar\lite_cl.jar;[INS_PATH]jar\lite_eg.jar"
 
@@ -532,7 +533,7 @@ Public Class clsPrivanoControl
             End If
             javaPath = Path.Combine(PRIVANO_INSTALL_DIR, javaPath)
 
-            strCpArg = strCpArg.Replace("[INS_PATH]", PRIVANO_INSTALL_DIR.Trim)
+            strCpArg = strCpArg.Replace("[INS_PATH]", PRIVANO_INSTALL_DIR.Trim.TrimEnd("\"c) & "\")
 
             strCmd = strCmd & " " & strCmdArg
             ' A non-zero return is treated as failure by every caller. The tool's output lines,
@@ -825,8 +826,11 @@ Public Class clsPrivanoControl
             ' The service is stopped before the copy and started afterwards. Each Shell call waits
             ' for net.exe to exit.
             Call Shell("net.exe stop PRIVANOLite", AppWinStyle.Hide, True, -1)
-            Call System.IO.File.Copy(SrcPath, DestPath, True)
-            Call Shell("net.exe start PRIVANOLite", AppWinStyle.Hide, True, -1)
+            Try
+                Call System.IO.File.Copy(SrcPath, DestPath, True)
+            Finally
+                Call Shell("net.exe start PRIVANOLite", AppWinStyle.Hide, True, -1)
+            End Try
 
 
         Catch ex As Exception
