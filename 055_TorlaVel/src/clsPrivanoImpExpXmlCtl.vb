@@ -673,7 +673,7 @@ Public Class clsPrivanoImpExpXmlCtl
                                 End If
                             Case L7DBCJXU_proxyServer
                                 ' Non-numeric proxy text falls back to 0.
-                                If IsNumeric(oneCildNode.FirstChild.Value) Then
+                                If oneCildNode.HasChildNodes AndAlso IsNumeric(oneCildNode.FirstChild.Value) Then
                                     retInfo(vCount).ProxyUsed = CInt(oneCildNode.FirstChild.Value)
                                 Else
                                     retInfo(vCount).ProxyUsed = 0
@@ -808,7 +808,7 @@ Public Class clsPrivanoImpExpXmlCtl
                         End If
                     Case L7DBCJXU_proxyServer
                         ' Non-numeric proxy text falls back to 0.
-                        If IsNumeric(oneCildNode.FirstChild.Value) Then
+                        If oneCildNode.HasChildNodes AndAlso IsNumeric(oneCildNode.FirstChild.Value) Then
                             retInfo.ProxyUsed = CInt(oneCildNode.FirstChild.Value)
                         Else
                             retInfo.ProxyUsed = 0
@@ -1356,12 +1356,14 @@ Public Class clsPrivanoImpExpXmlCtl
                                     ByVal proxyPass As String, _
                                     ByVal ProxyInfo As Integer, _
                                     ByVal proxyS As String) As Integer
+        Dim sr As System.IO.StreamReader = Nothing
+        Dim sw As System.IO.StreamWriter = Nothing
         Try
             'load CSV
-            Dim sr As New System.IO.StreamReader(strInFile, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            sr = New System.IO.StreamReader(strInFile, System.Text.Encoding.GetEncoding("Shift-JIS"))
             ' The output file is created, or overwritten, before the input is checked, so it
             ' already exists when an empty input throws.
-            Dim sw As New System.IO.StreamWriter(strOutFile, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            sw = New System.IO.StreamWriter(strOutFile, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
             Dim userLine As String
             Dim userItem As String()
@@ -1438,6 +1440,9 @@ Public Class clsPrivanoImpExpXmlCtl
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If sw IsNot Nothing Then sw.Close()
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
     End Function
