@@ -752,7 +752,7 @@ Partial Public Class FrmBaseList
         Me.txtColC15.Name = "txtColC15"
         Me.txtColC15.ObjectJpName = ""
         Me.txtColC15.Size = New System.Drawing.Size(84, 19)
-        Me.txtColC15.TabIndex = 1502
+        Me.txtColC15.TabIndex = 177
         Me.txtColC15.Tag = "txtColC"
         Me.txtColC15.Text = ""
         Me.txtColC15.TextMode = 0
