@@ -523,6 +523,7 @@ Partial Public Class FrmBaseList
 
 
         Catch ex As Exception
+            DetailCtlFlg = False
             MsgBox("画面の作成に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
         End Try
 
