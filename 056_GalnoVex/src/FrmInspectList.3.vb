@@ -51,6 +51,7 @@ Partial Public Class FrmInspectList
 
             '条件にワークグループをセット
             Call setComboWhereGroup()
+            If Me.IsDisposed Then Exit Sub
 
             '一覧初期表示可
             Call setListEnabled(True)
