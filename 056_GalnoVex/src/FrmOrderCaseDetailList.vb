@@ -160,14 +160,14 @@ Public Class FrmOrderCaseDetailList
                 RemoveHandler txtColN8.TextChanged, AddressOf txtColN_TextChanged
 
                 '変更理由 cboColR
-                RemoveHandler cboColR1.TextChanged, AddressOf cboColR_SelectedIndexChanged
-                RemoveHandler cboColR2.TextChanged, AddressOf cboColR_SelectedIndexChanged
-                RemoveHandler cboColR3.TextChanged, AddressOf cboColR_SelectedIndexChanged
-                RemoveHandler cboColR4.TextChanged, AddressOf cboColR_SelectedIndexChanged
-                RemoveHandler cboColR5.TextChanged, AddressOf cboColR_SelectedIndexChanged
-                RemoveHandler cboColR6.TextChanged, AddressOf cboColR_SelectedIndexChanged
-                RemoveHandler cboColR7.TextChanged, AddressOf cboColR_SelectedIndexChanged
-                RemoveHandler cboColR8.TextChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR1.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR2.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR3.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR4.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR5.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR6.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR7.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
+                RemoveHandler cboColR8.SelectedIndexChanged, AddressOf cboColR_SelectedIndexChanged
 
                 '賞味期限 txtColS
                 RemoveHandler txtColS1.TextChanged, AddressOf txtColS_TextChanged
@@ -418,6 +418,7 @@ Public Class FrmOrderCaseDetailList
         Catch ee As Exception
 
             MsgBox("画面の制御に失敗しました(入力チェック)" & vbCrLf & ee.Message & vbCrLf & ee.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            Return True
 
         End Try
     End Function
