@@ -25,6 +25,7 @@ Public Class FrmOrderDataOutput
         ' Settings and lists load when the form opens, after the constructor has set DISPLAY_ID
         ' and DataID.
         Me.Display()
+        MyBase.OnLoad(e)
     End Sub
 
     '****************************************************
