@@ -17,6 +17,8 @@ Partial Public Class FrmOrderObmebex
 #Region " Form_Load "
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
 
+        MyBase.OnLoad(e)
+
         Me.MakeInitDisplay()
 
     End Sub
@@ -150,7 +152,7 @@ Partial Public Class FrmOrderObmebex
 
     ''' <summary>
     ''' Stores the tick as the upper-case string "TRUE" or "FALSE", the same values the tick-all and
-    ''' untick-all buttons write. Any exception here is swallowed without a message.
+    ''' untick-all buttons write. Any exception here is reported in a message box.
     ''' </summary>
     Private Sub setSelCheck(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -173,7 +175,8 @@ Partial Public Class FrmOrderObmebex
             End If
 
         Catch ex As Exception
-
+            DetailCtlFlg = False
+            MsgBox("画面の制御に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
         End Try
 
     End Sub
@@ -616,11 +619,13 @@ Partial Public Class FrmOrderObmebex
             ' プレビュー
             prtOut.startPrintOut(True, False)
 
-            '印刷日付更新
-            UpdateDate(scr.getExtraValue("UPDATE_PRINT"))
+            If prtOut.blnPrintOutFlg Then
+                '印刷日付更新
+                UpdateDate(scr.getExtraValue("UPDATE_PRINT"))
 
-            '再検索
-            Call Me.SearchButtonClick()
+                '再検索
+                Call Me.SearchButtonClick()
+            End If
 
         Catch ex As Exception
             Throw ex
