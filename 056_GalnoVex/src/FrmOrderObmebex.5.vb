@@ -286,7 +286,7 @@ errproc:
                 strWriteBuf += StrEdit.getFixString("0", 1, 3, 0)
 
                 '22. 納品数(ARS2501数量単位（規格）納品方法　16－29 CS部）
-                If DrAry(i)("CKOL_DELV_FORM_CD") = "1" Then
+                If DrItem2String(DrAry(i)("CKOL_DELV_FORM_CD")) = "1" Then
                     '23. ZERO*4 24. 納品単位（ARS2501数量単位（規格）発注単位（SINの21－25CS合計)）
                     strWriteBuf += StrEdit.getFixString(DrItem2String(DrAry(i)("CKOD_UNIT_QUANT")), 1, 4, 0)
                     strWriteBuf += StrEdit.getFixString(DrItem2String(DrAry(i)("CKOD_UNIT")), 1, 4, 0)
@@ -300,7 +300,7 @@ errproc:
                 strWriteBuf += StrEdit.getFixString("0", 1, 6, 0)
                 strWriteBuf += StrEdit.getFixString("0", 1, 4, 0)
                 '25. (ARS2500発注数を原単位にした発注個数)
-                If DrAry(i)("CKOL_DELV_FORM_CD") = "1" Then
+                If DrItem2String(DrAry(i)("CKOL_DELV_FORM_CD")) = "1" Then
                     ' Delivery form "1" already puts its quantity and unit in the two fields
                     ' above, so its order-quantity field is written as zero. Other forms zero
                     ' those fields and write CKOD_QUANT here instead.
@@ -400,15 +400,13 @@ errproc:
                 SaveFileDialog1.InitialDirectory = "C:\"
             End If
 
-            ' The dialog result is not checked, so the box takes whatever FileName holds after the
-            ' dialog closes.
-            SaveFileDialog1.ShowDialog()
-
-            If SaveFileDialog1.FileName <> String.Empty Then
+            ' The box takes the dialog's FileName only when the user confirms the dialog.
+            If SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso SaveFileDialog1.FileName <> String.Empty Then
                 txtFilePath.Text = SaveFileDialog1.FileName
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Text)
         End Try
     End Sub
 
