@@ -503,6 +503,7 @@ Public Class FrmOrderOtherDetailList
 
         Catch ex As Exception
             MsgBox("画面の制御に失敗しました(入力チェック)" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace(), MsgBoxStyle.Exclamation, Me.Text)
+            Return True
         End Try
 
     End Function
