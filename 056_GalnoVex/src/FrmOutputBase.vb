@@ -186,6 +186,7 @@ Partial Public Class FrmOutputBase
             ' opens.
             Application.DoEvents()
             MsgBox("ファイル出力が完了しました", MsgBoxStyle.Information, Me.Text)
+            Return True
         Catch ioExcept As IT2InOutException
             If Not IsNothing(TH) Then
                 TH.DisplayEndProc()
@@ -763,6 +764,8 @@ Partial Public Class FrmOutputBase
     End Sub
 
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
+        MyBase.OnClosing(e)
+        If e.Cancel Then Return
         Try
 
             ' The path is saved only after an export has been attempted; closing without one
