@@ -281,10 +281,14 @@ Partial Public Class FrmReceiveList
             Select Case intType
                 Case 0
                     '印刷
-                    startPrintOut(False, True)
+                    If Not startPrintOut(False, True) Then
+                        MsgBox("印刷処理に失敗しました" & vbNewLine & ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                    End If
                 Case 1
                     'プレビュー
-                    startPrintOut(True, True)
+                    If Not startPrintOut(True, True) Then
+                        MsgBox("印刷処理に失敗しました" & vbNewLine & ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
+                    End If
             End Select
 
             printProc = Nothing
@@ -399,7 +403,7 @@ Partial Public Class FrmReceiveList
             End If
 
             If Not getDBdata(ParentDs, True, True, DcHash) Then
-                MsgBox("印刷処理に失敗しました" & vbNewLine & printProc.ERR_MSG)
+                MsgBox("印刷処理に失敗しました" & vbNewLine & ERR_MSG)
                 Return False
             End If
 
@@ -508,25 +512,27 @@ Partial Public Class FrmReceiveList
 
             ' 2008/05/21 本番障害対応： メッセージボックスでエラーが発生するため、ERR_MSG使用に改修
             Dim prt As New CaldaLio.clsPrint(printProc.printDs, printProc.strRptFile, printProc.strSettingFile, printProc.strReportID)
-            If Not prt.PrepareReport(False) = True Then
-                ERR_MSG = "印刷処理失敗"
-                Return False
-            End If
-
-            If blnPreview Then
-                prt.ShowDialog()
-            Else
-                If Not prt.PrintReport Then
-                    ERR_MSG = "印刷処理失敗"  'エラー
+            Try
+                If Not prt.PrepareReport(False) = True Then
+                    ERR_MSG = "印刷処理失敗"
                     Return False
                 End If
-            End If
 
-            blnPrintOutFlg = prt.PrintOutFlg
+                If blnPreview Then
+                    prt.ShowDialog()
+                Else
+                    If Not prt.PrintReport Then
+                        ERR_MSG = "印刷処理失敗"  'エラー
+                        Return False
+                    End If
+                End If
 
+                blnPrintOutFlg = prt.PrintOutFlg
 
-            prt.Dispose()
-            prt = Nothing
+            Finally
+                prt.Dispose()
+                prt = Nothing
+            End Try
 
             If blnPrintOutFlg And blnUpdate Then
 
