@@ -443,6 +443,7 @@ Partial Public Class FrmReceiveList
 
         Catch ex As Exception
             MsgBox("画面の作成に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            setHandleOn()
         End Try
     End Sub
 
