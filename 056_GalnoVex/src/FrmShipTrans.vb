@@ -344,6 +344,7 @@ Partial Public Class FrmShipTrans
 
 			' reportIDAry holds IDs only for checked boxes, in box order, so intReportIDAry
 			' counts how many of them have been printed so far.
+			updateDate = Now()
 			If chkRpt1.Checked = True Then
 				' getOutData_Print replaces OutDs, so the transmission data set is no longer
 				' available from here on.
@@ -399,9 +400,8 @@ Partial Public Class FrmShipTrans
 			WhereHash.Add(WhereColName, System.DBNull.Value, "NOT")
 			WhereHash.Add(UpdateColumn, System.DBNull.Value)
 			makeSQLWhere(WhereHash)
-			' updateDate is assigned here. getOutData_Print and PrintOutDataSet read the same
-			' field.
-			updateDate = Now()
+			' updateDate is assigned in SendProc before printing. getOutData_Print and
+			' PrintOutDataSet read the same field.
 			ColumnHash.Add(UpdateColumn, updateDate)
 
 			engine.makeDataRowUpdate(Trow, UpdateSqlID)
@@ -409,13 +409,18 @@ Partial Public Class FrmShipTrans
 			' The update runs in its own transaction. A True result from executeSQL is handled
 			' as failure and rolled back.
 			engine.engineTransStart()
-			If engine.executeSQL(UpSql) Then
+			Try
+				If engine.executeSQL(UpSql) Then
+					engine.engineTransRollBack()
+					MsgBox("出荷送信更新処理に失敗しました", MsgBoxStyle.Critical, Me.Text)
+					Exit Function
+				Else
+					engine.engineTransCommit()
+				End If
+			Catch exSql As Exception
 				engine.engineTransRollBack()
-				MsgBox("出荷送信更新処理に失敗しました", MsgBoxStyle.Critical, Me.Text)
-				Exit Function
-			Else
-				engine.engineTransCommit()
-			End If
+				Throw
+			End Try
 		Catch ex As Exception
 			Throw ex
 		End Try
