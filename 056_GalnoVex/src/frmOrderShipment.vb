@@ -179,7 +179,15 @@ Public Class FrmOrderShipment
             '条件初期値設定
             Dim whereHash As New WeldeVio.IT2EXHashTable
 
-            ' No ship-date condition is added here, unlike the search button.
+            ' Same ship-date conditions as the search button for the selected view.
+            If rdbFixed.Checked = True Then
+                whereHash.Add(scr.getExtraValue("SHIPFIX_DATE"), DBNull.Value, "NOT")
+                whereHash.Add(scr.getExtraValue("SHIPSEND_DATE"), DBNull.Value)
+            ElseIf rdbNoFix.Checked = True Then
+                whereHash.Add(scr.getExtraValue("SHIPFIX_DATE"), DBNull.Value)
+            ElseIf rdbSended.Checked = True Then
+                whereHash.Add(scr.getExtraValue("SHIPSEND_DATE"), DBNull.Value, "NOT")
+            End If
             scr.setGroupDBData(Me.grpList.Name, whereHash)
             'コンボボックス設定
             '一覧データがある場合コンボの設定
