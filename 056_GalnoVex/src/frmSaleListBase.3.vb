@@ -46,6 +46,7 @@ Partial Public Class frmSaleListBase
 
             '検索条件コンボボックス
             setComboWhereGroup()
+            If Me.IsDisposed Then Exit Sub
 
             'リスト取得及び表示
             SearchButtonClick()
