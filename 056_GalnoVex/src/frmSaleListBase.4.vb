@@ -76,6 +76,7 @@ Partial Public Class frmSaleListBase
                 Source.executeSQL(strSql)
             Next
             Source.engineTransCommit()
+            Return True
         Catch ex As Exception
             Try
                 ' A rollback error is swallowed so the original exception is the one rethrown.
@@ -243,6 +244,8 @@ Partial Public Class frmSaleListBase
             End If
 
         Catch ex As Exception
+            MsgBox("ファイルパスが正しくありません" & vbNewLine _
+                   & ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text)
         End Try
     End Sub
 
