@@ -117,6 +117,7 @@ Public Class frmSalePlanList
             Next
 
             'CSV出力の成功を返す
+            sw.Flush()
             Return True
 
         Catch ex As Exception
