@@ -119,6 +119,8 @@ Public Class frmSaleStoreList
                 sw.WriteLine(strOutData)
             Next
 
+            sw.Flush()
+
             'CSV出力の成功を返す
             Return True
 
