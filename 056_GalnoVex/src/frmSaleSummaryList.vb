@@ -110,6 +110,8 @@ Public Class frmSaleSummaryList
                 sw.WriteLine(strOutData)
             Next
 
+            sw.Flush()
+
             'CSV出力の成功を返す
             Return True
 
