@@ -77,7 +77,7 @@ Public Class ClsFuncCalculation
 
     ''' <summary>
     ''' A taxRate of 0 is treated as unset and replaced by BaseTax, so a zero rate cannot be passed
-    ''' in. Any taxType other than 01, 02 or 05 yields 0.
+    ''' in. Any taxType other than 01 or 02 yields 0.
     ''' </summary>
     Public Function GetShipmentAmountOfTax(ByVal valCostMoney As Decimal, ByVal taxType As String, ByVal taxRate As Decimal, ByVal BaseTax As Decimal, ByVal DecimalTaxType As Integer, ByVal maxValue As Decimal) As Decimal
         Try
@@ -94,7 +94,7 @@ Public Class ClsFuncCalculation
                     ' 10 / 110 = 100.
                     CalcValue = valCostMoney * taxRate / (100 + taxRate)
 
-                Case "02", "05" ' 外税  非課税
+                Case "02" ' 外税
                     ' 課税額 =　原価額　ｘ　税率
 
                     CalcValue = valCostMoney * taxRate / 100
@@ -142,7 +142,7 @@ Public Class ClsFuncCalculation
 
                     CalcValue = valClaimMoney * taxRate / (100 + taxRate)
 
-                Case "02", "05" ' 外税  非課税
+                Case "02" ' 外税
                     ' 課税額 =　料金額　ｘ　税率
 
                     CalcValue = valClaimMoney * taxRate / 100
