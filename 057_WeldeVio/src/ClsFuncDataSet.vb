@@ -18,7 +18,7 @@ Public Class ClsFuncDataSet
             ' かつ, 設定されている値が空白でない場合
             If Table.Columns.Contains(strColName) _
                     AndAlso Not IsDBNull(Dr(strColName)) _
-                    AndAlso Not Dr(strColName) = String.Empty Then
+                    AndAlso Not String.Empty.Equals(Dr(strColName)) Then
                 Value = Dr(strColName)
             End If
             Return Value
@@ -169,8 +169,8 @@ Public Class ClsFuncDataSet
                 Dr(ColumnName) = ObjValue
                 Exit Sub
             End If
-            ' Defaults are "" for strings, 0 for numerics and DBNull for dates. Every other type,
-            ' Boolean included, gets "". A missing column makes getColType throw.
+            ' Defaults are "" for strings, 0 for numerics and DBNull for dates. Other value types,
+            ' Boolean included, get their type's default; any other type gets "". A missing column makes getColType throw.
             Select Case getColType(Dr, ColumnName)
                 Case ClsCst.TYP_STRING
                     Dr(ColumnName) = ""
@@ -179,7 +179,8 @@ Public Class ClsFuncDataSet
                 Case ClsCst.TYP_DATE
                     Dr(ColumnName) = DBNull.Value
                 Case Else
-                    Dr(ColumnName) = ""
+                    Dim ColType As Type = Dr.Table.Columns(ColumnName).DataType
+                    If ColType.IsValueType Then Dr(ColumnName) = Activator.CreateInstance(ColType) Else Dr(ColumnName) = ""
             End Select
         Catch ex As Exception
             Throw ex
