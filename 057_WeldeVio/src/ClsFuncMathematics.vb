@@ -16,7 +16,7 @@ Public Class ClsFuncMathematics
     ' 小数点以下切り上げ(ゼロ方向へ）
     Function RoundUp(ByVal X As Decimal, ByVal s As Integer) As Decimal
         Dim K As Decimal
-        K = 10 ^ Math.Abs(s)
+        K = 10 ^ s
         Dim H As Decimal
         H = K * X
         ' Any remaining fraction raises the last digit: RoundUp(1.231, 2) = 1.24, but
