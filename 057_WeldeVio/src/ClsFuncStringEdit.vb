@@ -47,9 +47,13 @@ Public Class ClsFuncStringEdit
                 Case "INTEGER", "INT32", "INT64", "INT16", "LONG"
                     ' 数値に変換できればする
                     If IsNumeric(strValue) = True Then
-                        ' CInt also serves INT64 and LONG, so values outside Int32 range throw
-                        ' OverflowException. Fractions round to even, so "2.5" gives 2.
-                        Value = CInt(strValue)
+                        ' INT64 and LONG convert with CLng, the other types with CInt.
+                        ' Fractions round to even, so "2.5" gives 2.
+                        If strType.ToUpper = "INT64" OrElse strType.ToUpper = "LONG" Then
+                            Value = CLng(strValue)
+                        Else
+                            Value = CInt(strValue)
+                        End If
                     Else
                         Value = 0
                     End If
@@ -294,7 +298,7 @@ Public Class ClsFuncStringEdit
                     Else
                         cnvstring = Dr(strDBColName)
                     End If
-                    Return DBLQUOT + cnvstring + DBLQUOT
+                    Return DBLQUOT + cnvstring.Replace(DBLQUOT, DBLQUOT + DBLQUOT) + DBLQUOT
                 Case ClsCst.TYP_INTEGER
                     If IsNothing(Dr(strDBColName)) Or IsDBNull(Dr(strDBColName)) Then
                         cnvstring = "0"
