@@ -34,7 +34,9 @@ Public Class ClsFuncValueCheck
                 If (ct.text.ToString.Trim = String.Empty) Then
                     ct.BackColor = System.Drawing.Color.Red
                     '２度操作しなくてもいいようにフォーカスセットは1度だけ
-                    If Focused = False Then
+                    Dim frm As System.Windows.Forms.Form = ct.FindForm()
+                    If Focused = False AndAlso (frm Is Nothing OrElse frm.ActiveControl Is Nothing OrElse _
+                        frm.ActiveControl.BackColor <> System.Drawing.Color.Red OrElse frm.ActiveControl.Text.Trim <> String.Empty) Then
                         ct.Focus()
                         Focused = True
                     End If
