@@ -555,8 +555,9 @@ Public Class ClsObjectSetProperty
                         Else
                             EX_objCombo.Text = 0
                         End If
+                    Else
+                        EX_objCombo.Text = Trim(SETTING)
                     End If
-                    EX_objCombo.Text = Trim(SETTING)
 
                 Case "MAXLENGTH"
                     ' Integer.Parse without a check means a non-numeric or decimal value is
