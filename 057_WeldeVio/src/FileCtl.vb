@@ -108,10 +108,11 @@ Public Class ClsProcessCtl
 
             Dim ps As Process = Process.Start(pStartInfo)
 
-            ' All of stdout is read before any of stderr, so stderr lines always come after
+            ' stdout and stderr are read at the same time, and stderr lines always come after
             ' the stdout lines in resultOut.
+            Dim errRead As System.Threading.Tasks.Task(Of String) = ps.StandardError.ReadToEndAsync()
             Dim result As String = ps.StandardOutput.ReadToEnd()
-            result = result & ps.StandardError.ReadToEnd()
+            result = result & errRead.Result
             ' ExitCode can only be read once the process has exited.
             ps.WaitForExit()
             Dim code As Integer = ps.ExitCode
@@ -123,7 +124,7 @@ Public Class ClsProcessCtl
             ' 実行結果の標準出力文字列の改行コードで分解
             Dim msi As MemoryStream = New MemoryStream(System.Text.Encoding.GetEncoding(OutEncode).GetBytes(result))
             ' ReadLine splits on CR, LF and CRLF alike.
-            Dim sri As StreamReader = New StreamReader(msi)
+            Dim sri As StreamReader = New StreamReader(msi, System.Text.Encoding.GetEncoding(OutEncode))
 
 
             ' バッチ実行結果のログファイルへの出力
@@ -151,6 +152,9 @@ Public Class ClsProcessCtl
             Return code
 
         Catch ex As Exception
+            If sw IsNot Nothing Then
+                sw.Close()
+            End If
             Throw ex
         End Try
     End Function
