@@ -200,7 +200,7 @@ Public Class IT2EXCtextBox
 						Next
 
 						' 文字数をチェック
-						If LPByteCount(strSelText) > intMaxLength Then
+						If intMaxLength > 0 AndAlso LPByteCount(strSelText) > intMaxLength Then
 							' intMaxLength counts Shift-JIS bytes, not characters: with 10,
 							' five full-width characters fill the field.
 							Call MyMsgBox("最大文字数を超過しました" & vbCrLf & "バイト数 : " & intMaxLength.ToString)
@@ -326,16 +326,16 @@ not_change:
 
 			End Select
 
-			If HighlightText = True Then                       ' 全選択
-				SelectionStart = 0
-				SelectionLength = Text.Length
-			End If
-
 			If intTextMode = NUM_MODE Then
 				' With intActive already 1, the Text setter writes decValue.ToString without
 				' strFormat. Format symbols therefore can't fail IsNumeric or the
 				' decimal-place count.
 				Text = decValue.ToString
+			End If
+
+			If HighlightText = True Then                       ' 全選択
+				SelectionStart = 0
+				SelectionLength = Text.Length
 			End If
 
 		End If
@@ -477,9 +477,9 @@ not_change:
 		' so -2.7 becomes -2.
 		If intTextMode = NUM_MODE And blnFractionMode = True Then
 			Select Case intFractionType
-				Case 1	'四捨五入
+				Case 1	'切り捨て
 					ValueText = FuncMath.RoundDown(decvaluetext, intDec)
-				Case 2	'切り捨て
+				Case 2	'四捨五入
 					ValueText = FuncMath.Round(decvaluetext, intDec)
 				Case 3	'切り上げ
 					ValueText = FuncMath.RoundUp(decvaluetext, intDec)
