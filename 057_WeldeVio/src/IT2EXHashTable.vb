@@ -36,6 +36,9 @@ Public Class IT2EXHashTable
 				If MyBase.Contains(key) Then Remove(key)
 				' An overwritten key moves to the end of the order.
 				Add(key, value)
+				If AddInfo <> String.Empty Then
+					myAddInfo1.Add(key, AddInfo)
+				End If
 			Else
 				'上書き無しで登録する場合、Key値の前に@を付加して登録するが
 				'10回以上重複する場合は例外を返す
