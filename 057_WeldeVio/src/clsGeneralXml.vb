@@ -570,11 +570,13 @@ Public Class clsGeneralXml
             End If
             'カラム２の検索文字列
             If strKey2.Length > 0 Then
-                SelectString = SelectString & " AND KEY2='" & strKey2 & "'"
+                If Not String.IsNullOrEmpty(SelectString) Then SelectString = SelectString & " AND "
+                SelectString = SelectString & "KEY2='" & strKey2 & "'"
             End If
             'カラム３の検索文字列
             If strKey3.Length > 0 Then
-                SelectString = SelectString & " AND KEY3='" & strKey3 & "'"
+                If Not String.IsNullOrEmpty(SelectString) Then SelectString = SelectString & " AND "
+                SelectString = SelectString & "KEY3='" & strKey3 & "'"
             End If
 
             Dim DrAry() As DataRow
