@@ -4,10 +4,9 @@ Public Class Logger
 
     '父フォルダが存在しない場合は、ログファイルのフォルダも作成する
     Public Overloads Shared Sub OutputLogFile(ByVal strFilePath As String, ByVal strMsg As String)
-        ' A bare file name gives an empty folder part, and CreateDirectory then throws. This
-        ' sub does not catch that.
+        ' A bare file name gives an empty folder part, and no folder is created for it.
         Dim strDirPath As String = Path.GetDirectoryName(strFilePath)
-        If Not System.IO.Directory.Exists(strDirPath) Then
+        If Not String.IsNullOrEmpty(strDirPath) AndAlso Not System.IO.Directory.Exists(strDirPath) Then
             'フォルダの作成
             System.IO.Directory.CreateDirectory(strDirPath)
         End If
@@ -35,7 +34,7 @@ Public Class Logger
     End Sub
 
     ''' <summary>
-    ''' Each call appends two lines, a "Time yyyy/MM/dd hh:mm:ss" stamp and then the message.
+    ''' Each call appends two lines, a "Time yyyy/MM/dd HH:mm:ss" stamp and then the message.
     ''' Any failure is swallowed, so logging never throws to the caller.
     ''' </summary>
     Public Overloads Shared Sub OutputLog2(ByVal strFilePath As String, ByVal strMsg As String)
@@ -50,7 +49,7 @@ Public Class Logger
             sw = New StreamWriter(fs)
 
             'ファイルに書き込む文字列(たとえば)
-            strData = "Time " & Format(Date.Now, "yyyy/MM/dd hh:mm:ss")
+            strData = "Time " & Format(Date.Now, "yyyy/MM/dd HH:mm:ss")
             '指定されたパスに、改行付きでテキストを書き込む
             sw.WriteLine(strData)
             sw.WriteLine(strMsg)
