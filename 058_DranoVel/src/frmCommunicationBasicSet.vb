@@ -239,6 +239,7 @@ Public Class frmCommunicationBasicSet
         Catch ex As Exception
             MsgBox("画面表示に想定外のエラーが発生しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical, Me.Text)
         End Try
+        MyBase.OnLoad(e)
     End Sub
 
 End Class
