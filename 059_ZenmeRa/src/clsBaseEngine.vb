@@ -150,6 +150,7 @@ Public Class clsBaseEngine
             Me.log.DEBUG("MDBの切断終了 MDB=" & myDB.strDBpath)
 
             myEngineStatus = 0
+            Return True
 
         Catch ex As Exception
 
