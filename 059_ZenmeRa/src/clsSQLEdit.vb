@@ -69,7 +69,7 @@ Public Class clsSQLEdit
 
             sSelect = sXml.makeComboColumn(paraDr) 'SELCT文作成
 
-            sWhere = makeSQLWhere(BeforeWhereHash, sWhere) 'wHash.getWhere()
+            sWhere = makeSQLWhere(BeforeWhereHash, opt_paraWhwhere) 'wHash.getWhere()
 
             sWhere = sXml.makeWhere(paraDr, sWhere) 'Where文存在の場合は作成
             sWhere = makeSQLWhere(afterWhereHash, sWhere) 'wHashAFTER.getWhere()
