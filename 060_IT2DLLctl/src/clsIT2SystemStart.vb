@@ -1068,6 +1068,7 @@ Public Class clsIT2SystemStart
             sql = "SELECT BST_SYA_CD,BST_BST_NM " & _
                    "FROM ITMBST WHERE BST_DATA_KBN='0' AND BST_FIL_NUM2 <> 2 GROUP BY BST_SYA_CD,BST_BST_NM "
 
+            cdbManage.DBClose()
             cdbManage = New TelteVik.clsdbctl(Path.Combine(info.DIR_MDB, "quateRen.mdb")) 'mdb/quateRen.mdb
             cdbManage.DBOpen()
 
@@ -1363,7 +1364,7 @@ Public Class clsIT2SystemStart
             info.MAX_ITEM_TAX = 9999999999D
             info.MAX_QUANT = 999999.9D
             info.MAX_UNIT_QUANT = 999999
-            info.MAX_WEIGHT = 9999999999D
+            info.MAX_WEIGHT = 9999999.999D
         End Try
 
 
