@@ -300,7 +300,7 @@ Public Class clsRegistHistory
         Try
             ' The start row carries Date.MinValue as its end time and an empty result code.
             ' registEndCommunication later overwrites them using the returned number.
-            Return registCommunicationHistory(strProtocol, Now, Date.MinValue, intSRType, strDataKind, 0, strFilePath, 0, "", 0)
+            Return registCommunicationHistory(strProtocol, Now, Date.MinValue, intSRType, strDataKind, 0, strFilePath, 0, "", intLevel)
         Catch ex As Exception
             Throw ex
         End Try
@@ -576,7 +576,7 @@ Public Class clsRegistHistory
         '**************************************************** 
         Try
             ' Passing -1 makes the size come from the file at strFilePath.
-            Return registCommunicationHistoryNotDBE(strProtocol, Now, Date.MinValue, intSRType, strDataKind, 0, strFilePath, 0, "", 0, -1)
+            Return registCommunicationHistoryNotDBE(strProtocol, Now, Date.MinValue, intSRType, strDataKind, 0, strFilePath, 0, "", intLevel, -1)
         Catch ex As Exception
             Throw ex
         End Try
