@@ -131,6 +131,7 @@ Public Class FrmV7MapSetFixInDetails
             If OutXml.initOutputXml = False Then
                 MsgBox("画面起動に失敗しました" & vbNewLine & "入力定義ファイル(DEF)が存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
             Dim SetList As New ArrayList
@@ -432,6 +433,11 @@ Public Class FrmV7MapSetFixInDetails
                 If DragNode.Text.IndexOf(c_IDENT_NAME) >= 0 Then
                     Exit Sub
                 End If
+                '必須項目かどうかをチェック
+                If NodeMoveTree = 1 AndAlso DragNode.ImageIndex = 1 Then
+                    MsgBox(DragNode.Text & "は必須項目のためレイアウトから外すことはできません", MsgBoxStyle.Exclamation, Me.Text)
+                    Exit Sub
+                End If
 
                 Me.TreeView1.Nodes.Remove(DragNode)
                 If DragNode.Text.IndexOf(c_SPACE_NAME) < 0 Then
@@ -730,8 +736,6 @@ Public Class FrmV7MapSetFixInDetails
             Dim DetailHash As Hashtable
             Dim RecDr, ColDr, LastRecDr As System.Data.DataRow
 
-            ixml.setRecordDetailClear(RecordNo)
-
             Dim RecordEnd As Integer
             RecordEnd = 0
 
@@ -752,10 +756,12 @@ Public Class FrmV7MapSetFixInDetails
                     RecordEnd = (DetailHash.Item(c_ColStart) + DetailHash.Item(c_ColLen))
                 End If
             Next
-            If RecordEnd > txtRecLen.ValueText Then
+            If RecordEnd - 1 > txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbNewLine & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+
+            ixml.setRecordDetailClear(RecordNo)
 
             For Each RecDefine As TreeNode In Me.TreeView1.Nodes
                 '識別子や空白ならばXMLに落とさず次に
@@ -792,7 +798,7 @@ Public Class FrmV7MapSetFixInDetails
             End If
 
             'もとに戻す
-            ixml.MyDs = ixmlCopyDs
+            ixml.MyDs = ixmlCopyDs.Copy()
             makeTreeView()
             Me.Refresh()
 
