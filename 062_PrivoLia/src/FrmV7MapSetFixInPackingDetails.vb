@@ -724,9 +724,9 @@ Public Class FrmV7MapSetFixInPackingDetails
                 End If
 
                 ''設定値クリア
-                Integer.TryParse(strStart, Me.txtLength.Text)
-                Integer.TryParse(strAZttr, Me.cboAttribute.SelectedIndex)
-                Integer.TryParse(strFewLen, Me.txtFewLen.Text)
+                Integer.TryParse(Me.txtLength.Text, strStart)
+                Integer.TryParse(Me.cboAttribute.SelectedIndex, strAZttr)
+                Integer.TryParse(Me.txtFewLen.Text, strFewLen)
 
                 targetIndex = 0
                 targetIndex = Me.TreeView2.Nodes.IndexOf(targetNode)
@@ -752,6 +752,8 @@ Public Class FrmV7MapSetFixInPackingDetails
                         Me.TreeView2.Nodes.Insert(targetIndex, target)
                     End If
 
+                Else
+                    Me.TreeView1.Nodes.Remove(target)
                 End If
 
                 ' Only a drag that started in TreeView1 moves the entry to RecordOutHash;
@@ -1287,9 +1289,6 @@ Public Class FrmV7MapSetFixInPackingDetails
             Dim tmpDr As System.Data.DataRow
             Dim detailDr As System.Data.DataRow
 
-            ' Clears this record's detail rows so they can be rebuilt from the two trees.
-            ixml.setRecordDetailClear(Me.RecordNo)
-
             ''開始位置、長さのチェック
             ''左から右にかけて　切れ目無く続いているかチェック
             For Each tmpTreeNode As TreeNode In Me.TreeView1.Nodes
@@ -1313,10 +1312,10 @@ Public Class FrmV7MapSetFixInPackingDetails
 
                 End If
 
-                ' Tracks the furthest end, start plus length, of any node, fillers included, to
-                ' compare against the record length.
-                If wkDataStartInt < (tmphashtable(Me.c_ColStart) + tmphashtable(Me.c_ColLen)) Then
-                    wkDataStartInt = tmphashtable(Me.c_ColStart) + tmphashtable(Me.c_ColLen)
+                ' Tracks the furthest last byte, start plus length minus one, of any node, fillers
+                ' included, to compare against the record length.
+                If wkDataStartInt < (tmphashtable(Me.c_ColStart) + tmphashtable(Me.c_ColLen) - 1) Then
+                    wkDataStartInt = tmphashtable(Me.c_ColStart) + tmphashtable(Me.c_ColLen) - 1
                 End If
 
             Next
@@ -1327,6 +1326,9 @@ Public Class FrmV7MapSetFixInPackingDetails
                        Me.Text)
                 Return False
             End If
+
+            ' Clears this record's detail rows so they can be rebuilt from the two trees.
+            ixml.setRecordDetailClear(Me.RecordNo)
 
             For Each tmpTreeNode As TreeNode In Me.TreeView1.Nodes
 
@@ -1442,7 +1444,7 @@ Public Class FrmV7MapSetFixInPackingDetails
             End If
 
             ' Restores the snapshot taken in the constructor and rebuilds both trees from it.
-            ixml.MyDs = Me.ixmlCopyDs
+            ixml.MyDs = Me.ixmlCopyDs.Copy
             Me.makeTreeView()
             Me.Refresh()
         Catch ex As Exception
