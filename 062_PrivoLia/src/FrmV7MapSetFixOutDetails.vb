@@ -258,6 +258,7 @@ Public Class FrmV7MapSetFixOutDetails
                 MsgBox("画面起動に失敗しました" & vbCrLf _
                         & "入力定義ファイル(DEF)が存在しませんでした", MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Me.Close()
+                Return False
             End If
 
 
@@ -748,10 +749,6 @@ Public Class FrmV7MapSetFixOutDetails
     Private Function setInputXml() As Boolean
 
         Try
-            ' Existing detail rows for this record are cleared first, so the rows written below
-            ' replace the whole layout.
-            Me.oxml.setRecordDetailClear(RecordNo)
-
             'レイアウトの最後アドレス調査用
             Dim ColStart As Integer = 0
 
@@ -776,10 +773,14 @@ Public Class FrmV7MapSetFixOutDetails
 
             '設定されているレイアウトにおいて　レコード定義を２つ設定必要になる
 
-            If ColStart > Me.txtRecLen.ValueText Then
+            If ColStart - 1 > Me.txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+
+            ' Existing detail rows for this record are cleared once the checks pass, so the rows
+            ' written below replace the whole layout.
+            Me.oxml.setRecordDetailClear(RecordNo)
 
             Dim DrNode As DataRow
             Dim MyNodeDr As DataRow
@@ -1057,9 +1058,11 @@ Public Class FrmV7MapSetFixOutDetails
         Try
             Dim htWork As New System.Collections.Hashtable
 
-            ' This needs a selected node in TreeView1; with none, the exception path closes the
-            ' dialog. A length change rewrites the entry and shifts the starts of all following
-            ' nodes.
+            ' This needs a selected node in TreeView1; with none, the change is ignored. A length
+            ' change rewrites the entry and shifts the starts of all following nodes.
+            If IsNothing(Me.TreeView1.SelectedNode) Then
+                Exit Sub
+            End If
             Me.setNewDetailInfo(Me.TreeView1.SelectedNode.Text, _
                                 CInt(Me.txtLength.ValueText), _
                                 CInt(Me.txtStart.ValueText), _
@@ -1136,7 +1139,7 @@ Public Class FrmV7MapSetFixOutDetails
             End If
             ' Restores the copy taken in the constructor, which is the data as it was when the
             ' dialog opened. Both trees are then rebuilt from it.
-            oxml.MyDS = Me.oxmlCopyDs
+            oxml.MyDS = Me.oxmlCopyDs.Copy
 
             Me.makeTreeView()
             Me.Refresh()
