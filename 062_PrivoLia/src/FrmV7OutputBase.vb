@@ -330,7 +330,7 @@ Public Class FrmV7OutputBase
                 Application.DoEvents()
 
                 'スケジューラ対応
-                If blnResultDisp = True Then
+                If blnResultDisp = True And result = True Then
                     MsgBox("ファイル出力が完了しました", MsgBoxStyle.Information, Me.Text)
                 End If
 
@@ -1289,20 +1289,23 @@ Public Class FrmV7OutputBase
             End If
 
             ' Slot 01 is already filled by the seed row's own aliases, so the barcode count starts
-            ' at 1. The print count starts at 1 only when the seed row is a print row (type "1").
-            Dim cntBarcode As Integer = 1
+            ' at 1 only when the seed row is a barcode row (type "0"). The print count starts at 1
+            ' only when the seed row is a print row (type "1").
+            Dim cntBarcode As Integer = 0
             Dim cntTestPrint As Integer = 0
             dr = DataDs.Tables(0).Rows(0)
 
             OldBasisKey = CType(DataDs.Tables(0).Rows(0)("PTB_INDEX"), String)
             ' A basis row with no matching PRICETAG_LOOP row has a null loop type after the LEFT
-            ' JOIN. In that case nothing is exported.
-            If DBNull.Value Is DataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE") Then
-                Return False
+            ' JOIN. In that case the basis is exported with empty loop slots.
+            Dim vLoopType As String = String.Empty
+            If Not DBNull.Value Is DataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE") Then
+                vLoopType = CType(DataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE"), String)
             End If
-            Dim vLoopType As String = CType(DataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE"), String)
             If vLoopType = "1" Then
                 cntTestPrint = 1
+            ElseIf vLoopType = "0" Then
+                cntBarcode = 1
             End If
 
             ' Row 0 seeds the first output row, so merging starts at row 1. Each later row with
@@ -1375,11 +1378,13 @@ Public Class FrmV7OutputBase
                     OutDs.Tables(0).ImportRow(dr)
                     dr = DataDs.Tables(0).Rows(cnt)
                     OldBasisKey = CType(DataDs.Tables(0).Rows(cnt)("PTB_INDEX"), String)
-                    cntBarcode = 1
+                    cntBarcode = 0
                     cntTestPrint = 0
-                    vLoopType = CType(DataDs.Tables(0).Rows(cnt)("PTL_LOOP_TYPE"), String)
+                    vLoopType = Convert.ToString(DataDs.Tables(0).Rows(cnt)("PTL_LOOP_TYPE"))
                     If vLoopType = "1" Then
                         cntTestPrint = 1
+                    ElseIf vLoopType = "0" Then
+                        cntBarcode = 1
                     End If
                 End If
             Next
@@ -1407,6 +1412,7 @@ Public Class FrmV7OutputBase
             OutDs.Tables(0).ImportRow(dr)
         Catch e As Exception
             MsgBox(e.Message + vbCrLf + e.StackTrace, MsgBoxStyle.Critical, Me.Text)
+            Throw
         End Try
     End Function
 
