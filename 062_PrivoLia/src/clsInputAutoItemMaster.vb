@@ -170,19 +170,23 @@ Public Class clsInputAutoItemMaster
 
         Catch ex As Exception
             ' The inner Try swallows failures of the rollback or the history write, so the
-            ' original error is the one rethrown. This includes the case where InputDefineData was
-            ' never created. Level 9 marks the run as failed.
+            ' original error is the one rethrown. The history is written also when no transaction
+            ' was open or InputDefineData was never created. Level 9 marks the run as failed.
             Try
-                Call InputDefineData.InsertDBRollBack()
+                ' No transaction is open before InsertDB, and the rollback then throws.
+                Try
+                    If InputDefineData IsNot Nothing Then Call InputDefineData.InsertDBRollBack()
+                Catch exRb As Exception
+                End Try
 
                 Call HistoryObj.registInOutHistoryNotDBE(0, 0, strDataID _
-                        , CLng(DrAry.Length) _
-                        , CLng(InputDefineData.InsertParentCount) _
-                        , CLng(InputDefineData.InsertChildCount) _
-                        , CLng(InputDefineData.UpdateParentCount) _
-                        , CLng(InputDefineData.UpdateChildCount) _
-                        , CLng(InputDefineData.ErrParentCount) _
-                        , CLng(InputDefineData.ErrChildCount) _
+                        , CLng(If(DrAry Is Nothing, 0, DrAry.Length)) _
+                        , CLng(If(InputDefineData Is Nothing, 0, InputDefineData.InsertParentCount)) _
+                        , CLng(If(InputDefineData Is Nothing, 0, InputDefineData.InsertChildCount)) _
+                        , CLng(If(InputDefineData Is Nothing, 0, InputDefineData.UpdateParentCount)) _
+                        , CLng(If(InputDefineData Is Nothing, 0, InputDefineData.UpdateChildCount)) _
+                        , CLng(If(InputDefineData Is Nothing, 0, InputDefineData.ErrParentCount)) _
+                        , CLng(If(InputDefineData Is Nothing, 0, InputDefineData.ErrChildCount)) _
                         , strInputFile, "商品マスタ自動登録エラー:" & ex.Message, 9)
             Catch exp As Exception
 
