@@ -281,6 +281,8 @@ Public Class clsInputProcMain
     '----------------------------------------------------------------------
     Public Function DataInputOnlineForFixedFile(ByVal strFile As String, ByVal ChainMode As Integer) As Boolean
         Try
+            intInputType = 0
+            strInputFile = strFile
             Select Case ChainMode
                 Case 3
                     ' CK処理の場合は、データID特定で処理対象を確定している
@@ -305,12 +307,12 @@ Public Class clsInputProcMain
             Return True
 
         Catch ioEx As IT2InOutException
-            Call RecHistory(ioEx.Message)
+            Call RecHistory(ioEx.Message, 0, 9)
             ErrMsg = ioEx.Message
             Return False
         Catch ex As Exception
             '-- ログ書込み
-            Call RecHistory(ex.Message)
+            Call RecHistory(ex.Message, 0, 9)
             ErrMsg = ex.Message
             Return False
         End Try
@@ -371,7 +373,12 @@ Public Class clsInputProcMain
             Return True
         Catch ex As Exception
             ErrMsg = Mid(ex.Message, 1, 255)
-            Call RecHistory(Mid(ErrMsg, 1, 255), clsip.intInCount, 0, 0, 0, 0, clsip.intInCount, clsip.intInCount, 9)
+            If clsip Is Nothing Then
+                Call RecHistory(Mid(ErrMsg, 1, 255), 0, 0, 0, 0, 0, 0, 0, 9)
+            Else
+                Call RecHistory(Mid(ErrMsg, 1, 255), clsip.intInCount, 0, 0, 0, 0, clsip.intInCount, clsip.intInCount, 9)
+                priceTagInputCount = clsip.intIndexConsecutive
+            End If
             Return False
         End Try
     End Function
