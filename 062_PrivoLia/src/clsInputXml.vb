@@ -1458,7 +1458,7 @@ Public Class clsInputXml
             For i = 0 To DrAry.Length - 1
                 ' Rows where either column is blank after trimming are skipped. A SUM_DB_COLUMN
                 ' that appears twice makes Hashtable.Add throw.
-                If Not (DrAry(i)(c_SUM_DB_COLUMN).trim = String.Empty Or DrAry(i)(c_CAL_DB_COLUMN).trim = String.Empty) Then
+                If Not (DrAry(i)(c_SUM_DB_COLUMN).ToString.Trim = String.Empty Or DrAry(i)(c_CAL_DB_COLUMN).ToString.Trim = String.Empty) Then
                     '更新カラムと値を追加する
                     ht.Add(DrAry(i)(c_SUM_DB_COLUMN), DrAry(i)(c_CAL_DB_COLUMN))
                 End If
@@ -2144,7 +2144,7 @@ Public Class clsInputXml
         Try
             Dim strValue As String
             If Xmlds.Tables.Contains(c_AUTO_TRADENUMBER) = False Then
-                Return False
+                Return String.Empty
             End If
             strValue = String.Empty
             strValue = Xmlds.Tables(c_AUTO_TRADENUMBER).Rows(0).Item(c_PARENT_COLUMN_NAME)
@@ -2161,7 +2161,7 @@ Public Class clsInputXml
         Try
             Dim strValue As String
             If Xmlds.Tables.Contains(c_AUTO_TRADENUMBER) = False Then
-                Return False
+                Return String.Empty
             End If
             strValue = String.Empty
             strValue = Xmlds.Tables(c_AUTO_TRADENUMBER).Rows(0).Item(c_CHILD_COLUMN_NAME)
@@ -2260,6 +2260,7 @@ Public Class clsInputXml
         Try
             ' This empties the detail rows of every record number, not just one.
             Xmlds.Tables(c_RECORD_DETAILS).Rows.Clear()
+            Return True
         Catch ex As Exception
             Throw ex
         End Try
