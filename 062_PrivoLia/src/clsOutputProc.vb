@@ -83,8 +83,8 @@ Public Class clsOutputProc
                 ' definition for every data type.
                 Case "DAI", "DAS", "DSS"
                     XmlDefaultFile = Path.Combine(strXmlDir, XmlDefaultFile)
-                    XmlUserFile = Path.Combine(strXmlDir, XmlDefaultFile)
-                    XmlUserFixedFile = Path.Combine(strXmlDir, XmlDefaultFile)
+                    XmlUserFile = XmlDefaultFile
+                    XmlUserFixedFile = XmlDefaultFile
                 Case Else
                     XmlDefaultFile = Path.Combine(strXmlDir, XmlDefaultFile)
                     XmlUserFile = Path.Combine(strXmlDir, XmlUserFile)
@@ -295,6 +295,8 @@ Public Class clsOutputProc
             ' Every failure is rethrown with a stage prefix, the inner message and the stack
             ' trace.
             Throw New System.Exception("データ出力固定長処理:" & ex.Message & ControlChars.CrLf & ex.StackTrace)
+        Finally
+            If Not ostream_CSV Is Nothing Then ostream_CSV.Close()
         End Try
 
     End Function
@@ -387,6 +389,8 @@ Public Class clsOutputProc
 
         Catch ex As Exception
             Throw New System.Exception("データ出力CSV処理:" & ex.Message & ControlChars.CrLf & ex.StackTrace)
+        Finally
+            If Not ostream_CSV Is Nothing Then ostream_CSV.Close()
         End Try
 
     End Function
@@ -700,6 +704,8 @@ Public Class clsOutputProc
 
         Catch ex As Exception
             Throw New System.Exception("データ出力CSV処理:" & ex.Message & ControlChars.CrLf & ex.StackTrace)
+        Finally
+            If Not ostream_CSV Is Nothing Then ostream_CSV.Close()
         End Try
 
     End Function
@@ -721,8 +727,9 @@ Public Class clsOutputProc
             For i = 1 To splitAry.Length - 1
                 If IsNothing(splitAry(i)) Then
                     strCsvLine += ","
+                Else
+                    strCsvLine += splitAry(i) & ","
                 End If
-                strCsvLine += splitAry(i) & ","
             Next
             strCsvLine = strCsvLine.Substring(0, strCsvLine.Length - 1)
             procSplit2CSV = strCsvLine
