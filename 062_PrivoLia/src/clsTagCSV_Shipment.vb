@@ -110,12 +110,21 @@ Public Class clsTagCSV_Shipment
     Private Function UpdateOutData() As Boolean
         Dim ret_SQL As Long
         Try
+            ' 出力した伝票のOL_INDEXを集める
+            Dim keyList As New System.Collections.Generic.List(Of String)
+            Dim isTextKey As Boolean = (OutDs.Tables(0).Columns("OL_INDEX").DataType Is GetType(String))
+            For Each row As DataRow In OutDs.Tables(0).Rows
+                Dim keyVal As String = row("OL_INDEX").ToString()
+                If isTextKey Then keyVal = "'" & Replace(keyVal, "'", "''") & "'"
+                If Not keyList.Contains(keyVal) Then keyList.Add(keyVal)
+            Next
             ' トランザクションスタート
             DBengine.engineTransStart()
             ' データの更新
             Dim strSQL As String
             ' These conditions match the SELECT in GetOutData: confirmed (OL_SHIPFIX_DATE set) and
-            ' not yet sent (OL_SHIPTRANS_DATE null). Setting OL_SHIPTRANS_DATE keeps these rows
+            ' not yet sent (OL_SHIPTRANS_DATE null), limited to the OL_INDEX values written to the
+            ' file. Setting OL_SHIPTRANS_DATE keeps these rows
             ' out of the next export. Single quotes in the codes are doubled, so O'K becomes
             ' 'O''K' and stays inside the literal.
             strSQL = " UPDATE ORDERSHIP_LIST " & _
@@ -123,7 +132,8 @@ Public Class clsTagCSV_Shipment
                      " WHERE ORDERSHIP_LIST.OL_CHAIN_CD = '" & Replace(ChainCode, "'", "''") & "' " & _
                      " AND ORDERSHIP_LIST.OL_CLAIM_CD = '" & Replace(UserCode, "'", "''") & "' " & _
                      " AND ORDERSHIP_LIST.OL_SHIPFIX_DATE is not NULL " & _
-                     " AND ORDERSHIP_LIST.OL_SHIPTRANS_DATE is NULL "
+                     " AND ORDERSHIP_LIST.OL_SHIPTRANS_DATE is NULL " & _
+                     " AND ORDERSHIP_LIST.OL_INDEX IN (" & String.Join(",", keyList.ToArray()) & ") "
 
             ' SQL文の実行
             ret_SQL = DBengine.executeSQL(strSQL)
