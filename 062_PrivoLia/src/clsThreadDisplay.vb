@@ -50,9 +50,15 @@ Public Class clsThreadDisplay
     Public Sub DisplayEndProc()
         Dim state As Threading.ThreadState
 
-        If Not IsNothing(DispFrm) Then
-            DispFrm.Enabled = False
-            DispFrm.Hide()
+        Dim frm As frmProcDisp = DispFrm
+        If Not IsNothing(frm) Then
+            Try
+                frm.Invoke(New MethodInvoker(Sub()
+                                                 frm.Enabled = False
+                                                 frm.Hide()
+                                             End Sub))
+            Catch ex As System.Exception
+            End Try
         End If
 
         If IsNothing(Disp_Thread) Then Exit Sub
