@@ -138,7 +138,7 @@ Public Class clsV7InputAutoItemMaster
                         ' row or a null value gives an empty field.
                         Dim strMasterKey As String = Mapcsv.getValue(c_INDEX, "0")
                         Dim strDetailKey As String = Mapcsv.getValue(c_INDEX, "1")
-                        Dim strKeyVal As String = OrderDetailAry(f_Num)(strDetailKey)
+                        Dim strKeyVal As String = If(IsDBNull(OrderDetailAry(f_Num)(strDetailKey)), "", OrderDetailAry(f_Num)(strDetailKey))
 
                         Dim OrderListRows As DataRow()
 
@@ -195,7 +195,10 @@ Public Class clsV7InputAutoItemMaster
             ' exception is the one rethrown. History records it at level 9.
             Try
                 proc.DBRollBack()
-                HistoryObj.registInOutHistoryNotDBE(0, 0, PDM_ID, OrderDetailAry.Length, _
+            Catch ex1 As Exception
+            End Try
+            Try
+                HistoryObj.registInOutHistoryNotDBE(0, 0, PDM_ID, If(OrderDetailAry Is Nothing, 0, OrderDetailAry.Length), _
                                                     proc.InsertParentCount, proc.InsertChildCount, _
                                                     proc.UpdateParentCount, proc.UpdateChildCount, proc.ErrParentCount, proc.ErrChildCount, _
                                                     strInputFile, "商品マスタ自動登録エラー:" & ex.Message, 9)
