@@ -124,10 +124,9 @@ Partial Public Class clsV7InputProc
                 alTemp = CType(htItemLimit(strLimitKey), ArrayList)
 
                 ' Under chain mode 16001 and data ID "SHO", only the first 6 characters are
-                ' looked up in the allowed list. The value must have at least 6 characters
-                ' here, or Substring throws and the exception leaves this function.
+                ' looked up in the allowed list. A shorter value is looked up as it is.
                 If info.CHAIN_MODE = 16001 AndAlso strDataID = "SHO" Then
-                    Return alTemp.Contains(strValue.Substring(0, 6))
+                    Return alTemp.Contains(Strings.Left(strValue, 6))
                 End If
 
                 Return alTemp.Contains(strValue)
@@ -160,11 +159,10 @@ Partial Public Class clsV7InputProc
                 userUsed = ixml.getUserUsed(ItemInfoDrAry(idx))
                 csvNo = ixml.getCSVno(ItemInfoDrAry(idx))
 
-                ' An item with input type 1 ends the check for the whole row as passed, so
-                ' items after it in ItemInfoDrAry are not checked. AttributeCheck skips only
-                ' that one item.
+                ' An item with input type 1 is skipped, and the rest of the row is still
+                ' checked, as in AttributeCheck.
                 If inputType = 1 Then
-                    Return True
+                    Continue For
                 End If
 
                 If userUsed = 0 Then
