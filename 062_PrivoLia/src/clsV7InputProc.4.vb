@@ -533,9 +533,9 @@ Partial Public Class clsV7InputProc
                     '親テーブルのリレーションに使用している項目を変数に格納しキー項目を作成
                     ParentKey = ""
                     For r As Integer = 0 To RelationAryLst.Count - 1
-                        ' Key values are joined with no separator, so ("1","23") and ("12","3")
-                        ' both give "123" and their rows are grouped together.
-                        ParentKey = ParentKey & chkDBnull(ParentDataRow.Item(RelationAryLst(r)))
+                        ' Key values are joined with a null character between them, so
+                        ' ("1","23") and ("12","3") give different keys.
+                        ParentKey = ParentKey & If(r > 0, vbNullChar, String.Empty) & chkDBnull(ParentDataRow.Item(RelationAryLst(r)))
                     Next
                     log.DEBUG("親テーブルのリレーション情報取得を終了")
 
@@ -642,7 +642,7 @@ Partial Public Class clsV7InputProc
 
                     Catch ex As Exception
                         '予期せぬ事態にシーケンスを-1する
-                        InsertParentCount -= 1
+                        If ParentDataRow.RowState <> DataRowState.Detached Then InsertParentCount -= 1
                         ParentInsertFlg = False
                         ErrAryLst.Add((mcsv + 1).ToString & "番目のデータにて格納エラーがありました:データが重複しているか、またはデータが不正です。")
                         Return False
