@@ -333,6 +333,7 @@ LabelEndError2:
                         '新規データ
                         blnNomalParentFlg = True
                         normalInputFlg = False
+                        returnProcInt = 0
                     End If
                 Else
                     'データが存在していた場合
@@ -372,6 +373,7 @@ LabelEndError2:
                                 InsertParentCount -= 1
                             End If
                             ErrParentCount += 1
+                            blnErrParentFlg = True
                             blnNomalParentFlg = False
                         End If
 
@@ -399,7 +401,7 @@ LabelEndError2:
                             Next
                         End If
 
-                        blnNomalParentFlg = True
+                        blnNomalParentFlg = (returnProcInt = 0)
 
                         '更新する表示を行う
                         normalInputFlg = True
@@ -430,6 +432,8 @@ LabelEndError2:
                                                 ErrChildCount += 1
                                                 blnNomalChildFlg = False
                                                 blnErrChildFlg = True
+                                                ChildReccount += 1
+                                                Continue For
                                             End If
                                         End If
                                     End If
@@ -441,7 +445,7 @@ LabelEndError2:
                                         If ChildRow.Item(h.Value) IsNot DBNull.Value Then
                                             '数字項目かチェック
                                             If IsNumeric(ChildRow.Item(h.Value)) Then
-                                                If ChildReccount = 1 Then
+                                                If ChildReccount = 1 OrElse Not IsNumeric(ParentROW(h.Key)) Then
                                                     ParentROW(h.Key) = CDec(ChildRow.Item(h.Value))
                                                 Else
                                                     ParentROW(h.Key) = CDec(ParentROW(h.Key)) + CDec(ChildRow.Item(h.Value))
