@@ -347,8 +347,8 @@ Partial Public Class clsV7InputProc
 
             ''XMLファイルフルパス作成
             XmlDefaultFile = Path.Combine(strXmlDir, XmlDefaultFile)
-            XmlUserFile = Path.Combine(strXmlDir, XmlUserFile)
-            XmlUserFixedFile = Path.Combine(strXmlDir, XmlUserFixedFile)
+            If XmlUserFile <> String.Empty Then XmlUserFile = Path.Combine(strXmlDir, XmlUserFile)
+            If XmlUserFixedFile <> String.Empty Then XmlUserFixedFile = Path.Combine(strXmlDir, XmlUserFixedFile)
 
             ''処理タイプ：「バッチ」の場合、ユーザーXMLファイル・ユーザーXMLマスタ履歴ファイルが存在しない場合はdefaultXMLをコピー
             If ProcType > 0 Then
@@ -683,6 +683,11 @@ Partial Public Class clsV7InputProc
 
                 limitDBrow = Nothing
                 If ItemLimitDBsEngineCtl.makeDataRowSelect(limitDBrow, ixml.getLimitDBSQL(DBGroupDrAry(intGroupCnt))) = False Then
+                    If startFLG = True Then
+                        If Not ItemLimitDBsEngineCtl.engineStop = True Then
+                            log.ERR("DBエンジンストップに失敗しました")
+                        End If
+                    End If
                     Throw New IT2InOutException(ItemLimitDBsEngineCtl.ERR_MSG)
                 End If
 
@@ -700,6 +705,7 @@ Partial Public Class clsV7InputProc
                 Dim strSqlEdit As New clsSQLEdit
                 Dim strTableName As String
                 LimitParamhashTable = New IT2EXHashTable
+                LimitWherehashTable = New IT2EXHashTable
 
 
                 ' テーブル名をxmlから取得
@@ -805,11 +811,10 @@ Partial Public Class clsV7InputProc
                         limitColumnName = ixml.getLimitDBColumn(limitDrAry(intListCnt))
                         If ItemLimitDBDsHash.Contains(limitGroup) Then
                             ' Select("") returns every row of the group's first table. Each cell
-                            ' is stored as it came from the database, without conversion to
-                            ' String.
+                            ' is stored in its string form, so it compares with the input value.
                             limitDsRow = CType(ItemLimitDBDsHash(limitGroup), DataSet).Tables(0).Select("")
                             For intLimitDsCnt As Integer = 0 To limitDsRow.Length - 1
-                                limitArry.Add(limitDsRow(intLimitDsCnt).Item(limitColumnName))
+                                limitArry.Add(limitDsRow(intLimitDsCnt).Item(limitColumnName).ToString())
                             Next
                         Else
                             'DB定義なしエラー
@@ -861,8 +866,8 @@ Partial Public Class clsV7InputProc
                     If info.CHAIN_MODE = 16001 AndAlso strDataID = "SHO" Then
                         ' For chain mode 16001 with data ID SHO, only the first six characters are
                         ' compared against the allowed list, so "123456AB" passes when "123456" is
-                        ' allowed. The value must be at least six characters long or Substring
-                        ' throws.
+                        ' allowed. A value shorter than six characters is rejected.
+                        If Len(strValue) < 6 Then Return False
                         Return limitArrayList.Contains(strValue.Substring(0, 6))
                     Else
                         Return limitArrayList.Contains(strValue)
@@ -1024,6 +1029,7 @@ Partial Public Class clsV7InputProc
 
         Try
             '必須項目数分回す
+            If IsNothing(MustAryLst) Then Return True
             For i As Integer = 0 To MustAryLst.Count - 1
 
                 ' The row array is the same object that is stored in MemCsv, so writing c_NO_VALUE
