@@ -841,7 +841,7 @@ Public Class frmMapSetFixInDetails
 
     ''' <summary>
     ''' Writes TreeView1 back into the record details of RecordNo. Returns False when the identifier
-    ''' is not at its fixed start byte, or when the furthest start+length exceeds the record length.
+    ''' is not at its fixed start byte, or when the last byte used lies beyond the record length.
     ''' </summary>
     Private Function setInputXml() As Boolean
         Dim RecordData As Hashtable
@@ -868,7 +868,7 @@ Public Class frmMapSetFixInDetails
                 End If
             Next
 
-            If intEnd > txtRecLen.ValueText Then
+            If intEnd - 1 > txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" + vbCrLf + "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 setInputXml = False
                 Exit Function
@@ -886,9 +886,9 @@ Public Class frmMapSetFixInDetails
                     RecordDetailNewDr = ixml.getRecordDetailNewDr()
                     Call ixml.setRecordDetailRecordNo(RecordDetailNewDr, RecordNo)
 
-                    ' The column row is looked up by the node's text, which is the item name used
-                    ' as the node label.
-                    Call ixml.getColumnDataRow(ColumnDataDr, CType(nodeTreeView2, TreeNode).Text)
+                    ' The column row is looked up by the column number stored in DataNameHash for
+                    ' the node's text, which is the item name used as the node label.
+                    Call ixml.getColumnDataRow(ColumnDataDr, DataNameHash.Item(CType(nodeTreeView2, TreeNode).Text))
                     Call ixml.setRecordDetailCsvNo(RecordDetailNewDr, ixml.getCSVno(ColumnDataDr))
                     Call ixml.setRecordDetailColumnLength(RecordDetailNewDr, RecordData.Item(c_ColLen))
                     Call ixml.setRecordDetailColumnAttribute(RecordDetailNewDr, RecordData.Item(c_Colatrr))
@@ -912,7 +912,7 @@ Public Class frmMapSetFixInDetails
                 Exit Sub
             End If
             ' Restores the snapshot, then rebuilds the trees and RecordInHash from it.
-            ixml.MyDs = ixmlCopyDs
+            ixml.MyDs = ixmlCopyDs.Copy
             Call makeTreeView()
             Me.Refresh()
 
