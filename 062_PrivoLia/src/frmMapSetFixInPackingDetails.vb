@@ -353,9 +353,9 @@ Public Class frmMapSetFixInPackingDetails
                 Dim ColAtr As Integer
                 Dim ColFew As Integer
 
-                Integer.TryParse(CStr(ColLen), txtLength.Text)
-                Integer.TryParse(CStr(ColAtr), cboAttribute.SelectedIndex)
-                Integer.TryParse(CStr(ColFew), txtFewLen.Text)
+                Integer.TryParse(txtLength.Text, ColLen)
+                Integer.TryParse(CStr(cboAttribute.SelectedIndex), ColAtr)
+                Integer.TryParse(txtFewLen.Text, ColFew)
 
                 '識別子項目の場合移動処理しない
                 If (tr.Text.IndexOf(c_IDENT_NAME) >= 0) Then Exit Sub
@@ -605,9 +605,9 @@ Public Class frmMapSetFixInPackingDetails
             Dim ColAtr As Integer
             Dim ColFew As Integer
 
-            Integer.TryParse(CStr(ColLen), txtLength.Text)
-            Integer.TryParse(CStr(ColAtr), cboAttribute.SelectedIndex)
-            Integer.TryParse(CStr(ColFew), txtFewLen.Text)
+            Integer.TryParse(txtLength.Text, ColLen)
+            Integer.TryParse(CStr(cboAttribute.SelectedIndex), ColAtr)
+            Integer.TryParse(txtFewLen.Text, ColFew)
 
             Dim BeforeIndex As Integer = 0      'レコード上に明細項目があった場合使用
             BeforeIndex = TreeView2.Nodes.IndexOf(addr)
@@ -628,6 +628,8 @@ Public Class frmMapSetFixInPackingDetails
                     TreeView2.Nodes.Remove(dragDropNode)
                     TreeView2.Nodes.Insert(BeforeIndex, dragDropNode)
                 End If
+            Else
+                TreeView1.Nodes.Remove(dragDropNode)
             End If
             ' The entry moves to RecordOutHash only when the drag started in the layout tree. The
             ' remaining layout is then renumbered.
@@ -1043,8 +1045,6 @@ Public Class frmMapSetFixInPackingDetails
             Dim columnDr As DataRow
             Dim htKey As Hashtable
 
-            '指定されたレコードの明細リストを削除
-            ixml.setRecordDetailClear(RecordNo)
             Dim lenVal As Integer = 0
             For Each tr As TreeNode In TreeView1.Nodes
                 htKey = RecordInHash(tr.Text)
@@ -1064,11 +1064,14 @@ Public Class frmMapSetFixInPackingDetails
                 End If
             Next
 
-            If lenVal > txtRecLen.ValueText Then
+            If lenVal - 1 > txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください" _
                        , MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+
+            '指定されたレコードの明細リストを削除
+            ixml.setRecordDetailClear(RecordNo)
 
 
             For Each tr As TreeNode In TreeView1.Nodes
@@ -1171,7 +1174,7 @@ Public Class frmMapSetFixInPackingDetails
 
             ' This restores the data set captured in the constructor and rebuilds both trees from
             ' it, discarding every edit made in this dialog.
-            ixml.MyDs = ixmlCopyDs
+            ixml.MyDs = ixmlCopyDs.Copy()
 
             '___________ 画面レイアウトセット ______________
             Call makeTreeView()
