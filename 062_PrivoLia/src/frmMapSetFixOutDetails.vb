@@ -750,9 +750,6 @@ Public Class frmMapSetFixOutDetails
 
     Private Function setInputXml() As Boolean
         Try
-            ' The record's stored details are cleared before validation. If a check fails, they
-            ' stay cleared in oxml until a later successful save or a revert.
-            oxml.setRecordDetailClear(RecordNo)
             Dim tmpHash As System.Collections.Hashtable
             Dim MaxLength As Integer = 0
 
@@ -776,10 +773,14 @@ Public Class frmMapSetFixOutDetails
                 End If
             Next
 
-            If MaxLength > txtRecLen.ValueText Then
+            If MaxLength - 1 > txtRecLen.ValueText Then
                 MsgBox("設定したレイアウトはレコード長を超えています" & vbCrLf & "設定を見直してください", MsgBoxStyle.Exclamation, Me.Text)
                 Return False
             End If
+
+            ' The record's stored details are cleared only after validation passes. If a check
+            ' fails, they stay as they were in oxml.
+            oxml.setRecordDetailClear(RecordNo)
 
             For Each Node As TreeNode In TreeView1.Nodes
                 ' Only real items are written. The identifier comes from the basic settings, and
@@ -821,7 +822,7 @@ Public Class frmMapSetFixOutDetails
             End If
 
             ' Restores the snapshot taken in the constructor and rebuilds both trees from it.
-            oxml.MyDS = oxmlCopyDs
+            oxml.MyDS = oxmlCopyDs.Copy()
             makeTreeView()
 
             Me.Refresh()
