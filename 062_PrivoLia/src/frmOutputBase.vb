@@ -603,10 +603,10 @@ Partial Public Class frmOutputBase
             ' The settings file is per chain, and the values inside are keyed by user code and
             ' DataID.
             GnXml.initWriteXml()
-            getSetFileInfo()
 
             'デフォルトはCSV
             rdoCsv.Checked = True
+            getSetFileInfo()
 
             '履歴
             info.setProcHistory(Me.Text, Me.Text + "画面開始", 0)
@@ -1440,7 +1440,7 @@ Partial Public Class frmOutputBase
                         ' Counters restart the same way as for row 0.
                         ptrCnt = 1
                         ptrTerm = 0
-                        LoopType = PtDetail.Tables(0).Rows(Cx)("PTL_LOOP_TYPE")
+                        LoopType = PtDetail.Tables(0).Rows(Cx)("PTL_LOOP_TYPE").ToString
                         If LoopType = "1" Then
                             ptrTerm = 1
                         End If
@@ -1480,6 +1480,7 @@ Partial Public Class frmOutputBase
         Catch eE As Exception
 
             MsgBox(eE.Message + vbCrLf + eE.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+            Throw
 
         End Try
 
