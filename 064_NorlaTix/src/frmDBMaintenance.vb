@@ -689,10 +689,10 @@ Public Class frmDBMaintenance
                     strTargetFolderName = System.IO.Path.GetFileNameWithoutExtension(objFile)
                     'yyyymmdd_hhmmss.dat (ex:20140716_130909.dat)
 
-                    strTargetDatDateString = Mid(strTargetFolderName, 6, 4) & "/" & Mid(strTargetFolderName, 10, 2) & "/" & Mid(strTargetFolderName, 12, 2) & " " & Mid(strTargetFolderName, 14, 2) & ":" & Mid(strTargetFolderName, 16, 2) & ":" & Mid(strTargetFolderName, 18, 2)
+                    strTargetDatDateString = Mid(strTargetFolderName, 1, 4) & "/" & Mid(strTargetFolderName, 5, 2) & "/" & Mid(strTargetFolderName, 7, 2) & " " & Mid(strTargetFolderName, 10, 2) & ":" & Mid(strTargetFolderName, 12, 2) & ":" & Mid(strTargetFolderName, 14, 2)
                     datTargetDataDate = Date.MinValue
-                    ' Mid returns "" past the end of a string, so a name shorter than six
-                    ' characters gives exactly "// ::" and is skipped. Other names that cannot be
+                    ' Mid returns "" past the end of a string, so an empty name
+                    ' gives exactly "// ::" and is skipped. Other names that cannot be
                     ' read as dates are skipped by TryParse.
                     If strTargetDatDateString.Equals("// ::") = False Then
                         If Date.TryParse(strTargetDatDateString, datTargetDataDate) = True Then
@@ -1013,8 +1013,8 @@ Public Class frmDBMaintenance
             ' stamp plus "_MDB", so two runs in the same second write into the same folder.
             If arryBackupDir.Length > 2 Then
                 For Each objDir As String In arryBackupDir
-                    If IsNothing(datOldBackupDir) OrElse datOldBackupDir < System.IO.Directory.GetCreationTime(strDirPath_EXE_backup) Then
-                        datOldBackupDir = System.IO.Directory.GetCreationTime(strDirPath_EXE_backup)
+                    If datOldBackupDir = Date.MinValue OrElse datOldBackupDir > System.IO.Directory.GetCreationTime(objDir) Then
+                        datOldBackupDir = System.IO.Directory.GetCreationTime(objDir)
                         strOldBackupDir = objDir
                     End If
                 Next
