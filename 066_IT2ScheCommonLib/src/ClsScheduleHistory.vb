@@ -55,7 +55,7 @@ Public Class clsScheduleHistory
     ''' <summary>
     ''' Returns False when the history path cannot be built. A non-zero Execute result only shows a
     ''' message box. An exception during Execute is rolled back and swallowed, so neither case
-    ''' reaches the caller. Errors while opening the database are rethrown wrapped.
+    ''' raises to the caller; both return False. Errors while opening the database are rethrown wrapped.
     ''' </summary>
     Public Function WriteHistoryForIT2History(ByVal strContents As String) As Boolean
 
@@ -97,6 +97,7 @@ Public Class clsScheduleHistory
             Try
                 If buf.Execute(strInsertSQL) = 0 Then
                     buf.CommitTrans()
+                    Return True
                 Else
                     MsgBox(buf.ERR_MSG)
                 End If
@@ -150,6 +151,7 @@ Public Class clsScheduleHistory
             Try
                 If buf.Execute(strInsertSQL) = 0 Then
                     buf.CommitTrans()
+                    Return True
                 Else
                     MsgBox(buf.ERR_MSG)
                 End If
