@@ -320,7 +320,7 @@ Public Class clsScheduleJobqXml
             Xmlds.Tables(c_SCHEDULE).Rows.Remove(paraDr)
             Return True
         Catch ex As Exception
-
+            ERR_MSG = ex.Message + ":" + ex.StackTrace
         End Try
     End Function
 
@@ -439,6 +439,21 @@ Public Class clsScheduleJobqXml
 
 #Region "汎用関数"
     ''' <summary>
+    ''' 期限切れのレコードを削除
+    ''' </summary>
+    Private Sub delExpired(ByVal deleteScheduleDate As String, ByVal nextDate As String)
+        ' MMdd has no year, so when the cutoff sorts after tomorrow it belongs to last year and
+        ' only the month-days after tomorrow up to the cutoff are expired.
+        If deleteScheduleDate < nextDate Then
+            delValue(deleteScheduleDate)
+            Return
+        End If
+        Dim delDr() As DataRow = Xmlds.Tables(c_SCHEDULE).Select("JOB_STATUS <> '99' AND SCHEDULE_DATE<='" & deleteScheduleDate & "' AND SCHEDULE_DATE>'" & nextDate & "'")
+        For Each selDr As DataRow In delDr
+            Xmlds.Tables(c_SCHEDULE).Rows.Remove(selDr)
+        Next
+    End Sub
+    ''' <summary>
     ''' ジョブの実行状況を記録する
     ''' </summary>
     ''' <param name="paraDr">JOBQを構成するデータロウ</param>
@@ -464,7 +479,7 @@ Public Class clsScheduleJobqXml
                 If startFlg = Boolean.TrueString Then
                     '開始
                     ' 期限切れのレコードを削除
-                    delValue(deleteScheduleDate)
+                    delExpired(deleteScheduleDate, nextDate)
                     ' The preceding call removes every job's rows dated two days ago or earlier,
                     ' except status '99'. This call removes this job's rows for today and earlier,
                     ' which replaces the "tomorrow" row an earlier start made for today.
@@ -484,8 +499,10 @@ Public Class clsScheduleJobqXml
                      CStr(paraDr(c_JOB_ID)), CStr(paraDr(c_JOB_NAME)), CStr(paraDr(c_JOB_PRINT)), CStr(paraDr(c_JOB_FILE_OUT_PATH)), _
                      jobStatus, jobStartDate, jobEndDate, CStr(paraDr(c_JOB_FILE_TYPE)))
                 End If
-                ' The return value is ignored, so a failed write only sets ERR_MSG.
-                xmlFileMake()
+                ' A failed write sets ERR_MSG and is raised as an exception.
+                If Not xmlFileMake() Then
+                    Throw New Exception(ERR_MSG)
+                End If
             End If
         Catch ex As Exception
             Throw New Exception("JOB結果書き込みエラー:" & ex.Message + ControlChars.CrLf + ex.StackTrace)
@@ -534,7 +551,7 @@ Public Class clsScheduleJobqXml
                 If startFlg = Boolean.TrueString Then
                     '開始
                     ' 期限切れのレコードを削除
-                    delValue(deleteScheduleDate)
+                    delExpired(deleteScheduleDate, nextDate)
                     ' Removes this job's rows for today and earlier, but not tomorrow's, so a
                     ' second start on the same day leaves two tomorrow rows.
                     delValue(scheduleDate, chainCode, userCode, jobTimeH, jobTimeM, jobID)
