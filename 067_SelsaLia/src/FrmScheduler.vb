@@ -469,15 +469,15 @@ Partial Public Class FrmScheduler
                                     ''システム区分が「２：vbXebのみ」の場合、IT2SCHEB起動
                                     objProcess = Process.Start(Path.Combine(strQUATEREN_Path, "IT2ScheB.exe"), strParam)
                             End Select
-                            ' Waits at most 1,800,000 ms (30 minutes); after that the steps below
-                            ' run whether or not the batch program has exited.
-                            objProcess.WaitForExit(1800000)
+                            ' Waits at most 1,800,000 ms (30 minutes); the queue rows are closed
+                            ' below only when the batch program has exited within that time.
+                            Dim blnExited As Boolean = objProcess.WaitForExit(1800000)
                             objProcess.Close()
                             objProcess.Dispose()
 
                             ' The queue file is read again because the batch program was given its
                             ' path and may have changed it while running.
-                            If scjxml.initScheduleJobqXml() = True Then
+                            If blnExited AndAlso scjxml.initScheduleJobqXml() = True Then
                                 scjxml.delValue(c_DUMMY, c_DUMMY, c_DUMMY, c_DUMMY, c_DUMMY, c_DUMMY)
                                 r = Nothing
                                 If scjxml.getRow(drSet(j), r, "SCHEDULE_DATE = '" & strToday & "'") = True Then
@@ -530,7 +530,7 @@ NextJob:
     ''戻り値
     ''　0:bbSelのみ
     ''　2:ASPのみ
-    ''False:ＤＢオープン異常/ＳＱＬ実行異常/テーブルリードエラー
+    ''空文字:ＤＢオープン異常/ＳＱＬ実行異常/テーブルリードエラー
     ''ADD END 2013/04/01
     Private Function getSystemKbn(ByVal paraDr As DataRow) As String
 
@@ -573,9 +573,8 @@ NextJob:
             MsgBox(ex.Message & vbCrLf & _
                     ex.StackTrace, MsgBoxStyle.Exclamation, _
                     Text)
-            ' Returned from a String function, False becomes the text "False", which is not the
-            ' empty string the caller tests for unregistered chains.
-            Return False
+            ' The empty string is returned, which the caller tests for unregistered chains.
+            Return ""
         End Try
 
         Return ""
