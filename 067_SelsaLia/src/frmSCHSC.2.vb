@@ -205,7 +205,7 @@ Partial Public Class Frmschsc
                 'レポート出力
                 ctlNam = "txtRptOut" & CountRow + 1
                 ctl = ctlList(ctlNam)
-                ' A null JOB_PRINT leaves the cell text unchanged; otherwise only the exact value
+                ' A null JOB_PRINT blanks the cell text; otherwise only the exact value
                 ' "TRUE" shows the print option.
                 If DBNull.Value IsNot drSort(CountRow + TopDataRowNo).Item("JOB_PRINT") Then
                     If drSort(CountRow + TopDataRowNo).Item("JOB_PRINT") = "TRUE" Then
@@ -213,6 +213,8 @@ Partial Public Class Frmschsc
                     Else
                         ctl.text = "印刷しない"
                     End If
+                Else
+                    ctl.text = ""
                 End If
                 ctl.Visible = True
 
@@ -426,6 +428,7 @@ Partial Public Class Frmschsc
         ' reload.
         ToolBar1.Enabled = False
 
+        Try
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
 
             Case 0
@@ -448,7 +451,11 @@ Partial Public Class Frmschsc
 
         End Select
 
-        ToolBar1.Enabled = True
+        Catch ex As Exception
+            MsgBox("画面の更新に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
+        Finally
+            ToolBar1.Enabled = True
+        End Try
 
     End Sub
 
