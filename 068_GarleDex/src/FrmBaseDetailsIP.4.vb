@@ -677,9 +677,10 @@ Partial Public Class FrmBaseDetailsIP
         '次の処理へいってよいか？
         If DataNextEditCheck() = False Then
             e.Cancel = True
+            Exit Sub
         End If
 
-        ' closingFunc and the end log run even when the close was cancelled above.
+        ' closingFunc and the end log run only when the close was not cancelled above.
         closingFunc()
 
         '画面終了をログに残す
