@@ -214,7 +214,7 @@ Partial Public Class FrmBaseListIP
     Public Overridable Sub ComboInitialize()
         Try
             SelectPayerCd()
-            SelectPayerCd()
+            SelectStartEnd()
         Catch ex As Exception
             Throw New Exception("コンボボックス初期化に失敗しました" + ex.Message)
         End Try
