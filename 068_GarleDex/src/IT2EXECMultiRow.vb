@@ -912,10 +912,17 @@ Public Class IT2EXECMultiRow
         Public MultiRowObject As GcMultiRow     '入力チェック対象のマルチロウオブジェクト
         Public MustBe As Boolean = False        'ValueがNothing（null）である場合でもエラーとするかどうか。
         ''' <summary>
-        ''' The MAX_VALUE and MIN_VALUE validators both use this name. On one cell they therefore
-        ''' share a single error entry, and a pass from either removes it.
+        ''' The MAX_VALUE and MIN_VALUE validators use separate names. On one cell they therefore
+        ''' keep separate error entries, and a pass from one leaves the other's entry.
         ''' </summary>
-        Private Const VALIDATE_NAME As String = "COMPARE_VALUE"
+        Private ReadOnly Property VALIDATE_NAME() As String
+            Get
+                If Me.ComparedOperator = GrapeCity.Win.MultiRow.ValidateComparisonOperator.LessOrEqual Then
+                    Return "MAX_VALUE"
+                End If
+                Return "MIN_VALUE"
+            End Get
+        End Property
 
         ''' <summary>
         ''' セルの入力チェックを行う
@@ -1141,9 +1148,9 @@ Public Class IT2EXECMultiRow
                                 ' so grid rows must be in the same order as the table rows. The
                                 ' cell's DataField names the column.
                                 dtSource.Rows(context.CellPosition.RowIndex).Item(value) = strCheckDate
-                                ' AcceptChanges marks every row of the table unchanged, not just
-                                ' the row that was rewritten.
-                                dtSource.AcceptChanges()
+                                ' EndEdit commits the rewritten row and leaves the row state of
+                                ' every row in the table as it was.
+                                dtSource.Rows(context.CellPosition.RowIndex).EndEdit()
                             End If
                             MultiRowObject.SetValidateErrorCells(context.CellPosition, VALIDATE_NAME, True)
                             Return True
