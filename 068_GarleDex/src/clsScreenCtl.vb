@@ -384,7 +384,7 @@ Public Class clsScreenCtl
                             End If
                         Next
 
-                        For i As Integer = 0 To delList.Count - 1
+                        For i As Integer = delList.Count - 1 To 0 Step -1
                             arylist.RemoveAt(CType(delList(i), Integer))
                         Next
 
@@ -738,7 +738,7 @@ Public Class clsScreenCtl
                 Case 3
                     ' Display type 3 checks the box only for the text "TRUE" in any case. Type
                     ' 8 checks it for any non-empty value.
-                    If tmpData.ToUpper = "TRUE" Then
+                    If CStr(tmpData).ToUpper = "TRUE" Then
                         Obj.checked = CBool("TRUE")
                     Else
                         Obj.checked = CBool("FALSE")
@@ -1153,6 +1153,9 @@ Public Class clsScreenCtl
 
                 'データバインド定義がされていれば
                 tmpColumnname = getSingleBindDBColumnName(obj.name)
+                If IsNothing(tmpColumnname) Then
+                    Continue For
+                End If
 
                 SetHash.Add(tmpColumnname, Dr(tmpColumnname))
             Next
@@ -1174,7 +1177,9 @@ Public Class clsScreenCtl
             '各コードの内容を読み込む
             For i As Integer = 0 To arylist.Count - 1
                 XmlClass = New clsCodeListXml(Path.Combine(XmlDir, scXml.getCodeListFileName(arylist(i))))
-                XmlClass.initCodeList()
+                If XmlClass.initCodeList() = False Then
+                    Throw New ScreenException("画面制御システムエラー[コードリスト初期化処理][" & XmlClass.ERR_MSG & "]")
+                End If
                 CodeListClassHash.Add(arylist(i), XmlClass)
             Next
         Catch ex As Exception
@@ -1318,6 +1323,9 @@ Public Class clsScreenCtl
                 tmpCtlRowNo = DataRowNo + DataNo
                 '各アイテムテキストボックスごとにデータセット
                 For Each tmpCtlName In GroupCollectNameAry
+                    If Not tmpCollection.Contains(tmpCtlName & DataNo.ToString) Then
+                        Continue For
+                    End If
                     tmpObject = tmpCollection(tmpCtlName & DataNo.ToString)
 
                     'バインド定義XMLよりの取得データは追加されたキーを探しながら
@@ -3227,7 +3235,7 @@ Public Class clsScreenCtl
             Dim OutAry As Object()
             OutAry = CType(xmlRead.getCodeList_2item(tmpKey, combosplit, True), Object())
             If IsNothing(OutAry) Then
-                ReDim OutAry(1)
+                ReDim OutAry(0)
                 OutAry(0) = ""
             End If
 
