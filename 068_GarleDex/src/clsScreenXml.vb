@@ -624,9 +624,9 @@ Public Class clsScreenXml
         Dim wkID As String
 
         Try
-            ' The value passes through Integer before it becomes text, so leading zeros are lost:
-            ' "007" comes back as "7".
-            wkID = CType(Me.funcDs.setDrData(paraDr, c_DISP_TYPE_CODE_LIST_ID, ""), Integer)
+            ' The value is returned as text, so leading zeros are kept:
+            ' "007" comes back as "007".
+            wkID = CStr(Me.funcDs.setDrData(paraDr, c_DISP_TYPE_CODE_LIST_ID, ""))
             Return wkID
         Catch ex As Exception
             Throw New ScreenException("画面制御定義ファイルエラー[GroupDispTypeCodeListID情報取得：" & ex.Message & "]")
@@ -1321,6 +1321,7 @@ Public Class clsScreenXml
             If Integer.TryParse(wkStr, ipage) = True Then
                 Return ipage
             End If
+            Return 1
 
         Catch ex As Exception
             Throw New ScreenException("画面制御定義ファイルエラー[グリッド最大ページ数情報取得：" & ex.Message & "]")
