@@ -349,6 +349,7 @@ Partial Public Class frmBaseDetails
         cboListColY.Text = "0"
         cboListColY.TextMode = 0
         cboListColY.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.cboListColY.Visible = False
         Me.cboListColY.ZenkakuOnly = False
         cboListColY.Text = ""
         '
