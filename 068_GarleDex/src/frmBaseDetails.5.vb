@@ -115,7 +115,7 @@ Partial Public Class frmBaseDetails
                 Else
                     toolbtnB.Buttons(1).Enabled = False
                 End If
-                If cboKeyNo.SelectedIndex > 1 Then
+                If cboKeyNo.SelectedIndex > 0 Then
                     toolbtnB.Buttons(0).Enabled = True
                 Else
                     toolbtnB.Buttons(0).Enabled = False
@@ -534,7 +534,7 @@ Partial Public Class frmBaseDetails
             blnDataChange = False
             Select Case toolbtnB.Buttons.IndexOf(e.Button)
                 Case 0  '前処理（後処理）
-                    If cboKeyNo.SelectedIndex > 1 Then
+                    If cboKeyNo.SelectedIndex > 0 Then
                         ' Changing SelectedIndex raises KeyNoComboChanged, which redraws the
                         ' record and resets the buttons.
                         cboKeyNo.SelectedIndex = cboKeyNo.SelectedIndex - 1
