@@ -121,10 +121,10 @@ Partial Public Class frmBaseDetails
 
                 ' With LargeChange 3 the user can reach at most Maximum - 2, so a Maximum of 6
                 ' shifts the view by up to 3 rows within the page.
-                If scr.getGroupDBDataCount(grpDetails.Name) - 3 > 6 Then
+                If scr.getGroupDBDataCount(grpDetails.Name) - ((txtPageNow.ValueText - 1) * 9) - 3 > 6 Then
                     ScrollBar.Maximum = 6
                 Else
-                    ScrollBar.Maximum = scr.getGroupDBDataCount(grpDetails.Name) - 3
+                    ScrollBar.Maximum = scr.getGroupDBDataCount(grpDetails.Name) - ((txtPageNow.ValueText - 1) * 9) - 3
                 End If
 
 
