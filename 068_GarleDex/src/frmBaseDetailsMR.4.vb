@@ -734,7 +734,11 @@ Partial Public Class frmBaseDetailsMR
             e.Cancel = True
         End If
 
-        Me.Info.setProcHistory(Me.Text, "画面終了", 0)
+        MyBase.OnClosing(e)
+
+        If Not e.Cancel Then
+            Me.Info.setProcHistory(Me.Text, "画面終了", 0)
+        End If
 
     End Sub
 
