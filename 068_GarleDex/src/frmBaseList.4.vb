@@ -3,7 +3,7 @@ Partial Public Class frmBaseList
     Inherits System.Windows.Forms.Form
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
-
+        MyBase.OnLoad(e)
     End Sub
 
     ''' <summary>初期表示を行う</summary>
@@ -185,6 +185,7 @@ Partial Public Class frmBaseList
     Protected Overloads Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
         ' Logs screen end to pair with the start entry written at 100.
         Info.setProcHistory(Me.Text, "画面終了", 0)
+        MyBase.OnClosing(e)
     End Sub
 
 
@@ -282,7 +283,7 @@ Partial Public Class frmBaseList
     Public Overridable Sub btnColA_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             ' DetailCtlFlg blocks re-entry, so detail clicks are ignored while gotoDetailsForm is
-            ' still running. It is cleared only after gotoDetailsForm returns.
+            ' still running. It is cleared after gotoDetailsForm returns, or when the lookup fails.
             If Not DetailCtlFlg Then
                 Me.DetailCtlFlg = True
 
@@ -305,6 +306,7 @@ Partial Public Class frmBaseList
             End If
 
         Catch oExcept As Exception
+            Me.DetailCtlFlg = False
             MsgBox("画面の作成に失敗しました" & vbCrLf & oExcept.Message & vbCrLf & oExcept.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
@@ -391,6 +393,6 @@ Partial Public Class frmBaseList
 #End Region
 
     Protected Overloads Overrides Sub OnClosed(ByVal e As System.EventArgs)
-
+        MyBase.OnClosed(e)
     End Sub
 End Class
