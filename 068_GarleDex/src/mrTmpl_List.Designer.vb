@@ -298,7 +298,7 @@ Partial Public Class mrTmpl_List
         '
         'Txt_Cell9
         '
-        Me.Txt_Cell9.DataField = "Column7"
+        Me.Txt_Cell9.DataField = "Column9"
         Me.Txt_Cell9.Location = New System.Drawing.Point(673, 0)
         Me.Txt_Cell9.Name = "Txt_Cell9"
         Me.Txt_Cell9.Size = New System.Drawing.Size(89, 21)
@@ -306,7 +306,7 @@ Partial Public Class mrTmpl_List
         '
         'Txt_Cell10
         '
-        Me.Txt_Cell10.DataField = "Column7"
+        Me.Txt_Cell10.DataField = "Column10"
         Me.Txt_Cell10.Location = New System.Drawing.Point(762, 0)
         Me.Txt_Cell10.Name = "Txt_Cell10"
         Me.Txt_Cell10.Size = New System.Drawing.Size(89, 21)
@@ -314,7 +314,7 @@ Partial Public Class mrTmpl_List
         '
         'Txt_Cell11
         '
-        Me.Txt_Cell11.DataField = "Column7"
+        Me.Txt_Cell11.DataField = "Column11"
         Me.Txt_Cell11.Location = New System.Drawing.Point(851, 0)
         Me.Txt_Cell11.Name = "Txt_Cell11"
         Me.Txt_Cell11.Size = New System.Drawing.Size(89, 21)
