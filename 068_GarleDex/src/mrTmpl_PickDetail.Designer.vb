@@ -317,7 +317,7 @@ Partial Public Class mrTmpl_PickDetail
         Me.Txt_Cell19.Name = "Txt_Cell19"
         Me.Txt_Cell19.Size = New System.Drawing.Size(84, 21)
         Me.Txt_Cell19.TabIndex = 38
-        Me.Txt_Cell22.DataField = "Column122"
+        Me.Txt_Cell22.DataField = "Column22"
         Me.Txt_Cell22.Location = New System.Drawing.Point(681, 0)
         Me.Txt_Cell22.Name = "Txt_Cell22"
         Me.Txt_Cell22.Size = New System.Drawing.Size(84, 21)
