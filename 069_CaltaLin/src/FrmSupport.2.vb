@@ -496,8 +496,8 @@ Partial Public Class FrmSupport
                 End If
             End If
 
-            ' Disables every tab while the work runs so no second action starts; strExit
-            ' re-enables it on both success and failure.
+            ' Disables every tab while the work runs so no second action starts; strExit or
+            ' the Catch re-enables it on both success and failure.
             TabControl1.Enabled = False
 
             'DB抽出
@@ -525,6 +525,7 @@ Partial Public Class FrmSupport
 strExit:
             TabControl1.Enabled = True
         Catch stack As Exception
+            TabControl1.Enabled = True
             MsgBox(stack.Message & vbCrLf & stack.StackTrace, MsgBoxStyle.Exclamation, "データ調査ツール")
         End Try
     End Sub
