@@ -211,8 +211,8 @@ Partial Public Class FrmSupport
                 ' Pruning runs before the new copy is made. With three dated folders present, one
                 ' is removed and the new copy brings the count back to three.
                 For Each backDir As String In existsDirectorys
-                    If IsNothing(delDirectorytime) OrElse delDirectorytime < Directory.GetCreationTime(strMakeDirectoryPath) Then
-                        delDirectorytime = Directory.GetCreationTime(strMakeDirectoryPath)
+                    If delDirectoryPath = String.Empty OrElse delDirectorytime > Directory.GetCreationTime(backDir) Then
+                        delDirectorytime = Directory.GetCreationTime(backDir)
                         delDirectoryPath = backDir
                     End If
                 Next
@@ -337,6 +337,7 @@ Partial Public Class FrmSupport
                 Try
                     If dbCmd.ExecuteNonQuery() < 0 Then
                         MsgBox("SQL実行に失敗しました" & vbCrLf & str, MsgBoxStyle.Exclamation, "更新処理")
+                        tran.Rollback()
                         Return False
                     End If
 
@@ -443,7 +444,7 @@ Partial Public Class FrmSupport
             updateColInfo = getUpdateInfo(dr)
 
             'NULLクリア対象がある場合追記分に追記
-            If nullUpdateColAry.Count > 0 Then
+            If nullUpdateColAry IsNot Nothing AndAlso nullUpdateColAry.Count > 0 Then
 
                 For cnt As Integer = 0 To nullUpdateColAry.Count - 1
                     strSQL &= ", " & getStringItem(nullUpdateColAry(cnt)) & " = NULL"
@@ -451,7 +452,7 @@ Partial Public Class FrmSupport
 
             End If
 
-            If sysDateUpdateColAry.Count > 0 Then
+            If sysDateUpdateColAry IsNot Nothing AndAlso sysDateUpdateColAry.Count > 0 Then
 
                 For cnt As Integer = 0 To sysDateUpdateColAry.Count - 1
                     ' Jet date literal in #…# form. Every column in this list gets the same
@@ -461,7 +462,7 @@ Partial Public Class FrmSupport
 
             End If
             'UPDATE対象がある場合追記分に追記
-            If updateColInfo.Count > 0 Then
+            If updateColInfo IsNot Nothing AndAlso updateColInfo.Count > 0 Then
 
                 ' Hashtable key order is not defined, so the order of these assignments can vary
                 ' between runs.
