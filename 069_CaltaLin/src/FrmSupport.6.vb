@@ -11,7 +11,7 @@ Partial Public Class FrmSupport
 
     ''' <summary>
     ''' strBGText holds the last text that passed the character check and is shared by both edit
-    ''' boxes. It is restored when a bad character is typed and cleared when a box is left holding a
+    ''' boxes. It is restored when a bad character is typed and cleared when a box is left empty or holding a
     ''' valid value.
     ''' </summary>
     Dim strBGText As String
@@ -163,7 +163,7 @@ PUT_OLD_VALUE:
             Dim textObject As TextBox = CType(sender, TextBox)
             Dim strBuffer As String = textObject.Text
 
-            If strBuffer.Trim = String.Empty Then Exit Sub
+            If strBuffer.Trim = String.Empty Then strBGText = String.Empty : Exit Sub
             If textObject.Name = "txtChangeDate" Then
                 If strBuffer = String.Empty Then
                     Exit Sub
@@ -593,12 +593,16 @@ PUT_OLD_VALUE:
             Dim strSortCond As String = String.Empty
             Dim drSearch() As DataRow = Nothing
 
-            '降順にソートして最上位のデータを取得する
-            drSearch = ds.Tables(0).Select("", "listNo DESC")
+            '全行を数値として比較し最大のデータを取得する
+            drSearch = ds.Tables(0).Select()
             If drSearch.Length = 0 Then
                 Return "0"
             Else
-                Return GetStringItem(GetIntegerItem(drSearch(0).Item("listNo")) + 1)
+                Dim drMax As DataRow = drSearch(0)
+                For Each dr As DataRow In drSearch
+                    If GetIntegerItem(dr.Item("listNo")) > GetIntegerItem(drMax.Item("listNo")) Then drMax = dr
+                Next
+                Return GetStringItem(GetIntegerItem(drMax.Item("listNo")) + 1)
             End If
 
         Catch ex As Exception
@@ -616,7 +620,9 @@ PUT_OLD_VALUE:
         Try
             Dim neoLogTool As String = System.IO.Path.Combine(getMypath(), "bin2\NeoLogAcquisition.exe")
 
-            Process.Start(neoLogTool, "").WaitForExit()
+            Using neoLogProcess As Process = Process.Start(neoLogTool, "")
+                neoLogProcess.WaitForExit()
+            End Using
 
         Catch ex As Exception
             MsgBox("PRIVANOLiteNeoログ取得ツールの起動に失敗しました", MsgBoxStyle.Critical, Me.Text)
@@ -627,7 +633,9 @@ PUT_OLD_VALUE:
         Try
             Dim dataDeleteTool As String = System.IO.Path.Combine(getMypath(), "bin2\DataDeleteTool.exe")
 
-            Process.Start(dataDeleteTool, "").WaitForExit()
+            Using dataDeleteProcess As Process = Process.Start(dataDeleteTool, "")
+                dataDeleteProcess.WaitForExit()
+            End Using
 
         Catch ex As Exception
             MsgBox("データ削除ツールの起動に失敗しました", MsgBoxStyle.Critical, Me.Text)
