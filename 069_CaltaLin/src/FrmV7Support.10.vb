@@ -28,6 +28,7 @@ Partial Public Class FrmV7Support
             sysconfRows = Nothing
             If File.Exists(sysconfFile) = False Then
                 MsgBox("対象チェーンの[sysconf.xml]が存在しません", MsgBoxStyle.Exclamation, Me.Text)
+                Return 0
             End If
             sysconfData.ReadXml(sysconfFile)
             ' The flags are compared as the text 'TRUE', and only the first matching row is used.
@@ -65,6 +66,7 @@ Partial Public Class FrmV7Support
             sysconfRows = Nothing
             If File.Exists(sysconfFile) = False Then
                 MsgBox("対象チェーンの[sysconf.xml]が存在しません", MsgBoxStyle.Exclamation, Me.Text)
+                Return False
             End If
             sysconfData.ReadXml(sysconfFile)
             ' An empty filter selects every row, and only the first row is read.
@@ -120,10 +122,10 @@ Partial Public Class FrmV7Support
             ' than two backup folders already exist.
             If dirs.Length > 2 Then
                 For Each dir As String In dirs
-                    '初回ループ処理もしくは現在の最古フォルダよりも新しいフォルダが出現した場合の処理
-                    If IsNothing(creationTime) OrElse creationTime < Directory.GetCreationTime(strBackupPath) Then
+                    '初回ループ処理もしくは現在の最古フォルダよりも古いフォルダが出現した場合の処理
+                    If deleteDir = String.Empty OrElse creationTime > Directory.GetCreationTime(dir) Then
                         '現在の最古フォルダを記録
-                        creationTime = Directory.GetCreationTime(strBackupPath)
+                        creationTime = Directory.GetCreationTime(dir)
                         deleteDir = dir
                     End If
                 Next
