@@ -946,6 +946,7 @@ Partial Public Class FrmV7Support
 
         Catch ex As Exception
 
+            TabControl1.Enabled = True
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, "データ調査ツール")
             Exit Sub
 
