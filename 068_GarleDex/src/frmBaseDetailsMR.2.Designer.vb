@@ -1370,6 +1370,7 @@ Partial Public Class frmBaseDetailsMR
         Me.cboListColY.Text = "0"
         Me.cboListColY.TextMode = 0
         Me.cboListColY.ValueText = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.cboListColY.Visible = False
         Me.cboListColY.ZenkakuOnly = False
         '
         'txtListColB
