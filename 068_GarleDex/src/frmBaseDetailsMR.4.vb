@@ -170,7 +170,7 @@ Partial Public Class frmBaseDetailsMR
                     Me.toolbtnB.Buttons(1).Enabled = False
                 End If
                 'Backボタンの状態設定
-                If cboKeyNo.SelectedIndex > 1 Then
+                If cboKeyNo.SelectedIndex > 0 Then
                     Me.toolbtnB.Buttons(0).Enabled = True
                 Else
                     Me.toolbtnB.Buttons(0).Enabled = False
@@ -665,7 +665,7 @@ Partial Public Class frmBaseDetailsMR
             Select Case mode
                 Case 0
                     '一行前のデータ
-                    If Me.cboKeyNo.SelectedIndex > 1 Then
+                    If Me.cboKeyNo.SelectedIndex > 0 Then
                         Me.cboKeyNo.SelectedIndex = Me.cboKeyNo.SelectedIndex - 1
                     End If
                 Case 1
