@@ -587,9 +587,10 @@ Partial Public Class frmBaseDetails
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
         If DataNextEditCheck() = True Then
         Else
-            ' Closing is cancelled when the user keeps the edits, but the close is still
-            ' written to the history below.
+            ' Closing is cancelled when the user keeps the edits; nothing is written to the
+            ' history then.
             e.Cancel = True
+            Exit Sub
         End If
         Info.setProcHistory(Me.Text, "画面終了", 0)
     End Sub
