@@ -254,6 +254,10 @@ Public Class GarleDexTests
             MyBase.New(info, keyNo)
             DISPLAY_ID = "DISP_TEST"
         End Sub
+        Public Sub New(ByVal info As IT2ShareInfo.clsShareInfo)
+            MyBase.New(info)
+            DISPLAY_ID = "DISP_TEST"
+        End Sub
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MakeInitDisplay()
         End Sub
@@ -323,6 +327,28 @@ Public Class GarleDexTests
             Assert.Equal("20240301", ds.Tables(0).Rows(0)("OD_DATE"))
             Assert.Equal("changed", ds.Tables(0).Rows(0)("OD_NOTE"))
             frm.blnDataChange = False
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DetailBaseStepsBackFromSecondKeyToFirst()
+        Dim info As IT2ShareInfo.clsShareInfo = MakeOrderSystem( _
+            "<GROUP_SETTING><GROUP_NAME>grpWhere</GROUP_NAME><GROUP_DATA_SQL_ID>ORDER_ONE</GROUP_DATA_SQL_ID><GROUP_DATA_DBENGINE>ORDERS</GROUP_DATA_DBENGINE></GROUP_SETTING>" & _
+            "<GROUP_SETTING><GROUP_NAME>grpDetails</GROUP_NAME><GROUP_DATA_SQL_ID>ORDER_ONE</GROUP_DATA_SQL_ID><GROUP_DATA_DBENGINE>ORDERS</GROUP_DATA_DBENGINE></GROUP_SETTING>" & _
+            "<OBJ_COMBO_LIST><OBJ_NAME>cboKeyNo</OBJ_NAME><ITEM_MAKE_FROM_DATAROW_COLUMN>OD_NO</ITEM_MAKE_FROM_DATAROW_COLUMN><BIND_DB_COLUMN_NAME>OD_NO</BIND_DB_COLUMN_NAME><BIND_DB_COLUMN_TYPE>0</BIND_DB_COLUMN_TYPE><NULL_ITEM_ADD>1</NULL_ITEM_ADD></OBJ_COMBO_LIST>" & _
+            "<SINGLE_DB_DATA><DATA_ID>grpList</DATA_ID><SQL_ID>ORDER_ONE</SQL_ID><DB_ENGINE>ORDERS</DB_ENGINE></SINGLE_DB_DATA>" & _
+            Bind("grpWhere", "OD_NO") & Bind("grpDetails", "OD_NO") & Bind("txtDetailKey", "OD_NO", "grpList") & _
+            "<GRID_SETTING><GRID_NAME>mrTmpl_Details1</GRID_NAME><GRID_DATA_SQL_ID>ORDER_ONE</GRID_DATA_SQL_ID><GRID_DATA_DBENGINE>ORDERS</GRID_DATA_DBENGINE><GRID_DB_COL_UNIQ_KEY>OD_NO</GRID_DB_COL_UNIQ_KEY></GRID_SETTING>" & _
+            "<GRID_DATA_BIND><GRID_NAME>mrTmpl_Details1</GRID_NAME><COL_NO>02</COL_NO><COL_TYPE>0</COL_TYPE><BIND_TYPE>1</BIND_TYPE><DB_COLUMN_NAME>OD_QTY</DB_COLUMN_NAME><DB_COLUMN_TYPE>1</DB_COLUMN_TYPE>" & Prop("READONLY", "TRUE") & "</GRID_DATA_BIND>")
+        Using guard As New MsgBoxGuard, frm As New OrderDetails(info)
+            frm.Show()
+            Application.DoEvents()
+            Assert.Equal(3, frm.cboKeyNo.Items.Count)
+            frm.cboKeyNo.SelectedIndex = 1                      '2件目を表示
+            Assert.True(frm.toolbtnB.Buttons(0).Enabled)        '前へが押せる
+            frm.MoveData(0)
+            Assert.Equal("A001", frm.cboKeyNo.Text)             '1件目に戻る
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
         End Using
     End Sub
 
