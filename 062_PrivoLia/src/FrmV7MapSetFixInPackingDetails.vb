@@ -436,9 +436,9 @@ Public Class FrmV7MapSetFixInPackingDetails
             tmpTreenode = Me.TreeView1.SelectedNode
 
             ''設定値クリア
-            Integer.TryParse(strStart, Me.txtLength.Text)
-            Integer.TryParse(strAZttr, Me.cboAttribute.SelectedIndex)
-            Integer.TryParse(strFewLen, Me.txtFewLen.Text)
+            Integer.TryParse(Me.txtLength.Text, strStart)
+            Integer.TryParse(Me.cboAttribute.SelectedIndex, strAZttr)
+            Integer.TryParse(Me.txtFewLen.Text, strFewLen)
 
             ''必須項目の場合に削除できないようにする
             If tmpTreenode.Text.IndexOf(c_IDENT_NAME) >= 0 Then
