@@ -690,6 +690,7 @@ Public Class FrmV7MapSetFixInDetails
             Dim DetailHash As New Hashtable
             ' The start passed here is replaced at once by SortDetailInfo. A new length moves
             ' every later item.
+            If IsNothing(Me.TreeView1.SelectedNode) Then Exit Sub
             setNewDetailInfo(Me.TreeView1.SelectedNode.Text, Me.txtLength.ValueText, Me.txtStart.ValueText, Me.cboAttribute.SelectedIndex, Me.txtFewLen.ValueText)
             SortDetailInfo()
         Catch ex As Exception
