@@ -800,6 +800,7 @@ Public Class frmMapSetFixInDetails
 
             ' Rebuilds the whole entry from the four boxes, then re-sorts, because a new length
             ' shifts every later start.
+            If IsNothing(TreeView1.SelectedNode) Then Exit Sub
             Call setNewDetailInfo(TreeView1.SelectedNode.Text, txtLength.ValueText, txtStart.ValueText, cboAttribute.SelectedIndex, txtFewLen.ValueText)
 
             SortDetailInfo()
