@@ -1202,6 +1202,7 @@ Public Class FrmV7MapSetFixInPackingDetails
             ' Rewrites the whole entry from the boxes, then SortDetailInfo shifts every later
             ' node. Example: changing a field at 3 from length 5 to 7 moves the next node from 8
             ' to 10.
+            If IsNothing(Me.TreeView1.SelectedNode) Then Exit Sub
             setNewInDetailInfo(Me.TreeView1.SelectedNode.Text, CInt(Me.txtLength.ValueText), CInt(Me.txtStart.ValueText), Me.cboAttribute.SelectedIndex, CInt(Me.txtFewLen.ValueText))
             SortDetailInfo()
 
