@@ -991,6 +991,7 @@ Public Class frmMapSetFixInPackingDetails
 
         Try
             Dim Ht As New Hashtable
+            If IsNothing(TreeView1.SelectedNode) Then Exit Sub
             setNewInDetailInfo(TreeView1.SelectedNode.Text, txtLength.ValueText, txtStart.ValueText, cboAttribute.SelectedIndex, txtFewLen.ValueText)
 
             '標準長の再設定
