@@ -706,6 +706,7 @@ Public Class frmMapSetFixOutDetails
             ' Rewrites the whole entry from the current controls. The start taken from txtStart is
             ' replaced right away by SortDetailInfo, because a new length shifts every later
             ' start.
+            If IsNothing(TreeView1.SelectedNode) Then Exit Sub
             setNewDetailInfo(TreeView1.SelectedNode.Text, Convert.ToInt32(txtLength.ValueText), Convert.ToInt32(txtStart.ValueText), cboAttribute.SelectedIndex, Convert.ToInt32(txtFewLen.ValueText))
             SortDetailInfo()
 
