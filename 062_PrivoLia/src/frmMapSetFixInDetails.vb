@@ -850,8 +850,6 @@ Public Class frmMapSetFixInDetails
 
         Try
 
-            ' The existing details of this record are cleared before the checks run.
-            ixml.setRecordDetailClear(RecordNo)
             Dim intEnd As Integer = 0
             For Each nodeTreeView2 As TreeNode In TreeView1.Nodes
 
@@ -874,6 +872,9 @@ Public Class frmMapSetFixInDetails
                 setInputXml = False
                 Exit Function
             End If
+
+            ' The existing details of this record are cleared once the checks pass.
+            ixml.setRecordDetailClear(RecordNo)
 
             For Each nodeTreeView2 As TreeNode In TreeView1.Nodes
 
