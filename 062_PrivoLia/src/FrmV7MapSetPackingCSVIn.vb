@@ -552,6 +552,8 @@ Public Class FrmV7MapSetPackingCSVIn
                 If MsgBox("変更内容は無効となりますが、よろしいですか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Me.Text) = MsgBoxResult.Yes Then
                     If Not makeTreeView() Then
                         Me.Close()
+                    Else
+                        ChangeFlg = False
                     End If
                 End If
                 '保存
