@@ -660,6 +660,7 @@ Public Class frmMapSetPackingCSVIn
                         Me.Close()
                         Exit Sub
                     End If
+                    ChangeFlg = False
                 End If
 
             ElseIf ToolBtnTag = "REC" Then
