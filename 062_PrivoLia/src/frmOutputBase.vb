@@ -307,9 +307,9 @@ Partial Public Class frmOutputBase
                 Me.Activate()
                 Application.DoEvents()
 
-                ' Scheduled runs (blnResultDisp False) skip the completion message, but the
-                ' loop overflow warning is still shown.
-                If blnResultDisp Then
+                ' Scheduled runs (blnResultDisp False) and failed writes skip the completion
+                ' message, but the loop overflow warning is still shown.
+                If blnResultDisp And result Then
                     MsgBox("ファイル出力が完了しました", MsgBoxStyle.Information, Me.Text)
                 End If
                 If OverLoopCnt Then
@@ -1332,22 +1332,20 @@ Partial Public Class frmOutputBase
                 Return False
             Else
 
-                ' Row 0 seeds the merged row. Its own BN01/BI01 always count as barcode slot
-                ' 1. Its PN01/PI01 count as print slot 1 only when its loop type is "1".
-                ptrCnt = 1
+                ' Row 0 seeds the merged row. Its own BN01/BI01 count as barcode slot 1 only
+                ' when its loop type is "0", its PN01/PI01 as print slot 1 only when it is "1".
+                ptrCnt = 0
                 ptrTerm = 0
                 ptrRow = PtDetail.Tables(0).Rows(0)
                 OrderBy = PtDetail.Tables(0).Rows(0)("PTB_INDEX")
 
                 ' A LEFT JOIN leaves the PTL_ columns null for a header with no loop rows.
-                ' When the first row is such a header, nothing is exported.
-                If PtDetail.Tables(0).Rows(0)("PTL_LOOP_TYPE") Is System.DBNull.Value Then
-                    Return False
-                End If
-
-                LoopType = PtDetail.Tables(0).Rows(0)("PTL_LOOP_TYPE")
+                ' Such a header is exported with empty loop slots.
+                LoopType = PtDetail.Tables(0).Rows(0)("PTL_LOOP_TYPE").ToString
                 If LoopType = "1" Then
                     ptrTerm = 1
+                ElseIf LoopType = "0" Then
+                    ptrCnt = 1
                 End If
 
                 'コード順にデータを取得
@@ -1438,11 +1436,13 @@ Partial Public Class frmOutputBase
 
                         OrderBy = PtDetail.Tables(0).Rows(Cx)("PTB_INDEX")
                         ' Counters restart the same way as for row 0.
-                        ptrCnt = 1
+                        ptrCnt = 0
                         ptrTerm = 0
                         LoopType = PtDetail.Tables(0).Rows(Cx)("PTL_LOOP_TYPE").ToString
                         If LoopType = "1" Then
                             ptrTerm = 1
+                        ElseIf LoopType = "0" Then
+                            ptrCnt = 1
                         End If
                     End If
 
