@@ -1254,6 +1254,7 @@ Public Class FrmV7OutputBase
 
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace, MsgBoxStyle.Critical, Me.Text)
+            Throw
         End Try
     End Function
 
