@@ -723,7 +723,7 @@ Public Class FrmV7MapSetPackingCSVIn
                     If ans = MsgBoxResult.Yes Then
                         ' The rebuild reads the user file, so every change since the last save is
                         ' dropped.
-                        If Not makeTreeView() Then Me.Close()
+                        If Not makeTreeView() Then Me.Close() Else ChangeFlg = False
                     End If
                 Case "REC"
                     Dim ans As Microsoft.VisualBasic.MsgBoxResult
