@@ -571,6 +571,8 @@ Public Class frmMapSetPackingCSVIn
                         ' Reloads from the user file, dropping every edit since the last save.
                         If Me.makeTreeView() = False Then
                             Me.Close()
+                        Else
+                            ChangeFlg = False
                         End If
                     End If
 
