@@ -680,21 +680,21 @@ Public Class FrmV7AcceptCheckDetails
             Dim r_p_tot As String = Me.scr.getExtraValue(ex_R_AMOUNT_ORIGNL_PRICE_TOTAL)
             Dim cellname As String = "Txt_Cell"
 
-            ' Row c2 of ds2 is checked and coloured at grid row c2.
-            For c2 As Integer = 0 To (Me.ds2.Tables(Me.DataTBName2).Rows.Count - 1)
-                With Me.ds2.Tables(Me.DataTBName2)
+            ' Bound detail row c2 is checked and coloured at grid row c2.
+            For c2 As Integer = 0 To (Me.DetailsDataDataRowAry.Length - 1)
+                With Me.DetailsDataDataRowAry(c2)
                     ' A row is marked when shipped does not equal accepted plus returned. For
                     ' example, shipped 10, accepted 7 and returned 2 gives 9, so the three
                     ' quantity cells turn red.
-                    If (.Rows(c2).Item(s_qt) <> Me.GetDecimalItem(.Rows(c2).Item(a_qt) + .Rows(c2).Item(r_qt))) Then
+                    If (.Item(s_qt) <> Me.GetDecimalItem(.Item(a_qt) + .Item(r_qt))) Then
                         Me.GcMultiRow1.Rows(c2).Cells(cellname & "14").Style.ForeColor = Color.Red : Me.GcMultiRow1.Rows(c2).Cells(cellname & "16").Style.ForeColor = Color.Red : Me.GcMultiRow1.Rows(c2).Cells(cellname & "18").Style.ForeColor = Color.Red
                     End If
 
-                    If (.Rows(c2).Item(s_p) <> Me.GetDecimalItem(.Rows(c2).Item(a_p) + .Rows(c2).Item(r_p))) Then
+                    If (.Item(s_p) <> Me.GetDecimalItem(.Item(a_p) + .Item(r_p))) Then
                         Me.GcMultiRow1.Rows(c2).Cells(cellname & "9").Style.ForeColor = Color.Red : Me.GcMultiRow1.Rows(c2).Cells(cellname & "11").Style.ForeColor = Color.Red : Me.GcMultiRow1.Rows(c2).Cells(cellname & "13").Style.ForeColor = Color.Red
                     End If
 
-                    If (.Rows(c2).Item(s_wt) <> Me.GetDecimalItem(.Rows(c2).Item(a_wt) + .Rows(c2).Item(r_wt))) Then
+                    If (.Item(s_wt) <> Me.GetDecimalItem(.Item(a_wt) + .Item(r_wt))) Then
                         Me.GcMultiRow1.Rows(c2).Cells(cellname & "15").Style.ForeColor = Color.Red : Me.GcMultiRow1.Rows(c2).Cells(cellname & "17").Style.ForeColor = Color.Red : Me.GcMultiRow1.Rows(c2).Cells(cellname & "19").Style.ForeColor = Color.Red
                     End If
                 End With
@@ -721,11 +721,12 @@ Public Class FrmV7AcceptCheckDetails
         Try
             ' Flags 2 and 3 get "2" appended to the configured id. For example, "Q" becomes "Q2",
             ' while flag 1 is used as configured.
-            parSQLID = Me.scr.getExtraValue(ex_SQLID & strFlg) & IIf(strFlg <> "1", "2", String.Empty)
+            parSQLID = Me.scr.getExtraValue(ex_SQLID & strFlg)
             parDBEname = Me.scr.getExtraValue(ex_DBEname & strFlg)
             If parSQLID = String.Empty Or parDBEname = String.Empty Then
                 Throw New Exception("画面制御システムエラー[DBデータ取得][SQLID定義エラー]")
             End If
+            parSQLID = parSQLID & IIf(strFlg <> "1", "2", String.Empty)
             parDBEngine = Me.Info.DBECTL.getEngine(parDBEname)
         Catch ex As Exception
             Throw ex
