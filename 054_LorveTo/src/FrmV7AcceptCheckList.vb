@@ -744,6 +744,7 @@ Public Class FrmV7AcceptCheckList
                         ' itself. Example: 3 matches give 2 new rows plus the original. With no
                         ' match, the row keeps null shipment values.
                         For diffaccptI As Integer = 0 To diffAccpt.Length - 1
+                            refInt = i
                             If diffaccptI <> diffAccpt.Length - 1 Then
                                 '2件目からrecord追加
                                 .ImportRow(.Rows(i))
