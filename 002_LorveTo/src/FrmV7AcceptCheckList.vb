@@ -735,6 +735,7 @@ Public Class FrmV7AcceptCheckList
                         ' them.
                         dtRowIdx = i
                         For foundCnt As Integer = 0 To selDataRowAry.Length - 1
+                            dtRowIdx = i
                             If foundCnt <> selDataRowAry.Length - 1 Then
                                 ' 出荷データが複数有った場合、対象の受領行を複製する
                                 .ImportRow(.Rows(i))
