@@ -1009,15 +1009,16 @@ Public Class FrmV7PickAcceptDetails
                 ' With a single input type, the saved InputViewID is ignored.
                 InputViewID = GetIntegerItem(GnXml.getValue(Info.USER_CODE, DISPLAY_ID, "1"))
             End If
-            ' Resets when the saved viewID lies outside base .. base + (Count - 1) * 3 for the
-            ' saved input type. For example, base 3 with Count 2 accepts 3 to 6.
-            If viewID < Integer.Parse(CStr(HashInputTypeList(InputViewID))) OrElse _
-                viewID > Integer.Parse(CStr(HashInputTypeList(InputViewID))) + _
-                (HashInputTypeList.Count - 1) * 3 Then
-                viewID = Integer.Parse(CStr(HashInputTypeList(InputViewID)))
+            ' Resets when the saved input type is not available, or when the saved viewID lies
+            ' outside base .. base + (MaxPage - 1) for the saved input type. For example, base 3
+            ' with MaxPage 2 accepts 3 to 4.
+            If InputViewID < 0 OrElse InputViewID > HashInputTypeList.Count - 1 Then
                 InputViewID = 0
+                viewID = Integer.Parse(CStr(HashInputTypeList(InputViewID)))
                 page = 1
-            ElseIf InputViewID < 0 OrElse InputViewID > 2 Then
+            ElseIf viewID < Integer.Parse(CStr(HashInputTypeList(InputViewID))) OrElse _
+                viewID > Integer.Parse(CStr(HashInputTypeList(InputViewID))) + _
+                (Me.MaxPage - 1) Then
                 InputViewID = 0
                 viewID = Integer.Parse(CStr(HashInputTypeList(InputViewID)))
                 page = 1
