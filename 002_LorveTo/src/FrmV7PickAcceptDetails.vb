@@ -1262,16 +1262,16 @@ Public Class FrmV7PickAcceptDetails
             ' stays 0.
             If Me.HashInputTypeList.Count > 1 Then Me.InputViewID = GetIntegerItem(GnXml.getValue(Info.USER_CODE, DISPLAY_ID, "1"))
 
-            ' The stored viewID must lie between the base of the stored input type and base +
-            ' (count − 1) × 3. Otherwise view, input type and page fall back to their first
-            ' values.
-            If Me.viewID < Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID)) OrElse _
-                Me.viewID > Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID)) + ((Me.HashInputTypeList.Count - 1) * 3) Then
+            ' The stored input type must be one of those available, and the stored viewID must lie
+            ' between the base of that input type and base + (MaxPage − 1). Otherwise view, input
+            ' type and page fall back to their first values.
+            If Me.InputViewID < 0 OrElse Me.InputViewID > Me.HashInputTypeList.Count - 1 Then
 
                 Me.InputViewID = 0
                 Me.viewID = Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID))
                 Me.page = 1
-            ElseIf Me.InputViewID < 0 OrElse Me.InputViewID > 2 Then
+            ElseIf Me.viewID < Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID)) OrElse _
+                Me.viewID > Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID)) + (Me.MaxPage - 1) Then
                 Me.InputViewID = 0
                 Me.viewID = Integer.Parse(Me.HashInputTypeList.Item(Me.InputViewID))
                 Me.page = 1
