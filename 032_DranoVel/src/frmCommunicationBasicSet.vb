@@ -191,6 +191,7 @@ Partial Public Class frmCommunicationBasicSet
             MsgBox("画面表示に想定外のエラーが発生しました" & vbCrLf & _
                         ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical, Me.Text)
         End Try
+        MyBase.OnLoad(e)
     End Sub
 
     ''' <summary>
