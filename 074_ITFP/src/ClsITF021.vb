@@ -786,11 +786,8 @@ Public Class ClsITF021
       If bkupFolderExist.Length > 2 Then
         'バックアップ済の[mdb_backup]フォルダを検索し、複数の場合は最古のフォルダを削除する
         For Each bkTgt As String In bkupFolderExist
-          If IsNothing(bkupTime) Then
-            bkupTime = System.IO.Directory.GetCreationTime(destDir)
-            removingFolder = bkTgt
-          ElseIf bkupTime < System.IO.Directory.GetCreationTime(destDir) Then
-            bkupTime = System.IO.Directory.GetCreationTime(destDir)
+          If removingFolder = String.Empty OrElse System.IO.Directory.GetCreationTime(bkTgt) < bkupTime Then
+            bkupTime = System.IO.Directory.GetCreationTime(bkTgt)
             removingFolder = bkTgt
           End If
         Next
