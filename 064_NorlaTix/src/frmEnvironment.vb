@@ -486,10 +486,8 @@ Public Class frmEnvironment
             If gnrl_TestKbn.initWriteXml = True Then
                 'テスト区分
                 If Me.rbTestKbn_1.Checked = True Then '本番
-                    Info.TEST_FLG = "0"
                     strTestKbnDB = "0"
                 ElseIf Me.rbTestKbn_2.Checked = True Then 'テスト
-                    Info.TEST_FLG = "1"
                     strTestKbnDB = "1"
                 End If
 
@@ -501,6 +499,7 @@ Public Class frmEnvironment
                     MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                     Exit Sub
                 End If
+                Info.TEST_FLG = strTestKbnDB
             Else
                 MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Exit Sub
