@@ -486,10 +486,8 @@ Partial Public Class frmEnvironment
                 ' "0" is live operation and "1" is test mode. The value is stored per user code in
                 ' the test flag file.
                 If rbTestKbn_1.Checked Then
-                    Info.TEST_FLG = "0"
                     strTestKbn = "0"
                 ElseIf rbTestKbn_2.Checked Then
-                    Info.TEST_FLG = "1"
                     strTestKbn = "1"
 
                 End If
@@ -503,6 +501,7 @@ Partial Public Class frmEnvironment
                     MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                     Exit Sub
                 End If
+                Info.TEST_FLG = strTestKbn
             Else
                 MsgBox("設定内容の保存に失敗しました" & vbNewLine & gnrl_TestKbn.ERR_MSG, MsgBoxStyle.Exclamation, DISPLAY_NAME)
                 Exit Sub
