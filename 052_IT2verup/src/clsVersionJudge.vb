@@ -23,7 +23,7 @@ Public Class clsVersionJudge
             ds.ReadXml(sysFile)
             InstVersion = CStr(ds.Tables("BASIC_INFO").Rows(0).Item("VERSION"))
             cInfo.WriteLog("インストールバージョン：" & InstVersion & " ツールバージョン：" & cInfo.SetXml.getVersion)
-            If InstVersion > cInfo.SetXml.getVersion Then Return 9
+            If FrmStart.compareVersion(InstVersion, cInfo.SetXml.getVersion) > 0 Then Return 9
             If InstVersion = cInfo.SetXml.getVersion Then Return 1
             Return 0
         Catch ex As Exception
