@@ -174,7 +174,7 @@ Public Class ITBPTests
     End Sub
 
     ' HTTP EDI サーバーの代わり: 0106 で 1 ブロック(7 番目の項目がデータ長)を返し、0110 で終了を受ける
-    Friend Shared Function Serve(ByVal listener As HttpListener, ByVal data As String, ByVal seen As List(Of String)) As Threading.Thread
+    Friend Shared Function Serve(ByVal listener As HttpListener, ByVal data As String, ByVal seen As List(Of String), Optional ByVal chunked As Boolean = False) As Threading.Thread
         Dim th As New Threading.Thread(
             Sub()
                 Try
@@ -191,7 +191,7 @@ Public Class ITBPTests
                         ctx.Response.AddHeader("X-HTTP-Status", "200")
                         ctx.Response.AddHeader("X-HTTP-MsgSeq", "0000000001")
                         ctx.Response.AddHeader("X-HTTP-Extn", "")
-                        ctx.Response.ContentLength64 = body.Length
+                        If chunked Then ctx.Response.SendChunked = True Else ctx.Response.ContentLength64 = body.Length
                         ctx.Response.OutputStream.Write(body, 0, body.Length)
                         ctx.Response.Close()
                     End While
@@ -236,6 +236,31 @@ Public Class ITBPTests
             Dim ok() As DataRow = cmd.Tables(0).Select("CB041_FILE_ID = 'TIYFMT' AND CB041_STATUS = 'OK'")
             Assert.Single(ok)
             Assert.Equal(10, CStr(ok(0)("CB041_CMD_NO")).Length)
+        Finally
+            listener.Close()
+        End Try
+    End Sub
+
+    ' 長さ (Content-Length) の無い chunked の応答も終わりまで読んで受信する (HTTPLIB ClsHTTP)
+    <Fact>
+    Public Sub HttpsReceivesAChunkedReply()
+        Dim tcp As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        tcp.Start() : Dim url As String = "http://127.0.0.1:" & CType(tcp.LocalEndpoint, IPEndPoint).Port & "/edi/" : tcp.Stop()
+        Dim listener As New HttpListener
+        listener.Prefixes.Add(url)
+        listener.Start()
+        Serve(listener, "価格データ,2", New List(Of String), True)
+        Try
+            Dim root As String = MakeApp("1")
+            Conf(Path.Combine(root, "conf/8888/CFHTTPS.xml"),
+                 Row("CFHTTPS", "CF011_DAT_KBN", "0", "CF011_SYA_CD", "8888", "CF011_TRI_CD", "", "CF011_CON_IP", url, "CF011_PRX_FLG", "FALSE",
+                     "CF011_PRX_IP", "", "CF011_PRX_PRT", "", "CF011_LOG_LVL", "0", "CF011_LOG_FILE", ""),
+                 Row("CFHTTPS", "CF011_DAT_KBN", "2", "CF011_SYA_CD", "8888", "CF011_TRI_CD", "V1", "CF011_UID", "U1", "CF011_YID", "Y1",
+                     "CF011_MID", "M1", "CF011_PSWD", "P1", "CF011_ENCOD", "932", "CF011_DELIMIT", "CRLF", "CF011_CA_PATH", Path.Combine(root, "ca"),
+                     "CF011_BAS_FLG", "FALSE", "CF011_BAS_UID", "", "CF011_BAS_PWD", ""))
+            Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("1", "2", "TIYFMT", "TIYRCV"))
+            Assert.StartsWith("True|HTTPS|TIYRCV.dt1|1", RunInApp(root, AddressOf JobReceiveTIY))
+            Assert.Equal("価格データ,2", File.ReadAllText(Path.Combine(root, "wk/TIYRCV.dt1"), Encoding.GetEncoding("Shift_JIS")))
         Finally
             listener.Close()
         End Try
