@@ -1040,6 +1040,7 @@ Public Class clsCommunicationProcMain
                 '変換後コードの取得
                 strWhere = strInputCode & " = '" & Hex(btData).PadLeft(2, "0"c) & "'"
                 drs = dtCharSet.Select(strWhere)
+                btOutData = btData
                 If drs.Length > 0 Then
                     btOutData = CByte(Val("&H" & drs(0)(strOutputCode)))
                 End If
@@ -1090,6 +1091,8 @@ Public Class clsCommunicationProcMain
             Next
 
         Catch ex As Exception
+            Reader.Close()
+            writer.Close()
             Return False
         End Try
         Reader.Close()
