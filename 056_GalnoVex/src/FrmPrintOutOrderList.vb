@@ -173,6 +173,7 @@ Public Class FrmPrintOutOrderList
 
         'データセット別データ取得、テキストボックスセット
         Call setComboData()
+        If Me.IsDisposed Then Exit Sub
 
         setcboWhereEvent(True)
 
