@@ -141,6 +141,7 @@ Partial Public Class FrmPrintOutDeliveryList
         ' The SQL conditions for the combos are set up before the group data is loaded into them.
         setComboWhereGroup()
         setComboData()
+        If Me.IsDisposed Then Exit Sub
 
         setcboWhereEvent(True)
         ' Combos 1 to 6 are sorted with mode 1, and 7 and 8 with mode 0. Combos 9 and 10 are left
