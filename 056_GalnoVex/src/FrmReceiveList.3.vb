@@ -29,6 +29,7 @@ Partial Public Class FrmReceiveList
             scr.setGroupBoxAllObjectProperty(grpWhereAdd, False)
             scr.setGroupBoxAllObjectProperty(grpList, True)
             setComboWhereGroup()
+            If Me.IsDisposed Then Exit Sub
 
             '終了処理
             Call setListEnabled(True)
