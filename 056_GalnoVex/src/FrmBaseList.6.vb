@@ -54,6 +54,7 @@ Partial Public Class FrmBaseList
             ' The filter combos are set up before dispList, which fills their items from the
             ' loaded rows.
             setComboWhereGroup()
+            If Me.IsDisposed Then Exit Sub
 
             Me.GrpWhereAdd.Enabled = True
             Me.grpList.Enabled = True
