@@ -47,6 +47,7 @@ Partial Public Class FrmOrderObmebex
             setSingleObjectProperty()
 
             setComboWhereGroup()
+            If Me.IsDisposed Then Exit Sub
 
             ' The list is filled once at load with no filter applied.
             Call Me.SearchButtonClick()
