@@ -149,9 +149,11 @@ Partial Public Class FrmShipTrans
 			scr.setGroupBoxAllObjectProperty(grpTarget, False)
 
 			setComboWhereGroup()
+			If Me.IsDisposed Then Exit Sub
 
 			'コンボ内容設定処理
 			setComboData()
+			If Me.IsDisposed Then Exit Sub
 
 			'前回の状態を復元
 			GnXml = New clsGeneralXml(System.IO.Path.Combine(info.DIR_CHAIN_XML, GnSetFile))
