@@ -13,11 +13,9 @@ Public Class FrmDelvDataOutput
         DataID = "DEL"
     End Sub
 
-    ''' <summary>
-    ''' The base OnLoad is not called, so the Load event is not raised.
-    ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         Me.Display()
+        MyBase.OnLoad(e)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
