@@ -30,6 +30,7 @@ Public Class FrmInspectDataOutput
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
 
         Call Display()
+        MyBase.OnLoad(e)
 
     End Sub
 
