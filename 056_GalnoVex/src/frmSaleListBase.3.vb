@@ -12,6 +12,7 @@ Partial Public Class frmSaleListBase
     '*      備考     :該当なし
     '*******************************************************************************************
     Overrides Protected Sub OnLoad(ByVal e As System.EventArgs)
+        MyBase.OnLoad(e)
     End Sub
 #End Region
 
