@@ -35,11 +35,8 @@ Public Class frmSaleSummaryList
     End Sub
 
 
-    ''' <summary>
-    ''' MakeInitDisplay takes the place of the base load handling; MyBase.OnLoad is not called here,
-    ''' so the Load event is not raised for this form.
-    ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        MyBase.OnLoad(e)
         MakeInitDisplay()
 
     End Sub
