@@ -199,6 +199,8 @@ Partial Public Class frmSaleListBase
                 DetailCtlFlg = False
             End If
         Catch ex As Exception
+            DetailCtlFlg = False
+            MsgBox("画面の制御に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
 #End Region
