@@ -237,9 +237,7 @@ Partial Public Class frmSaleListBase
                 SaveFileDialog1.InitialDirectory = "C:\"
             End If
 
-            SaveFileDialog1.ShowDialog()
-
-            If SaveFileDialog1.FileName <> String.Empty Then
+            If SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso SaveFileDialog1.FileName <> String.Empty Then
                 txtFilePath.Text = SaveFileDialog1.FileName
             End If
 
