@@ -371,6 +371,7 @@ errproc:
             Next
             ' This function returns True or throws. Write errors reach the message in
             ' Button1_Click.
+            sw.Flush()
             Return True
         Catch ex As Exception
             Throw ex
