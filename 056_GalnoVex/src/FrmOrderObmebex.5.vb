@@ -99,6 +99,7 @@ Partial Public Class FrmOrderObmebex
             Next
 
             DB.engineTransCommit()
+            Return True
 
         Catch ex As Exception
             Try
