@@ -600,14 +600,12 @@ RollBack:
                 Me.OpenFileDialog1.InitialDirectory = "C:\"
             End If
 
-            Me.OpenFileDialog1.ShowDialog()
-
-            If Me.OpenFileDialog1.FileName <> String.Empty Then
+            If Me.OpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso Me.OpenFileDialog1.FileName <> String.Empty Then
                 Me.txtFilePath.Text = Me.OpenFileDialog1.FileName
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
 
