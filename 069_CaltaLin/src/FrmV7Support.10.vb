@@ -240,6 +240,7 @@ Partial Public Class FrmV7Support
                     ' treated as a failure and stops the run at that statement.
                     If dbCmd.ExecuteNonQuery < 0 Then
                         MsgBox("SQL実行に失敗しました" + vbCrLf + strSQL, MsgBoxStyle.Exclamation, "更新処理")
+                        dbTran.Rollback()
                         Return False
                     End If
                 Catch oex As OleDbException
