@@ -262,7 +262,9 @@ Partial Public Class FrmV7Support
         Try
             ' WaitForExit blocks the UI thread, so this form does not respond until BackupTool
             ' exits. The same applies to the other tool buttons.
-            Process.Start(IO.Path.Combine(strMyPath, "bin2\BackupTool.exe"), CStr(7)).WaitForExit()
+            Using toolProcess As Process = Process.Start(IO.Path.Combine(strMyPath, "bin2\BackupTool.exe"), CStr(7))
+                toolProcess.WaitForExit()
+            End Using
         Catch ex As Exception
             MsgBox("退避/復元画面の表示に失敗しました", MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -513,7 +515,9 @@ Partial Public Class FrmV7Support
     End Function
     Private Sub btnModeChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnModeChange.Click
         Try
-            Process.Start(IO.Path.Combine(getMypath, "bin2\SwitchingModeTool.exe"), "").WaitForExit()
+            Using toolProcess As Process = Process.Start(IO.Path.Combine(getMypath, "bin2\SwitchingModeTool.exe"), "")
+                toolProcess.WaitForExit()
+            End Using
         Catch ex As Exception
             MsgBox("モード切替ツールの起動に失敗しました", MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -523,7 +527,9 @@ Partial Public Class FrmV7Support
 
     Private Sub btnNeoLogTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNeoLogTool.Click
         Try
-            Process.Start(IO.Path.Combine(getMypath, "bin2\NeoLogAcquisition.exe"), "").WaitForExit()
+            Using toolProcess As Process = Process.Start(IO.Path.Combine(getMypath, "bin2\NeoLogAcquisition.exe"), "")
+                toolProcess.WaitForExit()
+            End Using
         Catch ex As Exception
             MsgBox("PRIVANOLiteNeoログ取得ツールの起動に失敗しました", MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -531,7 +537,9 @@ Partial Public Class FrmV7Support
 
     Private Sub btnDataDeleteTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDataDeleteTool.Click
         Try
-            Process.Start(IO.Path.Combine(getMypath, "bin2\DataDeleteTool.exe"), "").WaitForExit()
+            Using toolProcess As Process = Process.Start(IO.Path.Combine(getMypath, "bin2\DataDeleteTool.exe"), "")
+                toolProcess.WaitForExit()
+            End Using
         Catch ex As Exception
             MsgBox("データ削除ツールの起動に失敗しました", MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -539,7 +547,9 @@ Partial Public Class FrmV7Support
 
     Private Sub btnChainUnVisibleTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChainUnVisibleTool.Click
         Try
-            Process.Start(IO.Path.Combine(getMypath, "bin2\HideChainTool.exe"), "").WaitForExit()
+            Using toolProcess As Process = Process.Start(IO.Path.Combine(getMypath, "bin2\HideChainTool.exe"), "")
+                toolProcess.WaitForExit()
+            End Using
         Catch ex As Exception
             MsgBox("チェーン非表示／再表示化ツールの起動に失敗しました", MsgBoxStyle.Critical, Me.Text)
         End Try
