@@ -720,6 +720,7 @@ Partial Public Class FrmSupport
             ' tool closes.
             process = System.Diagnostics.Process.Start(Path.Combine(strMyPath, "bin2\BackupTool.exe"), CStr(1))
             process.WaitForExit()
+            process.Dispose()
 
         Catch ex As Exception
             MsgBox("退避/復元画面の表示に失敗しました", MsgBoxStyle.Critical, Me.Text)
