@@ -296,6 +296,23 @@ Public Class GalnoVexTests
         Assert.True(IsDBNull(ds.Tables(0).Rows(0)(0)))       '明細を直すと出荷確定は取り消し
     End Sub
 
+    '伝票明細（ケース）：賞味期限が 8 桁の数字でない（数値にならない）なら入力エラーとし、更新しない
+    <Fact>
+    Public Sub CaseSlipDetailRefusesUnreadableBestBeforeDate()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_CHAIN_CD, CKOD_USER_CD, CKOD_ORDER_LINE_NO, CKOD_UNIT, CKOD_UNIT_QUANT, CKOD_SHIP_UNIT_QUANT, CKOD_QUANT, CKOD_SHIP_QUANT, CKOD_STOCKOUT_CD) VALUES (2, '9999', 'U01', '01', '12', 5, 5, 60, 60, '0')"))
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_STORE_DELV_DATE = '20261203' WHERE CKOL_INDEX = 2"))
+        Using guard As New MsgBoxGuard, frm As New GalnoVex.FrmOrderCaseDetailList(info, "2")
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of TextBox)(frm, "txtColS1").Text = "2026/12/10"
+            Click(Ctl(Of ToolBar)(frm, "toolbtnEdit"), Ctl(Of ToolBar)(frm, "toolbtnEdit").Buttons(0))
+            Assert.True(guard.Shown.Count = 1 AndAlso guard.Shown(0).Contains("入力チェック"), String.Join("|", guard.Shown))
+        End Using
+        Assert.True(IsDBNull(Detail(eng, 2)("CKOD_ITEM_EXP_DATE")))
+    End Sub
+
     '伝票明細（ケース以外）：変更ピース数があるなら個口数が要る、ケース数 = ピース数 ÷ 入数（切上げ）
     <Fact>
     Public Sub OtherSlipDetailChecksParcelsAndRoundsCasesUp()
@@ -799,6 +816,33 @@ Public Class GalnoVexTests
             tmr.Dispose()
             Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
             Assert.Equal("印刷プレビュー", preview)
+            Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColD1").Text)
+        End Using
+    End Sub
+
+    '発注一覧の印刷ボタン：プレビューを印刷せずに閉じたら印刷日は入らない
+    <Fact>
+    Public Sub OrderListPrintClosedUnprintedLeavesRowsUnprinted()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        UsePrintFiles(info)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        Assert.Equal(0, eng.executeSQL("UPDATE CK_ORDER_LIST SET CKOL_RECV_DATE = '2026/12/01 09:30:00', CKOL_SHIP_PLACE = 'P1' WHERE CKOL_INDEX = 1"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO CK_ORDER_DETAIL (CKOD_INDEX, CKOD_ORDER_LINE_NO, CKOD_ITEM_NAME, CKOD_QUANT) VALUES (1, '01', '商品A', 12)"))
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.GetType.Name.Contains("MessageBox"))
+                                 If d Is Nothing Then Return
+                                 tmr.Stop()
+                                 d.Close()
+                             End Sub
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(565)
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of CheckBox)(frm, "chkSel1").Checked = True
+            tmr.Start()
+            Click(Ctl(Of ToolBar)(frm, "ToolBar1"), Ctl(Of ToolBar)(frm, "ToolBar1").Buttons(0))
+            tmr.Dispose()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
             Assert.Equal("未", Ctl(Of TextBox)(frm, "txtColD1").Text)
         End Using
     End Sub
