@@ -59,7 +59,7 @@ Public Class ClsITH072
     Private HA_GENKA_GAKU As Long
     Private HA_BAIKA_GAKU As Long
     ''' <summary>
-    ''' Opened in Button_Click and closed in CreateSndFile.
+    ''' Opened in Button_Click and closed in CreateSndFile, or by Button_Click when the export stops.
     ''' </summary>
     Private objSwriter As StreamWriter
 
@@ -225,7 +225,7 @@ Public Class ClsITH072
             Try
                 ' Opening the writer doubles as the path check: any failure here, such as a
                 ' missing folder, becomes the path error. False overwrites an existing file
-                ' instead of appending. The writer stays open until CreateSndFile closes it.
+                ' instead of appending. The writer stays open until the export below ends.
                 objSwriter = New StreamWriter(strFileName, False, System.Text.Encoding.GetEncoding("Shift_JIS"))
             Catch
                 txtpath.Tag = "指定したパスは存在しません。"
@@ -236,30 +236,35 @@ Public Class ClsITH072
         '２）エラー解除～エラーセット処理
         If objErrCol.Count > 0 Then
             ITZ99Z.p_ITZ09C.SetCtlError(objErrCol)
+            If Not objSwriter Is Nothing Then objSwriter.Close()
             '　　　　エラーとなったらから処理を抜ける
             Exit Sub
         End If
 
         ' The data is loaded and the file written only when the chosen date has slips.
-        If LP_DataCheckProc() = True Then
-            ' カーソルをビジー状態にする
-            Me.Cursor = Cursors.WaitCursor
+        Try
+            If LP_DataCheckProc() = True Then
+                ' カーソルをビジー状態にする
+                Me.Cursor = Cursors.WaitCursor
 
-            LP_CreateDataSet()
-            dsTemp = dsTemp
-            ' LP_GetConfigInfo shows its own message on failure, so none is shown here.
-            ' CreateSndFile depends on the objConf fields it sets.
-            If Not LP_GetConfigInfo() Then
-            Else
-                If Not CreateSndFile() Then
-                    ITZ99Z.p_ITZ09C.ShowMsgBox(91, "データ出力に失敗しました。", Me.Text)
+                LP_CreateDataSet()
+                dsTemp = dsTemp
+                ' LP_GetConfigInfo shows its own message on failure, so none is shown here.
+                ' CreateSndFile depends on the objConf fields it sets.
+                If Not LP_GetConfigInfo() Then
                 Else
-                    ITZ99Z.p_ITZ09C.ShowMsgBox(93, "データ出力完了しました。", Me.Text)
+                    If Not CreateSndFile() Then
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(91, "データ出力に失敗しました。", Me.Text)
+                    Else
+                        ITZ99Z.p_ITZ09C.ShowMsgBox(93, "データ出力完了しました。", Me.Text)
+                    End If
                 End If
+                ITZ99Z.p_ITZ09E.DropConfData("", "", "IJYFMT")
+                Me.Cursor = Cursors.Default    ' カーソルをビジー状態から元に戻す
             End If
-            ITZ99Z.p_ITZ09E.DropConfData("", "", "TJYFMT")
-            Me.Cursor = Cursors.Default    ' カーソルをビジー状態から元に戻す
-        End If
+        Finally
+            objSwriter.Close()
+        End Try
     End Sub
 #Region "データチェック＆データワークテーブル格納処理"
     ''' <summary>
@@ -466,9 +471,19 @@ Public Class ClsITH072
     Private Function LP_CreateDataSet2(ByVal ixRow As DataRow) As Boolean
         ' Reads the line count and the quantity and amount totals of the slip in ixRow into GCNT
         ' and the HB_/HA_ fields, for the DH and DM layouts. When the slip has no detail rows, no
-        ' row is read, the fields keep their earlier values and the result is False.
+        ' row is read, the fields stay zero and the result is False.
         Dim strSql As String
         Dim dtmSyori As Date
+
+        GCNT = 0
+        HB_CASE_SURYO = 0
+        HB_BARA_SURYO = 0
+        HB_GENKA_GAKU = 0
+        HB_BAIKA_GAKU = 0
+        HA_CASE_SURYO = 0
+        HA_BARA_SURYO = 0
+        HA_GENKA_GAKU = 0
+        HA_BAIKA_GAKU = 0
 
         dtmSyori = CDate(cboSyoriDate.Text)
 
