@@ -275,8 +275,10 @@ Public Class FrmZallalix
             LPsubMenueHide()
             Exit Sub
         End If
-        ' Title rows hold c_NEW_SYSTEM_COMBO_TITLE. Selecting one only hides the menu.
-        If cboChain.Text.IndexOf(c_NEW_SYSTEM_COMBO_TITLE) >= 0 Then
+        ' Title rows hold c_NEW_SYSTEM_COMBO_TITLE or have no "code:name" separator. Selecting one
+        ' only hides the menu.
+        If cboChain.Text.IndexOf(c_NEW_SYSTEM_COMBO_TITLE) >= 0 _
+        Or cboChain.Text.IndexOf(c_strSep) < 0 Then
             LPsubMenueHide()
             Exit Sub
         End If
