@@ -391,10 +391,6 @@ Public Class CLSITOPBP011
                                     End If
                                 End If
                             End If
-
-                            ' Cleared on the normal path, so the Dispose at LP_EXIT runs only when
-                            ' PrepareReport failed after the object was created.
-                            objCrpt = Nothing
                         End If
                 End Select
 
@@ -611,8 +607,8 @@ LP_EXIT:
         strSQL = strSQL & " AND ITTHPH.HPH_HEN_DT <= " & Format(CDate(dtp_NOU_end.Text), "yyyyMMdd") & vbCrLf
         strSQL = strSQL & " AND ITTHPH.HPH_DEL_F = 0 " & vbCrLf
 
-        ' The loop groups by slip number alone, so this ordering must keep all lines of one slip
-        ' next to each other; HPM_GYO_NO only fixes the line order within a slip.
+        ' The loop groups by return date, store and slip number, so this ordering must keep all
+        ' lines of one slip next to each other; HPM_GYO_NO only fixes the line order within a slip.
         strSQL = strSQL & " ORDER BY ITTHPH.HPH_HEN_DT,ITTHPH.HPH_MSE_CD,ITTHPH.HPH_DEN_NO,ITTHPM.HPM_GYO_NO"
 
         Dim strHEN_DT As String
@@ -658,7 +654,9 @@ LP_EXIT:
                     strDEN_SYU = .GetString(.p_oleRdr, "DEN_SYU")
                     strRIYU_NM = .GetString(.p_oleRdr, "RIYU_NM")
                     strDEN_NO = .GetString(.p_oleRdr, "DEN_NO")
-                ElseIf (intCntr <> 0) And (strDEN_NO <> .GetString(.p_oleRdr, "DEN_NO")) Then    '前行と伝票番号が違えば、別伝票として行ｾｯﾄ
+                ElseIf (intCntr <> 0) And ((strDEN_NO <> .GetString(.p_oleRdr, "DEN_NO")) _
+                    Or (strMSE_CD <> .GetString(.p_oleRdr, "MSE_CD")) _
+                    Or (strHEN_DT <> If(CBool(.p_oleRdr.Item("HEN_DT") = 0), "", ITZ99Z.p_ITZ09B.EditDateSrash(.GetString(.p_oleRdr, "HEN_DT"))))) Then    '前行と返品日・店舗・伝票番号のいずれかが違えば、別伝票として行ｾｯﾄ
                     drwTemp.Item("RBP002_HEN_DT") = strHEN_DT
                     drwTemp.Item("RBP002_BUN_CD") = strBUN_CD
                     drwTemp.Item("RBP002_SYA_CD") = strSYA_CD
