@@ -90,14 +90,19 @@ Public Class ClsITOPBP022
 			If Not LP_GetConfigInfo() Then
 				ControlProc = False
 			Else
-				Select Case strFileID
-					Case "FJRFMT", "FHPFMT", "FSHFMT"
-						blnErr = CreateSndFile()
-						ControlProc = blnErr
-					Case "CJRFMT", "CHPFMT", "CSHFMT"
-						blnErr = CreateSndFileCSV()
-						ControlProc = blnErr
-				End Select
+				Try
+					Select Case strFileID
+						Case "FJRFMT", "FHPFMT", "FSHFMT"
+							blnErr = CreateSndFile()
+							ControlProc = blnErr
+						Case "CJRFMT", "CHPFMT", "CSHFMT"
+							blnErr = CreateSndFileCSV()
+							ControlProc = blnErr
+					End Select
+				Finally
+					' A writer left open by an exception while writing is closed here.
+					If Not objSwriter Is Nothing Then objSwriter.Close()
+				End Try
 
 			End If
 		End If
