@@ -841,7 +841,7 @@ LP_EXIT:
     Private Function LPblnDataCheck() As Boolean
         ' The range check runs before the list check, so a reversed range is reported even when no
         ' list is selected.
-        If dtp_NOU_ST.Text > dtp_NOU_end.Text Then
+        If CDate(dtp_NOU_ST.Text) > CDate(dtp_NOU_end.Text) Then
             ' The message is built from the two label texts, so renaming those labels changes the
             ' message.
             ITZ99Z.p_ITZ09C.ShowMsgBox(MSG_CODE:=90, strErrMessage:=lbl_Start.Text & " <= " & lbl_END.Text & "を指定して下さい", strFormText:=Me.Text)
