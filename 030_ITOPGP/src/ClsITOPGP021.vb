@@ -120,7 +120,7 @@ Partial Public Class ClsITOPGP021
 		' again.
 		ITZ99Z.p_ITZ09C.ReleaseCtlError(txtpath)
 		'日付チェック
-		If dtp_NOU_ST.Text > dtp_NOU_end.Text Then
+		If CDate(dtp_NOU_ST.Text) > CDate(dtp_NOU_end.Text) Then
 			ITZ99Z.p_ITZ09C.ShowMsgBox(92, "開始日 <= 終了日を指定して下さい", Me.Text)
 			Exit Sub
 		End If
