@@ -342,7 +342,7 @@ Public Class ClsITOPIP051
     Private Function LPblnDataCheck() As Boolean
 
         '請求対象期間両方入力された場合
-        If dtp_SEI_ST.Text > dtp_SEI_end.Text Then
+        If CDate(dtp_SEI_ST.Text) > CDate(dtp_SEI_end.Text) Then
             ITZ99Z.p_ITZ09C.ShowMsgBox(90, lbl_Start.Text & " <= " & lbl_END.Text & "を指定して下さい", Me.Text)
             Return False
         End If
