@@ -697,6 +697,7 @@ Public Class clsBatchProc
                                     If clsITA014.LPblnUpdDSH("BUPPIN") = False Then
                                         ITZ99Z.p_ITZ09C.ShowMsgBox(treaty30, "物品受領書発行日時の更新に失敗しました。", c_MSG_T)
                                         clsITA091.Dispose()
+                                        Return False
 
                                     Else
                                         clsITA091.Dispose()
