@@ -402,10 +402,12 @@ Public Class clsBatchProc
                             If objPRISATRO023.LPblnUpdSSH() = False Then
 
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(treaty30, "帳票発行日時の更新に失敗しました。", "出荷送信")
+                                clsPRISATRO081.Dispose()
                                 Return False
                             End If
 
                         Else
+                            clsPRISATRO081.Dispose()
                             Return False
                         End If
 
