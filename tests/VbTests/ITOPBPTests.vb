@@ -251,4 +251,34 @@ Public Class ITOPBPTests
         Assert.Equal("ClsITZ014|1|D0001|0", ITBPTests.RunInApp(root, AddressOf JobList, root))
     End Sub
 
+    ' 返品リストのプレビュー: 伝票番号が同じでも店が違う返品は別の伝票 (行) になり、金額は伝票ごと
+    Private Shared Sub JobReturnList()
+        ITOP8.Answer(Function(seen)
+                         Dim ito As ITOP.ClsITO99Z = Nothing
+                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
+                         s.p_strReportPath = "..\rpt\8888" : s.p_strSchemaPath = "..\xsd\8888"
+                         For Each m As String() In {New String() {"M1", "100"}, New String() {"M2", "200"}}
+                             ITOP8.Exec(s, "INSERT INTO ITTHPH (HPH_SYA_CD,HPH_MSE_CD,HPH_TRI_CD,HPH_HEN_DT,HPH_DEN_NO,HPH_DEL_F) VALUES ('8888','" & m(0) & "','V1',20261201,'R0001',0)",
+                                        "INSERT INTO ITTHPM (HPM_SYA_CD,HPM_MSE_CD,HPM_TRI_CD,HPM_HEN_DT,HPM_DEN_NO,HPM_GYO_NO,HPM_SIGN,HPM_GEN_GAK) VALUES ('8888','" & m(0) & "','V1',20261201,'R0001',1,'+'," & m(1) & ")")
+                         Next
+                         Using frm As New ITOPBP.CLSITOPBP011(s, ito, 11)
+                             frm.Show()
+                             CType(frm.Controls.Find("rbo_Henpin", True)(0), RadioButton).Checked = True
+                             CType(frm.Controls.Find("dtp_NOU_ST", True)(0), DateTimePicker).Value = #12/1/2026#
+                             CType(frm.Controls.Find("dtp_NOU_end", True)(0), DateTimePicker).Value = #12/10/2026#
+                             Dim tb As ToolBar = CType(frm.Controls.Find("ctlToolBar", True)(0), ToolBar)
+                             GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(3))})
+                             Dim rows As String = String.Join(",", frm.dsTemp.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("RBP002_MSE_CD") & ":" & r("RBP002_GEN_KEI")))
+                             frm.Close()
+                             Return String.Join(",", seen) & "|" & rows
+                         End Using
+                     End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ReturnListKeepsSlipsOfTwoStoresApart()
+        Dim root As String = MakeApp("1")
+        Assert.Equal("ClsITZ014|M1:100,M2:200", ITBPTests.RunInApp(root, AddressOf JobReturnList, root))
+    End Sub
+
 End Class
