@@ -43,4 +43,11 @@ Public Class ITHPTests
                      IT1PartApp.Run(root, AddressOf JobExport))
     End Sub
 
+    ' 明細のない伝票ヘッダ (DEN00002) が前の伝票に続くとき、その D の明細件数は前の伝票の 002 でなく 000
+    <Fact>
+    Public Sub ASlipWithoutLinesGetsNoTotalsOfThePreviousSlip()
+        Dim root As String = IT1PartApp.Make(Slips & "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_ADD_KBN, DNH_DEL_F) VALUES ('8888', '111111', 'B', 'G', 'M', 20260110, 'DEN00002', 0, 20260105, 0, 0);" & vbLf)
+        Assert.Contains("/DDEN00002000 ", IT1PartApp.Run(root, AddressOf JobExport))
+    End Sub
+
 End Class
