@@ -51,8 +51,8 @@ Public Class clsBatchProc
             Dim dataRows() As DataRow = Nothing
             'DTD出力パスを上代厚さしきい値用ＤＢより取得
             If ITZ99Z.p_ITZ09E.GetConfInfo("DTDPATH", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dataRows) = True Then
-                strSchemaPath = dataRows(0)("VALUE")
-                If IsDBNull(strSchemaPath) = False Then
+                If IsDBNull(dataRows(0)("VALUE")) = False Then
+                    strSchemaPath = dataRows(0)("VALUE")
                     ' If DTDPATH is missing or null, the schema path stays empty. Schema paths
                     ' built from it later then contain only the per-report value.
                     ITZ99Z.p_strSchemaPath = "..\" & strSchemaPath
@@ -60,8 +60,8 @@ Public Class clsBatchProc
             End If
             'チェーン別モード制御区分を取得
             If ITZ99Z.p_ITZ09E.GetConfInfo("CHAIN_MOD_FLG", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dataRows) = True Then
-                strSchemaPath = dataRows(0)("VALUE")
-                If IsDBNull(strSchemaPath) = False Then
+                If IsDBNull(dataRows(0)("VALUE")) = False Then
+                    strSchemaPath = dataRows(0)("VALUE")
                     ' A missing key or a null value gives mode 0. Only mode 1 (TJYFMT) and mode 6
                     ' (TIYFMT) change behaviour in the standard path.
                     ITZ99Z.p_intChainMod = CInt(strSchemaPath)
@@ -74,8 +74,8 @@ Public Class clsBatchProc
 
             'バージョン情報取得
             If ITZ99Z.p_ITZ09E.GetConfInfo("VERSION", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dataRows) = True Then
-                strSchemaPath = dataRows(0)("VALUE")
-                If IsDBNull(strSchemaPath) = False Then
+                If IsDBNull(dataRows(0)("VALUE")) = False Then
+                    strSchemaPath = dataRows(0)("VALUE")
                     ITZ99Z.p_strVersion = strSchemaPath
                 Else
                     'しきい値データ取得なし
@@ -819,8 +819,8 @@ Public Class clsBatchProc
                             Dim dataRows() As DataRow = Nothing
                             'DTD出力パスをマスタ情報より取得
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI012", "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dataRows) = True Then
-                                strSchemaPath = dataRows(0)("VALUE")
-                                If IsDBNull(strSchemaPath) = False Then
+                                If IsDBNull(dataRows(0)("VALUE")) = False Then
+                                    strSchemaPath = dataRows(0)("VALUE")
                                     ' The per-report schema value is combined with the base schema
                                     ' path read in JobProc.
                                     oITI011.strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchemaPath)
@@ -840,8 +840,8 @@ Public Class clsBatchProc
                             ''帳票パスを設定
                             oITI011.strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI012", "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dataRows) = True Then
-                                strSchemaPath = dataRows(0)("VALUE")
-                                If IsDBNull(strSchemaPath) = False Then
+                                If IsDBNull(dataRows(0)("VALUE")) = False Then
+                                    strSchemaPath = dataRows(0)("VALUE")
                                     ' The report file is looked up under the chain's report folder
                                     ' set in JobProc.
                                     oITI011.strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strSchemaPath)
@@ -887,8 +887,8 @@ Public Class clsBatchProc
                             Dim dataRows() As DataRow = Nothing
                             'DTD出力パスをマスタ情報より取得
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI013", "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dataRows) = True Then
-                                strSchemaPath = dataRows(0)("VALUE")
-                                If IsDBNull(strSchemaPath) = False Then
+                                If IsDBNull(dataRows(0)("VALUE")) = False Then
+                                    strSchemaPath = dataRows(0)("VALUE")
                                     oITI011.strSchemaPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, strSchemaPath)
                                 End If
                             End If
@@ -908,8 +908,8 @@ Public Class clsBatchProc
                             ''帳票パスを設定
                             oITI011.strReportPath = String.Empty
                             If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", "RPTITI013", "REPORT", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), dataRows) = True Then
-                                strSchemaPath = dataRows(0)("VALUE")
-                                If IsDBNull(strSchemaPath) = False Then
+                                If IsDBNull(dataRows(0)("VALUE")) = False Then
+                                    strSchemaPath = dataRows(0)("VALUE")
                                     oITI011.strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, strSchemaPath)
                                 End If
                             End If
