@@ -198,7 +198,7 @@ Public Class ClsFuncCalculation
 
                         CalcValue = valCostMoneyTotal * taxRate / (100 + taxRate)
 
-                    Case "02", "05" ' 外税  非課税
+                    Case "02" ' 外税
                         ' 課税額 =　原価額　ｘ　税率
 
                         CalcValue = valCostMoneyTotal * taxRate / 100
