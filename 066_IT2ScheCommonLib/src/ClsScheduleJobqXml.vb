@@ -570,8 +570,10 @@ Public Class clsScheduleJobqXml
                                 jobID, jobName, jobPrint, jobFileOutPath, _
                                 jobStatus, jobStartDate, jobEndDate, jobFileType)
                 End If
-                ' The return value is ignored, so a failed write only sets ERR_MSG.
-                xmlFileMake()
+                ' A failed write sets ERR_MSG and is raised as an exception.
+                If Not xmlFileMake() Then
+                    Throw New Exception(ERR_MSG)
+                End If
             End If
         Catch ex As Exception
             Throw New Exception("JOB結果書き込みエラー:" & ex.Message + ControlChars.CrLf + ex.StackTrace)
