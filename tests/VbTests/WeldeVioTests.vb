@@ -106,4 +106,23 @@ Public Class WeldeVioTests
         Assert.Equal(1.24D, tb.ValueText)
     End Sub
 
+    ' A text box whose designer leaves MaxLength at 0 (004 frmOutputBase's txtWhere11 ...) keeps what is typed
+    ' (the old check refused every character with a message box, which here would never close).
+    <Fact>
+    Public Sub TextBoxWithoutMaxLengthKeepsTypedText()
+        Dim typed As String = Nothing
+        Dim t As New Threading.Thread(Sub()
+                                          Dim tb As New IT2EXCtextBox
+                                          tb.MaxLength = 0
+                                          GetType(IT2EXCtextBox).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tb, New Object() {EventArgs.Empty})
+                                          tb.Text = "ABC"
+                                          typed = tb.Text
+                                      End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(30000), "the text box showed a message box")
+        Assert.Equal("ABC", typed)
+    End Sub
+
 End Class
