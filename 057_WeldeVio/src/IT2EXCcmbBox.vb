@@ -475,7 +475,7 @@ Partial Public Class IT2EXCcmbBox
 					End If
 				Next i
 				' 文字数のチェック
-				If LPByteCount(strCheckText) > Me.intMaxLength Then
+				If Me.intMaxLength > 0 AndAlso LPByteCount(strCheckText) > Me.intMaxLength Then
 					Call MyMsgBox("最大文字数を超過しました" & vbNewLine & "バイト数 : " & Me.intMaxLength.ToString())
 					Exit Select
 				End If
