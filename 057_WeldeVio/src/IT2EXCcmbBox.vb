@@ -624,16 +624,16 @@ RestoreText:
 				End If
 		End Select
 
-		If Me.HighlightText AndAlso Not IsNothing(Me.Text) Then
-			If Me.Text.Length > 0 Then
-				Me.Select(0, Me.Text.Length)
-			End If
-		End If
-
 		' While focused, the number is shown unformatted so the typed text parses back with CDec.
 		' MyLeave formats it again.
 		If (Me.intTextMode = NUM_MODE) Then
 			Me.Text = Me.decValue.ToString
+		End If
+
+		If Me.HighlightText AndAlso Not IsNothing(Me.Text) Then
+			If Me.Text.Length > 0 Then
+				Me.Select(0, Me.Text.Length)
+			End If
 		End If
 
 	End Sub
