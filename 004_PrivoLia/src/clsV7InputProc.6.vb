@@ -574,6 +574,7 @@ Partial Public Class clsV7InputProc
                             If Me.InsertParentCount > 0 Then Me.InsertParentCount -= 1
                             Me.ErrParentCount += 1
 
+                            blnErrFlg = True
                             blnParentInsertFlg = False
                         End If
 
@@ -670,10 +671,9 @@ Partial Public Class clsV7InputProc
 
                                             If IsNumeric(cRow.Item(de.Value)) Then
                                                 ' The first detail overwrites the parent value
-                                                ' instead of adding to it. If that detail is null or
-                                                ' non-numeric, later details are added to whatever
-                                                ' the parent column already held.
-                                                If j = 1 Then
+                                                ' instead of adding to it, as does a later detail
+                                                ' while the parent column holds no number.
+                                                If j = 1 OrElse Not IsNumeric(pRow.Item(de.Key)) Then
                                                     pRow.Item(de.Key) = CDec(cRow.Item(de.Value))
                                                 Else
 
