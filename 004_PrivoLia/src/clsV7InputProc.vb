@@ -684,9 +684,9 @@ Partial Public Class clsV7InputProc
                 limitAryLst = DirectCast(ItemLimitHash(strLimitKey), ArrayList)
                 If (info.CHAIN_MODE = 16001) AndAlso (strDataID = "SHO") Then
                     ' For chain mode 16001 with data ID SHO, only the first six characters are
-                    ' compared with the allowed list. A value shorter than six characters makes
-                    ' Substring throw, so it surfaces as an exception rather than as a False
-                    ' result.
+                    ' compared with the allowed list. A value shorter than six characters is
+                    ' rejected.
+                    If Len(strValue) < 6 Then Return False
                     Return limitAryLst.Contains(strValue.Substring(0, 6)) 'チェーンコード+IDなら6桁にて入力制限チェック
                 Else
                     Return limitAryLst.Contains(strValue)
