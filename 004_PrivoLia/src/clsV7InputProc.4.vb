@@ -542,14 +542,15 @@ Partial Public Class clsV7InputProc
                 log.DEBUG("[IN_CSV_2_DB_RECORD]--- コピー処理終了")
 
                 Dim wCsvParentkey As String = String.Empty
-                ' The key joins the values of all relation columns in RelationAryLst order. It is
+                ' The key joins the values of all relation columns in RelationAryLst order, with a
+                ' null character between them, so ("1","23") and ("12","3") differ. It is
                 ' built after the column copies, so copied values count toward it.
                 If RelationUsedFlg Then
 
                     wCsvParentkey = ""
                     For LCnt As Integer = 0 To RelationAryLst.Count - 1
 
-                        wCsvParentkey = wCsvParentkey & chkDBnull((strNewRow.Item(RelationAryLst(LCnt))))
+                        wCsvParentkey = wCsvParentkey & If(LCnt > 0, vbNullChar, String.Empty) & chkDBnull((strNewRow.Item(RelationAryLst(LCnt))))
 
                     Next
                     log.DEBUG("親テーブルのリレーション情報取得を終了")
