@@ -103,7 +103,7 @@ Public Class clsV7InputAutoItemMaster
                             ' column holding its value; only the first matching list row is used.
                             Dim keyFld As String = GenericXML2.getValue(c_INDEX, "0")
                             Dim DetailFld As String = GenericXML2.getValue(c_INDEX, "1")                    ' データ挿入先フィールド名
-                            Dim keyAry As String = CType(dr(i).Item(DetailFld), String)
+                            Dim keyAry As String = If(IsDBNull(dr(i).Item(DetailFld)), "", CType(dr(i).Item(DetailFld), String))
                             Dim findR() As DataRow = OrderListDs.Tables(0).Select(keyFld + " = '" + keyAry + "'")
                             If findR.Length = 0 OrElse IsDBNull(findR(0).Item(chainName)) Then
                                 fld(j - 1) = ""
