@@ -83,8 +83,8 @@ Public Class clsOutputProc
 
 
                     XmlDefaultFile = IO.Path.Combine(strXmlDir, XmlDefaultFile)
-                    XmlUserFile = IO.Path.Combine(strXmlDir, XmlDefaultFile)
-                    XmlUserFixedFile = IO.Path.Combine(strXmlDir, XmlDefaultFile)
+                    XmlUserFile = XmlDefaultFile
+                    XmlUserFixedFile = XmlDefaultFile
                 Case Else
                     ''対象でないなら、データパスの変更(こっちはOKだから仮としてそのままにしておく)
                     XmlDefaultFile = IO.Path.Combine(strXmlDir, XmlDefaultFile)
@@ -157,6 +157,7 @@ Public Class clsOutputProc
     End Function
 
     Public Function OutputDS2FIX(ByRef outDs As DataSet, ByVal strFIXFilePath As String, Optional ByVal AddWriteFlg As Boolean = False) As Boolean
+        Dim fs As StreamWriter = Nothing
         Try
             If IsNothing(outDs) = True Then
                 Throw New IT2InOutException("出力用データがNULLです")
@@ -174,7 +175,7 @@ Public Class clsOutputProc
             End If
 
             Dim strFIXTmpFilePath As String = strFIXFilePath & ".tmp"
-            Dim fs As New StreamWriter(strFIXTmpFilePath, AddWriteFlg, System.Text.Encoding.GetEncoding("Shift_JIS"))
+            fs = New StreamWriter(strFIXTmpFilePath, AddWriteFlg, System.Text.Encoding.GetEncoding("Shift_JIS"))
             Dim outDr() As System.Data.DataRow = outDs.Tables(0).Select()
 
             For rc As Integer = 0 To outDr.Length - 1
@@ -266,11 +267,14 @@ Public Class clsOutputProc
             Return RetVal
         Catch ex As Exception
             Throw New Exception("データ出力固定長処理:" & ex.Message() & vbCrLf & ex.StackTrace)
+        Finally
+            If Not fs Is Nothing Then fs.Close()
         End Try
     End Function
 
 
     Public Function OutputDS2CSV(ByRef outDs As DataSet, ByVal strCSVFilePath As String, Optional ByVal AddWriteFlg As Boolean = False) As Boolean
+        Dim fs As StreamWriter = Nothing
         Try
             If IsNothing(outDs) = True Then
                 Throw New IT2InOutException("出力用データがNULLです")
@@ -282,7 +286,7 @@ Public Class clsOutputProc
             Dim strExecResult As String
             Dim DB2STR As New WeldeVio.ClsFuncDataSet
 
-            Dim fs As New StreamWriter(strCSVFilePath, AddWriteFlg, System.Text.Encoding.GetEncoding("Shift_JIS"))
+            fs = New StreamWriter(strCSVFilePath, AddWriteFlg, System.Text.Encoding.GetEncoding("Shift_JIS"))
             Dim outDr() As System.Data.DataRow = outDs.Tables(0).Select()
 
             For rc As Integer = 0 To outDr.Length - 1
@@ -362,10 +366,13 @@ Public Class clsOutputProc
 
         Catch ex As Exception
             Throw New Exception("データ出力CSV処理:" & ex.Message() & vbCrLf & ex.StackTrace)
+        Finally
+            If Not fs Is Nothing Then fs.Close()
         End Try
     End Function
     'ケース・パック用特殊ＣＳＶ出力
     Public Function OutputDS2CSVforCK(ByRef outDs As DataSet, ByVal strCSVFilePath As String, Optional ByVal AddWriteFlg As Boolean = False) As Boolean
+        Dim fs As StreamWriter = Nothing
         Try
             If IsNothing(outDs) = True Then
                 Throw New IT2InOutException("出力用データがNULLです")
@@ -377,7 +384,7 @@ Public Class clsOutputProc
             Dim strExecResult As String
             Dim DB2STR As New WeldeVio.ClsFuncDataSet
 
-            Dim fs As New StreamWriter(strCSVFilePath, AddWriteFlg, System.Text.Encoding.GetEncoding("Shift_JIS"))
+            fs = New StreamWriter(strCSVFilePath, AddWriteFlg, System.Text.Encoding.GetEncoding("Shift_JIS"))
             Dim outDr() As System.Data.DataRow = outDs.Tables(0).Select()
             Dim numberInput As String
 
@@ -716,6 +723,8 @@ Public Class clsOutputProc
 
         Catch ex As Exception
             Throw New Exception("データ出力CSV処理:" & ex.Message() & vbCrLf & ex.StackTrace)
+        Finally
+            If Not fs Is Nothing Then fs.Close()
         End Try
     End Function
 
@@ -729,8 +738,9 @@ Public Class clsOutputProc
             For i As Integer = 1 To splitAry.Length - 1
                 If IsNothing(splitAry(i)) Then
                     CsvStr += ","
+                Else
+                    CsvStr = CsvStr + splitAry(i) + ","
                 End If
-                CsvStr = CsvStr + splitAry(i) + ","
             Next
             CsvStr = CsvStr.Substring(0, CsvStr.Length - 1)
             procSplit2CSV = CsvStr
