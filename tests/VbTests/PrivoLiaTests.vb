@@ -655,6 +655,20 @@ Public Class PrivoLiaTests
         Assert.Empty(answer.Titles)
     End Sub
 
+    ' CSV 出力: 利用しない項目の欄は空欄一つ (後の項目は自分の欄に出る)
+    <Fact>
+    Public Sub ExportLeavesOneEmptyFieldForAnUnusedColumn()
+        Dim dir As String = NewDir()
+        WriteOutDefinition(dir)
+        Dim def As String = Path.Combine(dir, "OUT_ORD_DEF.xml")
+        File.WriteAllText(def, File.ReadAllText(def).Replace("<ITEM_NAME>数量</ITEM_NAME><ITEM_ATTRIBUTE>1</ITEM_ATTRIBUTE><FIXED_VALUE></FIXED_VALUE><USER_USED>1", "<ITEM_NAME>数量</ITEM_NAME><ITEM_ATTRIBUTE>1</ITEM_ATTRIBUTE><FIXED_VALUE></FIXED_VALUE><USER_USED>0"))
+        Dim proc As New clsOutputProc(CHAIN, "0001", dir)
+        Assert.True(proc.initOutputProc("ORD", 1, 1))
+        Dim outFile As String = Path.Combine(dir, "ORD.csv")
+        Assert.True(proc.OutputDS2CSV(OrderData(), outFile))
+        Assert.Equal("""A00001"",,""商品Ａ"",""01""", File.ReadAllLines(outFile, SJIS)(0))
+    End Sub
+
     ' 旧取込 (clsInputProcMain、062 の clsInputProc): 任意の日付項目 (属性 2) が空の行も格納する
     <Fact>
     Public Sub ClassicImportStoresARowWithABlankOptionalDate()
