@@ -61,8 +61,17 @@ Public Class ClsITB066
 
     Public Sub DisplayEndProc()
 
-        DispFrm.Enabled = False
-        DispFrm.Hide()
+        ' フォームは表示スレッドのもの: 隠すのもそのスレッドで
+        Dim frm As ClsITB067 = DispFrm
+        If Not IsNothing(frm) Then
+            Try
+                frm.Invoke(New Windows.Forms.MethodInvoker(Sub()
+                                                               frm.Enabled = False
+                                                               frm.Hide()
+                                                           End Sub))
+            Catch ex As Exception
+            End Try
+        End If
         Dim ts As ThreadState
         If IsNothing(Disp_Thread) = False Then
             ts = Disp_Thread.ThreadState
