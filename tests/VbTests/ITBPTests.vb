@@ -296,6 +296,14 @@ Public Class ITBPTests
         Assert.Equal({"False|ROS3|TIYRCV.dt0|3", "1//1/2000/0", "2//2/2000/0", "3//1/2011/0"}, r)
         Assert.False(File.Exists(Path.Combine(root, "wk/TIYRCV.dt0")))
     End Sub
+
+    ' 通信中画面 (ClsITB061 が通信の間出す): 表示スレッドの画面を隠して終わる
+    <Fact>
+    Public Sub BusyDialogShowsOnItsThreadAndEnds()
+        Dim disp As New ITBP.ClsITB066("quateRen/AE 通信中")
+        disp.DisplayStartProc()
+        Assert.True(Threading.Tasks.Task.Run(AddressOf disp.DisplayEndProc).Wait(20000))
+    End Sub
 End Class
 
 ' IT1 の一時配置を作り、テストの後で消す
