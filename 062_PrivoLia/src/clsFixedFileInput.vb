@@ -138,11 +138,15 @@ Public Class clsFixedFileInput
 
                         ' forCKinputShipment opens a transaction on the shared engine and never
                         ' commits it, so the commit for CKS files happens here. If that commit
-                        ' fails, only a message box is shown and the call still returns 0.
-                        engine.engineTransCommit()
+                        ' fails (the engine rolls it back), a message box is shown and the call
+                        ' returns -1.
+                        If engine.engineTransCommit() = False Then
+                            Throw New Exception(engine.ERR_MSG)
+                        End If
 
                     Catch ex As Exception
                         MsgBox("入荷予定データのUターン処理で失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical)
+                        Return -1
                     Finally
                         Try
                             If ShipEngineStarted Then engine.engineStop()
@@ -242,6 +246,7 @@ Public Class clsFixedFileInput
                     End If
 
                     denFlg = True
+                    meiFlg = False
 
                     ' The index is the key shared by this header and the details that follow it.
                     ' getIndexNo makes it differ from the previous index it handed out.
