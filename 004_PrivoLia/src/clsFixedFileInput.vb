@@ -140,8 +140,8 @@ Public Class clsFixedFileInput
                 Case "CKS"
                     ' forCKinputShipment leaves its updates in an open transaction on engine, and
                     ' they are committed here. A failed or empty shipment file returns -1. A commit
-                    ' failure is shown in a message box, and the call still returns 0. The counters
-                    ' and InsertResult stay at 0 for this file type.
+                    ' failure (the engine rolls it back) is shown in a message box and returns -1.
+                    ' The counters and InsertResult stay at 0 for this file type.
                     Dim shipRet As Integer
                     ShipEngineStarted = False
                     Try
@@ -163,9 +163,12 @@ Public Class clsFixedFileInput
                         Return -1
                     End If
                     Try
-                        engine.engineTransCommit()
+                        If Not engine.engineTransCommit() Then
+                            Throw New Exception(engine.ERR_MSG)
+                        End If
                     Catch ex As Exception
                         MsgBox("入荷予定データのUターン処理で失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Critical)
+                        Return -1
                     Finally
                         Try
                             If ShipEngineStarted Then engine.engineStop()
@@ -246,13 +249,14 @@ Public Class clsFixedFileInput
 
                 Identifier = cmf.MidB(FieldAry(i), 1, 1)
                 If Identifier.ToUpper = "B" Then
-                    ' Meisai stays True once any detail has been read, so this check rejects
-                    ' consecutive headers only before the first detail.
+                    ' Meisai is cleared at each header, so a header with no detail before the
+                    ' next header is rejected.
                     If Denpyou = True And Meisai = False Then
                         ErrAryLst.Add(i & "レコードはヘッダーレコードが連続しています。")
                         Return -1
                     Else
                         Denpyou = True
+                        Meisai = False
                     End If
                     ' Each header gets a fresh index from getIndexNo. Its details carry the same
                     ' value in CKOD_INDEX, which is how the children are found again at insert
