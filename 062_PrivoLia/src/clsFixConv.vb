@@ -1254,8 +1254,6 @@ Public Class clsFixConv
                         ParentG("A_RL") = intNo(1)
                         RecDs.Tables("G").Rows.Add(ParentG)
 
-                        strIdent(1) = String.Empty
-                        strIdent(7) = String.Empty
                         strIdent(2) = String.Empty
                         strIdent(6) = String.Empty
                         strIdent(3) = String.Empty
@@ -1301,8 +1299,6 @@ Public Class clsFixConv
                         RecDs.Tables("F").Rows.Add(ParentF)
 
                         '残りクリア
-                        strIdent(2) = String.Empty
-                        strIdent(6) = String.Empty
                         strIdent(3) = String.Empty
                         strIdent(4) = String.Empty
                         strIdent(5) = String.Empty
