@@ -937,8 +937,6 @@ Public Class clsFixConv
                         rowRecDsInsert("DATA") = rowInput("G_DATA")
                         rowRecDsInsert("A_RL") = RecCountArry(1)
                         RecDs.Tables("G").Rows.Add(rowRecDsInsert)
-                        BeforeDate(1) = ""
-                        BeforeDate(7) = ""
                         BeforeDate(2) = ""
                         BeforeDate(6) = ""
                         BeforeDate(3) = ""
@@ -975,8 +973,6 @@ Public Class clsFixConv
                         rowRecDsInsert("DATA") = rowInput("F_DATA")
                         rowRecDsInsert("B_RL") = RecCountArry(2)
                         RecDs.Tables("F").Rows.Add(rowRecDsInsert)
-                        BeforeDate(2) = ""
-                        BeforeDate(6) = ""
                         BeforeDate(3) = ""
                         BeforeDate(4) = ""
                         BeforeDate(5) = ""
