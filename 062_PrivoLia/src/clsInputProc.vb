@@ -958,10 +958,11 @@ Public Class clsInputProc
                     ' リレーションキー値を代入する
                     For idx As Integer = 0 To RelationAryLst.Count - 1
 
-                        ' The relation key is the relation column values joined with no separator.
-                        ' For example, ("1","23") and ("12","3") both give "123". Nothing and
-                        ' DBNull count as empty text.
-                        TmpParentKey = TmpParentKey & chkDBnull(ParentDr.Item(RelationAryLst(idx)))
+                        ' The relation key is the relation column values, each preceded by its
+                        ' length. For example, ("1","23") gives "1:12:23" and ("12","3") gives
+                        ' "2:121:3". Nothing and DBNull count as empty text.
+                        Dim RelValue As String = chkDBnull(ParentDr.Item(RelationAryLst(idx)))
+                        TmpParentKey = TmpParentKey & RelValue.Length.ToString & ":" & RelValue
                     Next
                     log.DEBUG("親テーブルのリレーション情報取得を終了")
                 Else
@@ -1156,9 +1157,11 @@ Public Class clsInputProc
                 End If
                 ChildrenSQLSelectStr = "SELECT * FROM " & ixml.getChildTable & SQLWhere
 
-                ChildDBE.getDataDataSet(ChildDbCheck, _
+                If ChildDBE.getDataDataSet(ChildDbCheck, _
                                           ixml.getChildTable, _
-                                          ChildrenSQLSelectStr)
+                                          ChildrenSQLSelectStr) = False Then
+                    Throw New Exception("InsertDB:子テーブル既存データ取得に失敗しました" & ChildDBE.ERR_MSG)
+                End If
             End If
 
             '新規発番されたインデックスが既存データと重複した場合
@@ -1356,6 +1359,9 @@ Public Class clsInputProc
                                 hasErr = True
                             End If
 
+                            Dim SumDr As DataRow = ParentRows(Idx)
+                            If hasCommon = True Then SumDr = ParentDRs(0)
+
                             For idxD As Integer = 0 To ChildRows.Length - 1
 
                                 '###Rni1H1-058↓↓
@@ -1373,10 +1379,10 @@ Public Class clsInputProc
 
                                                 If idxD = 0 Then
 
-                                                    ParentRows(Idx).Item(DicWk.Key) = CDec(ChildRows(idxD).Item(DicWk.Value))
+                                                    SumDr.Item(DicWk.Key) = CDec(ChildRows(idxD).Item(DicWk.Value))
                                                 Else
 
-                                                    ParentRows(Idx).Item(DicWk.Key) = CDec(ParentRows(Idx).Item(DicWk.Key)) + CDec(ChildRows(idxD).Item(DicWk.Value))
+                                                    SumDr.Item(DicWk.Key) = CDec(SumDr.Item(DicWk.Key)) + CDec(ChildRows(idxD).Item(DicWk.Value))
                                                 End If
                                             End If
                                         End If
@@ -1896,7 +1902,7 @@ Public Class clsInputProc
                 iCSVno = ixml.getCSVno(ItemInfoDrAry(i))
 
                 If iInputType = 1 Then
-                    Return True '属性チェックは固定値の場合チェックしない
+                    Continue For '属性チェックは固定値の場合チェックしない
                 End If
 
                 If iUserUsed <> 0 Then
@@ -2086,11 +2092,21 @@ Public Class clsInputProc
                 '指定したグループファイルに該当するデータを参照するSQL取得
                 If SingleDBE.makeDataRowSelect(checkSQLID, _
                                                ixml.getLimitDBSQLID(ChkColSearchMulti(chkIdx))) = False Then
+                    If EngineNewSTART Then
+                        If SingleDBE.engineStop = False Then
+                            log.ERR("DBエンジンストップに失敗しました")
+                        End If
+                    End If
                     Throw New IT2InOutException(SingleDBE.ERR_MSG)
                 End If
 
                 If IsNothing(checkSQLID) Then
                     '内部エラー　SQLサーチ定義がない場合
+                    If EngineNewSTART Then
+                        If SingleDBE.engineStop = False Then
+                            log.ERR("DBエンジンストップに失敗しました")
+                        End If
+                    End If
                     Throw New IT2InOutException(SingleDBE.ERR_MSG)
                 End If
 
