@@ -955,7 +955,8 @@ Public Class clsInputProc
                     strWorkDataParentKey = ""
                     'WorkデータからKey項目を取得
                     For relIndex As Integer = 0 To RelationAryLst.Count - 1
-                        strWorkDataParentKey = strWorkDataParentKey & chkDBnull(drOutParent.Item(RelationAryLst(relIndex)))
+                        Dim relValue As String = chkDBnull(drOutParent.Item(RelationAryLst(relIndex)))
+                        strWorkDataParentKey = strWorkDataParentKey & relValue.Length.ToString & ":" & relValue
                     Next
 
                     log.DEBUG("親テーブルのリレーション情報取得を終了")
@@ -1272,6 +1273,10 @@ Public Class clsInputProc
                                 InsertError = True
                             End If
 
+                            '更新時は書き込む既存行に合計する
+                            Dim SumDr As DataRow = ParentDr(ParentCount)
+                            If UpdateFlag Then SumDr = DupCheckAry(0)
+
                             'リレーション用シーケンスが振られている場合は最終Sequenceを取得
                             For ChildCount As Integer = 0 To ChildDr.Length - 1
 
@@ -1284,11 +1289,11 @@ Public Class clsInputProc
                                             '非数をいれられたら0としかみれぬ
                                         Else
                                             If ChildCount = 0 Then
-                                                ParentDr(ParentCount).Item(CType(ae.Key, String)) = _
+                                                SumDr.Item(CType(ae.Key, String)) = _
                                                     CType(ChildDr(ChildCount).Item(CType(ae.Value, String)), Decimal)
                                             Else
-                                                ParentDr(ParentCount).Item(CType(ae.Key, String)) = _
-                                                    CType(ParentDr(ParentCount).Item(CType(ae.Key, String)), Decimal) + _
+                                                SumDr.Item(CType(ae.Key, String)) = _
+                                                    CType(SumDr.Item(CType(ae.Key, String)), Decimal) + _
                                                     CType(ChildDr(ChildCount).Item(CType(ae.Value, String)), Decimal)
                                             End If
                                         End If
@@ -1919,10 +1924,12 @@ Public Class clsInputProc
                 Dim dataDr As DataRow = Nothing
 
                 '作成したＳＱＬからテーブル定義（DataRowを作成）
-                If Not DBEng.makeDataRowSelect(dataDr, ixml.getLimitDBSQLID(DBAry(DBcnt))) Then
-                    Throw New IT2InOutException(DBEng.ERR_MSG)
-                End If
-                If IsNothing(dataDr) Then
+                If Not DBEng.makeDataRowSelect(dataDr, ixml.getLimitDBSQLID(DBAry(DBcnt))) OrElse IsNothing(dataDr) Then
+                    If TF Then
+                        If Not DBEng.engineStop Then
+                            log.ERR("DBエンジンストップに失敗しました")
+                        End If
+                    End If
                     Throw New IT2InOutException(DBEng.ERR_MSG)
                 End If
                 'ＳＱＬからテーブル名を取得
