@@ -175,8 +175,8 @@ Public Class clsInputAutoItemMaster
 
         Catch ex As Exception
             ' The inner Try keeps a failure during rollback or history writing from replacing the
-            ' original error. If clsInputProc was never created, this block throws and the error
-            ' is swallowed here.
+            ' original error. If clsInputProc was never created, the history is written with zero
+            ' counts.
             Try
                 ' No transaction is open before InsertDB, and the rollback then throws.
                 Try
@@ -186,12 +186,12 @@ Public Class clsInputAutoItemMaster
                 HistoryObj.registInOutHistoryNotDBE(0, 0, _
                                                          strRecID, _
                                                          If(OrderDr Is Nothing, 0, OrderDr.Length), _
-                                                         InputProc.InsertParentCount, _
-                                                         InputProc.InsertChildCount, _
-                                                         InputProc.UpdateParentCount, _
-                                                         InputProc.UpdateChildCount, _
-                                                         InputProc.ErrParentCount, _
-                                                         InputProc.ErrChildCount, _
+                                                         If(InputProc Is Nothing, 0, InputProc.InsertParentCount), _
+                                                         If(InputProc Is Nothing, 0, InputProc.InsertChildCount), _
+                                                         If(InputProc Is Nothing, 0, InputProc.UpdateParentCount), _
+                                                         If(InputProc Is Nothing, 0, InputProc.UpdateChildCount), _
+                                                         If(InputProc Is Nothing, 0, InputProc.ErrParentCount), _
+                                                         If(InputProc Is Nothing, 0, InputProc.ErrChildCount), _
                                                          strInputFile, _
                                                          "商品マスタ自動登録エラー:" + ex.Message, 9)
             Catch ex2 As Exception
