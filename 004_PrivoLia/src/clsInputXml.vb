@@ -1389,7 +1389,7 @@ Public Class clsInputXml
             Dim intCount As Integer
             For intCount = 0 To objDRays.Length - 1
                 '集計する項目と集計カラムが存在していることを確認
-                If Not (objDRays(intCount).Item(c_SUM_DB_COLUMN).trim = String.Empty Or objDRays(intCount).Item(c_CAL_DB_COLUMN).trim = String.Empty) Then
+                If Not (objDRays(intCount).Item(c_SUM_DB_COLUMN).ToString.Trim = String.Empty Or objDRays(intCount).Item(c_CAL_DB_COLUMN).ToString.Trim = String.Empty) Then
                     objHash.Add(objDRays(intCount).Item(c_SUM_DB_COLUMN), objDRays(intCount).Item(c_CAL_DB_COLUMN))
                 End If
 
