@@ -683,4 +683,42 @@ Public Class PrivoLiaTests
         Assert.Equal(2, ItemRows(info).Rows.Count)
     End Sub
 
+    ' 固定長出力: ファイルヘッダ・フッタ (RECORD_NO 1 / 7) と伝票フッタ (6) は、同じ値の行が続く間は一つだけ書く
+    <Fact>
+    Public Sub FixedLengthExportWritesOneFileHeaderAndFooterAndOneFooterPerList()
+        Dim dir As String = NewDir()
+        WriteOutDefinition(dir)
+        Dim def As String = Path.Combine(dir, "OUT_ORD_DEF.xml")
+        Dim rec = Function(no As Integer, ident As String, csvNo As String) As String
+                      Return "<FIX_RECORD_INFO><RECORD_NAME>R" & no & "</RECORD_NAME><RECORD_NO>" & no & "</RECORD_NO><RECORD_USER_USED>1</RECORD_USER_USED><RECORD_USED_MUST>1</RECORD_USED_MUST><RECORD_IDENT>" & ident &
+                             "</RECORD_IDENT><RECORD_LENGTH>20</RECORD_LENGTH></FIX_RECORD_INFO><RECORD_DETAILS><RECORD_NO>" & no & "</RECORD_NO><CSV_NO>" & csvNo &
+                             "</CSV_NO><COLUMN_START>002</COLUMN_START><COLUMN_LENGTH>6</COLUMN_LENGTH><COLUMN_ATTRIBUTE>0</COLUMN_ATTRIBUTE><FEW_LENGTH>0</FEW_LENGTH></RECORD_DETAILS>"
+                  End Function
+        File.WriteAllText(def, File.ReadAllText(def).Replace("</OUTPUT_DEFINE>", rec(1, "H", "004") & rec(6, "F", "001") & rec(7, "T", "004") & "</OUTPUT_DEFINE>"))
+        Dim proc As New clsOutputProc(CHAIN, "0001", dir)
+        Assert.True(proc.initOutputProc("ORD", 1, 2))
+        Dim outFile As String = Path.Combine(dir, "ORD.fix")
+        Assert.True(proc.OutputDS2FIX(OrderData(), outFile))
+        Assert.Equal(New String() {"H01                 ", "BA00001             ", "D商品Ａ    00125    ", "Dﾊﾝｶｸ      00030    ", "FA00001             ",
+                                   "BB00002             ", "D長い長い商01000    ", "FB00002             ", "T01                 "},
+                     File.ReadAllLines(outFile, SJIS))
+    End Sub
+
+    ' 旧取込 (062 の clsInputProc): 固定値の項目が先にあっても、後の項目の属性チェックを行う
+    <Fact>
+    Public Sub ClassicImportChecksItemsAfterAFixedValueItem()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        Dim def As String = Path.Combine(info.DIR_CHAIN_XML, "IN_ITM_DEF.xml")
+        Dim fixedItem As String = InColumn("000", "利用者", 0, 10, "IL_USER_CD").Replace("<INPUT_TYPE>0<", "<INPUT_TYPE>1<").Replace("<FIXED_VALUE></FIXED_VALUE>", "<FIXED_VALUE>0001</FIXED_VALUE>")
+        Dim text As String = File.ReadAllText(def)
+        File.WriteAllText(def, text.Insert(text.IndexOf("<INPUT_COLUMN>"), fixedItem))
+        Dim csv As String = Path.Combine(dir, "item.csv")
+        File.WriteAllText(csv, """A001"",X3,20240105,""商品Ａ""" & vbCrLf, SJIS)
+        Dim main As New clsInputProcMain(info.DBECTL, CHAIN, "0001", info.DIR_CHAIN_XML, CType(info.HISTORY_OBJECT, IT2History.clsRegistHistory))
+        Assert.False(main.DataInputFile("ITM", 1, csv))
+        Assert.Contains("数値以外", main.ErrMsg)
+        Assert.Equal(0, ItemRows(info).Rows.Count)
+    End Sub
+
 End Class
