@@ -664,6 +664,8 @@ Partial Public Class clsV7InputProc
 
                                 '親子交換処理・・（子データも今は対応してる）
                                 If Not (AutoHasTable Is Nothing) Then
+                                    ' On update the stored row is written, so the sums go into it.
+                                    Dim SumRow As DataRow = If(blnUpdateFlg2, ParentDr(0), pRow)
                                     For Each de As DictionaryEntry In AutoHasTable
 
                                         If cRow.Item(de.Value) Is DBNull.Value Then
@@ -673,11 +675,11 @@ Partial Public Class clsV7InputProc
                                                 ' The first detail overwrites the parent value
                                                 ' instead of adding to it, as does a later detail
                                                 ' while the parent column holds no number.
-                                                If j = 1 OrElse Not IsNumeric(pRow.Item(de.Key)) Then
-                                                    pRow.Item(de.Key) = CDec(cRow.Item(de.Value))
+                                                If j = 1 OrElse Not IsNumeric(SumRow.Item(de.Key)) Then
+                                                    SumRow.Item(de.Key) = CDec(cRow.Item(de.Value))
                                                 Else
 
-                                                    pRow.Item(de.Key) = CDec(pRow.Item(de.Key)) + CDec(cRow.Item(de.Value))
+                                                    SumRow.Item(de.Key) = CDec(SumRow.Item(de.Key)) + CDec(cRow.Item(de.Value))
 
                                                 End If
 

@@ -441,14 +441,16 @@ LabelEndError2:
 
                                 If (Not nitem Is Nothing) Then
                                     Dim h As DictionaryEntry
+                                    ' On update the stored row is written, so the sums go into it.
+                                    Dim SumRow As DataRow = If(normalInputFlg, ParentDrAry(0), ParentROW)
                                     For Each h In nitem
                                         If ChildRow.Item(h.Value) IsNot DBNull.Value Then
                                             '数字項目かチェック
                                             If IsNumeric(ChildRow.Item(h.Value)) Then
-                                                If ChildReccount = 1 OrElse Not IsNumeric(ParentROW(h.Key)) Then
-                                                    ParentROW(h.Key) = CDec(ChildRow.Item(h.Value))
+                                                If ChildReccount = 1 OrElse Not IsNumeric(SumRow(h.Key)) Then
+                                                    SumRow(h.Key) = CDec(ChildRow.Item(h.Value))
                                                 Else
-                                                    ParentROW(h.Key) = CDec(ParentROW(h.Key)) + CDec(ChildRow.Item(h.Value))
+                                                    SumRow(h.Key) = CDec(SumRow(h.Key)) + CDec(ChildRow.Item(h.Value))
                                                 End If
                                             End If
                                         End If
