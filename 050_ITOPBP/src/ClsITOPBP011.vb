@@ -635,7 +635,7 @@ LP_EXIT:
             Do Until .p_oleRdr.Read = False
 
                 ' The first row only saves header values and starts a row; nothing is added to the
-                ' table until the slip number changes or the loop ends.
+                ' table until the return date, store or slip number changes or the loop ends.
                 If intCntr = 0 Then '1行目の値を退避
                     drwTemp = dsTemp.Tables(0).NewRow()         ''新規行の作成
                     ' The return date is numeric; 0 is shown blank instead of formatted.
