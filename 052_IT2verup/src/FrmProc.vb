@@ -1225,8 +1225,8 @@ ByVal searchPattern As String, ByRef files As System.Collections.ArrayList)
 
             Dim strCFTRNXMLFile As String = "CFTRN.xml"
             Dim strCFTRNXMLPath As String = System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(cInfo.InstallDirectory, "conf"), chainCode), strCFTRNXMLFile)
-            ' This backup path depends on DIR_BACKUP, which FileCopyDir sets. The JX step must
-            ' therefore stay after the file copy step in ProcMain.
+            ' This backup path depends on DIR_BACKUP, which FileCopyDir sets. When FileCopyDir made
+            ' no backup folder, one is made here.
             If String.IsNullOrEmpty(DIR_BACKUP) Then MakeBackupDirectory(DIR_BACKUP)
             Dim strCFTRNXMLPathBak As String = System.IO.Path.Combine(System.IO.Path.Combine(DIR_BACKUP, "conf"), chainCode)
             Dim dsCFTRN As New DataSet
