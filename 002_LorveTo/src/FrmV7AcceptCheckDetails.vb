@@ -24,8 +24,8 @@ Public Class FrmV7AcceptCheckDetails
     ''' </summary>
     Private ds1 As New DataSet()
     ''' <summary>
-    ''' Holds the joined detail rows under Table2. Row i here is compared with grid row i when
-    ''' marking differences.
+    ''' Holds the joined detail rows under Table2. They are sorted by ORDER_COLS into
+    ''' DetailsDataDataRowAry, whose row i is compared with grid row i when marking differences.
     ''' </summary>
     Private ds2 As New DataSet()
     Private Const DataTBName1 As String = "Table1"
