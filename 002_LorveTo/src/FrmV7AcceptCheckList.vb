@@ -733,7 +733,6 @@ Public Class FrmV7AcceptCheckList
                         ' i itself. Example: three matches append two rows and fill row i from the
                         ' third. Appended rows lie beyond i, so the descending loop never visits
                         ' them.
-                        dtRowIdx = i
                         For foundCnt As Integer = 0 To selDataRowAry.Length - 1
                             dtRowIdx = i
                             If foundCnt <> selDataRowAry.Length - 1 Then
