@@ -737,7 +737,6 @@ Public Class FrmV7AcceptCheckList
                             End If
                         Next
                         diffAccpt = dataDs.Tables(0).Select(strWhere)
-                        refInt = i
 
                         ' With n matching shipment rows, matches 1 to n-1 each get a copy of the
                         ' receipt row appended, and the last match is written into the receipt row
