@@ -631,8 +631,7 @@ Partial Public Class FrmShipTrans
 					fXRec = fXRec & "01"							'レコード区分（２）
 					fXRec = fXRec & SetSpaceLength("NYUKOYTE", 2, "X", 10)					'入荷予定データ作成関数名（10）
 					' This date comes from the clock when each B record is built, not from
-					' updateDate, which is set only when the rows are stamped after
-					' transmission.
+					' updateDate, which SendProc sets only after transmission.
 					fXRec = fXRec & SetSpaceLength(Format(Now(), "yyyyMMdd"), 2, "X", 8)			'更新日(2)(8)
 					fXRec = fXRec & SetSpaceLength(clsFuncDs.DB2String(row(i).Item("CKOL_STORE_DELV_DATE")), 2, "X", 8)			'センター入荷日時 
 					fXRec = fXRec & "4902345000003"							'XXXXX内部固定値(2)(13)
