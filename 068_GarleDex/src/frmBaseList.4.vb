@@ -283,7 +283,7 @@ Partial Public Class frmBaseList
     Public Overridable Sub btnColA_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             ' DetailCtlFlg blocks re-entry, so detail clicks are ignored while gotoDetailsForm is
-            ' still running. It is cleared after gotoDetailsForm returns, or when the lookup fails.
+            ' still running. It is cleared after gotoDetailsForm returns, or when any step here throws.
             If Not DetailCtlFlg Then
                 Me.DetailCtlFlg = True
 
