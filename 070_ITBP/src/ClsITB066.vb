@@ -3,8 +3,8 @@ Option Explicit On
 Imports System.Threading
 
 ''' <summary>
-''' Shows a ClsITB067 dialog on a separate thread. DisplayEndProc uses DispFrm directly, so it must
-''' follow DisplayStartProc.
+''' Shows a ClsITB067 dialog on a separate thread. DisplayEndProc hides it on that thread and does
+''' nothing to the form when DisplayStartProc has not run.
 ''' </summary>
 Public Class ClsITB066
 
