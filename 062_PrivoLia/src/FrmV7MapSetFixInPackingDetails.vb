@@ -435,7 +435,7 @@ Public Class FrmV7MapSetFixInPackingDetails
 
             tmpTreenode = Me.TreeView1.SelectedNode
 
-            ''設定値クリア
+            ''設定値の読取り（画面の値は変えない）
             Integer.TryParse(Me.txtLength.Text, strStart)
             Integer.TryParse(Me.cboAttribute.SelectedIndex, strAZttr)
             Integer.TryParse(Me.txtFewLen.Text, strFewLen)
@@ -723,7 +723,7 @@ Public Class FrmV7MapSetFixInPackingDetails
                     Return
                 End If
 
-                ''設定値クリア
+                ''設定値の読取り（画面の値は変えない）
                 Integer.TryParse(Me.txtLength.Text, strStart)
                 Integer.TryParse(Me.cboAttribute.SelectedIndex, strAZttr)
                 Integer.TryParse(Me.txtFewLen.Text, strFewLen)
