@@ -955,8 +955,7 @@ Public Class clsInputProc
                     strWorkDataParentKey = ""
                     'WorkデータからKey項目を取得
                     For relIndex As Integer = 0 To RelationAryLst.Count - 1
-                        Dim relValue As String = chkDBnull(drOutParent.Item(RelationAryLst(relIndex)))
-                        strWorkDataParentKey = strWorkDataParentKey & relValue.Length.ToString & ":" & relValue
+                        strWorkDataParentKey = strWorkDataParentKey & If(relIndex > 0, vbNullChar, String.Empty) & chkDBnull(drOutParent.Item(RelationAryLst(relIndex)))
                     Next
 
                     log.DEBUG("親テーブルのリレーション情報取得を終了")

@@ -958,11 +958,10 @@ Public Class clsInputProc
                     ' リレーションキー値を代入する
                     For idx As Integer = 0 To RelationAryLst.Count - 1
 
-                        ' The relation key is the relation column values, each preceded by its
-                        ' length. For example, ("1","23") gives "1:12:23" and ("12","3") gives
-                        ' "2:121:3". Nothing and DBNull count as empty text.
-                        Dim RelValue As String = chkDBnull(ParentDr.Item(RelationAryLst(idx)))
-                        TmpParentKey = TmpParentKey & RelValue.Length.ToString & ":" & RelValue
+                        ' The relation key is the relation column values with a null character
+                        ' between them, so ("1","23") and ("12","3") differ. Nothing and DBNull
+                        ' count as empty text.
+                        TmpParentKey = TmpParentKey & If(idx > 0, vbNullChar, String.Empty) & chkDBnull(ParentDr.Item(RelationAryLst(idx)))
                     Next
                     log.DEBUG("親テーブルのリレーション情報取得を終了")
                 Else
