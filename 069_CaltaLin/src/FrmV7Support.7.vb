@@ -104,7 +104,9 @@ Partial Public Class FrmV7Support
                             Case 0
                                 strName = "Windows 2000"
                                 'Windows 2000
-                                If (osVerInfo.wSuiteMask And 128) = 128 Then
+                                If osVerInfo.wProductType = 1 Then
+                                    strName += " Professional"
+                                ElseIf (osVerInfo.wSuiteMask And 128) = 128 Then
                                     strName += " Datacenter Server"
                                 ElseIf (osVerInfo.wSuiteMask And 2) = 2 Then
                                     strName += " Advanced Server"
@@ -591,6 +593,8 @@ Partial Public Class FrmV7Support
 
 
     Private Function DivisionFile(ByVal FilePath As String, ByVal DiviSize As Integer) As Boolean
+        Dim r As BinaryReader = Nothing
+        Dim w As System.IO.FileStream = Nothing
         Try
             Dim lst As Integer = 0
             ' Parts are named FilePath & "_C" & index, starting at 0, and each holds DiviSize
@@ -604,11 +608,11 @@ Partial Public Class FrmV7Support
             ' DiviSize must be positive for the loop to advance.
             Dim LengthRead As Integer = CType(FileLength.Length, Integer)
 
-            Dim r As BinaryReader = New BinaryReader(New FileStream(FilePath, FileMode.Open))
+            r = New BinaryReader(New FileStream(FilePath, FileMode.Open))
 
             While LengthRead > 0
                 Dim wfilename As String = FilePath & "_C" & CType(lst, String)
-                Dim w As System.IO.FileStream = New FileStream(wfilename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                w = New FileStream(wfilename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
 
                 Dim rc As Byte() = r.ReadBytes(DiviSize)
 
@@ -625,6 +629,8 @@ Partial Public Class FrmV7Support
             Return True
 
         Catch ex As Exception
+            If w IsNot Nothing Then w.Close()
+            If r IsNot Nothing Then r.Close()
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, "サポートツール")
             Return False
         End Try
@@ -633,6 +639,8 @@ Partial Public Class FrmV7Support
 
 
     Private Function UnitingFile(ByVal strInFilePath As String, ByRef outFileName As String) As Boolean
+        Dim w As System.IO.FileStream = Nothing
+        Dim r As BinaryReader = Nothing
 
         Try
             Dim lst As Integer = 0
@@ -662,12 +670,12 @@ Partial Public Class FrmV7Support
             End If
 
             ' The output overwrites any existing file of the base name.
-            Dim w As System.IO.FileStream = New FileStream(outFileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+            w = New FileStream(outFileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
 
             ' Parts are appended from _C0 upward until the first missing index. A gap stops the
             ' join early without an error.
             While System.IO.File.Exists(timename & CType(lst, String))
-                Dim r As BinaryReader = New BinaryReader(New FileStream(timename & CType(lst, String), FileMode.Open))
+                r = New BinaryReader(New FileStream(timename & CType(lst, String), FileMode.Open))
 
                 Dim FileLength As System.IO.FileInfo = New System.IO.FileInfo(timename & CType(lst, String))
                 Dim LengthRead As Integer = CType(FileLength.Length, Integer)
@@ -684,6 +692,8 @@ Partial Public Class FrmV7Support
             Return True
 
         Catch ex As Exception
+            If r IsNot Nothing Then r.Close()
+            If w IsNot Nothing Then w.Close()
             MsgBox("ファイル結合に失敗しました" & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, "サポートツール")
             Return False
         End Try
