@@ -271,6 +271,9 @@ Partial Public Class FrmV7Support
             ' Errors are passed on to the calling event handler, which shows them in a message
             ' box.
             Throw ex
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If connMDB IsNot Nothing Then connMDB.Close()
         End Try
     End Function
 
@@ -322,6 +325,9 @@ Partial Public Class FrmV7Support
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If connMDB IsNot Nothing Then connMDB.Close()
         End Try
     End Function
 
@@ -601,6 +607,9 @@ Partial Public Class FrmV7Support
             Return True
         Catch ex As Exception
             Throw ex
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If connMDB IsNot Nothing Then connMDB.Close()
         End Try
     End Function
 
