@@ -101,7 +101,9 @@ Partial Public Class FrmSupport
                                 ' Suite mask bits follow the Win32 VER_SUITE values: 128 is
                                 ' Datacenter, 2 is Enterprise, 512 is Personal (Home) and 1024 is
                                 ' Blade (Web).
-                                If (osinfo.wSuiteMask And 128) _
+                                If osinfo.wProductType = 1 Then
+                                    strResult = strResult & " Professional"
+                                ElseIf (osinfo.wSuiteMask And 128) _
                                     = 128 Then
                                     strResult = strResult & " Datacenter Server"
                                 ElseIf (osinfo.wSuiteMask And 2) _
@@ -129,7 +131,7 @@ Partial Public Class FrmSupport
                                 ElseIf (osinfo.wSuiteMask And 2) _
                                      = 2 Then
                                     strResult = strResult & " Enterprise Edition"
-                                ElseIf osinfo.wSuiteMask = 1024 Then
+                                ElseIf (osinfo.wSuiteMask And 1024) = 1024 Then
                                     strResult = strResult & " Web Edition"
                                 Else
                                     strResult = strResult & " Standard Edition"
@@ -298,7 +300,7 @@ Partial Public Class FrmSupport
     Private Function getVerXml() As String
         Try
             Dim ds As New DataSet
-            Dim strReRet As String
+            Dim strReRet As String = strGetErr
             'AE版ならば
             If File.Exists(strMyPath & strXmlPath_AE) Then
 
@@ -556,18 +558,19 @@ Partial Public Class FrmSupport
             Dim iFileSize As Integer = flInfo.Length
             Dim bytResults As Byte()
 
-            Dim brReader As New BinaryReader(New FileStream(FilePath, IO.FileMode.Open))
+            Using brReader As New BinaryReader(New FileStream(FilePath, IO.FileMode.Open))
             ' DiviSize must be greater than zero. With zero, ReadBytes returns nothing, iFileSize
             ' never shrinks and the loop does not end.
             Do While iFileSize > 0
                 'ファイル生成
                 Dim outFline As String = FilePath & "_C" & CStr(iCount)
-                Dim outFile As New FileStream(outFline, FileMode.Create, FileAccess.Write)
+                Using outFile As New FileStream(outFline, FileMode.Create, FileAccess.Write)
                 '指定の№に分割サイズ分のファイル読み込み
                 bytResults = brReader.ReadBytes(DiviSize)
                 'ファイルに書き込み
                 outFile.Write(bytResults, 0, bytResults.Length)
                 outFile.Close()
+                End Using
                 'サイズ減算
                 iFileSize = iFileSize - bytResults.Length
                 iCount = iCount + 1
@@ -575,6 +578,7 @@ Partial Public Class FrmSupport
 
 
             brReader.Close()
+            End Using
             Return True
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, "サポートツール")
@@ -608,7 +612,7 @@ Partial Public Class FrmSupport
                 Return False
             End If
 
-            Dim outFile As New FileStream(outFileName, FileMode.Create, FileAccess.Write)
+            Using outFile As New FileStream(outFileName, FileMode.Create, FileAccess.Write)
 
             ' Pieces are appended from _C0 upward until the first missing number. A gap in the
             ' numbering ends the join there, and later pieces are ignored.
@@ -619,18 +623,20 @@ Partial Public Class FrmSupport
                 End If
 
                 'ファイル生成
-                Dim brReader As New BinaryReader(New FileStream(strFileName & iCount, IO.FileMode.Open))
+                Using brReader As New BinaryReader(New FileStream(strFileName & iCount, IO.FileMode.Open))
                 Dim fi As New System.IO.FileInfo(strFileName & iCount)
 
                 'ファイルに書き込み
                 outFile.Write(brReader.ReadBytes(CInt(fi.Length)), 0, CInt(fi.Length))
                 brReader.Close()
+                End Using
                 iCount = iCount + 1
             Loop
 
 All_End:
 
             outFile.Close()
+            End Using
 
             Return True
         Catch ex As Exception
