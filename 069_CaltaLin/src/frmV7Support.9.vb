@@ -19,9 +19,9 @@ Partial Public Class FrmV7Support
                                      , ByVal dataTitle As String _
                                      , ByVal sendDate As String) As Boolean
 
+        Dim Sender_Conn As OleDbConnection = Nothing        'DBコネクト
+        Dim Sender_Cmd As OleDbCommand = Nothing            'DBコマンド
         Try
-            Dim Sender_Conn As OleDbConnection              'DBコネクト
-            Dim Sender_Cmd As OleDbCommand                  'DBコマンド
             Dim strProvider As String                       'プロバイダー文字列
             Dim drArray() As DataRow = Nothing              'データ行の配列
             Dim strDBName As String = String.Empty          '対象DB名
@@ -149,6 +149,7 @@ Partial Public Class FrmV7Support
                     ' of 0 is therefore accepted, and only a negative count is treated as failure.
                     If intCount < 0 Then
                         MsgBox("データの更新に失敗しました", MsgBoxStyle.Exclamation, "更新処理")
+                        objTran.Rollback()
                         Return False
                     End If
                     'SQLが実行できない時
@@ -183,6 +184,16 @@ Partial Public Class FrmV7Support
             ' Every exception, including failures to open or commit, is passed to the caller. Only
             ' OleDbException from ExecuteNonQuery is reported here with a message box.
             Throw ex
+        Finally
+            If Not IsNothing(Sender_Cmd) Then
+                Sender_Cmd.CommandText = Nothing
+                Sender_Cmd = Nothing
+            End If
+
+            If Not IsNothing(Sender_Conn) Then
+                Sender_Conn.Close()
+                Sender_Conn = Nothing
+            End If
         End Try
 
     End Function
