@@ -104,10 +104,10 @@ Public Class ClsITB021
 
         ITB099.strAppVer = fileVersionInfo.ProductVersion
 
-        ' Only the first character of ProductVersion is compared. For example, "4.3.0" gives 4 and
-        ' takes the older path, and "10.0" gives 1, which also takes the older path. An empty or
-        ' non-digit first character makes CInt throw.
-        If CInt(Left(ITB099.strAppVer, 1)) < 5 Then
+        ' The leading number of ProductVersion is compared. For example, "4.3.0" gives 4.3 and
+        ' takes the older path, and "10.0" gives 10, which takes the newer path. An empty or
+        ' non-numeric version gives 0 and takes the older path.
+        If Val(ITB099.strAppVer) < 5 Then
 
             '地方働きが旧Z_TCPの場合は今まで通りの動作をする
             If Not LP_GetTCPLocalInfo() Then
@@ -491,6 +491,7 @@ JUMP_ZTCP2FT:
         End If
 
         If Not IsNumeric(aryDrTCPS(0).Item("CF013_LOCAL_NO")) Then
+            ITZ99Z.p_ITZ09E.DropConfData("ITBP", "ITB02", "CFZTCP")
             Return False
         End If
 
@@ -523,6 +524,7 @@ JUMP_ZTCP2FT:
         End If
 
         If Not IsNumeric(aryDrSNDRCV(0).Item("CF019_LOCAL_NO")) Then
+            ITZ99Z.p_ITZ09E.DropConfData("ITBP", "ITB02", "CFSNDRCV")
             Return False
         End If
 
