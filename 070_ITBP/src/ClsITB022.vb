@@ -219,6 +219,7 @@ Public Class ClsITB022
         Dim btMyId(6) As Byte
         Dim byteSpace(100) As Byte
         Dim strFile As String
+        Dim blnMoved As Boolean = False
 
         'ファイル名称
         strFile = ITZ99Z.Combine(ITB099.strAppPath, "Cntrfl")
@@ -229,14 +230,16 @@ Public Class ClsITB022
                 ' is deleted first. Only one backup generation is kept.
                 System.IO.File.Delete(strFile & ".ITB")
             End If
-            ' The current file is moved aside before the configuration is read. If a later step
-            ' throws, the previous contents survive only under the .ITB name.
+            ' The current file is moved aside before the configuration is read. If writing the
+            ' new file throws, the previous file is put back.
             System.IO.File.Move(strFile, strFile & ".ITB")
+            blnMoved = True
         End If
         'DBからデータ取得
         LP_SetTCPCtlFile()
         'ファイル書き込み処理
         Dim fs As System.IO.FileStream = New System.IO.FileStream(strFile, System.IO.FileMode.Create)
+        Try
         ' ms is a scratch buffer. Each field is encoded into it, read back as bytes and copied to
         ' fs. The two readers and two writers wrap the same stream, so they share one position.
         Dim ms As System.IO.MemoryStream = New System.IO.MemoryStream()
@@ -513,6 +516,14 @@ Public Class ClsITB022
                 fs.Write(byteReader.ReadBytes(.ST_DUMMY.Length), 0, .ST_DUMMY.Length)
             End With
         End With
+        Catch
+            fs.Close()
+            System.IO.File.Delete(strFile)
+            If (blnMoved = True) Then
+                System.IO.File.Move(strFile & ".ITB", strFile)
+            End If
+            Throw
+        End Try
         ' The output is complete only after Flush and Close; nothing from the scratch stream is
         ' written except the bytes copied field by field.
         fs.Flush()
@@ -647,7 +658,7 @@ Public Class ClsITB022
     ''' <summary>
     ''' Writes SOSNFL (send) or JUSNFL (receive) in the application folder and keeps the previous
     ''' file as .ITB. Only entry 0 carries partner data; entries 1 to 19 keep the defaults. Returns
-    ''' True whenever it reaches the end, whatever LP_SetTCPSRFile returned.
+    ''' False and restores the previous file, if any, when LP_SetTCPSRFile fails.
     ''' </summary>
     Public Function CreateTCPSRFile() As Boolean
 
@@ -655,6 +666,7 @@ Public Class ClsITB022
         Dim i, j, intSpace As Integer
         Dim byteSpace(100) As Byte
         Dim strFile As String
+        Dim blnMoved As Boolean = False
 
         'ファイル名称
         If (ITB099.strProcMode = "SND") Then
@@ -671,6 +683,7 @@ Public Class ClsITB022
                 System.IO.File.Delete(strFile & ".ITB")
             End If
             System.IO.File.Move(strFile, strFile & ".ITB")
+            blnMoved = True
         End If
         '可変長ファイルあれば処理後退避
         If (System.IO.File.Exists(strFile & "EX")) Then
@@ -687,7 +700,12 @@ Public Class ClsITB022
         strRecSR.Initialize()
 
         'DBから送受信管理ファイル作成に必要なデータ取得
-        LP_SetTCPSRFile()
+        If (LP_SetTCPSRFile() = False) Then
+            If (blnMoved = True) Then
+                System.IO.File.Move(strFile & ".ITB", strFile)
+            End If
+            Return False
+        End If
         'ファイル書き込み処理
         Dim fs As System.IO.FileStream = New System.IO.FileStream(strFile, System.IO.FileMode.Create)
         ' Same scratch-buffer scheme as CreateTCPCtlFile, including the +1 after String writes.
@@ -827,8 +845,8 @@ Public Class ClsITB022
                 intPosition = ms.Position
                 byteWriter2.Write(.ST_DOS_FILE(i))
                 byteWriter2.Seek(intPosition + 1, SeekOrigin.Begin)
-                ' intSpace is 50 minus the padded length. A path longer than 50 characters makes
-                ' it negative, and the filler write then throws.
+                ' intSpace is 50 minus the padded length, so 0. LP_SetTCPSRFile refuses a path
+                ' longer than 50 characters, so it is never negative.
                 intSpace = 50 - .ST_DOS_FILE(i).Length
                 fs.Write(byteReader2.ReadBytes(.ST_DOS_FILE(i).Length), 0, .ST_DOS_FILE(i).Length)
                 intPosition = ms.Position
@@ -919,11 +937,13 @@ Public Class ClsITB022
             '補助内容
             For i = 0 To 19 Step 1
                 intPosition = ms.Position
-                ' Each entry's 17-byte content and 1-byte check flag are written together, 18
-                ' bytes per entry and 360 bytes for the group.
+                ' The 17-byte contents of all 20 entries are written first, then the 1-byte check
+                ' flags, 340 and 20 bytes.
                 byteWriter.Write(.ST_AUX_STRUCT(i).STR_AUX.ToCharArray)
                 byteWriter.Seek(intPosition, SeekOrigin.Begin)
                 fs.Write(byteReader.ReadBytes(.ST_AUX_STRUCT(i).STR_AUX.Length), 0, .ST_AUX_STRUCT(i).STR_AUX.Length)
+            Next i
+            For i = 0 To 19 Step 1
                 intPosition = ms.Position
                 byteWriter.Write(.ST_AUX_STRUCT(i).STR_AUX_CHECK.ToCharArray)
                 byteWriter.Seek(intPosition, SeekOrigin.Begin)
@@ -1129,8 +1149,7 @@ Public Class ClsITB022
         LP_SetTCPSRFile = False
         If (ITZ99Z.p_ITZ09E.GetConfFile("ITBP", "ITB02", "CFZTCP") = False) Then
 
-            ' A failed CFZTCP load returns before CF019 is read. The file is then written from the
-            ' defaults alone.
+            ' A failed CFZTCP load returns before CF019 is read, and no new file is written.
             Return False
         End If
         '指定レコードを取得（CF013 ＴＣＰ相手先システムファイル)
@@ -1203,6 +1222,11 @@ Public Class ClsITB022
             ' GetFullPath resolves a relative result against the process current directory. The
             ' resolved path must fit the 50-character DOS file field.
             strRecSR.ST_DOS_FILE(0) = System.IO.Path.GetFullPath(strRecSR.ST_DOS_FILE(0))
+            If (strRecSR.ST_DOS_FILE(0).Length > 50) Then
+                ITZ99Z.WriteLog({"ClsITB022", "LP_SetTCPSRFile", strRecSR.ST_DOS_FILE(0)})
+                ITZ99Z.p_ITZ09E.DropConfData("ITBP", "ITB02", "CFSNDRCV")
+                Return False
+            End If
             ' The resolved path is also stored on the shared ITB099 object.
             ITB099.strFilePath = strRecSR.ST_DOS_FILE(0)
             '短縮ファイル名
@@ -1300,6 +1324,7 @@ Public Class ClsITB022
         brItb.Close()
         brItb = Nothing
         mfsItb.Close()
+        Return True
     End Function
 
     ''' <summary>
@@ -1454,6 +1479,7 @@ Public Class ClsITB022
         brItb.Close()
         brItb = Nothing
         mfsItb.Close()
+        Return True
     End Function
 
 End Class
