@@ -346,6 +346,10 @@ JCAControlProc_Err:
         strStatusFile = ITZ99Z.Combine(ITB099.strAppPath, "STATUS.TXT")
 
 
+        If System.IO.File.Exists(strStatusFile) = False Then
+            LP_GetStatusInfo = False
+            Exit Function
+        End If
         ITBR8Z = New System.IO.StreamReader(strStatusFile)
 
         Status = ITBR8Z.ReadToEnd()
@@ -376,6 +380,7 @@ JCAControlProc_Err:
                 Exit Function
             End If
             If IsNumeric(jCfJca(0).Item("CF012_LOCAL_NO")) = False Then
+                ITZ99Z.p_ITZ09E.DropConfData("ITBP", "ITB02", "CFJCA")
                 LP_GetJCALocalInfo = False
                 Exit Function
             End If
@@ -402,6 +407,7 @@ JCAControlProc_Err:
                     Exit Function
                 End If
                 If IsNumeric(jCfJca(0).Item("CF019_LOCAL_NO")) = False Then
+                    ITZ99Z.p_ITZ09E.DropConfData("ITBP", "ITB02", "CFSNDRCV")
                     LP_GetJCALocalInfo = False
                     Exit Function
                 End If
