@@ -39,6 +39,9 @@ Public Class ClsITB032
         ' The line control file always has this name, whatever the send or receive mode.
         strID = ITZ99Z.Combine(ITB099.strAppPath, "CNTRFLJ")
 
+        'パラメータ設定
+        If SetJCACtlFile() = False Then Return False
+
         '旧ファイル削除
         If System.IO.File.Exists(strID) Then
             If System.IO.File.Exists(strID & ".ITB") Then
@@ -47,12 +50,10 @@ Public Class ClsITB032
             System.IO.File.Move(strID, strID & ".ITB")
         End If
 
-        'パラメータ設定
-        SetJCACtlFile()
-
         'オープン
         objFileStream = _
             New FileStream(strID, FileMode.Create)
+        Try
 
         ' The memory stream is only scratch space for turning each field into bytes. The writers
         ' and readers share its position, so each field is written, the position is sought back to
@@ -171,12 +172,15 @@ Public Class ClsITB032
             objBinWriter.Seek(intCur, SeekOrigin.Begin)
             objFileStream.Write(objBinReader.ReadBytes(.ST_DUMMY.Length), 0, .ST_DUMMY.Length)
 
-            ' The file is flushed and closed only on this path. An exception from any earlier step
-            ' reaches the caller with the stream still open.
+            ' The file is flushed only on this path. An exception from any earlier step reaches
+            ' the caller after the stream is closed.
             objFileStream.Flush()
             objFileStream.Close()
 
         End With
+        Finally
+            objFileStream.Close()
+        End Try
 
         '正常終了
         Return True
@@ -185,7 +189,8 @@ Public Class ClsITB032
 
     ''' <summary>
     ''' Fills strRecCNTR from the CFTRN and CFJCA company settings. It returns False as soon as
-    ''' either table fails to load; in that case fields set from CFTRN before the failure stay set.
+    ''' either table fails to load or has no matching row; in that case fields set from CFTRN
+    ''' before the failure stay set.
     ''' </summary>
     Private Function SetJCACtlFile() As Boolean
         Dim aryValue() As System.Data.DataRow
@@ -215,6 +220,7 @@ Public Class ClsITB032
         End If
         ' The loaded table is dropped after each lookup, whether or not a row matched.
         ITZ99Z.p_ITZ09E.DropConfData("ITBP", "ITB02", "CFTRN")
+        If aryValue.Length = 0 Then Return False
 
         '企業初期設定（各業種情報）取得
         If ITZ99Z.p_ITZ09E.GetConfFile("ITBP", "ITB02", "CFJCA") = False Then
@@ -240,6 +246,7 @@ Public Class ClsITB032
             strRecCNTR.ST_LINE_SPEED = CStr(aryValue(0)("CF012_LINESPEED"))
         End If
         ITZ99Z.p_ITZ09E.DropConfData("ITBP", "ITB02", "CFJCA")
+        If aryValue.Length = 0 Then Return False
 
         '固定値
         strRecCNTR.ST_TRANSPARENT = "0"
@@ -311,11 +318,13 @@ Public Class ClsITB032
         strRecSR.Initialize()
 
         'パラメータ設定
-        SetJCASRFile()
+        If SetJCASRFile() = False Then Return False
+        If strRecSR.ST_DOS_FILE(0).Length > 50 Then Return False
 
         'オープン
         objFileStream = _
             New FileStream(strID, FileMode.Create)
+        Try
 
         objMemoryStream = New MemoryStream()
 
@@ -410,8 +419,7 @@ Public Class ClsITB032
                 ' are read out.
                 objStrWriter.Seek(intCur + 1, SeekOrigin.Begin)
                 ' The path is already padded to 50, so intLen is 0 and no space block reaches the
-                ' file. A path longer than 50 makes intLen negative, and FileStream.Write throws
-                ' on a negative count.
+                ' file. A path longer than 50 is refused before the file is opened.
                 intLen = 50 - .ST_DOS_FILE(i).Length
                 objFileStream.Write(objStrReader.ReadBytes(.ST_DOS_FILE(i).Length), 0, .ST_DOS_FILE(i).Length)
 
@@ -552,6 +560,9 @@ Public Class ClsITB032
             objFileStream.Close()
 
         End With
+        Finally
+            objFileStream.Close()
+        End Try
 
         '正常終了
         Return True
@@ -705,6 +716,7 @@ Public Class ClsITB032
         objBinReader.Close()
         objBinReader = Nothing
         objFileStream.Close()
+        Return True
 
     End Function
 
@@ -823,6 +835,7 @@ Public Class ClsITB032
         objBinReader.Close()
         objBinReader = Nothing
         objFileStream.Close()
+        Return True
 
     End Function
 
