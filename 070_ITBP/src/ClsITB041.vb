@@ -360,6 +360,25 @@ ErrPoint:
         If ITZ99Z.p_HTTPLIB.HttpGetBulk(strCmdNo, strItem) = True Then
             '受信した場合
 
+            'ステータス取得
+
+            strStatus = ITZ99Z.p_HTTPLIB.OutArg.Status
+            'メッセージシーケンス番号
+            strMsgSeq = ITZ99Z.p_HTTPLIB.OutArg.MsgSeq
+
+            ' An empty Case 200 falls through to FinishGet. Any other code adds a suffix digit:
+            ' "201" becomes "2011", and e.g. "500" becomes "5009".
+            Select Case Val(strStatus)
+
+                Case 200
+                Case 201
+                    strStatus += "1"
+                    Return False
+                Case Else
+                    strStatus += "9"
+                    Return False
+            End Select
+
             Select Case intEncod
 
                 ' Zero means custom conversion, either per-file NSK routines or the ITCTENCD.xml
@@ -397,29 +416,10 @@ ErrPoint:
 
                     End If
 
-                ' Conversion runs before the status check, so it uses whatever file GetBulk left.
+                ' Conversion runs only after the status check has passed.
                 Case Else
                     'Shift-JIS変換の場合
                     ITZ99Z.p_HTTPLIB.Encode(ITZ99Z.p_HTTPLIB.InArg.rcvFName, intEncod, ITB099.strFilePath, 932)
-            End Select
-
-            'ステータス取得
-
-            strStatus = ITZ99Z.p_HTTPLIB.OutArg.Status
-            'メッセージシーケンス番号
-            strMsgSeq = ITZ99Z.p_HTTPLIB.OutArg.MsgSeq
-
-            ' An empty Case 200 falls through to FinishGet. Any other code adds a suffix digit:
-            ' "201" becomes "2011", and e.g. "500" becomes "5009".
-            Select Case Val(strStatus)
-
-                Case 200
-                Case 201
-                    strStatus += "1"
-                    Return False
-                Case Else
-                    strStatus += "9"
-                    Return False
             End Select
 
             'デファレント用コマンド番号取得
@@ -897,7 +897,7 @@ ErrPoint:
 
     'コマンド用ローカルパス
     '定義ファイル解放
-    ITZ99Z.p_ITZ09E.DropConfData("", "", c_XmlCon)
+    ITZ99Z.p_ITZ09E.DropConfData("", "", c_XmlFile)
 
     'KUBUN = 'WKPATH'行選択
     strFind = "KUBUN = 'WKPATH'"
