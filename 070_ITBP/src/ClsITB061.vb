@@ -148,7 +148,11 @@ Public Class ClsITB061
         'Neo制御関数
         strFunc = CType(IIf(ITB099.strProcMode = "SND", "2", "1"), String)
 
-        initComm(ITB099.strProcMode, ITB099.strFileID)
+        If Not initComm(ITB099.strProcMode, ITB099.strFileID).R_PROC_ERR_FLG Then
+            NEO_ERR_MSG = ComInfo.R_PROC_ERR_MSG
+            NEO_RETURN_CODE = 9
+            Return False
+        End If
         ' dataPath and backupPath are set only here, and RecvCommunication depends on them. With
         ' WkDir "C:\app\wk" they are "C:\app\wk\data" and "C:\app\wk\data\backup".
         dataPath = System.IO.Path.Combine(WkDir, "data")
@@ -378,6 +382,21 @@ RET3:
             Return ComInfo
 
         Catch ex As Exception
+            If dispFlg = True Then
+                If Not newDispFlg Then
+                    Try
+                        '通信中画面表示用の制御ファイルを削除する
+                        System.IO.File.Delete(WkDir + RunCom)
+
+                    Catch ex2 As Exception
+
+                    End Try
+                ElseIf DispThread IsNot Nothing Then
+                    ' 通信中画面を閉じる
+                    DispThread.DisplayEndProc()
+                End If
+            End If
+
             If blnHistoryRecFlg Then
                 ' 履歴書込処理(INSERT)
                 WriteHistory(Date.Now, Date.Now, "9999", 0)
@@ -509,7 +528,13 @@ RET3:
             Return ComInfo
 
         Catch ex As Exception
+            If blnHistoryRecFlg Then
+                ' 履歴書込処理(INSERT)
+                WriteHistory(Date.Now, Date.Now, "9999", 0)
+            End If
 
+            ' 発生した例外をスロー
+            Throw
         End Try
     End Function
 
@@ -691,7 +716,7 @@ RET3:
             Dim srcFile As String = String.Empty
 
             compFile = IO.Path.Combine(dataPath, NEO_DATA_ID & "_" & "ALL.dat")
-            commandParameter = "copy "
+            commandParameter = "copy /b "
             For i As Integer = 0 To CType(ComInfo.R_FILE_COUNT - 1, Integer)
 
                 If i > 0 Then
@@ -722,7 +747,11 @@ RET3:
 
             'プロセスの終了を待機する
             _process.WaitForExit()
+            Dim exitCode As Integer = _process.ExitCode
             _process.Close()
+            If exitCode <> 0 Then
+                Throw New Exception("ファイル結合処理失敗")
+            End If
 
             ' Sources are moved to backup only after cmd has exited, so the copy never reads a
             ' file that has already moved.
