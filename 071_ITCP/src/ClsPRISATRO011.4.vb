@@ -48,6 +48,7 @@ Partial Public Class ClsPRISATRO011
                         '取得できなかった場合
                         ITZ99Z.p_ITZ09C.ShowMsgBox(91, "店グループ情報の使用有無が特定できません", Me.Text)
                         Me.Close()
+                        Exit Sub
                     End If
 
                     ' YES makes the first key a group code and the second a store code. NO makes
