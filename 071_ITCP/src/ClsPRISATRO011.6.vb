@@ -124,6 +124,7 @@ Partial Public Class ClsPRISATRO011
                 Else
                     ITZ99Z.p_ITZ09C.ShowMsgBox(ITMC.CASE_GUIDE_MGS.Cases_ERR_CONF, "店グループ情報の使用有無が特定できません", Me.Text)
                     Me.Close()
+                    Exit Sub
                 End If
 
                 Dim wk_str As String
@@ -247,6 +248,7 @@ Partial Public Class ClsPRISATRO011
                 Else
                     ITZ99Z.p_ITZ09C.ShowMsgBox(ITMC.CASE_GUIDE_MGS.Cases_ERR_CONF, "店グループ情報の使用有無が特定できません", Me.Text)
                     Me.Close()
+                    Exit Sub
                 End If
 
                 Dim wk_str As String
