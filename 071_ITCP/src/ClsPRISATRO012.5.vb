@@ -521,8 +521,9 @@ Partial Public Class ClsPRISATRO012
 
                 '一覧ロード処理
                 If Not LPblnDisplay(True) Then
-                    ' If the list fails to load, the method returns here before events are turned
-                    ' back on. They stay off until a later call to LPsubSetEvent(True).
+                    ' If the list fails to load, events are turned back on before the method
+                    ' returns here.
+                    LPsubSetEvent(True)
                     Return 0
                 End If
 
