@@ -274,7 +274,7 @@ Partial Public Class ClsPRISATRO012
                     '出荷確定済
                     CType(clcDetail("lblJoukyo" & intCnt2.ToString), Label).Text = c_strKakutei
                 End If
-                CType(clcDetail("lblWarningFLG" & intCnt2.ToString), Label).Text = clcLine(intCnt2).wk_WarningFLG
+                CType(clcDetail("lblWarningFLG" & intCnt2.ToString), Label).Text = clcLine(intCnt3).wk_WarningFLG
 
                 intCnt2 = intCnt2 + 1
             End If
