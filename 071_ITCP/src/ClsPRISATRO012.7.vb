@@ -352,6 +352,11 @@ Partial Public Class ClsPRISATRO012
 
                 End If
 
+                '警告フラグ（伝票内のいずれかの明細が該当する場合）
+                If clcLine(i).wk_WarningFLG = "1" Then
+                    clcWKLine(G_intDispCount).wk_WarningFLG = "1"
+                End If
+
             Loop
 
             'DB クローズ
