@@ -536,6 +536,7 @@ Public Class ClsPRISATRO021
         'VENDER CD
         strSQL = strSQL & " WHERE ITTDNH.DNH_SYA_CD = '" & LP_SqlStr(ITZ99Z.p_strChainCD) & "'" & vbCrLf
         strSQL = strSQL & " And ITTDNH.DNH_TRI_CD = '" & LP_SqlStr(ITZ99Z.p_strVenderCD) & "'" & vbCrLf
+        strSQL = strSQL & " AND ITTDNH.DNH_DEL_F = 0 " & vbCrLf
 
         If (chkSaiSoushin.Checked = True) Then
             Shoridt = cboSyoriDate.Text
@@ -798,7 +799,7 @@ Public Class ClsPRISATRO021
                     drProof.Item("RC032_OPT_TAN") = dr(lngucnt).Item("DNM_FIL_NUM2")   'オプション単価
                 Case 6
                     '取引先名
-                    drProof.Item("RC032_SYA_CD") = dr(lngucnt).Item("DNH_TRI_NM3")
+                    drProof.Item("RC032_TRI_NM2") = dr(lngucnt).Item("DNH_TRI_NM3")
                     'オプション単価
                     drProof.Item("RC032_BAI_TAN") = dr(lngucnt).Item("DNM_OPT_TAN")
                     'オプション総額
@@ -997,9 +998,9 @@ Public Class ClsPRISATRO021
 
         Call ITZ99Z.p_ITZ09G.GetCboString(bytKeys, 0, strSQL, True)
 
+        cboSyoriDate.Items.Clear()
         If (bytKeys.GetLength(0) <> 0) Then
             '追加
-            cboSyoriDate.Items.Clear()
             cboSyoriDate.Items.AddRange(CType(bytKeys.Clone(), Object()))
         End If
     End Sub
