@@ -267,7 +267,7 @@ Public Class ClsPRISATRO023
                     ' LP_CreateSQLProof only builds the SQL. LP_CreateDataSetProof runs it and
                     ' fills dsTempProof, which is then handed to ClsPRISATRO081.
                     strSQL = LP_CreateSQLProof()
-                    Call LP_CreateDataSetProof(strSQL)
+                    If LP_CreateDataSetProof(strSQL) Then
 
                     PRISATRO081.dsTemp = dsTempProof
                     Dim b As Boolean
@@ -279,6 +279,7 @@ Public Class ClsPRISATRO023
                             '更新ができなかった場合
                             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "帳票発行日時の更新に失敗しました。", Me.Text)
                         End If
+                    End If
                     End If
                     PRISATRO081.Dispose()
                     Me.Enabled = True
@@ -614,7 +615,7 @@ Public Class ClsPRISATRO023
         '--------------------------------------
         strSQL = ""
         '''' UPDATE句
-        strSQL = "      UPDATE ITTSSS,ITTSSH"
+        strSQL = "      UPDATE ITTSSS INNER JOIN ("
         strSQL = strSQL & strsp & " ITTSSH INNER JOIN ((ITTDSH "
         strSQL = strSQL & strsp & " INNER JOIN ITTDSM "
         strSQL = strSQL & strsp & "     ON  (ITTDSM.DSM_SYA_CD  = ITTDSH.DSH_SYA_CD) "
@@ -642,7 +643,17 @@ Public Class ClsPRISATRO023
         strSQL = strSQL & strsp & "     AND (ITTDSH.DSH_NOU_DT  = ITTSSH.SSH_NOU_DT)"
         strSQL = strSQL & strsp & "     AND (ITTDSH.DSH_SEI_CD  = ITTSSH.SSH_SEI_CD)"
         strSQL = strSQL & strsp & "     AND (ITTDSH.DSH_DEN_NO  = ITTSSH.SSH_DEN_NO)"
-        strSQL = strSQL & strsp & "     AND (ITTDSH.DSH_REN_NO  = ITTSSH.SSH_REN_NO)"
+        strSQL = strSQL & strsp & "     AND (ITTDSH.DSH_REN_NO  = ITTSSH.SSH_REN_NO))"
+        strSQL = strSQL & strsp & "     ON  (ITTDSS.DSS_SYA_CD  = ITTSSS.SSS_SYA_CD)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_BST_CD  = ITTSSS.SSS_BST_CD)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_MSE_CD  = ITTSSS.SSS_MSE_CD)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_SEI_CD  = ITTSSS.SSS_SEI_CD)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_TRI_CD  = ITTSSS.SSS_TRI_CD)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_NOU_DT  = ITTSSS.SSS_NOU_DT)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_DEN_NO  = ITTSSS.SSS_DEN_NO)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_REN_NO  = ITTSSS.SSS_REN_NO)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_GYO_NO  = ITTSSS.SSS_GYO_NO)"
+        strSQL = strSQL & strsp & "     AND (ITTDSS.DSS_SEI_GYO = ITTSSS.SSS_SEI_GYO)"
 
 
         strSQL = strSQL & strsp & " SET "
@@ -2277,6 +2288,8 @@ Public Class ClsPRISATRO023
                 Else
                     .p_oleRdr.Close()
                     .p_oleRdr = Nothing
+                    LP_CreateDataSetProof = False
+                    Exit Function
                 End If
             End With
         Catch ex As Exception
@@ -2319,6 +2332,11 @@ Public Class ClsPRISATRO023
             LPblnUpdCMH = False
         End If
 
+    End Function
+
+    Private Function LP_IsDiff(ByVal objA As Object, ByVal objB As Object) As Boolean
+        If IsDBNull(objA) OrElse IsDBNull(objB) Then Return False
+        Return CBool(objA <> objB)
     End Function
 
     Public Function LP_UpdJYO_KBN() As Boolean
@@ -2447,10 +2465,10 @@ Public Class ClsPRISATRO023
                 ' "0".
                 If drWk("SSH_STE_KBN") & "" <> "" And drWk("SSH_STE_KBN") & "" <> "0" Then
                     WK_JYO_KBN = "2"
-                ElseIf drWk("SSH_TCY_DT") <> drWk("SSH_SJU_DT") _
-                Or drWk("SSH_NGK_GOU") <> drWk("SSH_SNG_GOU") _
-                Or drWk("SSM_SU") <> drWk("SSM_SIR_SU") _
-                Or drWk("SSM_GEN_GAK") <> drWk("SSM_SNS_GAK") Then
+                ElseIf LP_IsDiff(drWk("SSH_TCY_DT"), drWk("SSH_SJU_DT")) _
+                Or LP_IsDiff(drWk("SSH_NGK_GOU"), drWk("SSH_SNG_GOU")) _
+                Or LP_IsDiff(drWk("SSM_SU"), drWk("SSM_SIR_SU")) _
+                Or LP_IsDiff(drWk("SSM_GEN_GAK"), drWk("SSM_SNS_GAK")) Then
                     WK_JYO_KBN = "1"
                 End If
 
