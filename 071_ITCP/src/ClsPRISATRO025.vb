@@ -916,8 +916,8 @@ Public Class ClsPRISATRO025
                             " AND   ITTSSH.SSH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf & _
                             " AND   FORMAT(ITTSSH.SSH_SHS_DT,'yyyy/mm/dd hh:mm:ss') = '" & Format(CDate(p_STRUpdateYMD), "yyyy/MM/dd HH:mm:ss") & "'" & vbCrLf & _
                             " AND   ITTSSH.SSH_DEL_F  = 0 " & vbCrLf & _
-                            " AND   (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf & _
-                            " AND   (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf & _
+                            " AND   (ITTSSM.SSM_SHO_CD <> '' AND NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf & _
+                            " AND   (ITTSSM.SSM_JAN_CD <> '' AND NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf & _
                             " ORDER BY ITTSSH.SSH_TNH_DT  " & vbCrLf & _
                             "         ,ITTSSH.SSH_SHU_DT  " & vbCrLf & _
                             "         ,ITTSSH.SSH_HSI_CD  " & vbCrLf & _
