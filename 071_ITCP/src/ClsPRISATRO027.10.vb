@@ -65,7 +65,7 @@ Partial Public Class ClsPRISATRO027
             ' Reset so codes from an earlier run do not carry over.
             dr("SSH_DEL_F") = 0
             '--- ビジネスロジック----
-            sql = "SSM_FIL_NUM5 = " & countH
+            sql = "SSM_FIL_NUM5 = " & dr("SSH_FIL_NUM5")
             countH = countH + 1
             drs = ds.Tables(c_STRITTSSM).Select(sql, "SSM_GYO_NO")
 
@@ -249,7 +249,7 @@ Partial Public Class ClsPRISATRO027
 
                     ' Reuses the key condition built above, without the kind.
                     sql = "SELECT COUNT(*)" & " FROM ITTSSH WHERE" & sql
-                    sql = sql & " AND SSH_SHS_DT <> NULL"
+                    sql = sql & " AND SSH_SHS_DT IS NOT NULL"
 
                     Dim numb1 As Long
                     With ITZ99Z.p_ITZ09D
@@ -318,7 +318,7 @@ Partial Public Class ClsPRISATRO027
                     sql = "SELECT COUNT(*)" _
                         & " FROM ITTSSH" _
                         & " WHERE" & sql
-                    sql = sql & " AND SSH_SHS_DT <> NULL"
+                    sql = sql & " AND SSH_SHS_DT IS NOT NULL"
 
                     Dim numb3 As Long
                     With ITZ99Z.p_ITZ09D
@@ -401,10 +401,10 @@ Partial Public Class ClsPRISATRO027
             dr("SSH_FIL_CHR2") = dr("SSH_NOS_CD") '納品先コード
             dr("SSH_FIL_CHR3") = dr("SSH_NOS_NM") '納品先名
 
-            If Trim(dr("SSH_NOS_CD")) = "" Then '納品先コードがなかったら、請求先コードを設定
+            If Trim(dr("SSH_NOS_CD") & String.Empty) = "" Then '納品先コードがなかったら、請求先コードを設定
                 dr("SSH_NOS_CD") = dr("SSH_SEI_CD") '請求先==>納品先
             End If
-            If Trim(dr("SSH_NOS_NM")) = "" Then '納品先名がなかったら、請求先名を設定
+            If Trim(dr("SSH_NOS_NM") & String.Empty) = "" Then '納品先名がなかったら、請求先名を設定
                 dr("SSH_NOS_NM") = dr("SSH_MSE_NM") '請求先名===>納品先名
             End If
 
