@@ -150,8 +150,8 @@ Partial Public Class ClsPRISATRO027
                         End If
 
                         ' Nulls become 0 or empty here so the CType comparisons below cannot fail
-                        ' on DBNull. After this, the IsDBNull tests on TNH_DT and SHU_DT further
-                        ' down are never true.
+                        ' on DBNull. After this, a null TNH_DT or SHU_DT is seen further down as 0
+                        ' and printed blank.
                         If IsDBNull(dv1(i).Item("SSH_TNH_DT")) = True Then
                             dv1(i).Item("SSH_TNH_DT") = 0
                         End If
@@ -219,7 +219,7 @@ Partial Public Class ClsPRISATRO027
                             '納品場所名称
 
 
-                            If IsDBNull(dv1(i).Item("SSH_TNH_DT")) = True Then
+                            If CType(dv1(i).Item("SSH_TNH_DT"), Integer) = 0 Then
                                 tempDR("RC033_NOU_DT") = String.Empty   '納品日
                             Else
                                 tempDR("RC033_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(Format(dv1(i).Item("SSH_TNH_DT"), "00000000"))
@@ -229,7 +229,7 @@ Partial Public Class ClsPRISATRO027
                             'OKR伝票No
                             tempDR("RC033_USO_REN") = dv1(i).Item("SSH_USO_REN")
                             '売上連番   
-                            If IsDBNull(dv1(i).Item("SSH_SHU_DT")) = True Then
+                            If CType(dv1(i).Item("SSH_SHU_DT"), Integer) = 0 Then
                                 tempDR("RC033_SHU_DT") = String.Empty   '出荷日
                             Else
                                 tempDR("RC033_SHU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(Format(dv1(i).Item("SSH_SHU_DT"), "00000000"))   '出荷日     
