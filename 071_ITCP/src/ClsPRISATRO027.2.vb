@@ -132,12 +132,18 @@ Partial Public Class ClsPRISATRO027
             ' amounts.
             With ITZ99Z.p_ITZ09D
                 .OpenReader(.p_oleRdr, strSQL)
-                .p_oleRdr.Read()
-                strSSGKbn = CStr(.p_oleRdr(0))
-                .p_oleRdr.Close()
+                Try
+                    If .p_oleRdr.Read() AndAlso Not IsDBNull(.p_oleRdr(0)) Then
+                        strSSGKbn = CStr(.p_oleRdr(0))
+                    Else
+                        strSSGKbn = Nothing
+                    End If
+                Finally
+                    .p_oleRdr.Close()
+                End Try
             End With
 
-            If IsDBNull(strSSGKbn) Then
+            If strSSGKbn Is Nothing Then
                 Return False
             End If
 
@@ -196,7 +202,7 @@ Partial Public Class ClsPRISATRO027
                         Return False
                     End If
 
-                    For intJ = intI To drSSM.Length
+                    For intJ = intI To drSSM.GetUpperBound(0)
                         dblSu = dblSu + IIf(IsDBNull(drSSM(intJ).Item("SSM_SU")), 0, drSSM(intJ).Item("SSM_SU"))
                         dblHtnSu = dblHtnSu + IIf(IsDBNull(drSSM(intJ).Item("SSM_HTN_SU")), 0, drSSM(intJ).Item("SSM_HTN_SU"))
                         dblGenGak = dblGenGak + IIf(IsDBNull(drSSM(intJ).Item("SSM_SU")), 0, drSSM(intJ).Item("SSM_SU")) _
@@ -226,9 +232,9 @@ Partial Public Class ClsPRISATRO027
                             Exit For
                         End If
                     Next
-                    ' Moves to the closing row so the totals land on it and the Next continues
-                    ' after the group.
-                    intI = intJ
+                    ' Moves to the closing row, or the last row when the group has none, so the
+                    ' totals land on it and the Next continues after the group.
+                    intI = Math.Min(intJ, drSSM.GetUpperBound(0))
                 End If
 
                 drSSM(intI).Item("SSM_SU") = dblSu
