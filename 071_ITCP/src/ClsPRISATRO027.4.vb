@@ -211,7 +211,7 @@ Partial Public Class ClsPRISATRO027
 
         'SQL作成
         strSQL = ""
-        strSQL = strSQL & "      UPDATE ITTSSS,ITTSSH"
+        strSQL = strSQL & "      UPDATE ITTSSS INNER JOIN ("
         strSQL = strSQL & strEOL & " ITTSSH INNER JOIN ((ITTDSH " ' 2014.10.09 明細数最適化
         strSQL = strSQL & strEOL & " INNER JOIN ITTDSM "
         strSQL = strSQL & strEOL & "     ON  (ITTDSM.DSM_SYA_CD  = ITTDSH.DSH_SYA_CD) " ' 2014.11.21 明細数最適化不具合修正
@@ -239,7 +239,17 @@ Partial Public Class ClsPRISATRO027
         strSQL = strSQL & strEOL & "     AND (ITTDSH.DSH_NOU_DT  = ITTSSH.SSH_NOU_DT)"
         strSQL = strSQL & strEOL & "     AND (ITTDSH.DSH_SEI_CD  = ITTSSH.SSH_SEI_CD)"
         strSQL = strSQL & strEOL & "     AND (ITTDSH.DSH_DEN_NO  = ITTSSH.SSH_DEN_NO)"
-        strSQL = strSQL & strEOL & "     AND (ITTDSH.DSH_REN_NO  = ITTSSH.SSH_REN_NO)"
+        strSQL = strSQL & strEOL & "     AND (ITTDSH.DSH_REN_NO  = ITTSSH.SSH_REN_NO))"
+        strSQL = strSQL & strEOL & "     ON  (ITTSSS.SSS_SYA_CD  = ITTDSS.DSS_SYA_CD)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_BST_CD  = ITTDSS.DSS_BST_CD)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_MSE_CD  = ITTDSS.DSS_MSE_CD)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_TRI_CD  = ITTDSS.DSS_TRI_CD)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_SEI_CD  = ITTDSS.DSS_SEI_CD)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_NOU_DT  = ITTDSS.DSS_NOU_DT)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_DEN_NO  = ITTDSS.DSS_DEN_NO)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_REN_NO  = ITTDSS.DSS_REN_NO)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_GYO_NO  = ITTDSS.DSS_GYO_NO)"
+        strSQL = strSQL & strEOL & "     AND (ITTSSS.SSS_SEI_GYO = ITTDSS.DSS_SEI_GYO)"
         strSQL = strSQL & strEOL & " SET "
         strSQL = strSQL & strEOL & " ITTSSS.SSS_SEI_DT    = ITTDSS.DSS_SEI_DT"
         strSQL = strSQL & strEOL & ",ITTSSS.SSS_SHO_DT    = ITTDSS.DSS_SHO_DT"
