@@ -235,7 +235,7 @@ Partial Public Class ClsPRISATRO027
         L_strTemp += L_strCrLf & " ,ITTSSM.SSM_ADD_KBN   = ITTDSM.DSM_ADD_KBN"
         ' SSM_ADD_DT is reset from p_STRUpdateTime on every refresh, not kept from the first
         ' insert.
-        L_strTemp += L_strCrLf & " ,ITTSSM.SSM_ADD_DT    = '" & p_STRUpdateTime & " '"
+        L_strTemp += L_strCrLf & " ,ITTSSM.SSM_ADD_DT    = '" & p_STRUpdateTime & "'"
         L_strTemp += L_strCrLf & " ,ITTSSM.SSM_DEL_F     = ITTDSM.DSM_DEL_F"
         L_strTemp += L_strCrLf & " WHERE ITTDSH.DSH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
 
