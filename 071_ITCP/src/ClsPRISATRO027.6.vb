@@ -40,6 +40,7 @@ Partial Public Class ClsPRISATRO027
         lpstrSQL = lpstrSQL & STRCR & "    AND ITTDSH.DSH_NOU_DT = ITTSSH.SSH_NOU_DT"
         lpstrSQL = lpstrSQL & STRCR & "    AND ITTDSH.DSH_SEI_CD = ITTSSH.SSH_SEI_CD"
         lpstrSQL = lpstrSQL & STRCR & "    AND ITTDSH.DSH_DEN_NO = ITTSSH.SSH_DEN_NO"
+        lpstrSQL = lpstrSQL & STRCR & "    AND ITTDSH.DSH_REN_NO = ITTSSH.SSH_REN_NO"
         ' The other key values come from drTemp, but the company code always comes from ITZ99Z,
         ' whatever SSH_SYA_CD drTemp holds.
         lpstrSQL = lpstrSQL & STRCR & "WHERE ITTDSH.DSH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
