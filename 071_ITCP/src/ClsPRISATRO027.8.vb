@@ -54,11 +54,14 @@ Partial Public Class ClsPRISATRO027
             ' next Execute on the same helper.
             With ITZ99Z.p_ITZ09D
                 .OpenReader(.p_oleRdr, strSQL)
-                .p_oleRdr.Read()
-                strDenKbn = .p_oleRdr.Item(0)
+                If .p_oleRdr.Read() AndAlso Not IsDBNull(.p_oleRdr.Item(0)) Then
+                    strDenKbn = .p_oleRdr.Item(0)
+                Else
+                    strDenKbn = Nothing
+                End If
                 .p_oleRdr.Close()
             End With
-            If IsDBNull(strDenKbn) Then
+            If strDenKbn Is Nothing Then
                 Return False
             End If
             '新バージョン対応 End
@@ -103,7 +106,7 @@ Partial Public Class ClsPRISATRO027
                     If ITZ99Z.p_ITZ09D.Execute(strSQL) = False Then
                         Return False
                     End If
-                    For i_iSSS = cnt_iSSS To drSSS.Length
+                    For i_iSSS = cnt_iSSS To drSSS.GetUpperBound(0)
                         '集計処理
                         dblSUM_SU = dblSUM_SU + IIf(IsDBNull(drSSS(i_iSSS)("SSM_SU")), 0, drSSS(i_iSSS)("SSM_SU"))
                         dblSUM_HTN_SU = dblSUM_HTN_SU + IIf(IsDBNull(drSSS(i_iSSS)("SSM_HTN_SU")), 0, drSSS(i_iSSS)("SSM_HTN_SU"))
@@ -144,7 +147,7 @@ Partial Public Class ClsPRISATRO027
                     ' This jumps the outer index to the row where the inner loop stopped. That row
                     ' receives the group totals, and the outer Next then moves past the whole
                     ' group.
-                    cnt_iSSS = i_iSSS
+                    cnt_iSSS = Math.Min(i_iSSS, drSSS.GetUpperBound(0))
                     '正がないパターン
                 Else
                     ' A row with SSM_SEI_GYO 1 or 0 is a group of its own. Totals come from this
@@ -177,7 +180,7 @@ Partial Public Class ClsPRISATRO027
                         If ITZ99Z.p_ITZ09D.Execute(strSQL) = False Then
                             Return False
                         End If
-                        For i_iSSS = cnt_iSSS To drSSS.Length
+                        For i_iSSS = cnt_iSSS To drSSS.GetUpperBound(0)
                             '集計処理
                             dblSUM_SU = dblSUM_SU + IIf(IsDBNull(drSSS(i_iSSS)("SSM_SU")), 0, drSSS(i_iSSS)("SSM_SU"))
                             dblSUM_HTN_SU = dblSUM_HTN_SU + IIf(IsDBNull(drSSS(i_iSSS)("SSM_HTN_SU")), 0, drSSS(i_iSSS)("SSM_HTN_SU"))
@@ -211,7 +214,7 @@ Partial Public Class ClsPRISATRO027
                                 Exit For
                             End If
                         Next i_iSSS
-                        cnt_iSSS = i_iSSS
+                        cnt_iSSS = Math.Min(i_iSSS, drSSS.GetUpperBound(0))
                     End If
                 End If
                 ' The totals are written into the DataRow first, because the update SQL is built
