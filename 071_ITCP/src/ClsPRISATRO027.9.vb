@@ -64,7 +64,7 @@ Partial Public Class ClsPRISATRO027
         strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_BST_CD"), True)
         strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_MSE_CD"), True)
         strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_SEI_CD"), True)
-        strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_TRI_CD"), False)
+        strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_TRI_CD"), True)
         strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_NOU_DT"), False)
         strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_DEN_NO"), True)
         strSQL = strSQL & C_CRLF & ", " & LPstrEditSQL(drUpdated.Item("SSM_REN_NO"), True)
