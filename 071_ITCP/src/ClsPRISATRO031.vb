@@ -91,7 +91,7 @@ Public Class ClsPRISATRO031
         ' Written after the form is initialised, using the current chain and vendor.
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, _
                                        ITZ99Z.p_strVenderNM, ITZ99Z.p_ITZ09C.GetFormName(Me), _
-                                       ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
+                                       ITZ99Z.p_ITZ09C.GetFormName(Me) & "開始")
     End Sub
     ''' <summary>
     ''' OnClosing
@@ -123,7 +123,7 @@ Public Class ClsPRISATRO031
             strFormName = Me.Name
         End If
         ITZ99Z.p_ITZ09F.WriteOPHistory(2, ITZ99Z.p_strChainCD, ITZ99Z.p_strChainNM, ITZ99Z.p_strVenderCD, _
-                                       ITZ99Z.p_strVenderNM, strFormName, strFormName & "開始")
+                                       ITZ99Z.p_strVenderNM, strFormName, strFormName & "終了")
 
     End Sub
 #End Region
@@ -244,6 +244,7 @@ Public Class ClsPRISATRO031
                             Else
                                 CType(objForm, ClsITZ014).PrintReport()
                             End If
+                            CType(objForm, ClsITZ014).Dispose()
                             objForm = Nothing
                         End If
                 End Select
@@ -656,8 +657,13 @@ Public Class ClsPRISATRO031
             Me.strReportPath = ITZ99Z.Combine(ITZ99Z.p_strReportPath, CStr(drTemp(0).Item("Value")))
 
             Dim objPRISATRO014 As New ClsITZ014(ITZ99Z)
-            objPRISATRO014.PrepareReport(Me.strReportPath, Me.strReportID, Me.dsTemp)
+            If objPRISATRO014.PrepareReport(Me.strReportPath, Me.strReportID, Me.dsTemp) = False Then
+                objPRISATRO014.Dispose()
+                ITZ99Z.p_ITZ09C.ShowMsgBox(3, , Me.Text)
+                Return False
+            End If
             objPRISATRO014.PrintReport()
+            objPRISATRO014.Dispose()
         Else
             ' A missing report configuration shows message 4 and returns False.
             ITZ99Z.p_ITZ09C.ShowMsgBox(4, , Me.Text)
