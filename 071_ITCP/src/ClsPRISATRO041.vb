@@ -272,8 +272,9 @@ Public Class ClsPRISATRO041
                             End If
 
                         End If
-                        ' Clearing cl here means the Dispose after the Select only runs when
-                        ' PrepareReport returned False.
+                        ' The form is disposed here and cl is cleared, so the Dispose after the
+                        ' Select only runs when PrepareReport returned False.
+                        CType(cl, ITZP.ClsITZ014).Dispose()
                         cl = Nothing
                     Else
                         ITZ99Z.p_ITZ09C.ShowMsgBox(3, vbNullString, CType(Me, System.Windows.Forms.Form).Text)
