@@ -275,6 +275,7 @@ Public Class ClsPRISATRO042
                                 End If
 
                                 'レビューコントロールディスポーズ
+                                objForm.Dispose()
                                 objForm = Nothing
                             End If
                         End If
@@ -418,6 +419,7 @@ Public Class ClsPRISATRO042
         With ITZ99Z.p_ITZ09D
             If .OpenReader(.p_oleRdr, strSQL) = False Then Return False
 
+            Try
             Do While .p_oleRdr.Read
 
                 drUpate = dsTemp.Tables(0).NewRow()
@@ -509,9 +511,11 @@ Public Class ClsPRISATRO042
                 dsTemp.Tables(0).Rows.Add(drUpate)
             Loop
 
+            Finally
             '開いたデータリーダーを閉じる
             .p_oleRdr.Close()
             .p_oleRdr = Nothing
+            End Try
 
         End With
         ' No matching rows shows message 10. The False return stops the caller before any report
@@ -598,6 +602,8 @@ Public Class ClsPRISATRO042
     Private Function LPblnUpdDNH() As Boolean
 
         Dim strSQL As String
+        Dim cmdUpd As OleDb.OleDbCommand = ITZ99Z.p_ITZ09D.p_oleCon.CreateCommand()
+        cmdUpd.Transaction = ITZ99Z.p_ITZ09D.p_oleTrn
 
         ' Taken only when the year text is under four digits. The date is then rebuilt through
         ' GetSeireki and EditDateSrash, so strNow still ends as date plus HH:mm:ss.
@@ -618,18 +624,24 @@ Public Class ClsPRISATRO042
         ' Only rows never stamped are updated, so a second print keeps the first issue time.
         strSQL &= " AND ITTDNH.DNH_SHH_DT IS NULL " & vbCrLf
 
-        ' All-pages mode stamps rows whose delivery date is today by the clock. Partial mode uses
-        ' the selected date.
-        If Me.rbo_all.Checked = True Then
-            strSQL &= " AND ITTDNH.DNH_TNH_DT = " & Format(Now(), "yyyyMMdd") & vbCrLf
-        Else
+        ' All-pages mode stamps rows of every delivery date, as printed. Partial mode uses
+        ' the selected date and store-code range.
+        If Me.rbo_all.Checked = False Then
             strSQL &= " AND ITTDNH.DNH_TNH_DT = " & Format(CDate(cboSyoriDate.Text), "yyyyMMdd") & vbCrLf
+            If Trim(cbo_startDT.Text) <> String.Empty Then
+                strSQL &= " AND ITTDNH.DNH_MSE_CD >= ? " & vbCrLf
+                cmdUpd.Parameters.AddWithValue("?", Trim(cbo_startDT.Text))
+            End If
+            If Trim(cbo_endDT.Text) <> String.Empty Then
+                strSQL &= " AND ITTDNH.DNH_MSE_CD <= ? " & vbCrLf
+                cmdUpd.Parameters.AddWithValue("?", Trim(cbo_endDT.Text))
+            End If
         End If
 
         strSQL &= " AND ITTDNH.DNH_DEL_F = 0 " & vbCrLf
 
         ' The caller reports a False result as message 91. The print itself has already happened.
-        If ITZ99Z.p_ITZ09D.Execute(strSQL) = True Then
+        If ITZ99Z.p_ITZ09D.Execute(cmdUpd, strSQL) = True Then
             Return True
         Else
             Return False
