@@ -194,6 +194,7 @@ Public Class ClsPRISATRO043
                                         ' shows message 91, and the printout itself stands.
                                         If ITZ99Z.p_ITZ014_IsPrinted AndAlso LPblnUpdDNH() = False Then ITZ99Z.p_ITZ09C.ShowMsgBox(91, "出荷報告発行日時の更新に失敗しました。", Me.Text)
                                     End If
+                                    CType(vntFormObj, ClsITZ014).Dispose()
                                     vntFormObj = Nothing
                                 End If
                             End If
