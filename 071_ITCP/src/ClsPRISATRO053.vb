@@ -125,18 +125,19 @@ Partial Public Class ClsPRISATRO053
             End If
 			'取引先コードのチェック
             If Trim(ITTDSH_Row("DSH_TRI_CD") & String.Empty) <> String.Empty Then
-                ' The flag is set to 999 first and cleared only on a match in the master list. The
+                ' The code counts as found only on a match in the master list. The
                 ' list starts at index 1, so an empty master list rejects every non-blank supplier
                 ' code.
-                ITTDSH_Row("DSH_DEL_F") = 999
+                blnTempOK = False
                 For idx2 As Integer = 1 To UBound(strVenderCodeCheck)
                     If ITTDSH_Row("DSH_TRI_CD") = strVenderCodeCheck(idx2) Then
-                        ITTDSH_Row("DSH_DEL_F") = 0
+                        blnTempOK = True
                         Exit For
                     End If
                 Next
 
-                If ITTDSH_Row("DSH_DEL_F") = 999 Then
+                If Not blnTempOK Then
+                    ITTDSH_Row("DSH_DEL_F") = 999
                     LPblnCheck = False
                     If strErrMsg = "" Then
                         strErrMsg = "マスタに未登録の取引先コードがあります。"
