@@ -141,8 +141,8 @@ Partial Public Class ClsPRISATRO061
         End If
 
         ' The search runs only when intDataPos_T is 0. After a successful load intDataPos is 0 but
-        ' intDataPos_T still holds the position. A later call then skips the search and reads by
-        ' slip number only, until a failed read resets both.
+        ' intDataPos_T still holds the position, so it is cleared here before the next search.
+        If intDataPos = 0 Then intDataPos_T = 0
         If intDataPos_T = 0 Then
             '当伝票NOが見つかるまでループ
             For intLoopCnt = 0 To myList.Count - 1
@@ -286,8 +286,8 @@ Partial Public Class ClsPRISATRO061
 
         ' These conditions are in the WHERE of a LEFT JOIN. A header with no matching ITTSSM row
         ' gets NULL here and is dropped, so only headers with detail lines are returned.
-        strSQL += " AND   (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
-        strSQL += " AND   (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf
+        strSQL += " AND   (ITTSSM.SSM_SHO_CD <> '' AND NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
+        strSQL += " AND   (ITTSSM.SSM_JAN_CD <> '' AND NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf
 
         '読込処理
         Call ITZ99Z.p_ITZ09D.OpenDataSet(dsDenpyo, "ITTSSH", strSQL)
@@ -353,8 +353,8 @@ Partial Public Class ClsPRISATRO061
         strSQL += "AND   SSM_DEN_NO = '" & ITZ99Z.p_ITZ09A.ReSNGL(drwSSH("SSH_DEN_NO")) & "'" & vbCrLf
         strSQL += "AND   SSM_REN_NO = '" & ITZ99Z.p_ITZ09A.ReSNGL(drwSSH("SSH_REN_NO")) & "'" & vbCrLf
 
-        strSQL += " AND   (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
-        strSQL += " AND   (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf
+        strSQL += " AND   (ITTSSM.SSM_SHO_CD <> '' AND NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
+        strSQL += " AND   (ITTSSM.SSM_JAN_CD <> '' AND NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf
         strSQL += "ORDER BY SSM_GYO_NO" & vbCrLf
 
         '読込処理
