@@ -84,7 +84,7 @@ Partial Public Class ClsPRISATRO071
         strWhere = strWhere & ND & "AND    ITTSSH.SSH_DEL_F = 0 "
         strWhere = strWhere & "AND   ITTSSH.SSH_SHU_DT <> 0       "
         strWhere = strWhere & " AND   (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & ND
-        strWhere = strWhere & " AND   (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & ND
+        strWhere = strWhere & " AND   (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_JAN_CD IS NULL) " & ND
 
         '納品日
         If cboNouhin.Text.Trim <> String.Empty Then
