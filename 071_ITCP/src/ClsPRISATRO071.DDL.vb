@@ -215,8 +215,8 @@ Partial Public Class ClsPRISATRO071
         strFrom = strFrom & "AND   ITTSSH.SSH_TRI_CD  = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
         strFrom = strFrom & "AND   ITTSSH.SSH_DEL_F   = 0" & vbCrLf
         strFrom = strFrom & "AND   ITTSSH.SSH_SHU_DT  <> 0" & vbCrLf
-        strFrom = strFrom & " AND   (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
-        strFrom = strFrom & " AND   (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
+        strFrom = strFrom & " AND   (ITTSSM.SSM_SHO_CD <> '' AND NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
+        strFrom = strFrom & " AND   (ITTSSM.SSM_JAN_CD <> '' AND NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf
 
         '----------------
         '1.JANコード
