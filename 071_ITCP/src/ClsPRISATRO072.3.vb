@@ -387,7 +387,7 @@ Partial Public Class ClsPRISATRO072
 		' is written to the operation history.
 		MyBase.OnClosed(e)
 
-		ITZ99Z.p_ITZ09E.DropConfData("ITAP", "ITA02", c_STRMODCONF)
+		ITZ99Z.p_ITZ09E.DropConfData("ITCP", "PRISATRO07", c_STRMODCONF)
 
 		'オペレーション結果書き込み
 		ITZ99Z.p_ITZ09F.WriteOPHistory(2, _
