@@ -406,10 +406,10 @@ Public Class ClsPRISATRO073
             CType(clcDetail("numSuryo" & i.ToString), ITYP.ClsITY012).ValueText = 0
         Next
 
-        ' When the line has more than nine rows, the row at index intDspCount - 1 is also checked
+        ' When the line has more than nine rows, the line's last loaded row is also checked
         ' for the shortage mark so that row 10 can show it.
         If intEnd < intDspCount Then
-            dr = drcSSSTemp(intDspCount - 1)
+            dr = drcSSSTemp(intSPos + intDspCount - 2)
             If Not IsDBNull(dr("SSS_SEI_DT")) Then
                 If dr("SSS_SEI_DT") = 99999999 Then
                     txtSeizoubi10.Text = CStr(dr("SSS_SEI_DT"))
@@ -718,6 +718,7 @@ Public Class ClsPRISATRO073
             End If
             If dr("SSS_SEI_DT") = 0 And dr("SSS_SHO_DT") = 0 And dr("SSS_SU") = 0 Then
                 drcSSSTemp.Remove(dr)
+                If intInsPos > i Then intInsPos -= 1
             ElseIf intSeiGyo = 0 And _
                 (Val(dr("SSS_GYO_NO")) = intGyo And _
                 dr("SSS_DEN_NO") & "" = strDen And _
@@ -931,6 +932,7 @@ Public Class ClsPRISATRO073
                 dr("SSS_SU") = num.ValueText
                 dr("SSS_STN_SU") = CType(clcDetail("numTanisu" & strIndex), ITYP.ClsITY012).ValueText
                 LPsubSum(False)
+                blnChange = True
         End Select
     End Sub
 
@@ -969,6 +971,7 @@ Public Class ClsPRISATRO073
                     drcSSSTemp(intIndex)("SSS_SHO_DT") = txt.Text
                 End If
         End Select
+        blnChange = True
     End Sub
 
     Private Sub txtDetail_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -1031,7 +1034,7 @@ Public Class ClsPRISATRO073
         ' Unit count = quantity / pieces per unit, rounded down to numTanisu1.DecimalPlace unless
         ' ROUNDOPERATION says otherwise. For example, 25 / 10 = 2.5 gives 2. A pieces-per-unit
         ' value of 0 gives 0.
-        dblIrisu = CDbl(lblIrisu.Text)
+        If lblIrisu.Text <> String.Empty Then dblIrisu = CDbl(lblIrisu.Text)
         dblSuryo = Convert.ToDouble(CType(clcDetail("numSuryo" & strIndex), ITYP.ClsITY012).ValueText)
         If dblIrisu = 0 Then
             dblTanisu = 0
@@ -1215,8 +1218,8 @@ Public Class ClsPRISATRO073
                     End If
                 End If
 
-                ' Leaving early can leave the best-before flags unset for later rows.
-                If blnSeiNone And blnSeiFuture And blnSeiUse Then
+                ' The loop ends early only once every flag is set.
+                If blnSeiNone And blnSeiFuture And blnSeiUse And blnShoNone And blnShoPast And blnShoUgs Then
                     Exit For
                 End If
             End If
