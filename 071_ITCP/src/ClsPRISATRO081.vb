@@ -260,6 +260,7 @@ Public Class ClsPRISATRO081
                             End If
                             If strSchemaPath = String.Empty Then
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(4, Nothing, Me.Text)  '一般:メッセージ
+                                Me.Enabled = True
                                 Exit Sub
                             End If
 
@@ -921,7 +922,7 @@ CONTINUE_NEXT:
                         Else
                             Select Case ITZ99Z.p_intChainMod
                                 Case 10
-                                    If strOld_SEI_CD <> .GetString(.p_oleRdr, "SSH_NOS_CD") Or _
+                                    If strOld_SEI_CD <> CStr(IIf(.GetString(.p_oleRdr, "SSH_NOS_CD") = "", .GetString(.p_oleRdr, "SSH_SEI_CD"), .GetString(.p_oleRdr, "SSH_NOS_CD"))) Or _
                                     strOld_HSI_CD <> .GetString(.p_oleRdr, "SSH_HSI_CD") Or _
                                     strOld_MSE_CD <> .GetString(.p_oleRdr, "SSH_MSE_CD") Then
 
@@ -959,7 +960,7 @@ CONTINUE_NEXT:
                                     End If
                                 Case Else
                                     '全面変更時にもグループの更新を行う
-                                    If strOld_SEI_CD <> .GetString(.p_oleRdr, "SSH_NOS_CD") Or _
+                                    If strOld_SEI_CD <> CStr(IIf(.GetString(.p_oleRdr, "SSH_NOS_CD") = "", .GetString(.p_oleRdr, "SSH_SEI_CD"), .GetString(.p_oleRdr, "SSH_NOS_CD"))) Or _
                                     strOld_HSI_CD <> .GetString(.p_oleRdr, "SSH_HSI_CD") Or _
                                     strOld_SEI_NM <> .GetString(.p_oleRdr, "SSH_SEI_NM") Or _
                                     strOld_MSE_NM <> .GetString(.p_oleRdr, "SSH_MSE_NM") Or _
