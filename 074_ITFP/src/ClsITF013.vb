@@ -483,13 +483,11 @@ Public Class ClsITF013
                 lcolErrorCtl.Add(txt_APP_PATH)
             Else
                 ' The path must name an existing directory, not just be non-empty.
-                With New System.IO.DirectoryInfo(txt_APP_PATH.Text)
-                    If .Exists Then
-                    Else
-                        txt_APP_PATH.Tag = "入力されたパスは実在しません"
-                        lcolErrorCtl.Add(txt_APP_PATH)
-                    End If
-                End With
+                If System.IO.Directory.Exists(txt_APP_PATH.Text) Then
+                Else
+                    txt_APP_PATH.Tag = "入力されたパスは実在しません"
+                    lcolErrorCtl.Add(txt_APP_PATH)
+                End If
             End If
 
             '無通信タイマ値
