@@ -579,6 +579,7 @@ Partial Public Class ClsITF014
 
         Dim frmITF019 As New ClsITF019(ITZ99Z, ITF099, 4, Trim(txt_ROS3_teigi.Text))
         frmITF019.ShowDialog()
+        frmITF019.Dispose()
         ' XMLファイル開く
         If ITZ99Z.p_ITZ09E.GetConfFile("", "", c_XmlNM) Then
             ' The save before the follow-up dialog dropped the table from memory, so it is
