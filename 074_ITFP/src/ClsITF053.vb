@@ -700,12 +700,12 @@ Public Class ClsITF053
             ITZ99Z.p_ITZ09D.BeginTrans()
             ' Tables(0) is ITMSHO only because ITMSHO is the first table filled into this fresh
             ' DataSet. Filling another table before it would send that table's rows through
-            ' LP_InsertSHO. Every row in the table is inserted, whether Fill read it back from the
-            ' database or ReadXml added it.
+            ' LP_InsertSHO. Only rows that ReadXml added are inserted; rows Fill read back from the
+            ' database are skipped.
             For lngI = 0 To DsItem.Tables(0).Rows.Count - 1
                 ' A single row that fails rolls back every ITMSHO insert of this run. The delete
                 ' above stays committed.
-                If LP_InsertSHO(DsItem.Tables(0).Rows(lngI)) = False Then
+                If DsItem.Tables(0).Rows(lngI).RowState = DataRowState.Added AndAlso LP_InsertSHO(DsItem.Tables(0).Rows(lngI)) = False Then
                     ITZ99Z.p_ITZ09D.RollbackTrans()
                     Return False
                 End If
@@ -976,9 +976,8 @@ Public Class ClsITF053
         End If
 
 
-        ' The result is not checked, so the outcome of the second-database copy does not change
-        ' the True returned below.
-        setOutSideXml2DB()
+        ' The second-database copy must succeed for the True returned below.
+        If setOutSideXml2DB() <> "True" Then Return False
 
         Return True
 
@@ -1148,6 +1147,8 @@ Public Class ClsITF053
                             dbconitem.p_ITZ09D.CommitTrans()
                         Catch ex As Exception
                             MsgBox(ex.ToString)
+                            ITZ99Z.WriteLog("ClsITF053", "setOutSideXml2DB", "復元テーブル名=" & strTableNM(lngJ), ex.Message)
+                            dbconitem.p_ITZ09D.RollbackTrans()
                             Return False
                         End Try
 
@@ -1161,12 +1162,15 @@ Public Class ClsITF053
             MsgBox(ex.ToString)
             Return False
 
+        Finally
+            dbconitem.p_ITZ09D.p_oleCon.Close()
         End Try
 
         'Access connection close
         dbconitem.p_ITZ09D.p_oleCon.Close()
         ' Reached only when every configured table has been copied.
         dbconitem = Nothing
+        Return True
     End Function
 
     Public Function LP_InsertSHO(ByVal paraRow As DataRow) As Boolean
