@@ -163,8 +163,8 @@ Public Class ClsITJ012
             'データ受信が取得できたらバージョン名を求める
             'VERSION
             If ITZ99Z.p_ITZ09E.GetConfInfo("VERSION", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drRows) Then
-                versionName = drRows(0).Item("VALUE")
-                If Not IsDBNull(versionName) Then
+                If Not IsDBNull(drRows(0).Item("VALUE")) Then
+                    versionName = drRows(0).Item("VALUE")
                     'バージョン名設定
                     'VERSIONセクション
                     ITZ99Z.p_strVersion = versionName
@@ -234,8 +234,8 @@ Public Class ClsITJ012
         'データ受信が取得できたらバージョン名を求める
         'VERSION
         If ITZ99Z.p_ITZ09E.GetConfInfo("VERSION", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drRows) Then
-            versionName = drRows(0).Item("VALUE")
-            If Not IsDBNull(versionName) Then
+            If Not IsDBNull(drRows(0).Item("VALUE")) Then
+                versionName = drRows(0).Item("VALUE")
                 'バージョン名設定
                 'VERSIONセクション
                 ITZ99Z.p_strVersion = versionName
@@ -254,8 +254,8 @@ Public Class ClsITJ012
 
         'スキーマパス
         If ITZ99Z.p_ITZ09E.GetConfInfo("DTDPATH", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drRows) Then
-            versionName = drRows(0).Item("VALUE")
-            If Not IsDBNull(versionName) Then
+            If Not IsDBNull(drRows(0).Item("VALUE")) Then
+                versionName = drRows(0).Item("VALUE")
                 'デバック用に
                 'バージョン名設定
                 'VERSIONセクション
@@ -454,7 +454,7 @@ Public Class ClsITJ012
 
             ITA031EO.dsTemp = dsTempProof
             If Not ITA031EO.PrintReport Then
-
+                ITA031EO.Dispose()
                 Return False
             End If
             ITA031EO.Dispose()
