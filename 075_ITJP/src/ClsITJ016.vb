@@ -364,7 +364,7 @@ Public Class ClsITJ016
                         objPRISATRO024 = Nothing
                         ' Reached on every path that got past the send, including the print branch
                         ' above.
-                        rstInfo(i).syo_fg = 1    '正常終了
+                        If rstInfo(i).syo_fg <> 2 Then rstInfo(i).syo_fg = 1 '正常終了
                         Continue For
                     End If
                 End If
@@ -818,7 +818,7 @@ LP_ERR:
         Dim ENTER As String = vbCrLf
 
         strSQL = ""
-        strSQL = "      UPDATE ITTSSS,ITTSSH"
+        strSQL = "      UPDATE ITTSSS INNER JOIN ("
         strSQL = strSQL & ENTER & " ITTSSH INNER JOIN ((ITTDSH "
         strSQL = strSQL & ENTER & " INNER JOIN ITTDSM "
         strSQL = strSQL & ENTER & "     ON  (ITTDSM.DSM_SYA_CD  = ITTDSH.DSH_SYA_CD) "
@@ -846,7 +846,17 @@ LP_ERR:
         strSQL = strSQL & ENTER & "     AND (ITTDSH.DSH_NOU_DT  = ITTSSH.SSH_NOU_DT)"
         strSQL = strSQL & ENTER & "     AND (ITTDSH.DSH_SEI_CD  = ITTSSH.SSH_SEI_CD)"
         strSQL = strSQL & ENTER & "     AND (ITTDSH.DSH_DEN_NO  = ITTSSH.SSH_DEN_NO)"
-        strSQL = strSQL & ENTER & "     AND (ITTDSH.DSH_REN_NO  = ITTSSH.SSH_REN_NO)"
+        strSQL = strSQL & ENTER & "     AND (ITTDSH.DSH_REN_NO  = ITTSSH.SSH_REN_NO))"
+        strSQL = strSQL & ENTER & "     ON  (ITTSSS.SSS_SYA_CD  = ITTDSS.DSS_SYA_CD)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_BST_CD  = ITTDSS.DSS_BST_CD)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_MSE_CD  = ITTDSS.DSS_MSE_CD)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_SEI_CD  = ITTDSS.DSS_SEI_CD)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_TRI_CD  = ITTDSS.DSS_TRI_CD)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_NOU_DT  = ITTDSS.DSS_NOU_DT)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_DEN_NO  = ITTDSS.DSS_DEN_NO)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_REN_NO  = ITTDSS.DSS_REN_NO)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_GYO_NO  = ITTDSS.DSS_GYO_NO)"
+        strSQL = strSQL & ENTER & "     AND (ITTSSS.SSS_SEI_GYO = ITTDSS.DSS_SEI_GYO)"
         strSQL = strSQL & ENTER & " SET "
         strSQL = strSQL & ENTER & " ITTSSS.SSS_SEI_DT    = ITTDSS.DSS_SEI_DT"
         strSQL = strSQL & ENTER & ",ITTSSS.SSS_SHO_DT    = ITTDSS.DSS_SHO_DT"
@@ -1862,10 +1872,10 @@ LP_ERR:
                     If (drCur.Item("SSH_STE_KBN") & "" <> "" And drCur.Item("SSH_STE_KBN") & "" <> "0") Then
                         strJYO_KBN = "2"
                     ElseIf _
-                            drCur.Item("SSH_TCY_DT") <> drCur.Item("SSH_SJU_DT") _
-                        Or drCur.Item("SSH_NGK_GOU") <> drCur.Item("SSH_SNG_GOU") _
-                        Or drCur.Item("SSM_SU") <> drCur.Item("SSM_SIR_SU") _
-                        Or drCur.Item("SSM_GEN_GAK") <> drCur.Item("SSM_SNS_GAK") _
+                            LPblnDiffer(drCur.Item("SSH_TCY_DT"), drCur.Item("SSH_SJU_DT")) _
+                        Or LPblnDiffer(drCur.Item("SSH_NGK_GOU"), drCur.Item("SSH_SNG_GOU")) _
+                        Or LPblnDiffer(drCur.Item("SSM_SU"), drCur.Item("SSM_SIR_SU")) _
+                        Or LPblnDiffer(drCur.Item("SSM_GEN_GAK"), drCur.Item("SSM_SNS_GAK")) _
                         Then
                         ' Example: a slip with two lines, SSM_SU 10 against SSM_SIR_SU 10 and then
                         ' 5 against 4, gets "1" from the second line even though the first line
@@ -1890,6 +1900,15 @@ LP_ERR:
     End Function
 
 #End Region
+
+    ''' <summary>
+    ''' True when the two values differ. A NULL on either side is no difference, as in
+    ''' ClsPRISATRO023.LP_IsDiff.
+    ''' </summary>
+    Private Function LPblnDiffer(ByVal objA As Object, ByVal objB As Object) As Boolean
+        If IsDBNull(objA) OrElse IsDBNull(objB) Then Return False
+        Return objA <> objB
+    End Function
 
 #Region "ＣＭＨ"
     ''' <summary>
