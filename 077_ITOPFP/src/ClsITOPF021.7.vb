@@ -395,7 +395,7 @@ Partial Public Class ClsITOPF021
                     If cboMse.Text.IndexOf(":") > 0 Then
                         strMSECD = cboMse.Text.Split(":")(0)
                     Else
-                        objWork = cboMse.Text.Split(":")(0)
+                        strMSECD = cboMse.Text.Split(":")(0)
                     End If
                     ' Single quotes are doubled so that a quote in the store code cannot end the
                     ' SQL literal.
