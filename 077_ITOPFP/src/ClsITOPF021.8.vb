@@ -138,7 +138,7 @@ Partial Public Class ClsITOPF021
         strSql = " SELECT COUNT(*) AS CNT FROM ITTSKT " & vbCrLf
         strSql += " WHERE ITTSKT.SKT_SYA_CD  = '" & ITZ99Z.p_strChainCD & "'" & vbCrLf
         strSql += " AND   ITTSKT.SKT_TRI_CD  = '" & ITZ99Z.p_strVenderCD & "'" & vbCrLf
-        strSql += " AND   ITTSKT.SKT_KIKAN_ED  = " & strKikanE & vbCrLf
+        strSql += " AND   ITTSKT.SKT_KIKAN_ST  = " & strKikanS & vbCrLf
         strSql += " AND   ITTSKT.SKT_KIKAN_ED  = " & strKikanE & vbCrLf
 
         With ITO99Z.p_ITZ09D
