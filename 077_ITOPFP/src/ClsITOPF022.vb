@@ -479,7 +479,7 @@ Public Class ClsITOPF022
 
                 checkDate = Replace(checkDate, "/", "")
 
-                Me.txtTax.ValueText = Me.txtKin.ValueText * getTaxRate(checkDate)
+                Me.txtTax.ValueText = Fix(Me.txtKin.ValueText * getTaxRate(checkDate))
             End If
         Catch ex As Exception
             MsgBox("請求消費税額の取得に失敗しました", MsgBoxStyle.Exclamation, "請求消費税額計算")
