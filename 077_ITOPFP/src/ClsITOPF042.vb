@@ -38,18 +38,20 @@ Public Class ClsITOPF042
         ' The schema must define Tables(0) with every F101 column written below.
         dstemp.ReadXmlSchema(strSchemaPath)
 
-        ' Quotes are doubled so the chain and supplier codes stay inside their SQL literals.
-        Dim strTriSQL As String = " SELECT * FROM ITMTRI WHERE TRI_SYA_CD ='" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "' AND TRI_TRI_CD='" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "' "
+        ' Quotes are doubled so the chain code stays inside its SQL literal.
+        Dim strTriSQL As String = " SELECT * FROM ITMTRI WHERE TRI_SYA_CD ='" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "' "
         Dim strTrii As String
+        Dim dicTrii As New System.Collections.Generic.Dictionary(Of String, String)
         With ITZ99Z.p_ITZ09D
             If .OpenReader(.p_oleRdr, strTriSQL) Then
                 '読込
                 Do While .p_oleRdr.Read()
-                    ' Only the last non-null kana read is kept. If no row matches, strTrii stays
-                    ' Nothing for every line.
+                    ' For each supplier, only the last non-null kana read is kept. A line whose
+                    ' supplier has no match gets Nothing.
                     If Not IsDBNull(.p_oleRdr("TRI_TRI_KANA")) Then
                         'データがある場合
                         strTrii = .GetString(.p_oleRdr, "TRI_TRI_KANA")
+                        dicTrii(.GetString(.p_oleRdr, "TRI_TRI_CD") & "") = strTrii
 
                     End If
                 Loop
@@ -75,6 +77,8 @@ Public Class ClsITOPF042
                     End If
                     tempDR("F101_RCV_DT") = Format(.GetDate(.p_oleRdr, "SKH_ADD_DT"), "yyyy/MM/dd")
                     tempDR("F101_TRI_CD") = .GetString(.p_oleRdr, "SKH_TRI_CD")
+                    strTrii = Nothing
+                    dicTrii.TryGetValue(tempDR("F101_TRI_CD").ToString(), strTrii)
                     tempDR("F101_TRI_NM") = strTrii
                     ' Format treats each # as a digit, so 12345678 becomes "1234/56/78".
                     tempDR("F101_SIME_DT") = Format(.GetLng(.p_oleRdr, "SKH_SIME_DT"), "####/##/##")
