@@ -437,7 +437,7 @@ Partial Public Class ClsITOPF121
     End Sub
 
     ''' <summary>
-    ''' Turns stored codes into "code:label" text. Codes with no match fall through to Str, so they
+    ''' Turns stored codes into "code:label" text. Codes with no match fall through to a plain string conversion, so they
     ''' are shown without a label.
     ''' </summary>
     Private Function setConvW_denk(ByVal obj As Object) As String
@@ -468,7 +468,7 @@ Partial Public Class ClsITOPF121
                     Case "24"
                         strRet = "24:値引"
                     Case Else
-                        strRet = Str(obj)
+                        strRet = CStr(obj)
                 End Select
             Case Else
                 Select Case CStr(obj)
@@ -479,7 +479,7 @@ Partial Public Class ClsITOPF121
                     Case "11"
                         strRet = "11:値引"
                     Case Else
-                        strRet = Str(obj)
+                        strRet = CStr(obj)
                 End Select
         End Select
         Return strRet
@@ -497,7 +497,7 @@ Partial Public Class ClsITOPF121
             Case "9"
                 strRet = "9:特売"
             Case Else
-                strRet = Str(obj)
+                strRet = CStr(obj)
         End Select
         Return strRet
     End Function
@@ -518,7 +518,7 @@ Partial Public Class ClsITOPF121
             Case "03"
                 strRet = "03:前月再請求"
             Case Else
-                strRet = Str(obj)
+                strRet = CStr(obj)
         End Select
         Return strRet
     End Function
