@@ -751,7 +751,7 @@ Public Class ClsITOPH41
         strSQL = strSQL & " MAX(ITMMSE.MSE_FIL_CHR1) AS MSE_GRP_NM, " & vbCrLf
         strSQL = strSQL & " ITMMSE.MSE_FIL_CHR2 AS MSE_GRP_CD " & vbCrLf
         strSQL = strSQL & " , " & vbCrLf
-        strSQL = strSQL & " ITTDNH.DNH_URI_KBN AS URI_KBN " & vbCrLf
+        strSQL = strSQL & IIf(Me.checkCenterCorrespond, " ITTDNH.DNH_URI_KBN AS URI_KBN ", " MAX(ITTDNH.DNH_URI_KBN) AS URI_KBN ") & vbCrLf
         strSQL = strSQL & " from (ITTDNH left join ITTDNM " & vbCrLf
         strSQL = strSQL & " on  (ITTDNH.DNH_SYA_CD = ITTDNM.DNM_SYA_CD) " & vbCrLf
         strSQL = strSQL & " and (ITTDNH.DNH_GRP_CD = ITTDNM.DNM_GRP_CD) " & vbCrLf
@@ -767,12 +767,12 @@ Public Class ClsITOPH41
         strSQL = strSQL & " AND ITTDNH.DNH_TNH_DT = " & String.Format("{0:yyyyMMdd}", CDate(cboNouhin.Text)) & vbCrLf
         strSQL = strSQL & " AND ITTDNH.DNH_DEL_F = 0 " & vbCrLf
         ' GROUP BY adds up DNM_SU per store, product and group, so each store appears at most once
-        ' per product. The ORDER BY must keep the trade, group, URI_KBN and date columns ahead of
+        ' per product. The ORDER BY must keep the trade, group, URI_KBN (marker file only) and date columns ahead of
         ' JAN_CD and SHO_KKK. LPblnCreateDS_YOKO finds blocks and products only by comparing each
         ' row with the previous one.
         strSQL = strSQL & " GROUP BY ITTDNH.DNH_TRI_CD,ITMMSE.MSE_FIL_CHR2,ITTDNH.DNH_TNH_DT,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbCrLf
-        strSQL = strSQL & " ,ITTDNH.DNH_URI_KBN " & vbCrLf
-        strSQL = strSQL & " ORDER BY ITTDNH.DNH_TRI_CD,ITMMSE.MSE_FIL_CHR2,ITTDNH.DNH_URI_KBN,ITTDNH.DNH_TNH_DT,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbCrLf
+        strSQL = strSQL & IIf(Me.checkCenterCorrespond, " ,ITTDNH.DNH_URI_KBN ", "") & vbCrLf
+        strSQL = strSQL & " ORDER BY ITTDNH.DNH_TRI_CD,ITMMSE.MSE_FIL_CHR2," & IIf(Me.checkCenterCorrespond, "ITTDNH.DNH_URI_KBN,", "") & "ITTDNH.DNH_TNH_DT,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbCrLf
         Return strSQL
 
     End Function
