@@ -47,12 +47,13 @@ Partial Public Class CLSITOPIP041
 
         MyBase.New()
 
+        ITZ99Z = New ITZP.ClsITZ99Z
+        ITO99Z = New ITOP.ClsITO99Z
+
         'この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
 
         'InitializeComponent() 呼び出しの後で初期化作業を追加します。
-        ITZ99Z = New ITZP.ClsITZ99Z
-        ITO99Z = New ITOP.ClsITO99Z
 
     End Sub
 
@@ -347,8 +348,9 @@ Partial Public Class CLSITOPIP041
                             End If
                         End If
 
-                        ' After a completed run the reference is cleared, so the Dispose below
-                        ' runs only when PrepareReport failed.
+                        ' After a completed run the report is disposed and the reference is
+                        ' cleared, so the Dispose below runs only when PrepareReport failed.
+                        objSubRep.Dispose()
                         objSubRep = Nothing
 
                 End Select
@@ -605,6 +607,7 @@ Have_Error:
                     drTemp.Item("RIP001_SUM_NOUSU") = 0
                     drTemp.Item("RIP001_SUM_TOKUSU") = 0
                     drTemp.Item("RIP001_YOBI_NUM1") = 0
+                    strDEN_NO = String.Empty
 
 
                 End If
@@ -622,7 +625,7 @@ Have_Error:
                 strDEN_NO = .GetString(.p_oleRdr, "NHM_DEN_NO")
 
                 ' Counts slip-number changes in sorted order. For slips 101, 101, 102 in one
-                ' group, YOBI_NUM1 becomes 2. strDEN_NO is not reset when a group changes.
+                ' group, YOBI_NUM1 becomes 2. strDEN_NO is reset when a group changes.
                 If strDEN_NO_OLD <> strDEN_NO Then
                     intKENUM = intKENUM + 1
                     drTemp.Item("RIP001_YOBI_NUM1") += 1
