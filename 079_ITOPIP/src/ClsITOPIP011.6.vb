@@ -367,9 +367,14 @@ Partial Public Class ClsITOPIP011
 
             'テーブル切り離し()
             dtDNHMWork = dsDNHMWork.Tables("ITTNHN").Copy()
-            ' Only the first read was checked for zero rows. This union result is not checked, so
-            ' it can still be empty.
+            ' This union result is checked for zero rows as well as the first read.
             drcDNHMWork = dtDNHMWork.Rows
+
+            If drcDNHMWork.Count = 0 Then
+                'メッセージ表示(WARM:11)
+                ITZ99Z.p_ITZ09C.ShowMsgBox(10, Nothing, Me.Text)
+                Return (False)
+            End If
 
         Else '' 選択モード
 
@@ -483,7 +488,7 @@ Partial Public Class ClsITOPIP011
             drcDNHMWork_KPN = dtDNHMWork_KPN.Rows
         End If
 
-        ' True means only that the first read found rows. The delivery and shortage sets may still
+        ' True means only that the main read found rows. The delivery and shortage sets may still
         ' be empty.
         Return (True)
 
