@@ -216,7 +216,7 @@ Partial Public Class ClsITOPIP011
             Dim strInsertSQL As String
             Dim drowDNHM_ADD As DataRow
 
-            strInsertSQL = strSQLInsNHH(drcDNHMWork_NOUHIN(0))
+            strInsertSQL = strSQLInsNHH(If(drcDNHMWork_NOUHIN.Count > 0, drcDNHMWork_NOUHIN(0), drcDNHMWork_KPN(0)))
             If ITO99Z.p_ITZ09D.Execute(strInsertSQL) = False Then
                 ITO99Z.p_ITZ09D.RollbackTrans()
                 Return False
@@ -249,6 +249,10 @@ Partial Public Class ClsITOPIP011
             ITO99Z.p_ITZ09D.CommitTrans()
         Catch EXCEPT As Exception
             EXCEPT.Message.ToString()
+            Try
+                ITO99Z.p_ITZ09D.RollbackTrans()
+            Catch
+            End Try
             Return False
         End Try
         Return True
