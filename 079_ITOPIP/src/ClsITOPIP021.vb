@@ -167,18 +167,14 @@ Public Class ClsITOPIP021
 
         Dim blnCtlProc As Boolean = objITOPIP022.ControlProc()
 
-        '---- 20080514 CMH設定 開始　----
-        If LPblnUpdCMH(objITOPIP022) = False Then
-            Me.Cursor = System.Windows.Forms.Cursors.Default
-            Exit Sub
-        End If
-        '---- 20080514 CMH設定 終了 ----
-
         If blnCtlProc = False Then
             objITOPIP022 = Nothing
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Exit Sub
         Else
+            '---- 20080514 CMH設定 開始　----
+            Call LPblnUpdCMH(objITOPIP022)
+            '---- 20080514 CMH設定 終了 ----
             ITZ99Z.p_ITZ09C.ShowMsgBox(93, "送信完了しました。", Me.Text)
             ' datEnd is kept as text because the proof list prints it as the send time.
             datEnd = CStr(objITOPIP022.datEnd)
@@ -324,6 +320,7 @@ Public Class ClsITOPIP021
         ' The test on an ITTNHM column drops headers with no matching detail row, because the flag
         ' is NULL for them. The first half takes flag '0' rows and the second half flag '1' rows.
         strSQL &= " And ITTNHM.NHM_KPN_FLG = '0'" & vbCrLf
+        strSQL &= " AND ITTNHH.NHH_DEL_F = 0 " & vbCrLf
 
         If chkSaiSoushin.Checked = True Then
             Dim str As String = cboSyoriDate.Text
@@ -700,8 +697,8 @@ Public Class ClsITOPIP021
                                        strKeys, True)
 
         '取得した内容をコンボボックスに設定する
+        cboSyoriDate.Items.Clear()
         If strList.GetLength(0) <> 0 Then
-            cboSyoriDate.Items.Clear()
             cboSyoriDate.Items.AddRange(strList.Clone())
         End If
         
@@ -752,10 +749,10 @@ Public Class ClsITOPIP021
             Case String.Empty
                 intLoop = 0
 
-                ' The loop stops once the next start offset reaches the text length, so a short
-                ' last block still counts. For example, 250 characters with intBaseLen 100 give
+                ' The loop stops once the next start offset reaches the byte length of the text, so
+                ' a short last block still counts. For example, 250 bytes with intBaseLen 100 give
                 ' blocks at 1, 101 and 201, so the count is 3.
-                Do Until intLoop * objITOPIP022.intBaseLen >= Len(strFileText)
+                Do Until intLoop * objITOPIP022.intBaseLen >= System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strFileText)
 
                     ReDim Preserve strSpArr(intLoop)
 
