@@ -223,8 +223,9 @@ Public Class ClsITOPIP051
                                             End If
                                         End If
                                     End If
-                                    ' Cleared after a print or preview, so the Dispose below runs
-                                    ' only when PrepareReport failed.
+                                    ' Disposed and cleared after a print or preview, so the Dispose
+                                    ' below runs only when PrepareReport failed.
+                                    CType(objReport, ITZP.ClsITZ014).Dispose()
                                     objReport = Nothing
                                 End If
                             End If
