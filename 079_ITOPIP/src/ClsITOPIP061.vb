@@ -326,10 +326,10 @@ Partial Public Class ClsITOPIP061
         strSql = strSql & " And ITTNHM.NHM_KPN_FLG = '" & "0" & "'" & vbCrLf
         datSyori = CDate(cboSyoriDate.Text)
         strSql = strSql & " And ITTNHH.NHH_ASNK_DT IS NOT NULL " & vbCrLf
-        ' datSyori is a Date here, so concatenation renders it with the current culture's short
-        ' date format. The match needs that text to equal the yyyy/mm/dd form FORMAT builds from
+        ' datSyori is a Date here, so it is rendered as yyyy/MM/dd with the invariant culture.
+        ' The match needs that text to equal the yyyy/mm/dd form FORMAT builds from
         ' the stored digits, e.g. 8 digits yyyymmdd become yyyy/mm/dd.
-        strSql = strSql & " And FORMAT(ITTNHH.NHH_NOU_DT,'0000/00/00') = '" & datSyori & "'" & vbCrLf
+        strSql = strSql & " And FORMAT(ITTNHH.NHH_NOU_DT,'0000/00/00') = '" & datSyori.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'" & vbCrLf
         strSql = strSql & " AND ITTNHH.NHH_DEL_F = 0" & vbCrLf
         strSql = strSql & " UNION ALL " & vbCrLf
         strSql = strSql & " SELECT "
@@ -433,7 +433,7 @@ Partial Public Class ClsITOPIP061
         strSql = strSql & " And ITTNHM.NHM_KPN_FLG = '" & "1" & "'" & vbCrLf
         datSyori = CDate(cboSyoriDate.Text)
         strSql = strSql & " And ITTNHH.NHH_ASNK_DT IS NOT NULL " & vbCrLf
-        strSql = strSql & " And FORMAT(ITTNHH.NHH_NOU_DT,'0000/00/00') = '" & datSyori & "'" & vbCrLf
+        strSql = strSql & " And FORMAT(ITTNHH.NHH_NOU_DT,'0000/00/00') = '" & datSyori.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'" & vbCrLf
         strSql = strSql & " AND ITTNHH.NHH_DEL_F = 0" & vbCrLf
         ' This ORDER BY sorts the whole UNION ALL. Within one store, BUN_CD and delivery date,
         ' flag 0 lines come before flag 1 lines, then by slip number and line number.
@@ -465,9 +465,10 @@ Partial Public Class ClsITOPIP061
         strSql = strSql & " WHERE ITTNHH.NHH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
         strSql = strSql & " And ITTNHH.NHH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
         ' Here the combo text is used as it is, with quotes doubled, and no Date conversion. The
-        ' count has no NHM_KPN_FLG condition, so joined rows with any flag, and headers without
-        ' lines, are counted.
+        ' count takes only joined rows with NHM_KPN_FLG 0 or 1, as the export does, so headers
+        ' without lines are not counted.
         strSql = strSql & " And FORMAT(ITTNHH.NHH_NOU_DT,'0000/00/00') = '" & Replace(datSyori, "'", "''") & "'"
+        strSql = strSql & " And ITTNHM.NHM_KPN_FLG IN ('0','1') " & vbCrLf
         strSql = strSql & " AND ITTNHH.NHH_ASNK_DT IS NOT NULL " & vbCrLf
         strSql = strSql & " AND ITTNHH.NHH_DEL_F = 0" & vbCrLf
         With ITO99Z.p_ITZ09D
