@@ -72,6 +72,7 @@ Public Class ClsITX032
         ' These keys must match the GetConfFile call in OnLoad so that the same configuration is
         ' released.
         Me.ITZ99Z.p_ITZ09E.DropConfData("ITXP", "ITX03", "ClsITX032")
+        MyBase.OnClosed(e)
 
     End Sub
 
