@@ -248,6 +248,7 @@ Partial Public Class ClsITX091
         frm.ShowDialog()
 
         If frm.strDir = String.Empty Then
+            frm.Dispose()
             Return False
         End If
 
@@ -363,6 +364,7 @@ Partial Public Class ClsITX091
                 msg = msg & vbNewLine
                 msg = msg & "フォルダ名に誤りがないか確認してください"
                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, msg, Me.Text)
+                Return False
             End If
         End With
 
@@ -646,7 +648,10 @@ Partial Public Class ClsITX091
         ' rights to that hive, and nothing here catches a failure.
         Const RegistryKeyBase As String = "SOFTWARE\EVRIFEN\QUATEREN\"
         Dim RegistryKey As String = RegistryKeyBase & strCHainCD
-        Registry.LocalMachine.CreateSubKey(RegistryKey)
+        Dim regKey As Microsoft.Win32.RegistryKey = Registry.LocalMachine.CreateSubKey(RegistryKey)
+        If regKey IsNot Nothing Then
+            regKey.Close()
+        End If
     End Function
 
 
