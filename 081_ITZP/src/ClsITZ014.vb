@@ -278,6 +278,10 @@ Public Class ClsITZ014
 
     End Sub
 
+    Private Sub ClsITZ014_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If rptTemp IsNot Nothing Then rptTemp.Close()
+    End Sub
+
     '概要　：印刷プレビューの準備
     'INPUT: paraRepPath - String[in]  レポートファイルパス
     '       paraRepID - String[in]  レポートID
@@ -286,6 +290,7 @@ Public Class ClsITZ014
     Public Function PrepareReport(ByVal paraRepPath As String, ByVal paraRepID As String, ByVal paraDS As DataSet) As Boolean
 
         'レポートファイルの読込
+        If rptTemp IsNot Nothing Then rptTemp.Close()
         rptTemp = New ReportDocument
         Try
             rptTemp.Load(paraRepPath)
@@ -406,6 +411,7 @@ Public Class ClsITZ014
     Public Function ConfigReport(ByVal paraRS As String, ByVal paraRepID As String, ByVal paraDS As DataSet) As Boolean
 
         'レポートファイルの読み込み
+        If rptTemp IsNot Nothing Then rptTemp.Close()
         rptTemp = New ReportDocument
         Try
             rptTemp.Load(paraRS)
@@ -1398,7 +1404,7 @@ Public Class ClsITZ014
         intColCount = dt_dummy.Columns.Count
 
         ' Ten filler rows, each column filled by type; columns of any type other than string, date
-        ' or boolean get 9999999999.999.
+        ' or boolean get 9999999999.999, or the type's MaxValue when that does not fit.
         For i = 1 To 10
             '新規の行を追加し
             dr_dummy = dt_dummy.NewRow()
@@ -1412,7 +1418,11 @@ Public Class ClsITZ014
                     ElseIf dt_dummy.Columns(j).DataType Is System.Type.GetType("System.Boolean") Then
                         .Item(j) = True
                     Else
-                        .Item(j) = 9999999999.999
+                        Try
+                            .Item(j) = 9999999999.999
+                        Catch ex As Exception
+                            .Item(j) = dt_dummy.Columns(j).DataType.GetField("MaxValue").GetValue(Nothing)
+                        End Try
                     End If
                 Next
                 dt_dummy.Rows.Add(dr_dummy)
@@ -1451,7 +1461,11 @@ Public Class ClsITZ014
                     ElseIf dt_dummy.Columns(j).DataType Is System.Type.GetType("System.Boolean") Then
                         .Item(j) = True
                     Else
-                        .Item(j) = 9999999999.999
+                        Try
+                            .Item(j) = 9999999999.999
+                        Catch ex As Exception
+                            .Item(j) = dt_dummy.Columns(j).DataType.GetField("MaxValue").GetValue(Nothing)
+                        End Try
                     End If
                 Next
                 dt_dummy.Rows.Add(dr_dummy)
