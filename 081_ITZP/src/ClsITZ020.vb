@@ -409,7 +409,7 @@ Partial Public Class ClsITZ020
 
                 Select Case crvPrtOpt.PrinterDuplex
                     Case CrystalDecisions.Shared.PrinterDuplex.Default
-                        ctlPrintConfig.PrinterSettings.Duplex = CrystalDecisions.Shared.PrinterDuplex.Default
+                        ctlPrintConfig.PrinterSettings.Duplex = Printing.Duplex.Default
                     Case CrystalDecisions.Shared.PrinterDuplex.Horizontal
                         ctlPrintConfig.PrinterSettings.Duplex = Printing.Duplex.Horizontal
                     Case CrystalDecisions.Shared.PrinterDuplex.Simplex
