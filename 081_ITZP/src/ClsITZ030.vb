@@ -80,11 +80,17 @@ Public Class ClsITZ030
     '==============================================================================
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 
+        Dim iIndex As Integer = ComboBox1.FindStringExact(ComboBox1.Text)
+        If iIndex < 0 Then
+            MsgBox("インストールされていないプリンタです", MsgBoxStyle.Exclamation, "プリンタ選択")
+            Exit Sub
+        End If
+
         If System.Windows.Forms.MessageBox.Show("設定を保存しますか？", "プリンタ選択", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) = DialogResult.Yes Then
             DialogResult = Windows.Forms.DialogResult.OK                                                                '設定変更の確認
-            ' The combo box text is stored whether it was typed or picked, so any text it
-            ' holds becomes the printer name.
-            Me.PrintDocument1.PrinterSettings.PrinterName = ComboBox1.Text
+            ' Only a name that matches an installed printer in the list, typed or picked,
+            ' becomes the printer name.
+            Me.PrintDocument1.PrinterSettings.PrinterName = ComboBox1.Items(iIndex).ToString
             Me.Close()
         End If
 
