@@ -43,6 +43,7 @@ Public Class ClsITZ09C
         Catch ex As Exception
 
         End Try
+        Return True
     End Function
 
     Public Function SetCtlLock(ByVal ctlPara As Microsoft.VisualBasic.Collection) As Boolean
