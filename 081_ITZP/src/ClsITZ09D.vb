@@ -66,6 +66,11 @@ Public Class ClsITZ09D
             MsgBox(ex.ToString, MsgBoxStyle.Critical)
             '写错误日志
             ITZ99Z.WriteLog("ClsITZ09D", "CommitTrans", ex.Message)
+            Try
+                p_oleTrn.Rollback()
+            Catch
+            End Try
+            p_oleCmd.Transaction = Nothing
             p_oleTrn = Nothing
             Return False
         Finally
@@ -366,7 +371,7 @@ Public Class ClsITZ09D
                     Case 11
                         strDataType = "System.Boolean"
                     Case Else
-                        strDataType = "System.Variant"
+                        strDataType = "System.Object"
                 End Select
                 para_DC.DataType = System.Type.GetType(strDataType)
                 para_DC.ColumnName = columnInfo(iCount).Item("column_name")
@@ -417,7 +422,7 @@ Public Class ClsITZ09D
                         Case 11
                             strDataType = "System.Boolean"
                         Case Else
-                            strDataType = "System.Variant"
+                            strDataType = "System.Object"
                     End Select
                     para_DC.DataType = System.Type.GetType(strDataType)
                     para_DC.ColumnName = columnInfo(iCount).Item("column_name")
