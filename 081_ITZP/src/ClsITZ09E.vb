@@ -300,7 +300,7 @@ Public Class ClsITZ09E
         End If
 
         Dim i As Integer
-        For i = 0 To dsTemp.Tables.Count - 1
+        For i = dsTemp.Tables.Count - 1 To 0 Step -1
             dsTemp.Tables.Remove(dsTemp.Tables(i).TableName)
         Next
 
