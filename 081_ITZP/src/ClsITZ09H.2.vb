@@ -64,7 +64,7 @@ Partial Public Class ClsITZ09H
 
                 ''ＩＤチェック
                 If intPos > intIDTPOS And (ITZ09A.LenB(tmpStr) + 1) <= intIDTPOS Then
-                    ITZ09A.RPadB(tmpStr, (intPos - 1))
+                    tmpStr = ITZ09A.RPadB(tmpStr, (intIDTPOS - 1))
                     '呼ばれる毎にＩＤを追加するように
                     tmpStr = tmpStr & ITZ09A.RPadB(strIDENT, intIDTLEN)
                 End If
