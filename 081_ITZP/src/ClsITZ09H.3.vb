@@ -314,11 +314,17 @@ Partial Public Class ClsITZ09H
                                     strData = strData & "+"
                                 End If
                         End Select
+                        If colCur.strType = "X" Or colCur.strType = "N" Then
+                            strData = ITZ09A.LeftB(ITZ09A.RPadB(strData, intLen), intLen)
+                        Else
+                            strData = ITZ09A.RightB("00000000000000" & strData, intLen)
+                        End If
                         motStr = motStr & strData
                 End Select
             Catch ex As Exception
                 ' Cleared so that nothing left over from the failed Try reaches the output.
                 strData = String.Empty
+                strSign = "+"
 
                 Select Case colCur.strFormat
                     ' An empty format marks a fixed field: a non-empty strStatic replaces the
