@@ -229,15 +229,15 @@ Partial Public Class ClsITZ09H
                                 '------------------------------------
                                 Select Case uCol.strFormat
                                     Case "LYMD"     ' 年月日（４桁）
-                                        wkWriteValue = Format(inRow.Item(uCol.strBindCol), "yyyyMMdd")
+                                        wkWriteValue = Format(CDate(wkDatetime), "yyyyMMdd")
                                     Case "SYMD"     ' 年月日（２桁）
-                                        wkWriteValue = Format(inRow.Item(uCol.strBindCol), "yyMMdd")
+                                        wkWriteValue = Format(CDate(wkDatetime), "yyMMdd")
                                     Case "LTIME"    ' 時分秒（６桁）
-                                        wkWriteValue = Format(inRow.Item(uCol.strBindCol), "HHmmss")
+                                        wkWriteValue = Format(Now, "HHmmss")
                                     Case "STIME"    ' 時分（４桁）
-                                        wkWriteValue = Format(inRow.Item(uCol.strBindCol), "HHmm")
+                                        wkWriteValue = Format(Now, "HHmm")
                                     Case "WYMD"     ' 和暦年月日（６桁）
-                                        wkWriteValue = ITZ09B.GetWareki(Format(inRow.Item(uCol.strBindCol), "yyyyMMdd"), ITZ09E.p_dsiTeranConf.Tables(0))
+                                        wkWriteValue = ITZ09B.GetWareki(Format(CDate(wkDatetime), "yyyyMMdd"), ITZ09E.p_dsiTeranConf.Tables(0))
                                     Case Else
                                         wkWriteValue = "0"
                                 End Select
