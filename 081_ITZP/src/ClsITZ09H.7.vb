@@ -94,14 +94,16 @@ Partial Public Class ClsITZ09H
                                     If Right(strWK, 1) = "-" Then
                                         strWK = Left(strWK, Len(strWK) - 1)
                                         If IsNumeric(strWK) Then
-                                            ert = CDbl(Left(strWK, Len(strWK) - 1)) * (-1)
+                                            ert = CDbl(strWK) * (-1)
                                         Else
                                             ert = 0
                                         End If
                                     Else
-                                        strWK = Left(strWK, Len(strWK) - 1)
+                                        If Right(strWK, 1) = "+" Then
+                                            strWK = Left(strWK, Len(strWK) - 1)
+                                        End If
                                         If IsNumeric(strWK) Then
-                                            ert = CDbl(Left(strWK, Len(strWK) - 1))
+                                            ert = CDbl(strWK)
                                         Else
                                             ert = 0
                                         End If
