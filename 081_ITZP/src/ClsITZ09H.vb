@@ -177,7 +177,9 @@ Partial Public Class ClsITZ09H
                                 Return False
                             End If
                         End If
-                        structCol.intLen = aryDataRow(intRow).Item("VALUE")     '長さ
+                        If aryDataRow(intRow).Item("VALUE").ToString <> String.Empty Then
+                            structCol.intLen = aryDataRow(intRow).Item("VALUE")     '長さ
+                        End If
                     Case "DATATYPE"
                         If IsDBNull(aryDataRow(intRow).Item("VALUE")) Then
                             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_列データ型未設定", "ClsITZ09H")
