@@ -136,12 +136,11 @@ Public Class ClsITZ99Z
 
         ' The timer and form are disabled before hiding so the wait screen stops updating
         ' during the 300 ms pause.
-        formThread50.Timer1.Enabled = False
-        formThread50.Enabled = False
+        If formThread50.IsHandleCreated Then formThread50.BeginInvoke(New MethodInvoker(AddressOf ProcWait_stop))
 
         'フォーム非表示停止待ち
         System.Threading.Thread.Sleep(300)
-        formThread50.Hide()
+        If formThread50.IsHandleCreated Then formThread50.BeginInvoke(New MethodInvoker(AddressOf formThread50.Hide))
 
         If IsNothing(Proc_Thread) Then Exit Sub
 
@@ -159,6 +158,11 @@ Public Class ClsITZ99Z
     End Sub
 
     'Waitフォーム　スレッド処理
+    Private Sub ProcWait_stop()
+        formThread50.Timer1.Enabled = False
+        formThread50.Enabled = False
+    End Sub
+
     Private Sub ProcWait_ctl()
         Try
             'フォームオープン
@@ -211,12 +215,11 @@ Public Class ClsITZ99Z
 
         If WAIT_DISP_FLG = False Then Exit Sub
 
-        formThread51.Timer1.Enabled = False
-        formThread51.Enabled = False
+        If formThread51.IsHandleCreated Then formThread51.BeginInvoke(New MethodInvoker(AddressOf NetWait_stop))
 
         'フォーム非表示停止待ち
         System.Threading.Thread.Sleep(300)
-        formThread51.Hide()
+        If formThread51.IsHandleCreated Then formThread51.BeginInvoke(New MethodInvoker(AddressOf formThread51.Hide))
 
         If IsNothing(Net_Thread) Then Exit Sub
 
@@ -231,6 +234,11 @@ Public Class ClsITZ99Z
     End Sub
 
     'Waitフォーム　スレッド処理
+    Private Sub NetWait_stop()
+        formThread51.Timer1.Enabled = False
+        formThread51.Enabled = False
+    End Sub
+
     Private Sub NetWait_ctl()
         Try
             'フォームオープン
@@ -559,8 +567,8 @@ Public Class ClsITZ99Z
             Me.p_strSchemaPath = String.Empty
             If Me.p_ITZ09E.GetConfInfo("DTDPATH", Me.p_ITZ09E.p_dsSysConf.Tables(0), dtConfRows) = True Then
 
-                strFol = CStr(dtConfRows(0)("VALUE"))
-                If IsDBNull(strFol) = False Then
+                If IsDBNull(dtConfRows(0)("VALUE")) = False Then
+                    strFol = CStr(dtConfRows(0)("VALUE"))
                     Me.p_strSchemaPath = "..\..\" & strFol  'DL,SCのDTDパス
                 End If
 
@@ -676,7 +684,6 @@ Public Class ClsITZ99Z
             strSitei = IO.Directory.GetParent(strSitei).FullName
             strFileName = Path.Combine(strSitei, "quateRen.log")
             sw = New StreamWriter(strFileName, True, System.Text.Encoding.GetEncoding("Shift_JIS"))
-            Return False
         End Try
 
         strTmpStr = Now.ToString()
