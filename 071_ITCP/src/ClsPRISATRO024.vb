@@ -831,6 +831,7 @@ LP_End:
             ' is dropped.
             strRecData = ITZ99Z.p_ITZ09A.RPadB(strRecData, intBaseLen)
             objSwriter.WriteLine(strRecData)
+            intCNH_CNT = intCNH_CNT + 1
         End If
 
         'ストリームクローズ
