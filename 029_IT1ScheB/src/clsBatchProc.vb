@@ -392,10 +392,12 @@ Public Class clsBatchProc
                         Dim clsPRISATRO081 As ClsPRISATRO081 = New ClsPRISATRO081(ITZ99Z, objFrm)
                         ' The proof rows are built after the database steps, so they reflect the
                         ' updated state.
-                        objPRISATRO023.LP_CreateDataSetProof(objPRISATRO023.LP_CreateSQLProof())
+                        Dim blnProof As Boolean = objPRISATRO023.LP_CreateDataSetProof(objPRISATRO023.LP_CreateSQLProof())
                         clsPRISATRO081.dsTemp = objPRISATRO023.dsTempProof
 
-                        If clsPRISATRO081.PrintReport = True Then
+                        If Not blnProof Then
+                            ' A proof whose rows could not be read is neither printed nor stamped.
+                        ElseIf clsPRISATRO081.PrintReport = True Then
 
                             ' The print time is stamped only after the proof list printed. A
                             ' failed print leaves the stamp unchanged.
