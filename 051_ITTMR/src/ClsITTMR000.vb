@@ -783,11 +783,15 @@ Public Class ClsITTMR000
                         End If
 
                         Dim MyClsPRISATRO081 As New ITCP.ClsPRISATRO081(Me.ITZ99Z, objPRISATRO499)
-                        ' The proof list prints whether or not the send succeeded. The issue time
-                        ' is stamped only after printing succeeds.
-                        objPRISATRO023.LP_CreateDataSetProof(objPRISATRO023.LP_CreateSQLProof())
+                        ' The proof list is built whether or not the send succeeded. It prints only
+                        ' when its rows could be read, and the issue time is stamped only after
+                        ' printing succeeds.
+                        Dim blnProof As Boolean = objPRISATRO023.LP_CreateDataSetProof(objPRISATRO023.LP_CreateSQLProof())
                         MyClsPRISATRO081.dsTemp = objPRISATRO023.dsTempProof
-                        If MyClsPRISATRO081.PrintReport() = False Then
+                        If Not blnProof Then
+                            ' A proof whose rows could not be read is neither printed nor stamped.
+                            MyClsPRISATRO081.Dispose()
+                        ElseIf MyClsPRISATRO081.PrintReport() = False Then
                             MyClsPRISATRO081.Dispose()
                             Return False
                         Else
