@@ -420,15 +420,15 @@ Public Class ClsPRISATRO031
                     drTemp("RC032_GEN_TAN") = .GetDouble(.p_oleRdr, "DNM_GEN_TAN")
                     drTemp("RC032_GEN_GAK") = .GetDouble(.p_oleRdr, "DNM_GEN_GAK")
                     ' For chain mode 6 the selling price and amount come from DNM_OPT_TAN and
-                    ' DNM_FIL_NUM1, and the trading-partner name and chain code fields are
-                    ' overwritten with DNH_TRI_NM1 and DNH_TRI_NM3. These assignments must stay
+                    ' DNM_FIL_NUM1, the trading-partner name is overwritten with DNH_TRI_NM1 and
+                    ' RC032_TRI_NM2 takes DNH_TRI_NM3. These assignments must stay
                     ' after the general ones above, or the general values would win.
                     Select Case ITZ99Z.p_intChainMod
                         Case 6
                             drTemp("RC032_BAI_TAN") = .GetDouble(.p_oleRdr, "DNM_OPT_TAN")
                             drTemp("RC032_BAI_GAK") = .GetDouble(.p_oleRdr, "DNM_FIL_NUM1")
                             drTemp("RC032_TRI_NM") = .GetString(.p_oleRdr, "DNH_TRI_NM1")
-                            drTemp("RC032_SYA_CD") = .GetString(.p_oleRdr, "DNH_TRI_NM3")
+                            drTemp("RC032_TRI_NM2") = .GetString(.p_oleRdr, "DNH_TRI_NM3")
                         Case Else
                             drTemp("RC032_BAI_TAN") = .GetDouble(.p_oleRdr, "DNM_BAI_TAN")
                             drTemp("RC032_BAI_GAK") = .GetDouble(.p_oleRdr, "DNM_BAI_GAK")
