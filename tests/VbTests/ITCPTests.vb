@@ -113,6 +113,28 @@ Public Class ITCPTests
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
+    ' 削除された伝票 (DNH_DEL_F 1) は出荷済みで未送信でも送られず、送信済みにもならない
+    <Fact>
+    Public Sub ShipmentReportLeavesOutDeletedSlips()
+        Dim root As String = MakeApp("3")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host)
+        ITBPTests.Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND"))
+        Dim ins As New StringBuilder
+        For Each d In {"0000101:0", "0000102:1"}
+            Dim a() As String = d.Split(":"c)
+            ins.AppendLine("INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT, DNH_DEL_F) VALUES " &
+                           "('8888', 'V1', 'B', 'G', 'M', 20240106, '" & a(0) & "', 0, '2024/01/05 10:00:00', " & a(1) & ");")
+            ins.AppendLine("INSERT INTO ITTDNM (DNM_SYA_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU, DNM_GEN_TAN, DNM_GEN_GAK) VALUES " &
+                           "('8888', 'B', 'G', 'M', 'V1', 20240106, '" & a(0) & "', 0, '01', '4901', 'りんご', 12, 100, 1200);")
+        Next
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & ins.ToString)
+        Assert.Equal("True|0000101,2,sent/0000102,,unsent|1,2,0000",
+                     ITBPTests.RunInApp(root, AddressOf JobSendStd, root))
+        Assert.Equal({StdH("0000101"), StdD("01", "4901", "0000012", "りんご")},
+                     File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
     ' 8888 の出荷報告 (標準版) の見出しと明細 (部署 B・グループ G・店 M・取引先 V1・納品日 2024/01/06、原単価 100 の伝票)、行末の空白は除く
     Friend Shared Function StdH(ByVal den As String) As String
         Return "H" & Fixed(den & "~10", "00~2", "B~4", "G~4", "M~6", "V1~6", "20240106~8", "00000000~8")
@@ -207,6 +229,48 @@ Public Class ITCPTests
         Dim h As String = "   1         B   M     V1    S     20240106613S", d As String = "00000000000000000000000  0000000000000000"
         Assert.Equal({"H0000201" & h, "D014901         0000012" & d, "D024902         0000003" & d, "H0000202" & h, "D014901         0000007" & d, "D024902         0000003" & d},
                      File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
+    End Sub
+
+    ' 仕入計上 (ITTKSH) に受領日の無い伝票も、送った後で状況区分を付けて終わる (受領日と比べて止まらない)
+    <Fact>
+    Public Sub NskShipmentWhosePurchaseHasNoReceiptDateGetsItsStatus()
+        Dim root As String = MakeApp("3", "7777")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777"))
+        Dim key As String = "'7777', 'V1', 'B', 'S', 'M', 20240106, '0000301', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" & key & ", 20240106, '2024/01/05 10:00:00', '3', 0);" & vbLf &
+            "INSERT INTO ITTKSH (KSH_SYA_CD, KSH_TRI_CD, KSH_BST_CD, KSH_SEI_CD, KSH_MSE_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_REN_NO, KSH_NGK_GOU) VALUES (" & key & ", 500);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, '4901', '4901', 5, 500, '0', '0', 0);" & vbLf &
+            "INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SU, DSS_DEL_F) VALUES (" & key & ", 1, 1, 5, 0);" & vbLf &
+            "INSERT INTO ITTKSM (KSM_SYA_CD, KSM_TRI_CD, KSM_BST_CD, KSM_SEI_CD, KSM_MSE_CD, KSM_NOU_DT, KSM_DEN_NO, KSM_REN_NO, KSM_GYO_NO, KSM_SU, KSM_NSK_GAK) VALUES (" & key & ", 1, 5, 500);" & vbLf)
+        Assert.StartsWith("True|True|True|True/True|0000301,",
+                          ITBPTests.RunInApp(root, AddressOf JobSendNsk, root))
+    End Sub
+
+    Private Shared Sub JobSendNskThenSubtotals()
+        JobSendNsk()
+        Dim sent As String = CStr(AppDomain.CurrentDomain.GetData("result"))
+        Answer(Function() sent & "|" & Query(Session(3, "7777"), "SELECT SSS_DEN_NO, SSS_SU FROM ITTSSS ORDER BY SSS_DEN_NO"))
+    End Sub
+
+    ' 送信済みの伝票 301 を出荷確定し直して再送すると、その小計 (ITTSSS) だけが出荷確定の小計 (ITTDSS) で更新され、ほかの伝票 199 の小計はそのまま
+    <Fact>
+    Public Sub NskResendUpdatesOnlyTheSubtotalsOfItsOwnSlip()
+        Dim root As String = MakeApp("3", "7777")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777"))
+        Dim key As String = "'7777', 'V1', 'B', 'S', 'M', 20240106, '0000301', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_DEL_F) VALUES (" & key & ", '2024/01/04 10:00:00', 0);" & vbLf &
+            "INSERT INTO ITTSSS (SSS_SYA_CD, SSS_TRI_CD, SSS_BST_CD, SSS_SEI_CD, SSS_MSE_CD, SSS_NOU_DT, SSS_DEN_NO, SSS_REN_NO, SSS_GYO_NO, SSS_SEI_GYO, SSS_SU, SSS_DEL_F) VALUES (" & key & ", 1, 1, 4, 0);" & vbLf &
+            "INSERT INTO ITTSSS (SSS_SYA_CD, SSS_TRI_CD, SSS_BST_CD, SSS_SEI_CD, SSS_MSE_CD, SSS_NOU_DT, SSS_DEN_NO, SSS_REN_NO, SSS_GYO_NO, SSS_SEI_GYO, SSS_SU, SSS_DEL_F) VALUES ('7777', 'V1', 'B', 'S', 'M', 20240105, '0000199', '1', 1, 1, 99, 0);" & vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" & key & ", 20240106, '2024/01/05 10:00:00', '3', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, '4901', '4901', 5, 500, '0', '0', 0);" & vbLf &
+            "INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SU, DSS_DEL_F) VALUES (" & key & ", 1, 1, 5, 0);" & vbLf)
+        Assert.EndsWith("|0000199,99/0000301,5", ITBPTests.RunInApp(root, AddressOf JobSendNskThenSubtotals, root))
     End Sub
 
     ' --- 訂正伝票データ出力 (052 の出力ボタン): 送信済みの出荷報告 (ITTSSH / SSM) を 024 が CSV レイアウト (CSYFMT) で Shift_JIS に ---
