@@ -183,6 +183,7 @@ Partial Public Class ClsPRISATRO027
         strSQL = strSQL & strEOL & "AND   ITTDSH.DSH_NOU_DT = ITTSSM.SSM_NOU_DT"
         strSQL = strSQL & strEOL & "AND   ITTDSH.DSH_SEI_CD = ITTSSM.SSM_SEI_CD"
         strSQL = strSQL & strEOL & "AND   ITTDSH.DSH_DEN_NO = ITTSSM.SSM_DEN_NO"
+        strSQL = strSQL & strEOL & "AND   ITTDSH.DSH_REN_NO = ITTSSM.SSM_REN_NO"
         strSQL = strSQL & strEOL & "WHERE ITTDSH.DSH_SYA_CD = '" & ITZ99Z.p_strChainCD & "'"
         strSQL = strSQL & strEOL & "AND   ITTDSH.DSH_TRI_CD  = " & LPstrEditSQL(drTemp("SSH_TRI_CD"), True, False, "")
         strSQL = strSQL & strEOL & "AND   ITTDSH.DSH_BST_CD = " & LPstrEditSQL(drTemp("SSH_BST_CD"), True, False, "")
