@@ -284,7 +284,7 @@ Partial Public Class ClsPRISATRO027
                     sql = "SELECT COUNT(*)" _
                         & " FROM ITTSSH" _
                         & " WHERE" & sql
-                    sql = sql & " AND SSH_SHS_DT <> NULL"
+                    sql = sql & " AND SSH_SHS_DT IS NOT NULL"
 
                     Dim numb2 As Long
                     With ITZ99Z.p_ITZ09D
