@@ -312,7 +312,7 @@ Partial Public Class ClsPRISATRO027
                     End If
                 ElseIf strWK = "USAGE" Then     '@'é ï ÉRÅ[ÉhóLñ≥
                     If IsDBNull((drowAry(i).Item("VALUE"))) Then
-                        structRecdc.strIdent = String.Empty
+                        structRecdc.strUsage = String.Empty
                     Else
                         structRecdc.strUsage = drowAry(i).Item("VALUE") '@'é ï ÉRÅ[ÉhóL
                     End If
