@@ -395,7 +395,7 @@ Partial Public Class ClsPRISATRO027
 		'''''ÉtÉ@ÉCÉãä«óùèÓïÒì«çû
 		Select Case p_strFileID
 			Case c_STRTSYFMT,c_STRITTSSH	'çÏã∆ÉtÉ@ÉCÉã
-				objConfFH = New ClsITZ09H(ITZ99Z, "TSYRLFT")
+				objConfFH = New ClsITZ09H(ITZ99Z, "TSYRLFH")
 				objConfDH = New ClsITZ09H(ITZ99Z, c_STRTSYRLDH)
 				objConfHO = New ClsITZ09H(ITZ99Z, c_STRTSYRLHO)
 				objConfDM = New ClsITZ09H(ITZ99Z, c_STRTSYRLDM)
