@@ -509,6 +509,20 @@ Public Class ITCPTests
         Assert.Equal({"0000301,,,", "0000301,1,10,,/0000301,2,3,,", "", ""}, r.Skip(r.Length - 4))
     End Sub
 
+    ' 取り込みは出荷確定の製造行 (ITTDSS) を送信台帳の製造行 (ITTSSS) の同じ行に写す。他の伝票の製造行 (伝票 999) はそのまま
+    <Fact>
+    Public Sub ImportLeavesTheManufactureLinesOfOtherSlipsAlone()
+        Dim root As String = ReceiveApp(True)
+        Dim key As String = "'7777', 'W1', 'B', 'S', 'M', 20240106, '0000301', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb", "quateren.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_DEL_F) VALUES (" & key & ", 0);" & vbLf &
+            "INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SEI_DT, DSS_SU, DSS_DEL_F) VALUES (" & key & ", 1, 1, 20240101, '12', 0);" & vbLf &
+            "INSERT INTO ITTSSS (SSS_SYA_CD, SSS_TRI_CD, SSS_BST_CD, SSS_SEI_CD, SSS_MSE_CD, SSS_NOU_DT, SSS_DEN_NO, SSS_REN_NO, SSS_GYO_NO, SSS_SEI_GYO, SSS_SEI_DT, SSS_SU, SSS_DEL_F) VALUES ('7777', 'W1', 'B', 'S', 'M', 20240106, '0000999', 1, 1, 1, 20230505, '5', 0);" & vbLf)
+        Dim r() As String = RunMenu(root, True, {"出荷報告受信"}, "SELECT SSS_DEN_NO, SSS_SEI_DT, SSS_SU FROM ITTSSS ORDER BY SSS_DEN_NO").Split("|"c)
+        Assert.Contains("msg:データの取り込みが完了しました。 伝票件数 = 1", r)
+        Assert.Equal("0000999,20230505,5", r.Last)
+    End Sub
+
     ' --- 製造日の照会 (071): 画面を開くと送信台帳 (ITTSSH / SSM) の出荷済みの値で条件の一覧、状況は設定 COMBSET / JYOUKYO ---
     Private Shared Sub JobInquiry()
         Answer(Function()
