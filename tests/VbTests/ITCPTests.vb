@@ -523,6 +523,23 @@ Public Class ITCPTests
         Assert.Equal("0000999,20230505,5", r.Last)
     End Sub
 
+    ' 同じ伝票の連番 1 (区分 51) と連番 2 (区分 61) を一度に受けると、送信台帳 (ITTSSH / SSM) には両方の連番が残る
+    <Fact>
+    Public Sub ImportKeepsEachRenOfASlipInTheLedger()
+        Dim root As String = ReceiveApp(True)
+        Dim key As String = "'7777', 'W1', 'B', 'S', 'M', 20240106, '0000301', '2'"
+        File.AppendAllText(Path.Combine(root, "mdb", "quateren.sql"), vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 4, '0', '0', 0);" & vbLf)
+        Dim recv() As String = {"H" & Fixed("0000301~10", "2~10", "B~4", "M~6", "W1~6", "S~6", "20240106~8", "61~2", "1~1", "N1~6", "店舗~20"),
+                                "D" & Fixed("01~2", "A001~13", "0000004~7", "000000010~9", "000000015~9", "001~3", "01~2", "~1", "~1", "20240101~8", "20241231~8")}
+        File.AppendAllText(Path.Combine(root, "ZTCP", "RECV", "TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(128 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
+        Dim r() As String = RunMenu(root, True, {"出荷報告受信"}, "SELECT SSH_DEN_NO, SSH_REN_NO FROM ITTSSH ORDER BY SSH_REN_NO",
+                                    "SELECT SSM_REN_NO, SSM_GYO_NO FROM ITTSSM ORDER BY SSM_REN_NO, SSM_GYO_NO").Split("|"c)
+        Assert.Contains("msg:データの取り込みが完了しました。 伝票件数 = 2", r)
+        Assert.Equal({"0000301,1/0000301,2", "1,1/1,2/2,1"}, r.Skip(r.Length - 2))
+    End Sub
+
     ' --- 製造日の照会 (071): 画面を開くと送信台帳 (ITTSSH / SSM) の出荷済みの値で条件の一覧、状況は設定 COMBSET / JYOUKYO ---
     Private Shared Sub JobInquiry()
         Answer(Function()
