@@ -540,6 +540,23 @@ Public Class ITCPTests
         Assert.Equal({"0000301,1/0000301,2", "1,1/1,2/2,1"}, r.Skip(r.Length - 2))
     End Sub
 
+    ' 前に取り込んだ伝票 (連番 1、区分 51、送信台帳に処理日あり) の訂正 (連番 2、区分 53) だけのファイルも、矛盾 (915) なしで取り込む
+    <Fact>
+    Public Sub CorrectionOfASlipImportedEarlierIsImported()
+        Dim root As String = ReceiveApp(True)
+        Dim key As String = "'7777', 'W1', 'B', 'S', 'M', 20240106, '0000301', '2'"
+        File.AppendAllText(Path.Combine(root, "mdb", "quateren.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_DAT_KBN, SSH_SHS_DT, SSH_DEL_F) VALUES ('7777', 'W1', 'B', 'S', 'M', 20240106, '0000301', '1', '51', '2024/01/05 10:00:00', 0);" & vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_SSG_KBN, DSH_DEL_F) VALUES (" & key & ", '1', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SU, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" & key & ", 1, 4, '0', '0', 0);" & vbLf)
+        Dim recv() As String = {"H" & Fixed("0000301~10", "2~10", "B~4", "M~6", "W1~6", "S~6", "20240106~8", "53~2", "1~1", "N1~6", "店舗~20"),
+                                "D" & Fixed("01~2", "A001~13", "0000004~7", "000000010~9", "000000015~9", "001~3", "01~2", "~1", "~1", "20240101~8", "20241231~8")}
+        File.WriteAllText(Path.Combine(root, "ZTCP", "RECV", "TSYRCV.dt0"), String.Concat(recv.Select(Function(l) l & Space(128 - SJIS.GetByteCount(l)) & vbCrLf)), SJIS)
+        Dim r() As String = RunMenu(root, True, {"出荷報告受信"}).Split("|"c)
+        Assert.DoesNotContain("msg:データの整合性に矛盾がありました。", r)
+        Assert.Contains("msg:データの取り込みが完了しました。 伝票件数 = 1", r)
+    End Sub
+
     ' --- 製造日の照会 (071): 画面を開くと送信台帳 (ITTSSH / SSM) の出荷済みの値で条件の一覧、状況は設定 COMBSET / JYOUKYO ---
     Private Shared Sub JobInquiry()
         Answer(Function()
