@@ -83,8 +83,8 @@ Partial Public Class ClsPRISATRO071
         strWhere = strWhere & ND & "AND    ITTSSH.SSH_TRI_CD = '" & ITZ99Z.p_strVenderCD & "'"
         strWhere = strWhere & ND & "AND    ITTSSH.SSH_DEL_F = 0 "
         strWhere = strWhere & "AND   ITTSSH.SSH_SHU_DT <> 0       "
-        strWhere = strWhere & " AND   (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & ND
-        strWhere = strWhere & " AND   (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_JAN_CD IS NULL) " & ND
+        strWhere = strWhere & " AND   (ITTSSM.SSM_SHO_CD <> '' AND NOT ITTSSM.SSM_SHO_CD IS NULL) " & ND
+        strWhere = strWhere & " AND   (ITTSSM.SSM_JAN_CD <> '' AND NOT ITTSSM.SSM_JAN_CD IS NULL) " & ND
 
         '納品日
         If cboNouhin.Text.Trim <> String.Empty Then
