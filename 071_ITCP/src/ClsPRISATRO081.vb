@@ -337,6 +337,7 @@ Public Class ClsPRISATRO081
                                     End If
 
                                 End If
+                                CType(objReport, ITZP.ClsITZ014).Dispose()
 
                             End If
 CONTINUE_NEXT:
@@ -1081,9 +1082,11 @@ CONTINUE_NEXT:
             Call objReport.PrepareReport(strReportPath, strReportID, dsTemp)
             If objReport.PrintReport() = False Then
                 PrintReport = False
+                objReport.Dispose()
                 Exit Function
             Else
                 PrintReport = True
+                objReport.Dispose()
             End If
 
         End If
