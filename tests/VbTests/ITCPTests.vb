@@ -590,6 +590,35 @@ Public Class ITCPTests
         Assert.Equal(",J001|,A001|,S|,20240108|,K1:生協|,20240107|,入力済,未入力|False/True", ITBPTests.RunInApp(root, AddressOf JobInquiry, root))
     End Sub
 
+    ' --- 出荷報告リスト (042): 全件出力でプレビューなしに印刷し (頁は PNG)、刷った伝票に発行日時 ---
+    Private Shared Sub JobListPrint()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("file"))
+                   Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Path.Combine(root, "print"))
+                   Dim s As ITZP.ClsITZ99Z = Session(0)
+                   s.p_ITZ09E.GetConfFile("ITCP")
+                   Using f As New ITCP.ClsPRISATRO042(s, New ITCP.ClsPRISATRO099(s), 0)
+                       f.Show()
+                       Application.DoEvents()
+                       Dim t As ToolBar = CType(f.Controls.Find("ctlToolBar", True)(0), ToolBar)
+                       t.GetType.GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(t, {New ToolBarButtonClickEventArgs(t.Buttons(2))})
+                       f.Close()
+                   End Using
+                   Environment.SetEnvironmentVariable(CrystalDecisions.CrystalReports.Engine.ReportDocument.PrintFolderSetting, Nothing)
+                   Return Query(s, "SELECT DNH_DEN_NO, DNH_TNH_DT, CASE WHEN DNH_SHH_DT IS NULL THEN '' ELSE 'shh' END FROM ITTDNH ORDER BY DNH_DEN_NO")
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentReportListOfAllPagesStampsEveryPrintedDate()
+        Dim root As String = MakeApp("3")
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf & String.Concat({"20240106", "20240107"}.Select(Function(d) _
+            "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_TNH_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_SHK_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'M1', " & d & ", " & d & ", '0" & d.Substring(2) & "', 0, '2024/01/05 12:00:00', 0);" & vbLf &
+            "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_MSE_CD, DNM_TRI_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_SU) VALUES ('8888', 'M1', 'V1', " & d & ", '0" & d.Substring(2) & "', 0, '01', 12);" & vbLf)))
+        ' 全件出力は未送信の伝票を納品日を問わず刷るので、どちらの納品日の伝票にも発行日時が付く
+        Assert.Equal("0240106,20240106,shh/0240107,20240107,shh", ITBPTests.RunInApp(root, AddressOf JobListPrint, root))
+    End Sub
+
     ' --- 送信プルーフリスト (029 の NSK 送信の後): 023 が送った伝票の一覧を作り、081 がプレビューなしで印刷し、023 が発行日時を入れる ---
     Private Shared Sub JobProofPrint()
         Answer(Function()
