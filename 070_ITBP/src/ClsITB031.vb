@@ -91,7 +91,7 @@ Public Class ClsITB031
 
         intFlag = False
 
-        If CInt(Left(ITB099.strAppVer, 1)) >= 5 Then
+        If Val(ITB099.strAppVer) >= 5 Then
             intFlag = True
         End If
 
