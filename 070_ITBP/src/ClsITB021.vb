@@ -449,7 +449,10 @@ JUMP_ZTCP2FT:
         Dim streRead As StreamReader
 
         ' STATUS.TXT was deleted before the run, so its absence means the program wrote none. In
-        ' that case the StreamReader throws and the exception leaves ZTCPControlProc.
+        ' that case the run fails with strStatus unchanged.
+        If Not File.Exists(ITZ99Z.Combine(ITB099.strAppPath, "STATUS.TXT")) Then
+            Return False
+        End If
         streRead = New StreamReader(ITZ99Z.Combine(ITB099.strAppPath, "STATUS.TXT"))
         strStatus = streRead.ReadToEnd
         streRead.Close()
