@@ -537,6 +537,22 @@ ErrPoint:
             Return False
         End If
 
+        'ステータス取得
+        strStatus = ITZ99Z.p_HTTPLIB.OutArg.Status
+        'メッセージシーケンス番号
+        strMsgSeq = ITZ99Z.p_HTTPLIB.OutArg.MsgSeq
+
+        Select Case Val(strStatus)
+
+            Case 200
+            Case 201
+                strStatus += "1"
+                Return False
+            Case Else
+                strStatus += "9"
+                Return False
+        End Select
+
         Select Case intEncod
 
             Case 0
@@ -577,22 +593,6 @@ ErrPoint:
 
                 ITZ99Z.p_HTTPLIB.Encode(ITZ99Z.p_HTTPLIB.InArg.rcvFName, intEncod, ITB099.strFilePath, 932)
 
-        End Select
-
-        'ステータス取得
-        strStatus = ITZ99Z.p_HTTPLIB.OutArg.Status
-        'メッセージシーケンス番号
-        strMsgSeq = ITZ99Z.p_HTTPLIB.OutArg.MsgSeq
-
-        Select Case Val(strStatus)
-
-            Case 200
-            Case 201
-                strStatus += "1"
-                Return False
-            Case Else
-                strStatus += "9"
-                Return False
         End Select
 
         '受信コマンド発行
