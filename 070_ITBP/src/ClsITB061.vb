@@ -413,13 +413,13 @@ RET3:
     ''' <returns>処理結果</returns>
     ''' <remarks></remarks>
     Public Function SendCommunication(Optional ByVal dispFlg As Boolean = True) As ClsITB063
+        Dim newDispFlg As Boolean = True
         Try
             log.DEBUG("[SND]:送信処理開始")
             log.DEBUG("[SND]:ユーザコード-" & ComInfo.P_USER_CODE)
             log.DEBUG("[SND]:通信プロトコル-" & ComInfo.P_PROTOCOL)
             log.DEBUG("[SND]:データ種-" & ComInfo.P_DATA_KIND)
 
-            Dim newDispFlg As Boolean = True
             Dim stTime As DateTime = Date.Now
 
             '画面表示制御ファイル(NonDisplay.xml)が存在する場合、
@@ -528,6 +528,21 @@ RET3:
             Return ComInfo
 
         Catch ex As Exception
+            If dispFlg = True Then
+                If Not newDispFlg Then
+                    Try
+                        '通信中画面表示用の制御ファイルを削除する
+                        System.IO.File.Delete(WkDir + RunCom)
+
+                    Catch ex2 As Exception
+
+                    End Try
+                ElseIf DispThread IsNot Nothing Then
+                    ' 通信終了を通知する
+                    DispThread.DisplayEndProc()
+                End If
+            End If
+
             If blnHistoryRecFlg Then
                 ' 履歴書込処理(INSERT)
                 WriteHistory(Date.Now, Date.Now, "9999", 0)
