@@ -23,10 +23,10 @@ Public Class ClsITB066
         Disp_Thread = New System.Threading.Thread(AddressOf DisplayWait_ctl)
         Try
             Disp_Thread.Start()
-            ' Spins until the display thread reports Running, then waits 300 ms so ShowDialog can
-            ' start before the caller continues.
+            ' Spins until the display thread reports Running or has stopped, then waits 300 ms so
+            ' ShowDialog can start before the caller continues.
             Do
-            Loop Until Disp_Thread.ThreadState = ThreadState.Running
+            Loop Until Disp_Thread.ThreadState = ThreadState.Running OrElse (Disp_Thread.ThreadState And ThreadState.Stopped) = ThreadState.Stopped
             Threading.Thread.Sleep(300)
             Windows.Forms.Application.DoEvents()
         Catch ex As Exception
