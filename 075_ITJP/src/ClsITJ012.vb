@@ -184,8 +184,8 @@ Public Class ClsITJ012
 
             'スキーマパス
             If ITZ99Z.p_ITZ09E.GetConfInfo("DTDPATH", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), drRows) Then
-                versionName = drRows(0).Item("VALUE")
-                If Not IsDBNull(versionName) Then
+                If Not IsDBNull(drRows(0).Item("VALUE")) Then
+                    versionName = drRows(0).Item("VALUE")
                     'デバック用に
                     'バージョン名設定
                     'VERSIONセクション
