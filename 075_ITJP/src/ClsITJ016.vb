@@ -234,8 +234,8 @@ Public Class ClsITJ016
             ' supplier set, before anything is sent for it.
             ITZ99Z.p_ITZ09E.GetConfFile()                               ' コンフィグファイル読み込み
             If ITZ99Z.p_ITZ09E.GetConfInfo("VERSION", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-                Retstr = tmpDR(0)("VALUE")
-                If IsDBNull(Retstr) = False Then
+                If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                    Retstr = tmpDR(0)("VALUE")
                     ITZ99Z.p_strVersion = Retstr
                 Else
                     ITZ99Z.p_strVersion = "STD"
@@ -251,8 +251,8 @@ Public Class ClsITJ016
             '   スキーマファイルパス(補正)
             ITZ99Z.p_strSchemaPath = String.Empty
             If ITZ99Z.p_ITZ09E.GetConfInfo("DTDPATH", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-                Retstr = tmpDR(0)("VALUE")
-                If IsDBNull(Retstr) = False Then
+                If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                    Retstr = tmpDR(0)("VALUE")
                     ITZ99Z.p_strSchemaPath = "..\" & Retstr
                 End If
             End If
@@ -390,8 +390,8 @@ Public Class ClsITJ016
         ' コンフィグファイル読み込み
         ITZ99Z.p_ITZ09E.GetConfFile()
         If ITZ99Z.p_ITZ09E.GetConfInfo("VERSION", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-            Retstr = tmpDR(0)("VALUE")
-            If IsDBNull(Retstr) = False Then
+            If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                Retstr = tmpDR(0)("VALUE")
                 ITZ99Z.p_strVersion = Retstr
             Else
                 ITZ99Z.p_strVersion = "STD"
@@ -404,8 +404,8 @@ Public Class ClsITJ016
         ITZ99Z.p_strReportPath = ITZ99Z.Combine("..\" & ITZ99Z.REPORTFLD, ITZ99Z.p_strChainCD)
         ITZ99Z.p_strSchemaPath = String.Empty
         If ITZ99Z.p_ITZ09E.GetConfInfo("DTDPATH", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), tmpDR) = True Then
-            Retstr = tmpDR(0)("VALUE")
-            If IsDBNull(Retstr) = False Then
+            If IsDBNull(tmpDR(0)("VALUE")) = False Then
+                Retstr = tmpDR(0)("VALUE")
                 ITZ99Z.p_strSchemaPath = "..\" & Retstr
             End If
         End If
@@ -1991,9 +1991,8 @@ LP_ERR:
         ' When the entry is missing, strDtdPath stays empty and ReadXmlSchema below receives that
         ' empty path.
         If ITZ99Z.p_ITZ09E.GetConfInfo("REPORT", strREPOTID, "SCHEMA", ITZ99Z.p_ITZ09E.p_dsSysConf.Tables(0), rsDTD) = True Then
-            Retstr = rsDTD(0)("VALUE")
-
-            If IsDBNull(Retstr) = False Then
+            If IsDBNull(rsDTD(0)("VALUE")) = False Then
+                Retstr = rsDTD(0)("VALUE")
                 strDtdPath = ITZ99Z.Combine(ITZ99Z.p_strSchemaPath, Retstr)
             End If
         End If
