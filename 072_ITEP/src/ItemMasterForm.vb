@@ -452,9 +452,9 @@ Exit_Click:
                             ' Shows the time of reading, not the stored SHO_UPD_DT.
                             Me.txt_UPD_DT.Text = Format(System.DateTime.Now(), "F")
                             If Context.p_intChainMod = 10 Then
-                                ' Stored as "type,rate". FindString picks the first item that
-                                ' starts with the type text, or -1 when none does. A rate that
-                                ' does not parse shows as 0.
+                                ' Stored as "type,rate", the type as an integer. The item whose
+                                ' key has the same value is picked, or -1 when none does. A rate
+                                ' that does not parse shows as 0.
                                 Dim strTaxTypeTRate As String = .GetString(.p_oleRdr, "SHO_SHO_KKK")
 
                                 If String.IsNullOrEmpty(strTaxTypeTRate) = True Then
@@ -468,7 +468,13 @@ Exit_Click:
                                     If String.IsNullOrEmpty(strTaxType) = True Then
                                         Me.cboTaxType.SelectedIndex = -1
                                     Else
-                                        Me.cboTaxType.SelectedIndex = Me.cboTaxType.FindString(strTaxType)
+                                        Me.cboTaxType.SelectedIndex = -1
+                                        For intCnt As Integer = 1 To Me.cboTaxType.Items.Count - 1
+                                            If Val(CStr(Me.cboTaxType.Items(intCnt)).Split(CChar(":"))(0)) = Val(strTaxType) Then
+                                                Me.cboTaxType.SelectedIndex = intCnt
+                                                Exit For
+                                            End If
+                                        Next
                                     End If
                                     If String.IsNullOrEmpty(strTaxRate) = True Then
                                         Me.txtTaxRate.Text = String.Empty
