@@ -156,6 +156,21 @@ Public Class ITBPTests
         Assert.Equal(4096L, New FileInfo(Path.Combine(host, "JUSNFL")).Length)
     End Sub
 
+    ' 送受信管理ファイルの補助内容は 20 件の内容 (17 バイト) の後に 20 件のチェック区分 (1 バイト): 読み戻し (LP_ReadTCPSRFile) と同じ順
+    <Fact>
+    Public Sub ZtcpManagementFileHoldsTheAuxContentsBeforeTheirFlags()
+        Dim root As String = MakeApp("3")
+        Dim host As String = PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ZtcpConf(root, host)
+        Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("3", "1", "TNYFMT", "TNYSND"))
+        File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "ZTCP DATA")
+
+        Assert.StartsWith("True|ZTCP|TNYSND.dt0|1", RunInApp(root, AddressOf JobSendTNY))
+        ' 補助内容は 2536 バイト目から (作成日時 16 + 20 件 × 補助区分までの 126 バイト)。内容は空 (NUL)、チェック区分は "0"
+        Dim b() As Byte = File.ReadAllBytes(Path.Combine(host, "SOSNFL"))
+        Assert.Equal(Enumerable.Repeat(CByte(0), 340).Concat(Enumerable.Repeat(CByte(AscW("0"c)), 20)).ToArray, b.Skip(2536).Take(360).ToArray)
+    End Sub
+
     <Fact>
     Public Sub JcaSendsThroughJModule()
         Dim root As String = MakeApp("2")
