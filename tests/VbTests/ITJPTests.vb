@@ -138,6 +138,26 @@ Public Class ITJPTests
         Assert.Equal({"H0000201   1         B   M     V1    S     20240106613S", "D014901         000001200000000000000000000000  0000000000000000"}, File.ReadAllLines(Path.Combine(host, "SEND/TSYSND.dt0"), SJIS).Select(Function(l) l.TrimEnd()).ToArray)
     End Sub
 
+    ' テレコム日時 (DSH_TNH_DT) の無い出荷も送る: NULL の値は受注側との差異としない (ClsPRISATRO023 と同じ)
+    <Fact>
+    Public Sub BulkSendSendsAShipmentWithoutItsTelecomDate()
+        Dim root As String = MakeApp("3", "7777")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777"))
+        Dim key As String = "'7777', 'V1', 'B', 'S', 'M', 20240106, '0000201', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);" & vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_SHS_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" &
+            key & ", NULL, '2024/01/05 10:00:00', NULL, '3', 0);" & vbLf &
+            "INSERT INTO ITTKSH (KSH_SYA_CD, KSH_TRI_CD, KSH_BST_CD, KSH_SEI_CD, KSH_MSE_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_REN_NO, KSH_JUR_DT, KSH_NGK_GOU) VALUES (" & key & ", 20240106, 1200);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" &
+            key & ", 1, '4901', '4901', 12, 1200, '0', '0', 0);" & vbLf &
+            "INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SU, DSS_DEL_F) VALUES (" & key & ", 1, 1, 12, 0);" & vbLf &
+            "INSERT INTO ITTKSM (KSM_SYA_CD, KSM_TRI_CD, KSM_BST_CD, KSM_SEI_CD, KSM_MSE_CD, KSM_NOU_DT, KSM_DEN_NO, KSM_REN_NO, KSM_GYO_NO, KSM_SU, KSM_NSK_GAK) VALUES (" & key & ", 1, 12, 1200);" & vbLf)
+        Assert.Equal("V0|0000201,sent|V1,0000201,0|1,V1,2,0000,2", ITBPTests.RunInApp(root, AddressOf JobSend, root))
+    End Sub
+
     ' --- NSK のサンプルチェーン 7777: 一括受信 (ClsITJ012 → ClsITA014 が 7777 の TJYFMT / TJYRLDH / TJYRLDM で取り込む) した受注を、出荷確定 (NSK)
     ' (ClsPRISATRO012: 表示、チェックＯＮ、確定) で確定し、一括送信 (ClsITJ016) が画面の既定どおりプルーフつきで送る ---
     Private Shared Sub JobNskOrders()
