@@ -158,6 +158,38 @@ Public Class ITJPTests
         Assert.Equal("V0|0000201,sent|V1,0000201,0|1,V1,2,0000,2", ITBPTests.RunInApp(root, AddressOf JobSend, root))
     End Sub
 
+    Private Shared Sub JobSendSSS()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session("7777")
+                   Using f As New ITJP.ClsITJ016(s, New ITJP.ClsITJ099)
+                       Press(f, "chkProofList")
+                       f.Close()
+                   End Using
+                   Return Query(s, "SELECT SSS_DEN_NO, SSS_SU FROM ITTSSS ORDER BY SSS_DEN_NO, SSS_SU")
+               End Function)
+    End Sub
+
+    ' 前の回の見出し (ITTSSH) が残る未送信の伝票を送り直しても、ほかの伝票の出荷明細 (ITTSSS) はそのまま
+    <Fact>
+    Public Sub BulkSendKeepsTheShipmentLinesOfOtherSlips()
+        Dim root As String = MakeApp("3", "7777")
+        Dim host As String = ITBPTests.PlaceHost(root, "ZTCP", "Z_TCP.EXE")
+        ITBPTests.ZtcpConf(root, host, "7777")
+        ITBPTests.Conf(Path.Combine(root, "conf/7777/CFSNDRCV.xml"), ITBPTests.SndRcv("3", "1", "TSYFMT", "TSYSND", "7777"))
+        Dim key As String = "'7777', 'V1', 'B', 'S', 'M', 20240106, '0000201', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);" & vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_TNH_DT, DSH_SHK_DT, DSH_SHS_DT, DSH_ROT_KBN, DSH_DEL_F) VALUES (" &
+            key & ", 20240106, '2024/01/05 10:00:00', NULL, '3', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_JAN_CD, DSM_SU, DSM_GEN_GAK, DSM_SKH_KBN, DSM_HYM_KBN, DSM_DEL_F) VALUES (" &
+            key & ", 1, '4901', '4901', 12, 1200, '0', '0', 0);" & vbLf &
+            "INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SEI_GYO, DSS_SU, DSS_DEL_F) VALUES (" & key & ", 1, 1, 12, 0);" & vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_DEL_F) VALUES (" & key & ", 0);" & vbLf &
+            "INSERT INTO ITTSSS (SSS_SYA_CD, SSS_TRI_CD, SSS_BST_CD, SSS_SEI_CD, SSS_MSE_CD, SSS_NOU_DT, SSS_DEN_NO, SSS_REN_NO, SSS_GYO_NO, SSS_SEI_GYO, SSS_SU) VALUES ('7777', 'V1', 'B', 'S', 'M', 20240105, '0000199', 1, 1, 1, 5);" & vbLf)
+        ' 伝票 199 の明細は 5 のまま
+        Assert.Equal("0000199,5", ITBPTests.RunInApp(root, AddressOf JobSendSSS, root))
+    End Sub
+
     ' --- NSK のサンプルチェーン 7777: 一括受信 (ClsITJ012 → ClsITA014 が 7777 の TJYFMT / TJYRLDH / TJYRLDM で取り込む) した受注を、出荷確定 (NSK)
     ' (ClsPRISATRO012: 表示、チェックＯＮ、確定) で確定し、一括送信 (ClsITJ016) が画面の既定どおりプルーフつきで送る ---
     Private Shared Sub JobNskOrders()
