@@ -802,7 +802,10 @@ LP_END:
         If recDum.strUsage = "YES" Then
             'ＴＬデータ作成
             If strReRunMode <> "R" Then
-                MakeTLData(Recldr(0))
+                If Not MakeTLData(Recldr(0)) Then
+                    objSwriter.Close()
+                    Return False
+                End If
             End If
 
             ' MakeTLRec reads the ITTSKT row, so on a normal run MakeTLData must come first. On a
@@ -1181,7 +1184,9 @@ LP_END:
         wkstrSQL = wkstrSQL & "  AND SKH_SKS_DT IS NULL " & vbCrLf
         wkstrSQL = wkstrSQL & " AND SKH_SIME_DT = " & strSimeDT & vbCrLf
 
-        ITO99Z.p_ITZ09D.Execute(wkstrSQL)
+        If ITO99Z.p_ITZ09D.Execute(wkstrSQL) = False Then
+            Return False
+        End If
 
 
         Return True
