@@ -537,7 +537,7 @@ Partial Public Class ClsITOPF121
             Case "40"
                 strRet = "40:未検収"
             Case Else
-                strRet = Str(obj)
+                strRet = CStr(obj)
         End Select
         Return strRet
     End Function
@@ -548,11 +548,11 @@ Partial Public Class ClsITOPF121
         End If
 
         Dim strRet As String
-        ' Only code 20 has a label. Every other payment method falls through to Str.
+        ' Only code 20 has a label. Every other payment method is shown as stored.
         If CStr(obj) = "20" Then
             strRet = "20:振込"
         Else
-            strRet = Str(obj)
+            strRet = CStr(obj)
         End If
         Return strRet
     End Function
