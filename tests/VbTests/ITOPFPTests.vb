@@ -285,4 +285,65 @@ Public Class ITOPFPTests
                      File.ReadAllLines(Path.Combine(host, "SEND/TSKSND.dt0"), Text.Encoding.GetEncoding("Shift_JIS")).Select(Function(x) x.TrimEnd()).ToArray)
     End Sub
 
+    Private Shared Sub Press(ByVal frm As Form, ByVal bar As String, ByVal index As Integer)
+        Dim tb As ToolBar = CType(ITOPTestApp.Ctl(frm, bar), ToolBar)
+        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(index))})
+    End Sub
+
+    ' EDI外請求データ作成 (021) の「入力確定」: 終了日が同じでも開始日の違う期間を送ってあるだけなら、選んだ期間は未送信で確定できる
+    Private Shared Sub JobStartCheck()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09D.Execute("INSERT INTO ITMMSE (MSE_DATA_KBN, MSE_SYA_CD, MSE_TRI_CD, MSE_MSE_CD, MSE_MSE_NM, MSE_DEL_F) VALUES ('1', '8888', 'V1', 'M01', '店一', 0)")
+                               ito.p_ITZ09D.Execute("INSERT INTO ITTSKT (SKT_SYA_CD, SKT_TRI_CD, SKT_KIKAN_ST, SKT_KIKAN_ED, SKT_DEL_F) VALUES ('8888', 'V1', 20261021, 20261220, 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOP8.Dismiss(seen)
+                               Using frm As New ITOPFP.ClsITOPF021(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   CType(ITOPTestApp.Ctl(frm, "DTPKikanS"), DateTimePicker).Value = New Date(2026, 11, 21)
+                                   CType(ITOPTestApp.Ctl(frm, "DTPKikanE"), DateTimePicker).Value = New Date(2026, 12, 20)
+                                   CType(ITOPTestApp.Ctl(frm, "cboMse"), ComboBox).SelectedIndex = 1
+                                   Press(frm, "ctlToolBar", 2)
+                                   Dim r As String = CStr(ITOPTestApp.Ctl(frm, "DTPsime").Tag) & "|" & ITOPTestApp.Ctl(frm, "GrpHeadSelect").Enabled
+                                   frm.Close()
+                                   tmr.Stop()
+                                   Return r & "|" & String.Join(",", seen)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmTakesAPeriodWhoseEndDateWasSentForAnotherStart()
+        Assert.Equal("|False|", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobStartCheck))
+    End Sub
+
+    ' 支払データ照会 (121): 店・締年月日・期間を選んで検索すると、特売区分の無い (NULL) 伝票も 1 行目に出る
+    Private Shared Sub JobInquiry()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               ito.p_ITZ09D.Execute("INSERT INTO ITTSHH (SHH_SYA_CD, SHH_TRI_CD, SHH_MSE_CD, SHH_MSE_NM, SHH_DEN_NO, SHH_DEN_KBN, SHH_SK_KBN, SHH_SHR_KBN, SHH_SHR_HO, " &
+                                                    "SHH_SHR_GAK, SHH_SIME_DT, SHH_KIKAN_ST, SHH_KIKAN_ED, SHH_DEL_F) VALUES ('8888', 'V1', 'M01', '店一', 'D0001', '31', '00', '20', '20', " &
+                                                    "1200, 20261231, 20261201, 20261231, 0)")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOP8.Dismiss(seen)
+                               Using frm As New ITOPFP.ClsITOPF121(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   Press(frm, "ctlToolBar", 1)
+                                   Dim r As String = String.Join("/", {"txtDenNO1", "txtDenKbn1", "txtTokuK1", "txtSeiKbn1", "txtShrKbn1"}.Select(Function(n) ITOPTestApp.Ctl(frm, n).Text))
+                                   frm.Close()
+                                   tmr.Stop()
+                                   Return r & "|" & String.Join(",", seen)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub InquiryShowsASlipWithNoSaleClass()
+        Assert.Equal("D0001/31:仕入//00:通常請求/20:支払|", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobInquiry))
+    End Sub
+
 End Class
