@@ -90,7 +90,7 @@ Public Class CLSITOPIP031
                          ITZ99Z.p_strVenderCD, _
                          ITZ99Z.p_strVenderNM, _
                          ITZ99Z.p_ITZ09C.GetFormName(Me), _
-                         ITZ99Z.p_ITZ09C.GetFormName(Me) & "終了")
+                         ITZ99Z.p_ITZ09C.GetFormName(Me) & "開始")
 
     End Sub
 
@@ -121,7 +121,7 @@ Public Class CLSITOPIP031
                             ITZ99Z.p_strVenderCD, _
                             ITZ99Z.p_strVenderNM, _
                             strformname, _
-                            strformname & "開始")
+                            strformname & "終了")
 
     End Sub
     '****************************
@@ -231,8 +231,9 @@ Public Class CLSITOPIP031
                                         'すぐ印刷
                                         fcReport.PrintReport()
                                     End If
-                                    ' Clearing the reference here means the Dispose below only
-                                    ' runs when PrepareReport returned False.
+                                    ' The report is disposed and the reference cleared here, so
+                                    ' the Dispose below only runs when PrepareReport returned False.
+                                    fcReport.Dispose()
                                     fcReport = Nothing
                                 End If
                             End If
@@ -548,10 +549,18 @@ Public Class CLSITOPIP031
                 '-------------------------------------------------------------------------------
                 'レポートデータ作成・設定
                 '-------------------------------------------------------------------------------
-                fcReport.PrepareReport(strReportPath, strReportID, dsTemp)
+                If Not fcReport.PrepareReport(strReportPath, strReportID, dsTemp) Then
+                    fcReport.Dispose()
+                    '帳票データが正しくない場合
+                    ITZ99Z.p_ITZ09C.ShowMsgBox(3, Nothing, Me.Text)
+                    '異常終了
+                    PrintReport = False
+                    Exit Function
+                End If
 
                 'レポートの印刷
                 fcReport.PrintReport()
+                fcReport.Dispose()
             Else
                 '定義不正メッセージ表示
                 ITZ99Z.p_ITZ09C.ShowMsgBox(4, Nothing, Me.Text)
