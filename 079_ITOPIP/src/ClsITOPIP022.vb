@@ -581,6 +581,7 @@ Public Class ClsITOPIP022
             Return False
         End Try
 
+        Try
         Dim drMse As DataRow()
         drMse = dsTemp.Tables(0).Select()
         Dim longDel As Long = 0
@@ -763,7 +764,9 @@ Public Class ClsITOPIP022
             objSwriter.WriteLine(strOutData)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
 
@@ -800,6 +803,7 @@ Public Class ClsITOPIP022
             Return False
         End Try
 
+        Try
         drMse = dsTemp.Tables(0).Select()
 
         datEnd = Now
@@ -886,7 +890,9 @@ Public Class ClsITOPIP022
             objSwriter.WriteLine(strOutData)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
         Return True
 
     End Function
