@@ -315,6 +315,10 @@ Partial Public Class ClsITOPIP011
 
         Catch EXCEPT As Exception
             EXCEPT.Message.ToString()
+            Try
+                ITO99Z.p_ITZ09D.RollbackTrans()
+            Catch
+            End Try
             Return False
         End Try
         Return True
@@ -378,6 +382,10 @@ Partial Public Class ClsITOPIP011
 
         Catch EXCEPT As Exception
             EXCEPT.Message.ToString()
+            Try
+                ITO99Z.p_ITZ09D.RollbackTrans()
+            Catch
+            End Try
             Return False
         End Try
         Return True
@@ -442,6 +450,10 @@ Partial Public Class ClsITOPIP011
 
         Catch EXCEPT As Exception
             EXCEPT.Message.ToString()
+            Try
+                ITO99Z.p_ITZ09D.RollbackTrans()
+            Catch
+            End Try
             Return False
         End Try
         Return True
