@@ -105,15 +105,18 @@ Public Class clsWork
             Using regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey, False)
                 Dim instaledCount As Integer = 0
 
-                ' A missing Uninstall key, or any subkey that cannot be read, throws and makes the
-                ' whole count 0. Main reads that as not installed.
+                ' A missing Uninstall key throws and makes the whole count 0, which Main reads as not
+                ' installed. A subkey that cannot be read, or is gone, is skipped.
                 Dim keyNames As String() = regkey.GetSubKeyNames()
                 For Each keyName As String In keyNames
 
-                    Dim dispName As String
-                    Using nextkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey + Path.DirectorySeparatorChar + keyName, False)
-                        dispName = CType(nextkey.GetValue("DisplayName"), String)
-                    End Using
+                    Dim dispName As String = Nothing
+                    Try
+                        Using nextkey As RegistryKey = Registry.LocalMachine.OpenSubKey(regSubKey + Path.DirectorySeparatorChar + keyName, False)
+                            dispName = CType(nextkey.GetValue("DisplayName"), String)
+                        End Using
+                    Catch
+                    End Try
 
                     'dispNameがnothingの時がある
                     If dispName IsNot Nothing Then
