@@ -242,10 +242,10 @@ Public Class frmMain
                                 ex.Message)
         Finally
 
-            objCm.Dispose()
+            If objCm IsNot Nothing Then objCm.Dispose()
             objCm = Nothing
 
-            objCn.Dispose()
+            If objCn IsNot Nothing Then objCn.Dispose()
             objCn = Nothing
 
             ' イベントの再設定
@@ -354,10 +354,10 @@ Public Class frmMain
                     ex.Message, MsgBoxStyle.OKOnly Or MsgBoxStyle.Critical, "入荷予定再送信ツール")
         Finally
 
-            objCm.Dispose()
+            If objCm IsNot Nothing Then objCm.Dispose()
             objCm = Nothing
 
-            objCn.Dispose()
+            If objCn IsNot Nothing Then objCn.Dispose()
             objCn = Nothing
 
             ' イベントの再設定
@@ -430,10 +430,10 @@ Public Class frmMain
                     ex.Message, MsgBoxStyle.OKOnly Or MsgBoxStyle.Critical, "入荷予定再送信ツール")
         Finally
 
-            objCm.Dispose()
+            If objCm IsNot Nothing Then objCm.Dispose()
             objCm = Nothing
 
-            objCn.Dispose()
+            If objCn IsNot Nothing Then objCn.Dispose()
             objCn = Nothing
 
             ' イベントの再設定
