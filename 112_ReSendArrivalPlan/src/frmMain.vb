@@ -615,10 +615,10 @@ Public Class frmMain
                                 ex.Message)
         Finally
 
-            objCm.Dispose()
+            If objCm IsNot Nothing Then objCm.Dispose()
             objCm = Nothing
 
-            objCn.Dispose()
+            If objCn IsNot Nothing Then objCn.Dispose()
             objCn = Nothing
 
         End Try
@@ -691,10 +691,10 @@ Public Class frmMain
                                 ex.Message)
         Finally
 
-            objCm.Dispose()
+            If objCm IsNot Nothing Then objCm.Dispose()
             objCm = Nothing
 
-            objCn.Dispose()
+            If objCn IsNot Nothing Then objCn.Dispose()
             objCn = Nothing
 
         End Try
