@@ -51,17 +51,20 @@ Public Class clsWork
                 Dim retVal As Integer = 0
 
                 ' Only exact DisplayName matches are counted, and the second name uses a full-width
-                ' slash. Subkeys with no DisplayName are skipped. Any failure, including a missing
-                ' Uninstall key, returns 0, which Main reports as not installed.
+                ' slash. Subkeys with no DisplayName, or that cannot be read, are skipped. A missing
+                ' Uninstall key returns 0, which Main reports as not installed.
                 For Each skName As String In rk.GetSubKeyNames
-                    Using sk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath & System.IO.Path.DirectorySeparatorChar & skName, False)
-                        Dim strDisplayName As String = CStr(sk.GetValue("DisplayName"))
-                        If strDisplayName Is Nothing = False Then
-                            If strDisplayName = "quateRen" OrElse strDisplayName = "quateRen／AE" Then
-                                retVal += 1
+                    Try
+                        Using sk As RegistryKey = Registry.LocalMachine.OpenSubKey(regPath & System.IO.Path.DirectorySeparatorChar & skName, False)
+                            Dim strDisplayName As String = CStr(sk.GetValue("DisplayName"))
+                            If strDisplayName Is Nothing = False Then
+                                If strDisplayName = "quateRen" OrElse strDisplayName = "quateRen／AE" Then
+                                    retVal += 1
+                                End If
                             End If
-                        End If
-                    End Using
+                        End Using
+                    Catch
+                    End Try
                 Next skName
 
                 Return retVal
