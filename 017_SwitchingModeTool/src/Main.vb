@@ -156,12 +156,16 @@ Module Main
                 ' DisplayNameキーの値を取得
                 'サブキー名の配列を取得
                 For Each subKeyName As String In regKey.GetSubKeyNames()
-                    ' Each entry is opened read-only. Entries with no DisplayName value are skipped.
-                    Dim DisplayName As String
-                    Using subKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
-                                                        UNINSTAL_REG_KEY & Path.DirectorySeparatorChar & subKeyName, False)
-                        DisplayName = CType(subKey.GetValue("DisplayName"), String)
-                    End Using
+                    ' Each entry is opened read-only. Entries with no DisplayName value, or that cannot
+                    ' be read, are skipped.
+                    Dim DisplayName As String = Nothing
+                    Try
+                        Using subKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(
+                                                            UNINSTAL_REG_KEY & Path.DirectorySeparatorChar & subKeyName, False)
+                            DisplayName = CType(subKey.GetValue("DisplayName"), String)
+                        End Using
+                    Catch
+                    End Try
                     'DisplayNameの値は登録されているか？
                     If DisplayName IsNot Nothing Then
                         ' The comparison is exact and case-sensitive, and includes the full-width
