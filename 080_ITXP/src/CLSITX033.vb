@@ -153,6 +153,7 @@ Partial Public Class ClsITX033
 
         ' The three keys must match those passed to GetConfFile in OnLoad.
         Me.ITZ99Z.p_ITZ09E.DropConfData("ITXP", "ITX03", "ClsITX033")
+        MyBase.OnClosed(e)
     End Sub
 
     '----------------------------------------------------------------------
