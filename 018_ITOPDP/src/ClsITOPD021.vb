@@ -312,18 +312,16 @@ Public Class ClsITOPD021
         End If
 
         Dim blnRtn As Boolean = objITOPD022.ControlProc()
-        ' LPblnUpdCMH reads the file named by objITOPD022.strFileName, so it must come after
-        ' ControlProc.
-        If LPblnUpdCMH(objITOPD022) = False Then
-            Me.Cursor = Cursors.Default
-            Exit Sub
-        End If
 
         If blnRtn = False Then
             objITOPD022 = Nothing
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
+
+        ' LPblnUpdCMH reads the file named by objITOPD022.strFileName, so it must come after
+        ' a successful ControlProc.
+        Call LPblnUpdCMH(objITOPD022)
 
         '送信完了メッセージを表示
         Call ITZ99Z.p_ITZ09C.ShowMsgBox(93, "送信完了しました。", Me.Text)
@@ -874,13 +872,11 @@ Public Class ClsITOPD021
 
         Dim objReturn()
         Call ITZ99Z.p_ITZ09G.GetCboString(objReturn, 0, strSql, True)
-        ' An empty result returns before Clear, so the items from the previous mode or send stay
-        ' in the list.
+        Call Me.cboSyoriDate.Items.Clear()
         If objReturn.GetLength(0) = 0 Then
             Return
         End If
         With Me.cboSyoriDate
-            Call .Items.Clear()
             ' The list gets a copy of the array.
             Call .Items.AddRange(objReturn.Clone)
         End With
@@ -917,7 +913,7 @@ Public Class ClsITOPD021
 
     ''' <summary>
     ''' Counts the records in the generated file and writes that count to CMH_SR_CNT. Returns the
-    ''' result of Execute; False stops the send.
+    ''' result of Execute.
     ''' </summary>
     Public Function LPblnUpdCMH(ByVal objITOPD022 As ClsITOPD022) As Boolean
 
@@ -938,7 +934,7 @@ Public Class ClsITOPD021
         Select Case objITOPD022.strIdtLine
             Case String.Empty
                 'ファイル末尾まで固定長で分割
-                Do Until intLoopcnt * objITOPD022.intBaseLen >= Len(strFileBuf)
+                Do Until intLoopcnt * objITOPD022.intBaseLen >= System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strFileBuf)
                     ReDim Preserve strWork(intLoopcnt)
                     strWork(intLoopcnt) = ITZ99Z.p_ITZ09A.MidB(strFileBuf, _
                                                                intLoopcnt * objITOPD022.intBaseLen + 1, _
