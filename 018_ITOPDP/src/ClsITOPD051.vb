@@ -414,7 +414,7 @@ Public Class ClsITOPD051
         strSQL = strSQL & " And ITTDNH.DNH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
         ' Matches against the same FORMAT expression that fills the date combo, so both must keep
         ' the same pattern.
-        strSQL = strSQL & " And FORMAT(ITTDNH.DNH_TNH_DT,'0000/00/00') = '" & datSyori & "'"
+        strSQL = strSQL & " And FORMAT(ITTDNH.DNH_TNH_DT,'0000/00/00') = '" & datSyori.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'"
         strSQL = strSQL & " AND ITTDNH.DNH_SHK_DT IS NOT NULL " & vbCrLf
         strSQL = strSQL & " AND ITTDNH.DNH_DEL_F = 0" & vbCrLf
 
