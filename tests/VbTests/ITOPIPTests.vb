@@ -66,6 +66,65 @@ Public Class ITOPIPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobExport))
     End Sub
 
+    ' 短い日付の書式が M/d/yyyy の機械 (en-US) で同じ外部データ連携
+    Private Shared Sub JobExportUS()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        JobExport()
+    End Sub
+
+    <Fact>
+    Public Sub ExternalLinkWritesTheAsnLinesOfTheDayUnderAnotherDateFormat()
+        Assert.Equal("""DM"",""M01"",20261205,""D001"",""01"",""4901234567890"",12" & vbLf & """DM"",""M01"",20261205,""D001"",""02"",""4901234567891"",3",
+                     ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobExportUS))
+    End Sub
+
+    ' 個口リスト (041、未送信): 納品日・店ごとの行に伝票の枚数 (RIP001_YOBI_NUM1)。プレビューは閉じる
+    Private Shared Sub JobParcelList()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
+                               s.p_strReportPath = "..\rpt\6666" : s.p_strSchemaPath = "..\xsd\6666"
+                               ' メニュー (ClsITOPIP000) が開くときに読む ITOPIP の設定 (個口リストの和暦はこの表を引く)
+                               s.p_ITZ09E.GetConfFile("ITOPIP")
+                               AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}})
+                               AddAsn(ito.p_ITZ09D, "M02", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567891", "3"}})
+                               Dim seen As New List(Of String)
+                               Dim tmr As New Timer With {.Interval = 300}
+                               AddHandler tmr.Tick, Sub()
+                                                        Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                        If top Is Nothing Then Exit Sub
+                                                        seen.Add(top.Name & ":" & ITFPTests.MsgText(top))
+                                                        top.DialogResult = DialogResult.Cancel
+                                                    End Sub
+                               tmr.Start()
+                               Using frm As New ITOPIP.CLSITOPIP041(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   CType(ITOPTestApp.Ctl(frm, "rbo_Miso"), RadioButton).Checked = True
+                                   CType(ITOPTestApp.Ctl(frm, "rboKo_List"), RadioButton).Checked = True
+                                   CType(ITOPTestApp.Ctl(frm, "cboNou_DT"), ComboBox).SelectedIndex = 1
+                                   Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+                                   tmr.Stop()
+                                   Return String.Join(",", frm.dsTemp_KOGUTI.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("RIP001_MSE_CD")) & "/" & CStr(r("RIP001_YOBI_NUM1")))) &
+                                       "|" & String.Join(",", seen)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ParcelListCountsTheSlipsOfEachStore()
+        Dim root As String = ITOPTestApp.MakeApp("", "6666")
+        For Each d As String In {"rpt", "xsd"}
+            Directory.CreateDirectory(Path.Combine(root, d, "6666"))
+            For Each f As String In Directory.GetFiles(Path.Combine(ToolTest.RepoApp(), d, "6666"))
+                File.Copy(f, Path.Combine(root, d, "6666", Path.GetFileName(f)))
+            Next
+        Next
+        ' 二つの店が同じ伝票番号 D001 で始まっても、どちらの店も 1 枚
+        Assert.Equal("M01/1,M02/1|ClsITZ014:個口リスト", ITOPTestApp.RunInApp(root, AddressOf JobParcelList))
+    End Sub
+
     ' 出荷報告送信 (021 → 022、TSYFMT): 未送信の ASN データを固定長で書き、全銀TCP (Z_TCP.EXE の代わり) で送り、
     ' ASN と納品伝票に送信日時 (NHH_ASNS_DT、DNH_SHS_DT) を入れる。079 は ASN を出力用のセッションで書き、本体のセッションで読むので、
     ' quateRenGM の二つのセッションは一つの DB (チェーンの sysconf に OUT_DBPATH が無い) で、送信は両方に書込みトランザクションを開く
