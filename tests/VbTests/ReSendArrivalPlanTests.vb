@@ -38,4 +38,22 @@ Public Class ReSendArrivalPlanTests
         Assert.Single(Directory.GetDirectories(Path.Combine(inst, "wk", "backup", "mdb_backup")))
     End Sub
 
+    ''' <summary>チェーンを変えたときに DB が開けなければ、メッセージを出して画面はそのまま (例外で落ちない)</summary>
+    <Fact>
+    Public Sub AChainChangeWithTheDatabaseGoneShowsTheErrorAndKeepsTheForm()
+        Dim inst As String = ToolTest.NewTempDir("resend")
+        Dim mdbDir As String = Path.Combine(inst, "mdb")
+        ToolTest.NewDb(mdbDir, "quateren.mdb", "quateRen.sql",
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN) VALUES ('10000', 'Touzai', '0')",
+            "INSERT INTO ITMBST (BST_SYA_CD, BST_BST_NM, BST_DATA_KBN) VALUES ('10001', 'Nanboku', '0')")
+        SetInstallDir(GetType(ReSendArrivalPlan.clsMain).Assembly, "ReSendArrivalPlan", inst)
+        Using ans As New DialogAnswerer, frm As New ReSendArrivalPlan.frmMain
+            frm.Show()
+            Directory.Move(mdbDir, mdbDir & "_gone")
+            ToolTest.Ctl(Of ComboBox)(frm, "cmbChain").SelectedIndex = 1
+            Assert.Single(ans.Texts)
+            Assert.StartsWith("コンボボックス値変更処理にて例外エラー", ans.Texts(0))
+        End Using
+    End Sub
+
 End Class
