@@ -125,6 +125,32 @@ Public Class ITOPIPTests
         Assert.Equal("M01/1,M02/1|ClsITZ014:個口リスト", ITOPTestApp.RunInApp(root, AddressOf JobParcelList))
     End Sub
 
+    ' 出荷報告送信 (021) が送る未送信の ASN データ: 削除した見出し (NHH_DEL_F = 1) の明細は入れない
+    Private Shared Sub JobSendSet()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
+                               AddAsn(ito.p_ITZ09D, "M01", "2026/12/04 10:00:00", Nothing, {New String() {"D001", "01", "4901234567890", "12"}})
+                               AddAsn(ito.p_ITZ09D, "M03", "2026/12/04 10:00:00", Nothing, {New String() {"D003", "01", "4901234567893", "5"}})
+                               ito.p_ITZ09D.Execute("UPDATE ITTNHH SET NHH_DEL_F = 1 WHERE NHH_MSE_CD = 'M03'")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Using frm As New ITOPIP.ClsITOPIP021(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   frm.LP_CreateDataSet_V2()
+                                   tmr.Stop()
+                                   Return String.Join(",", frm.dsTemp.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NHH_MSE_CD")) & "/" & CStr(r("NHM_DEN_NO")))) &
+                                       "|" & String.Join(",", seen)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendLeavesOutDeletedAsnHeaders()
+        Assert.Equal("M01/D001|", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobSendSet))
+    End Sub
+
     ' 出荷報告送信 (021 → 022、TSYFMT): 未送信の ASN データを固定長で書き、全銀TCP (Z_TCP.EXE の代わり) で送り、
     ' ASN と納品伝票に送信日時 (NHH_ASNS_DT、DNH_SHS_DT) を入れる。079 は ASN を出力用のセッションで書き、本体のセッションで読むので、
     ' quateRenGM の二つのセッションは一つの DB (チェーンの sysconf に OUT_DBPATH が無い) で、送信は両方に書込みトランザクションを開く
