@@ -327,14 +327,14 @@ Public Class ClsITF011
                                                         ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_DELIMIT"))
 
                     ' This walks the items by setting SelectedIndex until the key before ":"
-                    ' equals CF011_ENCOD. If nothing matches, the last item stays selected, not
-                    ' the blank one.
+                    ' equals CF011_ENCOD. If nothing matches, the blank item is selected.
                     For intCUNT = 0 To cboGetEncodNM.Items.Count - 1
                         cboGetEncodNM.SelectedIndex = intCUNT
                         If Trim(cboGetEncodNM.Text.Split(":")(0)) = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_ENCOD") Then
                             Exit For
                         End If
                     Next
+                    If intCUNT = cboGetEncodNM.Items.Count Then cboGetEncodNM.SelectedIndex = 0
 
                     ' Flags are stored as "TRUE"/"FALSE" text and converted to Boolean on
                     ' assignment. Each change raises CheckBox_CheckedChanged and reapplies the
@@ -391,6 +391,7 @@ Public Class ClsITF011
                             Exit For
                         End If
                     Next
+                    If intCUNT = cboGetEncodNM.Items.Count Then cboGetEncodNM.SelectedIndex = 0
 
                     Me.chkCAFlg.Checked = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_CA_FLG")
                     Me.txtCaPath.Text = ITZ99Z.p_ITZ09E.p_dsModConf.Tables(c_XmlNM).Rows(intCNT)("CF011_CA_PATH")
@@ -561,6 +562,31 @@ Public Class ClsITF011
                 Case Else
             End Select
         Next
+
+        ' The chain's type 0 row is the one the sender (070 ClsITB041) reads the address, proxy
+        ' and log settings from, and the one this screen shows them from.
+        If (intPRMFLG And 1) = 0 Then
+            drNewRow = dtPARAM.NewRow()
+            drNewRow("CF011_DAT_KBN") = "0"
+            drNewRow("CF011_SYA_CD") = ITZ99Z.p_strChainCD
+            drNewRow("CF011_TRI_CD") = String.Empty
+            drNewRow("CF011_CON_IP") = txtConIp.Text
+            drNewRow("CF011_PRX_FLG") = chkPRXFlg.Checked.ToString.ToUpper
+            If chkPRXFlg.Checked = True Then
+                drNewRow("CF011_PRX_IP") = numPrxIp1.Text & "." & numPrxIp2.Text & "." & numPrxIp3.Text & "." & numPrxIp4.Text
+                drNewRow("CF011_PRX_PRT") = numPrxPrt.Text
+            Else
+                drNewRow("CF011_PRX_IP") = String.Empty
+                drNewRow("CF011_PRX_PRT") = String.Empty
+            End If
+            drNewRow("CF011_LOG_LVL") = numLogLvl.Text
+            drNewRow("CF011_LOG_FILE") = txtLogpath.Text
+            For Each strCol As String In New String() {"CF011_UID", "CF011_MID", "CF011_YID", "CF011_PSWD", "CF011_DELIMIT", "CF011_ENCOD", _
+                                                       "CF011_CA_FLG", "CF011_CA_PATH", "CF011_CA_NAME", "CF011_CA_PWD", "CF011_BAS_FLG", "CF011_BAS_UID", "CF011_BAS_PWD"}
+                drNewRow(strCol) = String.Empty
+            Next
+            dtPARAM.Rows.Add(drNewRow)
+        End If
 
         '作成されていない場合の処理2007/10/22
         If (intPRMFLG And 2) = 0 Then
