@@ -457,7 +457,7 @@ Public Class ClsITF021
       dtInterval = DateInterval.Month
     End If
     datLogSave = DateAdd(dtInterval, Val("-" & Me.numLOG_TERM.Text), Now)
-    If Format(datDataSave, "yyyy").Length < 4 Then
+    If Format(datLogSave, "yyyy").Length < 4 Then
       strLogSave = ITZ99Z.p_ITZ09B.EditDateSrash(ITZ99Z.p_ITZ09B.GetSeireki(Format(datLogSave, "yyMMdd"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0)))
     Else
       strLogSave = Format(datLogSave, "yyyy/MM/dd HH:mm:ss")
