@@ -428,7 +428,7 @@ Public Class ClsITF021
         Else
             datLogSave = DateAdd(DateInterval.Month, Val(intmonth), Now)
         End If
-        If Format(datDataSave, "yyyy").Length < 4 Then
+        If Format(datLogSave, "yyyy").Length < 4 Then
             strLogSave = ITZ99Z.p_ITZ09B.EditDateSrash(ITZ99Z.p_ITZ09B.GetSeireki(Format(datLogSave, "yyMMdd"), ITZ99Z.p_ITZ09E.p_dsiTeranConf.Tables(0)))
         Else
             strLogSave = Format(datLogSave, "yyyy/MM/dd HH:mm:ss")
