@@ -513,11 +513,10 @@ Partial Public Class ClsITF042
                     sTmp1 = New strLine
                     sTmp1 = clcLine(ii)
                     ' Rows are re-sorted by start position. The key is zero-padded so that text
-                    ' order matches number order, e.g. 12 becomes "00012" and sorts before
-                    ' "00100". SortedList.Add throws on a duplicate key, so two fields with the
-                    ' same start position (including two left at 0) stop the read with an
-                    ' exception.
-                    sort.Add(Format(sTmp1.wk_POS, "00000"), sTmp1)
+                    ' order matches number order, e.g. 12 begins with "00012" and sorts before
+                    ' "00100". The line index is appended to the key, so two fields with the
+                    ' same start position (including two left at 0) keep their read order.
+                    sort.Add(Format(sTmp1.wk_POS, "00000") & Format(ii, "00000"), sTmp1)
                 Next
                 ' The sorted lines are copied back into indexes 1 to Count in position order, so
                 ' the row shown first is the field with the lowest start position.
