@@ -500,10 +500,9 @@ SKIP_INS:
                 colError.Add(txt_APP_PATH)
             Else
                 '存在チェック
-                Dim dirlist As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(txt_APP_PATH.Text)
                 ' The folder must exist at save time. A relative path resolves against the
                 ' process's current directory.
-                If dirlist.Exists = False Then
+                If System.IO.Directory.Exists(txt_APP_PATH.Text) = False Then
                     txt_APP_PATH.Tag = "入力されたパスは実在しません"
                     colError.Add(txt_APP_PATH)
                 End If
