@@ -576,6 +576,7 @@ Public Class ClsITF014
         Dim objFrm As Windows.Forms.Form
         objFrm = New ClsITF019(ITZ99Z, ITF099, 4, Trim(txt_ROS3_teigi.Text))
         objFrm.ShowDialog()
+        objFrm.Dispose()
 
         ' The save dropped the configuration data, so it is reloaded and the row count refreshed
         ' for later resets and saves.
