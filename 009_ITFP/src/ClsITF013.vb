@@ -612,6 +612,7 @@ SKIP_INS:
         ' Saving emptied the in-memory table, so it is read again afterwards and intXML is
         ' refreshed. If that read fails, intXML keeps its old value.
         frmITF019.ShowDialog()
+        frmITF019.Dispose()
 
         '実データがある場合、ストラクチャに追加
         If ITZ99Z.p_ITZ09E.GetConfFile("", "", c_XmlNM) = True Then
