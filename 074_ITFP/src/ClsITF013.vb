@@ -596,6 +596,7 @@ Public Class ClsITF013
             frmITF019 = New ClsITF019(ITZ99Z, ITF099, 3)
 
             frmITF019.ShowDialog()
+            frmITF019.Dispose()
 
             With ITZ99Z.p_ITZ09E
                 ' The save above released and cleared the table, so it is read again and intXML is
