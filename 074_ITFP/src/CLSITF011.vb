@@ -1012,6 +1012,7 @@ Public Class ClsITF011
 
             Dim frmF019 As New ClsITF019(ITZ99Z, ITF099, 1)
             frmF019.ShowDialog()
+            frmF019.Dispose()
 
             ' LP_DataSaveProc dropped the CFHTTPS data, so it is reloaded and intXML recounted for
             ' later loads and saves.
