@@ -880,6 +880,7 @@ Public Class ClsITF011
 
         Dim FRM As Form = New ClsITF019(ITZ99Z, ITF099, 1)
         FRM.ShowDialog()
+        FRM.Dispose()
 
         ' The save dropped the connection data, and the child form may change it. Reloading here
         ' restores the table and the row count the loops depend on.
