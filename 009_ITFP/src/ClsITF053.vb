@@ -622,7 +622,9 @@ Public Class ClsITF053
                 ' Each row becomes its own INSERT through ITZ09D. The first row that fails rolls
                 ' back the inserts of this table made so far, while the delete above stays
                 ' committed.
-                If LP_InsertSHO(ds.Tables(0).Rows(idx1)) = False Then
+                ' Only rows that ReadXml added are inserted; rows Fill read back from the database
+                ' (other chains' or vendors' rows in the normal mode) are already there.
+                If ds.Tables(0).Rows(idx1).RowState = DataRowState.Added AndAlso LP_InsertSHO(ds.Tables(0).Rows(idx1)) = False Then
                     ITZ99Z.p_ITZ09D.RollbackTrans()
                     Return False
                 End If
@@ -872,9 +874,9 @@ Public Class ClsITF053
             End Try
         End If
         'ユーザー拡張項目のファイルに出力を依頼する
-        setOutSideXml2DB()
+        ' The second-database copy must succeed for the True returned below.
+        If setOutSideXml2DB() <> "True" Then Return False
 
-        ' Returns True whatever setOutSideXml2DB reported, since its result is not read above.
         Return True
 
     End Function
@@ -1039,6 +1041,8 @@ Public Class ClsITF053
                         Ret.p_ITZ09D.CommitTrans()
                     Catch ex As Exception
                         MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
+                        ITZ99Z.WriteLog("ClsITF053", "setOutSideXml2DB", "復元テーブル名=" & setExImportName(n), ex.Message)
+                        Ret.p_ITZ09D.RollbackTrans()
                         Return False
                     End Try
                 End If
@@ -1048,9 +1052,11 @@ Public Class ClsITF053
             ' BeginTrans or Execute, and reports it as a failure.
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
             Return False
+        Finally
+            Ret.p_ITZ09D.p_oleCon.Close()
         End Try
-        Ret.p_ITZ09D.p_oleCon.Close()
         Ret = Nothing
+        Return True
     End Function
     ''' <summary>
     ''' Inserts one ITMSHO row by building a literal INSERT. The column list and the VALUES list
