@@ -128,7 +128,7 @@ Partial Public Class FrmV7Support
                                     strName += " Datacenter Edition"
                                 ElseIf (osVerInfo.wSuiteMask And 2) = 2 Then
                                     strName += " Enterprise Edition"
-                                ElseIf osVerInfo.wSuiteMask = 1024 Then
+                                ElseIf (osVerInfo.wSuiteMask And 1024) = 1024 Then
                                     strName += " Web Edition"
                                 Else
                                     strName += " Standard Edition"
