@@ -304,7 +304,7 @@ Partial Public Class FrmV7Support
 
     Private Function getVerXml() As String
         Try
-            Dim strVer As String = Nothing
+            Dim strVer As String = strGetErr
             Dim dstmp As New DataSet
 
             ' The IT2System file is checked first and wins when both files exist. Its version is
@@ -320,7 +320,7 @@ Partial Public Class FrmV7Support
                 Dim dr() As DataRow
                 dr = dstmp.Tables(0).Select("Kubun='VERSION'")
 
-                ' A V5 file without a VERSION row returns Nothing, not strGetErr.
+                ' A V5 file without a VERSION row returns strGetErr.
                 If dr.Length > 0 Then
                     strVer = dr(0)("Value")
                 End If
