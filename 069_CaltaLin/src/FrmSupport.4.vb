@@ -287,6 +287,8 @@ Partial Public Class FrmSupport
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function getSendEditChain() As Boolean
+        Dim quateRenConnection As OleDbConnection = Nothing
+        Dim quateRenCheckreader As OleDbDataReader = Nothing
 
         Try
 
@@ -297,9 +299,7 @@ Partial Public Class FrmSupport
                 Return False
             End If
 
-            Dim quateRenConnection As OleDbConnection
             Dim quateRenCheckCommand As OleDbCommand
-            Dim quateRenCheckreader As OleDbDataReader
             Dim sqlWord As String
             Dim quateRenConnectionString As String
 
@@ -344,6 +344,9 @@ Partial Public Class FrmSupport
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If quateRenCheckreader IsNot Nothing Then quateRenCheckreader.Close()
+            If quateRenConnection IsNot Nothing Then quateRenConnection.Close()
         End Try
 
     End Function
@@ -355,6 +358,8 @@ Partial Public Class FrmSupport
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function getSendEditUserCode(ByVal strChainCode As String) As Boolean
+        Dim bms11MConnection As OleDbConnection = Nothing
+        Dim bms11MCheckreader As OleDbDataReader = Nothing
 
         Try
 
@@ -368,9 +373,7 @@ Partial Public Class FrmSupport
                 Return False
             End If
 
-            Dim bms11MConnection As OleDbConnection
             Dim bms11MCheckCommand As OleDbCommand
-            Dim bms11MCheckreader As OleDbDataReader
             Dim sqlWord As String
             Dim bms11MConnectionString As String
 
@@ -415,6 +418,9 @@ Partial Public Class FrmSupport
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If bms11MCheckreader IsNot Nothing Then bms11MCheckreader.Close()
+            If bms11MConnection IsNot Nothing Then bms11MConnection.Close()
         End Try
 
     End Function
@@ -648,12 +654,12 @@ Partial Public Class FrmSupport
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function getSendEditSendDate(ByVal strChainCode As String, ByVal strUserCode As String, ByVal dataTitle As String) As Boolean
+        Dim reSendConnection As OleDbConnection = Nothing
+        Dim reSendreader As OleDbDataReader = Nothing
 
         Try
 
-            Dim reSendConnection As OleDbConnection
             Dim reSendCommand As OleDbCommand
-            Dim reSendreader As OleDbDataReader
 
             Dim ConnectionString As String
 
@@ -744,6 +750,9 @@ Partial Public Class FrmSupport
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If reSendreader IsNot Nothing Then reSendreader.Close()
+            If reSendConnection IsNot Nothing Then reSendConnection.Close()
         End Try
 
     End Function
