@@ -115,6 +115,29 @@ Public Class ITFPTests
         Assert.Equal("True|True|True|DEN00001/12,DEN00009/1", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobBackupRestore))
     End Sub
 
+    ' 取引先の退避・復元 (ClsITF052.ExportData / ClsITF053.InportData): 商品マスタの他チェーンの行はそのまま
+    Private Shared Sub JobRestoreKeepsOtherChains()
+        IT1PartApp.Answer(Function()
+                              Dim s As ITZP.ClsITZ99Z = Session()
+                              Dim dir As String = Path.Combine(CStr(AppDomain.CurrentDomain.GetData("root")), "backup")
+                              Directory.CreateDirectory(dir)
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim exported As Boolean = New ITFP.ClsITF052(s, New ITFP.ClsITF099) With {.strExportPath = dir}.ExportData()
+                              Dim imported As Boolean = New ITFP.ClsITF053(s, New ITFP.ClsITF099) With {.strInportPath = dir}.InportData()
+                              tmr.Stop()
+                              Return String.Join(",", seen) & exported & "|" & imported & "|" &
+                                  Rows(s, "SELECT SHO_SYA_CD, SHO_JAN_CD FROM ITMSHO ORDER BY SHO_SYA_CD")
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub RestoreOfOneVendorKeepsOtherChainsProductsOnce()
+        Dim sql As String = "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_OPT_TAN, SHO_ADD_KBN, SHO_UPD_KBN, SHO_DEL_F) VALUES ('8888', '111111', '4901234567894', 'A', 1, 0, 0, 0, 0, 0, 0);" & vbLf &
+                            "INSERT INTO ITMSHO (SHO_SYA_CD, SHO_TRI_CD, SHO_JAN_CD, SHO_SHO_NM, SHO_IRISU, SHO_GEN_TAN, SHO_BAI_TAN, SHO_OPT_TAN, SHO_ADD_KBN, SHO_UPD_KBN, SHO_DEL_F) VALUES ('7777', '222222', '4900000000001', 'B', 1, 0, 0, 0, 0, 0, 0);" & vbLf
+        Assert.Equal("True|True|7777/4900000000001,8888/4901234567894", IT1PartApp.Run(IT1PartApp.Make(sql), AddressOf JobRestoreKeepsOtherChains))
+    End Sub
+
     ' データ整理の前の mdb の退避 (ClsITF021.getMDBBackup): 3 世代あれば最初に作られたものを消してから写す
     Private Shared Sub JobMdbBackup()
         IT1PartApp.Answer(Function()
@@ -554,6 +577,45 @@ Public Class ITFPTests
         ds.WriteXml(conf)
         Assert.Equal("0/8888//http://127.0.0.1/edi//,0/7777//http://127.0.0.2/edi//,2/8888/111111/http://127.0.0.1/edi//U1",
                      IT1PartApp.Run(root, AddressOf JobHttpsTwoChains))
+    End Sub
+
+    ' HTTPS (ClsITF011) を、このチェーンの接続の行 (区分 0) の無い CFHTTPS で保存して開き直す: ログファイルと文字コード (一覧に無い 999 は空欄)
+    Private Shared Sub JobHttpsNoChainRow()
+        IT1PartApp.Answer(Function()
+                              Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Drive(seen, New Dictionary(Of String, Action(Of Form)))
+                              Using f As New ITFP.ClsITF011(Session(), New ITFP.ClsITF099)
+                                  f.Show()
+                                  HttpsEntries(f, "http://127.0.0.1/edi/")
+                                  Enter(f, "txtLogpath=https.log")
+                                  Press(f, 1)
+                              End Using
+                              Dim conf As String = Path.Combine(root, "conf", "8888", "CFHTTPS.xml")
+                              Dim ds As New DataSet
+                              ds.ReadXml(conf)
+                              Dim rows As String = String.Join(",", ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("CF011_DAT_KBN") & "/" & r("CF011_SYA_CD") & "/" & r("CF011_TRI_CD")))
+                              ds.Tables(0).Select("CF011_DAT_KBN = '2'")(0)("CF011_ENCOD") = "999"
+                              ds.WriteXml(conf)
+                              Dim shown As String
+                              Using f As New ITFP.ClsITF011(Session(), New ITFP.ClsITF099)
+                                  f.Show()
+                                  shown = IT1PartApp.Ctl(f, "txtLogpath").Text & "|" & CType(IT1PartApp.Ctl(f, "cboGetEncodNM"), ComboBox).SelectedIndex
+                              End Using
+                              tmr.Stop()
+                              Return rows & "|" & shown
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub HttpsSettingsSavedWithoutTheChainsRowShowAgain()
+        Dim root As String = IT1PartApp.Make("")
+        Dim conf As String = Path.Combine(root, "conf", "8888", "CFHTTPS.xml")
+        Dim ds As New DataSet
+        ds.ReadXml(conf)
+        ds.Tables(0).Rows(0)("CF011_SYA_CD") = "7777"
+        ds.WriteXml(conf)
+        Assert.Equal("0/7777/,0/8888/,2/8888/111111|https.log|0", IT1PartApp.Run(root, AddressOf JobHttpsNoChainRow))
     End Sub
 
 End Class
