@@ -100,4 +100,17 @@ Public Class CaltaLinTests
         End Using
     End Sub
 
+    ' PC移行タブの現バージョン: conf\quateRen.xml に VERSION の行が無ければ取得できない印 (Unknown)
+    <Fact>
+    Public Sub MoveTabShowsUnknownVersionWhenTheVersionRowIsMissing()
+        Dim root As String = ToolTest.NewTempDir("caltalin_root")
+        Dim outDir As String = ToolTest.NewTempDir("caltalin_out")
+        Using ans As New DialogAnswerer(), f As CaltaLin.FrmSupport = NewSupport(root, outDir, "0001:A")
+            File.Delete(Path.Combine(root, "conf", "IT2System.xml"))
+            File.WriteAllText(Path.Combine(root, "conf", "quateRen.xml"), "<quateRen><Conf><Kubun>CHAIN</Kubun><Value>0001</Value></Conf></quateRen>")
+            Invoke(f, "dispMove")
+            Assert.Equal("Unknown", ToolTest.Ctl(Of Label)(f, "lblNowVer").Text)
+        End Using
+    End Sub
+
 End Class
