@@ -509,8 +509,7 @@ Partial Public Class ClsITF012
             colError.Add(txt_APP_PATH)
         Else
             ' Only the existence of the folder is checked. Its contents are not looked at.
-            Dim di As New DirectoryInfo(txt_APP_PATH.Text)
-            If di.Exists = False Then
+            If Directory.Exists(txt_APP_PATH.Text) = False Then
                 txt_APP_PATH.Tag = "入力されたパスは実在しません"
                 colError.Add(txt_APP_PATH)
             End If
