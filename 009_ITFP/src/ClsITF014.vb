@@ -487,10 +487,7 @@ Public Class ClsITF014
             txt_ROS3_PATH.Tag = "ROS3アプリインストールパスを入力して下さい"
             objErrs.Add(txt_ROS3_PATH)
         Else
-            ' Appending "" turns a Nothing text into an empty string before DirectoryInfo is
-            ' built.
-            Dim di As New System.IO.DirectoryInfo(txt_ROS3_PATH.Text & "")
-            If Not di.Exists Then
+            If Not System.IO.Directory.Exists(txt_ROS3_PATH.Text) Then
                 txt_ROS3_PATH.Tag = "入力されたパスは実在しません"
                 objErrs.Add(txt_ROS3_PATH)
             End If
