@@ -448,7 +448,7 @@ Public Class ClsITF012
         If ITZ99Z.p_ITZ09C.TextInputCheck(txt_APP_PATH) = False Then
             txt_APP_PATH.Tag = "アプリ格納パスを入力して下さい"
             ih_Err.Add(txt_APP_PATH)
-        ElseIf New System.IO.DirectoryInfo(txt_APP_PATH.Text & "").Exists = False Then
+        ElseIf System.IO.Directory.Exists(txt_APP_PATH.Text) = False Then
             txt_APP_PATH.Tag = "入力されたパスは実在しません"
             ih_Err.Add(txt_APP_PATH)
         End If
