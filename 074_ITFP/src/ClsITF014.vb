@@ -499,7 +499,7 @@ Partial Public Class ClsITF014
         If Not ITZ09C.TextInputCheck(txt_ROS3_PATH) Then
             txt_ROS3_PATH.Tag = "ROS3アプリインストールパスを入力して下さい"
             Call colError.Add(txt_ROS3_PATH)
-        ElseIf Not New System.IO.DirectoryInfo(txt_ROS3_PATH.Text & "").Exists Then
+        ElseIf Not System.IO.Directory.Exists(txt_ROS3_PATH.Text) Then
             txt_ROS3_PATH.Tag = "入力されたパスは実在しません"
             Call colError.Add(txt_ROS3_PATH)
         End If
