@@ -740,8 +740,7 @@ Public Class ClsITF011
                     txtCaPath.Tag = "CA証明書パスを入力して下さい"
                     objMsgCol.Add(txtCaPath)
                 Else
-                    Dim dirActual As New DirectoryInfo(txtCaPath.Text)
-                    If dirActual.Exists = False Then
+                    If Directory.Exists(txtCaPath.Text) = False Then
                         txtCaPath.Tag = "入力されたパスは実在しません"
                         objMsgCol.Add(txtCaPath)
                     End If
