@@ -939,7 +939,7 @@ Public Class ClsPRISATRO023
             strSQL = strSQL & strsp & " ,ITTSSM.SSM_FIL_NUM1    = IIF(ITTDSM.DSM_NOU_DT >= 20191001,ITTDSM.DSM_ZEI_RIT,NULL)"       '税率
         End If
         strSQL = strSQL & strsp & " ,ITTSSM.SSM_ADD_KBN   = ITTDSM.DSM_ADD_KBN"      '//予約項目(追加区分)
-        strSQL = strSQL & strsp & " ,ITTSSM.SSM_ADD_DT    = '" & p_STRUpdateTime & " '"      '//予約項目(追加日付)
+        strSQL = strSQL & strsp & " ,ITTSSM.SSM_ADD_DT    = '" & p_STRUpdateTime & "'"      '//予約項目(追加日付)
         strSQL = strSQL & strsp & " ,ITTSSM.SSM_DEL_F     = ITTDSM.DSM_DEL_F"        '//削除フラグ
 
         strSQL = strSQL & strsp & " WHERE ITTDSH.DSH_SYA_CD = '" & ITZ99Z.p_strChainCD & "' "

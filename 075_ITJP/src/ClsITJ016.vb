@@ -1170,7 +1170,7 @@ LP_ERR:
         strSQL = strSQL & ENTER & " ,ITTSSM.SSM_USE_DT    = ITTDSM.DSM_USE_DT"
         strSQL = strSQL & ENTER & " ,ITTSSM.SSM_SEI_GYO   = ITTDSM.DSM_SEI_GYO"
         strSQL = strSQL & ENTER & " ,ITTSSM.SSM_ADD_KBN   = ITTDSM.DSM_ADD_KBN"
-        strSQL = strSQL & ENTER & " ,ITTSSM.SSM_ADD_DT    = '" & p_STRUpdateTime & " '"
+        strSQL = strSQL & ENTER & " ,ITTSSM.SSM_ADD_DT    = '" & p_STRUpdateTime & "'"
         strSQL = strSQL & ENTER & " ,ITTSSM.SSM_DEL_F     = ITTDSM.DSM_DEL_F"
         strSQL = strSQL & ENTER & " WHERE ITTDSH.DSH_SYA_CD = '" & ITZ99Z.p_ITZ09A.ReSNGL(ITZ99Z.p_strChainCD) & "' "
         strSQL = strSQL & ENTER & " AND   ITTDSH.DSH_TRI_CD = '" & ITZ99Z.p_ITZ09A.ReSNGL(ITZ99Z.p_strVenderCD) & "'"
