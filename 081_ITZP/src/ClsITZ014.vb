@@ -599,7 +599,7 @@ Public Class ClsITZ014
 
                 Select Case Me.crvPrtOpt.PrinterDuplex
                     Case PrinterDuplex.Default
-                        ctlPrintConfig.PrinterSettings.Duplex = PrinterDuplex.Default
+                        ctlPrintConfig.PrinterSettings.Duplex = Duplex.Default
                     Case PrinterDuplex.Horizontal
                         ctlPrintConfig.PrinterSettings.Duplex = Duplex.Horizontal
                     Case PrinterDuplex.Simplex
