@@ -134,6 +134,10 @@ Partial Public Class ClsITZ020
         Handles MyBase.Closing
     End Sub
 
+    Private Sub ClsITZ020_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If rptTemp IsNot Nothing Then rptTemp.Close()
+    End Sub
+
 
     ''' <summary>
     ''' Loads the report file, binds paraDS and applies any saved print settings. Returns False only
@@ -144,6 +148,7 @@ Partial Public Class ClsITZ020
         'クリスタルレポートをプレビュー画面に セットする
         '====================================================
         'レポート定義体をインスタンス化する
+        If rptTemp IsNot Nothing Then rptTemp.Close()
         rptTemp = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim dr() As DataRow
         '作成したデータセットを渡す
@@ -219,6 +224,7 @@ Partial Public Class ClsITZ020
     ''' and chooses with Button1 to Button3. Returns False only when loading or binding fails.
     ''' </summary>
     Public Function ConfigReport(ByVal paraRS As String, ByVal paraRepID As String, ByVal paraDS As DataSet) As Boolean
+        If rptTemp IsNot Nothing Then rptTemp.Close()
         rptTemp = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         'ロードする
 
@@ -1077,7 +1083,11 @@ Partial Public Class ClsITZ020
                 ElseIf dt01.Columns(rC).DataType Is System.Type.GetType("System.Boolean") Then
                     rR(rC) = True
                 Else
-                    rR(rC) = 9999999999.999
+                    Try
+                        rR(rC) = 9999999999.999
+                    Catch ex As Exception
+                        rR(rC) = dt01.Columns(rC).DataType.GetField("MaxValue").GetValue(Nothing)
+                    End Try
                 End If
             Next
             dt01.Rows.Add(rR)
