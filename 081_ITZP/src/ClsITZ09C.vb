@@ -79,6 +79,7 @@ Public Class ClsITZ09C
         Catch ex As Exception
 
         End Try
+        Return True
     End Function
 
     Public Function SetCtlError(ByVal ctlPara As Microsoft.VisualBasic.Collection) As Boolean
@@ -138,6 +139,7 @@ Public Class ClsITZ09C
         Catch ex As Exception
 
         End Try
+        Return True
     End Function
 
     Public Function ReleaseCtlLock(ByVal ctlPara As Microsoft.VisualBasic.Collection) As Boolean
@@ -177,6 +179,7 @@ Public Class ClsITZ09C
         Catch ex As Exception
 
         End Try
+        Return True
     End Function
 
     Public Function ReleaseCtlError(ByVal ctlPara As Microsoft.VisualBasic.Collection) As Boolean
