@@ -439,6 +439,7 @@ Partial Public Class ClsITZ09H
                 '例外が発生した時の処理
                 '例外であるExceptionオブジェクトはexに代入される
                 temp8 = ""
+                parchar = "+"
 
                 ' Any exception while converting the column lands here, including a null value.
                 ' The column is still written from defaults and the loop goes on to the next
