@@ -252,6 +252,92 @@ Public Class ITZPTests
         Assert.Equal("DAB   00012L|AB|-123|DZ    00004{", RunInApp(MakeApp(), AddressOf JobFixedRecord))
     End Sub
 
+    ' --- ClsITZ09H: 識別子が最初の列より後ろにあるとき、識別子はその位置(IDTPOS)に置かれる ---
+    Private Shared Sub JobFixedRecordIdentAfterColumn()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                   File.WriteAllText(Path.Combine(root, "conf", "C1", "F02.xml"),
+                       "<F02Configuration>" & Row("LAYOUT", "RECORD", "NAME", "", "F02") & Row("LAYOUT", "RECORD", "LENGTH", "", "10") &
+                       Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "5") & Row("LAYOUT", "RECORD", "IDTLEN", "", "1") &
+                       Row("LAYOUT", "COL", "C01", "START", "1") & Row("LAYOUT", "COL", "C01", "LENGTH", "3") &
+                       Row("LAYOUT", "COL", "C01", "DATATYPE", "X") & Row("LAYOUT", "COL", "C01", "BINDCOL", "CD") &
+                       Row("LAYOUT", "COL", "C02", "START", "7") & Row("LAYOUT", "COL", "C02", "LENGTH", "2") &
+                       Row("LAYOUT", "COL", "C02", "DATATYPE", "X") & Row("LAYOUT", "COL", "C02", "BINDCOL", "NM") & "</F02Configuration>")
+                   Dim h As New ITZP.ClsITZ09H(Session(), "F02")
+                   If Not h.GetRecordInf() Then Return "no layout"
+                   Dim dt As New DataTable
+                   dt.Columns.Add("CD", GetType(String))
+                   dt.Columns.Add("NM", GetType(String))
+                   Dim rec As String = Nothing
+                   h.ConvData(dt.Rows.Add("ABC", "XY"), rec)
+                   Return "[" & rec & "]"
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub FixedRecordPutsTheIdentAtItsPositionAfterAColumn()
+        Assert.Equal("[ABC D XY  ]", RunInApp(MakeApp(), AddressOf JobFixedRecordIdentAfterColumn))
+    End Sub
+
+    ' --- ClsITZ09H: CSV の読込み。長さは空でよく、9S は後ろの符号を読む(符号なしもそのまま) ---
+    Private Shared Sub JobCsvRecordTrailingSign()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                   ' C01 は識別子の列で、行に結び付けない(出荷されたチェーンの CSV レイアウトと同じ)
+                   File.WriteAllText(Path.Combine(root, "conf", "C1", "C02.xml"),
+                       "<C02Configuration>" & Row("LAYOUT", "RECORD", "NAME", "", "C02") &
+                       Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "1") & Row("LAYOUT", "RECORD", "IDTLEN", "", "1") &
+                       Row("LAYOUT", "COL", "C01", "START", "1") & Row("LAYOUT", "COL", "C01", "LENGTH", "") & Row("LAYOUT", "COL", "C01", "DATATYPE", "X") &
+                       Row("LAYOUT", "COL", "C02", "START", "2") & Row("LAYOUT", "COL", "C02", "LENGTH", "") &
+                       Row("LAYOUT", "COL", "C02", "DATATYPE", "9S") & Row("LAYOUT", "COL", "C02", "BINDCOL", "SU") &
+                       Row("LAYOUT", "COL", "C03", "START", "3") & Row("LAYOUT", "COL", "C03", "LENGTH", "") &
+                       Row("LAYOUT", "COL", "C03", "DATATYPE", "9S") & Row("LAYOUT", "COL", "C03", "BINDCOL", "SU2") & "</C02Configuration>")
+                   Dim h As New ITZP.ClsITZ09H(Session(), "C02")
+                   If Not h.GetRecordInf() Then Return "no layout"
+                   Dim dt As New DataTable
+                   dt.Columns.Add("SU", GetType(Integer))
+                   dt.Columns.Add("SU2", GetType(Integer))
+                   Dim dr As DataRow = dt.NewRow()
+                   Dim ok As Boolean = h.ConvDataCSV("""D"",123-,45", dr)
+                   Return String.Join("|", ok, dr("SU"), dr("SU2"))
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub CsvRecordReadsTrailingSignNumbers()
+        Assert.Equal("True|-123|45", RunInApp(MakeApp(), AddressOf JobCsvRecordTrailingSign))
+    End Sub
+
+    ' --- ClsITZ014: 設定モードの見本行は整数の列にも入る(入らない値は型の最大値) ---
+    Private Shared Sub JobConfigReportIntegerColumn()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                   Dim s As ITZP.ClsITZ99Z = Session()
+                   Dim rpt As String = Path.Combine(root, "RptITA10A.rpt")
+                   File.WriteAllText(rpt, "納品明細")
+                   ' 失敗すればメッセージが出るので、開いたら閉じる
+                   Dim tmr As New Timer With {.Interval = 200}
+                   AddHandler tmr.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                                If f.Modal Then f.DialogResult = DialogResult.OK
+                                            Next
+                                        End Sub
+                   tmr.Start()
+                   Dim ds As New DataSet
+                   ds.Tables.Add("DTL").Columns.Add("SU", GetType(Integer))
+                   Using frm As New ITZP.ClsITZ014(s)
+                       Dim ok As Boolean = frm.ConfigReport(rpt, "RPTITA10A", ds)
+                       tmr.Stop()
+                       Return String.Join("|", ok, ds.Tables("DTL").Rows.Count, If(ds.Tables("DTL").Rows.Count > 0, ds.Tables("DTL").Rows(0)("SU"), ""))
+                   End Using
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ConfigReportFillsSampleRowsOfAnIntegerColumn()
+        Assert.Equal("True|10|" & Integer.MaxValue, RunInApp(MakeApp(), AddressOf JobConfigReportIntegerColumn))
+    End Sub
+
     ' --- ITOP: 出力用セッションと出力用DB(ClsITZ99Z の派生として呼び出し側が組む形) ---
     Private Shared Sub JobOutputDb()
         Answer(Function()
