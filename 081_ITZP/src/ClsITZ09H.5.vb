@@ -85,7 +85,7 @@ Partial Public Class ClsITZ09H
                 '開始位置と現在の文字列長を比較
                 If intPos > intIDTPOS And ITZ09A.LenB(sStr) + 1 <= intIDTPOS Then
                     'データレコード識別
-                    ITZ09A.RPadB(sStr, intPos - 1)
+                    sStr = ITZ09A.RPadB(sStr, intIDTPOS - 1)
                     'データレコード識別
                     sStr = sStr & ITZ09A.RPadB(strIDENT, intIDTLEN)
                 End If
