@@ -86,7 +86,7 @@ Partial Public Class ClsITZ09H
 
                 '　（ターミナル：IDT項目）本項目に到達する手前かつ現在のファイル文字列長がIDT項目より小さい場合
                 If intPos > intIDTPOS And ITZ09A.LenB(wkStr) + 1 <= intIDTPOS Then
-                    ITZ09A.RPadB(wkStr, intPos - 1)    'ターミナル番号の前まで空白で桁合わせ
+                    wkStr = ITZ09A.RPadB(wkStr, intIDTPOS - 1)    'ターミナル番号の前まで空白で桁合わせ
                     wkStr += ITZ09A.RPadB(strIDENT, intIDTLEN) 'ターミナル名称セット
                 End If
 
