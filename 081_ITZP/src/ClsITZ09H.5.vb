@@ -739,6 +739,7 @@ Partial Public Class ClsITZ09H
             Catch ex As Exception
                 'エラーの場合は文字列長をスペースでパディング
                 strIntVal = String.Empty
+                strSttntVal = "+"
 
                 ' Any exception while building a field lands here, so the field gets a filler and
                 ' the record carries on. Returns inside the Try are not exceptions and still end
