@@ -587,6 +587,7 @@ Partial Public Class ClsITZ09H
 
                 '例外処理がおきたときに落ちないようにするための処理
                 wkIntStr = ""
+                wkKeiStr = "+"
                 ' An empty strFormat builds the value by strType. A date format writes the run
                 ' timestamp instead, and an unknown format leaves the value empty.
                 Select Case strColSet.strFormat
