@@ -171,6 +171,7 @@ Public Class ClsITH071
                 objSwriter.Close()
             End If
         Else
+            Try
             '処理実行
             If LP_DataCheckProc() Then
 
@@ -200,7 +201,9 @@ Public Class ClsITH071
 
             End If
 
-            objSwriter.Close()
+            Finally
+                objSwriter.Close()
+            End Try
 
         End If
 
