@@ -573,6 +573,7 @@ LP_GetConfigInfo_Err:
             Return False
         End Try
 
+        Try
         Rec_dnh = dsTemp.Tables(0).Select()
 
         'Begin Edit 2009/01/20 通番の付番方法を変更
@@ -836,7 +837,9 @@ LP_GetConfigInfo_Err:
             strBuf = ITZ99Z.p_ITZ09A.RPadB(strBuf, intBaseLen)
             objSwriter.WriteLine(strBuf)
         End If
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
     End Function
@@ -876,6 +879,7 @@ LP_GetConfigInfo_Err:
             Return False
         End Try
 
+        Try
         ' No numbering runs for CSV, so any sequence columns are written as dsTemp holds them.
         Rec_dnh = dsTemp.Tables(0).Select()
 
@@ -976,7 +980,9 @@ LP_GetConfigInfo_Err:
             objSwriter.WriteLine(strCsvBuf)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
 
