@@ -680,6 +680,7 @@ LP_End:
             Return False
         End Try
 
+        Try
         ' No sort is applied here. The break logic below assumes all rows of one slip are adjacent
         ' in this array.
         aryRow = dsTemp.Tables(0).Select()
@@ -835,7 +836,9 @@ LP_End:
         End If
 
         'ストリームクローズ
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
     End Function
@@ -934,6 +937,7 @@ LP_End:
             Return False
         End Try
 
+        Try
         aryRow = dsTemp.Tables(0).Select()
 
         '①⑨月遅くともよいで追加 2009/12/04
@@ -1068,7 +1072,9 @@ LP_End:
         End If
 
         'ストリームクローズ
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
     End Function
@@ -1118,6 +1124,7 @@ LP_End:
             Return False
         End Try
 
+        Try
         aryRow = dsTemp.Tables(0).Select()
 
         '①⑨月遅くともよいで追加 2009/12/04
@@ -1235,7 +1242,9 @@ LP_End:
             objSwriter.WriteLine(strRecData)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
 
