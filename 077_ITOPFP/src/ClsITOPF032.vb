@@ -642,6 +642,7 @@ LP_END:
         End Try
 
 
+        Try
         'データ行変換処理    (49)
         Recldr = dsTemp.Tables(0).Select()    '全部読込
 
@@ -822,7 +823,9 @@ LP_END:
             objSwriter.WriteLine(strLine)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
 
         Return True
 
@@ -857,6 +860,7 @@ LP_END:
             Return False
         End Try
 
+        Try
         'データ行変換処理    (49)
         Recldr = dsTemp.Tables(0).Select()    '全部読込
 
@@ -991,7 +995,9 @@ LP_END:
             objSwriter.WriteLine(strLine)
         End If
 
-        objSwriter.Close()
+        Finally
+            objSwriter.Close()
+        End Try
         Return True
     End Function
 
