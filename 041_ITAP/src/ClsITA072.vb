@@ -275,6 +275,7 @@ Public Class ClsITA072
             Exit Sub
         End If
 
+        Try
         ' When there is no data, the writer is closed and the empty file stays.
         If Me.LP_DataCheckProc = False Then
             Me.objSwriter.Close()
@@ -321,9 +322,11 @@ Public Class ClsITA072
             End If
         End If
 
-        ' CreateSndFile has already closed the writer. Closing a closed StreamWriter again has no
-        ' further effect.
-        Me.objSwriter.Close()
+        Finally
+        ' Also closes the writer when a step above throws. After a fixed-length run CreateSndFile
+        ' has already closed it, and closing a closed StreamWriter again has no further effect.
+            Me.objSwriter.Close()
+        End Try
 
         '後処理
         ITZ99Z.p_ITZ09E.DropConfData("", "", "FJYFMT")
