@@ -462,6 +462,7 @@ DisplayErr:
             Exit Sub
         End If
 
+        Try
         ' The writer is already open from here on, so every exit path has to close it.
         If LP_DataCheckProc() = False Then
             objSwriter.Close()
@@ -507,9 +508,11 @@ DisplayErr:
                 End If
             End With
         End If
+        Finally
         ' CreateSndFile closes the writer itself, and a second Close on a StreamWriter has no
-        ' effect. This call covers the CSV path and the path where the layout failed to load.
-        objSwriter.Close()
+        ' effect. This covers the CSV path, the path where the layout failed to load, and a throw.
+            objSwriter.Close()
+        End Try
 
         Call ITZ99Z.p_ITZ09E.DropConfData("", "", "FJYFMT")
         Call ITZ99Z.p_ITZ09E.DropConfData("", "", "CJYFMT")
