@@ -269,19 +269,16 @@ Public Class ClsPRISATRO021
 
             blnYes = objPRISATRO022.ControlProc()
 
-            'NO3087--STR
-            If LPblnUpdCMH(objPRISATRO022) = False Then
-                Me.Cursor = Cursors.Default
-                Exit Sub
-            End If
-
-            ' A failed send exits here after the count update. The cursor is restored on each exit
+            ' A failed send exits here before the count update. The cursor is restored on each exit
             ' path.
             If blnYes = False Then
                 objPRISATRO022 = Nothing
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
+
+            'NO3087--STR
+            Call LPblnUpdCMH(objPRISATRO022)
             'NO3109 -ADD
             '送信完了メッセージ
             ITZ99Z.p_ITZ09C.ShowMsgBox(93, "送信完了しました。", Me.Text)
@@ -1046,8 +1043,8 @@ Public Class ClsPRISATRO021
             Return False
         End If
 
-        ' The file is decoded as Shift_JIS, so Len and the slice positions count decoded
-        ' characters.
+        ' The file is decoded as Shift_JIS; the slices and the length they are checked against
+        ' count Shift_JIS bytes.
         myReader = New System.IO.StreamReader(objPRISATRO022.strFileName, System.Text.Encoding.GetEncoding("Shift_JIS"))
         'ファイル内容読込
         fileRead = myReader.ReadToEnd
@@ -1060,9 +1057,9 @@ Public Class ClsPRISATRO021
             Select Case .strIdtLine
                 Case String.Empty
                     ' Fixed-length files have no separator, so the text is cut into slices of
-                    ' intBaseLen starting at i * intBaseLen + 1. For example, a length of 300 with
+                    ' intBaseLen starting at i * intBaseLen + 1. For example, a byte length of 300 with
                     ' intBaseLen 128 gives slices at 1, 129 and 257, so datCount is 3.
-                    Do While i * .intBaseLen < Len(fileRead)
+                    Do While i * .intBaseLen < System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(fileRead)
                         ReDim Preserve datLine(i)
                         datLine(i) = ITZ99Z.p_ITZ09A.MidB(fileRead, (i * .intBaseLen) + 1, .intBaseLen)
                         i = i + 1
