@@ -188,20 +188,15 @@ Public Class ClsITOPF031
             'ファイル作成処理実効
             Dim blnFileResult As Boolean = objITOPF032.ControlProc()
 
-            ' The count is read from whatever file strFileName names, and this happens before
-            ' blnFileResult is checked. A False here, from the file not opening or the UPDATE
-            ' failing, ends the send without the completion message.
-            If Not LPblnUpdCMH(objITOPF032) Then
-                Me.Cursor = Cursors.Default
-                Exit Sub
-            End If
-
             'ファイル作成エラーがある場合、オブジェクト解放
             If Not blnFileResult Then
                 objITOPF032 = Nothing
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
+
+            ' The count is read from the file strFileName names once the send has succeeded.
+            Call LPblnUpdCMH(objITOPF032)
 
             ITZ99Z.p_ITZ09C.ShowMsgBox(93, "送信完了しました。", Me.Text)
 
@@ -532,11 +527,11 @@ Public Class ClsITOPF031
         Select Case objITOPF032.strIdtLine
             Case String.Empty
                 ' Fixed-length file: the count is the number of intBaseLen-sized slices. For
-                ' example, 384 characters with intBaseLen 128 give slices starting at 1, 129 and
+                ' example, 384 bytes with intBaseLen 128 give slices starting at 1, 129 and
                 ' 257, so the count is 3. Empty content skips the loop and leaves the preset
                 ' one-element array, so the count is 1. intBaseLen must be positive, or the loop
                 ' never ends for non-empty content.
-                Do While K * objITOPF032.intBaseLen < Len(strFileCont)
+                Do While K * objITOPF032.intBaseLen < System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strFileCont)
                     ReDim Preserve astrFileCont(K)
                     astrFileCont(K) = ITZ99Z.p_ITZ09A.MidB(strFileCont, K * objITOPF032.intBaseLen + 1, objITOPF032.intBaseLen)
                     K = K + 1
