@@ -307,6 +307,7 @@ Public Class ClsPRISATRO025
                                     ' schema.
                                     Call ITZ014.PrepareReport(strReportPath, strReportID, dsTempProof)
                                     Call ITZ014.PrintReport()
+                                    Call ITZ014.Dispose()
                                     '帳票印刷 =====================================
                                 End If
                             End If
