@@ -402,6 +402,7 @@ Partial Public Class ClsPRISATRO027
 
             blnPrinted = objRPT.PrintReport
 
+            objRPT.Dispose()
             objRPT = Nothing
         End If
 
