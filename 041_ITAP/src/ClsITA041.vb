@@ -603,7 +603,7 @@ Public Class ClsITA041
                                         & GetString(dr(intRecCnt).Item("JAN_CD")) _
                                         & GetString(dr(intRecCnt).Item("SHO_KKK")) _
                                         & GetString(dr(intRecCnt).Item("SHO_NM")) _
-                                        & GetString(dr(intRecCnt).Item("URI_KBN"))
+                                        & IIf(checkCenterCorrespond(), GetString(dr(intRecCnt).Item("URI_KBN")), "")
 
                         Case 6
                             strKey = GetString(dr(intRecCnt).Item("GRP_CD")) _
@@ -728,7 +728,7 @@ Public Class ClsITA041
                                                                     " AND SHO_CD_SUM = '" & obj.ReSNGL(GetString(dr(intRecCnt).Item("JAN_CD"))) & _
                                                                     "' AND SHO_KKK_SUM = '" & obj.ReSNGL(GetString(dr(intRecCnt).Item("SHO_KKK"))) & _
                                                                     "' AND SHO_NM_SUM = '" & obj.ReSNGL(GetString(dr(intRecCnt).Item("SHO_NM"))) & "'" & _
-                                                                    " AND (URI_KBN_SUM = '" & obj.ReSNGL(GetString(dr(intRecCnt).Item("URI_KBN"))) & "' OR URI_KBN_SUM IS NULL ) ")
+                                                                    IIf(checkCenterCorrespond(), " AND (URI_KBN_SUM = '" & obj.ReSNGL(GetString(dr(intRecCnt).Item("URI_KBN"))) & "' OR URI_KBN_SUM IS NULL ) ", ""))
 
                                     Case 6
                                         drSUM_SU = dtSUM_SU.Select("NOU_DT_SUM = " & dr(intRecCnt).Item("NOU_DT") & _
@@ -1322,7 +1322,7 @@ Public Class ClsITA041
                 strSQL = strSQL & " MAX(ITTDNM.DNM_HTN_SU) AS HTN_SU, " & vbNewLine
                 strSQL = strSQL & " ITTDNH.DNH_DEN_NO AS DEN_NO " & vbNewLine
                 strSQL = strSQL & " , " & vbNewLine
-                strSQL = strSQL & " ITTDNH.DNH_URI_KBN AS URI_KBN " & vbNewLine
+                strSQL = strSQL & IIf(checkCenterCorrespond(), " ITTDNH.DNH_URI_KBN AS URI_KBN ", " MAX(ITTDNH.DNH_URI_KBN) AS URI_KBN ") & vbNewLine
             Case 6
                 strSQL = strSQL & " , " & vbNewLine
                 strSQL = strSQL & " MAX(ITTDNH.DNH_TRI_NM1) AS TRI_NM1, " & vbNewLine
@@ -1392,7 +1392,7 @@ Public Class ClsITA041
             Case 3
                 strSQL = strSQL & " GROUP BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_CD,ITTDNH.DNH_MSE_CD,DNH_FIL_NUM2 " & vbNewLine
                 strSQL = strSQL & " ,ITTDNH.DNH_DEN_NO " & vbNewLine
-                strSQL = strSQL & " ,ITTDNH.DNH_URI_KBN " & vbNewLine
+                strSQL = strSQL & IIf(checkCenterCorrespond(), " ,ITTDNH.DNH_URI_KBN ", "") & vbNewLine
             Case 6
                 strSQL = strSQL & " GROUP BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_SHO_CD,mid(ITTDNH.DNH_MSE_CD,1,4),ITTDNH.DNH_MSE_CD,DNH_FIL_NUM2 " & vbNewLine
                 strSQL = strSQL & " ,ITTDNH.DNH_DEN_NO " & vbNewLine
@@ -1409,7 +1409,7 @@ Public Class ClsITA041
             Case 2
                 strSQL = strSQL & " ORDER BY ITTDNH.DNH_NOU_DT,ITTDNH.DNH_GRP_CD,ITTDNM.DNM_HSH_CD,ITTDNM.DNM_SHO_NM,ITTDNH.DNH_MSE_CD " & vbNewLine
             Case 3
-                strSQL = strSQL & " ORDER BY ITTDNH.DNH_TNH_DT,ITTDNH.DNH_URI_KBN,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbNewLine
+                strSQL = strSQL & " ORDER BY ITTDNH.DNH_TNH_DT," & IIf(checkCenterCorrespond(), "ITTDNH.DNH_URI_KBN,", "") & "ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbNewLine
             Case 6
                 strSQL = strSQL & " ORDER BY ITTDNH.DNH_TNH_DT,mid(ITTDNH.DNH_MSE_CD,1,4),ITTDNM.DNM_SHO_CD,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,DNH_FIL_NUM2,ITTDNH.DNH_MSE_CD " & vbNewLine
             Case 9
@@ -1437,8 +1437,8 @@ Public Class ClsITA041
         Dim dsTempSUM_SU As New DataSet
 
         ' One total per date and product across all stores, grouped by the same columns the YOKO
-        ' loop filters on. Mode 3 uses JAN_CD as the product code and adds the sales class, and
-        ' mode 9 has no product code or standard.
+        ' loop filters on. Mode 3 uses JAN_CD as the product code and adds the sales class (marker
+        ' file only), and mode 9 has no product code or standard.
         strSQL = "SELECT "
         strSQL = strSQL & " SUM(ITTDNM.DNM_SU) AS DNM_SU, " & vbNewLine
         Select Case ITZ99Z.p_intChainMod
@@ -1462,7 +1462,7 @@ Public Class ClsITA041
         End If
         If ITZ99Z.p_intChainMod = 3 Then
             strSQL = strSQL & " , " & vbNewLine
-            strSQL = strSQL & " ITTDNH.DNH_URI_KBN AS URI_KBN_SUM " & vbNewLine
+            strSQL = strSQL & IIf(checkCenterCorrespond(), " ITTDNH.DNH_URI_KBN AS URI_KBN_SUM ", " MAX(ITTDNH.DNH_URI_KBN) AS URI_KBN_SUM ") & vbNewLine
         End If
         Select Case ITZ99Z.p_intChainMod
             Case 2
@@ -1525,7 +1525,7 @@ Public Class ClsITA041
                 strSQL = strSQL & " ,ITTDNH.DNH_GRP_CD,ITTDNM.DNM_HSH_CD " & vbNewLine
             Case 3
                 'チェーン区分3とそれ以外は集約単位が異なる。
-                strSQL = strSQL & " GROUP BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_JAN_CD,ITTDNH.DNH_URI_KBN " & vbNewLine
+                strSQL = strSQL & " GROUP BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_JAN_CD" & IIf(checkCenterCorrespond(), ",ITTDNH.DNH_URI_KBN", "") & " " & vbNewLine
             Case 6
                 strSQL = strSQL & " GROUP BY ITTDNH.DNH_TNH_DT,ITTDNM.DNM_SHO_KKK,ITTDNM.DNM_SHO_NM,ITTDNM.DNM_SHO_CD " & vbNewLine
                 strSQL = strSQL & " ,mid(ITTDNH.DNH_MSE_CD,1,4) " & vbNewLine
