@@ -816,7 +816,7 @@ Public Class ClsPRISATRO052
         strSQL += "  AND ITTSSH.SSH_SHU_DT <> 0                            " & vbCrLf
         strSQL += "  AND ITTSSH.SSH_SHS_DT IS NOT NULL                     " & vbCrLf
         strSQL += "  AND (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
-        strSQL += "  AND (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
+        strSQL += "  AND (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf
 
         strSQL += " ORDER BY FORMAT(ITTSSH.SSH_TNH_DT,'00000000') DESC"
         'データ設定
@@ -881,7 +881,7 @@ Public Class ClsPRISATRO052
         strSQL += "  AND    ITTSSH.SSH_SHU_DT <> 0 " & vbCrLf
         strSQL += "  AND   ITTSSH.SSH_SHS_DT IS NOT NULL " & vbCrLf
         strSQL += "  AND (ITTSSM.SSM_SHO_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
-        strSQL += "  AND (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_SHO_CD IS NULL) " & vbCrLf
+        strSQL += "  AND (ITTSSM.SSM_JAN_CD <> '' OR NOT ITTSSM.SSM_JAN_CD IS NULL) " & vbCrLf
         'データ設定
 
         Dim ArrList() As Object
