@@ -874,6 +874,7 @@ ErrPoint:
 
     '格納テーブル情報取得処理
     If String.Empty & drwResults(0)("CF019_CT_FILE_NM") = String.Empty Then
+        ITZ99Z.p_ITZ09E.DropConfData("", "", c_XmlFile)
         Return False
     End If
     'コマンド用リモートファイル名取得
@@ -882,6 +883,7 @@ ErrPoint:
     If String.Empty & drwResults(0)("CF019_PC_FILE_NM") = String.Empty Then
         'ローカルファイルがない場合
 
+        ITZ99Z.p_ITZ09E.DropConfData("", "", c_XmlFile)
         Return False
     End If
 
