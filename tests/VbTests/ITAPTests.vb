@@ -648,6 +648,44 @@ Public Class ITAPTests
         Assert.Equal("K1/M6/K2/M7", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobProductAfterSixStores))
     End Sub
 
+    ' --- 商品別店横のピッキングリスト (ClsITA041、チェーンモード 3): 店 M1 (売区分 1、品A と品B) と M2 (売区分 2、品A)。
+    ' 納品センター対応 (CenterCorrespond.xml) が無ければ売区分は全行 "#" で分けず、品A は 1 行に 2 店分と 2 店の合計 ---
+    Private Shared Sub JobYokoSalesClass()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_intChainMod = 3
+                               Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                               Using f As New ITAP.ClsITA041(s, New ITAP.ClsITA099)
+                                   f.Show()
+                                   Application.DoEvents()
+                                   CType(ITOPTestApp.Ctl(f, "rdoNouhin"), RadioButton).Checked = True
+                                   CType(ITOPTestApp.Ctl(f, "rdoMseyoko"), RadioButton).Checked = True
+                                   CType(ITOPTestApp.Ctl(f, "cboNouhin"), ComboBox).SelectedItem = "2026/12/05"
+                                   GetType(ITAP.ClsITA041).GetField("strSchemaPath", bf).SetValue(f, Path.Combine(ITOPTestApp.Root(), "xsd", "8888", "RPTITA042.xsd"))
+                                   Dim ok As Object = f.LPblnCreateDS_YOKO(CStr(GetType(ITAP.ClsITA041).GetMethod("LPstrMakeSQL_YOKO", bf).Invoke(f, Nothing)))
+                                   Dim rows As String = String.Join(";", f.dsTemp.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join("/", {"RA044_JAN_CD", "RA044_SU1", "RA044_SU2", "RA044_SUM_SU", "RA044_YOBI1"}.Select(Function(c) r(c).ToString()))))
+                                   f.Close()
+                                   Return ok & "|" & rows
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ItemAcrossLayoutPrintsEachProductOnceWhateverTheSalesClass()
+        Dim dnh As String = "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_MSE_NM, DNH_URI_KBN, DNH_FIL_NUM2, DNH_DEL_F) VALUES "
+        Dim dnm As String = "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_CD, DNM_SHO_KKK, DNM_SHO_NM, DNM_SU, DNM_HTN_SU, DNM_IRISU) VALUES "
+        Dim sql As String = dnh & "('8888', 'V1', 'B', 'G', 'M1', 20261205, '0000101', 0, 20261205, '店1', '1', 0, 0);" & vbLf &
+                            dnh & "('8888', 'V1', 'B', 'G', 'M2', 20261205, '0000102', 0, 20261205, '店2', '2', 0, 0);" & vbLf &
+                            dnm & "('8888', 'V1', 'B', 'G', 'M1', 20261205, '0000101', 0, 1, '4901234567890', 'SA', 'K', '品A', 6, 6, 1);" & vbLf &
+                            dnm & "('8888', 'V1', 'B', 'G', 'M1', 20261205, '0000101', 0, 2, '4901234567891', 'SB', 'K', '品B', 2, 2, 1);" & vbLf &
+                            dnm & "('8888', 'V1', 'B', 'G', 'M2', 20261205, '0000102', 0, 1, '4901234567890', 'SA', 'K', '品A', 9, 9, 1);" & vbLf
+        Dim root As String = ITOPTestApp.MakeApp(sql)
+        Directory.CreateDirectory(Path.Combine(root, "xsd", "8888"))
+        File.Copy(Path.Combine(RepoApp(), "xsd", "8888", "RPTITA042.xsd"), Path.Combine(root, "xsd", "8888", "RPTITA042.xsd"))
+        Assert.Equal("True|4901234567890/6/9/15/#;4901234567891/2//2/#", ITOPTestApp.RunInApp(root, AddressOf JobYokoSalesClass))
+    End Sub
+
 End Class
 
 ' 041 ITAP のメニュー (ClsITA001 / ClsITA000) と伝票入力・訂正の画面 (I3c)
