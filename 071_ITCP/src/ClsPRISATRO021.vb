@@ -269,8 +269,8 @@ Public Class ClsPRISATRO021
 
             blnYes = objPRISATRO022.ControlProc()
 
-            ' A failed send exits here before the count update. The cursor is restored on each exit
-            ' path.
+            ' A failed send exits here, before the count update, with the cursor restored. A failed
+            ' count update does not stop the success message or the proof list.
             If blnYes = False Then
                 objPRISATRO022 = Nothing
                 Me.Cursor = Cursors.Default
@@ -1057,8 +1057,8 @@ Public Class ClsPRISATRO021
             Select Case .strIdtLine
                 Case String.Empty
                     ' Fixed-length files have no separator, so the text is cut into slices of
-                    ' intBaseLen starting at i * intBaseLen + 1. For example, a byte length of 300 with
-                    ' intBaseLen 128 gives slices at 1, 129 and 257, so datCount is 3.
+                    ' intBaseLen starting at i * intBaseLen + 1. For example, a byte length of 300
+                    ' with intBaseLen 128 gives slices at 1, 129 and 257, so datCount is 3.
                     Do While i * .intBaseLen < System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(fileRead)
                         ReDim Preserve datLine(i)
                         datLine(i) = ITZ99Z.p_ITZ09A.MidB(fileRead, (i * .intBaseLen) + 1, .intBaseLen)
