@@ -265,7 +265,7 @@ Public Class ClsPRISATRO023
                     Dim strSQL As String
 
                     ' LP_CreateSQLProof only builds the SQL. LP_CreateDataSetProof runs it and
-                    ' fills dsTempProof, which is then handed to ClsPRISATRO081.
+                    ' fills dsTempProof, which is handed to ClsPRISATRO081 only when that succeeds.
                     strSQL = LP_CreateSQLProof()
                     If LP_CreateDataSetProof(strSQL) Then
 
@@ -2052,7 +2052,7 @@ Public Class ClsPRISATRO023
         ' are filled only on the row where they change and left empty on the following rows, so
         ' the report shows each value once per block; this depends on the ORDER BY in
         ' LP_CreateSQLProof. Returns False after a message when no rows come back or an exception
-        ' is caught.
+        ' is caught, and without one when the reader cannot be opened.
         Dim strRPTID As String = "RPTITC032"
         Dim strSCHEMA_NM As String
         Dim strSaved As String
