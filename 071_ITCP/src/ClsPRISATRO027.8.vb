@@ -144,9 +144,9 @@ Partial Public Class ClsPRISATRO027
                             Exit For
                         End If
                     Next i_iSSS
-                    ' This jumps the outer index to the row where the inner loop stopped. That row
-                    ' receives the group totals, and the outer Next then moves past the whole
-                    ' group.
+                    ' This jumps the outer index to the row where the inner loop stopped, or to the
+                    ' last row when the group has no closing row. That row receives the group totals,
+                    ' and the outer Next then moves past the whole group.
                     cnt_iSSS = Math.Min(i_iSSS, drSSS.GetUpperBound(0))
                     '正がないパターン
                 Else
