@@ -125,9 +125,8 @@ Partial Public Class ClsPRISATRO053
             End If
 			'取引先コードのチェック
             If Trim(ITTDSH_Row("DSH_TRI_CD") & String.Empty) <> String.Empty Then
-                ' The code counts as found only on a match in the master list. The
-                ' list starts at index 1, so an empty master list rejects every non-blank supplier
-                ' code.
+                ' The code counts as found only on a match in the master list. The list starts at
+                ' index 1, so an empty master list rejects every non-blank supplier code.
                 blnTempOK = False
                 For idx2 As Integer = 1 To UBound(strVenderCodeCheck)
                     If ITTDSH_Row("DSH_TRI_CD") = strVenderCodeCheck(idx2) Then
