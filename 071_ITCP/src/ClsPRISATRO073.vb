@@ -1033,7 +1033,7 @@ Public Class ClsPRISATRO073
 
         ' Unit count = quantity / pieces per unit, rounded down to numTanisu1.DecimalPlace unless
         ' ROUNDOPERATION says otherwise. For example, 25 / 10 = 2.5 gives 2. A pieces-per-unit
-        ' value of 0 gives 0.
+        ' value of 0, or none, gives 0.
         If lblIrisu.Text <> String.Empty Then dblIrisu = CDbl(lblIrisu.Text)
         dblSuryo = Convert.ToDouble(CType(clcDetail("numSuryo" & strIndex), ITYP.ClsITY012).ValueText)
         If dblIrisu = 0 Then
