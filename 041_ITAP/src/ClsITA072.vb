@@ -323,8 +323,9 @@ Public Class ClsITA072
         End If
 
         Finally
-        ' Also closes the writer when a step above throws. After a fixed-length run CreateSndFile
-        ' has already closed it, and closing a closed StreamWriter again has no further effect.
+            ' Also closes the writer when a step above throws. After a fixed-length run
+            ' CreateSndFile has already closed it, and closing a closed StreamWriter again has no
+            ' further effect.
             Me.objSwriter.Close()
         End Try
 
