@@ -509,8 +509,9 @@ DisplayErr:
             End With
         End If
         Finally
-        ' CreateSndFile closes the writer itself, and a second Close on a StreamWriter has no
-        ' effect. This covers the CSV path, the path where the layout failed to load, and a throw.
+            ' CreateSndFile closes the writer itself, and a second Close on a StreamWriter has no
+            ' effect. This covers the CSV path, the path where the layout failed to load, and a
+            ' throw.
             objSwriter.Close()
         End Try
 
