@@ -157,12 +157,12 @@ Public Class ClsITZ99Z
         End Try
     End Sub
 
-    'Waitフォーム　スレッド処理
     Private Sub ProcWait_stop()
         formThread50.Timer1.Enabled = False
         formThread50.Enabled = False
     End Sub
 
+    'Waitフォーム　スレッド処理
     Private Sub ProcWait_ctl()
         Try
             'フォームオープン
@@ -233,12 +233,12 @@ Public Class ClsITZ99Z
         End Try
     End Sub
 
-    'Waitフォーム　スレッド処理
     Private Sub NetWait_stop()
         formThread51.Timer1.Enabled = False
         formThread51.Enabled = False
     End Sub
 
+    'Waitフォーム　スレッド処理
     Private Sub NetWait_ctl()
         Try
             'フォームオープン
