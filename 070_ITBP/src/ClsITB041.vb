@@ -366,8 +366,8 @@ ErrPoint:
             'メッセージシーケンス番号
             strMsgSeq = ITZ99Z.p_HTTPLIB.OutArg.MsgSeq
 
-            ' An empty Case 200 falls through to FinishGet. Any other code adds a suffix digit:
-            ' "201" becomes "2011", and e.g. "500" becomes "5009".
+            ' An empty Case 200 falls through to the conversion and FinishGet. Any other code adds
+            ' a suffix digit: "201" becomes "2011", and e.g. "500" becomes "5009".
             Select Case Val(strStatus)
 
                 Case 200
