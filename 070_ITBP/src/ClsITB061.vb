@@ -743,7 +743,7 @@ RET3:
             commandParameter += " " & """" & compFile & """"
 
             ' Output is redirected and read to the end before WaitForExit, so a full output pipe
-            ' cannot stall cmd. With two results the arguments read: /c copy "a"+"b"
+            ' cannot stall cmd. With two results the arguments read: /c copy /b "a"+"b"
             ' "<dataPath>\<NEO_DATA_ID>_ALL.dat".
             With _process.StartInfo
                 .FileName = Environment.GetEnvironmentVariable("ComSpec")
