@@ -622,7 +622,9 @@ Public Class ClsPRISATRO042
         strSQL &= " AND ITTDNH.DNH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
         strSQL &= " AND ITTDNH.DNH_SHK_DT IS NOT NULL " & vbCrLf
         ' Only rows never stamped are updated, so a second print keeps the first issue time.
+        ' Sent slips (DNH_SHS_DT set) are not printed, so they are not stamped either.
         strSQL &= " AND ITTDNH.DNH_SHH_DT IS NULL " & vbCrLf
+        strSQL &= " AND ITTDNH.DNH_SHS_DT IS NULL " & vbCrLf
 
         ' All-pages mode stamps rows of every delivery date, as printed. Partial mode uses
         ' the selected date and store-code range.
