@@ -423,7 +423,8 @@ Public Class ClsITOPH41
                 ' When the trade code, group code, delivery date or URI_KBN key changes, the
                 ' group's store list is reloaded and strShoKey is cleared, so the first product of
                 ' the new block always opens a new row. This relies on LPstrMakeSQL_YOKO ordering
-                ' by all four key columns ahead of the product columns.
+                ' by the key columns ahead of the product columns (URI_KBN only with the marker
+                ' file, since without it every row gets "#").
                 If strKey <> strKeyp Then
                     ' ReDim discards the previous group's codes, so a smaller group leaves its
                     ' unused columns empty instead of carrying old store codes. Only indexes 0 to
@@ -767,9 +768,9 @@ Public Class ClsITOPH41
         strSQL = strSQL & " AND ITTDNH.DNH_TNH_DT = " & String.Format("{0:yyyyMMdd}", CDate(cboNouhin.Text)) & vbCrLf
         strSQL = strSQL & " AND ITTDNH.DNH_DEL_F = 0 " & vbCrLf
         ' GROUP BY adds up DNM_SU per store, product and group, so each store appears at most once
-        ' per product. The ORDER BY must keep the trade, group, URI_KBN (marker file only) and date columns ahead of
-        ' JAN_CD and SHO_KKK. LPblnCreateDS_YOKO finds blocks and products only by comparing each
-        ' row with the previous one.
+        ' per product. The ORDER BY must keep the trade, group, URI_KBN (marker file only) and
+        ' date columns ahead of JAN_CD and SHO_KKK. LPblnCreateDS_YOKO finds blocks and products
+        ' only by comparing each row with the previous one.
         strSQL = strSQL & " GROUP BY ITTDNH.DNH_TRI_CD,ITMMSE.MSE_FIL_CHR2,ITTDNH.DNH_TNH_DT,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbCrLf
         strSQL = strSQL & IIf(Me.checkCenterCorrespond, " ,ITTDNH.DNH_URI_KBN ", "") & vbCrLf
         strSQL = strSQL & " ORDER BY ITTDNH.DNH_TRI_CD,ITMMSE.MSE_FIL_CHR2," & IIf(Me.checkCenterCorrespond, "ITTDNH.DNH_URI_KBN,", "") & "ITTDNH.DNH_TNH_DT,ITTDNM.DNM_JAN_CD,ITTDNM.DNM_SHO_KKK,ITTDNH.DNH_MSE_CD " & vbCrLf
