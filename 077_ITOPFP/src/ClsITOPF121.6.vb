@@ -437,8 +437,8 @@ Partial Public Class ClsITOPF121
     End Sub
 
     ''' <summary>
-    ''' Turns stored codes into "code:label" text. Codes with no match fall through to a plain string conversion, so they
-    ''' are shown without a label.
+    ''' Turns stored codes into "code:label" text. Codes with no match fall through to a plain
+    ''' string conversion, so they are shown as stored, without a label.
     ''' </summary>
     Private Function setConvW_denk(ByVal obj As Object) As String
         If IsDBNull(obj) Then
