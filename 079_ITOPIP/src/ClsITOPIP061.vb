@@ -327,8 +327,8 @@ Partial Public Class ClsITOPIP061
         datSyori = CDate(cboSyoriDate.Text)
         strSql = strSql & " And ITTNHH.NHH_ASNK_DT IS NOT NULL " & vbCrLf
         ' datSyori is a Date here, so it is rendered as yyyy/MM/dd with the invariant culture.
-        ' The match needs that text to equal the yyyy/mm/dd form FORMAT builds from
-        ' the stored digits, e.g. 8 digits yyyymmdd become yyyy/mm/dd.
+        ' The match needs that text to equal the yyyy/mm/dd form FORMAT builds from the stored
+        ' digits, e.g. 8 digits yyyymmdd become yyyy/mm/dd.
         strSql = strSql & " And FORMAT(ITTNHH.NHH_NOU_DT,'0000/00/00') = '" & datSyori.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'" & vbCrLf
         strSql = strSql & " AND ITTNHH.NHH_DEL_F = 0" & vbCrLf
         strSql = strSql & " UNION ALL " & vbCrLf
