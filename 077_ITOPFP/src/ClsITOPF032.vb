@@ -804,7 +804,6 @@ LP_END:
             'ＴＬデータ作成
             If strReRunMode <> "R" Then
                 If Not MakeTLData(Recldr(0)) Then
-                    objSwriter.Close()
                     Return False
                 End If
             End If
