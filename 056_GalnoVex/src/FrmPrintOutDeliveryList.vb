@@ -140,6 +140,7 @@ Partial Public Class FrmPrintOutDeliveryList
 
         ' The SQL conditions for the combos are set up before the group data is loaded into them.
         setComboWhereGroup()
+        If Me.IsDisposed Then Exit Sub
         setComboData()
         If Me.IsDisposed Then Exit Sub
 
