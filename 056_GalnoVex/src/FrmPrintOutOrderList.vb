@@ -170,6 +170,7 @@ Public Class FrmPrintOutOrderList
 
         'Where句用コンボボックス、リスト初期化
         Call setComboWhereGroup() 'コンボボックス設定
+        If Me.IsDisposed Then Exit Sub
 
         'データセット別データ取得、テキストボックスセット
         Call setComboData()
