@@ -841,10 +841,16 @@ Public Class ClsHTTP
 
 
         Catch ex As System.IO.IOException
+            If fs IsNot Nothing Then fs.Close()
+            objWebRes.Close()
             OutArg.ExceptionStatus = 999
             OutArg.ExceptionMsg = ex.Message
             WriteLog(True, False, "HttpGetBulk", cmdNo, "レスポンスデータのファイル格納に失敗", ex.Message)
             Return (False)
+        Catch
+            If fs IsNot Nothing Then fs.Close()
+            objWebRes.Close()
+            Throw
         End Try
         '応答データをAPI領域に展開
         OutArg.Status = objWebRes.GetResponseHeader(x_status)
