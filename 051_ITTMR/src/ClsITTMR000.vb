@@ -301,13 +301,18 @@ Public Class ClsITTMR000
                     End If
                     ' The file is read again because the batch can take minutes. This second
                     ' select covers only the rows that came due between datNow and the end of the
-                    ' batch.
+                    ' batch, joined with "or" when that span wraps midnight, as the first select is.
                     dtsTemp.Clear()
                     dtsTemp.ReadXml(strXML_Path)
 
                     strSql = String.Empty
-                    strSql = strSql & "TIME > '" & Format(datNow, "HHmm") & "' and "
-                    strSql = strSql & "TIME <= '" & Format(Now, "HHmm") & "' "
+                    Dim datEnd As DateTime = Now()
+                    If Format(datNow, "HHmm") > Format(datEnd, "HHmm") Then
+                        strSql = strSql & "TIME > '" & Format(datNow, "HHmm") & "' or "
+                    Else
+                        strSql = strSql & "TIME > '" & Format(datNow, "HHmm") & "' and "
+                    End If
+                    strSql = strSql & "TIME <= '" & Format(datEnd, "HHmm") & "' "
                     drTemp = dtsTemp.Tables(0).Select(strSql, "TIME ASC")
 
                     For wklngI = 0 To drTemp.GetUpperBound(0)
