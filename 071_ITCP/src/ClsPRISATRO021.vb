@@ -1059,7 +1059,7 @@ Public Class ClsPRISATRO021
                     ' Fixed-length files have no separator, so the text is cut into slices of
                     ' intBaseLen starting at i * intBaseLen + 1. For example, a byte length of 300
                     ' with intBaseLen 128 gives slices at 1, 129 and 257, so datCount is 3.
-                    Do While i * .intBaseLen < System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(fileRead)
+                    Do While i * .intBaseLen < ITZ99Z.p_ITZ09A.LenB(fileRead)
                         ReDim Preserve datLine(i)
                         datLine(i) = ITZ99Z.p_ITZ09A.MidB(fileRead, (i * .intBaseLen) + 1, .intBaseLen)
                         i = i + 1
