@@ -711,7 +711,6 @@ Partial Public Class FrmSupport
             reSendCommand = reSendConnection.CreateCommand
 
             If Not getDrBaseInfo(dtr1, strTBL_NAME, strDATE_COL, strCHAIN_COL, strSEND_COL) Then
-                reSendConnection.Close()
                 Return False
             End If
 
