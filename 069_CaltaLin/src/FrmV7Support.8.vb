@@ -571,7 +571,6 @@ Partial Public Class FrmV7Support
             ' The table and column names come from the settings row. If getDrBaseInfo cannot
             ' supply them, no query is built.
             If getDrBaseInfo(drReSend, strTable, strSendDate, strInputCode, strSendCode) = False Then
-                connMDB.Close()
                 Return False
             End If
 
