@@ -20,8 +20,8 @@ Partial Public Class FrmV7Support
                                      , ByVal sendDate As String) As Boolean
 
         Dim Sender_Conn As OleDbConnection = Nothing        'DBコネクト
-        Dim Sender_Cmd As OleDbCommand = Nothing            'DBコマンド
         Try
+            Dim Sender_Cmd As OleDbCommand                  'DBコマンド
             Dim strProvider As String                       'プロバイダー文字列
             Dim drArray() As DataRow = Nothing              'データ行の配列
             Dim strDBName As String = String.Empty          '対象DB名
@@ -185,15 +185,7 @@ Partial Public Class FrmV7Support
             ' OleDbException from ExecuteNonQuery is reported here with a message box.
             Throw ex
         Finally
-            If Not IsNothing(Sender_Cmd) Then
-                Sender_Cmd.CommandText = Nothing
-                Sender_Cmd = Nothing
-            End If
-
-            If Not IsNothing(Sender_Conn) Then
-                Sender_Conn.Close()
-                Sender_Conn = Nothing
-            End If
+            If Sender_Conn IsNot Nothing Then Sender_Conn.Close()
         End Try
 
     End Function
