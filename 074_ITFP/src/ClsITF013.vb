@@ -483,8 +483,7 @@ Public Class ClsITF013
                 lcolErrorCtl.Add(txt_APP_PATH)
             Else
                 ' The path must name an existing directory, not just be non-empty.
-                If System.IO.Directory.Exists(txt_APP_PATH.Text) Then
-                Else
+                If Not System.IO.Directory.Exists(txt_APP_PATH.Text) Then
                     txt_APP_PATH.Tag = "入力されたパスは実在しません"
                     lcolErrorCtl.Add(txt_APP_PATH)
                 End If
