@@ -1298,10 +1298,7 @@ Public Class FrmV7OutputBase
             OldBasisKey = CType(DataDs.Tables(0).Rows(0)("PTB_INDEX"), String)
             ' A basis row with no matching PRICETAG_LOOP row has a null loop type after the LEFT
             ' JOIN. In that case the basis is exported with empty loop slots.
-            Dim vLoopType As String = String.Empty
-            If Not DBNull.Value Is DataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE") Then
-                vLoopType = CType(DataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE"), String)
-            End If
+            Dim vLoopType As String = Convert.ToString(DataDs.Tables(0).Rows(0)("PTL_LOOP_TYPE"))
             If vLoopType = "1" Then
                 cntTestPrint = 1
             ElseIf vLoopType = "0" Then
