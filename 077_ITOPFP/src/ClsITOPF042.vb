@@ -77,7 +77,6 @@ Public Class ClsITOPF042
                     End If
                     tempDR("F101_RCV_DT") = Format(.GetDate(.p_oleRdr, "SKH_ADD_DT"), "yyyy/MM/dd")
                     tempDR("F101_TRI_CD") = .GetString(.p_oleRdr, "SKH_TRI_CD")
-                    strTrii = Nothing
                     dicTrii.TryGetValue(tempDR("F101_TRI_CD").ToString(), strTrii)
                     tempDR("F101_TRI_NM") = strTrii
                     ' Format treats each # as a digit, so 12345678 becomes "1234/56/78".
