@@ -934,7 +934,7 @@ Public Class ClsITOPD021
         Select Case objITOPD022.strIdtLine
             Case String.Empty
                 'ファイル末尾まで固定長で分割
-                Do Until intLoopcnt * objITOPD022.intBaseLen >= System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strFileBuf)
+                Do Until intLoopcnt * objITOPD022.intBaseLen >= ITZ99Z.p_ITZ09A.LenB(strFileBuf)
                     ReDim Preserve strWork(intLoopcnt)
                     strWork(intLoopcnt) = ITZ99Z.p_ITZ09A.MidB(strFileBuf, _
                                                                intLoopcnt * objITOPD022.intBaseLen + 1, _
