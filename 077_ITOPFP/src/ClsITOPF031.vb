@@ -531,7 +531,7 @@ Public Class ClsITOPF031
                 ' 257, so the count is 3. Empty content skips the loop and leaves the preset
                 ' one-element array, so the count is 1. intBaseLen must be positive, or the loop
                 ' never ends for non-empty content.
-                Do While K * objITOPF032.intBaseLen < System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strFileCont)
+                Do While K * objITOPF032.intBaseLen < ITZ99Z.p_ITZ09A.LenB(strFileCont)
                     ReDim Preserve astrFileCont(K)
                     astrFileCont(K) = ITZ99Z.p_ITZ09A.MidB(strFileCont, K * objITOPF032.intBaseLen + 1, objITOPF032.intBaseLen)
                     K = K + 1
