@@ -752,7 +752,7 @@ Public Class ClsITOPIP021
                 ' The loop stops once the next start offset reaches the byte length of the text, so
                 ' a short last block still counts. For example, 250 bytes with intBaseLen 100 give
                 ' blocks at 1, 101 and 201, so the count is 3.
-                Do Until intLoop * objITOPIP022.intBaseLen >= System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strFileText)
+                Do Until intLoop * objITOPIP022.intBaseLen >= ITZ99Z.p_ITZ09A.LenB(strFileText)
 
                     ReDim Preserve strSpArr(intLoop)
 
