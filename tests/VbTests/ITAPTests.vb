@@ -688,7 +688,7 @@ Public Class ITAPTests
 
 End Class
 
-' 041 ITAP のメニュー (ClsITA001 / ClsITA000) と伝票入力・訂正の画面 (I3c)
+' 041 ITAP のメニュー (ClsITA001 / ClsITA000) と伝票入力・訂正の画面
 Public Class ITAPMenuTests
 
     ' 開いたモーダル画面の名前を集めて閉じる (画面以外のモーダル = メッセージは "MSG 題名")。
