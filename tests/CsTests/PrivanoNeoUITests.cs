@@ -140,7 +140,7 @@ namespace CsTests
     using System.IO;
     using System.Linq;
 
-    // 107 NeoTreeUser (N6a): the user tree reads the JX users (Settings\JX, beside Privano.Neo.dll) and the ZGN tree of 108,
+    // 107 NeoTreeUser: the user tree reads the JX users (Settings\JX, beside Privano.Neo.dll) and the ZGN tree of 108,
     // so it runs in the temp Neo root of the scheduler's tests (a form shown, not modal).
     public class PrivanoNeoUITreeTests
     {
