@@ -3,7 +3,7 @@ Imports Xunit
 
 ' ACMSlite Neo の制御（CylaNor）: 利用者の通信設定 XML、通信ツールへのコマンドラインと結果の読取り。
 ' 通信ツール NeoJxClient.exe / ログ取得 NeoAfpInfo.exe は、引数を書き残して結果のファイルを置くだけの
-' テスト用スクリプトで置き換える（本物は N2/N3 のプログラム）。
+' テスト用スクリプトで置き換える（本物は 098 NeoJxClient と 086 NeoAfpInfo のプログラム）。
 Public Class CylaNorTests
 
     Private Shared Function NewInstall() As String
