@@ -512,13 +512,13 @@ Public Class ITAPTests
                    Dim s As ITZP.ClsITZ99Z = Session()
                    s.p_strSchemaPath = Path.Combine(Root(), "xsd", "8888")
                    Dim imp As New ITAP.ClsITA013(s, New ITAP.ClsITA099)
-                   Dim tmp As New DataSet
-                   Dim h As DataTable = tmp.Tables.Add("OKDNH")
+                   Dim slips As New DataSet
+                   Dim h As DataTable = slips.Tables.Add("OKDNH")
                    For Each c As String In {"DNH_SYA_CD", "DNH_BST_CD", "DNH_GRP_CD", "DNH_MSE_CD", "DNH_TRI_CD", "DNH_DEN_NO", "DNH_DAT_KBN", "DNH_MSE_NM"}
                        h.Columns.Add(c, GetType(String))
                    Next
                    h.Columns.Add("DNH_NOU_DT", GetType(Integer))
-                   Dim m As DataTable = tmp.Tables.Add("OKDNM")
+                   Dim m As DataTable = slips.Tables.Add("OKDNM")
                    For Each c As String In {"DNM_SYA_CD", "DNM_BST_CD", "DNM_GRP_CD", "DNM_MSE_CD", "DNM_TRI_CD", "DNM_DEN_NO", "DNM_JAN_CD", "DNM_SHO_NM"}
                        m.Columns.Add(c, GetType(String))
                    Next
@@ -528,7 +528,7 @@ Public Class ITAPTests
                        h.Rows.Add("8888", "B", "G", d(0), "T1", d(1), d(2), "店" & d(0), 20240106)
                        m.Rows.Add("8888", "B", "G", d(0), "T1", d(1), d(3), "品" & d(3), 20240106, 1D)
                    Next
-                   GetType(ITAP.ClsITA013).GetField("dsTemp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(imp, tmp)
+                   GetType(ITAP.ClsITA013).GetField("dsTemp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(imp, slips)
                    Dim r As New List(Of String)
                    Dim ds As DataSet = Nothing
                    imp.CreateDSPicking_PLANT(ds)
