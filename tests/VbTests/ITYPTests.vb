@@ -31,7 +31,7 @@ Public Class ITYPTests
         Assert.True(code.Press("5"c))
         Assert.False(code.Press("a"c))
         Assert.False(code.Press("５"c))
-        Assert.True(code.Press(ChrW(8)))
+        Assert.True(code.Press(ControlChars.Back))
         ' 半角英数字
         Dim alnum As New CharBox With {.HankakuOnly = True, .AllowLower = True, .AllowUpper = True, .AllowNumber = True}
         Assert.True(alnum.Press("a"c) AndAlso alnum.Press("Z"c) AndAlso alnum.Press("3"c))
