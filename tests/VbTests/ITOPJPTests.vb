@@ -177,14 +177,14 @@ Public Class ITOPJPTests
                                    Dim bar As ToolBar = CType(ITOPTestApp.Ctl(frm, "ctlToolBar"), ToolBar)
                                    Dim click As Reflection.MethodInfo = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                                    click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(1))})
-                                   Dim bar2 As ScrollBar = CType(ITOPTestApp.Ctl(frm, "ctlVScrollBar"), ScrollBar)
-                                   out.Add(ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & ITOPTestApp.Ctl(frm, "txtShoCD6").Text & "|" & bar2.Maximum)
+                                   Dim scroll As ScrollBar = CType(ITOPTestApp.Ctl(frm, "ctlVScrollBar"), ScrollBar)
+                                   out.Add(ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & ITOPTestApp.Ctl(frm, "txtShoCD6").Text & "|" & scroll.Maximum)
                                    ITOPTestApp.Ctl(frm, "numSuryo1").Text = ""
-                                   bar2.Value = 2
-                                   out.Add(bar2.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & seen.Count)
+                                   scroll.Value = 2
+                                   out.Add(scroll.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text & "|" & seen.Count)
                                    ITOPTestApp.Ctl(frm, "numSuryo1").Text = "12"
-                                   bar2.Value = 2
-                                   out.Add(bar2.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text)
+                                   scroll.Value = 2
+                                   out.Add(scroll.Value & "|" & ITOPTestApp.Ctl(frm, "txtShoCD1").Text)
                                    click.Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(2))})
                                    frm.Close()
                                End Using
