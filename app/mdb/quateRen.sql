@@ -961,7 +961,7 @@ CREATE TABLE ITMTRI2 ( -- 出力側の取引先 (019 ITOPZP999 が ITMTRI と並
   TRI_DEL_F INTEGER DEFAULT 0
 );
 
--- IT1 出力系画面 (issue I7) が読み書きする表: 列はそれらの画面のコードが使う名前から。日付は数値 (YYYYMMDD / 時刻付き)
+-- IT1 出力系画面が読み書きする表: 列はそれらの画面のコードが使う名前から。日付は数値 (YYYYMMDD / 時刻付き)
 CREATE TABLE ITTSJH ( -- 仕入実績ヘッダ (005/028 ITOPEP)
   SJH_ADD_DT DATETIME,
   SJH_ADD_KBN TEXT,
