@@ -1,4 +1,4 @@
-' エラーリスト表示 (初回コミットでは未定義: clsInputProc.ViewErrList が New(エラーメッセージの ArrayList) で開く)
+' エラーリスト表示 (clsInputProc.ViewErrList が New(エラーメッセージの ArrayList) で開く)
 Public Class frmErrDisp
     Inherits System.Windows.Forms.Form
 
