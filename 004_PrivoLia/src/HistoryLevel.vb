@@ -1,5 +1,5 @@
 ' 操作履歴のレベル (setProcHistory の第3引数: 0 通常, 9 エラー。同じ画面の他の写しは数値で渡す)
-' frmV7MapSetInShipV2Struct と frmMapSetOutStruct が名前で渡すが、初回コミットでは未定義だった
+' frmV7MapSetInShipV2Struct と frmMapSetOutStruct が名前で渡す
 Public Enum enumProcType
     START = 0
     abnormal = 9
