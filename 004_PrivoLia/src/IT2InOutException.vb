@@ -1,4 +1,4 @@
-' 入出力処理の例外 (初回コミットでは未定義: 呼び出し側 287 箇所と 056_GalnoVex が使う形で補った)
+' 入出力処理の例外 (呼び出し側と 056_GalnoVex が使う形)
 ' IT2InOutException(メッセージ[, 詳細]) : 定義ファイル・データの不備
 ' IT2InOutSystemException(元の例外, メッセージ) : システムエラー (元の例外を InnerException に持つ)
 
