@@ -1,4 +1,4 @@
-' 処理中表示 (初回コミットでは未定義: clsThreadDisplay が別スレッドでモーダル表示する)
+' 処理中表示 (clsThreadDisplay が別スレッドでモーダル表示する)
 Public Class frmProcDisp
     Inherits System.Windows.Forms.Form
 
