@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 
-' 自動採番 (初回コミットでは未定義: clsV7InputProc.6 が親行の番号を取り、.7 のコミットで確定する)
+' 自動採番 (clsV7InputProc.6 が親行の番号を取り、.7 のコミットで確定する)
 ' 採番マスタ: エンジン AUTONUMBER のテーブル AUTONUMBER_MASTER、チェーンコード・ユーザコードごとに一行
 '   (列名はエンジンの getChainCodeDBColumn / getUserCodeDBColumn、AN_NOW_NUMBER 最後に払い出した番号、
 '    AN_MIN_NUMBER / AN_MAX_NUMBER 番号の範囲: MAX を超えると MIN に戻る)
