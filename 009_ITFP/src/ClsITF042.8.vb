@@ -1,5 +1,5 @@
 Partial Public Class ClsITF042
-    ' ユーザーＤＢ（ｏｕｔｄｂ）をオープンする (IT.NET Ver3.0 で MyCreateCbo に加わった呼び出し: 第一コミットに無かった)。
+    ' ユーザーＤＢ（ｏｕｔｄｂ）をオープンする (IT.NET Ver3.0 で MyCreateCbo に加わった呼び出し)。
     ' パスが空なら何もしない。開ければ閉じて True (列の一覧は呼び出し元が OUT_DBPATH の DB から読む)。
     Private Function GP_ConGetOut_General(ByVal strPath As String) As Boolean
         If Trim(strPath) = String.Empty Then Return False
