@@ -121,7 +121,7 @@ Public Class ClsITF000
                 frm = New ClsITF031(ITZ99Z, ITF099)
                 frm.ShowDialog()
             Case "Button4"
-                '計画編集 (ClsITF070 は通信起動画面 ClsITF060 の名: どこからも開かれていなかった)
+                '計画編集 (通信起動画面 ClsITF060)
                 frm = New ClsITF060(ITZ99Z, ITF099)
                 frm.ShowDialog()
             Case "Button5"
