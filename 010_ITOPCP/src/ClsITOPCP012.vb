@@ -1,4 +1,4 @@
-' ClsITOPCP012: 仕入計上 (TIYFMT) の受信・分割 (最初のコミットに無かった)。処理は ITOPEP.ClsITOPEP012 (028) のもので、
+' ClsITOPCP012: 仕入計上 (TIYFMT) の受信・分割。処理は ITOPEP.ClsITOPEP012 (028) のもので、
 ' 業務設定 ITOPCP とデータ種 TIY だけが違う。
 Public Class ClsITOPCP012
     Inherits ITOPEP.ClsITOPEP012
