@@ -1,4 +1,4 @@
-' ClsITOPJP000: 請求 (会員生協) のメニュー (最初のコミットに無かった)。ClsITOPJP099.MyClsFormShow(0) が開く。
+' ClsITOPJP000: 請求 (会員生協) のメニュー。ClsITOPJP099.MyClsFormShow(0) が開く。
 ' 005 ClsITOPEP000 と同じ形: ボタン 1-6 が 011 / 021 / 031 / 041 / 051 / 061 を開く。
 Public Class ClsITOPJP000
     Inherits ITZP.ClsITZ011
