@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 仕入計上データの受信(最初のコミットに無かったクラス)。ClsITB011 で受信し、受信ファイルを
+''' 仕入計上データの受信。ClsITB011 で受信し、受信ファイルを
 ''' ファイルIDの設定(FILE / BASELEN, IDTLINE)でレコードごとの行に分けて strOutfileName(.dt 番号 +1)に書く。
 ''' ClsITI011 と 029/051 のスケジューラが BiginDownload の後 ClsITI013.ImportData に渡す。
 ''' </summary>
