@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 仕入計上(ITIP)の共通クラス(最初のコミットに無かったクラス)。各画面・取込クラスが持ち回る。
+''' 仕入計上(ITIP)の共通クラス。各画面・取込クラスが持ち回る。
 ''' 定数と RoundDown は ITIP.vbproj の Import で各ファイルから名前だけで使う(ClsITI011 の Imports ITIP.ClsITI099 と同じ)。
 ''' </summary>
 Public Class ClsITI099
