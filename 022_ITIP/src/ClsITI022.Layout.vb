@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 仕入計上明細画面の配置。最初のコミットの Designer にはコントロールの宣言だけで InitializeComponent が無いので、
+''' 仕入計上明細画面の配置。Designer にはコントロールの宣言だけで InitializeComponent が無いので、
 ''' 宣言されたコントロールを作って並べる: 名前の末尾が数字のもの(明細行 1-9)と、その列見出し(同じ名前で数字なし)は
 ''' grpDetail の行と列に(OnLoad が grpDetail のコントロールを clcDetail に名前で登録する)、ほかは grpHeader に順に。
 ''' </summary>
