@@ -18,7 +18,7 @@ Public Class FrmV7PickAcceptDetails
 
     Inherits GarleDex.frmBaseDetailsMR
 
-    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名
     Private Const DataTBName1 As String = "Table1"
     Private Const DataTBName2 As String = "Table2"
     Private Const CRR_CODE_LIST As String = "CORRECT_REASON"
