@@ -5,7 +5,7 @@ Imports GrapeCity.Win.MultiRow
 Public Class FrmV7AcceptReturnList
     Inherits GarleDex.frmBaseListMR
 
-    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名
     Private Const c_MRDataGridName As String = "MrTmpl_List1"
     Private AddWHash As WeldeVio.IT2EXHashTable = Nothing
     Public Const ex_STR_SORT As String = "STR_SORT"
