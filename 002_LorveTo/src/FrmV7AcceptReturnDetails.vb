@@ -13,7 +13,7 @@ Imports GarleDex.clsScreenCtl
 Public Class FrmV7AcceptReturnDetails
     Inherits frmBaseDetailsMR
 
-    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名
     Private Const GRID_NAME As String = "mrTmpl_Details1"
     Private MyDefaultTemplate As GrapeCity.Win.MultiRow.Template = Nothing
     Public Const ex_AL_INDEX As String = "AL_INDEX"
