@@ -7,7 +7,7 @@ Imports GrapeCity.Win.MultiRow
 Public Class FrmV7PickAcceptList
     Inherits GarleDex.frmBaseListMR
 
-    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名(宣言のなかった定数)
+    ' 画面定義XML(EXTRA)のキー名・グリッド名・テーブル名
     Private Const MRDataGridName As String = "MrTmpl_List1"
     Private Const DataTBName As String = "Table1"
     Private Const c_CODE_LIST_ID As String = "PICK_DIFF"
