@@ -1,4 +1,4 @@
-' 受領・返品画面が使い、どこにも宣言のなかった区分名。値は呼び出し側の意味から:
+' 受領・返品画面が使う区分名。値は呼び出し側の意味から:
 ' CcmbTextMode.JapanName は IT2EXCcmbBox.TextMode の値（054 の同じ判定は 2）、CcmbSortOrder は
 ' IT2EXCcmbBox.MySorted の引数（1:降順・空白先頭、0:昇順）、PROC_HISTORY_NO は履歴の状態
 ' （FrmV7SubMenuSHR は 0 と 9 を渡す）。CHAIN_TYPE.JOLY_DEF はどの呼び出し側も番号を決めていない
