@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' 売掛データ作成：初版に呼び出しだけがあった処理（受領・出荷の売掛ヘッダ／明細の登録と更新、返品の反映、
+' 売掛データ作成の処理（受領・出荷の売掛ヘッダ／明細の登録と更新、返品の反映、
 ' 出荷の状況）。登録はエンジンの executeDataRow（値は行に入れ、SQL はエンジンが組む）、更新は引数付き SQL。
 Partial Public Class CreateCreditSaleData
 
