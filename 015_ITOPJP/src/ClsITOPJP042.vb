@@ -1122,9 +1122,9 @@ lmp_ConOnly02:
 
         Catch ex As Exception
             ' Any exception returns False, which makes ControlProc roll back.
-            If ITO99Z IsNot Nothing AndAlso CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleRdr IsNot Nothing Then
-                CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleRdr.Close()
-                CType(ITO99Z, ITZP.ClsITZ99Z).p_ITZ09D.p_oleRdr = Nothing
+            If ITO99Z IsNot Nothing AndAlso ITO99Z.p_ITZ09D.p_oleRdr IsNot Nothing Then
+                ITO99Z.p_ITZ09D.p_oleRdr.Close()
+                ITO99Z.p_ITZ09D.p_oleRdr = Nothing
             End If
             MsgBox(ex.ToString)
             Return False
