@@ -1,4 +1,4 @@
-' ClsITOPEP021 の InitializeComponent (最初のコミットに無かった: 005 / 028 とも呼ぶだけ)。
+' ClsITOPEP021 の InitializeComponent (028 の ClsITOPEP021 が呼ぶ)。
 ' 028 の 021.vb / 021.Designer.vb / 021.2.Designer.vb の部品を配置する。行は 21 行、022 のデザイナと同じ作り。
 Partial Class ClsITOPEP021
 
