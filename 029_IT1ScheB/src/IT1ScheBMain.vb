@@ -1,4 +1,4 @@
-' IT1ScheBMain: IT1ScheB.exe の入口 (最初のコミットに無かった)。067 SelsaLia が 12 個の引数
+' IT1ScheBMain: IT1ScheB.exe の入口。067 SelsaLia が 12 個の引数
 ' (startFlg chainCode chainName userCode userName jobTimeH jobTimeM jobID jobName jobPrint jobFileOutPath jobqXmlPath)
 ' で起動する。048 IT2ScheBMain と同じ流れで clsBatchProc.JobProc を実行し、結果 0/1/90 を JOBQ に書いて終了コードで返す。
 Module IT1ScheBMain
