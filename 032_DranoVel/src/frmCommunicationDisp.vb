@@ -1,4 +1,4 @@
-' 通信中表示 (初回コミットでは未定義: clsThreadDisplay が別スレッドでモーダル表示し、終われば閉じる)
+' 通信中表示 (clsThreadDisplay が別スレッドでモーダル表示し、終われば閉じる)
 Public Class frmCommunicationDisp
     Inherits System.Windows.Forms.Form
 
