@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 Imports System.Reflection
 
 ''' <summary>
-''' quateRen 現場版メインメニュー（最初のコミットに無かったフォーム。quateRen.Main が SYSTEM = "G" で開く）。
+''' quateRen 現場版メインメニュー（quateRen.Main が SYSTEM = "G" で開く）。
 ''' チェーン（ITMBST）と取引先（ITMTRI）を選び、各部品のメニュー画面または起動クラスを開く。
 ''' </summary>
 Public Class quateRenGM

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' quateRen 本社版メインメニュー（最初のコミットに無かったフォーム。quateRen.Main が SYSTEM = "T" で開く）。
+''' quateRen 本社版メインメニュー（quateRen.Main が SYSTEM = "T" で開く）。
 ''' 部品の開き方は現場版と同じ（quateRenGM.MenuTable）。
 ''' </summary>
 Public Class quateRenTM
