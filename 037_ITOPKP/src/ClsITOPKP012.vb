@@ -1,4 +1,4 @@
-' ClsITOPKP012 / ClsITOPKP098 (最初のコミットに無かった): 買掛データ受信のダウンロード・分割と、その共通情報。
+' ClsITOPKP012 / ClsITOPKP098: 買掛データ受信のダウンロード・分割と、その共通情報。
 ' 028 ITOPEP の ClsITOPEP012 / ClsITOPEP098 と同じクラス。業務設定 ITOPKP、データ種 TPA で使う。
 Public Class ClsITOPKP012
     Inherits ITOPEP.ClsITOPEP012
