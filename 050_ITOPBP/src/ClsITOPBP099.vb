@@ -1,4 +1,4 @@
-' ClsITOPBP099 (最初のコミットに無かった): ITOPBP の起動クラス。021 / 022 が宣言するだけで、メンバは呼ばれない。
+' ClsITOPBP099: ITOPBP の起動クラス。021 / 022 が宣言するだけで、メンバは呼ばれない。
 ' MyClsFormShow の番号は画面の番号: 11 = リスト発行 (CLSITOPBP011)、21 = 連携データ作成 (ClsITOPBP021)。
 Public Class ClsITOPBP099
 
