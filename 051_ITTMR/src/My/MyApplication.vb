@@ -1,4 +1,4 @@
-' 起動フォームの設定 (最初のコミットに無かった: 元のプロジェクトはアプリケーション フレームワークで ClsITTMR000 を起動フォームにしていた)
+' 起動フォームの設定 (元のプロジェクトはアプリケーション フレームワークで ClsITTMR000 を起動フォームにしていた)
 Namespace My
 
     Partial Friend Class MyApplication
