@@ -19,7 +19,7 @@ Public Class ClsITTMR000
     Private datFrom As DateTime = Now
     Private blnSuccess As Boolean = False
     Private strNow As String
-    Private MyDeBugMode As Boolean = False      'デバッグ表示 (受信の開始・終了を MsgBox で示す。宣言が無かった: 通常は表示しない)
+    Private MyDeBugMode As Boolean = False      'デバッグ表示 (受信の開始・終了を MsgBox で示す。通常は表示しない)
 #End Region
 
     Public Sub New()
