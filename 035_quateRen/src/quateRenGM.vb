@@ -91,9 +91,9 @@ Public Class quateRenGM
         Me.Text = "quateRen/AE 現場版"
     End Sub
 
-    Public Sub New(ByVal processId As String)
+    Public Sub New(ByVal chainCode As String)
         Me.New()
-        strStartChainCode = processId
+        strStartChainCode = chainCode
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
