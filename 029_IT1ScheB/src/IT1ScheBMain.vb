@@ -38,18 +38,18 @@ Module IT1ScheBMain
             End If
 
             '引数格納
-            startFlg = CStr(CmdArgs(0)).Replace(c_DUMMY, "")
-            chainCode = CStr(CmdArgs(1)).Replace(c_DUMMY, "")
-            chainName = CStr(CmdArgs(2)).Replace(c_DUMMY, "")
-            userCode = CStr(CmdArgs(3)).Replace(c_DUMMY, "")
-            userName = CStr(CmdArgs(4)).Replace(c_DUMMY, "")
-            jobTimeH = CStr(CmdArgs(5)).Replace(c_DUMMY, "")
-            jobTimeM = CStr(CmdArgs(6)).Replace(c_DUMMY, "")
-            jobID = CStr(CmdArgs(7)).Replace(c_DUMMY, "")
-            jobName = CStr(CmdArgs(8)).Replace(c_DUMMY, "")
-            jobPrint = CStr(CmdArgs(9)).Replace(c_DUMMY, "")
-            jobFileOutPath = CStr(CmdArgs(10)).Replace(c_DUMMY, "")
-            jobqXmlPath = CStr(CmdArgs(11)).Replace(c_DUMMY, "")
+            startFlg = CmdArgs(0).Replace(c_DUMMY, "")
+            chainCode = CmdArgs(1).Replace(c_DUMMY, "")
+            chainName = CmdArgs(2).Replace(c_DUMMY, "")
+            userCode = CmdArgs(3).Replace(c_DUMMY, "")
+            userName = CmdArgs(4).Replace(c_DUMMY, "")
+            jobTimeH = CmdArgs(5).Replace(c_DUMMY, "")
+            jobTimeM = CmdArgs(6).Replace(c_DUMMY, "")
+            jobID = CmdArgs(7).Replace(c_DUMMY, "")
+            jobName = CmdArgs(8).Replace(c_DUMMY, "")
+            jobPrint = CmdArgs(9).Replace(c_DUMMY, "")
+            jobFileOutPath = CmdArgs(10).Replace(c_DUMMY, "")
+            jobqXmlPath = CmdArgs(11).Replace(c_DUMMY, "")
 
             clsHistory.CHAIN_CODE = chainCode
             clsHistory.CHAIN_NAME = chainName
