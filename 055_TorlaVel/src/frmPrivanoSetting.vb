@@ -64,8 +64,7 @@ Public Class frmPrivanoSetting
             txtUserNo.Text = userXml.getUserNo()
             Dim userVer As Hashtable = userXml.getBmsVer()
             For Each dataID As Object In commXml.AryLstDataID
-                Dim i As Integer = grdData.Rows.Add()
-                Dim row As DataGridViewRow = grdData.Rows(i)
+                Dim row As DataGridViewRow = grdData.Rows(grdData.Rows.Add())
                 Dim cmb As DataGridViewComboBoxCell = CType(row.Cells("BMS_VER"), DataGridViewComboBoxCell)
                 For Each ver As Object In CType(commXml.HashBmsVer(dataID), ArrayList)
                     cmb.Items.Add(CStr(ver))
