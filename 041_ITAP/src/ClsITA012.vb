@@ -1,4 +1,4 @@
-' ClsITA012: 受信データのダウンロード・分割 (最初のコミットに無かった)。ITOPEP.ClsITOPEP012 (028) と同じクラスなので継承し、
+' ClsITA012: 受信データのダウンロード・分割。ITOPEP.ClsITOPEP012 (028) と同じクラスなので継承し、
 ' 業務設定 ITAP だけを替える (ClsITOPCP012 / ClsITOPKP012 と同じ形)。ITAP のコードにデータ種 (Neo の DATA_ID) は無い。
 ' ダウンロード (BiginDownload) は ClsITA012.2。
 Public Partial Class ClsITA012
