@@ -1,4 +1,4 @@
-' ClsITA099: ITAP の共通ヘルパー (最初のコミットに無かった)。005 ITOPEP.ClsITOPEP098 と同じクラスなので継承し、
+' ClsITA099: ITAP の共通ヘルパー。005 ITOPEP.ClsITOPEP098 と同じクラスなので継承し、
 ' ITAP だけが使う p_intDISP_Num とツールバーボタン用の SetHeaderProp を加える。
 Imports System.Data
 
