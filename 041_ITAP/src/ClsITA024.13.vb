@@ -1,4 +1,4 @@
-' ClsITA024 の InitializeComponentPart5 (最初のコミットに無かった): Part2-4 が名前・位置を与えていない明細のコントロール
+' ClsITA024 の InitializeComponentPart5: Part2-4 が名前・位置を与えていない明細のコントロール
 ' (見出しラベルと 5 行目の単位は近い写しの ITCP ClsPRISATRO071.7 と同じ、出荷済みの印は 62 ドットおきの行、出荷区分は表示しない)、
 ' ツールバーとフォーム自身の設定。ClsITA023 (NSK 以外の同じ画面) の末尾と同じ形で、コードが使うコントロールだけ。
 Partial Public Class ClsITA024
