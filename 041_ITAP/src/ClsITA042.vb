@@ -1,4 +1,4 @@
-' ClsITA042: ピッキングリスト (チェーンモード 1 / 7、PICK_KBN=1)。最初のコミットに無かった:
+' ClsITA042: ピッキングリスト (チェーンモード 1 / 7、PICK_KBN=1)。
 ' 同じ画面 ClsITA041 (商品×店舗 / 商品別ピッキングリスト) に結ぶ。
 Public Class ClsITA042
     Inherits ClsITA041
