@@ -11,7 +11,7 @@ Partial Public Class ClsITA013
     '================================================================================
     ' チェック
     '================================================================================
-    ' チェーンモード 9 の整合性チェック (最初のコミットに無かった): 同じチェック LPblnCheck_Joyful に結ぶ
+    ' チェーンモード 9 の整合性チェック: 同じチェック LPblnCheck_Joyful に結ぶ
     Private Function LPblnCheck_RensaRix(ByRef ds As DataSet) As Boolean
         Return LPblnCheck_Joyful(ds)
     End Function
