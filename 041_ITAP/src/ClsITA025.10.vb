@@ -1,4 +1,4 @@
-' ClsITA025 の InitializeComponent (最初のコミットに無かった): フィールド宣言に並ぶコントロールを作り、
+' ClsITA025 の InitializeComponent: フィールド宣言に並ぶコントロールを作り、
 ' 名前 (設定ファイルとコードが名前で引く) と入れ物 (grpHeader / grpDetail / grpDen、ツールバーのボタン順は
 ' コードの Buttons.IndexOf どおり) を与える。位置は明細を行ごとに並べただけの素の配置。
 Partial Public Class ClsITA025
