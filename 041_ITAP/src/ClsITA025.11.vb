@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports ITYP
 
-' ClsITA025 の最初のコミットに無かったメンバー: 伝票の読込 (LPblnReadDB)・表示 (LPsubDisplay) と、
+' ClsITA025 のメンバー: 伝票の読込 (LPblnReadDB)・表示 (LPsubDisplay) と、
 ' 更新の SQL (LPstrSQLDSSDel / DSSIns / DSHUpd / DSMUpd)。SQL の三つは同じ ITTDSH / DSM / DSS を直す
 ' ClsITA024 のものと同じ形 (DSSDel だけは、この画面では一伝票分をその伝票の見出し行で消す)。
 Partial Public Class ClsITA025
