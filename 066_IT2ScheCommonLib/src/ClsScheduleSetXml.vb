@@ -1,6 +1,6 @@
 ''' <summary>
 ''' スケジュール設定XML（SCHEDULE_SET.xml）。DEFINE / SCHEDULE の形は clsScheduleJobqXml と同じ
-''' （JOB_STATUS・開始終了時刻なし）。初回の欠落部品として、呼び出し元の使う形で書いたもの。
+''' （JOB_STATUS・開始終了時刻なし）。
 ''' </summary>
 Public Class clsScheduleSetXml
 
