@@ -1,5 +1,5 @@
 ''' <summary>
-''' ジョブ詳細画面（初回になかった画面）：JOBQの1行を項目名と値で表示する。
+''' ジョブ詳細画面：JOBQの1行を項目名と値で表示する。
 ''' </summary>
 Public Class FrmDetails
     Inherits System.Windows.Forms.Form
