@@ -2,7 +2,7 @@ Imports System.IO
 Imports IT2ScheCommonLib
 
 ''' <summary>
-''' ジョブ登録画面（初回になかった画面）：SCHEDULE_SET.xml に1ジョブを追加する。
+''' ジョブ登録画面：SCHEDULE_SET.xml に1ジョブを追加する。
 ''' </summary>
 Public Class FrmRegistration
     Inherits System.Windows.Forms.Form
