@@ -59,8 +59,6 @@ Public Class clsDLLcontrol
         {"77", "", "IT2InvoicePayment.FrmV7InvoiceFixSend, IT2InvoicePayment"},
         {"93", "CaltaLin.FrmSupport, CaltaLin", "CaltaLin.FrmV7Support, CaltaLin"}}
 
-    Public Const MENU_ALL_HISTORY As Integer = 92
-
     Public Sub New(ByVal paraInfo As IT2ShareInfo.clsShareInfo)
         info = paraInfo
     End Sub
@@ -82,7 +80,7 @@ Public Class clsDLLcontrol
     ''' <summary>番号の画面を作る。部品が無い番号は Nothing。</summary>
     Public Function getMenuForm(ByVal menuNo As Integer) As Form
         '全履歴照会（全チェーン）
-        If menuNo = MENU_ALL_HISTORY Then
+        If menuNo = clsIT2SystemStart.ExtraMenuNameKind.SHOW_HISTORY Then
             If info.CHAIN_BMS_SYSTEM = 7 Then
                 Return New IT2History.FrmV7History(info.DBECTL, info.HISTORY_DBCTL_OBJECT, info.CHAIN_CODE, info.DIR_XML)
             End If
