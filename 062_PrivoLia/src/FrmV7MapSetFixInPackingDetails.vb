@@ -424,7 +424,7 @@ Public Class FrmV7MapSetFixInPackingDetails
     ''-----------------------------------------------------------------------------
     Private Sub btnToR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToR.Click
         Dim strStart As Integer
-        Dim strAZttr As Integer
+        Dim strAttr As Integer
         Dim strFewLen As Integer
         Try
             Dim tmpTreenode As TreeNode
@@ -437,7 +437,7 @@ Public Class FrmV7MapSetFixInPackingDetails
 
             ''設定値の読取り（画面の値は変えない）
             Integer.TryParse(Me.txtLength.Text, strStart)
-            Integer.TryParse(Me.cboAttribute.SelectedIndex, strAZttr)
+            Integer.TryParse(Me.cboAttribute.SelectedIndex, strAttr)
             Integer.TryParse(Me.txtFewLen.Text, strFewLen)
 
             ''必須項目の場合に削除できないようにする
@@ -698,7 +698,7 @@ Public Class FrmV7MapSetFixInPackingDetails
     ''-----------------------------------------------------------------------------
     Private Sub TreeView2_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeView2.DragDrop
         Dim strStart As Integer
-        Dim strAZttr As Integer
+        Dim strAttr As Integer
         Dim strFewLen As Integer
         Try
             Dim targetNode As TreeNode
@@ -725,7 +725,7 @@ Public Class FrmV7MapSetFixInPackingDetails
 
                 ''設定値の読取り（画面の値は変えない）
                 Integer.TryParse(Me.txtLength.Text, strStart)
-                Integer.TryParse(Me.cboAttribute.SelectedIndex, strAZttr)
+                Integer.TryParse(Me.cboAttribute.SelectedIndex, strAttr)
                 Integer.TryParse(Me.txtFewLen.Text, strFewLen)
 
                 targetIndex = 0
