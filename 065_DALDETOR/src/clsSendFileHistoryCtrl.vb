@@ -63,8 +63,7 @@ Public Class clsSendFileHistoryCtrl
     '----------------------------------------------------------------------
     Public Function getUserDataDataTable() As DataRow()
         Try
-            Dim tbl As DataTable = dsXML.Tables(TABLE_NAME)
-            Return (From r As DataRow In tbl.Rows
+            Return (From r As DataRow In dsXML.Tables(TABLE_NAME).Rows
                     Where CStr(r(COL_USER_CODE)) = info.USER_CODE
                     Order By CDate(r(COL_SEND_TIME)) Descending).ToArray()
         Catch ex As Exception
