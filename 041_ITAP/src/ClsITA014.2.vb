@@ -37,9 +37,9 @@ Partial Public Class ClsITA014
             strSQL = strSQL & C_CRLF & "FROM ITMSHO"
             ' The product is found by company, supplier and product code. The UPDATE below uses
             ' the same three keys, so both must stay in step.
-            strSQL = strSQL & C_CRLF & "WHERE SHO_SYA_CD = '" & .ReSNGL(CStr(drM("DSM_SYA_CD") & "")) & "'"
-            strSQL = strSQL & C_CRLF & "AND   SHO_TRI_CD = '" & .ReSNGL(CStr(drM("DSM_TRI_CD") & "")) & "'"
-            strSQL = strSQL & C_CRLF & "AND   SHO_SHO_CD = '" & .ReSNGL(CStr(drM("DSM_SHO_CD") & "")) & "'"
+            strSQL = strSQL & C_CRLF & "WHERE SHO_SYA_CD = '" & .ReSNGL(drM("DSM_SYA_CD") & "") & "'"
+            strSQL = strSQL & C_CRLF & "AND   SHO_TRI_CD = '" & .ReSNGL(drM("DSM_TRI_CD") & "") & "'"
+            strSQL = strSQL & C_CRLF & "AND   SHO_SHO_CD = '" & .ReSNGL(drM("DSM_SHO_CD") & "") & "'"
 
             'SQL実行
             If Not ITZ99Z.p_ITZ09D.OpenReader(ITZ99Z.p_ITZ09D.p_oleRdr, strSQL) Then
@@ -172,9 +172,9 @@ Partial Public Class ClsITA014
                 strSQL = strSQL & LPstrEditUpdSQL(blnRetDB, "DSM_BAN_SU", "SHO_FIL_NUM2", drM, False, True)
 
                 'キー条件
-                strSQL = strSQL & C_CRLF & "WHERE SHO_SYA_CD = '" & .ReSNGL(CStr(drM("DSM_SYA_CD") & "")) & "'"
-                strSQL = strSQL & C_CRLF & "AND   SHO_TRI_CD = '" & .ReSNGL(CStr(drM("DSM_TRI_CD") & "")) & "'"
-                strSQL = strSQL & C_CRLF & "AND   SHO_SHO_CD = '" & .ReSNGL(CStr(drM("DSM_SHO_CD") & "")) & "'"
+                strSQL = strSQL & C_CRLF & "WHERE SHO_SYA_CD = '" & .ReSNGL(drM("DSM_SYA_CD") & "") & "'"
+                strSQL = strSQL & C_CRLF & "AND   SHO_TRI_CD = '" & .ReSNGL(drM("DSM_TRI_CD") & "") & "'"
+                strSQL = strSQL & C_CRLF & "AND   SHO_SHO_CD = '" & .ReSNGL(drM("DSM_SHO_CD") & "") & "'"
 
                 If blnRetDB Then
                     Return strSQL
