@@ -218,16 +218,16 @@ Public Class ClsITF060
 
     Public Function LPstrErr_Msg(ByVal strProcMode As String) As String
 
-        Dim stdDev As String
+        Dim strSR_KBN As String
         Dim strSQL As String
         Dim strCmpCD As String
-        stdDev = IIf(strProcMode = "SND", "2", "1")
+        strSR_KBN = IIf(strProcMode = "SND", "2", "1")
         strSQL = "SELECT ITCCMH.CMH_CMP_CD FROM ITCCMH "
         ' Doubling single quotes keeps a code containing an apostrophe from ending the SQL literal
         ' early.
         strSQL = strSQL & " WHERE ITCCMH.CMH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
         strSQL = strSQL & " AND ITCCMH.CMH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
-        strSQL = strSQL & " AND ITCCMH.CMH_SR_KBN = '" & stdDev & "'" & vbCrLf
+        strSQL = strSQL & " AND ITCCMH.CMH_SR_KBN = '" & strSR_KBN & "'" & vbCrLf
         strSQL = strSQL & " AND ITCCMH.CMH_ADD_DT = "
         ' The subquery takes the latest add date for the company and partner in either direction.
         ' If that latest row is for the other direction, nothing is read and the generic error is
