@@ -9,8 +9,7 @@ Partial Public Class ClsITZ09H
         If strNum = String.Empty Then Return strNum
         Dim intDigit As Integer = AscW(Right(strNum, 1)) - AscW("0")
         If intDigit < 0 OrElse intDigit > 9 Then Return strNum
-        Dim strTbl As String = If(strSign = "-", S9E_MINUS, S9E_PLUS)
-        Return Left(strNum, Len(strNum) - 1) & strTbl.Chars(intDigit)
+        Return Left(strNum, Len(strNum) - 1) & If(strSign = "-", S9E_MINUS, S9E_PLUS).Chars(intDigit)
     End Function
 
     ' 最終桁に符号を重ねた数字列を数値にする
