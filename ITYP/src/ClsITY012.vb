@@ -14,8 +14,7 @@ Public Class ClsITY012
     Public Property ValueText As Decimal
         Get
             Dim decVal As Decimal
-            Dim strVal As String = Me.Text.Replace(",", "").Trim()
-            If Decimal.TryParse(strVal, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, decVal) Then Return decVal
+            If Decimal.TryParse(Me.Text.Replace(",", "").Trim(), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, decVal) Then Return decVal
             Return 0D
         End Get
         Set(ByVal value As Decimal)
