@@ -377,7 +377,7 @@ Public Class ClsITF052
 	'outside Trn出力
 	Public Function ExportOutSideData() As Boolean
 		' A table error sets this to False, so the function returns False.
-		Dim dblException As Boolean = True
+		Dim blnResult As Boolean = True
 		Dim objITO99Z As ITOP.ClsITO99Z
 		Dim strDBPath, tmpStr As String
 		Dim arrFilter() As DataRow = Nothing
@@ -489,14 +489,14 @@ Public Class ClsITF052
 			' already written stay on disk.
 			MsgBox(ex.ToString)
 			ITZ99Z.WriteLog("ClsITF052", "ExportOutSideData", ex.Message)
-			dblException = False
+			blnResult = False
 		End Try
 
 		' Closes the external connection after the loop ends, whether or not a table failed.
 		objITO99Z.p_ITZ09D.p_oleCon.Close()
 		objITO99Z = Nothing
 
-		If dblException Then
+		If blnResult Then
 			Return True
 		Else
 			Return False
