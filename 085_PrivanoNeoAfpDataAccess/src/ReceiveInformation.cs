@@ -16,9 +16,6 @@ namespace Privano.Neo.Afp.DataAccess
     {
         #region Nested Types
 
-        /// <summary>
-        /// 受信情報ファイル列
-        /// </summary>
         /// <summary>DataFiles が受信情報の行から読む列（受信したデータ名と、受信後の手順が書いたデータ名）。</summary>
         public enum Index
         {
@@ -26,6 +23,9 @@ namespace Privano.Neo.Afp.DataAccess
             OutputDataFileName = Columns.DecompressedDataFileName
         }
 
+        /// <summary>
+        /// 受信情報ファイル列
+        /// </summary>
         public enum Columns
         {
             /// <summary>
