@@ -130,14 +130,14 @@ namespace Privano.Neo.Afp.DataAccess
             
         }
 
+        /// <summary>GetStateWord の並び（0 = 通常（未処理）、1 = 処理停止）。</summary>
+        public enum specifiedStateIndex { Normal = 0, Suspended = 1 }
+
         /// <summary>
         /// 状態に対応する文字列の配列で返す
         /// </summary>
         /// <returns>文字列の配列</returns>
         /// <remarks>内容はResourcesから取得。</remarks>
-        /// <summary>GetStateWord の並び（0 = 通常（未処理）、1 = 処理停止）。</summary>
-        public enum specifiedStateIndex { Normal = 0, Suspended = 1 }
-
         public string[] GetStateWord()
         {
             Logging.DebugBegan();
