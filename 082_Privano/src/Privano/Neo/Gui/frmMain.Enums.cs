@@ -52,11 +52,7 @@ namespace Privano.Neo.Gui
             ,
             FileMonitor
             ,
-            // 呼び出し元の別の名前（綴り違い・利用者の受信データボックス・実行前の検査の対象）
-            RecieveBox = ReceiveBox
-            ,
-            RecieveFile = ReceiveFile
-            ,
+            // 呼び出し元の別の名前（利用者の受信データボックス・実行前の検査の対象）
             ReceiveDatabox = User
             ,
             FileSettings = SendFile

@@ -666,7 +666,7 @@ namespace Privano.Neo.Gui
                     if (!isSendFlag)
                     {
                         //ファイル送受信再実行
-                        if (!checkSchema("Edit", (file.ToUpper().Equals("BOX")) ? SelectedType.RecieveBox : SelectedType.RecieveFile, protocolType, user, file, string.Empty))
+                        if (!checkSchema("Edit", (file.ToUpper().Equals("BOX")) ? SelectedType.ReceiveBox : SelectedType.ReceiveFile, protocolType, user, file, string.Empty))
                         {
                             return;
                         }
