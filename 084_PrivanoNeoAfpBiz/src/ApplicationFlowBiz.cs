@@ -981,8 +981,8 @@ namespace Privano.Neo.Afp.Biz
                 entry.Mode = StaticData.Mode.Equals(Parameters.ModeOptionValues.Force.ToString()) ? Parameters.ModeOptionValues.Force : Parameters.ModeOptionValues.Start;
                 entry.ModeOnStarting = entry.Mode.ToString();
                 entry.OutFile = StaticData.OutFile;
-                // Jxc reads ReceiveType as Restart or Continue, and every other protocol reads it
-                // as Specified or Normal.
+                // Jxc reads ReceiveType as Restart or Start, and every other protocol reads it
+                // as Specified or All.
                 if (StaticData.Protocol.Equals(Common.Protocol.Jxc.ToString()))
                 {
                     entry.ReceiveType = StaticData.ReceiveType.Equals(Parameters.ReceiveTypeOptionValues.Restart.ToString()) ? Parameters.ReceiveTypeOptionValues.Restart : Parameters.ReceiveTypeOptionValues.Start;
