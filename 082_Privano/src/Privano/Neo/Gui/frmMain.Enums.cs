@@ -9,8 +9,8 @@ namespace Privano.Neo.Gui
     public partial class frmMain : Form
     {
         /// <summary>
-        /// Kinds of menu resource; the intro says the set used is chosen by licence edition. The
-        /// shown code gives no numeric values, so members take their declaration order.
+        /// Kinds of menu resource; the set used is chosen by licence edition. The members have
+        /// no numeric values, so they take their declaration order.
         /// </summary>
         private enum ResourceType
         {
