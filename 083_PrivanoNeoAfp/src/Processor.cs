@@ -98,8 +98,8 @@ namespace Privano.Neo.Afp
 					isParamsError = !isParametersCorrect();
 					if (isParamsError)
 					{
-						// A help request ends with exit code NoExecutionSuccess and gets no
-						// failure record. This assumes that value is 0, which is not shown here.
+						// A help request ends with exit code NoExecutionSuccess (0) and gets no
+						// failure record.
 						if (Environment.ExitCode != 0)
 						{
 							DataAccess.StaticData.PutFailureOfChild("20201007", Environment.ExitCode,
