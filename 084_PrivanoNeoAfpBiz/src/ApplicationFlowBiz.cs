@@ -348,7 +348,7 @@ namespace Privano.Neo.Afp.Biz
             ErrorList el;
             ClassesV1.ApplicationFlow applicationFlowV1;
             UserProgram userProgram;
-            ClassesV1.Any androidConvert;
+            ClassesV1.Any anyConvert;
             ClassesV1.Com comConvert;
             ClassesV1.Merge mergeConvert;
 
@@ -365,8 +365,8 @@ namespace Privano.Neo.Afp.Biz
                 this.el.Add(new ErrorInfoEx(string.Empty, el.GetMessages(), this.getControlName(entity, "IsFirstActive")));
             }
 
-            androidConvert = (ClassesV1.Any)applicationFlowV1.Sequence.Applications[1];
-            AnySetting anySetting1 = new AnySetting(applicationFlowV1, androidConvert);
+            anyConvert = (ClassesV1.Any)applicationFlowV1.Sequence.Applications[1];
+            AnySetting anySetting1 = new AnySetting(applicationFlowV1, anyConvert);
             el = anySetting1.Check();
             if (0 < el.Count)
             {
@@ -391,8 +391,8 @@ namespace Privano.Neo.Afp.Biz
                 this.el.Add(new ErrorInfoEx(string.Empty, el.GetMessages(), this.getControlName(entity, "IsThirdActive")));
             }
 
-            androidConvert = (ClassesV1.Any)applicationFlowV1.Sequence.Applications[3];
-            AnySetting anySetting2 = new AnySetting(applicationFlowV1, androidConvert);
+            anyConvert = (ClassesV1.Any)applicationFlowV1.Sequence.Applications[3];
+            AnySetting anySetting2 = new AnySetting(applicationFlowV1, anyConvert);
             el = anySetting2.Check();
             if (0 < el.Count)
             {
