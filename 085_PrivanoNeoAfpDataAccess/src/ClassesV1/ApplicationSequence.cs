@@ -2179,9 +2179,9 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                 // Columns come from the embedded schema. Rows are filled by position: 0 is active,
                 // 1 is type, 2 is name and 3 is an empty value. The schema must keep this column
                 // order.
-                using (System.IO.Stream seed = Utility.GetResourceStream("ApplicationsListPath"))
+                using (System.IO.Stream schemaStream = Utility.GetResourceStream("ApplicationsListPath"))
                 {
-                    _applicationList.ReadXmlSchema(seed);
+                    _applicationList.ReadXmlSchema(schemaStream);
                 }
             }
             catch (Exception exp)
