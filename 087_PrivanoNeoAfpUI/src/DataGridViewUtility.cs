@@ -94,13 +94,13 @@ namespace Privano.Neo.Afp.UI {
         /// <param name="fore">Foreground color</param>
         /// <param name="back">Background color</param>
         public static void SetColorOnlyColumns(DataGridView dgv, String columnIndex, bool test, Color fore, Color back) {
-            bool foo;
+            bool cellValue;
             foreach (DataGridViewRow row in dgv.Rows) {
                 // Convert.ToString turns a null cell value into an empty string and TryParse then
-                // leaves foo false, so with test false, rows holding null, empty or non-boolean
+                // leaves cellValue false, so with test false, rows holding null, empty or non-boolean
                 // text are colored as well as rows holding "False".
-                bool.TryParse(Convert.ToString(row.Cells[columnIndex].Value), out foo);
-                if (foo == test) {
+                bool.TryParse(Convert.ToString(row.Cells[columnIndex].Value), out cellValue);
+                if (cellValue == test) {
                     SetColor(row, fore, back);
                 }
             }
