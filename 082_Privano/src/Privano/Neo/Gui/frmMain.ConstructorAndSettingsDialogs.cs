@@ -149,7 +149,7 @@ namespace Privano.Neo.Gui
         private void showOperationLogViewer()
         {
             Logging.DebugBegan();
-            var oregionfrmOperationLogViewer = new frmOperationLogViewer
+            var operationLogViewer = new frmOperationLogViewer
             {
                 StartPosition = FormStartPosition.CenterParent,
                 ColorSelectRow = _ColorSelectRow,
@@ -179,8 +179,8 @@ namespace Privano.Neo.Gui
             };
             // A form shown with ShowDialog is not disposed when it closes, so it is disposed here
             // by hand.
-            oregionfrmOperationLogViewer.ShowDialog();
-            oregionfrmOperationLogViewer.Dispose();
+            operationLogViewer.ShowDialog();
+            operationLogViewer.Dispose();
         }
 
         #endregion
