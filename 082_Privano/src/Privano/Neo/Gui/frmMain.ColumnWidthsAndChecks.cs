@@ -36,42 +36,42 @@ namespace Privano.Neo.Gui
                 // read below are content-fitted. The mode must go back to None before widths are
                 // assigned, or the grid would override them.
                 this.dgvMaintenanse.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells;
-                int num2 = this.dgvMaintenanse.Columns["fmStatusCode"].Width;
-                int num3 = this.dgvMaintenanse.Columns["fmReceiveDateTime"].Width;
-                int num4 = this.dgvMaintenanse.Columns["fmSendOrReceiveType"].Width;
-                int num5 = this.dgvMaintenanse.Columns["fmUserName"].Width;
-                int num6 = this.dgvMaintenanse.Columns["fmFlowName"].Width;
-                int num7 = this.dgvMaintenanse.Columns["fmFileName"].Width;
-                int num8 = this.dgvMaintenanse.Columns["fmInputDataFileName"].Width;
-                int num9 = this.dgvMaintenanse.Columns["fmProtocolName"].Width;
+                int statusColumnWidth = this.dgvMaintenanse.Columns["fmStatusCode"].Width;
+                int receiveDateTimeColumnWidth = this.dgvMaintenanse.Columns["fmReceiveDateTime"].Width;
+                int sendOrReceiveTypeColumnWidth = this.dgvMaintenanse.Columns["fmSendOrReceiveType"].Width;
+                int userColumnWidth = this.dgvMaintenanse.Columns["fmUserName"].Width;
+                int flowColumnWidth = this.dgvMaintenanse.Columns["fmFlowName"].Width;
+                int fileColumnWidth = this.dgvMaintenanse.Columns["fmFileName"].Width;
+                int inputDataFileNameColumnWidth = this.dgvMaintenanse.Columns["fmInputDataFileName"].Width;
+                int protocolColumnWidth = this.dgvMaintenanse.Columns["fmProtocolName"].Width;
                 this.dgvMaintenanse.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None;
 
                 // UI.Utilitiy.SetColumnWidth receives the saved width and the content-fitted
                 // width. fmInputDataFileName is not set here because it is derived below.
                 if(isLoad) {
-                	this.dgvMaintenanse.Columns["fmStatusCode"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.StatusColumnWidth), num2);
-                	this.dgvMaintenanse.Columns["fmSendOrReceiveType"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.SendOrReceiveTypeColumnWidth), num4);
-                	this.dgvMaintenanse.Columns["fmReceiveDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.ReceiveDateTimeColumnWidth), num3);
-                	this.dgvMaintenanse.Columns["fmUserName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.UserColumnWidth), num5);
-                	this.dgvMaintenanse.Columns["fmFlowName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.FlowColumnWidth), num6);
-                	this.dgvMaintenanse.Columns["fmFileName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.FileColumnWidth), num7);
-                	this.dgvMaintenanse.Columns["fmProtocolName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.ProtocolColumnWidth), num9);
+                	this.dgvMaintenanse.Columns["fmStatusCode"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.StatusColumnWidth), statusColumnWidth);
+                	this.dgvMaintenanse.Columns["fmSendOrReceiveType"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.SendOrReceiveTypeColumnWidth), sendOrReceiveTypeColumnWidth);
+                	this.dgvMaintenanse.Columns["fmReceiveDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.ReceiveDateTimeColumnWidth), receiveDateTimeColumnWidth);
+                	this.dgvMaintenanse.Columns["fmUserName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.UserColumnWidth), userColumnWidth);
+                	this.dgvMaintenanse.Columns["fmFlowName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.FlowColumnWidth), flowColumnWidth);
+                	this.dgvMaintenanse.Columns["fmFileName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.FileColumnWidth), fileColumnWidth);
+                	this.dgvMaintenanse.Columns["fmProtocolName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(FileMaintenancePane.ProtocolColumnWidth), protocolColumnWidth);
                 }
 
                 // Sum of every column except fmInputDataFileName. This must list the same columns
                 // that the isLoad block sets, or the fill width will be off.
-                int num10 = ((((this.dgvMaintenanse.Columns["fmStatusCode"].Width + this.dgvMaintenanse.Columns["fmSendOrReceiveType"].Width) + this.dgvMaintenanse.Columns["fmReceiveDateTime"].Width) + this.dgvMaintenanse.Columns["fmUserName"].Width) + this.dgvMaintenanse.Columns["fmFlowName"].Width) + this.dgvMaintenanse.Columns["fmFileName"].Width + this.dgvMaintenanse.Columns["fmProtocolName"].Width;
+                int otherColumnWidth = ((((this.dgvMaintenanse.Columns["fmStatusCode"].Width + this.dgvMaintenanse.Columns["fmSendOrReceiveType"].Width) + this.dgvMaintenanse.Columns["fmReceiveDateTime"].Width) + this.dgvMaintenanse.Columns["fmUserName"].Width) + this.dgvMaintenanse.Columns["fmFlowName"].Width) + this.dgvMaintenanse.Columns["fmFileName"].Width + this.dgvMaintenanse.Columns["fmProtocolName"].Width;
                 // The fill column grows into the free space only when that space exceeds its
                 // content width. For example, a width of 900, other columns totalling 600 and
                 // content 200 give 900 - 600 - 3 = 297. With content 350 it stays at 350 and the
                 // grid scrolls horizontally.
-                if (num8 < (width - num10))
+                if (inputDataFileNameColumnWidth < (width - otherColumnWidth))
                 {
-                    this.dgvMaintenanse.Columns["fmInputDataFileName"].Width = (width - num10) - 3;
+                    this.dgvMaintenanse.Columns["fmInputDataFileName"].Width = (width - otherColumnWidth) - 3;
                 }
                 else
                 {
-                    this.dgvMaintenanse.Columns["fmInputDataFileName"].Width = num8;
+                    this.dgvMaintenanse.Columns["fmInputDataFileName"].Width = inputDataFileNameColumnWidth;
                 }
                 // The configured InputDateFileNameColumnWidth is a floor. It is applied after the
                 // fill step, so it wins even when the free space is smaller.
@@ -101,40 +101,40 @@ namespace Privano.Neo.Gui
                     width -= this.dgvScheduleList.VerticalSchroolBarWidth;
                 }
                 this.dgvScheduleList.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells;
-                int num2 = this.dgvScheduleList.Columns["nsScheduleDateTime"].Width;
-                int num3 = this.dgvScheduleList.Columns["nsStatus"].Width;
-                int num4 = this.dgvScheduleList.Columns["nsExecuteDateTime"].Width;
-                int num5 = this.dgvScheduleList.Columns["nsExecuteResult"].Width;
-                int num6 = this.dgvScheduleList.Columns["nsScheduleName"].Width;
-                int num7 = this.dgvScheduleList.Columns["nsUser"].Width;
-                int num8 = this.dgvScheduleList.Columns["nsFlowName"].Width;
-                int num9 = this.dgvScheduleList.Columns["nsScheduleInterval"].Width;
-                int num10 = this.dgvScheduleList.Columns["nsPrevDateTime"].Width;
+                int scheduleDateTimeColumnWidth = this.dgvScheduleList.Columns["nsScheduleDateTime"].Width;
+                int statusColumnWidth = this.dgvScheduleList.Columns["nsStatus"].Width;
+                int executeDateTimeColumnWidth = this.dgvScheduleList.Columns["nsExecuteDateTime"].Width;
+                int executeResultColumnWidth = this.dgvScheduleList.Columns["nsExecuteResult"].Width;
+                int scheduleNameColumnWidth = this.dgvScheduleList.Columns["nsScheduleName"].Width;
+                int userColumnWidth = this.dgvScheduleList.Columns["nsUser"].Width;
+                int flowColumnWidth = this.dgvScheduleList.Columns["nsFlowName"].Width;
+                int scheduleIntervalColumnWidth = this.dgvScheduleList.Columns["nsScheduleInterval"].Width;
+                int prevDateTimeColumnWidth = this.dgvScheduleList.Columns["nsPrevDateTime"].Width;
                 this.dgvScheduleList.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None;
 
                 if(isLoad) {
-                	this.dgvScheduleList.Columns["nsScheduleDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ScheduleDateTimeColumnWidth), num2);
-                	this.dgvScheduleList.Columns["nsStatus"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.StatusColumnWidth), num3);
-                	this.dgvScheduleList.Columns["nsExecuteDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ExecuteDateTimeColumnWidth), num4);
-                	this.dgvScheduleList.Columns["nsExecuteResult"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ExecuteResultColumnWidth), num5);
-                	this.dgvScheduleList.Columns["nsScheduleName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ScheduleNameColumnWidth), num6);
-                	this.dgvScheduleList.Columns["nsUser"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.UserColumnWidth), num7);
-                	this.dgvScheduleList.Columns["nsFlowName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.FlowColumnWidth), num8);
-                	this.dgvScheduleList.Columns["nsScheduleInterval"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ScheduleIntervalColumnWidth), num9);
+                	this.dgvScheduleList.Columns["nsScheduleDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ScheduleDateTimeColumnWidth), scheduleDateTimeColumnWidth);
+                	this.dgvScheduleList.Columns["nsStatus"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.StatusColumnWidth), statusColumnWidth);
+                	this.dgvScheduleList.Columns["nsExecuteDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ExecuteDateTimeColumnWidth), executeDateTimeColumnWidth);
+                	this.dgvScheduleList.Columns["nsExecuteResult"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ExecuteResultColumnWidth), executeResultColumnWidth);
+                	this.dgvScheduleList.Columns["nsScheduleName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ScheduleNameColumnWidth), scheduleNameColumnWidth);
+                	this.dgvScheduleList.Columns["nsUser"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.UserColumnWidth), userColumnWidth);
+                	this.dgvScheduleList.Columns["nsFlowName"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.FlowColumnWidth), flowColumnWidth);
+                	this.dgvScheduleList.Columns["nsScheduleInterval"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(NextSchedulePane.ScheduleIntervalColumnWidth), scheduleIntervalColumnWidth);
                 }
 
                 // Adds up the eight columns set above. nsPrevDateTime is left out because it
                 // receives the remainder.
-                int num11 = ((((((this.dgvScheduleList.Columns["nsScheduleDateTime"].Width + this.dgvScheduleList.Columns["nsStatus"].Width) + this.dgvScheduleList.Columns["nsExecuteDateTime"].Width) + this.dgvScheduleList.Columns["nsExecuteResult"].Width) + this.dgvScheduleList.Columns["nsScheduleName"].Width) + this.dgvScheduleList.Columns["nsUser"].Width) + this.dgvScheduleList.Columns["nsFlowName"].Width) + this.dgvScheduleList.Columns["nsScheduleInterval"].Width;
+                int otherColumnWidth = ((((((this.dgvScheduleList.Columns["nsScheduleDateTime"].Width + this.dgvScheduleList.Columns["nsStatus"].Width) + this.dgvScheduleList.Columns["nsExecuteDateTime"].Width) + this.dgvScheduleList.Columns["nsExecuteResult"].Width) + this.dgvScheduleList.Columns["nsScheduleName"].Width) + this.dgvScheduleList.Columns["nsUser"].Width) + this.dgvScheduleList.Columns["nsFlowName"].Width) + this.dgvScheduleList.Columns["nsScheduleInterval"].Width;
                 // The 3-pixel margin matches the file-maintenance pane. For example, 1000 - 850 -
                 // 3 = 147 when 150 is free and the content width is below 150.
-                if (num10 < (width - num11))
+                if (prevDateTimeColumnWidth < (width - otherColumnWidth))
                 {
-                    this.dgvScheduleList.Columns["nsPrevDateTime"].Width = (width - num11) - 3;
+                    this.dgvScheduleList.Columns["nsPrevDateTime"].Width = (width - otherColumnWidth) - 3;
                 }
                 else
                 {
-                    this.dgvScheduleList.Columns["nsPrevDateTime"].Width = num10;
+                    this.dgvScheduleList.Columns["nsPrevDateTime"].Width = prevDateTimeColumnWidth;
                 }
                 if (this.dgvScheduleList.Columns["nsPrevDateTime"].Width < Common.TryParseInt(NextSchedulePane.PrevDateTimeColumnWidth))
                 {
@@ -162,32 +162,32 @@ namespace Privano.Neo.Gui
                     width -= this.dgvOperation.VerticalSchroolBarWidth;
                 }
                 this.dgvOperation.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells;
-                int num2 = this.dgvOperation.Columns["ScheduleDateTime"].Width;
-                int num3 = this.dgvOperation.Columns["LogDateTime"].Width;
-                int num4 = this.dgvOperation.Columns["Status"].Width;
-                int num5 = this.dgvOperation.Columns["LogID"].Width;
-                int num6 = this.dgvOperation.Columns["Starter"].Width;
-                int num7 = this.dgvOperation.Columns["Message"].Width;
+                int scheduleDateTimeColumnWidth = this.dgvOperation.Columns["ScheduleDateTime"].Width;
+                int logDateTimeColumnWidth = this.dgvOperation.Columns["LogDateTime"].Width;
+                int statusColumnWidth = this.dgvOperation.Columns["Status"].Width;
+                int logIDColumnWidth = this.dgvOperation.Columns["LogID"].Width;
+                int starterColumnWidth = this.dgvOperation.Columns["Starter"].Width;
+                int messageColumnWidth = this.dgvOperation.Columns["Message"].Width;
                 this.dgvOperation.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None;
 
                 if(isLoad) {
-                	this.dgvOperation.Columns["ScheduleDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.ScheduleDateTimeColumnWidth), num2);
-                	this.dgvOperation.Columns["LogDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.LogDateTimeColumnWidth), num3);
-                	this.dgvOperation.Columns["Status"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.StatusColumnWidth), num4);
-                	this.dgvOperation.Columns["LogID"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.LogIDColumnWidth), num5);
-                	this.dgvOperation.Columns["Starter"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.StarterColumnWidth), num6);
+                	this.dgvOperation.Columns["ScheduleDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.ScheduleDateTimeColumnWidth), scheduleDateTimeColumnWidth);
+                	this.dgvOperation.Columns["LogDateTime"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.LogDateTimeColumnWidth), logDateTimeColumnWidth);
+                	this.dgvOperation.Columns["Status"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.StatusColumnWidth), statusColumnWidth);
+                	this.dgvOperation.Columns["LogID"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.LogIDColumnWidth), logIDColumnWidth);
+                	this.dgvOperation.Columns["Starter"].Width = UI.Utilitiy.SetColumnWidth(Common.TryParseInt(OperationLogPane.StarterColumnWidth), starterColumnWidth);
                 }
 
-                int num8 = ((((this.dgvOperation.Columns["ScheduleDateTime"].Width + this.dgvOperation.Columns["LogDateTime"].Width) + this.dgvOperation.Columns["Status"].Width) + this.dgvOperation.Columns["LogID"].Width) + this.dgvOperation.Columns["Starter"].Width);
-                if (num7 < (width - num8))
+                int otherColumnWidth = ((((this.dgvOperation.Columns["ScheduleDateTime"].Width + this.dgvOperation.Columns["LogDateTime"].Width) + this.dgvOperation.Columns["Status"].Width) + this.dgvOperation.Columns["LogID"].Width) + this.dgvOperation.Columns["Starter"].Width);
+                if (messageColumnWidth < (width - otherColumnWidth))
                 {
                     // Message takes all remaining width exactly. For example, a width of 800 and
                     // other columns totalling 500 give 300.
-                    this.dgvOperation.Columns["Message"].Width = width - num8;
+                    this.dgvOperation.Columns["Message"].Width = width - otherColumnWidth;
                 }
                 else
                 {
-                    this.dgvOperation.Columns["Message"].Width = num7;
+                    this.dgvOperation.Columns["Message"].Width = messageColumnWidth;
                 }
             }
             catch (Exception exception)
