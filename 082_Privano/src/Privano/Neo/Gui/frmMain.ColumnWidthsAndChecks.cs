@@ -527,11 +527,11 @@ namespace Privano.Neo.Gui
                     // Decimals are used so the division keeps its fraction for Math.Ceiling. For
                     // example, 250 selected logs and 100 on the page give ceil(2.5) = 3 pages. The
                     // page index starts at the last page.
-                    decimal num = this._NeoCommon.SelectedLogs.Count<XElement>();
-                    decimal num2 = this._NeoCommon.TopLogs.Count<XElement>();
-                    if ((num2 > 0M) && (num > 0M))
+                    decimal selectedLogCount = this._NeoCommon.SelectedLogs.Count<XElement>();
+                    decimal topLogCount = this._NeoCommon.TopLogs.Count<XElement>();
+                    if ((topLogCount > 0M) && (selectedLogCount > 0M))
                     {
-                        this._PageIndex = Common.TryParseInt(Math.Ceiling(num / num2).ToString());
+                        this._PageIndex = Common.TryParseInt(Math.Ceiling(selectedLogCount / topLogCount).ToString());
                         this._PageIndexMax = this._PageIndex;
                     }
                     else
