@@ -147,11 +147,11 @@ namespace Privano.Neo.Afp
             Logging.DebugBegan();
 
             var contains = false;
-            foreach (var flag in _skipFiles.Values)
+            foreach (var isSkipped in _skipFiles.Values)
             {
-                if (flag)
+                if (isSkipped)
                 {
-                    contains = flag;
+                    contains = isSkipped;
                     break;
                 }
             }
@@ -193,7 +193,7 @@ namespace Privano.Neo.Afp
             // Stays true only while every file left for the no-receive pass has NoReceiveFileType
             // set. Later it decides whether a Force run with no skipped file may reset ReturnCode
             // to 0.
-            var flag = true;
+            var isAllNoReceiveFileType = true;
 
             var flowBox = default(ApplicationFlow);
             StaticData.PutProgress(ProgressMessageIds.BoxBeingMade, new string[] { _user });
@@ -227,11 +227,11 @@ namespace Privano.Neo.Afp
 
                 foreach (System.Data.DataRowView processing in processingView)
                 {
-                    var flag2 = false;
+                    var isSkipped = false;
                     // A file already marked skipped, after failing in Force mode, is not run
                     // again.
-                    _skipFiles.TryGetValue(processing[ReceiveInformationDa.Columns.File.ToString()].ToString(), out flag2);
-                    if (!flag2)
+                    _skipFiles.TryGetValue(processing[ReceiveInformationDa.Columns.File.ToString()].ToString(), out isSkipped);
+                    if (!isSkipped)
                     {
                         if (!fileSkips.ContainsKey((string)processing["File"]))
                         {
@@ -279,10 +279,10 @@ namespace Privano.Neo.Afp
                 {
                     foreach (var file in StaticData.Files)
                     {
-                        var flag3 = false;
-                        fileSkips.TryGetValue(file, out flag3);
+                        var isHandled = false;
+                        fileSkips.TryGetValue(file, out isHandled);
                         // Files already handled in the processing loop are excluded here.
-                        if (flag3) continue;
+                        if (isHandled) continue;
 
                         flowBox = default(ApplicationFlow);
 
@@ -291,7 +291,7 @@ namespace Privano.Neo.Afp
                             var com = (Com)flowBox.Sequence.Applications[2];
                             if (!com.NoReceiveFileType)
                             {
-                                flag = false;
+                                isAllNoReceiveFileType = false;
                             }
 
                             // Only steps 0 and 1 stay active here, so the flow runs just up to the
@@ -348,7 +348,7 @@ namespace Privano.Neo.Afp
                     else
                     {
                         StaticData.PutSuccessOfParent("20201002", new string[] { StaticData.User });
-                        if (flag)
+                        if (isAllNoReceiveFileType)
                         {
                             ReturnCode = 0;
                         }
@@ -532,10 +532,10 @@ namespace Privano.Neo.Afp
 
             // Throws if the file settings have no IsCycleControl element.
             var sElm = StaticData.FileSetting.Element("IsCycleControl");
-            var flag = false;
-            bool.TryParse(sElm.Value, out flag);
+            var isCycleControl = false;
+            bool.TryParse(sElm.Value, out isCycleControl);
 
-            if (flag)
+            if (isCycleControl)
             {
                 if (StaticData.Clean.Equals(ValidOptionValues.Off.ToString()))
                 {
