@@ -237,14 +237,14 @@ namespace Privano.Neo.Gui
             if(!isLoading) {
                 this.Cursor = Cursors.WaitCursor;
             }
-            bool flag = this.visibleSortOrderDateDToolStripMenuItem.Checked;
-            this.visibleSortOrderExecuteEToolStripMenuItem.Checked = !flag;
-            this.orderByDateToolStripButton.Checked = flag;
-            this.orderByExecuteToolStripButton.Checked = !flag;
-            string str = string.Empty;
+            bool isDateOrder = this.visibleSortOrderDateDToolStripMenuItem.Checked;
+            this.visibleSortOrderExecuteEToolStripMenuItem.Checked = !isDateOrder;
+            this.orderByDateToolStripButton.Checked = isDateOrder;
+            this.orderByExecuteToolStripButton.Checked = !isDateOrder;
+            string headerText = string.Empty;
             // Date order sorts by LogDateTime, then RelationID. Execute order reverses the two
             // keys.
-            if (flag)
+            if (isDateOrder)
             {
                 this._FirstOrder = "LogDateTime";
                 this._SecondOrder = "RelationID";
@@ -255,7 +255,7 @@ namespace Privano.Neo.Gui
                     this.dgvOperation.Columns[i].SortMode = DataGridViewColumnSortMode.Automatic;
                 }
                 this._LogPaneSort = "date";
-                str = str + this._ColumnHeaderLogDate;
+                headerText = headerText + this._ColumnHeaderLogDate;
             }
             else
             {
@@ -268,11 +268,11 @@ namespace Privano.Neo.Gui
                     this.dgvOperation.Columns[j].SortMode = DataGridViewColumnSortMode.NotSortable;
                 }
                 this._LogPaneSort = "execute";
-                str = str + this._ColumnHeaderExecute;
+                headerText = headerText + this._ColumnHeaderExecute;
             }
             // The LogDateTime header and tooltip name the active order instead of a fixed caption.
-            this.dgvOperation.Columns["LogDateTime"].HeaderText = str;
-            this.dgvOperation.Columns["LogDateTime"].ToolTipText = str;
+            this.dgvOperation.Columns["LogDateTime"].HeaderText = headerText;
+            this.dgvOperation.Columns["LogDateTime"].ToolTipText = headerText;
 
             if(!isLoading)
             {
@@ -289,8 +289,8 @@ namespace Privano.Neo.Gui
         private void checkedTreeViewType()
         {
             Logging.DebugBegan();
-            bool flag = this.visibleTreeUserUToolStripMenuItem.Checked;
-            this.visibleTreeFlowLToolStripMenuItem.Checked = !flag;
+            bool isUserTree = this.visibleTreeUserUToolStripMenuItem.Checked;
+            this.visibleTreeFlowLToolStripMenuItem.Checked = !isUserTree;
             if (this.visibleTreeUserUToolStripMenuItem.Checked)
             {
                 this.tabTree.SelectedTab = this.tabPageUser;
@@ -312,10 +312,10 @@ namespace Privano.Neo.Gui
         private bool showErrorMessage(ErrorList errList)
         {
             Logging.DebugBegan();
-            bool flag = true;
+            bool hasNoError = true;
             if (errList.Count > 0)
             {
-                flag = false;
+                hasNoError = false;
                 StringBuilder builder = new StringBuilder();
                 foreach (ErrorInfo info in errList)
                 {
@@ -324,7 +324,7 @@ namespace Privano.Neo.Gui
                 }
                 Common.ShowMessageError(builder.ToString(), this.Text);
             }
-            return flag;
+            return hasNoError;
         }
 
         /// <summary>
@@ -334,7 +334,7 @@ namespace Privano.Neo.Gui
         /// </summary>
         private bool checkSchema(string mode, SelectedType selectedType, string protocol, string user, string file, string flow)
         {
-            bool flag = false;
+            bool isValid = false;
             try
             {
                 ErrorList errList = null;
@@ -347,7 +347,7 @@ namespace Privano.Neo.Gui
                     if (protocol.Equals(Common.Protocol.TML.ToString()))
                     {
                         this._NeoSettings.CheckXmlSchema(user, ref errorList);
-                        flag = this.showErrorMessage(errorList);
+                        isValid = this.showErrorMessage(errorList);
                     }
                     else if (protocol.Equals(Common.Protocol.ZGN.ToString()))
                     {
@@ -360,7 +360,7 @@ namespace Privano.Neo.Gui
                         {
                             errList = errorsOf(userSetting.Copy(user, true));
                         }
-                        flag = this.showErrorMessage(errList);
+                        isValid = this.showErrorMessage(errList);
                     }
                 }
                 else if (selectedType == SelectedType.ReceiveBox)
@@ -370,7 +370,7 @@ namespace Privano.Neo.Gui
                     if (protocol.Equals(Common.Protocol.TML.ToString()))
                     {
                         this._NeoSettings.CheckXmlSchema(user, ref errorList);
-                        flag = this.showErrorMessage(errorList);
+                        isValid = this.showErrorMessage(errorList);
                     }
                 }
                 else if (selectedType == SelectedType.ReceiveFile)
@@ -378,7 +378,7 @@ namespace Privano.Neo.Gui
                     if (protocol.Equals(Common.Protocol.TML.ToString()))
                     {
                         this._NeoSettings.CheckXmlSchema(user, ref errorList);
-                        flag = this.showErrorMessage(errorList);
+                        isValid = this.showErrorMessage(errorList);
                     }
                     else if (protocol.Equals(Common.Protocol.ZGN.ToString()))
                     {
@@ -391,7 +391,7 @@ namespace Privano.Neo.Gui
                         {
                             errList = errorsOf(receiveFileSetting.Copy(user, file, true));
                         }
-                        flag = this.showErrorMessage(errList);
+                        isValid = this.showErrorMessage(errList);
                     }
                 }
                 else if (selectedType == SelectedType.SendFile)
@@ -399,7 +399,7 @@ namespace Privano.Neo.Gui
                     if (protocol.Equals(Common.Protocol.TML.ToString()))
                     {
                         this._NeoSettings.CheckXmlSchema(user, ref errorList);
-                        flag = this.showErrorMessage(errorList);
+                        isValid = this.showErrorMessage(errorList);
                     }
                     else if (protocol.Equals(Common.Protocol.ZGN.ToString()))
                     {
@@ -412,7 +412,7 @@ namespace Privano.Neo.Gui
                         {
                             errList = errorsOf(sendFileSetting.Copy(user, file, true));
                         }
-                        flag = this.showErrorMessage(errList);
+                        isValid = this.showErrorMessage(errList);
                     }
                 }
                 else if (selectedType == SelectedType.Flow)
@@ -426,7 +426,7 @@ namespace Privano.Neo.Gui
                     {
                         errList = errorsOf(applicationFlowBiz.Copy(protocol, flow, true));
                     }
-                    flag = this.showErrorMessage(errList);
+                    isValid = this.showErrorMessage(errList);
                 }
                 else if (selectedType == SelectedType.FlowBox)
                 {
@@ -434,24 +434,24 @@ namespace Privano.Neo.Gui
                     // the Flow branch passes flow, and the literal "Receive" as the third
                     // argument.
                     errList = errorsOf(new ApplicationFlowBiz().Edit(protocol, user, "Receive"));
-                    flag = this.showErrorMessage(errList);
+                    isValid = this.showErrorMessage(errList);
                 }
                 else if (selectedType == SelectedType.Schedule)
                 {
-                    Privano.Neo.Schedule.Biz.Setting setting = new Privano.Neo.Schedule.Biz.Setting();
-                    flag = this.showErrorMessage(setting.CheckSchema());
+                    Privano.Neo.Schedule.Biz.Setting scheduleSetting = new Privano.Neo.Schedule.Biz.Setting();
+                    isValid = this.showErrorMessage(scheduleSetting.CheckSchema());
                 }
                 else if (selectedType == SelectedType.FileMonitor)
                 {
-                    Privano.Neo.FileMonitor.Biz.Setting setting2 = new Privano.Neo.FileMonitor.Biz.Setting();
-                    flag = this.showErrorMessage(setting2.CheckSchema());
+                    Privano.Neo.FileMonitor.Biz.Setting fileMonitorSetting = new Privano.Neo.FileMonitor.Biz.Setting();
+                    isValid = this.showErrorMessage(fileMonitorSetting.CheckSchema());
                 }
             }
             catch (Exception exception)
             {
                 Logging.DebugException(exception);
             }
-            return flag;
+            return isValid;
         }
 
         private void checkToolBar()
