@@ -81,8 +81,7 @@ namespace Privano.Neo.Gui
                 // The operation date is cut to midnight. The begin date is that day minus the
                 // storage period, so with a period of 7 and an operation date of 2024/05/10 the
                 // range starts at 2024/05/03 0:00:00.000.
-                DateTime tmp = Common.TryParseDateTime(string.Format("{0} {1}", Common.GetOperationDate(), "0:00:00.000"));
-                _OperationDate = tmp;
+                _OperationDate = Common.TryParseDateTime(string.Format("{0} {1}", Common.GetOperationDate(), "0:00:00.000"));
                 _BeginDate = _OperationDate.AddDays(-1 * _LogStoragePeriod);
                 _BeginTime = "0:00:00.000";
                 _BeginDateTime = _BeginDate.ToString("yyyy/MM/dd") + " " + _BeginTime;
