@@ -563,7 +563,6 @@ namespace Privano.Neo
             return string.IsNullOrEmpty(relationId) ? address : address + "/" + relationId;
         }
 
-        /// <summary>動作ログの非表示ID（System.settings HiddenLogIDs、カンマ区切り）。</summary>
         /// <summary>表示しないログID：082 frmFilter が HiddenLogID1 から HiddenLogID100 に書く 100 の枠（8 桁でない値の枠は null）。</summary>
         public static ArrayList GetHiddenLogIDs()
         {
