@@ -395,7 +395,7 @@ namespace Privano.Neo.Zgn.Biz
                 string elementName = string.Empty;
 
                 // 文字数チェック
-                int type = value.Trim().Length;
+                int length = value.Trim().Length;
 
                 switch (restrictionType)
                 {
@@ -403,52 +403,52 @@ namespace Privano.Neo.Zgn.Biz
                         // Lengths are measured after trimming. The first six types must match the
                         // configured length exactly. For example, if the configured length were 4,
                         // both "123" and "12345" would be errors.
-                        elementName = Common.TryParseInt(Index.LengthUserCenterCode) == type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthUserCenterCode);
+                        elementName = Common.TryParseInt(Index.LengthUserCenterCode) == length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthUserCenterCode);
                         break;
                     case RestrictionType.LengthSelfCenterCode:
-                        elementName = Common.TryParseInt(Index.LengthSelfCenterCode) == type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSelfCenterCode);
+                        elementName = Common.TryParseInt(Index.LengthSelfCenterCode) == length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSelfCenterCode);
                         break;
                     case RestrictionType.LengthZenginPassword:
-                        elementName = Common.TryParseInt(Index.LengthZenginPassword) == type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthZenginPassword);
+                        elementName = Common.TryParseInt(Index.LengthZenginPassword) == length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthZenginPassword);
                         break;
                     case RestrictionType.LengthZenginFileName:
-                        elementName = Common.TryParseInt(Index.LengthZenginFileName) == type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthZenginFileName);
+                        elementName = Common.TryParseInt(Index.LengthZenginFileName) == length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthZenginFileName);
                         break;
                     case RestrictionType.LengthFileAccessKey:
-                        elementName = Common.TryParseInt(Index.LengthFileAccessKey) == type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthFileAccessKey);
+                        elementName = Common.TryParseInt(Index.LengthFileAccessKey) == length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthFileAccessKey);
                         break;
                     case RestrictionType.LengthFileSubInfo:
-                        elementName = Common.TryParseInt(Index.LengthFileSubInfo) == type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthFileSubInfo);
+                        elementName = Common.TryParseInt(Index.LengthFileSubInfo) == length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthFileSubInfo);
                         break;
                     case RestrictionType.LengthRasName:
                         // The remaining types compare the configured limit against the length with
                         // ">=" instead of equality. elementName is fetched, and so _errorMessage is
                         // set, whenever the trimmed length exceeds the limit.
-                        elementName = Common.TryParseInt(Index.LengthRasName) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasName);
+                        elementName = Common.TryParseInt(Index.LengthRasName) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasName);
                         break;
                     case RestrictionType.LengthRasUser:
-                        elementName = Common.TryParseInt(Index.LengthRasUser) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasUser);
+                        elementName = Common.TryParseInt(Index.LengthRasUser) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasUser);
                         break;
                     case RestrictionType.LengthRasPassword:
-                        elementName = Common.TryParseInt(Index.LengthRasPassword) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasPassword);
+                        elementName = Common.TryParseInt(Index.LengthRasPassword) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthRasPassword);
                         break;
                     case RestrictionType.LengthProxyPassword:
-                        elementName = Common.TryParseInt(Index.LengthProxyPassword) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyPassword);
+                        elementName = Common.TryParseInt(Index.LengthProxyPassword) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyPassword);
                         break;
                     case RestrictionType.LengthProxyServer:
-                        elementName = Common.TryParseInt(Index.LengthProxyServer) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyServer);
+                        elementName = Common.TryParseInt(Index.LengthProxyServer) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyServer);
                         break;
                     case RestrictionType.LengthProxyUser:
-                        elementName = Common.TryParseInt(Index.LengthProxyUser) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyUser);
+                        elementName = Common.TryParseInt(Index.LengthProxyUser) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthProxyUser);
                         break;
                     case RestrictionType.LengthSSLCertFile:
-                        elementName = Common.TryParseInt(Index.LengthSSLCertFile) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLCertFile);
+                        elementName = Common.TryParseInt(Index.LengthSSLCertFile) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLCertFile);
                         break;
                     case RestrictionType.LengthSSLPassword:
-                        elementName = Common.TryParseInt(Index.LengthSSLPassword) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPassword);
+                        elementName = Common.TryParseInt(Index.LengthSSLPassword) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPassword);
                         break;
                     case RestrictionType.LengthSSLPrivateKey:
-                        elementName = Common.TryParseInt(Index.LengthSSLPrivateKey) >= type ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPrivateKey);
+                        elementName = Common.TryParseInt(Index.LengthSSLPrivateKey) >= length ? string.Empty : getRestrictionElements(settingType, RestrictionType.LengthSSLPrivateKey);
                         break;
                     default:
                         break;
