@@ -1733,7 +1733,7 @@ namespace Privano.Neo.JxClient {
         /// </summary>
         protected void putCancel() {
 
-            // A cancel is logged as a warning under the fixed ID 20101790.
+            // A cancel is logged with the Cancel status under the fixed ID 20101790.
             this.SucceedingLog.ExecuteStatus = Logging.ExecuteStatusType.Cancel;
 
             this.putExecution("20101790", string.Empty);
