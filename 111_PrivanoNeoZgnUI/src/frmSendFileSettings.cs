@@ -324,7 +324,7 @@ namespace Privano.Neo.Zgn.UI
                             errors.AddRange(this._biz.Save(this._entity));
                             if (0 < errors.Count)
                             {
-                                Common.ShowMessageError(((ErrorInfoEx)(object)errors[0]).Message, this.Text);
+                                Common.ShowMessageError(((ErrorInfoEx)errors[0]).Message, this.Text);
                             }
                             else
                             {
