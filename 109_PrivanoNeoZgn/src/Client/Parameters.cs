@@ -47,7 +47,7 @@ namespace Privano.Neo.Zgn.Client
         public static void Set(string[] args)
         {
             Logging.DebugBegan();
-            Result = 0;
+            Result = (int)ReturnCodeValues.Normal;
             ShowHelp = false;
             Starter = StarterValues.Cmd;
             User = File = SendDataFileName = ReceiveDataFileName = ZenginFileName = RelationId = Message = string.Empty;
