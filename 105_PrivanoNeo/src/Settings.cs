@@ -2543,7 +2543,7 @@ namespace Privano.Neo
             string ElementName = string.Empty;
             string ElementValue = string.Empty;
             string strMessage = "";
-            bool iszxcXmlSettingDefaultJXCDataIsBasicCertification = false;
+            bool isHttpBasicCertification = false;
             try
             {
                 DataTable dtbUserData = UserData.Tables[0];
@@ -2552,8 +2552,8 @@ namespace Privano.Neo
 					rowHasError = false;
                     UserName = dtbUserData.Rows[i]["User"].ToString();
                     // 基本認証を行う場合のみチェックする。
-                    if( bool.TryParse(dtbUserData.Rows[i]["JXC_IsHttpBasicCertification"].ToString() , out iszxcXmlSettingDefaultJXCDataIsBasicCertification)
-                        && iszxcXmlSettingDefaultJXCDataIsBasicCertification)
+                    if( bool.TryParse(dtbUserData.Rows[i]["JXC_IsHttpBasicCertification"].ToString() , out isHttpBasicCertification)
+                        && isHttpBasicCertification)
                     {
                         ElementName = "JXC_HttpUser";
                         ElementValue = dtbUserData.Rows[i][ElementName].ToString();
