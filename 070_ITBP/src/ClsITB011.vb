@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 通信制御(最初のコミットに無かったクラス)。接続先マスタ CFTRN の CF010_PRT_NO でプロトコルを選び、
+''' 通信制御。接続先マスタ CFTRN の CF010_PRT_NO でプロトコルを選び、
 ''' その処理クラスで送受信する: 1 HTTPS(ClsITB041) 2 JCA(ClsITB031) 3 全銀TCP(ClsITB021)
 ''' 4 ROS3(ClsITB051) 5 JX/PRIVANO Lite Neo(ClsITB061)。
 ''' 呼出し側は ITB099.strFileID / strProcMode("SND"|"RCV") / strReRunMode("R"|"") を設定して ControlProc を呼び、
