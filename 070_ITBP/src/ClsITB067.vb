@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 ''' <summary>
-''' 通信中画面: ClsITB066 が別スレッドでモーダル表示する待機画面(最初のコミットに無かったクラス)
+''' 通信中画面: ClsITB066 が別スレッドでモーダル表示する待機画面
 ''' </summary>
 Public Class ClsITB067
     Inherits System.Windows.Forms.Form
