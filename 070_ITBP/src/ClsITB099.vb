@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 通信制御の共有情報と共通関数(最初のコミットに無かったクラス)。ClsITB011 が作り、各プロトコルの
+''' 通信制御の共有情報と共通関数。ClsITB011 が作り、各プロトコルの
 ''' 処理クラス(ClsITB021/031/041/051/061)に渡す。呼出し側は strFileID / strProcMode / strReRunMode を
 ''' 設定し、処理後に strFilePath / strProtocol / lngCMHNO を読む。
 ''' </summary>
