@@ -1,4 +1,4 @@
-' ClsPRISATRO026: 出荷報告の受信 (ダウンロード・分割) (最初のコミットに無かった)。ITAP.ClsITA012 と同じ面
+' ClsPRISATRO026: 出荷報告の受信 (ダウンロード・分割)。ITAP.ClsITA012 と同じ面
 ' (strFileID / p_blnSaiJyushin / BiginDownload / strOutfileName / lngCMHNO) なので、それを継承し、業務 ID を ITCP にする。
 Public Class ClsPRISATRO026
     Inherits ITAP.ClsITA012
