@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' ClsPRISATRO071 の最初のコミットに無かった部分: InitializeComponentPart4 (Part2 / Part3 が名前・位置を与えていない
+' ClsPRISATRO071 の画面構成の残り: InitializeComponentPart4 (Part2 / Part3 が名前・位置を与えていない
 ' コントロール、スクロールバー、ツールバー、フォーム自身) と、OnLoad / LPblnReadDB が呼ぶ LPsubSetcboStatus,
 ' LPsubChangeMode, LPsubInitForm。明細 1・5 行目は同じ列の隣の行から 1 行 62 ドットずらして写し、見出しラベルは
 ' 1 行目の上 (ClsPRISATRO072 の見出しと同じ文字)。ツールバーとフォームの設定は ITAP ClsITA024.13 と同じ形。
