@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports ITYP
 
-' ClsPRISATRO071 の最初のコミットに無かった画面の動き (どのハンドラも無く、LPblnReadDB を呼ぶものも無かった)。
+' ClsPRISATRO071 の画面の動き (イベントハンドラと LPblnReadDB の呼び出し)。
 ' 条件を選ぶと送信台帳 (ITTSSH / SSM / SSS) を LPblnReadDB で読み、明細 7 行に出して (LPsubDisplay、スクロール)
 ' 修正モードにする。製造日ボタンはその行で製造日入力 ClsPRISATRO073 を開き (ITAP ClsITA024 が ClsITA026 を開くのと
 ' 同じ渡し方: 明細行、ITTSSS の元と作業用)、更新ボタンは 073 が保存した行 (073 が SSM_FIL_NUM1 を 999 にする) の
