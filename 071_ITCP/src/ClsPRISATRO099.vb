@@ -1,4 +1,4 @@
-' ClsPRISATRO099: ITCP の共通ヘルパー (最初のコミットに無かった)。画面設定の適用 (SetHeaderProp / SetDetailProp) と
+' ClsPRISATRO099: ITCP の共通ヘルパー。画面設定の適用 (SetHeaderProp / SetDetailProp) と
 ' 丸め (Round / RoundUp / RoundDown / IsExistDecimal) は ITAP.ClsITA099 と同じ面なので、それを継承する。
 Public Class ClsPRISATRO099
     Inherits ITAP.ClsITA099
