@@ -1,4 +1,4 @@
-' ITCP の定数 (最初のコミットで宣言されていなかった名前。値は使い方から)
+' ITCP の定数 (値は使い方から)
 ' ComboBoxWidth: ClsITZ09G.GetCboString の paraMode (0 = 列 0 のみ。011 の日付一覧は 1 列)
 Friend Enum ComboBoxWidth
     Auto = 0
