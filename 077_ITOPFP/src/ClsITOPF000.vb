@@ -1,4 +1,4 @@
-' ClsITOPF000: EDI外請求・支払の拡張メニュー (最初のコミットに無かった)。ClsITOPFP099.MyClsFormShow(0) が開く。
+' ClsITOPF000: EDI外請求・支払の拡張メニュー。ClsITOPFP099.MyClsFormShow(0) が開く。
 ' 015 ClsITOPJP000 と同じ形、業務設定は各画面の業務 ID ITOPF: ボタン 1-8 が 021 / 031 / 041 / 051 / 111 / 121 / 141 / 151 を開く。
 Public Class ClsITOPF000
     Inherits ITZP.ClsITZ011
