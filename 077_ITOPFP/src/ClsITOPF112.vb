@@ -1,4 +1,4 @@
-' ClsITOPF112: 支払データ (TSHFMT) のダウンロード・分割 (最初のコミットに無かった)。010 ClsITOPCP012 (005 ClsITOPEP012) と同じ面、業務設定は 111 の ITOPF11。
+' ClsITOPF112: 支払データ (TSHFMT) のダウンロード・分割。010 ClsITOPCP012 (005 ClsITOPEP012) と同じ面、業務設定は 111 の ITOPF11。
 Imports ITZP
 Imports ITYP
 
