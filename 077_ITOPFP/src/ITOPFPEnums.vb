@@ -1,4 +1,4 @@
-' ITOPFP の画面が使う列挙 (最初のコミットに無かった)。
+' ITOPFP の画面が使う列挙。
 ' LogFileWriteKUBUN: 操作履歴 (ClsITZ09F.WriteOPHistory) の区分。151 が画面の開始・終了に使う、ほかの画面が数字で渡すのと同じ 2 (機能)。
 Public Enum LogFileWriteKUBUN
     et_Start = 2
