@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' メニュー画面の基底フォーム(最初のコミットに無かったクラス)。ClsITA000/001, ClsITE000, ClsITF000, ClsITH000,
+''' メニュー画面の基底フォーム。ClsITA000/001, ClsITE000, ClsITF000, ClsITH000,
 ''' ClsITOPD000, ClsITOPEP000, ClsITOPIP000, ClsITOPKP000, ClsITX091 が継承し、lblMenu, ctlToolBar(0番=閉じる),
 ''' ctlPanel の中の Button1〜Button10 を自分の設定ファイルとデザイナで整える。
 ''' </summary>
