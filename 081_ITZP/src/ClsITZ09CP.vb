@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 共通メッセージのコード(ClsITZ09C.ShowMsgBox の MSG_CODE)。最初のコミットに無かったクラス(022_ITIP ClsITI013 が使う)。
+''' 共通メッセージのコード(ClsITZ09C.ShowMsgBox の MSG_CODE)。022_ITIP ClsITI013 が使う。
 ''' </summary>
 Public Class ClsITZ09CP
     Public Enum ECODE As Integer
