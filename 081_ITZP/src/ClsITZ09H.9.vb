@@ -1,6 +1,6 @@
 Partial Public Class ClsITZ09H
     ' S9E(符号込み数値): 最終桁に符号を重ねる形式。+ は 0-9 → {,A-I、- は 0-9 → },J-R
-    ' (最初のコミットに無かった ConvS9toS9E / ConvS9EtoDbl)
+    ' (ConvS9toS9E / ConvS9EtoDbl が使う)
     Private Const S9E_PLUS As String = "{ABCDEFGHI"
     Private Const S9E_MINUS As String = "}JKLMNOPQR"
 
@@ -24,7 +24,7 @@ Partial Public Class ClsITZ09H
     End Function
 End Class
 
-' レコード列情報構造(GetRecordInf が列ごとに作り aryCol に入れる。最初のコミットに無かった構造体)
+' レコード列情報構造(GetRecordInf が列ごとに作り aryCol に入れる)
 Public Structure structCol
     Public intPos As Integer        '開始位置
     Public intLen As Integer        '長さ
