@@ -1,4 +1,4 @@
-' 処理中 Wait画面(最初のコミットに無かったフォーム)。ClsITZ99Z.ThreadProcWait_start が別スレッドで ShowDialog する。
+' 処理中 Wait画面。ClsITZ99Z.ThreadProcWait_start が別スレッドで ShowDialog する。
 ' Timer1 が表示中の点を進める。
 Public Class ClsITZ50_proc
     Inherits System.Windows.Forms.Form
