@@ -1,4 +1,4 @@
-' 通信処理中 Wait画面(最初のコミットに無かったフォーム)。ClsITZ99Z.ThreadNetWait_start が別スレッドで ShowDialog する。
+' 通信処理中 Wait画面。ClsITZ99Z.ThreadNetWait_start が別スレッドで ShowDialog する。
 Public Class ClsITZ51_net
     Inherits ClsITZ50_proc
 
