@@ -1,4 +1,4 @@
-' ITOP: 出力用DB(ITOP?P の各画面)のクラス群。最初のコミットに無かったライブラリで、ITZP の同名クラスの派生。
+' ITOP: 出力用DB(ITOP?P の各画面)のクラス群。ITZP の同名クラスの派生。
 ' 呼び出し側が ClsITZ99Z から各フィールドを写し、p_ITZ09D / p_ITZ09G を ClsITO09D / ClsITO09G に差し替える。
 
 ''' <summary>出力用DBのシステム共通クラス</summary>
