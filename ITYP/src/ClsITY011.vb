@@ -1,4 +1,4 @@
-' ITYP.ClsITY011: 文字種制限付きテキストボックス(最初のコミットに無かったクラス)。
+' ITYP.ClsITY011: 文字種制限付きテキストボックス。
 ' Allow*のどれかがTrueなら、その文字種(英小文字/英大文字/数字)だけを受け付ける。
 ' HankakuOnly / ZenkakuOnly は文字幅(Shift_JISの1バイト/2バイト)を制限する。
 ' HighlightText は入った時に全選択する。
