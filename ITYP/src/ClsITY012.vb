@@ -1,4 +1,4 @@
-' ITYP.ClsITY012: 数値テキストボックス(最初のコミットに無かったクラス)。
+' ITYP.ClsITY012: 数値テキストボックス。
 ' Text は FormatText で書式化した表示、ValueText はその Decimal 値(常に Text から読む)。
 ' 入力は数字と、DecimalPlace>0 なら小数点、MinValue<0 なら先頭の"-"だけ。
 ' 抜ける時に MinValue〜MaxValue に収め、DecimalPlace 桁に丸めて書式化する。
