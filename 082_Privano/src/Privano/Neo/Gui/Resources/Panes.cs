@@ -1,4 +1,4 @@
-// 書かれたもの（最初のコミットに無かった）：Neo.exe の各ペインの既定値（列幅の下限・列名）と操作ログ参照画面の文言。
+// Neo.exe の各ペインの既定値（列幅の下限・列名）と操作ログ参照画面の文言。
 //呼び出し元（frmMain.ColumnWidthsAndChecks / frmOperationLogViewer / frmLicense）の読む名前だけ。
 namespace Privano.Neo.Gui.Resources
 {
