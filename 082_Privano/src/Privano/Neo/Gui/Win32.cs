@@ -1,4 +1,4 @@
-// Win32（書かれたもの：最初のコミットに無かった）：命令で開いた設定画面が結果を親のコンソールに書くための kernel32 の呼び出し。
+// Win32：命令で開いた設定画面が結果を親のコンソールに書くための kernel32 の呼び出し。
 // kernel32 の無いところ（Mono）では付けず（false）、Program は結果を書かずに終了コードを返します。
 using System;
 using System.Runtime.InteropServices;
