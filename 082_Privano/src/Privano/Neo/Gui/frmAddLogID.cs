@@ -1,4 +1,4 @@
-// frmAddLogID（書かれたもの：最初のコミットに無かった）：表示しないログIDを一覧に加える（frmFilter の「追加」）。
+// frmAddLogID：表示しないログIDを一覧に加える（frmFilter の「追加」）。
 using System.Collections;
 using System.Windows.Forms;
 
