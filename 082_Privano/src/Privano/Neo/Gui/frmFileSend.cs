@@ -1,5 +1,5 @@
-// frmFileSend（書かれたもの：最初のコミットに無かった）：JX 利用者の送信ファイル設定（Settings\JX\<利用者>.xml の File 行、
-// SendOrReceive = Send）。画面の配置は最初のコミットに無いので、ファイル名と各項目（名前・値の一覧）を編集する素朴な形。
+// frmFileSend：JX 利用者の送信ファイル設定（Settings\JX\<利用者>.xml の File 行、
+// SendOrReceive = Send）。画面はファイル名と各項目（名前・値の一覧）を編集する素朴な形。
 // 読み書きは 105 Settings（ReadFile / Validate / WriteFile）、受信ファイル設定 frmFileReceive と同じ流れ。
 using System;
 using System.Data;
