@@ -1,4 +1,4 @@
-// frmGetData（書かれたもの：最初のコミットに無かった）：サポート用のデータ収集（106 Privano.Neo.Support.GetData を選んだフォルダへ）。
+// frmGetData：サポート用のデータ収集（106 Privano.Neo.Support.GetData を選んだフォルダへ）。
 using System;
 using System.Windows.Forms;
 
