@@ -1,4 +1,4 @@
-// frmLogDetail（書かれたもの：最初のコミットに無かった）：操作ログ一行の詳細（日時・状態・ID・メッセージ・対処方法）。
+// frmLogDetail：操作ログ一行の詳細（日時・状態・ID・メッセージ・対処方法）。
 using System.Drawing;
 using System.Windows.Forms;
 
