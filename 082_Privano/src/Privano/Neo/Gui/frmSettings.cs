@@ -1,7 +1,7 @@
-// frmSettings（書かれたもの：最初のコミットに無かった）：フローの設定画面（新規 / 編集 / 複写）。084 ApplicationFlowEntity が結ぶ
+// frmSettings：フローの設定画面（新規 / 編集 / 複写）。084 ApplicationFlowEntity が結ぶ
 // コントロール名（txtName, grpType / rdo*, txtInputDataFileName, txtOutputDataFileName, chk* / lbl* / btnEdit*, nxtComment）を
 // 素朴に縦に並べ、各処理の設定は 087 の画面（ユーザープログラム frmUserApp、変換 frmAnyMultiApp）を ApplicationEditButton で開きます。
-// 通信の処理（3番目）の設定画面は最初のコミットに無いので、有効・無効だけを切り替えます。保存は 084 ApplicationFlowBiz の Check / Save。
+// 通信の処理（3番目）は設定画面を持たないので、有効・無効だけを切り替えます。保存は 084 ApplicationFlowBiz の Check / Save。
 using System;
 using System.Linq;
 using System.Reflection;
