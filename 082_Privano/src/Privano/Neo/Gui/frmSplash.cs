@@ -1,4 +1,4 @@
-// frmSplash（書かれたもの：最初のコミットに無かった）：Neo.exe 起動中のスプラッシュ。著作権・バージョン・進行状況を表示する。
+// frmSplash：Neo.exe 起動中のスプラッシュ。著作権・バージョン・進行状況を表示する。
 using System.Drawing;
 using System.Windows.Forms;
 
