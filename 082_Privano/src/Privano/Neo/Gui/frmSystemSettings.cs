@@ -1,4 +1,4 @@
-// frmSystemSettings（書かれたもの：最初のコミットに無かった）：System.settings の設定を一覧で見せる画面（読むだけ）。
+// frmSystemSettings：System.settings の設定を一覧で見せる画面（読むだけ）。
 // 使える機能（ライセンスの答え：基本 / JX / 全銀 / Any）を添えて示す。
 using System.Windows.Forms;
 
