@@ -1,4 +1,4 @@
-// frmVersion（書かれたもの：最初のコミットに無かった）：バージョン情報（製品名・バージョン・著作権）。
+// frmVersion：バージョン情報（製品名・バージョン・著作権）。
 using System.Windows.Forms;
 
 namespace Privano.Neo.Gui
