@@ -1,4 +1,4 @@
-// frmMain の残り（書かれたもの：frmMain.cs と frmMain の他の分割ファイルが呼び、どの分割ファイルにも無かったメソッド）：
+// frmMain の残り（frmMain.cs と frmMain の他の分割ファイルが呼ぶメソッド）：
 // 操作ログペインのログの読み込み・絞り込み・頁（createLogs / createSelectedLogs / createTopLogs）と表示の文言・アイコン、
 // 実行（接続・フロー）、削除（JX / 全銀の利用者・ファイル、フロー、スケジュール、フォルダ監視）、メニューの一括無効。
 using System;
