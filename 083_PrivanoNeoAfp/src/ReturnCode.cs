@@ -1,7 +1,7 @@
 namespace Privano.Neo
 {
     /// <summary>
-    /// NeoAfp.exe の終了コードのうち、フローを実行しなかったとき・実行できなかったときのもの（初版に無かったため Processor から書き起こし）。
+    /// NeoAfp.exe の終了コードのうち、フローを実行しなかったとき・実行できなかったときのもの（Processor が返す）。
     /// フローを実行したときはフローの終了コード（085 ApplicationFlowReturnCodes）がそのまま終了コードになるので、
     /// 同じ意味のものは同じ値にします。
     /// </summary>
