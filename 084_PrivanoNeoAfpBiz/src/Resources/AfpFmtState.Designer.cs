@@ -1,4 +1,4 @@
-// AfpFmtState.resx の厳密な型のリソースクラス（初版に無かったため呼び出し側から書き起こし）。
+// AfpFmtState.resx の厳密な型のリソースクラス（呼び出し側の読む名前だけ）。
 namespace Privano.Neo.Afp.Biz.Resources {
     public class AfpFmtState {
         private static global::System.Resources.ResourceManager resourceMan;
