@@ -4,7 +4,7 @@ using Privano.Neo.Afp.DataAccess.ClassesV1;
 namespace Privano.Neo.Afp.Biz
 {
     /// <summary>
-    /// フローの中のユーザープログラム 1 つの画面用ロジック（初版に無かったため ApplicationFlowBiz の呼び方から書き起こし）。
+    /// フローの中のユーザープログラム 1 つの画面用ロジック（ApplicationFlowBiz と 087 frmUserApp が使う）。
     /// 検査はユーザープログラムの検査 UpaSetting に任せます。
     /// </summary>
     public class UserProgramBiz
