@@ -4,7 +4,7 @@ using Privano.Neo.Afp.DataAccess.ClassesV1;
 namespace Privano.Neo.Afp.Biz
 {
     /// <summary>
-    /// 全銀の通信手順の検査（初版に無かったため JxcSetting にならって書き起こし）：
+    /// 全銀の通信手順の検査（JxcSetting と同じ形）：
     /// 利用者の全銀設定（Settings\ZGN\利用者.xml）とその中のファイルがあるかを確かめます。
     /// </summary>
     public class ZgnSetting : ComSetting
