@@ -3,7 +3,7 @@ using System;
 namespace Privano.Neo.Afp.DataAccess
 {
     /// <summary>
-    /// フロー実行の種類（初版に無かったため呼び出し側 083/084/085/087 から書き起こし）。
+    /// フロー実行の種類（呼び出し側は 083/084/085/087）。
     /// 送受信の向き・方式を表すビットを組み合わせて使います（Receive | ReceiveSpecified など）。
     /// ReceivingWithMerge は Receiving のビットを含みます（085 ApplicationSequence がこの順に調べます）。
     /// </summary>
