@@ -1,6 +1,6 @@
 namespace Privano.Neo.Afp.DataAccess
 {
-    // 初版に無かった名前（呼び出し側から書き起こし）。値は同じ意味の既存の値に合わせます。
+    // 呼び出し側が使う名前。値は同じ意味の既存の値に合わせます。
 
     /// <summary>受信情報・ファイル情報の表の名前（DataSet のテーブル名）。</summary>
     public static class ParameterClass
