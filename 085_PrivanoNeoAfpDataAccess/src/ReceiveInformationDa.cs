@@ -82,7 +82,7 @@ namespace Privano.Neo.Afp.DataAccess
             /// 列挙型要素です。
             /// </summary>
             ProcessedDateTime, // 処理日時
-            // 初版の呼び出し側（084 / 086）が読む列
+            // 呼び出し側（084 / 086）が読む列
             Id, // 番号
             DateTime, // 登録日時
             MessageId, // メッセージID
