@@ -1,4 +1,4 @@
-// ProgressMessage.resx の厳密な型のリソースクラス（初版に無かったため呼び出し側から書き起こし）。
+// ProgressMessage.resx の厳密な型のリソースクラス（呼び出し側が読む鍵のプロパティ）。
 namespace Privano.Neo.Afp.DataAccess.Resources {
     public class ProgressMessage {
         private static global::System.Resources.ResourceManager resourceMan;
