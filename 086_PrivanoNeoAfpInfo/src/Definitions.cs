@@ -1,4 +1,4 @@
-// NeoAfpInfo の名前（初版に無かったため呼び出し側から書き起こし）。
+// NeoAfpInfo の呼び出し側が使う名前。
 // 結果コード ResultCodes と終了コードへの変換 Utility は 092 NeoChkSettings のもの（Privano.Neo.ChkSettings、プロジェクトに取り込み）を使います。
 global using Privano.Neo.ChkSettings;
 
