@@ -1,4 +1,4 @@
-// Messages.resx の厳密な型のリソースクラス（初版に無かったため呼び出し側から書き起こし）。
+// Messages.resx の厳密な型のリソースクラス（呼び出し側が読む鍵のプロパティ）。
 namespace Privano.Neo.Afp.Info.Resources {
     public class Messages {
         private static global::System.Resources.ResourceManager resourceMan;
