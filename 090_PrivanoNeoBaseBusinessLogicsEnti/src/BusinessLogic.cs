@@ -3,7 +3,7 @@ namespace Privano.Neo.Base.BusinessLogics
 {
     /// <summary>
     /// 業務ロジックの基底（084 AfpBiz / Parameters / ReceiveInformationBiz、108 の設定ロジックが継承）。
-    /// 初版に無かったため呼び出し側から書き起こし：検査で見つけた誤りと処理の記録を動作ログへ書きます。
+    /// 検査で見つけた誤りと処理の記録を動作ログへ書きます。
     /// </summary>
     public class BusinessLogic
     {
