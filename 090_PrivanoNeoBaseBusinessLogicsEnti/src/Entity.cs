@@ -5,7 +5,7 @@ namespace Privano.Neo.Base.BusinessLogics.Entities
 {
     /// <summary>
     /// 画面と結び付けるプロパティの種類（結び付け先コントロールのどの値か）。
-    /// 初版に無かったため、各部のエンティティの使い方から書き起こし。
+    /// 値は各部のエンティティが使うもの。
     /// </summary>
     public enum BindingTypes
     {
