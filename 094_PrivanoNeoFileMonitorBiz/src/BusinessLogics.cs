@@ -1,4 +1,4 @@
-// 初版に無かったフォルダ監視の業務ロジック基底（Setting / Watch の呼び出しから書き起こし。
+// フォルダ監視の業務ロジック基底（Setting が継承し、Watch が呼ぶ。
 // 102 Schedule.Biz.BusinessLogics と同じ考え方で、呼ばれるメンバーのみ）。
 using System;
 using Privano.Neo.Base.BusinessLogics.Entities;
