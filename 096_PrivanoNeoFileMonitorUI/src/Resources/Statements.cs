@@ -1,6 +1,6 @@
 namespace Privano.Neo.FileMonitor.UI.Resources
 {
-    /// <summary>フォルダ監視画面の文言（Resources\Statements.resx、初版に無かったため呼び出しから書き起こし）。</summary>
+    /// <summary>フォルダ監視画面の文言（Resources\Statements.resx の鍵のうち呼び出し側が読むもの）。</summary>
     internal static class Statements
     {
         private static global::System.Resources.ResourceManager resourceMan;
