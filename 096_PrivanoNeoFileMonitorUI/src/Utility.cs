@@ -1,7 +1,7 @@
 namespace Privano.Neo.FileMonitor.UI
 {
     /// <summary>
-    /// ログ出力（初版に無かったため frmFileMonitorSettings の呼び出しから書き起こし。104 の Utility と同じく業務ロジックのログへ渡す）。
+    /// ログ出力（frmFileMonitorSettings が呼ぶ。104 の Utility と同じく業務ロジックのログへ渡す）。
     /// </summary>
     public class Utility
     {
