@@ -5,7 +5,7 @@ using static Privano.Neo.Common;
 
 namespace Privano.Neo.Components.UI
 {
-    // 通信中の画面（初版に無かったため 098 Engine / Program の使い方から書き起こし）。
+    // 通信中の画面（098 Engine / Program が使う）。
     // 待機（frmExecutionWaiting）、実行抑止の問い合わせ（frmExecutionExclusion）、実行中（frmExecution）、
     // 結果（frmExecutionResult）、中断（frmExecutionCancel）。
 
