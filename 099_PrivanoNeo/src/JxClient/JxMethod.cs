@@ -13,7 +13,7 @@ namespace Privano.Neo.JxClient
     public enum RolesToRetry { None, ForCount, TryNewRequest }
 
     /// <summary>
-    /// JX 手順のメソッド（送信 Send、受信 Receive）の基底（初版に無かったため 098 と Receive から書き起こし）。
+    /// JX 手順のメソッド（送信 Send、受信 Receive）の基底（098 が使い、Receive / Send が継承）。
     /// Execute で SOAP セッションを一回行い、開始・正常終了・異常終了・中止をイベントで知らせます。
     /// </summary>
     public class JxMethod : JxLogging
