@@ -7,7 +7,7 @@ using Privano.Neo.Security;
 namespace Privano.Neo.JxClient
 {
     /// <summary>
-    /// JX サーバーとの HTTP(S) のやり取り（初版に無かったため Receive の呼び出しから書き起こし）。
+    /// JX サーバーとの HTTP(S) のやり取り（JxMethod が作り、Receive / Send が呼ぶ）。
     /// SOAP 文書を POST し（WebRequest）、応答をファイル（受信）またはバイト列（確認・送信）で受け取ります（WebResponse）。
     /// 接続できない・時間切れは回数を数えて再試行（RolesToRetry.ForCount）、HTTP の誤りは再試行しません。
     /// </summary>
