@@ -6,7 +6,7 @@ using System.Xml;
 namespace Privano.Neo.JxClient
 {
     /// <summary>
-    /// JX 手順の送信（初版に無かったため 098 Parameters の設定と Receive の流れから書き起こし）。
+    /// JX 手順の送信（098 Parameters の設定を使い、Receive と同じ流れ）。
     /// データファイルを Base64 にして PutDocument で送り、送信後にバックアップ・送信ファイル削除を行います。
     /// </summary>
     public class Send : JxMethod
