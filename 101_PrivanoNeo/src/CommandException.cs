@@ -4,7 +4,7 @@ namespace Privano.Neo
 {
     /// <summary>
     /// コマンド（引数）で開いた設定画面の処理を終わらせる例外：終了コード、メッセージID、メッセージ。
-    /// 初版に無かったため 082 Program / Parameters の使い方から書き起こし。
+    /// 082 Program / Parameters が使う。
     /// </summary>
     [Serializable]
     public class CommandException : Exception
