@@ -13,7 +13,7 @@ using System.Xml.Linq;
 namespace Privano.Neo
 {
     /// <summary>
-    /// NEO 共通クラス（初版に無かったため呼び出し側から書き起こし）。
+    /// NEO 共通クラス。
     /// システム設定 System.settings（&lt;settings&gt;&lt;setting name="キー"&gt;値&lt;/setting&gt;...）、
     /// メッセージ表、フォルダ/ファイル確認、値変換、各部が使う列挙を持ちます。
     /// </summary>
