@@ -1,7 +1,7 @@
 namespace Privano.Neo
 {
     /// <summary>
-    /// Common.CheckAbsoluteFileName の答え（初版に無かったため 084 / 085 の使い方から書き起こし）。
+    /// Common.CheckAbsoluteFileName の答え（084 / 085 が使う）。
     /// </summary>
     public enum FileCheckedResults
     {
