@@ -5,7 +5,7 @@ using System.Runtime.Serialization;
 
 namespace Privano.Neo
 {
-    // 実行結果の記録（初版に無かったため呼び出し側から書き起こし）。
+    // 実行結果の記録。
     // フロー実行（085 ClassesV1、087 frmExecution）が集め、085 RecentResult が RecentResult.xml に書きます。
     // ResultCom / ResultComProtocol は JX クライアント（098、099 ResultData）・全銀クライアント（109）が
     // WCF（083 ResultFlows）で NeoAfp に渡す記録でもあります。
