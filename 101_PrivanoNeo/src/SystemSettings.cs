@@ -1,7 +1,7 @@
 namespace Privano.Neo
 {
     /// <summary>
-    /// System.settings の設定名（初版に無かったため Logging の読み書きから書き起こし）。
+    /// System.settings の設定名（Logging が読み書きする）。
     /// </summary>
     public static class SystemSettings
     {
