@@ -9,7 +9,7 @@ using System.Windows.Forms;
 namespace Privano.Neo
 {
     /// <summary>
-    /// NEO 共通の補助（初版に無かったため呼び出し側 Privano.Neo.Utility.* から書き起こし）。
+    /// NEO 共通の補助（呼び出し側は Privano.Neo.Utility.* で使う）。
     /// 絞り込み式の組み立て、名前空間に置いたリソースの取得など。
     /// </summary>
     public static class Utility
