@@ -1,4 +1,4 @@
-// 初版に無かったリスト連結用の表（SettingEntities の呼び出しから書き起こし）。
+// リスト連結用の表（SettingEntities が呼ぶ）。
 // カンマ区切りの値を ListBox にバインドする DisplayMember / ValueMember の表に変換する。
 namespace Privano.Neo.Schedule.Biz.Entities
 {
