@@ -775,7 +775,7 @@ namespace Privano.Neo.Schedule.Biz.Entities
             }
         }
 
-        /// <summary>リスト（実行日・指定日・実行時刻）に値を加えます（初版に無かったため 104 の呼び出しから書き起こし）。</summary>
+        /// <summary>リスト（実行日・指定日・実行時刻）に値を加えます（104 が呼ぶ）。</summary>
         public void AddListData(DataTable list, string value)
         {
             list.Rows.Add(value, value);
