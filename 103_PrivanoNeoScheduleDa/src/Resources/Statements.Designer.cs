@@ -1,4 +1,4 @@
-// Statements.resx の厳密な型のリソースクラス（初版に無かったため呼び出し側から書き起こし）。
+// Statements.resx の厳密な型のリソースクラス。
 namespace Privano.Neo.Schedule.Da.Resources {
     public class Statements {
         private static global::System.Resources.ResourceManager resourceMan;
