@@ -8,7 +8,7 @@ namespace Privano.Neo.Schedule.UI
 {
     /// <summary>
     /// 保存前に、このスケジュールの未実行の予定変更（変更一覧の行）を示す確認画面
-    /// （初版に無かったため frmScheduleSettings.btnOK_Click から書き起こし）。OK で保存へ進み、キャンセルで戻ります。
+    /// （frmScheduleSettings.btnOK_Click が開く）。OK で保存へ進み、キャンセルで戻ります。
     /// </summary>
     public class frmChangeList : Form
     {
