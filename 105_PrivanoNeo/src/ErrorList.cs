@@ -4,7 +4,7 @@ using System.Collections.Generic;
 namespace Privano.Neo
 {
     /// <summary>
-    /// 検証エラー1件（初版に無かったため呼び出し側から書き起こし）。
+    /// 検証エラー1件。
     /// 位置、メッセージ、メッセージID、利用者名、利用者設定ファイル名、ファイル名、画面要素名を持ちます。
     /// </summary>
     [Serializable]
