@@ -4,7 +4,7 @@ using System.IO.Compression;
 namespace Privano.Neo.Support
 {
     /// <summary>
-    /// サポート用 zip への追加（初版に無かったため GetData の呼び方から書き起こし。圧縮は System.IO.Compression）。
+    /// サポート用 zip への追加（GetData が呼ぶ。圧縮は System.IO.Compression）。
     /// </summary>
     public class FileCompress
     {
