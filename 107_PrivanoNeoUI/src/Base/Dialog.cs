@@ -4,7 +4,7 @@ using System.Windows.Forms;
 namespace Privano.Neo.Base.Presentation
 {
     /// <summary>
-    /// 処理中などに出す小さな画面の基底（111 TransferingDialog が継承）。初版に無かったため継承側から書き起こし。
+    /// 処理中などに出す小さな画面の基底（111 TransferingDialog が継承）。
     /// Load と FormClosing を Dialog_Load / Dialog_FormClosing へつなぎます。
     /// </summary>
     public class Dialog : Form
