@@ -4,7 +4,7 @@ using System.Windows.Forms;
 namespace Privano.Neo.UI
 {
     /// <summary>
-    /// タブページを隠す・戻す（TabControl にはページごとの Visible が無いため）。初版に無かったため 096 / 104 から書き起こし。
+    /// タブページを隠す・戻す（TabControl にはページごとの Visible が無いため）。096 / 104 が使う。
     /// 番号は作成時のページの並びで数え、戻すときも元の並びの位置に入れます。
     /// </summary>
     public class TabPageController
