@@ -7,7 +7,7 @@ using System.Windows.Forms;
 namespace Privano.Neo.Base.Presentation
 {
     /// <summary>
-    /// 画面の補助（初版に無かったため呼び出し側から書き起こし）。
+    /// 画面の補助。
     /// ヘルプ索引は各部の埋め込みリソース（1行に「コントロール名=トピック」、# で始まる行は注記）で、
     /// ヘルプファイルは設置フォルダの NeoHelp.chm です。
     /// </summary>
