@@ -10,7 +10,7 @@ using Privano.Neo.Base.Presentation.Controls;
 namespace Privano.Neo.Base.Presentation
 {
     /// <summary>
-    /// 設定画面の基底（087 / 096 / 104 / 111 の設定画面が継承）。初版に無かったため継承側の使い方から書き起こし。
+    /// 設定画面の基底（087 / 096 / 104 / 111 の設定画面が継承）。
     /// エンティティの [IsBinding(true), BindingTarget("コントロール名", BindingTypes.x)] プロパティを画面のコントロールと結び、
     /// 画面で変えた値をエンティティへ戻します。エラー表示（errorProvider）、閉じるときの確認（closingConfirmation）も持ちます。
     /// </summary>
