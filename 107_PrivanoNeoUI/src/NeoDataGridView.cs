@@ -4,7 +4,7 @@ using System.Windows.Forms;
 namespace Privano.Neo.UI
 {
     /// <summary>
-    /// 一覧のグリッド（初版に無かったため 082 / 104 の呼び出しから書き起こし）。
+    /// 一覧のグリッド（082 / 104 が使う）。
     /// 列幅の計算で縦スクロールバーの表示と幅を見るため、それを外へ見せます。
     /// </summary>
     public class NeoDataGridView : DataGridView
