@@ -1,7 +1,7 @@
 namespace Privano.Neo.UI
 {
     /// <summary>
-    /// ユーザツリーの表の列名（初版に無かったため NeoTreeUser から書き起こし）。
+    /// ユーザツリーの表の列名（NeoTreeUser が使う）。
     /// 種別の列は setTreeNode・createTreeDataTable と 082 frmMain が "UserType" / "FileType" の名で読むため、
     /// イメージ番号の列はその名で作ります。
     /// </summary>
