@@ -1,6 +1,6 @@
 namespace Privano.Neo.Zgn.Biz
 {
-    // 全銀設定ロジックの列挙（初版に無かったため Biz の使い方から書き起こし）。
+    // 全銀設定ロジックの列挙（Biz が使う）。
 
     /// <summary>設定処理の終了コード。</summary>
     public enum ExitCodeValues { Normality = 0, ArgumentError = 1, FileNotFound = 2, IOError = 3 }
