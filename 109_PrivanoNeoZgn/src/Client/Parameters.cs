@@ -8,7 +8,7 @@ namespace Privano.Neo.Zgn.Client
 {
     using Settings = Privano.Neo.Zgn.DataAccess.Settings;
     /// <summary>
-    /// NeoZgnClient の起動パラメータ（初版に無かったため Flow / GraphicInterface / 111 frmExecutionBegin の起動行から書き起こし）。
+    /// NeoZgnClient の起動パラメータ（Flow / GraphicInterface が使い、111 frmExecutionBegin の起動行が渡す）。
     /// -Starter gui|cmd|afp -User -File -SendOrReceive Send|Receive|ReReceive -SendDataFileName|-ReceiveDataFileName
     /// -CycleNo -DisConnect On|Off -RelationId、-Help。利用者設定ファイルからファイルの定義（全銀ファイル名、サイクル制御、
     /// 送信後削除、NO 受信）を読みます。
