@@ -5,7 +5,7 @@ using System.Xml.Linq;
 namespace Privano.Neo.Zgn.Client
 {
     /// <summary>
-    /// NeoZgnClient の実行中ずっと持つ値（初版に無かったため Flow / Exclusive / GraphicInterface の使い方から書き起こし）：
+    /// NeoZgnClient の実行中ずっと持つ値（Flow / Exclusive / GraphicInterface が使う）：
     /// 起動日時、関連 ID、排他の Mutex、ログ ID、送受信の表示名、動作ログ・実行ログへの書き込み（最後の記録を UI に渡します）。
     /// </summary>
     public static class Residence
