@@ -6,7 +6,7 @@ using Privano.Neo.Base.Presentation;
 namespace Privano.Neo.Zgn.Client.UI
 {
     /// <summary>
-    /// 転送の画面の基底（初版に無かったため Flow と GraphicInterface の使い方から書き起こし）。
+    /// 転送の画面の基底（Flow と GraphicInterface が使う）。
     /// 画面を持たない既定の振る舞い：確認は「待つ」、結果は何も出しません。中止・後始末は Flow に返します。
     /// </summary>
     public class UserInterface
