@@ -3,7 +3,7 @@ using System;
 namespace Privano.Neo.Zgn.Client
 {
     /// <summary>
-    /// NeoZgnClient.exe の入口（初版に無かったため書き起こし）：Flow に起動引数を渡して実行し、その戻り値で終わります。
+    /// NeoZgnClient.exe の入口：Flow に起動引数を渡して実行し、その戻り値で終わります。
     /// </summary>
     internal static class Program
     {
