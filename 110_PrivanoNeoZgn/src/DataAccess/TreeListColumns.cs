@@ -1,7 +1,7 @@
 namespace Privano.Neo.Zgn.DataAccess
 {
     /// <summary>
-    /// ツリー用の全銀利用者・ファイル一覧の列（初版に無かったため Settings.createDataTable から書き起こし）。
+    /// ツリー用の全銀利用者・ファイル一覧の列（Settings.createDataTable が使う）。
     /// この表は 107 NeoTreeUser が JX の表に併合し、107 と 082 frmMain が列を User / File / FileType / UserType / Protocol /
     /// Comment の名で読むため、列はその名で作ります。
     /// </summary>
