@@ -290,7 +290,7 @@ namespace Privano.Neo.Zgn.Resx {
             }
         }
     
-        // 109 NeoZgnClient の排他ファイル（初版の設計ファイルに無かった鍵）
+        // 109 NeoZgnClient の排他ファイル
         
         internal static string ExclusionFileName {
             get {
