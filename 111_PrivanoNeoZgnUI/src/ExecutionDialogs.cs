@@ -4,7 +4,7 @@ using System.Windows.Forms;
 
 namespace Privano.Neo.Zgn.UI
 {
-    // NeoZgnClient（109 GraphicInterface）の画面：排他の確認、待機、結果。初版に無かったため GraphicInterface の使い方から書き起こし。
+    // NeoZgnClient（109 GraphicInterface）の画面：排他の確認、待機、結果。GraphicInterface が使う。
     // 利用者・ファイル・送受信・サイクル番号・データファイルは TransferingDialog の値を表示します。
 
     /// <summary>画面を組む手伝い（見出しと値の並び、ボタン）。</summary>
