@@ -1,4 +1,4 @@
-// 初版に無かった文言の資源クラス（Biz の使い方から書き起こし）。
+// 文言の資源クラス（Biz が使う）。
 namespace Privano.Neo.Zgn.UI.Resources {
     /// <summary>
     ///   A strongly-typed resource class, for looking up localized strings, etc.
