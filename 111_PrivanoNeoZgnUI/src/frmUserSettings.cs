@@ -11,8 +11,8 @@ namespace Privano.Neo.Zgn.UI
 {
     /// <summary>
     /// 全銀 TCP/IP 利用者（接続）設定画面（082 frmMain / Program が New・Edit・Copy で開きます）。
-    /// 初版に無かったため、108 UserSetting と UserSettingEntity の結び付け先（txt*/rbo*/grp*/nxtComment）、
-    /// 送信・受信ファイル設定画面の手順から書き起こし。
+    /// 108 UserSetting と UserSettingEntity を結び付け（txt*/rbo*/grp*/nxtComment）、
+    /// 送信・受信ファイル設定画面と同じ手順で動きます。
     /// </summary>
     public class frmUserSettings : frmBindingBase
     {
