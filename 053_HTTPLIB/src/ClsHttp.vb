@@ -4,13 +4,6 @@ Imports System.Security.Cryptography.X509Certificates
 Imports System.Net
 Imports HTTPLIB.ClsHTTP.Status
 
-''' <summary>
-''' The Asserts end the code-access-security stack walk at this class, so callers need not hold web,
-''' DNS or file permissions themselves.
-''' </summary>
-<System.Net.WebPermission(System.Security.Permissions.SecurityAction.Assert), _
- System.Net.DnsPermission(System.Security.Permissions.SecurityAction.Assert), _
- System.Security.Permissions.FileIOPermission(System.Security.Permissions.SecurityAction.Assert)> _
 Public Class ClsHTTP
     Implements IDisposable
 
