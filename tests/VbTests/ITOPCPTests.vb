@@ -158,6 +158,37 @@ Public Class ITOPCPTests
         Assert.Equal({"3", """DM"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' 固定長の仕入データ (051 の LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobMixedRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
+                               Dim t As Type = GetType(ITOPCP.ClsITOPCP051)
+                               Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                               Dim outFile As String = IO.Path.Combine(ITOPTestApp.Root(), "mixed.dat")
+                               Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
+                               Using f As Form = CType(Activator.CreateInstance(t, s, ito), Form)
+                                   Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
+                                   rec.GetType.GetField("strMultiRec").SetValue(rec, "NO")
+                                   rec.GetType.GetField("strMixedRec").SetValue(rec, "YES")
+                                   t.GetField("intBaseLen", bf).SetValue(f, 4)
+                                   Dim w As New IO.StreamWriter(outFile, False, sj)
+                                   t.GetField("objSwriter", bf).SetValue(f, w)
+                                   Dim pending As String = ""
+                                   For Each rcd As String In {"AB", "CDE", "F"}
+                                       pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
+                                   Next
+                                   w.Close()
+                                   Return IO.File.ReadAllText(outFile, sj).Replace(w.NewLine, "/") & "+" & pending
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordPastTheBaseLengthIsKeptForTheNextLine()
+        Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobMixedRecords))
+    End Sub
+
     ' quateRen のメニューの ITOPCP の行: 確認リスト再発行 031、仕入リスト 041、仕入データ作成 051 を開く (出力のサンプルチェーン 6666)
     Private Shared Sub JobMenuLines()
         IT1PartApp.Answer(Function() ITXPTests.PressMenu("ITOPCP 確認リスト再発行", "ITOPCP 仕入リスト", "ITOPCP 仕入データ作成"))
