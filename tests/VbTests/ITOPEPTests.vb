@@ -245,6 +245,37 @@ Public Class ITOPEPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' 固定長の受信データ (031 の LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobMixedRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim t As Type = GetType(ITOPEP.ClsITOPEP031)
+                               Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                               Dim outFile As String = IO.Path.Combine(ITOPTestApp.Root(), "mixed.dat")
+                               Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
+                               Using f As Form = CType(Activator.CreateInstance(t, s, ito), Form)
+                                   Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
+                                   rec.GetType.GetField("strMultiRec").SetValue(rec, "NO")
+                                   rec.GetType.GetField("strMixedRec").SetValue(rec, "YES")
+                                   t.GetField("intBaseLen", bf).SetValue(f, 4)
+                                   Dim w As New IO.StreamWriter(outFile, False, sj)
+                                   t.GetField("objSwriter", bf).SetValue(f, w)
+                                   Dim pending As String = ""
+                                   For Each rcd As String In {"AB", "CDE", "F"}
+                                       pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
+                                   Next
+                                   w.Close()
+                                   Return IO.File.ReadAllText(outFile, sj).Replace(w.NewLine, "/") & "+" & pending
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordPastTheBaseLengthIsKeptForTheNextLine()
+        Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
+    End Sub
+
     ' 仕入実績ファイル (サンプルチェーンの TSJFMT: 伝票ヘッダ DH と明細 DM) の、伝票 1 件・明細 2 行の中身 (取引先は 6 桁)
     Private Shared Function Received(ByVal root As String, Optional ByVal lineEnd As String = vbCrLf) As String
         Return "DH111111M120261205D0000001S0010000001560".PadRight(60) & lineEnd &
