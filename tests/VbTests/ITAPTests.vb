@@ -581,6 +581,37 @@ Public Class ITAPTests
         Assert.Equal("ABCD/EF  /+GHI|ABCD/EF  /+GHI", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMultiRecords))
     End Sub
 
+    ' 固定長出力 (ClsITA073 の LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobMixedRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim t As Type = GetType(ITAP.ClsITA073)
+                               Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                               Dim outFile As String = IO.Path.Combine(ITOPTestApp.Root(), "ClsITA073mixed.dat")
+                               Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
+                               Using f As Form = CType(Activator.CreateInstance(t, s, New ITAP.ClsITA099), Form)
+                                   Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
+                                   rec.GetType.GetField("strMultiRec").SetValue(rec, "NO")
+                                   rec.GetType.GetField("strMixedRec").SetValue(rec, "YES")
+                                   t.GetField("intBaseLen", bf).SetValue(f, 4)
+                                   Dim w As New IO.StreamWriter(outFile, False, sj)
+                                   t.GetField("objSwriter", bf).SetValue(f, w)
+                                   Dim pending As String = ""
+                                   For Each rcd As String In {"AB", "CDE", "F"}
+                                       pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
+                                   Next
+                                   w.Close()
+                                   Return IO.File.ReadAllText(outFile, sj).Replace(w.NewLine, "/") & "+" & pending
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordPastTheBaseLengthIsKeptForTheNextLine()
+        Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
+    End Sub
+
     ' --- 受信データのピッキングリスト (ClsITA014.CreateDSPicking_M 店別 / CreateDSPicking_S 商品別): 納品日が変わるたびに
     ' 納品日の中のグループ (GRP1) は 1 から数え直す。前の納品日の最後の行と同じ納品先・発信コード・JAN で始まる日も ---
     Private Shared Sub JobPickingGroups()
