@@ -116,16 +116,25 @@ Public Class ClsITOPJP061
             Else
                 '請求データ確定
                 Call Disp()
+                ' The flag and total updates share one transaction on each database, so a failure
+                ' leaves every row as it was (flag 1) and the confirmation can be run again.
+                ITO99Z.p_ITZ09D.BeginTrans()
+                ITZ99Z.p_ITZ09D.BeginTrans()
                 If Update_SkyDB() = False Then
+                    ITZ99Z.p_ITZ09D.RollbackTrans()
+                    ITO99Z.p_ITZ09D.RollbackTrans()
                     MsgBox("請求データが正常に確定されませんでした")
-                    ' Rows already changed by the first update are not reverted here.
                     Exit Sub
                 End If
                 '請求合計データ更新
                 If Update_SumSkyDB() = False Then
+                    ITZ99Z.p_ITZ09D.RollbackTrans()
+                    ITO99Z.p_ITZ09D.RollbackTrans()
                     MsgBox("請求データが正常に確定されませんでした")
                     Exit Sub
                 End If
+                ITZ99Z.p_ITZ09D.CommitTrans()
+                ITO99Z.p_ITZ09D.CommitTrans()
 
                 MsgBox("請求データを確定しました")
             End If
@@ -203,7 +212,7 @@ Public Class ClsITOPJP061
             ' flagged as deleted also move from 1 to 2.
             strSQL = strSQL & " AND   SKH_SKY_FLG = " & 1 & vbCrLf
 
-            ITO99Z.p_ITZ09D.Execute(strSQL)
+            If ITO99Z.p_ITZ09D.Execute(strSQL) = False Then Return False
 
             strSQL = ""
             strSQL = "  UPDATE ITTKSH SET "
@@ -213,7 +222,7 @@ Public Class ClsITOPJP061
             strSQL = strSQL & " AND   KSH_FIL_NUM1 = " & 1 & vbCrLf
 
             ' This runs through ITZ99Z's p_ITZ09D, not the ITO99Z connection used for ITTSKH.
-            ITZ99Z.p_ITZ09D.Execute(strSQL)
+            If ITZ99Z.p_ITZ09D.Execute(strSQL) = False Then Return False
 
             Return True
         Catch oExcept As Exception
@@ -305,7 +314,7 @@ Public Class ClsITOPJP061
                 ' The same total and count are written to every finalized header of this date.
                 strSQL = strSQL & " AND   SKH_SKY_DT = " & Array_Target(idxT) & vbCrLf
 
-                ITO99Z.p_ITZ09D.Execute(strSQL)
+                If ITO99Z.p_ITZ09D.Execute(strSQL) = False Then Return False
                 ' Reset so a date with no result does not carry over the previous date's totals.
                 SumGak = 0
                 SumCnt = 0

@@ -113,6 +113,17 @@ Public Class ITOPJPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobConfirm).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub ConfirmLeavesTheSentBillingDataWhenTheTotalsFail()
+        ' 出力用 DB に請求明細 (ITTSKM) が無く、確定後の合計の件数が読めない: 確定は失敗し、請求も元の伝票も送信済 (1) のまま残り、やり直せる
+        Dim sql As String = "INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_DEN_GAK,SKH_DEL_F) " &
+            "VALUES ('8888','B1','M1','S1','V1',20261201,'D0001','0',202612,1,1000,0);" & vbLf &
+            KSH.Replace(",0,0,20261205", ",0,1,20261205") & "DROP TABLE ITTSKM;" & vbLf
+        Dim res As String() = ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobConfirm).Split(CChar(vbLf))
+        Assert.Equal({"D0001/1///", "D0001/1"}, res.Take(2))
+        Assert.Equal("請求データが正常に確定されませんでした", res.Last)
+    End Sub
+
     ' 請求データ送信 (041 → 042 の TSKFMT、JCA 手順): 同じ画面で 2 回送る。042 は読んだ接続先 (CFTRN) の行を消すが、
     ' 送信 (ClsITB011) は設定をファイルから読み直すので 2 回目も送れる。請求 (ITTSKH/SKM) は出力用 DB、伝票 (ITTKSH) は本体の DB
     Private Shared Sub JobSendTwice()
