@@ -130,7 +130,7 @@ Public Class ClsITOPD099
         SQL += " WHERE ITTDNH.DNH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'"
         SQL += "  AND ITTDNH.DNH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'"
         SQL += "  AND ITTDNH.DNH_SHK_DT IS NULL "
-        SQL += "  AND ITTDNH.DNH_RCV_DT <> NULL "
+        SQL += "  AND ITTDNH.DNH_RCV_DT IS NOT NULL "
         SQL += "  AND ITTDNH.DNH_DEL_F = 0" & vbCrLf
 
         'PARA

@@ -21,6 +21,27 @@ Public Class ITOPDPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMenu))
     End Sub
 
+    ' 既定日 (ClsITOPD099.GetDefNouhinDate): 未出荷の伝票の一番早い納品日と受領日時
+    Private Shared Sub JobDefaultDates()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim h As New ITOPDP.ClsITOPD099(s)
+                               h.GetDefNouhinDate()
+                               Return Format(h.p_datDefNouhinDate, "yyyy/MM/dd") & "|" & Format(h.p_datDefRcvhinDate, "yyyy/MM/dd HH:mm:ss")
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub DefaultDatesAreTheEarliestOpenDeliveryAndReceipt()
+        Dim dnh As Func(Of String, Integer, String, String) =
+            Function(den, tnh, rcv) "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_RCV_DT,DNH_SHK_DT,DNH_DEL_F) " &
+                                    "VALUES ('8888','B1','G1','M1','V1',20261210,'" & den & "',0," & tnh & "," & rcv & ",NULL,0);" & vbLf
+        Dim sql As String = dnh("D0001", 20261212, "'2026/12/06 08:00:00'") & dnh("D0002", 20261210, "'2026/12/05 09:30:00'") & dnh("D0003", 20261211, "NULL")
+        ' 未出荷の 3 伝票: 納品日は 12/10、受領日時は受領日時のある伝票の一番早いもの
+        Assert.Equal("2026/12/10|2026/12/05 09:30:00", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobDefaultDates))
+    End Sub
+
     ' データ作成 (051 → 022 の CNYFMT): 出荷確定済の伝票を、選んだ納品日について設定のレイアウトの CSV に書く
     Private Shared Sub JobExport()
         ITOPTestApp.Answer(Function()
