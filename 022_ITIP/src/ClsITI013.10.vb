@@ -502,9 +502,10 @@ Partial Public Class ClsITI013
                 drProof("RI012_SYA_CD") = drJ("SSH_SYA_CD")                   '社コード
                 drProof("RI012_SYA_NM") = drJ("SSH_SYA_NM")                   '社名
                 ' Appending String.Empty makes the value a String even when the formatted date is
-                ' Nothing.
+                ' Nothing. For the closing and best-before dates it is appended inside the call, so
+                ' a missing date is passed as "" and prints blank.
                 drProof("RI012_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drJ("SSH_NOU_DT")) & String.Empty    '納品日
-                drProof("RI012_SIM_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drJ("SSH_SIM_DT")) & String.Empty
+                drProof("RI012_SIM_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drJ("SSH_SIM_DT") & String.Empty)
                 drProof("RI012_SEI_CD") = drJ("SSH_SEI_CD")                   '正式部門コード
                 drProof("RI012_MSE_CD") = drJ("SSH_MSE_CD")                   '正式課コード
                 drProof("RI012_SEI_NM") = drJ("SSH_SEI_NM")                   '正式部門名
@@ -522,7 +523,7 @@ Partial Public Class ClsITI013
                 drProof("RI012_HTN_KBN") = drMeisai(intCnt)("SSM_HTN_KBN")
                 drProof("RI012_JTN_SU") = drMeisai(intCnt)("SSM_JTN_SU")
                 drProof("RI012_SU") = drMeisai(intCnt)("SSM_SU")              '数量
-                drProof("RI012_SIH_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drMeisai(intCnt)("SSM_SIH_DT")) & String.Empty      '賞味期限
+                drProof("RI012_SIH_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drMeisai(intCnt)("SSM_SIH_DT") & String.Empty)      '賞味期限
                 drProof("RI012_NOK_NM") = drMeisai(intCnt)("SSM_NOK_NM")      '納価
                 drProof("RI012_NSK_GEN") = drMeisai(intCnt)("SSM_NSK_GEN")    '値引き後納価
                 drProof("RI012_NSK_GAK") = drMeisai(intCnt)("SSM_NSK_GAK")    '値引き後納価額
