@@ -480,13 +480,14 @@ Partial Public Class ClsITI013
             '明細データ取得
             strSQL = "      KSM_SYA_CD = " & LPstrEditSQL(drJ("KSH_SYA_CD"), True, False, "")
             strSQL &= " AND KSM_BST_CD = " & LPstrEditSQL(drJ("KSH_BST_CD"), True, False, "")
-            strSQL &= " AND KSM_GRP_CD = " & LPstrEditSQL(drJ("KSH_GRP_CD"), True, False, "")
+            strSQL &= " AND ISNULL(KSM_GRP_CD, '') = " & LPstrEditSQL(drJ("KSH_GRP_CD"), True, True, "")
             strSQL &= " AND KSM_MSE_CD = " & LPstrEditSQL(drJ("KSH_MSE_CD"), True, False, "")
             strSQL &= " AND KSM_TRI_CD = " & LPstrEditSQL(drJ("KSH_TRI_CD"), True, False, "")
             strSQL &= " AND KSM_NOU_DT = " & LPstrEditSQL(drJ("KSH_NOU_DT"), False, False, "")
             strSQL &= " AND KSM_DEN_NO = " & LPstrEditSQL(drJ("KSH_DEN_NO"), True, False, "")
-            ' Each detail is matched to its header on SYA_CD, BST_CD, GRP_CD, MSE_CD, TRI_CD,
-            ' NOU_DT and DEN_NO. Sorting by KSM_GYO_NO keeps the proof lines in line number order.
+            ' Each detail is matched to its header on SYA_CD, BST_CD, GRP_CD (a missing one counts
+            ' as empty), MSE_CD, TRI_CD, NOU_DT and DEN_NO. Sorting by KSM_GYO_NO keeps the proof
+            ' lines in line number order.
             drMeisai = dtt.Select(strSQL, "KSM_GYO_NO")
 
             '明細分ループ
@@ -497,36 +498,36 @@ Partial Public Class ClsITI013
                 ' Every proof row gets the same receive time, which the caller sets in
                 ' p_STRUpdateTime.
                 drProof("RI012_RCV_DT") = p_STRUpdateTime
-                drProof("RI012_TRI_CD") = drJ("SSH_TRI_CD")                   '取引先コード
-                drProof("RI012_TRI_NM") = drJ("SSH_JKN_NM")                   '取引先名
-                drProof("RI012_SYA_CD") = drJ("SSH_SYA_CD")                   '社コード
-                drProof("RI012_SYA_NM") = drJ("SSH_SYA_NM")                   '社名
+                drProof("RI012_TRI_CD") = drJ("KSH_TRI_CD")                   '取引先コード
+                drProof("RI012_TRI_NM") = drJ("KSH_JKN_NM")                   '取引先名
+                drProof("RI012_SYA_CD") = drJ("KSH_SYA_CD")                   '社コード
+                drProof("RI012_SYA_NM") = drJ("KSH_SYA_NM")                   '社名
                 ' Appending String.Empty makes the value a String even when the formatted date is
                 ' Nothing. For the closing and best-before dates it is appended inside the call, so
                 ' a missing date is passed as "" and prints blank.
-                drProof("RI012_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drJ("SSH_NOU_DT")) & String.Empty    '納品日
-                drProof("RI012_SIM_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drJ("SSH_SIM_DT") & String.Empty)
-                drProof("RI012_SEI_CD") = drJ("SSH_SEI_CD")                   '正式部門コード
-                drProof("RI012_MSE_CD") = drJ("SSH_MSE_CD")                   '正式課コード
-                drProof("RI012_SEI_NM") = drJ("SSH_SEI_NM")                   '正式部門名
-                drProof("RI012_MSE_NM") = drJ("SSH_MSE_NM")                   '正式課名
-                drProof("RI012_NOU_CD") = drJ("SSH_NNS_CD")                   '納品先コード
-                drProof("RI012_NOU_NM") = drJ("SSH_NOS_NM")                   '納品先名
-                drProof("RI012_DEN_NO") = drJ("SSH_DEN_NO")                   '伝票№
-                drProof("RI012_REN_NO") = drJ("SSH_REN_NO")                   '連番
-                drProof("RI012_TEI_KBN") = drJ("SSH_TEI_KBN")
-                drProof("RI012_JAN_CD") = drMeisai(intCnt)("SSM_JAN_CD")
-                drProof("RI012_SHO_CD") = drMeisai(intCnt)("SSM_SHO_CD")      '商品コード
-                drProof("RI012_SHO_NM") = drMeisai(intCnt)("SSM_SHO_KANA")    '商品名
-                drProof("RI012_ROT_KBN") = drMeisai(intCnt)("SSM_ROT_KBN")    'ロット管理区分
-                drProof("RI012_IRISU") = drMeisai(intCnt)("SSM_IRISU")        '入数
-                drProof("RI012_HTN_KBN") = drMeisai(intCnt)("SSM_HTN_KBN")
-                drProof("RI012_JTN_SU") = drMeisai(intCnt)("SSM_JTN_SU")
-                drProof("RI012_SU") = drMeisai(intCnt)("SSM_SU")              '数量
-                drProof("RI012_SIH_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drMeisai(intCnt)("SSM_SIH_DT") & String.Empty)      '賞味期限
-                drProof("RI012_NOK_NM") = drMeisai(intCnt)("SSM_NOK_NM")      '納価
-                drProof("RI012_NSK_GEN") = drMeisai(intCnt)("SSM_NSK_GEN")    '値引き後納価
-                drProof("RI012_NSK_GAK") = drMeisai(intCnt)("SSM_NSK_GAK")    '値引き後納価額
+                drProof("RI012_NOU_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drJ("KSH_NOU_DT")) & String.Empty    '納品日
+                drProof("RI012_SIM_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drJ("KSH_SIM_DT") & String.Empty)
+                drProof("RI012_SEI_CD") = drJ("KSH_SEI_CD")                   '正式部門コード
+                drProof("RI012_MSE_CD") = drJ("KSH_MSE_CD")                   '正式課コード
+                drProof("RI012_SEI_NM") = drJ("KSH_SEI_NM")                   '正式部門名
+                drProof("RI012_MSE_NM") = drJ("KSH_MSE_NM")                   '正式課名
+                drProof("RI012_NOU_CD") = drJ("KSH_NNS_CD")                   '納品先コード
+                drProof("RI012_NOU_NM") = drJ("KSH_NOS_NM")                   '納品先名
+                drProof("RI012_DEN_NO") = drJ("KSH_DEN_NO")                   '伝票№
+                drProof("RI012_REN_NO") = drJ("KSH_REN_NO")                   '連番
+                drProof("RI012_TEI_KBN") = drJ("KSH_TEI_KBN")
+                drProof("RI012_JAN_CD") = drMeisai(intCnt)("KSM_JAN_CD")
+                drProof("RI012_SHO_CD") = drMeisai(intCnt)("KSM_SHO_CD")      '商品コード
+                drProof("RI012_SHO_NM") = drMeisai(intCnt)("KSM_SHO_KANA")    '商品名
+                drProof("RI012_ROT_KBN") = drJ("KSH_ROT_KBN")                  'ロット管理区分
+                drProof("RI012_IRISU") = drMeisai(intCnt)("KSM_IRISU")        '入数
+                drProof("RI012_HTN_KBN") = drMeisai(intCnt)("KSM_HTN_KBN")
+                drProof("RI012_JTN_SU") = drMeisai(intCnt)("KSM_JTN_SU")
+                drProof("RI012_SU") = drMeisai(intCnt)("KSM_SU")              '数量
+                drProof("RI012_SIH_DT") = ITZ99Z.p_ITZ09B.EditDateSrash(drMeisai(intCnt)("KSM_SIH_DT") & String.Empty)      '賞味期限
+                drProof("RI012_NOK_NM") = drMeisai(intCnt)("KSM_NOK_NM")      '納価
+                drProof("RI012_NSK_GEN") = drMeisai(intCnt)("KSM_NSK_GEN")    '値引き後納価
+                drProof("RI012_NSK_GAK") = drMeisai(intCnt)("KSM_NSK_GAK")    '値引き後納価額
                 ' Spare columns are filled with empty strings so they are never null in the report
                 ' data.
                 drProof("RI012_YOBI1") = String.Empty

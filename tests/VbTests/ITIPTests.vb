@@ -104,6 +104,55 @@ Public Class ITIPTests
                      ITBPTests.RunInApp(root, AddressOf JobImport, data).Split(CChar(vbLf)))
     End Sub
 
+    ' 取込の後の校正票 (ClsITI013.CreateDSProof): 取り込んだ仕入計上 (ITTKSH/KSM) の明細ごとに 1 行
+    Private Shared Sub JobProof()
+        Dim out As New List(Of String)
+        Dim seen As New List(Of String)
+        Dim tm As Windows.Forms.Timer = DismissMessages(seen)
+        Try
+            Dim s As New ITZP.ClsITZ99Z()
+            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+            s.p_ITZ09E.p_strChainID = "8888"
+            s.p_ITZ09E.GetConfFile()
+            s.p_ITZ09E.GetConfFile("ITIP")
+            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
+            Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099)
+            imp.p_strFileID = "TIYFMT"
+            imp.p_strFormat = "FIXED"
+            imp.p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))
+            imp.p_intCMHNO = 7
+            out.Add(imp.ImportData().ToString)
+            ' 校正票のスキーマ (RPTITA032.xsd) は取込ファイルの隣
+            s.p_strSchemaPath = Path.GetDirectoryName(imp.p_strFilePath)
+            Dim ds As DataSet = Nothing
+            out.Add(imp.CreateDSProof(ds).ToString)
+            For Each r As DataRow In ds.Tables(0).Rows
+                out.Add(String.Join("/", r("RI012_TRI_CD"), r("RI012_SYA_CD"), r("RI012_NOU_DT"), r("RI012_DEN_NO"), r("RI012_SHO_CD"), r("RI012_SU"), r("RI012_NSK_GAK")))
+            Next
+        Catch ex As Exception
+            out.Add("ERR " & ex.ToString())
+        End Try
+        tm.Stop()
+        AppDomain.CurrentDomain.SetData("result", String.Join(vbLf, out))
+    End Sub
+
+    <Fact>
+    Public Sub ProofListsTheImportedPurchaseLines()
+        Dim root As String = MakeApp("3")
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"),
+            vbLf & "CREATE TABLE IF NOT EXISTS ITMTRI (TRI_SYA_CD TEXT, TRI_TRI_CD TEXT, TRI_TRI_NM TEXT, TRI_DEL_F INTEGER);" & vbLf)
+        Dim data As String = Path.Combine(root, "wk/TIYRCV.dt1")
+        File.WriteAllText(data,
+            "DHB001T00001S001261201DEN0000171N0011200NOUNYU    020261130 " & vbCrLf &
+            "DM01490123456789000010000012000001071                       " & vbCrLf &
+            "DM02490123456789100002000000000000271                       " & vbCrLf)
+        ' 校正票の表は列 RI012_* の仕入計上プルーフリストのもの
+        File.Copy(Path.Combine(IT1PartApp.Repo(), "app", "xsd", "8888", "RPTITI012.xsd"), Path.Combine(root, "wk", "RPTITA032.xsd"))
+        ' 伝票 1 件の明細 2 行がそれぞれ 1 行になる (サンプルのレイアウトに締日・賞味期限は無く、空欄)
+        Assert.Equal({"True", "True", "T00001/8888/26/12/01/DEN00001/4901234567890/10/1200", "T00001/8888/26/12/01/DEN00001/4901234567891/2/0"},
+                     ITBPTests.RunInApp(root, AddressOf JobProof, data).Split(CChar(vbLf)))
+    End Sub
+
     ' 仕入計上明細画面(ClsITI022): 021 の一覧の 1 伝票の行を受け、仕入(ITTSSH/SSM)の明細を行ごとに出す
     Private Shared Sub JobSlipDetail()
         Dim out As New List(Of String)
