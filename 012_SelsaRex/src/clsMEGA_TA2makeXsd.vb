@@ -90,10 +90,12 @@ Public Class clsMEGA_TA2makeXsd
                             '項目値がNULLの場合は、ブランク文字を設定する
                             ics.setObj2DrNoNull(pdatarow, Pxml.getXSDColumnName(dmap(lngIndex)), "")
                         ElseIf IsDBNull(Pxml.getCodeListName(dmap(lngIndex))) Then
-                            ' Only map entries with no code list name are copied. Entries naming a
-                            ' code list are not set here.
+                            ' Entries with no code list name and entries naming a code list are
+                            ' both copied with the source value.
                             ics.setObj2DrNoNull(pdatarow, Pxml.getXSDColumnName(dmap(lngIndex)), drSource(Pxml.getDBColumnName(dmap(lngIndex))))
                         ElseIf Pxml.getCodeListName(dmap(lngIndex)) = String.Empty Then
+                            ics.setObj2DrNoNull(pdatarow, Pxml.getXSDColumnName(dmap(lngIndex)), drSource(Pxml.getDBColumnName(dmap(lngIndex))))
+                        Else
                             ics.setObj2DrNoNull(pdatarow, Pxml.getXSDColumnName(dmap(lngIndex)), drSource(Pxml.getDBColumnName(dmap(lngIndex))))
                         End If
 

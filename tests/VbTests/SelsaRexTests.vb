@@ -261,6 +261,39 @@ Public Class SelsaRexTests
         Assert.Equal("OTHER", rows(2)("SHO_NM_A_1"))
     End Sub
 
+    ' テスト商会様TA2型伝票: コードリストを参照するヘッダ項目も、伝票の最初の明細の値で埋める
+    <Fact>
+    Public Sub MegaTa2SlipFillsHeaderFieldsThatNameACodeList()
+        Dim def As String = write("MEGA_DEF.xml", "<REPORT_DEFINE><REPORT><XSD_FILE>MEGA.xsd</XSD_FILE></REPORT>" &
+              "<DATA_MAP><DB_COLUMN>OL_TRADE_NUMBER</DB_COLUMN><XSD_COLUMN>DENPYO_NO</XSD_COLUMN></DATA_MAP>" &
+              "<DATA_MAP><DB_COLUMN>OL_MAJOR_CATEG</DB_COLUMN><XSD_COLUMN>BUMON</XSD_COLUMN><CODE_LIST_NAME>BUMON</CODE_LIST_NAME><CODE_KEY>CD</CODE_KEY></DATA_MAP></REPORT_DEFINE>")
+        Dim cols As New List(Of String) From {"DENPYO_NO", "BUMON", "PAGE_NO"}
+        For Each c As String In {"SHO_NM_A_", "SHO_NM_B_", "GTIN_", "SHO_CD_A_", "COLOR_", "IRISU_", "SIZE_", "CASE_", "SU_", "TEI_SU_",
+                                 "GEN_TAN_", "GEN_GAK_", "BAI_TAN_", "BAI_GAK_"}
+            For n As Integer = 1 To 9
+                cols.Add(c & n)
+            Next
+        Next
+        Dim schema As String = xsd("MEGA", cols.ToArray)
+        Dim src As New DataSet
+        Dim t As DataTable = src.Tables.Add("ORDER")
+        For Each c As String In {"OL_FINL_DELV_CD", "OL_SELLER_CD", "OL_TRADE_NUMBER", "OL_MAJOR_CATEG", "OL_ORDER_CATEG_CD", "OL_ORDER_DATE",
+                                 "OL_FINL_DELV_DATE", "OD_LINE_NO", "OD_ITEM_KANA", "OD_SUPP_ITEM_CD", "OD_GTIN", "OD_ORDER_ITEM_CD", "OD_COLOR_KANA",
+                                 "OD_ORDER_UNIT", "OD_SIZE_KANA", "OD_ORDER_UNIT_QUANT", "OD_ORDER_QUANT", "OD_SHIP_QUANT", "OD_ORIGNL_PRICE",
+                                 "OD_AMOUNT_ORIGNL_PRICE", "OD_SELL_PRICE", "OD_AMOUNT_SELL_PRICE"}
+            t.Columns.Add(c)
+        Next
+        t.Rows.Add("F", "S", "000001", "12", "1", "20240101", "20240102", "01", "ITEM1")
+        t.Rows.Add("F", "S", "000002", "34", "1", "20240101", "20240102", "01", "ITEM2")
+
+        Dim slip As New clsMEGA_TA2makeXsd(def, 0)
+        Dim printDs As DataSet = Nothing
+        Assert.True(within(Function() slip.setXsd(src, schema, printDs)))
+        Dim rows As DataRowCollection = printDs.Tables(0).Rows
+        Assert.Equal(2, rows.Count)
+        Assert.Equal({"000001|12|ITEM1", "000002|34|ITEM2"}, rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r("DENPYO_NO"), r("BUMON"), r("SHO_NM_A_1"))).ToArray)
+    End Sub
+
     ' 納品明細書(ITF): 便ごとに納品数を合計し、各行に区分(00 / 45)+便番号+チェックデジットの ITF を描く
     <Fact>
     Public Sub DeliveryDetailsTotalEachShipmentAndDrawItsItf()
