@@ -31,10 +31,9 @@ Public Class PriceTagPtsDataOutput
 #End Region
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        OutPutProc(True)
-        ' OutPutProc above runs with the InputType value from before; this value is seen only
-        ' afterwards.
+        ' CSV when no output type is checked; OutPutProc takes the checked one.
         InputType = 1
+        OutPutProc(True)
     End Sub
 
     '************************************************************

@@ -20,10 +20,9 @@ Public Class frmPriceTagPtsDataOutput
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        OutPutProc(True)
-        ' Set only after OutPutProc returns, so the export just run uses the earlier InputType
-        ' value; this value is seen only afterwards.
+        ' CSV when no output type is checked; OutPutProc takes the checked one.
         InputType = 1
+        OutPutProc(True)
     End Sub
 
     '************************************************************

@@ -122,6 +122,31 @@ Public Class IT2PriceTagTests
                      File.ReadAllLines(out, SJIS))
     End Sub
 
+    ' V7 のメニュー 72（013 PriceTagPtsDataOutput）: 出力形式がどれも選ばれていないときは、最初の出力から CSV で出す
+    <Fact>
+    Public Sub V7Menu72ExportsCsvWhenNoFormatIsChosen()
+        Dim info As IT2ShareInfo.clsShareInfo = SampleChain.Start()
+        Dim main As New PrivoLia.clsV7InputProcMain(info)
+        Assert.True(main.DataInputOnlinePriceTag(ReceivedPriceTags(info)), main.ErrMsg)
+
+        Dim out As String = Path.Combine(info.DIR_WK, "pts.csv")
+        Using ans As New DialogAnswerer(), frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(72)
+            Assert.IsType(Of IT2PriceTag.PriceTagPtsDataOutput)(frm)
+            frm.Show()
+            Application.DoEvents()
+            Assert.Empty(ans.Texts)
+            ToolTest.Ctl(Of RadioButton)(frm, "rdoCsv").Checked = False
+            ToolTest.Ctl(Of RadioButton)(frm, "rdoFix").Checked = False
+            ToolTest.Ctl(Of ComboBox)(frm, "cboWhere11").SelectedIndex = 1
+            ToolTest.Ctl(Of TextBox)(frm, "txtOutPath").Text = out
+            ToolTest.Ctl(Of Button)(frm, "Button1").PerformClick()
+            Application.DoEvents()
+            Assert.Equal(New String() {"ファイル出力が完了しました", "繰返し回数を超えるデータが存在しました"}, ans.Texts.ToArray())
+        End Using
+        Assert.Equal(New String() {"""4901234567894"",""りんご"",198,""4901234567894"",""青森県産""", """4901234567917"",""みかん"",298,""1"",""愛媛県産"""},
+                     File.ReadAllLines(out, SJIS))
+    End Sub
+
     ' V7 のメニュー 72 と非 V7 のメニュー 71 も、出荷する画面定義で開く
     <Fact>
     Public Sub OtherPriceTagMenusOpen()
