@@ -1125,10 +1125,10 @@ Partial Public Class ClsITOPGP021
 			output = output & CStr(recData("SHM_KEN_DT")) 				'検収日
 			output = output & CStr(recData("SHM_MSE_CD")).PadLeft(5, "0") 				'店コード
 			output = output & CStr(recData("SHM_DEN_SYU")).PadRight(2)		 		'伝票種別
-			' A slip number that is already nine characters long is written as nine zeros. Any
-			' other length is left-padded to nine.
+			' A slip number that is already nine characters long is written as it is. Any other
+			' length is left-padded to nine.
 			If CStr(recData("SHM_DEN_NO")).Length = 9 Then
-				output = output & "000000000" 				'伝票番号
+				output = output & CStr(recData("SHM_DEN_NO")) 				'伝票番号
 			Else
 				output = output & CStr(recData("SHM_DEN_NO")).PadLeft(9, "0") 				'伝票番号
 			End If

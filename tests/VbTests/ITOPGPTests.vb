@@ -38,4 +38,38 @@ Public Class ITOPGPTests
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
     End Sub
 
+    ' 支払を選ぶと区分 O の行。伝票番号が桁いっぱいの 9 文字でもその番号のまま出る
+    Private Shared Sub JobExportPayment()
+        ITOP8.Answer(Function(seen)
+                         Dim ito As ITOP.ClsITO99Z = Nothing
+                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
+                         ITOP8.Exec(s, "INSERT INTO ITTSHH (SHH_DAT_KBN,SHH_SYA_CD,SHH_TRI_CD,SHH_KIKAN_ST,SHH_KIKAN_ED,SHH_DEL_F) VALUES ('1','8888','V1',20261101,20261130,0)",
+                                    "INSERT INTO ITTSHT (SHT_SYA_CD,SHT_TRI_CD,SHT_KIKAN_ST,SHT_KIKAN_ED,SHT_REC_REN,SHT_SIME_DT,SHT_SH_DT) VALUES ('8888','V1',20261101,20261130,'1',20261130,20261205)",
+                                    "INSERT INTO ITTSHM (SHM_SYA_CD,SHM_TRI_CD,SHM_KIKAN_ST,SHM_KIKAN_ED,SHM_MSE_CD,SHM_BUN_CD,SHM_DEN_NO,SHM_DEN_SYU,SHM_KEN_DT,SHM_SHN_CD,SHM_SH_NAIYO,SHM_SH_GAK,SHM_SH_SGN,SHM_SHO_GAK,SHM_SHO_SGN,SHM_TEKI_MEI) VALUES ('8888','V1',20261101,20261130,'12','7','123456789','A',20261203,'01','GOODS',1000,'+',100,'+','NOTE')")
+                         Dim file As String = Path.Combine(ITOP8.Root(), "wk", "gp.txt")
+                         Using frm As New ITOPGP.ClsITOPGP021(s, ito)
+                             frm.Show()
+                             CType(frm.Controls.Find("rbo_Shiharai", True)(0), RadioButton).Checked = True
+                             CType(frm.Controls.Find("dtp_NOU_ST", True)(0), DateTimePicker).Value = #12/1/2026#
+                             CType(frm.Controls.Find("dtp_NOU_end", True)(0), DateTimePicker).Value = #12/10/2026#
+                             frm.Controls.Find("txtpath", True)(0).Text = file
+                             CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+                             frm.Close()
+                         End Using
+                         ' 作成日時 (14 桁) は伏せる
+                         Return String.Join(",", seen) & vbLf &
+                                String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Select(Function(l) l.Substring(0, 3) & "*" & l.Substring(17)))
+                     End Function)
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesANineCharacterPaymentSlipNumberAsItIs()
+        Dim root As String = MakeApp("1")
+        Dim lines As String() = ITBPTests.RunInApp(root, AddressOf JobExportPayment, root).Split(CChar(vbLf))
+        Assert.Equal("MSG データ出力しました", lines(0))
+        ' 区分 O、データ区分、No、社、取引先、連番、期間、返品基準日・御礼率・御礼金額 (空白)、締日、出荷日、検収日、店、伝票種別の次が伝票番号 (9 桁)
+        Assert.StartsWith("O1 *000018888000000V1000012026110120261130", lines(1))
+        Assert.Equal("A 123456789", lines(1).Substring(105, 11))
+    End Sub
+
 End Class
