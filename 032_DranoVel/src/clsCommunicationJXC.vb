@@ -183,7 +183,6 @@ Public Class clsCommunicationJXC
                     ComInfo.R_PROC_END_DATE = Now
                     ComInfo.R_PROC_ERR_MSG = recvData(i).ErrMsg
                     ComInfo.R_PROC_ERR_FLG = False
-                    ComInfo.R_FILE_COUNT = 0
                 End If
             Next
 

@@ -180,6 +180,52 @@ Public Class DranoVelTests
         End Try
     End Sub
 
+    ' JX-Client (JX_ARGO) の受信で届いた二つのファイルが共に失敗 (完了コード 300、data\receive\ng): ファイル毎の結果と履歴が二つとも残る。
+    ' JX_Module.exe は失敗のファイルと status.sts を置いて終わるテスト用スクリプト
+    <Fact>
+    Public Sub ArgoReceiveKeepsTheResultOfEveryFailedFile()
+        Dim root As String = NewRoot()
+        Dim xmlDir As String = Path.Combine(root, "conf", "9999")
+        Dim cx As New DranoVel.clsCommXml(xmlDir, "001")
+        cx.initCiDs()
+        cx.initUcDs()
+        Assert.True(cx.setUserProtocol("JX_ARGO"))
+        Dim jx As String = Path.Combine(root, "JXClient")
+        For Each d In New String() {"data/param", "data/sts", "data/receive/ok", "data/receive/ng"}
+            Directory.CreateDirectory(Path.Combine(jx, d))
+        Next
+        Directory.CreateDirectory(Path.Combine(root, "wk", "data"))
+        Dim tool As String = Path.Combine(jx, "JX_Module.exe")
+        File.WriteAllText(tool, "#!/bin/sh" & vbLf & "d=$(dirname ""$0"")" & vbLf &
+            "printf 'a' > ""$d/data/receive/ng/ORD0001""" & vbLf & "printf 'bc' > ""$d/data/receive/ng/INV0002""" & vbLf &
+            "printf 'returnCode=300\ncount=2\nerrorCount=2\n' > ""$d/data/sts/status.sts""" & vbLf & "exit 0" & vbLf)
+        Process.Start("chmod", "+x """ & tool & """").WaitForExit()
+        File.WriteAllText(Path.Combine(xmlDir, "COMM_INFO_JXCLIENT.xml"),
+            "<JXClient_Setting><JXClientInfo><UserCode>001</UserCode><JXClientInstallPath>" & jx & "</JXClientInstallPath>" &
+            "<JXClientSerVerNo>401</JXClientSerVerNo><JXClientPartyNo>401</JXClientPartyNo></JXClientInfo></JXClient_Setting>")
+
+        Dim db As New TelteVik.clsdbctl(Path.Combine(root, "mdb", "IT2history.mdb"))
+        db.DBOpen()
+        Try
+            Dim proc As New DranoVel.clsCommunicationProcMain(xmlDir, "9999", "サンプル", "001", "テスト商事", db)
+            Assert.True(proc.initComm("RCV", "").R_PROC_ERR_FLG)
+            Dim info As DranoVel.clsCommunicationInfo = proc.RecvCommunication(False)
+            Assert.False(info.R_PROC_ERR_FLG)
+            Assert.Equal(2D, info.R_FILE_COUNT)
+            Dim kinds As New List(Of String)
+            For i As Integer = 0 To 1
+                kinds.Add(info.RESULT(i).FILE_DATA_KIND & ":" & info.RESULT(i).END_CODE & ":" & info.RESULT(i).ERR_FLG)
+            Next
+            kinds.Sort()
+            Assert.Equal(New String() {"INV:23300:False", "ORD:23300:False"}, kinds.ToArray)
+            Dim rows As DataRow() = HistoryRows(db)
+            Assert.Equal(2, rows.Length)
+            Assert.All(rows, Sub(r) Assert.Equal(9L, CLng(r("CH_LEVEL"))))
+        Finally
+            db.DBClose()
+        End Try
+    End Sub
+
     ' ACMSlite Neo の受信: 通信ツールは bin2 の隣の ACMSliteNeo（CylaNor の設定画面・README と同じ名前）から動かす。
     ' NeoJxClient.exe は受信ファイルを置いて 0 で終わるテスト用スクリプト
     <Fact>
