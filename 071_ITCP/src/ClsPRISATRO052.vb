@@ -401,13 +401,13 @@ Public Class ClsPRISATRO052
         strSQL += ",ITTSSM.SSM_KIN_FU   AS SSM_KIN_FU   " & vbCrLf          '金額不定フラグ
         ' When an ITTSSS row exists for the line, the co-op amount is recomputed from SSS_SU times
         ' SSM_SEI_GEN instead of taking SSM_SEI_GAK. cNumber picks the rounding: '0' truncates
-        ' toward zero, '1' uses Round, which rounds halves to even, '2' adds 0.5 to the absolute
-        ' value, rounds, then restores the sign, and any other value truncates. Example: 3 × 10.1
-        ' = 30.3 gives 30, 30 and 31; 5 × 0.5 = 2.5 gives 2, 2 and 3.
+        ' toward zero, '1' uses Round, which rounds halves to even, '2' rounds the absolute value
+        ' up, then restores the sign, and any other value truncates. Example: 3 × 10.1 = 30.3
+        ' gives 30, 30 and 31; 5 × 0.5 = 2.5 gives 2, 2 and 3; 3 × 1 = 3 gives 3 in every mode.
         strSQL += ",IIf(IsNull([ITTSSS.SSS_SU]),[ITTSSM.SSM_SEI_GAK]," & vbCrLf
         strSQL += "  Switch('" & cNumber & "'='0',Fix([ITTSSS.SSS_SU] * ITTSSM.SSM_SEI_GEN)" & vbCrLf
         strSQL += "        ,'" & cNumber & "'='1',Round([ITTSSS.SSS_SU] * ITTSSM.SSM_SEI_GEN)" & vbCrLf
-        strSQL += "        ,'" & cNumber & "'='2',Round(Abs(ITTSSS.SSS_SU) * ITTSSM.SSM_SEI_GEN + 0.5) * Sgn(ITTSSS.SSS_SU)" & vbCrLf
+        strSQL += "        ,'" & cNumber & "'='2',-Int(-Abs(ITTSSS.SSS_SU) * ITTSSM.SSM_SEI_GEN) * Sgn(ITTSSS.SSS_SU)" & vbCrLf
         strSQL += "        ,TRUE,Fix([ITTSSS.SSS_SU] * ITTSSM.SSM_SEI_GEN)" & vbCrLf
         strSQL += "  )" & vbCrLf
         strSQL += ")  AS SSM_SEI_GAK" & vbCrLf          '生協金額
@@ -416,7 +416,7 @@ Public Class ClsPRISATRO052
         strSQL += ",IIf(IsNull([ITTSSS.SSS_SU]),[ITTSSM.SSM_GEN_GAK]," & vbCrLf
         strSQL += "  Switch('" & tNumber & "'='0',Fix([ITTSSS.SSS_SU] * ITTSSM.SSM_GEN_TAN)" & vbCrLf
         strSQL += "        ,'" & tNumber & "'='1',Round([ITTSSS.SSS_SU] * ITTSSM.SSM_GEN_TAN)" & vbCrLf
-        strSQL += "        ,'" & tNumber & "'='2',Round(Abs(ITTSSS.SSS_SU) * ITTSSM.SSM_GEN_TAN + 0.5) * Sgn(ITTSSS.SSS_SU)" & vbCrLf
+        strSQL += "        ,'" & tNumber & "'='2',-Int(-Abs(ITTSSS.SSS_SU) * ITTSSM.SSM_GEN_TAN) * Sgn(ITTSSS.SSS_SU)" & vbCrLf
         strSQL += "        ,TRUE,Fix([ITTSSS.SSS_SU] * ITTSSM.SSM_GEN_TAN)" & vbCrLf
         strSQL += "  )" & vbCrLf
         strSQL += ")  AS SSM_GEN_GAK" & vbCrLf          '原価金額
@@ -427,7 +427,7 @@ Public Class ClsPRISATRO052
         strSQL += ",IIf(IsNull([ITTSSS.SSS_SU]),[ITTSSM.SSM_BAI_GAK]," & vbCrLf
         strSQL += "  Switch(ITTDSH.DSH_SSG_KBN='0',Fix([ITTSSS.SSS_SU] * ITTSSM.SSM_BAI_TAN / IIf(ITTSSM.SSM_BAN_SU=0,1,ITTSSM.SSM_BAN_SU))" & vbCrLf
         strSQL += "        ,ITTDSH.DSH_SSG_KBN='1',Round([ITTSSS.SSS_SU] * ITTSSM.SSM_BAI_TAN / IIf(ITTSSM.SSM_BAN_SU=0,1,ITTSSM.SSM_BAN_SU))" & vbCrLf
-        strSQL += "        ,ITTDSH.DSH_SSG_KBN='2',Round(Abs(ITTSSS.SSS_SU) * ITTSSM.SSM_BAI_TAN / IIf(ITTSSM.SSM_BAN_SU=0,1,ITTSSM.SSM_BAN_SU) + 0.5) * Sgn(ITTSSS.SSS_SU)" & vbCrLf
+        strSQL += "        ,ITTDSH.DSH_SSG_KBN='2',-Int(-Abs(ITTSSS.SSS_SU) * ITTSSM.SSM_BAI_TAN / IIf(ITTSSM.SSM_BAN_SU=0,1,ITTSSM.SSM_BAN_SU)) * Sgn(ITTSSS.SSS_SU)" & vbCrLf
         strSQL += "        ,TRUE,Fix([ITTSSS.SSS_SU] * ITTSSM.SSM_BAI_TAN / IIf(ITTSSM.SSM_BAN_SU=0,1,ITTSSM.SSM_BAN_SU))" & vbCrLf
         strSQL += "  )" & vbCrLf
         strSQL += ")  AS SSM_BAI_GAK" & vbCrLf          '売上金額

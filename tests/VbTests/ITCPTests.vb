@@ -309,6 +309,28 @@ Public Class ITCPTests
         Assert.Equal("""0000601"",1500/""01"",""A001"",12/""02"",""A002"",3/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
     End Sub
 
+    ' 訂正数量 (ITTSSS) のある行の生協金額は 数量 × 生協原単価 を設定の丸め (ROUNDOPERATION 3: 切り上げ) で出し直す。
+    ' 割り切れる 3 × 1 = 3 はそのまま 3、端数のある 3 × 10.1 = 30.3 は 31
+    <Fact>
+    Public Sub RoundUpOfTheCorrectedAmountKeepsAWholeAmount()
+        Dim root As String = MakeApp("3")
+        Dim conf As String = Path.Combine(root, "conf/8888/CLSITC052.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Add(XElement.Parse(K("CONTROL", "ClsPRISATRO052", "numSeigak", "ROUNDOPERATION", "3")))
+        x.Save(conf)
+        ' 明細の 3 桁目に数量ではなく生協金額を出す
+        Dim layout As String = Path.Combine(root, "conf/8888/CSYRLDM.xml")
+        File.WriteAllText(layout, File.ReadAllText(layout).Replace("<VALUE>SSM_SU</VALUE>", "<VALUE>SSM_SEI_GAK</VALUE>"))
+        Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '0000601', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES (" & key & ", '2024/01/07 10:00:00', 20240107, 1500, 0);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU, SSM_SEI_GEN, SSM_SEI_GAK) VALUES (" & key & ", '01', 'A001', 'J001', 5, 1, 5);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU, SSM_SEI_GEN, SSM_SEI_GAK) VALUES (" & key & ", '02', 'A002', 'J002', 5, 10.1, 50.5);" & vbLf &
+            "INSERT INTO ITTSSS (SSS_SYA_CD, SSS_TRI_CD, SSS_BST_CD, SSS_SEI_CD, SSS_MSE_CD, SSS_NOU_DT, SSS_DEN_NO, SSS_REN_NO, SSS_GYO_NO, SSS_SU) VALUES (" & key & ", 1, '3');" & vbLf &
+            "INSERT INTO ITTSSS (SSS_SYA_CD, SSS_TRI_CD, SSS_BST_CD, SSS_SEI_CD, SSS_MSE_CD, SSS_NOU_DT, SSS_DEN_NO, SSS_REN_NO, SSS_GYO_NO, SSS_SU) VALUES (" & key & ", 2, '3');")
+        Assert.Equal("""0000601"",1500/""01"",""A001"",3/""02"",""A002"",31/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
+    End Sub
+
     ' --- IT1 のメニュー (035 quateRenGM、IT1iteran.exe) から ITCP の画面を開き、主なボタンを押す。サンプルチェーン 8888 の出荷する設定
     ' (app/conf/8888、帳票 app/xsd・rpt/8888) と、取引先 V1 の行を足した出荷スキーマで。画面は監視タイマーが動かして閉じ、
     ' メッセージには OK / はいで答える。結果は「form:型:題名」「preview:題名」「msg:文」と、その後の表の行 ---
