@@ -852,12 +852,12 @@ DisplayErr:
         ' When the line has no ITTDSS row, the stored DSM_SEI_GNK passes through unchanged.
         ' Otherwise the amount is recomputed as the corrected quantity DSS_SU times DSM_SEI_GEN.
         ' strSeiGak is spliced in as a literal, so one branch applies to the whole query: 0
-        ' truncates toward zero, 1 rounds, and 2 rounds Abs(x) + 0.5 and then restores the sign.
-        ' Example for 2: 3 × 10.2 = 30.6, and Round(31.1) = 31; with quantity −3 the result is
-        ' −31.
+        ' truncates toward zero, 1 rounds, and 2 rounds Abs(x) up and then restores the sign.
+        ' Example for 2: 3 × 10.2 = 30.6 gives 31, and 3 × 1 = 3 stays 3; with quantity −3 the
+        ' result is −31.
         strSQL &= "  Switch('" & strSeiGak & "'='0',Fix([ITTDSS.DSS_SU] * ITTDSM.DSM_SEI_GEN)" + vbCrLf
         strSQL &= "        ,'" & strSeiGak & "'='1',Round([ITTDSS.DSS_SU] * ITTDSM.DSM_SEI_GEN)" + vbCrLf
-        strSQL &= "        ,'" & strSeiGak & "'='2',Round(Abs(ITTDSS.DSS_SU) * ITTDSM.DSM_SEI_GEN + 0.5) * Sgn(ITTDSS.DSS_SU)" + vbCrLf
+        strSQL &= "        ,'" & strSeiGak & "'='2',-Int(-Abs(ITTDSS.DSS_SU) * ITTDSM.DSM_SEI_GEN) * Sgn(ITTDSS.DSS_SU)" + vbCrLf
         strSQL &= "        ,TRUE,Fix([ITTDSS.DSS_SU] * ITTDSM.DSM_SEI_GEN)" + vbCrLf
         strSQL &= "  )" + vbCrLf
         strSQL &= ")  AS DSM_SEI_GNK" + vbCrLf
@@ -867,7 +867,7 @@ DisplayErr:
         ' DSM_GEN_GAK follows the same rule, driven by the numGengak setting through strGenGak.
         strSQL &= "  Switch('" & strGenGak & "'='0',Fix([ITTDSS.DSS_SU] * ITTDSM.DSM_GEN_TAN)" + vbCrLf
         strSQL &= "        ,'" & strGenGak & "'='1',Round([ITTDSS.DSS_SU] * ITTDSM.DSM_GEN_TAN)" + vbCrLf
-        strSQL &= "        ,'" & strGenGak & "'='2',Round(Abs(ITTDSS.DSS_SU) * ITTDSM.DSM_GEN_TAN + 0.5) * Sgn(ITTDSS.DSS_SU)" + vbCrLf
+        strSQL &= "        ,'" & strGenGak & "'='2',-Int(-Abs(ITTDSS.DSS_SU) * ITTDSM.DSM_GEN_TAN) * Sgn(ITTDSS.DSS_SU)" + vbCrLf
         strSQL &= "        ,TRUE,Fix([ITTDSS.DSS_SU] * ITTDSM.DSM_GEN_TAN)" + vbCrLf
         strSQL &= "  )" + vbCrLf
         strSQL &= ")  AS DSM_GEN_GAK" + vbCrLf
@@ -880,7 +880,7 @@ DisplayErr:
         ' 300 / 1 = 1200.
         strSQL &= "  Switch(ITTDSH.DSH_SSG_KBN='0',Fix([ITTDSS.DSS_SU] * ITTDSM.DSM_BAI_TAN / IIf(ITTDSM.DSM_BAN_SU=0,1,ITTDSM.DSM_BAN_SU))" + vbCrLf
         strSQL &= "        ,ITTDSH.DSH_SSG_KBN='1',Round([ITTDSS.DSS_SU] * ITTDSM.DSM_BAI_TAN / IIf(ITTDSM.DSM_BAN_SU=0,1,ITTDSM.DSM_BAN_SU))" + vbCrLf
-        strSQL &= "        ,ITTDSH.DSH_SSG_KBN='2',Round(Abs(ITTDSS.DSS_SU) * ITTDSM.DSM_BAI_TAN / IIf(ITTDSM.DSM_BAN_SU=0,1,ITTDSM.DSM_BAN_SU) + 0.5) * Sgn(ITTDSS.DSS_SU)" + vbCrLf
+        strSQL &= "        ,ITTDSH.DSH_SSG_KBN='2',-Int(-Abs(ITTDSS.DSS_SU) * ITTDSM.DSM_BAI_TAN / IIf(ITTDSM.DSM_BAN_SU=0,1,ITTDSM.DSM_BAN_SU)) * Sgn(ITTDSS.DSS_SU)" + vbCrLf
         strSQL &= "        ,TRUE,Fix([ITTDSS.DSS_SU] * ITTDSM.DSM_BAI_TAN / IIf(ITTDSM.DSM_BAN_SU=0,1,ITTDSM.DSM_BAN_SU))" + vbCrLf
         strSQL &= "  )" + vbCrLf
         strSQL &= ")  AS DSM_BAI_GAK" + vbCrLf
