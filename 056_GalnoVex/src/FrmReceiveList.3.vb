@@ -126,7 +126,12 @@ Partial Public Class FrmReceiveList
             scr.getGroupDBDataRowArray(ListDataDataRowAry, grpList.Name, WhereHash)
 
             For intRowIndex = 0 To ListDataDataRowAry.Length - 1 Step 1
-                ListDataDataRowAry(intRowIndex)("CKRC_CHECK_STATUS") = TempListDataDataRowAry(intRowIndex)("CKRC_CHECK_STATUS")
+                ' 受信日時と状態（一覧の行のキー）が同じ行からだけチェックを引き継ぐ
+                For Each TempRow As DataRow In TempListDataDataRowAry
+                    If TempRow("CKRC_RECV_DATE").Equals(ListDataDataRowAry(intRowIndex)("CKRC_RECV_DATE")) AndAlso TempRow("CKRC_STATUS").Equals(ListDataDataRowAry(intRowIndex)("CKRC_STATUS")) Then
+                        ListDataDataRowAry(intRowIndex)("CKRC_CHECK_STATUS") = TempRow("CKRC_CHECK_STATUS")
+                    End If
+                Next
             Next
 
             '印刷ステータス転換(帳票印刷日 → 印刷ステータス)

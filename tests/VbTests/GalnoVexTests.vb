@@ -702,6 +702,38 @@ Public Class GalnoVexTests
         End Using
     End Sub
 
+    '受信一覧：開いている間に受信が増えても、印刷後の再検索でチェックは同じ受信に残る（位置でなく受信日時で引き継ぐ）
+    <Fact>
+    Public Sub ReceiveListKeepsTicksOnTheSameReceiptWhenRowsChange()
+        Dim info As IT2ShareInfo.clsShareInfo = ShipSystem()
+        UsePrintFiles(info)
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("SHIP")
+        For Each r As String In New String() {"'2026/12/01 09:30:00','A001','01',5", "'2026/12/02 08:00:00','A002','01',1"}
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_RECEIVING (CKRC_CHAIN_CD, CKRC_USER_CD, CKRC_STATUS, CKRC_RECV_DATE, CKRC_ORDER_NO, CKRC_LINE_NO, CKRC_QUANT) VALUES ('9999', 'U01', '受信', " & r & ")"))
+        Next
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.GetType.Name.Contains("MessageBox"))
+                                 If d Is Nothing Then Return
+                                 tmr.Stop()
+                                 d.Close()
+                             End Sub
+        Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(5)
+            frm.Show()
+            Application.DoEvents()
+            Ctl(Of CheckBox)(frm, "chkColA2").Checked = True
+            '別の受信が届く（一覧の先頭に並ぶ）
+            Assert.Equal(0, eng.executeSQL("INSERT INTO CK_RECEIVING (CKRC_CHAIN_CD, CKRC_USER_CD, CKRC_STATUS, CKRC_RECV_DATE, CKRC_ORDER_NO, CKRC_LINE_NO, CKRC_QUANT) VALUES ('9999', 'U01', '受信', '2026/11/30 07:00:00','A000','01',3)"))
+            tmr.Start()
+            Click(Ctl(Of ToolBar)(frm, "ctlToolBer1"), Ctl(Of ToolBar)(frm, "ctlToolBer1").Buttons(1))
+            tmr.Dispose()
+            Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.False(frm.IsDisposed)
+            Assert.Equal("2026/12/02 08:00:00", Ctl(Of TextBox)(frm, "txtColB3").Text)
+            Assert.Equal(New Boolean() {False, False, True}, New Boolean() {Ctl(Of CheckBox)(frm, "chkColA1").Checked, Ctl(Of CheckBox)(frm, "chkColA2").Checked, Ctl(Of CheckBox)(frm, "chkColA3").Checked})
+        End Using
+    End Sub
+
     '発注データ送信：送信結果（CK_OBMEBEX_RESULT.xml）を新しい順に一覧に出す
     <Fact>
     Public Sub OrderUploadListsLastResultsNewestFirst()
