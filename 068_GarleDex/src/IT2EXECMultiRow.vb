@@ -129,9 +129,9 @@ Public Class IT2EXECMultiRow
                 Throw New System.Exception("セルインデックス取得エラー" & vbCrLf & ex.Message)
             End Try
         End Function
-        Public Function GetValidateErrorName(ByVal index As Integer) As Integer
+        Public Function GetValidateErrorName(ByVal index As Integer) As String
             Try
-                Return CInt(Split(Me.ErrorCells.getKey(index).ToString, ":")(2).ToString)
+                Return Split(Me.ErrorCells.getKey(index).ToString, ":")(2).ToString
             Catch ex As Exception
                 '例外生成
                 Throw New System.Exception("セルインデックス取得エラー" & vbCrLf & ex.Message)

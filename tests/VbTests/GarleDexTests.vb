@@ -107,6 +107,20 @@ Public Class GarleDexTests
         End Using
     End Sub
 
+    ' 記録した検証エラーの行・セル・検証名を引ける（キーは 行:セル:検証名）
+    <Fact>
+    Public Sub MultiRowValidatorErrorNamesTheFailedCheck()
+        Using frm As New Form
+            Dim tbl As DataTable = ListTable()
+            Dim grid As IT2EXECMultiRow.GcMultiRow = MakeGrid(frm, tbl)
+            TypeInto(grid, 1, "Txt_Cell2", "ABCD")      '最大文字数超過
+            Assert.Equal(1, grid.ValidateErrorCount)
+            Assert.Equal(1, grid.GetValidateErrorRowIndex(0))
+            Assert.Equal(grid.Rows(1).Cells("Txt_Cell2").CellIndex, grid.GetValidateErrorCellIndex(0))
+            Assert.Equal("MAX_LENGTH", grid.GetValidateErrorName(0))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ScreenControllerSetsGroupControlsFromScreenXml()
         Dim xml As String = WriteScreenXml( _
