@@ -102,7 +102,7 @@ Partial Public Class IT2EXCcmbBox
 					If (Me.intActive = 1) Then
 						MyBase.Text = decValue.ToString
 					Else
-						MyBase.Text = String.Format(CStr(decValue), strFormat)
+						MyBase.Text = Microsoft.VisualBasic.Format(decValue, strFormat)
 					End If
 			End Select
 		End Set
@@ -133,7 +133,7 @@ Partial Public Class IT2EXCcmbBox
 		Set(ByVal Value As String)
 			strFormat = Value
 			'数値モードのときだけ表示を書き直す（ValueText と同じ）
-			If intTextMode = NUM_MODE Then Me.Text = String.Format(CStr(decValue), strFormat)
+			If intTextMode = NUM_MODE Then Me.Text = Microsoft.VisualBasic.Format(decValue, strFormat)
 		End Set
 	End Property
 
@@ -155,7 +155,7 @@ Partial Public Class IT2EXCcmbBox
 				If decMinValue > decValue Then
 					decValue = decMinValue
 				End If
-				Me.Text = String.Format(CStr(decValue), strFormat)
+				Me.Text = Microsoft.VisualBasic.Format(decValue, strFormat)
 			End If
 		End Set
 	End Property
@@ -675,7 +675,7 @@ RestoreText:
 			Case NUM_MODE
 				' 小数点以下の処理
 				Call RoundOffFraction(decValue, intDecimalPlace)
-				Me.Text = String.Format(CStr(decValue), strFormat)
+				Me.Text = Microsoft.VisualBasic.Format(decValue, strFormat)
 			Case DATE_MODE
 				If Text <> "" Then
 					strCheckDate = CheckDateChange(Text)

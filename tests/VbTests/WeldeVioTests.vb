@@ -106,6 +106,22 @@ Public Class WeldeVioTests
         Assert.Equal(1.24D, tb.ValueText)
     End Sub
 
+    ' 数値モードのコンボは設定した書式で値を出す（値の設定・書式の設定・フィールドを抜けた時）
+    <Fact>
+    Public Sub ComboNumericModeShowsValueInItsFormat()
+        Dim cb As New IT2EXCcmbBox
+        cb.TextMode = 1
+        cb.MaxValue = 99999999
+        cb.ValueText = 1234567
+        cb.FormatText = "#,##0"
+        Assert.Equal("1,234,567", cb.Text)
+        cb.ValueText = 7654321
+        Assert.Equal("7,654,321", cb.Text)
+        GetType(IT2EXCcmbBox).GetMethod("MyLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cb, New Object() {cb, EventArgs.Empty})
+        Assert.Equal("7,654,321", cb.Text)
+        Assert.Equal(7654321D, cb.ValueText)
+    End Sub
+
     ' A text box whose designer leaves MaxLength at 0 (004 frmOutputBase's txtWhere11 ...) keeps what is typed
     ' (the old check refused every character with a message box, which here would never close).
     <Fact>
