@@ -995,8 +995,8 @@ RestoreText:
 		Dim strCheckDate As String
 
 
-		If String.Format(CStr(Now), "yyyy").Length >= 4 Then
-			strSystemYear = String.Format(CStr(Now), "yyyy")
+		If Microsoft.VisualBasic.Format(Now, "yyyy").Length >= 4 Then
+			strSystemYear = Microsoft.VisualBasic.Format(Now, "yyyy")
 		End If
 
 		Select Case Me.Text.Length

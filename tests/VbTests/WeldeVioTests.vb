@@ -122,6 +122,21 @@ Public Class WeldeVioTests
         Assert.Equal(7654321D, cb.ValueText)
     End Sub
 
+    ' 日付モードのコンボは 6 桁（YYMMDD）の年を今の西暦の上 2 桁で補う（日付の表示形式によらない）
+    <Fact>
+    Public Sub ComboDateModeCompletesSixDigitYear()
+        Dim before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+            Dim cb As New IT2EXCcmbBox
+            cb.TextMode = 2
+            cb.Text = "261201"
+            Assert.Equal(Now.ToString("yyyy").Substring(0, 2) & "261201", cb.CheckDateChange(cb.Text))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
+    End Sub
+
     ' A text box whose designer leaves MaxLength at 0 (004 frmOutputBase's txtWhere11 ...) keeps what is typed
     ' (the old check refused every character with a message box, which here would never close).
     <Fact>
