@@ -6,8 +6,8 @@ Imports TelteVik
 Public Class FrmV7History
 
     ''' <summary>
-    ''' LPSetData runs every query through this. Only the five-argument constructor sets it, and the
-    ''' same holds for Mode and strXmlDir.
+    ''' LPSetData runs every query through this. The three- and five-argument constructors set it and
+    ''' strXmlDir (the three-argument one from the HISTORY engine); only the five-argument one sets Mode.
     ''' </summary>
     Private HISTORY_DBCTL As clsdbctl
     ''' <summary>
@@ -59,6 +59,9 @@ Public Class FrmV7History
         '初期化処理を追加してください
         dbeCtl = paraDBE
         ChainCode = paraChainCode
+        paraDBE.getEngine("HISTORY").engineStart(True)
+        HISTORY_DBCTL = paraDBE.getEngine("HISTORY").getDBctl()
+        strXmlDir = strXmlPath
 
     End Sub
 

@@ -39,4 +39,47 @@ Public Class IT2HistoryTests
         End Using
     End Sub
 
+    ''' <summary>サンプルチェーンの sysconf（エンジン HISTORY → IT2history.mdb）で作ったエンジン管理と、今日の処理履歴一件。conf に IT2System.xml</summary>
+    Private Shared Function NewHistoryEngine(ByVal conf As String) As ZenmeRa.clsDBEngineCtl
+        Dim mdb As String = Path.Combine(Path.GetDirectoryName(conf), "mdb")
+        Directory.CreateDirectory(conf)
+        Directory.CreateDirectory(mdb)
+        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "IT2history.sql"))
+            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        File.Copy(Path.Combine(repo, "app", "mdb", "IT2history.sql"), Path.Combine(mdb, "IT2history.sql"))
+        File.Copy(Path.Combine(repo, "app", "conf", "IT2System.xml"), Path.Combine(conf, "IT2System.xml"))
+        For Each f As String In Directory.GetFiles(Path.Combine(repo, "app", "conf", "9999"))
+            File.Copy(f, Path.Combine(conf, Path.GetFileName(f)))
+        Next
+        Dim dbe As New ZenmeRa.clsDBEngineCtl(Path.Combine(conf, "sysconf.xml"))
+        dbe.setMDBPath(mdb)
+        dbe.setSQLPath(conf)
+        Assert.True(dbe.setEngine())
+        Dim db As New TelteVik.clsdbctl(Path.Combine(mdb, "IT2history.mdb"))
+        Assert.True(db.DBOpen())
+        Dim hist As New IT2History.clsRegistHistory(db)
+        hist.setChainInfo("C01", "チェーン1")
+        hist.registProcHistoryNotDBE("出荷", "一件目", 0)
+        db.DBClose()
+        Return dbe
+    End Function
+
+    ' 三引数（エンジン管理・チェーン・XML フォルダ）で開いた履歴照会も、今日の処理履歴を一覧する
+    <Fact>
+    Public Sub V7HistoryOpenedWithEngineChainAndXmlDirListsTodaysProcessHistory()
+        Dim conf As String = Path.Combine(Path.GetTempPath(), "history_" & Guid.NewGuid.ToString("N"), "conf")
+        Dim dbe As ZenmeRa.clsDBEngineCtl = NewHistoryEngine(conf)
+        Using ans As New DialogAnswerer(), frm As New IT2History.FrmV7History(dbe, "C01", conf)
+            frm.Show()
+            Application.DoEvents()
+            Assert.Empty(ans.Texts)
+            Dim grd As DataGrid = CType(frm.Controls.Find("grdSyori", True)(0), DataGrid)
+            Dim tbl As DataTable = CType(grd.DataSource, DataSet).Tables("PROC_HISTORY")
+            Assert.Equal({"一件目"}, tbl.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OPH_OP_MSG"))).ToArray())
+        End Using
+        dbe.AllEngineStop()
+    End Sub
+
 End Class
