@@ -40,10 +40,13 @@ Public Class frmHistory
 
         dbeCtl = paraDBE
         ChainCode = paraChainCode
+        paraDBE.getEngine("HISTORY").engineStart(True)
+        HISTORY_DBCTL = paraDBE.getEngine("HISTORY").getDBctl()
+        strXmlDir = strXmlPath
     End Sub
     ''' <summary>
-    ''' OnLoad needs HISTORY_DBCTL for the queries and strXmlDir for the data-ID file. This is the
-    ''' only overload that sets them, and the only one that sets Mode.
+    ''' OnLoad needs HISTORY_DBCTL for the queries and strXmlDir for the data-ID file. This overload
+    ''' and the three-argument one set them; only this one sets Mode.
     ''' </summary>
     Public Sub New(ByRef paraDBE As clsDBEngineCtl, _
                     ByRef paraDBctl As clsdbctl, _

@@ -82,4 +82,20 @@ Public Class IT2HistoryTests
         dbe.AllEngineStop()
     End Sub
 
+    ' 旧画面も同じ: 三引数で開いて今日の処理履歴を一覧する
+    <Fact>
+    Public Sub HistoryOpenedWithEngineChainAndXmlDirListsTodaysProcessHistory()
+        Dim conf As String = Path.Combine(Path.GetTempPath(), "history_" & Guid.NewGuid.ToString("N"), "conf")
+        Dim dbe As ZenmeRa.clsDBEngineCtl = NewHistoryEngine(conf)
+        Using ans As New DialogAnswerer(), frm As New IT2History.frmHistory(dbe, "C01", conf)
+            frm.Show()
+            Application.DoEvents()
+            Assert.Empty(ans.Texts)
+            Dim grd As DataGrid = CType(frm.Controls.Find("grdSyori", True)(0), DataGrid)
+            Dim tbl As DataTable = CType(grd.DataSource, DataSet).Tables("PROC_HISTORY")
+            Assert.Equal({"一件目"}, tbl.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OPH_OP_MSG"))).ToArray())
+        End Using
+        dbe.AllEngineStop()
+    End Sub
+
 End Class
