@@ -392,7 +392,7 @@ Partial Public Class ClsITI013
     Public Function CreateDSProof(ByRef ds As DataSet) As Boolean
         Dim strXmlPath As String
         Dim strXmlFileName As String
-        strXmlFileName = "RPTITA032"
+        strXmlFileName = strReportID
         ' The caller's dataset is replaced, not filled, so anything already in it is dropped.
         ds = Nothing
         ds = New DataSet
@@ -407,7 +407,7 @@ Partial Public Class ClsITI013
             End If
         End If
 
-        ' Without a schema path for RPTITA032 in the ITIP settings, no proof sheet is built.
+        ' Without a schema path for the proof list (strReportID) in the settings, no proof sheet is built.
         If strXmlPath = String.Empty Then
             ITZ99Z.p_ITZ09C.ShowMsgBox(4, Nothing, c_STRClsITI013)
             Return False

@@ -122,8 +122,8 @@ Public Class ITIPTests
             imp.p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))
             imp.p_intCMHNO = 7
             out.Add(imp.ImportData().ToString)
-            ' 校正票のスキーマ (RPTITA032.xsd) は取込ファイルの隣
-            s.p_strSchemaPath = Path.GetDirectoryName(imp.p_strFilePath)
+            ' 校正票のスキーマはサンプルチェーンの仕入計上プルーフリスト (RPTITI012.xsd、bin から)
+            s.p_strSchemaPath = "..\xsd\8888"
             Dim ds As DataSet = Nothing
             out.Add(imp.CreateDSProof(ds).ToString)
             For Each r As DataRow In ds.Tables(0).Rows
@@ -146,8 +146,6 @@ Public Class ITIPTests
             "DHB001T00001S001261201DEN0000171N0011200NOUNYU    020261130 " & vbCrLf &
             "DM01490123456789000010000012000001071                       " & vbCrLf &
             "DM02490123456789100002000000000000271                       " & vbCrLf)
-        ' 校正票の表は列 RI012_* の仕入計上プルーフリストのもの
-        File.Copy(Path.Combine(IT1PartApp.Repo(), "app", "xsd", "8888", "RPTITI012.xsd"), Path.Combine(root, "wk", "RPTITA032.xsd"))
         ' 伝票 1 件の明細 2 行がそれぞれ 1 行になる (サンプルのレイアウトに締日・賞味期限は無く、空欄)
         Assert.Equal({"True", "True", "T00001/8888/26/12/01/DEN00001/4901234567890/10/1200", "T00001/8888/26/12/01/DEN00001/4901234567891/2/0"},
                      ITBPTests.RunInApp(root, AddressOf JobProof, data).Split(CChar(vbLf)))
