@@ -337,7 +337,7 @@ Public Class ClsITF051
     ''' <summary>
     ''' This does the same as LinkLabel_Click and sets txtPath from strDir after the dialog closes.
     ''' </summary>
-    Private Sub lnkPath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkPath.LinkClicked
+    Private Sub lnkPath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim ctlITZ015 As New ITZP.ClsITZ015
         ctlITZ015.ShowDialog()
         ''ダイヤログからパス取得

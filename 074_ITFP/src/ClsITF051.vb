@@ -351,7 +351,7 @@ Partial Public Class ClsITF051
 
     End Sub
 
-    Private Sub lnkPath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkPath.LinkClicked
+    Private Sub lnkPath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim CtlBrowseDir As New ClsITZ015
 
         CtlBrowseDir.ShowDialog()

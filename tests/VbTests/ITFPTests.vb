@@ -115,6 +115,37 @@ Public Class ITFPTests
         Assert.Equal("True|True|True|DEN00001/12,DEN00009/1", IT1PartApp.Run(IT1PartApp.Make(Slips), AddressOf JobBackupRestore))
     End Sub
 
+    ' 利用者のマウスの一回のクリック (左ボタンの押し・離し) をリンクの文字の上に送る。Mono が MS UI Gothic の代わりに使う
+    ' フォントは行が高く、設計の高さ (16) ではリンクの文字の領域ができないので、Windows と同じく文字が収まる高さにする
+    Private Shared Sub ClickLink(ByVal lnk As LinkLabel)
+        lnk.Height = lnk.PreferredHeight
+        Dim wnd As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each msg As Integer In {&H201, &H202}
+            wnd.Invoke(lnk, New Object() {Message.Create(lnk.Handle, msg, New IntPtr(1), New IntPtr((lnk.Height \ 2) << 16 Or 4))})
+        Next
+    End Sub
+
+    ' データ退避・復元 (ClsITF051) の「参照」リンクを一度クリックする
+    Private Shared Sub JobBrowseOnce()
+        IT1PartApp.Answer(Function()
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim f051 As New ITFP.ClsITF051(Session(), New ITFP.ClsITF099)
+                              f051.Show()
+                              Application.DoEvents()
+                              ClickLink(CType(IT1PartApp.Ctl(f051, "lnkPath"), LinkLabel))
+                              tmr.Stop()
+                              f051.Close()
+                              Return String.Join(",", seen)
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseLinkOpensTheFolderDialogOnce()
+        ' 一度のクリックでフォルダの選択 (ClsITZ015) は一度だけ開く
+        Assert.Equal("ClsITZ015", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobBrowseOnce))
+    End Sub
+
     ' 取引先の退避・復元 (ClsITF052.ExportData / ClsITF053.InportData): 商品マスタの他チェーンの行はそのまま
     Private Shared Sub JobRestoreKeepsOtherChains()
         IT1PartApp.Answer(Function()
@@ -288,6 +319,7 @@ Public Class ITFPTests
                      ",DNH_MSE_CD,DNH_DEN_NO,DNH_NOU_DT,DNM_GYO_NO,DNM_JAN_CD,DNM_SHO_NM,DNM_SU|1",
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobRecordLayout))
     End Sub
+
 
     Private Shared Sub JobFixedRecordLayout()
         IT1PartApp.Answer(Function() EditLayout("7777", {"rdoRcv", "rdoFix", "rdoIn"}, "FJIRLDM"))
