@@ -152,7 +152,7 @@ Partial Public Class ClsITF041
 	''' Uses the same check-then-save order as LinkLabel_Click. pr_blnMultiData is never read here,
 	''' so the key always comes from the per-kind arrays.
 	''' </summary>
-	Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkFTRecset.LinkClicked, lnkDTRecset.LinkClicked, lnkMORecset.LinkClicked, lnkDMRecset.LinkClicked, lnkHORecset.LinkClicked, lnkDHRecset.LinkClicked, lnkFHRecset.LinkClicked
+	Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
 		Dim myFH As System.Windows.Forms.Form
 		Dim strTitle As String
 		Dim intNo As Integer

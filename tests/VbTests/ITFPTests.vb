@@ -320,6 +320,29 @@ Public Class ITFPTests
                      IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobRecordLayout))
     End Sub
 
+    ' 入出力レイアウト設定 (ClsITF041) で受信 CSV を表示し、明細の「編集」リンクを一度クリックする
+    Private Shared Sub JobRecordLinkOnce()
+        IT1PartApp.Answer(Function()
+                              Dim seen As New List(Of String)
+                              Dim tmr As Timer = Closer(seen)
+                              Dim f041 As New ITFP.ClsITF041(Session(), New ITFP.ClsITF099)
+                              f041.Show()
+                              CType(IT1PartApp.Ctl(f041, "rdoRcv"), RadioButton).Checked = True
+                              CType(IT1PartApp.Ctl(f041, "rdoCsv"), RadioButton).Checked = True
+                              Press(f041, 1)
+                              Application.DoEvents()
+                              ClickLink(CType(IT1PartApp.Ctl(f041, "lnkDMRecset"), LinkLabel))
+                              tmr.Stop()
+                              f041.Close()
+                              Return String.Join(",", seen)
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub RecordLinkOpensTheLayoutEditorOnce()
+        ' 一度のクリックでレコード構成 (ClsITF042) は一度だけ開く
+        Assert.Equal("ClsITF042", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobRecordLinkOnce))
+    End Sub
 
     Private Shared Sub JobFixedRecordLayout()
         IT1PartApp.Answer(Function() EditLayout("7777", {"rdoRcv", "rdoFix", "rdoIn"}, "FJIRLDM"))
