@@ -201,13 +201,9 @@ Partial Public Class ClsITF041
     ''' <summary>
     ''' ItemA I/Fパス定義イベントの処理を行う。
     ''' </summary>
-    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
-          Handles lnkFHRecset.LinkClicked, lnkDHRecset.LinkClicked, _
-                  lnkHORecset.LinkClicked, lnkDMRecset.LinkClicked, _
-                  lnkMORecset.LinkClicked, lnkDTRecset.LinkClicked, _
-                  lnkFTRecset.LinkClicked
-        ' Runs for the LinkClicked event of the same seven links. Unlike LinkLabel_Click, it does
-        ' not test pr_blnMultiData and always takes its layout key from the per-format tables.
+    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        ' No event runs this: a click on the seven links runs LinkLabel_Click only. Unlike it, this
+        ' does not test pr_blnMultiData and always takes its layout key from the per-format tables.
         Dim strXmlType As String
         Dim intCnt As Integer
 
