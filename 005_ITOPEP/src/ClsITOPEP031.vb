@@ -1433,7 +1433,7 @@ EXIT_PROC:
     End Sub
 
 
-    Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+    Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim strWKPath As String
         Dim aryConfInfo() As DataRow
         '------------------------------------------------------------------------------------------------------------------------------

@@ -1380,7 +1380,7 @@ EXIT_PROC:
         End If
     End Sub
 
-    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         'ファイルオープンダイアログ処理
         Dim iniFile As String
         Dim drIniPath() As DataRow

@@ -117,7 +117,7 @@ Public Class ITFPTests
 
     ' 利用者のマウスの一回のクリック (左ボタンの押し・離し) をリンクの文字の上に送る。Mono が MS UI Gothic の代わりに使う
     ' フォントは行が高く、設計の高さ (16) ではリンクの文字の領域ができないので、Windows と同じく文字が収まる高さにする
-    Private Shared Sub ClickLink(ByVal lnk As LinkLabel)
+    Friend Shared Sub ClickLink(ByVal lnk As LinkLabel)
         lnk.Height = lnk.PreferredHeight
         Dim wnd As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         For Each msg As Integer In {&H201, &H202}

@@ -276,6 +276,32 @@ Public Class ITOPEPTests
         Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
     End Sub
 
+    ' 受信データ作成 (031) の保存先の「参照」リンクを一度クリックする
+    Private Shared Sub JobBrowseOnce()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Using frm As New ITOPEP.ClsITOPEP031(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
+                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
+                                   ITFPTests.ClickLink(lnk)
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(",", seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseLinkOpensTheFileDialogOnce()
+        ' 一度のクリックでファイルの選択 (ctlDlg) は一度だけ開く
+        Assert.Equal("MSG Open", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobBrowseOnce))
+    End Sub
+
     ' 仕入実績ファイル (サンプルチェーンの TSJFMT: 伝票ヘッダ DH と明細 DM) の、伝票 1 件・明細 2 行の中身 (取引先は 6 桁)
     Private Shared Function Received(ByVal root As String, Optional ByVal lineEnd As String = vbCrLf) As String
         Return "DH111111M120261205D0000001S0010000001560".PadRight(60) & lineEnd &
