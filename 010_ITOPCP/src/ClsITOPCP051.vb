@@ -1246,7 +1246,7 @@ Exit_Proc:
 
 	End Sub
 
-	Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+	Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
 		With ITZ99Z.p_ITZ09E
 			Dim Detail_Path As String
 			Dim Conf() As DataRow

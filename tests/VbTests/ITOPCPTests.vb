@@ -189,6 +189,32 @@ Public Class ITOPCPTests
         Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobMixedRecords))
     End Sub
 
+    ' 仕入データ作成 (051) の保存先の「参照」リンクを一度クリックする
+    Private Shared Sub JobBrowseOnce()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Using frm As New ITOPCP.ClsITOPCP051(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
+                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
+                                   ITFPTests.ClickLink(lnk)
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(",", seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseLinkOpensTheFileDialogOnce()
+        ' 一度のクリックでファイルの選択 (ctlDlg) は一度だけ開く
+        Assert.Equal("MSG Open", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobBrowseOnce))
+    End Sub
+
     ' quateRen のメニューの ITOPCP の行: 確認リスト再発行 031、仕入リスト 041、仕入データ作成 051 を開く (出力のサンプルチェーン 6666)
     Private Shared Sub JobMenuLines()
         IT1PartApp.Answer(Function() ITXPTests.PressMenu("ITOPCP 確認リスト再発行", "ITOPCP 仕入リスト", "ITOPCP 仕入データ作成"))
