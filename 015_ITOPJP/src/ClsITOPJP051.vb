@@ -1189,7 +1189,7 @@ Public Class ClsITOPJP051
 
     End Sub
 
-    Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+    Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim strPath As String
         Dim rowConf() As DataRow
 

@@ -254,6 +254,32 @@ Public Class ITOPJPTests
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' 請求データ出力 (051) の保存先の「参照」リンクを一度クリックする
+    Private Shared Sub JobBrowseOnce()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Using frm As New ITOPJP.ClsITOPJP051(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
+                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
+                                   ITFPTests.ClickLink(lnk)
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(",", seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseLinkOpensTheFileDialogOnce()
+        ' 一度のクリックでファイルの選択 (ctlDlg) は一度だけ開く
+        Assert.Equal("MSG Open", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobBrowseOnce))
+    End Sub
+
     ' 請求リスト (031): 請求年月度を選び、合計と明細をそれぞれプレビューする。帳票は sysconf の REPORT の行 (合計 RPTOPJ001、明細 RPTOPJ002)、
     ' プレビュー (ClsITZ014) の題名はその NAME
     Private Shared Sub JobLists()
