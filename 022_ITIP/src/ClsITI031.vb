@@ -1698,7 +1698,7 @@ LP_EndProc:
     '*  [引数]  
     '*  [備考]  
     '********************************************************************************
-    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim strWKPATH As String
         Dim rows As DataRow()
         ' Same dialog set-up as LinkLabel_Click.
