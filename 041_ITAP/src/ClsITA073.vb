@@ -1792,7 +1792,7 @@ LP_Exit:
 
     End Sub
 
-    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim strWkPath As String
         Dim objDataRows() As DataRow
 

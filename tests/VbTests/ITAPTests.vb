@@ -1347,4 +1347,32 @@ Public Class ITAPNskExportTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobExport))
     End Sub
 
+    ' 出荷データ出力 (ClsITA073) の保存先の「参照」リンクを一度クリックする
+    Private Shared Sub JobBrowseOnce()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "7777")
+                               s.p_strVersion = "NSK"
+                               s.p_ITZ09E.GetConfFile("ITAP")
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Using frm As New ITAP.ClsITA073(s, New ITAP.ClsITA099)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
+                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
+                                   ITFPTests.ClickLink(lnk)
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(",", seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseLinkOpensTheFileDialogOnce()
+        ' 一度のクリックでファイルの選択 (ctlDlg) は一度だけ開く
+        Assert.Equal("MSG Open", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "7777"), AddressOf JobBrowseOnce))
+    End Sub
+
 End Class
