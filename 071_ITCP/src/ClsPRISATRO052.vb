@@ -1005,10 +1005,10 @@ Public Class ClsPRISATRO052
     End Sub
 
     ''' <summary>
-    ''' This handler and LinkLabel_Click both handle lnkpath and run the same steps; keep them
-    ''' identical when changing either.
+    ''' No event runs this: a click on lnkpath runs LinkLabel_Click only. It runs the same steps as
+    ''' LinkLabel_Click; keep them identical when changing either.
     ''' </summary>
-    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+    Private Sub lnkpath_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Const conDir As String = "WKPATH"
         Dim strFileName As String
 

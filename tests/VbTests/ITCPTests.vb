@@ -331,6 +331,31 @@ Public Class ITCPTests
         Assert.Equal("""0000601"",1500/""01"",""A001"",3/""02"",""A002"",31/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
     End Sub
 
+    ' 訂正伝票データ出力 (052) の保存先の「参照」リンクを一度クリックする
+    Private Shared Sub JobBrowseOnce()
+        Answer(Function()
+                   Dim s As ITZP.ClsITZ99Z = Session(3)
+                   Dim seen As New List(Of String)
+                   Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                   Using f As New ITCP.ClsPRISATRO052(s, New ITCP.ClsPRISATRO099(s))
+                       f.Show()
+                       Application.DoEvents()
+                       Dim lnk As LinkLabel = Ctl(Of LinkLabel)(f, "lnkpath")
+                       lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
+                       ITFPTests.ClickLink(lnk)
+                       f.Close()
+                   End Using
+                   tmr.Stop()
+                   Return String.Join(",", seen)
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseLinkOpensTheFileDialogOnce()
+        ' 一度のクリックでファイルの選択 (ctlDlg) は一度だけ開く
+        Assert.Equal("MSG Open", ITBPTests.RunInApp(MakeApp("3"), AddressOf JobBrowseOnce))
+    End Sub
+
     ' --- IT1 のメニュー (035 quateRenGM、IT1iteran.exe) から ITCP の画面を開き、主なボタンを押す。サンプルチェーン 8888 の出荷する設定
     ' (app/conf/8888、帳票 app/xsd・rpt/8888) と、取引先 V1 の行を足した出荷スキーマで。画面は監視タイマーが動かして閉じ、
     ' メッセージには OK / はいで答える。結果は「form:型:題名」「preview:題名」「msg:文」と、その後の表の行 ---
