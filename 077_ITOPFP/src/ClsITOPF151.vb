@@ -1095,7 +1095,7 @@ LABEL_END:
 
 
     End Sub
-    Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkpath.LinkClicked
+    Private Sub lnkpath_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         '============================================================================
         '       保存先選択ダイアログ表示
         '============================================================================

@@ -74,6 +74,32 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
     End Sub
 
+    ' 支払データ出力 (151) の保存先の「参照」リンクを一度クリックする
+    Private Shared Sub JobPaymentBrowseOnce()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
+                               Using frm As New ITOPFP.ClsITOPF151(s, ito)
+                                   frm.Show()
+                                   Application.DoEvents()
+                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
+                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
+                                   ITFPTests.ClickLink(lnk)
+                                   frm.Close()
+                               End Using
+                               tmr.Stop()
+                               Return String.Join(",", seen)
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentBrowseLinkOpensTheFileDialogOnce()
+        ' 一度のクリックでファイルの選択 (ctlDlg) は一度だけ開く
+        Assert.Equal("MSG Open", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentBrowseOnce))
+    End Sub
+
     ' 請求データ出力 (051): 作成済みの請求データ (ITTSKH) を出力のサンプルチェーン 6666 の CSKFMT / CSKRLDM の CSV で書く
     Private Shared Sub JobBillingExport()
         ITOPTestApp.Answer(Function()
