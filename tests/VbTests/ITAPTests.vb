@@ -1347,6 +1347,31 @@ Public Class ITAPNskExportTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobExport))
     End Sub
 
+    ' 訂正数量 (ITTDSS) のある行の請求金額は 数量 × 請求原単価 を設定の丸め (ROUNDOPERATION 3: 切り上げ) で出し直す。
+    ' 割り切れる 3 × 1 = 3 はそのまま 3、端数のある 3 × 10.1 = 30.3 は 31
+    <Fact>
+    Public Sub RoundUpOfTheCorrectedAmountKeepsAWholeAmount()
+        Dim key As String = "'7777', 'V1', '83', 'P1', 'M001', 20261201, '000000421', '0000000002'"
+        Dim sql As String = "INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);" & vbLf &
+            "INSERT INTO ITTDSH (DSH_SYA_CD, DSH_TRI_CD, DSH_BST_CD, DSH_SEI_CD, DSH_MSE_CD, DSH_NOU_DT, DSH_DEN_NO, DSH_REN_NO, DSH_RCV_DT, DSH_ADD_DT, DSH_DEL_F) VALUES (" & key & ", '2026/11/30 10:00:00', '2026/11/30 10:00:00', 0);" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_SU, DSM_SEI_GEN, DSM_SEI_GNK, DSM_HYM_KBN) VALUES (" & key & ", 1, 'S2', '5', 1, 5, '0');" & vbLf &
+            "INSERT INTO ITTDSM (DSM_SYA_CD, DSM_TRI_CD, DSM_BST_CD, DSM_SEI_CD, DSM_MSE_CD, DSM_NOU_DT, DSM_DEN_NO, DSM_REN_NO, DSM_GYO_NO, DSM_SHO_CD, DSM_SU, DSM_SEI_GEN, DSM_SEI_GNK, DSM_HYM_KBN) VALUES (" & key & ", 2, 'S3', '5', 10.1, 50.5, '0');" & vbLf &
+            "INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SU) VALUES (" & key & ", 1, '3');" & vbLf &
+            "INSERT INTO ITTDSS (DSS_SYA_CD, DSS_TRI_CD, DSS_BST_CD, DSS_SEI_CD, DSS_MSE_CD, DSS_NOU_DT, DSS_DEN_NO, DSS_REN_NO, DSS_GYO_NO, DSS_SU) VALUES (" & key & ", 2, '3');"
+        Dim root As String = ITOPTestApp.MakeApp(sql, "7777")
+        Dim conf As String = Path.Combine(root, "conf", "7777", "ClsITA073.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Add(XElement.Parse(ITOPTestApp.Row("CONTROL", "ClsITA073", "numSeigak", "ROUNDOPERATION", "3")))
+        x.Save(conf)
+        ' 明細の 8 項目目に数量ではなく請求金額を出す
+        Dim layout As String = Path.Combine(root, "conf", "7777", "CJYRLDM.xml")
+        File.WriteAllText(layout, File.ReadAllText(layout).Replace("<VALUE>DSM_SU</VALUE>", "<VALUE>DSM_SEI_GNK</VALUE>"))
+        ' 取り込んだ伝票の行は訂正が無いので元の請求金額 (取込は書かない: 空)
+        Assert.Equal("""D"",""000000421"",""0000000002"",""M001"",20261201,1,""S2"",3|""D"",""000000421"",""0000000002"",""M001"",20261201,2,""S3"",31|" &
+                     """D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",|データの取り込みが完了しました。 伝票件数 = 1|データ出力完了しました。",
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport))
+    End Sub
+
     ' 出荷データ出力 (ClsITA073) の保存先の「参照」リンクを一度クリックする
     Private Shared Sub JobBrowseOnce()
         ITOPTestApp.Answer(Function()
