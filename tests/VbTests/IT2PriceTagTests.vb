@@ -128,10 +128,23 @@ Public Class IT2PriceTagTests
         Dim info As IT2ShareInfo.clsShareInfo = SampleChain.Start()
         Dim main As New PrivoLia.clsV7InputProcMain(info)
         Assert.True(main.DataInputOnlinePriceTag(ReceivedPriceTags(info)), main.ErrMsg)
+        Menu72ExportsCsvWhenNoFormatIsChosen(info, GetType(IT2PriceTag.PriceTagPtsDataOutput))
+    End Sub
 
+    ' 非 V7 のメニュー 72（013 frmPriceTagPtsDataOutput）も同じ
+    <Fact>
+    Public Sub ClassicMenu72ExportsCsvWhenNoFormatIsChosen()
+        Dim info As IT2ShareInfo.clsShareInfo = SampleChain.Start(0)
+        Dim main As New PrivoLia.clsInputProcMain(info.DBECTL, info.CHAIN_CODE, info.USER_CODE, info.DIR_CHAIN_XML, CType(info.HISTORY_OBJECT, IT2History.clsRegistHistory))
+        Assert.True(main.DataInputOnlinePriceTag(ReceivedPriceTags(info)), main.ErrMsg)
+        Menu72ExportsCsvWhenNoFormatIsChosen(info, GetType(IT2PriceTag.frmPriceTagPtsDataOutput))
+    End Sub
+
+    ' メニュー 72 の画面 (formType) で出力形式の選択を外し、受信日時を選んで出力する
+    Private Shared Sub Menu72ExportsCsvWhenNoFormatIsChosen(ByVal info As IT2ShareInfo.clsShareInfo, ByVal formType As Type)
         Dim out As String = Path.Combine(info.DIR_WK, "pts.csv")
         Using ans As New DialogAnswerer(), frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(72)
-            Assert.IsType(Of IT2PriceTag.PriceTagPtsDataOutput)(frm)
+            Assert.IsType(formType, frm)
             frm.Show()
             Application.DoEvents()
             Assert.Empty(ans.Texts)
