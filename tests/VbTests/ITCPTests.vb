@@ -335,18 +335,7 @@ Public Class ITCPTests
     Private Shared Sub JobBrowseOnce()
         Answer(Function()
                    Dim s As ITZP.ClsITZ99Z = Session(3)
-                   Dim seen As New List(Of String)
-                   Dim tmr As Timer = ITOPTestApp.Closer(seen)
-                   Using f As New ITCP.ClsPRISATRO052(s, New ITCP.ClsPRISATRO099(s))
-                       f.Show()
-                       Application.DoEvents()
-                       Dim lnk As LinkLabel = Ctl(Of LinkLabel)(f, "lnkpath")
-                       lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
-                       ITFPTests.ClickLink(lnk)
-                       f.Close()
-                   End Using
-                   tmr.Stop()
-                   Return String.Join(",", seen)
+                   Return ITOPTestApp.ClickBrowseOnce(Function() New ITCP.ClsPRISATRO052(s, New ITCP.ClsPRISATRO099(s)))
                End Function)
     End Sub
 

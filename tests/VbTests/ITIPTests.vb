@@ -257,26 +257,13 @@ Public Class ITIPTests
 
     ' 連携データ作成 (ClsITI031) の保存先の「参照」リンクを一度クリックする
     Private Shared Sub JobBrowseOnce()
-        Dim seen As New List(Of String)
-        Dim tm As Windows.Forms.Timer = ITOPTestApp.Closer(seen)
-        Try
-            Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "8888"
-            s.p_ITZ09E.GetConfFile()
-            Using frm As New ITIP.ClsITI031(s, New ITIP.ClsITI099)
-                frm.Show()
-                Application.DoEvents()
-                Dim lnk As LinkLabel = CType(frm.Controls.Find("lnkpath", True)(0), LinkLabel)
-                lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
-                ITFPTests.ClickLink(lnk)
-                frm.Close()
-            End Using
-        Catch ex As Exception
-            seen.Add("ERR " & ex.ToString)
-        End Try
-        tm.Stop()
-        AppDomain.CurrentDomain.SetData("result", String.Join(",", seen))
+        ITOPTestApp.Answer(Function()
+                               Dim s As New ITZP.ClsITZ99Z()
+                               s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+                               s.p_ITZ09E.p_strChainID = "8888"
+                               s.p_ITZ09E.GetConfFile()
+                               Return ITOPTestApp.ClickBrowseOnce(Function() New ITIP.ClsITI031(s, New ITIP.ClsITI099))
+                           End Function)
     End Sub
 
     <Fact>

@@ -163,23 +163,8 @@ Public Class ITOPCPTests
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
-                               Dim t As Type = GetType(ITOPCP.ClsITOPCP051)
-                               Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-                               Dim outFile As String = IO.Path.Combine(ITOPTestApp.Root(), "mixed.dat")
-                               Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
-                               Using f As Form = CType(Activator.CreateInstance(t, s, ito), Form)
-                                   Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
-                                   rec.GetType.GetField("strMultiRec").SetValue(rec, "NO")
-                                   rec.GetType.GetField("strMixedRec").SetValue(rec, "YES")
-                                   t.GetField("intBaseLen", bf).SetValue(f, 4)
-                                   Dim w As New IO.StreamWriter(outFile, False, sj)
-                                   t.GetField("objSwriter", bf).SetValue(f, w)
-                                   Dim pending As String = ""
-                                   For Each rcd As String In {"AB", "CDE", "F"}
-                                       pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
-                                   Next
-                                   w.Close()
-                                   Return IO.File.ReadAllText(outFile, sj).Replace(w.NewLine, "/") & "+" & pending
+                               Using f As Form = New ITOPCP.ClsITOPCP051(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f)
                                End Using
                            End Function)
     End Sub
@@ -194,18 +179,7 @@ Public Class ITOPCPTests
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
-                               Dim seen As New List(Of String)
-                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
-                               Using frm As New ITOPCP.ClsITOPCP051(s, ito)
-                                   frm.Show()
-                                   Application.DoEvents()
-                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
-                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
-                                   ITFPTests.ClickLink(lnk)
-                                   frm.Close()
-                               End Using
-                               tmr.Stop()
-                               Return String.Join(",", seen)
+                               Return ITOPTestApp.ClickBrowseOnce(Function() New ITOPCP.ClsITOPCP051(s, ito))
                            End Function)
     End Sub
 

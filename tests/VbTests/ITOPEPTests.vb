@@ -159,6 +159,43 @@ Friend Class ITOPTestApp
         Return found(0)
     End Function
 
+    ' 画面を出し、保存先の「参照」リンク (lnkpath) を一度クリックして閉じる。開いたモーダル画面を返す。
+    ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、リンクを文字の幅にする
+    Friend Shared Function ClickBrowseOnce(ByVal make As Func(Of Form)) As String
+        Dim seen As New List(Of String)
+        Dim tmr As Timer = Closer(seen)
+        Using frm As Form = make()
+            frm.Show()
+            Application.DoEvents()
+            Dim lnk As LinkLabel = CType(Ctl(frm, "lnkpath"), LinkLabel)
+            lnk.Width = lnk.PreferredWidth
+            ITFPTests.ClickLink(lnk)
+            frm.Close()
+        End Using
+        tmr.Stop()
+        Return String.Join(",", seen)
+    End Function
+
+    ' 固定長出力の LP_WriteRecords に、基本長 4 で混在可のレコード AB, CDE, F を順に渡す。書いた行を "/" でつなぎ、"+" と残りを足して返す
+    Friend Shared Function WriteMixedRecords(ByVal f As Form) As String
+        Dim t As Type = f.GetType()
+        Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim outFile As String = Path.Combine(Root(), t.Name & "mixed.dat")
+        Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
+        Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
+        rec.GetType.GetField("strMultiRec").SetValue(rec, "NO")
+        rec.GetType.GetField("strMixedRec").SetValue(rec, "YES")
+        t.GetField("intBaseLen", bf).SetValue(f, 4)
+        Dim w As New IO.StreamWriter(outFile, False, sj)
+        t.GetField("objSwriter", bf).SetValue(f, w)
+        Dim pending As String = ""
+        For Each rcd As String In {"AB", "CDE", "F"}
+            pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
+        Next
+        w.Close()
+        Return File.ReadAllText(outFile, sj).Replace(w.NewLine, "/") & "+" & pending
+    End Function
+
     ' 送信先を JCA 手順 (stubs の J_MODULE.EXE) にする。送ったファイルは <root>\JCA\SEND\<pcFile>.dt0
     Friend Shared Sub Jca(ByVal root As String, ByVal fileID As String, ByVal pcFile As String)
         Dim host As String = ITBPTests.PlaceHost(root, "JCA", "J_MODULE.EXE")
@@ -250,23 +287,8 @@ Public Class ITOPEPTests
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
-                               Dim t As Type = GetType(ITOPEP.ClsITOPEP031)
-                               Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-                               Dim outFile As String = IO.Path.Combine(ITOPTestApp.Root(), "mixed.dat")
-                               Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
-                               Using f As Form = CType(Activator.CreateInstance(t, s, ito), Form)
-                                   Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
-                                   rec.GetType.GetField("strMultiRec").SetValue(rec, "NO")
-                                   rec.GetType.GetField("strMixedRec").SetValue(rec, "YES")
-                                   t.GetField("intBaseLen", bf).SetValue(f, 4)
-                                   Dim w As New IO.StreamWriter(outFile, False, sj)
-                                   t.GetField("objSwriter", bf).SetValue(f, w)
-                                   Dim pending As String = ""
-                                   For Each rcd As String In {"AB", "CDE", "F"}
-                                       pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
-                                   Next
-                                   w.Close()
-                                   Return IO.File.ReadAllText(outFile, sj).Replace(w.NewLine, "/") & "+" & pending
+                               Using f As Form = New ITOPEP.ClsITOPEP031(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f)
                                End Using
                            End Function)
     End Sub
@@ -281,18 +303,7 @@ Public Class ITOPEPTests
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
-                               Dim seen As New List(Of String)
-                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
-                               Using frm As New ITOPEP.ClsITOPEP031(s, ito)
-                                   frm.Show()
-                                   Application.DoEvents()
-                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
-                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
-                                   ITFPTests.ClickLink(lnk)
-                                   frm.Close()
-                               End Using
-                               tmr.Stop()
-                               Return String.Join(",", seen)
+                               Return ITOPTestApp.ClickBrowseOnce(Function() New ITOPEP.ClsITOPEP031(s, ito))
                            End Function)
     End Sub
 

@@ -259,18 +259,7 @@ Public Class ITOPJPTests
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
-                               Dim seen As New List(Of String)
-                               Dim tmr As Timer = ITOPTestApp.Closer(seen)
-                               Using frm As New ITOPJP.ClsITOPJP051(s, ito)
-                                   frm.Show()
-                                   Application.DoEvents()
-                                   Dim lnk As LinkLabel = CType(ITOPTestApp.Ctl(frm, "lnkpath"), LinkLabel)
-                                   lnk.Width = lnk.PreferredWidth      ' 設計の幅では中央揃えの文字がクリックの位置 (左端から 4) に来ないことがあるので、文字の幅にする
-                                   ITFPTests.ClickLink(lnk)
-                                   frm.Close()
-                               End Using
-                               tmr.Stop()
-                               Return String.Join(",", seen)
+                               Return ITOPTestApp.ClickBrowseOnce(Function() New ITOPJP.ClsITOPJP051(s, ito))
                            End Function)
     End Sub
 
