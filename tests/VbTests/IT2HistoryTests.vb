@@ -66,12 +66,11 @@ Public Class IT2HistoryTests
         Return dbe
     End Function
 
-    ' 三引数（エンジン管理・チェーン・XML フォルダ）で開いた履歴照会も、今日の処理履歴を一覧する
-    <Fact>
-    Public Sub V7HistoryOpenedWithEngineChainAndXmlDirListsTodaysProcessHistory()
+    ' 三引数（エンジン管理・チェーン・XML フォルダ）で開いた履歴照会が、今日の処理履歴を一覧する
+    Private Shared Sub AssertListsTodaysProcessHistory(ByVal open As Func(Of ZenmeRa.clsDBEngineCtl, String, Form))
         Dim conf As String = Path.Combine(Path.GetTempPath(), "history_" & Guid.NewGuid.ToString("N"), "conf")
         Dim dbe As ZenmeRa.clsDBEngineCtl = NewHistoryEngine(conf)
-        Using ans As New DialogAnswerer(), frm As New IT2History.FrmV7History(dbe, "C01", conf)
+        Using ans As New DialogAnswerer(), frm As Form = open(dbe, conf)
             frm.Show()
             Application.DoEvents()
             Assert.Empty(ans.Texts)
@@ -82,20 +81,15 @@ Public Class IT2HistoryTests
         dbe.AllEngineStop()
     End Sub
 
-    ' 旧画面も同じ: 三引数で開いて今日の処理履歴を一覧する
+    <Fact>
+    Public Sub V7HistoryOpenedWithEngineChainAndXmlDirListsTodaysProcessHistory()
+        AssertListsTodaysProcessHistory(Function(dbe, conf) New IT2History.FrmV7History(dbe, "C01", conf))
+    End Sub
+
+    ' 旧画面も同じ
     <Fact>
     Public Sub HistoryOpenedWithEngineChainAndXmlDirListsTodaysProcessHistory()
-        Dim conf As String = Path.Combine(Path.GetTempPath(), "history_" & Guid.NewGuid.ToString("N"), "conf")
-        Dim dbe As ZenmeRa.clsDBEngineCtl = NewHistoryEngine(conf)
-        Using ans As New DialogAnswerer(), frm As New IT2History.frmHistory(dbe, "C01", conf)
-            frm.Show()
-            Application.DoEvents()
-            Assert.Empty(ans.Texts)
-            Dim grd As DataGrid = CType(frm.Controls.Find("grdSyori", True)(0), DataGrid)
-            Dim tbl As DataTable = CType(grd.DataSource, DataSet).Tables("PROC_HISTORY")
-            Assert.Equal({"一件目"}, tbl.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OPH_OP_MSG"))).ToArray())
-        End Using
-        dbe.AllEngineStop()
+        AssertListsTodaysProcessHistory(Function(dbe, conf) New IT2History.frmHistory(dbe, "C01", conf))
     End Sub
 
 End Class

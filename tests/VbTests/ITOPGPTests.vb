@@ -5,28 +5,31 @@ Imports Xunit
 Public Class ITOPGPTests
     Inherits IT1AppTest
 
+    ' 行を足し、区分の radio を選んで 12/1 - 12/10 を出力する。出たメッセージと、作成日時 (14 桁) を伏せた行
+    Private Shared Function Export(ByVal seen As List(Of String), ByVal radio As String, ByVal ParamArray inserts() As String) As String
+        Dim ito As ITOP.ClsITO99Z = Nothing
+        Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
+        ITOP8.Exec(s, inserts)
+        Dim file As String = Path.Combine(ITOP8.Root(), "wk", "gp.txt")
+        Using frm As New ITOPGP.ClsITOPGP021(s, ito)
+            frm.Show()
+            CType(frm.Controls.Find(radio, True)(0), RadioButton).Checked = True
+            CType(frm.Controls.Find("dtp_NOU_ST", True)(0), DateTimePicker).Value = #12/1/2026#
+            CType(frm.Controls.Find("dtp_NOU_end", True)(0), DateTimePicker).Value = #12/10/2026#
+            frm.Controls.Find("txtpath", True)(0).Text = file
+            CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
+            frm.Close()
+        End Using
+        Return String.Join(",", seen) & vbLf &
+               String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Select(Function(l) l.Substring(0, 3) & "*" & l.Substring(17)))
+    End Function
+
     Private Shared Sub JobExport()
-        ITOP8.Answer(Function(seen)
-                         Dim ito As ITOP.ClsITO99Z = Nothing
-                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         Dim ins As String = "INSERT INTO ITTJRH (JRH_DAT_KBN,JRH_SYA_CD,JRH_MSE_CD,JRH_TRI_CD,JRH_NOU_DT,JRH_DEN_NO,JRH_MSE_NM,JRH_BUN_CD,JRH_DEN_KBN,JRH_DEN_SYU,JRH_TRI_NM,JRH_GEN_KEI,JRH_DEL_F) VALUES "
-                         ITOP8.Exec(s, ins & "('1','8888','12','V1',20261201,'4567','SHOP1','7','1','A','VENDOR',1200,0)",
-                                    ins & "('1','8888','12','V1',20261202,'4568','SHOP1','7','1','A','VENDOR',50,1)",
-                                    ins & "('1','8888','12','V1',20261215,'4569','SHOP1','7','1','A','VENDOR',70,0)")
-                         Dim file As String = Path.Combine(ITOP8.Root(), "wk", "gp.txt")
-                         Using frm As New ITOPGP.ClsITOPGP021(s, ito)
-                             frm.Show()
-                             CType(frm.Controls.Find("rbo_Jyuryo", True)(0), RadioButton).Checked = True
-                             CType(frm.Controls.Find("dtp_NOU_ST", True)(0), DateTimePicker).Value = #12/1/2026#
-                             CType(frm.Controls.Find("dtp_NOU_end", True)(0), DateTimePicker).Value = #12/10/2026#
-                             frm.Controls.Find("txtpath", True)(0).Text = file
-                             CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
-                             frm.Close()
-                         End Using
-                         ' 作成日時 (14 桁) は伏せる
-                         Return String.Join(",", seen) & vbLf &
-                                String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Select(Function(l) l.Substring(0, 3) & "*" & l.Substring(17)))
-                     End Function)
+        Dim ins As String = "INSERT INTO ITTJRH (JRH_DAT_KBN,JRH_SYA_CD,JRH_MSE_CD,JRH_TRI_CD,JRH_NOU_DT,JRH_DEN_NO,JRH_MSE_NM,JRH_BUN_CD,JRH_DEN_KBN,JRH_DEN_SYU,JRH_TRI_NM,JRH_GEN_KEI,JRH_DEL_F) VALUES "
+        ITOP8.Answer(Function(seen) Export(seen, "rbo_Jyuryo",
+                                           ins & "('1','8888','12','V1',20261201,'4567','SHOP1','7','1','A','VENDOR',1200,0)",
+                                           ins & "('1','8888','12','V1',20261202,'4568','SHOP1','7','1','A','VENDOR',50,1)",
+                                           ins & "('1','8888','12','V1',20261215,'4569','SHOP1','7','1','A','VENDOR',70,0)"))
     End Sub
 
     <Fact>
@@ -40,26 +43,10 @@ Public Class ITOPGPTests
 
     ' 支払を選ぶと区分 O の行。伝票番号が桁いっぱいの 9 文字でもその番号のまま出る
     Private Shared Sub JobExportPayment()
-        ITOP8.Answer(Function(seen)
-                         Dim ito As ITOP.ClsITO99Z = Nothing
-                         Dim s As ITZP.ClsITZ99Z = ITOP8.Session(ito)
-                         ITOP8.Exec(s, "INSERT INTO ITTSHH (SHH_DAT_KBN,SHH_SYA_CD,SHH_TRI_CD,SHH_KIKAN_ST,SHH_KIKAN_ED,SHH_DEL_F) VALUES ('1','8888','V1',20261101,20261130,0)",
-                                    "INSERT INTO ITTSHT (SHT_SYA_CD,SHT_TRI_CD,SHT_KIKAN_ST,SHT_KIKAN_ED,SHT_REC_REN,SHT_SIME_DT,SHT_SH_DT) VALUES ('8888','V1',20261101,20261130,'1',20261130,20261205)",
-                                    "INSERT INTO ITTSHM (SHM_SYA_CD,SHM_TRI_CD,SHM_KIKAN_ST,SHM_KIKAN_ED,SHM_MSE_CD,SHM_BUN_CD,SHM_DEN_NO,SHM_DEN_SYU,SHM_KEN_DT,SHM_SHN_CD,SHM_SH_NAIYO,SHM_SH_GAK,SHM_SH_SGN,SHM_SHO_GAK,SHM_SHO_SGN,SHM_TEKI_MEI) VALUES ('8888','V1',20261101,20261130,'12','7','123456789','A',20261203,'01','GOODS',1000,'+',100,'+','NOTE')")
-                         Dim file As String = Path.Combine(ITOP8.Root(), "wk", "gp.txt")
-                         Using frm As New ITOPGP.ClsITOPGP021(s, ito)
-                             frm.Show()
-                             CType(frm.Controls.Find("rbo_Shiharai", True)(0), RadioButton).Checked = True
-                             CType(frm.Controls.Find("dtp_NOU_ST", True)(0), DateTimePicker).Value = #12/1/2026#
-                             CType(frm.Controls.Find("dtp_NOU_end", True)(0), DateTimePicker).Value = #12/10/2026#
-                             frm.Controls.Find("txtpath", True)(0).Text = file
-                             CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
-                             frm.Close()
-                         End Using
-                         ' 作成日時 (14 桁) は伏せる
-                         Return String.Join(",", seen) & vbLf &
-                                String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")).Select(Function(l) l.Substring(0, 3) & "*" & l.Substring(17)))
-                     End Function)
+        ITOP8.Answer(Function(seen) Export(seen, "rbo_Shiharai",
+                                           "INSERT INTO ITTSHH (SHH_DAT_KBN,SHH_SYA_CD,SHH_TRI_CD,SHH_KIKAN_ST,SHH_KIKAN_ED,SHH_DEL_F) VALUES ('1','8888','V1',20261101,20261130,0)",
+                                           "INSERT INTO ITTSHT (SHT_SYA_CD,SHT_TRI_CD,SHT_KIKAN_ST,SHT_KIKAN_ED,SHT_REC_REN,SHT_SIME_DT,SHT_SH_DT) VALUES ('8888','V1',20261101,20261130,'1',20261130,20261205)",
+                                           "INSERT INTO ITTSHM (SHM_SYA_CD,SHM_TRI_CD,SHM_KIKAN_ST,SHM_KIKAN_ED,SHM_MSE_CD,SHM_BUN_CD,SHM_DEN_NO,SHM_DEN_SYU,SHM_KEN_DT,SHM_SHN_CD,SHM_SH_NAIYO,SHM_SH_GAK,SHM_SH_SGN,SHM_SHO_GAK,SHM_SHO_SGN,SHM_TEKI_MEI) VALUES ('8888','V1',20261101,20261130,'12','7','123456789','A',20261203,'01','GOODS',1000,'+',100,'+','NOTE')"))
     End Sub
 
     <Fact>
