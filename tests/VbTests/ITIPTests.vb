@@ -40,6 +40,22 @@ Public Class ITIPTests
         AppDomain.CurrentDomain.SetData("result", out)
     End Sub
 
+    ' サンプルチェーンのセッション (取引先 T00001 を足す) と、渡されたファイルを TIYFMT (固定長、受信区分 7) で取り込む ClsITI013
+    Private Shared Function NewImport(ByRef s As ITZP.ClsITZ99Z) As ITIP.ClsITI013
+        s = New ITZP.ClsITZ99Z()
+        s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
+        s.p_ITZ09E.p_strChainID = "8888"
+        s.p_ITZ09E.GetConfFile()
+        s.p_ITZ09E.GetConfFile("ITIP")
+        s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
+        Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099)
+        imp.p_strFileID = "TIYFMT"
+        imp.p_strFormat = "FIXED"
+        imp.p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))
+        imp.p_intCMHNO = 7
+        Return imp
+    End Function
+
     ' スケジューラの TIYFMT の後半(029 clsBatchProc と同じ呼び方): 行にしたファイルを ClsITI013.ImportData で取り込む
     Private Shared Sub JobImport()
         Dim out As New List(Of String)
@@ -47,17 +63,8 @@ Public Class ITIPTests
         Dim tm As Windows.Forms.Timer = DismissMessages(seen)
         ' 日付の検査(IsDate)は日本語 Windows の書式(yy/MM/dd)で
         Try
-            Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "8888"
-            s.p_ITZ09E.GetConfFile()
-            s.p_ITZ09E.GetConfFile("ITIP")
-            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
-            Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099)
-            imp.p_strFileID = "TIYFMT"
-            imp.p_strFormat = "FIXED"
-            imp.p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))
-            imp.p_intCMHNO = 7
+            Dim s As ITZP.ClsITZ99Z = Nothing
+            Dim imp As ITIP.ClsITI013 = NewImport(s)
             out.Add(imp.ImportData() & "|" & imp.p_blnContainsData & "|" & imp.p_blnContainError)
             With s.p_ITZ09D
                 .OpenReader(.p_oleRdr, "SELECT KSH_SYA_CD, KSH_TRI_CD, KSH_NOU_DT, KSH_DEN_NO, KSH_CMH_NO, KSH_DEL_F FROM ITTKSH")
@@ -110,17 +117,8 @@ Public Class ITIPTests
         Dim seen As New List(Of String)
         Dim tm As Windows.Forms.Timer = DismissMessages(seen)
         Try
-            Dim s As New ITZP.ClsITZ99Z()
-            s.p_strChainCD = "8888" : s.p_strVenderCD = "V1"
-            s.p_ITZ09E.p_strChainID = "8888"
-            s.p_ITZ09E.GetConfFile()
-            s.p_ITZ09E.GetConfFile("ITIP")
-            s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
-            Dim imp As New ITIP.ClsITI013(s, New ITIP.ClsITI099)
-            imp.p_strFileID = "TIYFMT"
-            imp.p_strFormat = "FIXED"
-            imp.p_strFilePath = CStr(AppDomain.CurrentDomain.GetData("file"))
-            imp.p_intCMHNO = 7
+            Dim s As ITZP.ClsITZ99Z = Nothing
+            Dim imp As ITIP.ClsITI013 = NewImport(s)
             out.Add(imp.ImportData().ToString)
             ' 校正票のスキーマはサンプルチェーンの仕入計上プルーフリスト (RPTITI012.xsd、bin から)
             s.p_strSchemaPath = "..\xsd\8888"
