@@ -176,8 +176,8 @@ Friend Class ITOPTestApp
         Return String.Join(",", seen)
     End Function
 
-    ' 固定長出力の LP_WriteRecords に、基本長 4 で混在可のレコード AB, CDE, F を順に渡す。書いた行を "/" でつなぎ、"+" と残りを足して返す
-    Friend Shared Function WriteMixedRecords(ByVal f As Form) As String
+    ' 固定長出力の LP_WriteRecords に、基本長 4 で混在可のレコード AB, CDE, F (または records) を順に渡す。書いた行を "/" でつなぎ、"+" と残りを足して返す
+    Friend Shared Function WriteMixedRecords(ByVal f As Form, Optional ByVal records As String() = Nothing) As String
         Dim t As Type = f.GetType()
         Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Dim outFile As String = Path.Combine(Root(), t.Name & "mixed.dat")
@@ -189,7 +189,7 @@ Friend Class ITOPTestApp
         Dim w As New IO.StreamWriter(outFile, False, sj)
         t.GetField("objSwriter", bf).SetValue(f, w)
         Dim pending As String = ""
-        For Each rcd As String In {"AB", "CDE", "F"}
+        For Each rcd As String In If(records, {"AB", "CDE", "F"})
             pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
         Next
         w.Close()

@@ -254,6 +254,23 @@ Public Class ITOPJPTests
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' 請求データ出力 (051) の固定長 (LP_WriteRecords): 混在可のレコードは、何も溜まっていなければ基本長ちょうどでも書き、
+    ' 溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobMixedRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITOPJP.ClsITOPJP051(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EF", "GHI"})
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordsOfTheBaseLengthAndPastItAreAllWritten()
+        Assert.Equal("ABCD/EF  /+GHI", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
+    End Sub
+
     ' 請求データ出力 (051) の保存先の「参照」リンクを一度クリックする
     Private Shared Sub JobBrowseOnce()
         ITOPTestApp.Answer(Function()
