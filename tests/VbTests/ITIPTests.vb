@@ -253,6 +253,22 @@ Public Class ITIPTests
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
     End Sub
 
+    ' 連携データ作成 (ClsITI031) の固定長 (LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobMixedRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITIP.ClsITI031(s, New ITIP.ClsITI099)
+                                   Return ITOPTestApp.WriteMixedRecords(f)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordPastTheBaseLengthIsKeptForTheNextLine()
+        Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
+    End Sub
+
     ' 連携データ作成 (ClsITI031) の保存先の「参照」リンクを一度クリックする
     Private Shared Sub JobBrowseOnce()
         ITOPTestApp.Answer(Function()
