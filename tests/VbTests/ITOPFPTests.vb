@@ -74,6 +74,22 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
     End Sub
 
+    ' 支払データ出力 (151) の固定長 (LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobPaymentMixedRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITOPFP.ClsITOPF151(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentMixedRecordPastTheBaseLengthIsKeptForTheNextLine()
+        Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentMixedRecords))
+    End Sub
+
     ' 支払データ出力 (151) の保存先の「参照」リンクを一度クリックする
     Private Shared Sub JobPaymentBrowseOnce()
         ITOPTestApp.Answer(Function()
