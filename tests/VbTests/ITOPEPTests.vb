@@ -176,21 +176,22 @@ Friend Class ITOPTestApp
         Return String.Join(",", seen)
     End Function
 
-    ' 固定長出力の LP_WriteRecords に、基本長 4 で混在可のレコード AB, CDE, F (または records) を順に渡す。書いた行を "/" でつなぎ、"+" と残りを足して返す
-    Friend Shared Function WriteMixedRecords(ByVal f As Form, Optional ByVal records As String() = Nothing) As String
+    ' 固定長出力の LP_WriteRecords に、基本長 4 で混在可のレコード AB, CDE, F (または records) を順に渡す (multi なら混在不可の複数レコードとして)。
+    ' 書いた行を "/" でつなぎ、"+" と残りを足して返す
+    Friend Shared Function WriteMixedRecords(ByVal f As Form, Optional ByVal records As String() = Nothing, Optional ByVal multi As Boolean = False) As String
         Dim t As Type = f.GetType()
         Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Dim outFile As String = Path.Combine(Root(), t.Name & "mixed.dat")
         Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
         Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
-        rec.GetType.GetField("strMultiRec").SetValue(rec, "NO")
-        rec.GetType.GetField("strMixedRec").SetValue(rec, "YES")
+        rec.GetType.GetField("strMultiRec").SetValue(rec, If(multi, "YES", "NO"))
+        rec.GetType.GetField("strMixedRec").SetValue(rec, If(multi, "NO", "YES"))
         t.GetField("intBaseLen", bf).SetValue(f, 4)
         Dim w As New IO.StreamWriter(outFile, False, sj)
         t.GetField("objSwriter", bf).SetValue(f, w)
         Dim pending As String = ""
         For Each rcd As String In If(records, {"AB", "CDE", "F"})
-            pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, "YES"}))
+            pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(f, New Object() {pending, rcd, rec, If(multi, "NO", "YES")}))
         Next
         w.Close()
         Return File.ReadAllText(outFile, sj).Replace(w.NewLine, "/") & "+" & pending

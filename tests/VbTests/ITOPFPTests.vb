@@ -90,6 +90,22 @@ Public Class ITOPFPTests
         Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentMixedRecords))
     End Sub
 
+    ' 同じく混在不可の複数レコード: 基本長ちょうどなら 1 行に、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobPaymentMultiRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITOPFP.ClsITOPF151(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EF", "GHI"}, True)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentMultiRecordsOfTheBaseLengthAndPastItAreAllWritten()
+        Assert.Equal("ABCD/EF  /+GHI", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentMultiRecords))
+    End Sub
+
     ' 支払データ出力 (151) の保存先の「参照」リンクを一度クリックする
     Private Shared Sub JobPaymentBrowseOnce()
         ITOPTestApp.Answer(Function()
