@@ -219,6 +219,7 @@ namespace Privano.Neo.Afp {
         Logging.DebugException( e );
         StaticData.PutError( "20201582", new string[] { p.ProcessName, p.Id.ToString(), p.MainModule.FileName, e.Message } );
         ExclusionState = ExclusionStates.Panic;
+        endMutex();
         throw new ApplicationFlowException( Causes.None, ExceptionTypes.Inner, e );
       }
     }
@@ -279,6 +280,7 @@ namespace Privano.Neo.Afp {
         Logging.DebugException( e );
         StaticData.PutError( "20201582", new string[] { p.ProcessName, p.Id.ToString(), p.MainModule.FileName, e.Message } );
         ExclusionState = ExclusionStates.Panic;
+        endMutex();
         throw new ApplicationFlowException( Causes.None, ExceptionTypes.Inner, e );
       }
       return procId;
@@ -342,6 +344,7 @@ namespace Privano.Neo.Afp {
         Logging.DebugException( e );
         StaticData.PutError( "20201582", new string[] { p.ProcessName, p.Id.ToString(), p.MainModule.FileName, e.Message } );
         ExclusionState = ExclusionStates.Panic;
+        endMutex();
         throw new ApplicationFlowException( Causes.None, ExceptionTypes.Inner, e );
       }
       return procId;

@@ -137,6 +137,12 @@ namespace CsTests
         {
             Assert.Equal("True|False|1|False", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoAfpExclusion()));
         }
+
+        [Fact]
+        public void Exclusion_ControlFileWithoutItsList_FailsEachStep_AndFreesTheMutex()
+        {
+            Assert.Equal("True|True|True", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoAfpExclusionUnreadable()));
+        }
     }
 
     public partial class AfpJobs
@@ -337,6 +343,31 @@ namespace CsTests
                 exclusive.Unload();
                 return string.Join("|", waiting, stillWaiting, after.Tables[0].Rows.Count, File.Exists(list));
             }
+        }
+
+        /// <summary>A control file that holds no list: Load, IsWaiting and Unload each fail, and after each another
+        /// thread (another copy) can take the mutex.</summary>
+        public string NeoAfpExclusionUnreadable()
+        {
+            string root = Common.GetNeoRoot();
+            Directory.CreateDirectory(Path.Combine(root, "Data", "Afp"));
+            File.WriteAllText(Path.Combine(root, "Data", "Afp", "MultipleStartingControl.xml"), "<EC />");
+            string name = "Ctest" + Guid.NewGuid().ToString("N");
+            var exclusive = new Exclusive(name);
+            Func<Action, string> failsAndFrees = step =>
+            {
+                try { step(); return "ran"; } catch (ApplicationFlowException) { }
+                bool free = false;
+                var other = new System.Threading.Thread(() =>
+                {
+                    using (var m = new System.Threading.Mutex(false, @"Global\" + name))
+                        if (free = m.WaitOne(0)) m.ReleaseMutex();
+                });
+                other.Start();
+                other.Join();
+                return free.ToString();
+            };
+            return string.Join("|", failsAndFrees(exclusive.Load), failsAndFrees(() => exclusive.IsWaiting()), failsAndFrees(exclusive.Unload));
         }
     }
 }
