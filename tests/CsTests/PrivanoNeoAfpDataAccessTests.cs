@@ -103,6 +103,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void Flow_ZgnSendWhoseInputFileIsMissing_RecordsExitCodeFive()
+        {
+            // the pre-check fails, the client never runs; the step's row holds the code the flow ends with
+            Assert.Equal("5|5", Run(j => j.ZgnSendWithoutInputFile()));
+        }
+
+        [Fact]
         public void RecentResult_BoxReceiveForInterleavedFlows_WritesEverySendWithItsNextStep()
         {
             // three received files go to flows A, B, A; A's first file is read by a user program, its second is
@@ -162,6 +169,29 @@ namespace CsTests
                 output != null && File.Exists(output) ? File.ReadAllText(output, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty,
                 File.ReadAllText(Path.Combine(afp, "RecentResult.xml")),
                 read(Path.Combine(afp, "RealTimeInformation.xml")) };
+        }
+
+        /// <summary>フロー F3：ZGN 利用者 u1 のファイル f1 を、無い入力ファイルから送信します。フローの戻りコード|結果の ExitCode。</summary>
+        public string ZgnSendWithoutInputFile()
+        {
+            string root = Common.GetNeoRoot();
+            new ZgnJobs().MakeUser("u1", "f1", Path.Combine(root, "s.dat"), Path.Combine(root, "r.dat"), false, false);
+            StaticData.SetRelationId();
+            ApplicationFlow af = new AfpDa().Create("F3");
+            af.Sequence.CreateApplications(typeof(Zgn));
+            af.Sequence.InputDataFileName = Path.Combine(root, "none.txt");
+            StaticData.ApplicationFlowName = "F3";
+            StaticData.ExecutionType = ApplicationFlowExecutionTypes.Send;
+            foreach (ApplicationUnit unit in af.Sequence.Applications) unit.IsActive = false;
+            var zgn = (Zgn)af.Sequence.Applications[2];
+            zgn.IsActive = true;
+            zgn.User = "u1";
+            zgn.File = "f1";
+            zgn.SendOrReceive = "Send";
+            af.Execute();
+            using (var recent = new RecentResult()) recent.Write();
+            XElement row = XElement.Load(Path.Combine(root, "Data", "Afp", "RecentResult.xml")).Element("ApplicationFlow").Elements("ApplicationUnit").Single();
+            return af.ReturnCode + "|" + (string)row.Attribute("ExitCode");
         }
 
         public string ReceiveStates()

@@ -82,6 +82,8 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
             {
                 // When the pre-check fails, the transfer client never runs. A result row is still
                 // recorded, built from the stored settings instead of the client's output.
+                // Code 5 marks a failed pre-check; it is set first so that the row carries it.
+                ReturnCode = 5;
                 using (RecentResult recent = new RecentResult())
                 {
                     // プロトコル固有の処理結果を退避
@@ -177,9 +179,6 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 
                     recent.ResultAppendCom(processResult, faultResult, noReceiveFileResult, result);
                 }
-                // Code 5 marks a failed pre-check. It is set after the result record is written,
-                // so that record carries the earlier ReturnCode.
-                ReturnCode = 5;
                 EndedNormally = false;
             }
             else
