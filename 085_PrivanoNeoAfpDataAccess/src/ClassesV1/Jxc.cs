@@ -427,6 +427,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 
             if(hasError)
             {
+                ReturnCode = 5;
                 using(RecentResult result = new RecentResult())
                 {
                     List<string> lApplicationFlow = new List<string>();
@@ -511,7 +512,6 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                         );
                     }
                 }
-                ReturnCode = 5;
                 this.EndedNormally = false;
             }
             else
