@@ -128,7 +128,6 @@ namespace TelteVik
 
             //文字列を設定
             strDBCon = "Provider=SQLOLEDB.1;" +
-                                "Integrated Security=SSPI;" +
                                 "Persist Security Info=False;" +
                                 "User ID=" + strUser +
                                 ";Password=" + strPassWd +

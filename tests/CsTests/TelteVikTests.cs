@@ -160,6 +160,22 @@ namespace CsTests
         }
 
         [Fact]
+        public void DBOpenMSDE_LogsInWithTheGivenSqlLogin()
+        {
+            // the SQL Server stand-in opens the database file that OLEDB_SQLSERVER_FILE names
+            Environment.SetEnvironmentVariable(OleDbConnection.SqlServerSetting, mdb);
+            try
+            {
+                var db = new clsdbctl();
+                Assert.True(db.DBOpenMSDE("user1", "pass1", "IT2", "server1"), db.ERR_MSG);
+                Assert.DoesNotContain("Integrated Security", db.p_oleCon.ConnectionString);
+                Assert.Contains("User ID=user1;Password=pass1;", db.p_oleCon.ConnectionString);
+                db.DBClose();
+            }
+            finally { Environment.SetEnvironmentVariable(OleDbConnection.SqlServerSetting, null); }
+        }
+
+        [Fact]
         public void GetMDBTableInfo_ListsTheColumnsInOrder()
         {
             var db = Open();
