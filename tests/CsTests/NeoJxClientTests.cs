@@ -134,6 +134,18 @@ namespace CsTests
             return (int)engine.ReturnCode + (File.Exists(Path.Combine(Common.GetNeoRoot(), "~JxProcessExclusion")) ? 100 : 0);
         }
 
+        /// <summary>-Verbose（Program.SubMain が転送の後に VerboseControl.Print で出すもの）：標準出力に書かれた文。</summary>
+        public string PrintVerbose(Privano.Neo.JxClient.Components.CI.VerboseCandidates verbose)
+        {
+            Logging log = new Logging { ProtcolOrFunction = "JXC", User = "MAKER", RelationID = "2024/01/01 00:00:00.000-MAKER-JXC" };
+            TextWriter console = Console.Out;
+            StringWriter output = new StringWriter();
+            Console.SetOut(output);
+            try { new Privano.Neo.JxClient.Components.CI.VerboseControl(verbose, log, null).Print(); }
+            finally { Console.SetOut(console); }
+            return output.ToString();
+        }
+
         private static XElement[] elements(params string[] nameValues)
         {
             return Enumerable.Range(0, nameValues.Length / 2).Select(i => new XElement(nameValues[2 * i], nameValues[2 * i + 1])).ToArray();
@@ -304,6 +316,14 @@ namespace CsTests
                 Assert.Equal(0, box.Jobs.SendThroughEngine(server.Url, box.PathOf("order.txt")));
                 Assert.Equal("BY ENGINE", Encoding.ASCII.GetString(Convert.FromBase64String(Assert.Single(server.Box("MAKER")).Data)));
             }
+        }
+
+        // -Verbose Operation：操作ログを XML で標準出力へ。
+        [Fact]
+        public void VerboseOperationPrintsTheOperationLogAsXml()
+        {
+            using (var box = new JxSandbox())
+                Assert.Contains("<OperationLog", box.Jobs.PrintVerbose(Privano.Neo.JxClient.Components.CI.VerboseCandidates.Operation));
         }
 
         [Fact]

@@ -55,7 +55,8 @@ namespace Privano.Neo.JxClient.Components.CI
         protected Type[] getClasses()
         {
             // Two passes over the enum: this one sizes the array, the next fills it, so both must
-            // skip the same categories or the index overruns.
+            // skip the same categories (those with no or an empty resource entry, such as
+            // InitialValue, which every specification passes) or the index overruns.
             int count = 0;
             foreach (VerboseCandidates spec
                 in Enum.GetValues(typeof(VerboseCandidates)))
@@ -70,7 +71,7 @@ namespace Privano.Neo.JxClient.Components.CI
                 string names =
                     Index.ResourceManager.GetString(spec.ToString());
 
-                if (!(names.Equals(string.Empty)))
+                if (!(string.IsNullOrEmpty(names)))
                 {
                     count++;
                 }
@@ -92,10 +93,10 @@ namespace Privano.Neo.JxClient.Components.CI
                 { continue; }
                 string names =
                     Index.ResourceManager.GetString(spec.ToString());
-                names = string.Format("{0}.{1}", nms, names);
 
-                if (!(names.Equals(string.Empty)))
+                if (!(string.IsNullOrEmpty(names)))
                 {
+                    names = string.Format("{0}.{1}", nms, names);
                     // Type.GetType returns null for an unknown name, and getInstances skips null
                     // entries.
                     classes[i] = Type.GetType(names);
