@@ -51,8 +51,8 @@ namespace Privano.Neo.Afp.UI
             this.label2 = new System.Windows.Forms.Label();
             this.grdFaultProgramArguments = new System.Windows.Forms.DataGridView();
             this.dataGridViewTextBoxColumn1 = new System.Windows.Forms.DataGridViewTextBoxColumn();
-            this.colFaultIsInput = new System.Windows.Forms.DataGridViewTextBoxColumn();
-            this.colFaultIsOutput = new System.Windows.Forms.DataGridViewTextBoxColumn();
+            this.colFaultIsInput = new System.Windows.Forms.DataGridViewCheckBoxColumn();
+            this.colFaultIsOutput = new System.Windows.Forms.DataGridViewCheckBoxColumn();
             this.colFaultArgumentValue = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.btnFaultFileSearch = new System.Windows.Forms.DataGridViewButtonColumn();
             this.label3 = new System.Windows.Forms.Label();
@@ -356,8 +356,8 @@ namespace Privano.Neo.Afp.UI
         private System.Windows.Forms.DataGridViewTextBoxColumn colArgumentValue;
         private System.Windows.Forms.DataGridViewButtonColumn btnFileSearch;
         private System.Windows.Forms.DataGridViewTextBoxColumn dataGridViewTextBoxColumn1;
-        private System.Windows.Forms.DataGridViewTextBoxColumn colFaultIsInput;
-        private System.Windows.Forms.DataGridViewTextBoxColumn colFaultIsOutput;
+        private System.Windows.Forms.DataGridViewCheckBoxColumn colFaultIsInput;
+        private System.Windows.Forms.DataGridViewCheckBoxColumn colFaultIsOutput;
         private System.Windows.Forms.DataGridViewTextBoxColumn colFaultArgumentValue;
         private System.Windows.Forms.DataGridViewButtonColumn btnFaultFileSearch;
         private System.Windows.Forms.Label label5;

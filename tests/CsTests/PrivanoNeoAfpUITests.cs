@@ -45,6 +45,13 @@ namespace CsTests
         }
 
         [Fact]
+        public void UserProgramStep_AClickOnTheFaultProgramsInputFlag_TicksIt()
+        {
+            // as in the main argument grid: the flag is a check box that a click ticks, with no data error
+            Assert.Equal("True|0", PrivanoNeoAfpDataAccessTests.Run(j => j.UserAppFaultInputClicked()));
+        }
+
+        [Fact]
         public void AnotherRunAhead_NotWaitRefuses_WaitWaitsThenRuns()
         {
             Assert.Equal(new[] { "4|[20201583]|False", "0||True" }, PrivanoNeoAfpDataAccessTests.Run(j => new[] {
@@ -93,6 +100,32 @@ namespace CsTests
                 for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
                 var any = (Privano.Neo.Afp.DataAccess.ClassesV1.Any)((Privano.Neo.Afp.DataAccess.ClassesV1.ApplicationFlow)entity.GetSource()).Sequence.Applications[1];
                 string result = string.Join("|", any.ChildAny[0].Any.IsActive, form.Visible);
+                form.Hide();
+                return result;
+            }
+        }
+
+        /// <summary>The user-program step of flow F1 in 087 frmUserApp: on the fault tab, a click in the input column of the fault
+        /// program's first argument, then the edit ended; the cell's value and the grid's data errors.</summary>
+        public string UserAppFaultInputClicked()
+        {
+            WriteFlow("F1");
+            var entity = (Privano.Neo.Afp.Biz.Entities.ApplicationFlowEntity)new Privano.Neo.Afp.Biz.ApplicationFlowBiz().Edit(string.Empty, "F1", false);
+            using (var form = new frmUserApp(entity, 0))
+            {
+                form.Show();
+                ((TabControl)form.Controls.Find("tabControl", true)[0]).SelectedIndex = 1;
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+                var grid = (DataGridView)form.Controls.Find("grdFaultProgramArguments", true)[0];
+                int errors = 0;
+                grid.DataError += (s, e) => { errors++; e.ThrowException = false; };
+                DataGridViewCell cell = grid.Rows[0].Cells["colFaultIsInput"];
+                System.Drawing.Rectangle box = grid.GetCellDisplayRectangle(cell.ColumnIndex, 0, false);
+                var at = new MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width / 2, box.Y + box.Height / 2, 0);
+                foreach (string name in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" })
+                    typeof(DataGridView).GetMethod(name, System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic, null, new[] { typeof(MouseEventArgs) }, null).Invoke(grid, new object[] { at });
+                grid.EndEdit();
+                string result = string.Join("|", cell.Value, errors);
                 form.Hide();
                 return result;
             }
