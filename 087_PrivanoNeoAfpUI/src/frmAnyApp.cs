@@ -490,13 +490,13 @@ namespace Privano.Neo.Afp.UI
             this.txtSkipProgramPath = new System.Windows.Forms.TextBox();
             this.chkIsSkipActionActive = new System.Windows.Forms.CheckBox();
             this.FaultOrder = new System.Windows.Forms.DataGridViewTextBoxColumn();
-            this.colIsINput = new System.Windows.Forms.DataGridViewTextBoxColumn();
-            this.colIsOutput = new System.Windows.Forms.DataGridViewTextBoxColumn();
+            this.colIsINput = new System.Windows.Forms.DataGridViewCheckBoxColumn();
+            this.colIsOutput = new System.Windows.Forms.DataGridViewCheckBoxColumn();
             this.colFaultArgumentValue = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.btnFaultFileSearch = new System.Windows.Forms.DataGridViewButtonColumn();
             this.SkipOrder = new System.Windows.Forms.DataGridViewTextBoxColumn();
-            this.colSkipIsInput = new System.Windows.Forms.DataGridViewTextBoxColumn();
-            this.colSkipIsOutput = new System.Windows.Forms.DataGridViewTextBoxColumn();
+            this.colSkipIsInput = new System.Windows.Forms.DataGridViewCheckBoxColumn();
+            this.colSkipIsOutput = new System.Windows.Forms.DataGridViewCheckBoxColumn();
             this.colSkipArgumentValue = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.btnSkipFileSearch = new System.Windows.Forms.DataGridViewButtonColumn();
             ((System.ComponentModel.ISupportInitialize)(this.errorProvider)).BeginInit();
@@ -916,13 +916,13 @@ namespace Privano.Neo.Afp.UI
         private System.Windows.Forms.TextBox txtFaultProgramPath;
         private System.Windows.Forms.Button btnAnyDefineFile;
         private System.Windows.Forms.DataGridViewTextBoxColumn FaultOrder;
-        private System.Windows.Forms.DataGridViewTextBoxColumn colIsINput;
-        private System.Windows.Forms.DataGridViewTextBoxColumn colIsOutput;
+        private System.Windows.Forms.DataGridViewCheckBoxColumn colIsINput;
+        private System.Windows.Forms.DataGridViewCheckBoxColumn colIsOutput;
         private System.Windows.Forms.DataGridViewTextBoxColumn colFaultArgumentValue;
         private System.Windows.Forms.DataGridViewButtonColumn btnFaultFileSearch;
         private System.Windows.Forms.DataGridViewTextBoxColumn SkipOrder;
-        private System.Windows.Forms.DataGridViewTextBoxColumn colSkipIsInput;
-        private System.Windows.Forms.DataGridViewTextBoxColumn colSkipIsOutput;
+        private System.Windows.Forms.DataGridViewCheckBoxColumn colSkipIsInput;
+        private System.Windows.Forms.DataGridViewCheckBoxColumn colSkipIsOutput;
         private System.Windows.Forms.DataGridViewTextBoxColumn colSkipArgumentValue;
         private System.Windows.Forms.DataGridViewButtonColumn btnSkipFileSearch;
 

@@ -38,6 +38,12 @@ namespace CsTests
         }
 
         [Fact]
+        public void ConversionStep_AClickOnTheFaultProgramsInputFlag_TicksIt()
+        {
+            Assert.Equal("True|0", PrivanoNeoAfpDataAccessTests.Run(j => j.AnyAppFaultInputClicked()));
+        }
+
+        [Fact]
         public void ConversionSteps_AChildCheckedButUnset_FailsOkAndLeavesTheFlowAsItWas()
         {
             // OK refused (the second conversion has no settings): the dialog stays open, the flow keeps the child inactive
@@ -105,30 +111,43 @@ namespace CsTests
             }
         }
 
-        /// <summary>The user-program step of flow F1 in 087 frmUserApp: on the fault tab, a click in the input column of the fault
-        /// program's first argument, then the edit ended; the cell's value and the grid's data errors.</summary>
+        /// <summary>The user-program step of flow F1 in 087 frmUserApp: a click on the fault program's first input flag.</summary>
         public string UserAppFaultInputClicked()
         {
             WriteFlow("F1");
             var entity = (Privano.Neo.Afp.Biz.Entities.ApplicationFlowEntity)new Privano.Neo.Afp.Biz.ApplicationFlowBiz().Edit(string.Empty, "F1", false);
             using (var form = new frmUserApp(entity, 0))
-            {
-                form.Show();
-                ((TabControl)form.Controls.Find("tabControl", true)[0]).SelectedIndex = 1;
-                for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
-                var grid = (DataGridView)form.Controls.Find("grdFaultProgramArguments", true)[0];
-                int errors = 0;
-                grid.DataError += (s, e) => { errors++; e.ThrowException = false; };
-                DataGridViewCell cell = grid.Rows[0].Cells["colFaultIsInput"];
-                System.Drawing.Rectangle box = grid.GetCellDisplayRectangle(cell.ColumnIndex, 0, false);
-                var at = new MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width / 2, box.Y + box.Height / 2, 0);
-                foreach (string name in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" })
-                    typeof(DataGridView).GetMethod(name, System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic, null, new[] { typeof(MouseEventArgs) }, null).Invoke(grid, new object[] { at });
-                grid.EndEdit();
-                string result = string.Join("|", cell.Value, errors);
-                form.Hide();
-                return result;
-            }
+                return clickFirstRow(form, 1, "grdFaultProgramArguments", "colFaultIsInput");
+        }
+
+        /// <summary>The conversion step of flow F1 in 087 frmAnyApp: a click on the fault program's first input flag.</summary>
+        public string AnyAppFaultInputClicked()
+        {
+            WriteFlow("F1");
+            var entity = (Privano.Neo.Afp.Biz.Entities.ApplicationFlowEntity)new Privano.Neo.Afp.Biz.ApplicationFlowBiz().Edit(string.Empty, "F1", false);
+            using (var form = new frmAnyApp(entity, 1))
+                return clickFirstRow(form, 1, "grdFaultProgramArguments", "colIsINput");
+        }
+
+        /// <summary>The dialog shown on its tab, a click in the first row's cell of the grid's column, then the edit ended: the cell's
+        /// value and the grid's data errors.</summary>
+        private static string clickFirstRow(Form form, int tab, string gridName, string column)
+        {
+            form.Show();
+            ((TabControl)form.Controls.Find("tabControl", true)[0]).SelectedIndex = tab;
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(20); }
+            var grid = (DataGridView)form.Controls.Find(gridName, true)[0];
+            int errors = 0;
+            grid.DataError += (s, e) => { errors++; e.ThrowException = false; };
+            DataGridViewCell cell = grid.Rows[0].Cells[column];
+            System.Drawing.Rectangle box = grid.GetCellDisplayRectangle(cell.ColumnIndex, 0, false);
+            var at = new MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width / 2, box.Y + box.Height / 2, 0);
+            foreach (string name in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" })
+                typeof(DataGridView).GetMethod(name, System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic, null, new[] { typeof(MouseEventArgs) }, null).Invoke(grid, new object[] { at });
+            grid.EndEdit();
+            string result = string.Join("|", cell.Value, errors);
+            form.Hide();
+            return result;
         }
 
         /// <summary>The user's "notify at the end" setting keeps the window open after a successful run.</summary>
