@@ -93,7 +93,7 @@ namespace Privano.Neo.Zgn.Resources {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to ^0|[1-9][0-9]*$.
+        ///   Looks up a localized string similar to ^[1-9][0-9]*$.
         /// </summary>
         internal static string AreaTextLengthRestrictionPattern {
             get {
