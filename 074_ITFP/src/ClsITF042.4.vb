@@ -421,10 +421,10 @@ Partial Public Class ClsITF042
                             '規定値
                             If .wk_DEFAULT <> String.Empty Then
                                 If .wk_TYPE = "S9" Then
-                                    IndexPos = 1
+                                    IndexPos = ITZ99Z.p_ITZ09A.LenB(.wk_DEFAULT)
                                 End If
                                 If .wk_TYPE = "9S" Then
-                                    IndexPos = ITZ99Z.p_ITZ09A.LenB(.wk_DEFAULT)
+                                    IndexPos = 1
                                 End If
                                 If Mid(.wk_DEFAULT, IndexPos, 1) = "-" Or Mid(.wk_DEFAULT, IndexPos, 1) = "+" Then
                                     Page = LP_Page(Index, Page)
