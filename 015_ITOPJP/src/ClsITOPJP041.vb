@@ -483,6 +483,7 @@ Partial Public Class ClsITOPJP041
 
            strSQL &= " WHERE ITTSKH.SKH_SYA_CD = '" & LPstrSQLValue(ITZ99Z.p_strChainCD) & "'" & vbCrLf
            strSQL &= " AND ITTSKH.SKH_TRI_CD = '" & LPstrSQLValue(ITZ99Z.p_strVenderCD) & "'" & vbCrLf
+           strSQL &= " AND ITTSKH.SKH_DEL_F = 0 " & vbCrLf
 
 
            Dim strSyoriDate As String

@@ -167,6 +167,22 @@ Public Class ITOPJPTests
                       "1/19", "1", "送信完了しました。", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub SendLeavesOutTheDeletedBillingOfTheMonth()
+        Dim root As String = MakeApp("2")
+        ITOPTestApp.Jca(root, "TSKFMT", "TSKSND")
+        ITOPTestApp.OutDb(root)
+        ' 同じ 12 月度に削除済 (SKH_DEL_F 1) の請求 D0002 もある
+        File.AppendAllText(Path.Combine(root, "mdb", "out.sql"),
+            "INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+            "VALUES ('8888','B1','M1','S1','V1',20261201,'D0002','0',202612,0,'N1','2026/12/10 09:00:00',1);" & vbLf &
+            "INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+            "VALUES ('8888','B1','M1','S1','V1',20261201,'D0002','0',1,'4901234567887',3,360,'2026/12/10 09:00:00',1);" & vbLf)
+        Dim res As String() = ITOPTestApp.RunInApp(root, AddressOf JobSendTwice).Split(CChar(vbLf))
+        ' 確認と一覧と同じく、送るのは削除されていない D0001 だけ
+        Assert.Equal({"DMD0001   49012345678940001000001200    /", "DMD0001   49012345678940001000001200    /"}, res.Take(2))
+    End Sub
+
     ' 伝票修正 (011): 納品日・伝票・店を選んで検索し、明細 8 行を 6 行ずつ出す。検査に通らない行があるとスクロールを戻し、
     ' メッセージは 1 回だけ。直した数量を登録すると ITTKSM に入る
     Private Shared Sub JobCorrect()
