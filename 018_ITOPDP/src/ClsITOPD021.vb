@@ -547,6 +547,10 @@ Public Class ClsITOPD021
             '検索条件
             strSql = strSql & " WHERE ITTDNH.DNH_SYA_CD = '" & LPstrSqlText(.p_strChainCD) & "'" & ControlChars.CrLf
             strSql = strSql & " And ITTDNH.DNH_TRI_CD = '" & LPstrSqlText(.p_strVenderCD) & "'" & ControlChars.CrLf
+            '削除していないこと
+            strSql = strSql & " AND ITTDNH.DNH_DEL_F = 0 " & ControlChars.CrLf
+            '消し込んでいないこと
+            strSql = strSql & " AND ITTDNH.DNH_TEL_DT IS NULL " & ControlChars.CrLf
 
             If chkSaiSoushin.Checked = True Then
                 datTemp = cboSyoriDate.Text

@@ -123,6 +123,26 @@ Public Class ITOPDPTests
                       "D0001/1/4901234567890/10/10/120/1200", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub SendLeavesOutDeletedAndClearedSlips()
+        Dim root As String = MakeApp("2")
+        ITOPTestApp.Jca(root, "TNYFMT", "TNYSND")
+        ITOPTestApp.OutDb(root)
+        ' 出荷確定済で未送信の伝票がもう 2 つ: 削除済 (DNH_DEL_F 1) の D0003 と消し込み済 (DNH_TEL_DT) の D0004
+        Dim sql As New Text.StringBuilder
+        For Each d As String() In {({"D0003", "NULL", "1"}), ({"D0004", "'2026/12/09 11:00:00'", "0"})}
+            sql.Append("INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_TEL_DT,DNH_DEL_F) " &
+                       "VALUES ('8888','B1','G1','M1','V1',20261210,'" & d(0) & "',0,20261210,'2026/12/09 10:00:00'," & d(1) & "," & d(2) & ");" & vbLf)
+            sql.Append("INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_TAN,DNM_GEN_GAK,DNM_DEL_F) " &
+                       "VALUES ('8888','B1','G1','M1','V1',20261210,'" & d(0) & "',0,1,'4901234567891',5,100,500,0);" & vbLf)
+        Next
+        File.AppendAllText(Path.Combine(root, "mdb", "quateRen.sql"), sql.ToString)
+        Dim res As String = ITOPTestApp.RunInApp(root, AddressOf JobSend)
+        ' 確認と一覧と同じく、送るのは D0001 だけ: D0003 / D0004 に送信日時も入荷予定も付かない
+        Assert.Equal({"DMD0001   49012345678900001000001200    /", "2/1", "D0001/19", "D0002/", "D0003/", "D0004/", "D0001/20261210/20261210",
+                      "D0001/1/4901234567890/10/10/120/1200", "送信完了しました。"}, res.Split(CChar(vbLf)))
+    End Sub
+
     ' 納品リスト (041): 選んだ納品日の出荷確定済の伝票をプレビューする。明細の無い伝票も LEFT JOIN で残る
     Private Shared Sub JobDeliveryList()
         ITOPTestApp.Answer(Function()
