@@ -216,8 +216,8 @@ Partial Public Class ClsITA062
         strSQL = strSQL & " ORDER BY DSH_DEN_NO " & vbCrLf
         '↑↑2011/05/23 CaseCD関連対応=================================================================
         ITZ99Z.p_ITZ09G.GetCboString(objBuf, 0, strSQL, True)
-        ' With no slips, cboDen keeps its previous items, LPsubSetcboDen2 is not called and
-        ' intDataMax keeps its previous value.
+        ' GetCboString returns at least the blank entry, so with no slips cboDen is left with
+        ' that entry alone.
         If objBuf.GetLength(0) = 0 Then
             Exit Sub
         End If
