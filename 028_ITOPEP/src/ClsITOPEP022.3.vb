@@ -116,6 +116,13 @@ Partial Public Class ClsITOPEP022
 
         '出力
         Call LPsubDisplay(0)
+        ' The status is judged row by row as rows are drawn, so the rows past the first nine are
+        ' drawn once as well before the first nine are shown again.
+        For intStartRow = 2 To drcDenTemp.Count - 8
+            Call LPsubDisplay(1)
+        Next
+        intStartRow = 1
+        Call LPsubDisplay(1)
 
         '成功
         LPblnInitSec = True

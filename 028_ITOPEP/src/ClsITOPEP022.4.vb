@@ -236,7 +236,7 @@ Partial Public Class ClsITOPEP022
                 Else
                     ' Reached only while the status is empty or match. Once it becomes differences
                     ' or no counterpart it stays so for later rows. It is not cleared here, so it
-                    ' builds up over the rows shown so far, including after scrolling.
+                    ' builds up over the rows drawn so far; LPblnInitSec draws every row once at load.
                     If IsDBNull(.Item("NYH_DEN_NO")) Then
                         '入荷伝票がない
                         txtJokyo.Text = c_STRJOKYO3

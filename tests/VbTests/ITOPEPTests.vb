@@ -429,6 +429,32 @@ Public Class ITOPEPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql.ToString), AddressOf JobCompare).Split(CChar(vbLf)))
     End Sub
 
+    ' 伝票明細 (022) を開いたときの状況
+    Private Shared Sub JobDetailStatus()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09E.GetConfFile("ITOPEP")
+                               Using frm As New ITOPEP.ClsITOPEP022(s, ito, "D0001", "M1")
+                                   frm.Show()
+                                   Return ITOPTestApp.Ctl(frm, "txtJokyo").Text
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub DetailStatusCountsTheLinesPastTheFirstNine()
+        Dim sql As New Text.StringBuilder
+        sql.Append("INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_FIL_CHR1,SJH_GEN_KEI,SJH_DEL_F) VALUES ('8888','M1','V1','D0001',20261205,'S001',1200,0);" & vbLf)
+        sql.Append("INSERT INTO ITTNYH (NYH_SYA_CD,NYH_MSE_CD,NYH_TRI_CD,NYH_DEN_NO,NYH_FIL_CHR1,NYH_GEN_KEI,NYH_DEL_F) VALUES ('8888','M1','V1','D0001','S001',1200,0);" & vbLf)
+        ' 明細 10 行。入荷予定と違うのは画面の 9 行に入らない 10 行目の数量だけ
+        For i As Integer = 1 To 10
+            sql.Append("INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_FIL_CHR1,SJM_SU,SJM_GEN_TAN,SJM_GEN_GAK) VALUES ('8888','M1','V1','D0001','" & i.ToString("00") & "','S001',1,120,120);" & vbLf)
+            sql.Append("INSERT INTO ITTNYM (NYM_SYA_CD,NYM_MSE_CD,NYM_TRI_CD,NYM_DEN_NO,NYM_GYO_NO,NYM_FIL_CHR1,NYM_SU,NYM_GEN_TAN,NYM_GEN_GAK) VALUES ('8888','M1','V1','D0001','" & i.ToString("00") & "','S001'," & If(i = 10, 2, 1) & ",120,120);" & vbLf)
+        Next
+        Assert.Equal("差異有り", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql.ToString), AddressOf JobDetailStatus))
+    End Sub
+
     ' 差異リスト (051) のプレビュー: 検収日の伝票の入荷予定が削除済みで出すものが無いと「該当するデータがありません。」
     Private Shared Sub JobDifferenceListNoData()
         ITOPTestApp.Answer(Function()
