@@ -100,6 +100,13 @@ Partial Public Class ClsITOPEP022
         End If
 
         LPsubDisplay(0)
+        ' The status is judged row by row as rows are drawn, so the rows past the first nine are
+        ' drawn once as well before the first nine are shown again.
+        For intStartRow = 2 To drcDenTemp.Count - 8
+            LPsubDisplay(1)
+        Next
+        intStartRow = 1
+        LPsubDisplay(1)
 
         LPblnInitSec = True
 
