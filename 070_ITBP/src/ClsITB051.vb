@@ -242,6 +242,12 @@ ErrorProc:
 
         srReader.Close()
 
+        ' An empty log, or a last line with no "(code)", gives no result, as a missing log does.
+        If Not strStr Like "*(*)*" Then
+            strStatus = "9911"
+            Return False
+        End If
+
         ' IndexOf is zero-based and Mid is one-based, so +2 starts just after "(". For "x(123)",
         ' IndexOf gives 1, Mid starts at 3 and returns "123)", and the next line cuts at ")" to
         ' give "123".

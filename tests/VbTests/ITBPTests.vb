@@ -286,15 +286,7 @@ Public Class ITBPTests
     <Fact>
     Public Sub Ros3SendsAndReceivesThroughRwclReq()
         Dim root As String = MakeApp("4")
-        Dim host As String = PlaceHost(root, "ROS3", "RWCLreq.exe")
-        Dim data As String = Path.Combine(root, "ros3data")
-        Directory.CreateDirectory(data)
-        File.WriteAllText(Path.Combine(host, "RWCLreq.ini"), "[ROS3WEB]" & vbCrLf & "ros3_Default.Folder=" & data & vbCrLf)
-        Conf(Path.Combine(root, "conf/8888/CFROS3.xml"),
-             Row("CFROS3", "CF014_SYA_CD", "8888", "CF014_TRI_CD", "V1", "CF014_ROS3APP_PATH", host, "CF014_ROS3_TEIGI", Path.Combine(host, "RWCLreq.ini"),
-                 "CF014_AGENTIP", "127.0.0.1", "CF014_AGENTPORT", "8080", "CF014_MYIP", "127.0.0.1", "CF014_BROWSER", "0", "CF014_TCPTIME", "30",
-                 "CF014_DEBUG", "0", "CF014_GROUP_ID", "G1", "CF014_USER_ID", "U1", "CF014_ROSPASS", "P1", "CF014_URL", "http://127.0.0.1/ros3"))
-        Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("4", "2", "TIYFMT", "TIYRCV"), SndRcv("4", "1", "TNYFMT", "TNYSND"))
+        Dim host As String = Ros3Host(root)
         File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "ROS3 SEND")
         Directory.CreateDirectory(Path.Combine(host, "RECV"))
         File.WriteAllText(Path.Combine(host, "RECV/TIYRCV"), "ROS3 RECV")
@@ -310,6 +302,32 @@ Public Class ITBPTests
         r = RunInApp(root, AddressOf JobReceiveTIY).Split(CChar(vbLf))
         Assert.Equal({"False|ROS3|TIYRCV.dt0|3", "1//1/2000/0", "2//2/2000/0", "3//1/2011/0"}, r)
         Assert.False(File.Exists(Path.Combine(root, "wk/TIYRCV.dt0")))
+    End Sub
+
+    ' ROS3 の配置: クライアント (RWCLreq.exe) とデータフォルダ <root>/ros3data、受信 TIYFMT・送信 TNYFMT の設定。クライアントのフォルダを返す
+    Private Shared Function Ros3Host(ByVal root As String) As String
+        Dim host As String = PlaceHost(root, "ROS3", "RWCLreq.exe")
+        Dim data As String = Path.Combine(root, "ros3data")
+        Directory.CreateDirectory(data)
+        File.WriteAllText(Path.Combine(host, "RWCLreq.ini"), "[ROS3WEB]" & vbCrLf & "ros3_Default.Folder=" & data & vbCrLf)
+        Conf(Path.Combine(root, "conf/8888/CFROS3.xml"),
+             Row("CFROS3", "CF014_SYA_CD", "8888", "CF014_TRI_CD", "V1", "CF014_ROS3APP_PATH", host, "CF014_ROS3_TEIGI", Path.Combine(host, "RWCLreq.ini"),
+                 "CF014_AGENTIP", "127.0.0.1", "CF014_AGENTPORT", "8080", "CF014_MYIP", "127.0.0.1", "CF014_BROWSER", "0", "CF014_TCPTIME", "30",
+                 "CF014_DEBUG", "0", "CF014_GROUP_ID", "G1", "CF014_USER_ID", "U1", "CF014_ROSPASS", "P1", "CF014_URL", "http://127.0.0.1/ros3"))
+        Conf(Path.Combine(root, "conf/8888/CFSNDRCV.xml"), SndRcv("4", "2", "TIYFMT", "TIYRCV"), SndRcv("4", "1", "TNYFMT", "TNYSND"))
+        Return host
+    End Function
+
+    ' 今日のログが空 (クライアントが結果を書かずに終わった: 送信フォルダ SEND の場所に同じ名前のファイルがある) なら、
+    ' ログが無いときと同じく結果なしで失敗を返す
+    <Fact>
+    Public Sub Ros3SendWithAnEmptyLogFails()
+        Dim root As String = MakeApp("4")
+        Dim host As String = Ros3Host(root)
+        File.WriteAllText(Path.Combine(host, "RWCLreqLOG" & Now.ToString("dd") & ".txt"), "")
+        File.WriteAllText(Path.Combine(host, "SEND"), "")
+        File.WriteAllText(Path.Combine(root, "wk/TNYSND.dt0"), "ROS3 SEND")
+        Assert.Equal("False|ROS3|TNYSND.dt0|1", RunInApp(root, AddressOf JobSendTNY))
     End Sub
 
     ' 通信中画面 (ClsITB061 が通信の間出す): 表示スレッドの画面を隠して終わる
