@@ -508,7 +508,7 @@ Partial Public Class ClsITOPGP021
 		'情報の取得
 		strSQL = "SELECT "
 		' Headers are counted without the detail join, so a nonzero count means at least one slip.
-		' The extract writes one line per joined row.
+		' The extract writes one line per detail row.
 		strSQL = strSQL & " COUNT(*) " & vbNewLine
 		strSQL = strSQL & " FROM  ITTDNH " & vbNewLine
 		strSQL = strSQL & " WHERE ITTDNH.DNH_SYA_CD = '" & LP_SqlStr(ITZ99Z.p_strChainCD) & "'" & vbNewLine
@@ -764,6 +764,9 @@ Partial Public Class ClsITOPGP021
 		'データ件数分処理を繰り返す
 		For Each recData In dsTemp.Tables("ITTDNHM").Rows
 
+			' A header with no detail rows has null DNM columns and writes no line, as in OutPut_Henpin.
+			If IsDBNull(recData("DNM_DEN_NO")) Then Continue For
+
 			'レコード件数カウント
 			No = No + 1
 
@@ -855,6 +858,9 @@ Partial Public Class ClsITOPGP021
 		No = 0
 		'データ件数分処理を繰り返す
 		For Each recData In dsTemp.Tables("ITTDNHM").Rows
+
+			' A header with no detail rows has null DNM columns and writes no line, as in OutPut_Henpin.
+			If IsDBNull(recData("DNM_DEN_NO")) Then Continue For
 
 			'レコード件数カウント
 			No = No + 1

@@ -59,4 +59,16 @@ Public Class ITOPGPTests
         Assert.Equal("A 123456789", lines(1).Substring(105, 11))
     End Sub
 
+    ' 発注を選ぶと、明細の無い伝票ヘッダ (明細の列が空の行) は行を出さない
+    Private Shared Sub JobExportOrderWithoutLines()
+        ITOP8.Answer(Function(seen) Export(seen, "rbo_Hatyu",
+                                           "INSERT INTO ITTDNH (DNH_DAT_KBN,DNH_SYA_CD,DNH_TRI_CD,DNH_MSE_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_BUN_CD,DNH_DEN_KBN,DNH_HAT_DT,DNH_BIN,DNH_FIL_CHR1,DNH_DEL_F) VALUES ('1','8888','V1','12',20261203,'4567','7','1',20261201,'1','A',0)"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportSkipsAnOrderWithoutLines()
+        Dim root As String = MakeApp("1")
+        Assert.Equal("MSG データ出力しました" & vbLf, ITBPTests.RunInApp(root, AddressOf JobExportOrderWithoutLines, root))
+    End Sub
+
 End Class
