@@ -458,8 +458,8 @@ Public Class ClsITZ09B
         Dim strCriteria As String                   'クライテリア
 
         strCriteria = "Kubun = 'WHENKAN' and "
-        strCriteria = "Key1 <= " & Left(strDate, 4) & " and "
-        strCriteria = "Key2 >= '" & Left(strDate, 4) & "'"
+        strCriteria = strCriteria & "Key1 <= " & Left(strDate, 4) & " and "
+        strCriteria = strCriteria & "Key2 >= '" & Left(strDate, 4) & "'"
 
         ' Only the first matching row's VALUE is used, and no match returns strDate unchanged.
         Dim rowPara() As DataRow = dtPara.Select(strCriteria)

@@ -308,6 +308,27 @@ Public Class ITZPTests
         Assert.Equal("True|-123|45", RunInApp(MakeApp(), AddressOf JobCsvRecordTrailingSign))
     End Sub
 
+    ' --- ClsITZ09B: 和暦・西暦変換は実行環境設定の同じ表から、区分と年の範囲が合う行を使う(出荷される quateren.xml に変換行はないので足す) ---
+    Private Shared Function EraTable() As DataTable
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until File.Exists(Path.Combine(d.FullName, "app", "conf", "quateren.xml"))
+            d = d.Parent
+        Loop
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(d.FullName, "app", "conf", "quateren.xml"))
+        Dim t As DataTable = ds.Tables(0)
+        t.Rows.Add("WHENKAN", "2019", "9999", "", "20180000")
+        t.Rows.Add("WHENKAN", "1989", "2019", "", "19880000")
+        t.Rows.Add("SHENKAN", "00", "89", "", "20000000")
+        t.Rows.Add("SHENKAN", "90", "99", "", "19000000")
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub WarekiTakesTheEraRowOfTheDate()
+        Assert.Equal("020401", New ITZP.ClsITZ09B().GetWareki("20200401", EraTable()))
+    End Sub
+
     ' --- ClsITZ014: 設定モードの見本行は整数の列にも入る(入らない値は型の最大値) ---
     Private Shared Sub JobConfigReportIntegerColumn()
         Answer(Function()
