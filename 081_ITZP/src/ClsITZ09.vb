@@ -487,8 +487,8 @@ Public Class ClsITZ09B
         Dim strCriteria As String                   'クライテリア
 
         strCriteria = "Kubun = 'SHENKAN' and "
-        strCriteria = "Key1 <= " & Left(strDate, 2) & " and "
-        strCriteria = "Key2 >= '" & Left(strDate, 2) & "'"
+        strCriteria = strCriteria & "Key1 <= " & Left(strDate, 2) & " and "
+        strCriteria = strCriteria & "Key2 >= '" & Left(strDate, 2) & "'"
 
         Dim rowPara() As DataRow = dtPara.Select(strCriteria)
         If rowPara.Length = 0 Then Return strDate

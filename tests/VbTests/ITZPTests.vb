@@ -329,6 +329,11 @@ Public Class ITZPTests
         Assert.Equal("020401", New ITZP.ClsITZ09B().GetWareki("20200401", EraTable()))
     End Sub
 
+    <Fact>
+    Public Sub SeirekiTakesTheCenturyRowOfTheYear()
+        Assert.Equal("20200501", New ITZP.ClsITZ09B().GetSeireki("200501", EraTable()))
+    End Sub
+
     ' --- ClsITZ014: 設定モードの見本行は整数の列にも入る(入らない値は型の最大値) ---
     Private Shared Sub JobConfigReportIntegerColumn()
         Answer(Function()
