@@ -1519,6 +1519,9 @@ namespace Privano.Neo.Afp.UI
 						// Use free space to perform Application flow execution process
 						this._startDateTime = DateTime.Now;
 						this._afc.Execute();
+
+						// 処理後のステータスを取得(送り定義再送やユーザ指定処理に関わらず同じ流れ
+						this.ReturnCode = this._afc.ReturnCode;
 					}
 					else 
 					{
@@ -1538,9 +1541,6 @@ namespace Privano.Neo.Afp.UI
 
 					// The free space is corresponding to the application flow
 					Application.DoEvents();
-
-					// 処理後のステータスを取得(送り定義再送やユーザ指定処理に関わらず同じ流れ
-					this.ReturnCode = this._afc.ReturnCode;
 				}
 				else
 				{
@@ -2046,6 +2046,9 @@ namespace Privano.Neo.Afp.UI
 						// I want to align with the console application processing please put out screen
 						this._startDateTime = DateTime.Now;
 						this._afc.Execute();
+
+						// 処理後のステータスを取得
+						this.ReturnCode = this._afc.ReturnCode;
 					}
 					else
 					{
@@ -2062,9 +2065,6 @@ namespace Privano.Neo.Afp.UI
 							StaticData.PutFailureOfParent("20201001", this.ReturnCode, string.Empty, string.Empty, string.Empty, this.ReturnCode.ToString());
 						}
 					}
-
-					// 処理後のステータスを取得
-					this.ReturnCode = this._afc.ReturnCode;
 				}
 				else
 				{

@@ -63,6 +63,13 @@ namespace CsTests
             Assert.Equal(new[] { "4|[20201583]|False", "0||True" }, PrivanoNeoAfpDataAccessTests.Run(j => new[] {
                 j.AfpWaiting("notwait"), j.AfpWaiting("wait") }));
         }
+
+        [Fact]
+        public void AbortBeforeTheFlow_EndsWithTheAbortCode_HeadlessAndInTheWindow()
+        {
+            // the user's run aborted (Ctrl+C) as it starts: the agent call is skipped, the flow never runs, code 6 stays
+            Assert.Equal("6|6", PrivanoNeoAfpDataAccessTests.Run(j => j.AfpAbortedBeforeTheFlow(false)) + "|" + PrivanoNeoAfpDataAccessTests.Run(j => j.AfpAbortedBeforeTheFlow(true)));
+        }
     }
 
     public partial class AfpJobs
@@ -207,6 +214,45 @@ namespace CsTests
                 string result = string.Join("|", execution.ReturnCode, execution.Text,
                     ((CheckBox)find("chkFirst")).ImageKey, ((CheckBox)find("chkSecond")).ImageKey, ((CheckBox)find("chkThird")).ImageKey, find("btnOK").Text);
                 find("btnClose").Enabled = true;   // so that closing asks nothing
+                execution.Hide();
+                return result;
+            }
+        }
+
+        /// <summary>Flow F1 run for user u1's file f1, an abort asked for as the run starts (in the Load callback): the run's code,
+        /// headless or in the state window (its OK button pressed, its worker awaited).</summary>
+        public string AfpAbortedBeforeTheFlow(bool window)
+        {
+            if (window) keepWindowOpen();
+            string refused = PrepareRun("-Flow", "F1", "-Mode", window ? "state" : "start");
+            if (refused != null) return refused;
+            StaticData.User = "u1";
+            StaticData.Files = new[] { "f1" };
+            var control = new ControlBiz(ApplicationFlowTypes.None, StaticData.ApplicationFlow);
+            using (var execution = new frmExecution(control, ApplicationFlowTypes.None))
+            {
+                execution.SetIsWaitingCallback(() => false);
+                execution.SetLoadCallback(StaticData.RequestAbort);
+                execution.SetUnloadCallback(() => { });
+                if (!window)
+                {
+                    execution.DoWorkWithoutView();
+                    return execution.ReturnCode.ToString();
+                }
+                var worker = (System.ComponentModel.BackgroundWorker)typeof(frmExecution)
+                    .GetField("bgwExecution", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).GetValue(execution);
+                Func<string, Control> find = name => execution.Controls.Find(name, true).First();
+                execution.Show();
+                Application.DoEvents();
+                ((Button)find("btnOK")).PerformClick();
+                DateTime until = DateTime.Now.AddSeconds(60);
+                while (DateTime.Now < until && worker.IsBusy)
+                {
+                    Application.DoEvents();
+                    System.Threading.Thread.Sleep(50);
+                }
+                string result = execution.ReturnCode.ToString();
+                find("btnClose").Enabled = true;
                 execution.Hide();
                 return result;
             }
