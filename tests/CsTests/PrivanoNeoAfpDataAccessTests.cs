@@ -103,6 +103,15 @@ namespace CsTests
         }
 
         [Fact]
+        public void Flow_FaultProgramThatCannotStart_IsRecordedAsAFailure()
+        {
+            // the user program fails (exit 1) and its fault program's path names no file: the fault program's
+            // stored exit code stays 0 (as a user program's does) and the execute log records no "branch program
+            // ended normally" (20201048)
+            Assert.Equal("0|False", Run(j => j.FaultProgramThatCannotStart()));
+        }
+
+        [Fact]
         public void Flow_ZgnSendWhoseInputFileIsMissing_RecordsExitCodeFive()
         {
             // the pre-check fails, the client never runs; the step's row holds the code the flow ends with
@@ -129,7 +138,7 @@ namespace CsTests
     public partial class AfpJobs : MarshalByRefObject
     {
         /// <summary>フロー F1：前処理プログラム（Any_Tran.exe を利用者プログラムとして h→H）、前変換（e→E）。</summary>
-        public string[] RunFlow(string userProgramSuccess, bool abort = false, bool unstartable = false)
+        public string[] RunFlow(string userProgramSuccess, bool abort = false, bool unstartable = false, string faultProgram = null)
         {
             string root = Common.GetNeoRoot();
             string input = Path.Combine(root, "in.txt");
@@ -159,6 +168,7 @@ namespace CsTests
                 up.ProgramPath = map2;
                 up.IsFaultActionActive = false;
             }
+            if (faultProgram != null) up.FaultAction.ProgramPath = faultProgram;
             af.Execute();
             using (var recent = new RecentResult()) recent.Write();
 
@@ -169,6 +179,15 @@ namespace CsTests
                 output != null && File.Exists(output) ? File.ReadAllText(output, System.Text.Encoding.GetEncoding("Shift_JIS")) : string.Empty,
                 File.ReadAllText(Path.Combine(afp, "RecentResult.xml")),
                 read(Path.Combine(afp, "RealTimeInformation.xml")) };
+        }
+
+        /// <summary>フロー F1 の利用者プログラムが失敗し（終了コード 1）、無いファイルを指す異常時プログラムが起動されます。
+        /// 異常時プログラムの記録された終了コード|分岐プログラムの正常終了（20201048）が記録されたか。</summary>
+        public string FaultProgramThatCannotStart()
+        {
+            string[] r = RunFlow("1", faultProgram: Path.Combine(Common.GetNeoRoot(), "none.exe"));
+            XElement fault = XElement.Parse(r[2]).Element("ApplicationFlow").Element("ApplicationUnit").Element("FaultAction");
+            return (string)fault.Attribute("ProgramExitCode") + "|" + Logged("分岐プログラムが正常に終了しました");
         }
 
         /// <summary>フロー F3：ZGN 利用者 u1 のファイル f1 を、無い入力ファイルから送信します。フローの戻りコード|結果の ExitCode。</summary>

@@ -218,6 +218,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
             //--------------------
 
             int retVal = 0;
+            bool isFailed = false;
 
             try
             {
@@ -264,8 +265,8 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
 
                     doEvents();
                 }
-                // Any failure to start, kill or read the code is logged and swallowed, so the run
-                // is reported with exit code 0.
+                // Any failure to start, kill or read the code is put in the operation log (20201851)
+                // and no success is reported; the run keeps exit code 0, as a user program does.
                 retVal = p.ExitCode;
             }
             catch (Exception ex)
@@ -273,11 +274,13 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
                 //------------------------------
                 Logging.DebugException(ex);
                 //------------------------------
+                isFailed = true;
+                StaticData.PutError("20201851", StaticData.ApplicationFlowName, au.Name, this._programPath, string.Empty, string.Empty, ex.Message);
             }
             // These reports and the stored results are written even when the run failed or was
             // aborted midway.
             StaticData.PutProgress(ProgressMessageIds.ProgramExecuted, new string[] { this._programPath, retVal.ToString() });
-            StaticData.PutSuccessOfChild("20201048", new string[] { au.Name, this._programPath, retVal.ToString() });
+            if (!isFailed) StaticData.PutSuccessOfChild("20201048", new string[] { au.Name, this._programPath, retVal.ToString() });
 
             // 子プロセスの終了日時、終了コード格納
             this._ProgramExitCode = retVal;
