@@ -66,9 +66,9 @@ Public Class clsRegistHistory
     Private strUserName As String
 
     ''' <summary>
-    ''' Per-instance counter behind getManageNo. Each instance counts on its own.
+    ''' Counter behind getManageNo, shared by every instance in the process.
     ''' </summary>
-    Private strSystemCount As Long = 0
+    Private Shared strSystemCount As Long = 0
 #End Region
     Public Sub setChainInfo(ByVal strCode As String, ByVal strName As String)
         strChainCode = strCode
@@ -81,8 +81,8 @@ Public Class clsRegistHistory
     ''' <summary>
     ''' Builds a 14-character number: the timestamp without its first three characters, followed by
     ''' a three-digit counter. For example, 2024-03-15 10:20:30 with count 7 gives "40315102030"
-    ''' &amp; "007". The counter runs from 1 to 1000 per instance, and 1000 is written as "000"
-    ''' because only the last three digits are kept.
+    ''' &amp; "007". The counter runs from 1 to 1000 across the process's instances, and 1000 is
+    ''' written as "000" because only the last three digits are kept.
     ''' </summary>
     Private Function getManageNo() As String
         '****************************************************

@@ -1,6 +1,6 @@
 -- IT2history.mdb のテーブル (Jet OLE DB の代替 stubs/OleDb が、テーブルのない IT2history.mdb を開いたときに流す)
 -- 061 IT2History (clsRegistHistory) と 066 ClsScheduleHistory が書き、061 の履歴画面が読む
--- PH_NO は時刻（秒）と書き手（clsRegistHistory）ごとの連番: 履歴を開き直した書き手は同じ秒に同じ番号を作るので一意にしない
+-- PH_NO は時刻（秒）とプロセスごとの連番: 別のプロセスの書き手は同じ秒に同じ番号を作りうるので一意にしない
 CREATE TABLE PROC_HISTORY (
   PH_NO TEXT(14), -- 管理番号
   PH_CHAIN_CD TEXT(10), -- チェーンコード

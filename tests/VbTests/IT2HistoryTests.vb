@@ -39,6 +39,39 @@ Public Class IT2HistoryTests
         End Using
     End Sub
 
+    ' 履歴を開き直した書き手（同じプロセスの二つ目）が前の書き手と同じ秒に入出力履歴を書いても、番号は重ならず二行とも残る
+    <Fact>
+    Public Sub ReopenedWriterInTheSameSecondGivesTheInOutHistoryANewNumber()
+        Dim mdb As String = Path.Combine(Path.GetTempPath(), "history_" & Guid.NewGuid.ToString("N"), "mdb")
+        Directory.CreateDirectory(mdb)
+        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "IT2history.sql"))
+            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        File.Copy(Path.Combine(repo, "app", "mdb", "IT2history.sql"), Path.Combine(mdb, "IT2history.sql"))
+        Dim db As New TelteVik.clsdbctl(Path.Combine(mdb, "IT2history.mdb"))
+        Assert.True(db.DBOpen())
+        Dim first, second As String
+        Using ans As New DialogAnswerer()
+            Do
+                first = New IT2History.clsRegistHistory(db).registInOutHistoryNotDBE(0, 0, "ORDER", 1, "a.dat", "一件目")
+                Try
+                    second = New IT2History.clsRegistHistory(db).registInOutHistoryNotDBE(0, 0, "ORDER", 1, "b.dat", "二件目")
+                Catch ex As Exception
+                    second = ex.Message
+                End Try
+                Application.DoEvents()
+            Loop Until Left(first, 11) = Left(second, 11) OrElse second.Length <> 14
+            Assert.Empty(ans.Texts)
+        End Using
+        Assert.Equal(14, second.Length)
+        Assert.NotEqual(first, second)
+        Dim ds As New DataSet()
+        Assert.True(db.OpenDataSet(ds, "INOUT_HISTORY", "SELECT IOH_MESSAGE FROM INOUT_HISTORY WHERE IOH_NO='" & second & "'"))
+        Assert.Equal({"二件目"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("IOH_MESSAGE"))).ToArray())
+        db.DBClose()
+    End Sub
+
     ''' <summary>サンプルチェーンの sysconf（エンジン HISTORY → IT2history.mdb）で作ったエンジン管理と、今日の処理履歴一件。conf に IT2System.xml</summary>
     Private Shared Function NewHistoryEngine(ByVal conf As String) As ZenmeRa.clsDBEngineCtl
         Dim mdb As String = Path.Combine(Path.GetDirectoryName(conf), "mdb")
