@@ -116,6 +116,15 @@ namespace CsTests
         }
 
         [Fact]
+        public void MainWindow_LogFilter_WhoseLoadFails_StillReloadsOnAChange_AndClosesCleanly()
+        {
+            // settings without the odd-line colour: the filter's Load stops at that colour; a new display count then reloads
+            // the main view (its page, set to 5, is worked out anew: 1 for the few logs), and closing gives the filter button
+            // back without an error
+            Assert.Equal("|1|True", PrivanoNeoAfpDataAccessTests.Run(j => j.NeoMainFilterLoadFails(Shipped)));
+        }
+
+        [Fact]
         public void MainWindow_FlowTree_ListsTheSavedFlows()
         {
             // the index as the flow store lists the saved flows once a key is in (the host hands the tree its licence answers):
@@ -451,6 +460,32 @@ namespace CsTests
             string r = string.Join("|", errors, filter.HiddenLogIDs.Count, string.Join(",", ((ListBox)filter.Controls.Find("lstNonDisplayLog", true)[0]).Items.Cast<object>()),
                 label.Text, count.Left > label.Left);
             filter.Close();
+            main.Close();
+            return r;
+        }
+
+        /// <summary>The log filter opened from the main window on the shipped settings less ColorLogOddLine; another display count
+        /// chosen, then the filter closed: the errors, the main view's page and whether the filter button is usable again.</summary>
+        public string NeoMainFilterLoadFails(string shipped)
+        {
+            string settings = Path.Combine(Common.GetNeoRoot(), "System.settings");
+            File.WriteAllLines(settings, File.ReadAllLines(shipped).Where(l => !l.Contains("\"ColorLogOddLine\"")));
+            string errors = string.Empty;
+            Application.ThreadException += (s, e) => errors += e.Exception.GetType().Name + ":" + e.Exception.Message + ";";
+            var main = Privano.Neo.Gui.frmMain.GetInstance();
+            main.Show();
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            typeof(Privano.Neo.Gui.frmMain).GetMethod("showFilter", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, null);
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            var filter = Application.OpenForms.OfType<Privano.Neo.Gui.frmFilter>().First();
+            errors = string.Empty;
+            main.PageIndex = 5;
+            var count = (ComboBox)filter.Controls.Find("cboDisplayCount", true)[0];
+            count.SelectedIndex = count.SelectedIndex == 0 ? 1 : 0;
+            try { filter.Close(); } catch (Exception e) { errors += e.GetType().Name + ";"; }
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(50); }
+            var button = (ToolStripButton)typeof(Privano.Neo.Gui.frmMain).GetField("filterToolStripButton", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(main);
+            string r = string.Join("|", errors, main.PageIndex, button.Enabled);
             main.Close();
             return r;
         }

@@ -979,6 +979,7 @@ namespace Privano.Neo.Gui
                 this._NeoLogger.OperationID = "10201701";
                 this._NeoLogger.OperationStatus = Logging.OperationStatusType.Error;
                 this._NeoLogger.OperationAppend(ex.Message);
+                this._IsLoad = false;
                 return;
             }
 
@@ -998,7 +999,10 @@ namespace Privano.Neo.Gui
         {
             Logging.DebugBegan();
             // ヘルプを解放
-            this._HelpProvider.Dispose();
+            if (this._HelpProvider != null)
+            {
+                this._HelpProvider.Dispose();
+            }
         }
 
         /// <summary>
