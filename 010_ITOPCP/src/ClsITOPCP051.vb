@@ -846,6 +846,7 @@ Multi_Shori:
 				Exit Function
 			End If
 Multi_Shori2:
+			Call objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 			'次のレコード
 		Else	'複合レコードは許さないの処理
 			'今出ているレコードを出力する。
