@@ -1328,6 +1328,7 @@ LP_EndProc:
             intDataLen = ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
             If intDataLen > intBaseLen Then                                      'データ長チェック
                 If strOld = String.Empty Then
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Return (strOld)
                 End If
                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
