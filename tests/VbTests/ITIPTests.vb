@@ -269,6 +269,22 @@ Public Class ITIPTests
         Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
     End Sub
 
+    ' 同じく混在可のレコード: 何も溜まっていなければ、基本長ちょうどのものも基本長を越えるもの (基本長で切る) もそれぞれ 1 行に書く
+    Private Shared Sub JobMixedRecordsOfTheBaseLength()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITIP.ClsITI031(s, New ITIP.ClsITI099)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J"})
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordsOfTheBaseLengthWithNothingPendingAreWritten()
+        Assert.Equal("ABCD/EFGH/+J", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecordsOfTheBaseLength))
+    End Sub
+
     ' 同じく混在不可の複数レコード: 何も溜まっていなければ基本長ちょうどのものも越えるもの (基本長で切る) も 1 行に書き、
     ' 溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMultiRecords()
