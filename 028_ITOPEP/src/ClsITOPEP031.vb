@@ -990,6 +990,7 @@ Public Class ClsITOPEP031
                     strOld = strNew
                     Return strOld
                 End If
+                objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 'ちょっと＝
             ElseIf intLen = intBaseLen Then
                 If strOld <> String.Empty Then
