@@ -987,6 +987,7 @@ Public Class ClsITOPEP031
 
                         Return strOld
                     End If
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 ElseIf i = intBaseLen Then
                     'ちょうどの場合は既存作成済みに今回ぶんを加え作成済みとし、
                     '書き込みを行う
