@@ -351,8 +351,9 @@ Public Class ClsITOPF113
                 ' shorter than IDTPOS+IDTLEN-1 characters makes Substring throw.
                 strIdt = StrWork.Substring(intIdtPos - 1, intIdtLen)
             Else    'CSV
-                ' CSV lines carry no identifier, so every CSV line is treated as a slip detail.
-                strIdt = strIdentDM
+                ' A CSV line carries its identifier in field IDTPOS (1-based), quoted or not, as
+                ' the download (ClsITOPF112) reads it.
+                strIdt = StrWork.Split(","c)(intIdtPos - 1).Trim(""""c)
             End If
 
             ' The first matching case wins. Record types whose identifiers are equal are always
@@ -1139,7 +1140,7 @@ Public Class ClsITOPF113
                 LPblnGetConfigInfo = False
                 GoTo EXIT_PROC
             End If
-            ' IDTPOS is required for CSV as well, although CSV lines do not use it.
+            ' IDTPOS is required for CSV as well, where it is the field holding the identifier.
             If intIdtPos = 0 Then
                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, c_STRMSG21, c_STRClsITOPF113)
                 LPblnGetConfigInfo = False

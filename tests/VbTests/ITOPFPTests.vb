@@ -282,6 +282,35 @@ Public Class ITOPFPTests
                      ITBPTests.RunInApp(root, AddressOf JobReceive).Split(CChar(vbLf)))
     End Sub
 
+    ' 支払データの取込 (113) を CSV で: 各行の識別子 (IDTPOS 番目の項目) でヘッダ・明細・トレーラに分け、トレーラも取り込む
+    Private Shared Sub JobImportCsv()
+        ITOPTestApp.Answer(Function()
+                               Dim seen As New List(Of String)
+                               Dim tmr As Timer = ITOPTestApp.Replier(seen)
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               s.p_ITZ09D.Execute("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('8888', 'T00001', '取引先', 0)")
+                               Dim file As String = Path.Combine(ITOPTestApp.Root(), "pay.csv")
+                               IO.File.WriteAllText(file, """DH"",""M001"",""T00001"",20261201,20261231,20261231" & vbCrLf & """DM"",""D0000001"",""01"",12000" & vbCrLf &
+                                                    """DM"",""D0000002"",""01"",3400" & vbCrLf & """FT"",15400" & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+                               ' 受信 (112) が読んだまま残す業務の設定
+                               s.p_ITZ09E.GetConfFile("ITOPF11")
+                               Dim imp As New ITOPFP.ClsITOPF113(s, ito)
+                               imp.p_strFileID = "TSHFMT"
+                               imp.p_strFormat = "CSV"
+                               imp.p_strFilePath = file
+                               Dim ok As Boolean = imp.ImportData()
+                               tmr.Stop()
+                               Return ok & vbLf & String.Join(vbLf, ShhRows(ito.p_ITZ09D))
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub CsvImportTakesTheSlipsAndTheTrailer()
+        Assert.Equal({"True", "M001/T00001/20261201/D0000001/12000/0", "M001/T00001/20261201/D0000002/3400/0", "SHT T00001/20261201/15400"},
+                     ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobImportCsv).Split(CChar(vbLf)))
+    End Sub
+
     ' 請求データ送信 (031 → 032、TSKFMT): 締年月日を選んで「送信」すると、未送信の請求データの合計を ITTSKT に作り、明細とトレーラを固定長で書き、
     ' 全銀TCP (Z_TCP.EXE の代わり) で送り、送った請求に送信日時 (SKH_SKS_DT) を入れる。quateRenGM のセッションで、出力用 DB は OUT_DBPATH
     Private Shared Sub JobSend()
