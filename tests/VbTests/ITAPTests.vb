@@ -597,6 +597,22 @@ Public Class ITAPTests
         Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
     End Sub
 
+    ' 同じく混在可のレコードが、何も溜まっていないところに基本長ちょうどで来たら、その 1 行を書く
+    Private Shared Sub JobMixedRecordOfTheBaseLength()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITAP.ClsITA073(s, New ITAP.ClsITA099)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EF"})
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordOfTheBaseLengthWithNothingPendingIsWritten()
+        Assert.Equal("ABCD/+EF", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecordOfTheBaseLength))
+    End Sub
+
     ' --- 受信データのピッキングリスト (ClsITA014.CreateDSPicking_M 店別 / CreateDSPicking_S 商品別): 納品日が変わるたびに
     ' 納品日の中のグループ (GRP1) は 1 から数え直す。前の納品日の最後の行と同じ納品先・発信コード・JAN で始まる日も ---
     Private Shared Sub JobPickingGroups()
