@@ -335,11 +335,11 @@ Public Class ClsITOPD099
 
         Dim K As Decimal = Math.Pow(10, Math.Abs(s))
         If s > 0 Then
-            ' Adding 0.9 before the floor moves a scaled fraction above 0.1 up one step. Example:
-            ' X = 1.05, s = 1 gives 10.5 + 0.9 = 11.4, floored to 11, then 1.1.
-            y = Int(X * K + 0.9) / K
+            ' Flooring the negated value moves any scaled fraction up one step. Example:
+            ' X = 1.001, s = 1 gives -Int(-10.01) = 11, then 1.1.
+            y = -Int(-X * K) / K
         Else
-            y = Int(X / K + 0.9) * K
+            y = -Int(-X / K) * K
         End If
         RoundUp = y
 

@@ -233,4 +233,14 @@ Public Class ITOPDPTests
                       "D0001/19/3/0/2400", "D0002////", "入荷予定データの確定をしました"}, res.Split(CChar(vbLf)))
     End Sub
 
+    ' 切り上げ (ClsITOPD099.RoundUp): 残す桁より下に端数があれば、0.1 に満たなくても一つ上げる
+    <Fact>
+    Public Sub RoundUpRaisesASmallRemainder()
+        Dim roundUp As Reflection.MethodInfo = GetType(ITOPDP.ClsITOPD099).GetMethod("RoundUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim h As New ITOPDP.ClsITOPD099(Nothing)
+        Dim up As Func(Of Decimal, Integer, Decimal) = Function(x, n) CDec(roundUp.Invoke(h, New Object() {x, n}))
+        ' 1.001 は小数 1 桁で 1.1、1201 は百の位で 1300。割り切れる 1.2 はそのまま
+        Assert.Equal({1.1D, 1300D, 1.2D}, {up(1.001D, 1), up(1201D, -2), up(1.2D, 1)})
+    End Sub
+
 End Class
