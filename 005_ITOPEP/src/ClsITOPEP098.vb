@@ -101,9 +101,8 @@ Public Class ClsITOPEP098
     End Function
 
     ''' <summary>
-    ''' Adds 0.9 before flooring, so a value is raised only when the dropped part is at least 0.1 of
-    ''' the last kept unit. Example: X=1.234, s=2 gives Int(123.4+0.9)=124, so 1.24. X=1.2001 gives
-    ''' Int(120.01+0.9)=120, so 1.20.
+    ''' Floors the negated value, so any dropped part raises the last kept unit. Example: X=1.234, s=2
+    ''' gives -Int(-123.4)=124, so 1.24. X=1.2001 gives -Int(-120.01)=121, so 1.21.
     ''' </summary>
     Public Function RoundUp(ByVal X As Decimal, ByVal s As Integer) As Decimal
         'X=丸めたい数, s=小数点位置, X * 10 ^ s
@@ -113,9 +112,9 @@ Public Class ClsITOPEP098
         nDec2 = Math.Pow(10, Math.Abs(s))
 
         If s > 0 Then
-            nRet = (Int((X * nDec2) + 0.9)) / nDec2
+            nRet = -Int(-X * nDec2) / nDec2
         Else
-            nRet = (Int((X / nDec2) + 0.9)) * nDec2
+            nRet = -Int(-X / nDec2) * nDec2
         End If
 
         Return nRet

@@ -472,6 +472,14 @@ Public Class ITOPEPTests
         Assert.Equal("差異有り", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql.ToString), AddressOf JobDetailStatus))
     End Sub
 
+    ' 切り上げ (ClsITOPEP098.RoundUp、ITAP の金額の端数処理も使う): 残す桁より下の端数は 0.1 に満たなくても一つ上げる
+    <Fact>
+    Public Sub RoundUpRaisesASmallRemainder()
+        Dim h As New ITOPEP.ClsITOPEP098
+        ' 1.2001 は小数 2 桁で 1.21、1201 は百の位で 1300。割り切れる 1.2 はそのまま
+        Assert.Equal({1.21D, 1300D, 1.2D}, {h.RoundUp(1.2001D, 2), h.RoundUp(1201D, -2), h.RoundUp(1.2D, 1)})
+    End Sub
+
     ' 差異リスト (051) のプレビュー: 検収日の伝票の入荷予定が削除済みで出すものが無いと「該当するデータがありません。」
     Private Shared Sub JobDifferenceListNoData()
         ITOPTestApp.Answer(Function()
