@@ -130,11 +130,11 @@ Public Class ClsITOPJP098
         t = 10 ^ Math.Abs(s)
 
         If s > 0 Then
-            ' Adding 0.9 carries up only when the remainder is at least a tenth of the last kept
-            ' digit. 1.201 with s=2 gives 120.1+0.9=121, so 1.21. 1.2005 gives 120.95, so 1.20.
-            RoundUp = CDec(Int(X * t + 0.9) / t)
+            ' Flooring the negated value carries up any remainder past the last kept digit.
+            ' 1.201 with s=2 gives -Int(-120.1)=121, so 1.21. 1.2005 gives 121 too, so 1.21.
+            RoundUp = CDec(-Int(-X * t) / t)
         Else
-            RoundUp = CDec(Int(X / t + 0.9) * t)
+            RoundUp = CDec(-Int(-X / t) * t)
         End If
 
     End Function
