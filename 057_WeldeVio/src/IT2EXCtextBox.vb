@@ -230,7 +230,9 @@ Public Class IT2EXCtextBox
 						decTextValue = CDec(strSelText)
 
 						' Both bounds are inclusive. Both default to 0, so until MaxValue and
-						' MinValue are set, a numeric field accepts only 0.
+						' MinValue are set, a numeric field accepts only 0. A value short of a
+						' positive MinValue passes while typed (more digits can reach it); the Text
+						' setter raises it to MinValue on Leave.
 						If decMaxValue >= decTextValue Then
 							' OK
 						Else
@@ -238,7 +240,7 @@ Public Class IT2EXCtextBox
 							GoTo not_change
 						End If
 
-						If decMinValue <= decTextValue Then
+						If Math.Min(decMinValue, 0) <= decTextValue Then
 							' OK
 						Else
 							Call MyMsgBox("最小値より小さい値が入力されました" & vbCrLf & "最小値 : " & decMinValue.ToString)

@@ -156,4 +156,32 @@ Public Class WeldeVioTests
         Assert.Equal("ABC", typed)
     End Sub
 
+    ' 最小値 10 の数値欄: 全選択して 25 と打てる (1 桁目の 2 で止めない)。抜けた時には最小値を守り、5 は 10 になる
+    <Fact>
+    Public Sub TextBoxWithAMinimumTakesATypedValueAndKeepsTheMinimumOnLeave()
+        Dim shown As New List(Of String)
+        Dim t As New Threading.Thread(Sub()
+                                          Dim tb As New IT2EXCtextBox
+                                          tb.TextMode = 1
+                                          tb.MaxValue = 100
+                                          tb.MinValue = 10
+                                          tb.ValueText = 50
+                                          Dim raise As Action(Of String) = Sub(name) GetType(IT2EXCtextBox).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tb, New Object() {EventArgs.Empty})
+                                          raise("OnEnter")
+                                          tb.SelectAll()
+                                          tb.SelectedText = "2"
+                                          tb.SelectedText = "5"
+                                          shown.Add(tb.Text & "|" & tb.ValueText)
+                                          tb.SelectAll()
+                                          tb.SelectedText = "5"
+                                          raise("OnLeave")
+                                          shown.Add(tb.Text & "|" & tb.ValueText)
+                                      End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(30000), "the text box showed a message box")
+        Assert.Equal({"25|25", "10|10"}, shown)
+    End Sub
+
 End Class
