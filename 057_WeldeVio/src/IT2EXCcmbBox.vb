@@ -507,10 +507,12 @@ Partial Public Class IT2EXCcmbBox
 				Dim decNum As Decimal = CDec(strCheckText)
 
 				' 文字数のチェック
+				' A value short of a positive MinValue passes while typed (more digits can reach
+				' it); the Text setter raises it to MinValue on Leave.
 				If Me.decMaxValue < decNum Then
 					Call MyMsgBox("最大値より大きい値が入力されました" & vbNewLine & "最大値 : " & Me.MaxValue.ToString())
 					Exit Select
-				ElseIf Me.decMinValue > decNum Then
+				ElseIf Math.Min(Me.decMinValue, 0) > decNum Then
 					Call MyMsgBox("最小値より小さい値が入力されました" & vbNewLine & "最小値 : " & Me.MinValue.ToString())
 					Exit Select
 				End If

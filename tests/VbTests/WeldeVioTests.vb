@@ -184,4 +184,32 @@ Public Class WeldeVioTests
         Assert.Equal({"25|25", "10|10"}, shown)
     End Sub
 
+    ' 数値モードのコンボも同じ: 最小値 10 で全選択して 25 と打てる。抜けた時には 5 が 10 になる
+    <Fact>
+    Public Sub ComboWithAMinimumTakesATypedValueAndKeepsTheMinimumOnLeave()
+        Dim shown As New List(Of String)
+        Dim t As New Threading.Thread(Sub()
+                                          Dim cb As New IT2EXCcmbBox
+                                          cb.TextMode = 1
+                                          cb.MaxValue = 100
+                                          cb.MinValue = 10
+                                          cb.ValueText = 50
+                                          Dim raise As Action(Of String) = Sub(name) GetType(IT2EXCcmbBox).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cb, New Object() {EventArgs.Empty})
+                                          raise("OnEnter")
+                                          cb.SelectAll()
+                                          cb.SelectedText = "2"
+                                          cb.SelectedText = "5"
+                                          shown.Add(cb.Text & "|" & cb.ValueText)
+                                          cb.SelectAll()
+                                          cb.SelectedText = "5"
+                                          raise("OnLeave")
+                                          shown.Add(cb.Text & "|" & cb.ValueText)
+                                      End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(30000), "the combo showed a message box")
+        Assert.Equal({"25|25", "10|10"}, shown)
+    End Sub
+
 End Class
