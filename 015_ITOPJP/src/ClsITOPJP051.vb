@@ -439,6 +439,7 @@ Public Class ClsITOPJP051
         strSQL &= " AND (ITTSKH.SKH_ADD_DT = ITTSKM.SKM_ADD_DT) " & vbCrLf
         strSQL &= " WHERE ITTSKH.SKH_SYA_CD = '" & Replace(ITZ99Z.p_strChainCD, "'", "''") & "'" & vbCrLf
         strSQL &= " AND ITTSKH.SKH_TRI_CD = '" & Replace(ITZ99Z.p_strVenderCD, "'", "''") & "'" & vbCrLf
+        strSQL &= " AND ITTSKH.SKH_DEL_F = 0" & vbCrLf
 
         ' strSQLWhere is filled by LP_DataCheckProc, so that check must run first, or this query
         ' uses a stale filter.

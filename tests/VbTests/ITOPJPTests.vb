@@ -270,6 +270,20 @@ Public Class ITOPJPTests
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub ExportLeavesOutTheDeletedBillingOfTheMonth()
+        Dim sql As New Text.StringBuilder
+        For Each d As String() In {({"D0001", "0"}), ({"D0002", "1"})}
+            sql.Append("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_TNH_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+                       "VALUES ('8888','B1','M1','S1','V1',20261201,'" & d(0) & "','0',202612,20261210,2,'N1','2026/12/10 09:00:00'," & d(1) & ");" & vbLf)
+            sql.Append("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+                       "VALUES ('8888','B1','M1','S1','V1',20261201,'" & d(0) & "','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00'," & d(1) & ");" & vbLf)
+        Next
+        Dim root As String = ITOPTestApp.MakeApp(sql.ToString)
+        ' 12 月度の確定済のうち、削除済 (SKH_DEL_F 1) の D0002 は書かない
+        Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
     ' 請求データ出力 (051) の固定長 (LP_WriteRecords): 混在可のレコードは、何も溜まっていなければ基本長ちょうどでも書き、
     ' 溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMixedRecords()
