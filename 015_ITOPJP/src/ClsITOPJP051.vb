@@ -1103,7 +1103,13 @@ Public Class ClsITOPJP051
                             Else
                                 ' ***** 出力対象データファイルフォーマット毎にヘッダ情報を準備する。 *****
                                 If rdoCSV.Checked = True Then '>> CSV形式の場合
+                                    objConfFH = New ClsITZ09H(ITZ99Z, "CSKRLFH")
+                                    objConfDH = New ClsITZ09H(ITZ99Z, "CSKRLDH")
+                                    objConfHO = New ClsITZ09H(ITZ99Z, "CSKRLHO")
                                     objConfDM = New ClsITZ09H(ITZ99Z, "CSKRLDM")
+                                    objConfMO = New ClsITZ09H(ITZ99Z, "CSKRLMO")
+                                    objConfDT = New ClsITZ09H(ITZ99Z, "CSKRLDT")
+                                    objConfFT = New ClsITZ09H(ITZ99Z, "CSKRLFT")
                                 Else                                    '>> 固定長の場合
                                     'File Header (一種類)
                                     objConfFH = New ClsITZ09H(ITZ99Z, "FSKRLFH")

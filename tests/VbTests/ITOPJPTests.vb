@@ -284,6 +284,40 @@ Public Class ITOPJPTests
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' CSV のレイアウト (CSKFMT) で明細 DM のほかに使うレコード ids を「使用」にし、その項目を DM と同じにする (CSKRL<id>)
+    Private Shared Sub UseCsvRecords(ByVal root As String, ParamArray ids As String())
+        Dim conf As String = Path.Combine(root, "conf", "8888")
+        Dim x As XDocument = XDocument.Load(Path.Combine(conf, "CSKFMT.xml"))
+        For Each c As XElement In x.Root.Elements("Conf")
+            If ids.Contains(c.Element("KEY2").Value) AndAlso c.Element("KEY3").Value = "USAGE" Then c.Element("VALUE").Value = "YES"
+        Next
+        x.Save(Path.Combine(conf, "CSKFMT.xml"))
+        For Each id As String In ids
+            File.WriteAllText(Path.Combine(conf, "CSKRL" & id & ".xml"), File.ReadAllText(Path.Combine(conf, "CSKRLDM.xml")).Replace("CSKRLDM", "CSKRL" & id).Replace(">DM<", ">" & id & "<"))
+        Next
+    End Sub
+
+    Private Shared Function ConfirmedBills(ByVal ParamArray dens As String()) As String
+        Dim sql As New Text.StringBuilder
+        For Each d As String In dens
+            ' 伝票ごとに別の納品先 (N + 番号の末尾)
+            sql.Append("INSERT INTO ITTSKH (SKH_SYA_CD,SKH_BST_CD,SKH_MSE_CD,SKH_SEI_CD,SKH_TRI_CD,SKH_NOU_DT,SKH_DEN_NO,SKH_REN_NO,SKH_SKY_DT,SKH_TNH_DT,SKH_SKY_FLG,SKH_NTS_CD,SKH_ADD_DT,SKH_DEL_F) " &
+                       "VALUES ('8888','B1','M1','S1','V1',20261201,'" & d & "','0',202612,20261210,2,'N" & Right(d, 1) & "','2026/12/10 09:00:00',0);" & vbLf)
+            sql.Append("INSERT INTO ITTSKM (SKM_SYA_CD,SKM_BST_CD,SKM_MSE_CD,SKM_SEI_CD,SKM_TRI_CD,SKM_NOU_DT,SKM_DEN_NO,SKM_REN_NO,SKM_GYO_NO,SKM_SHO_CD,SKM_SKY_SU,SKM_SKY_GAK,SKM_ADD_DT,SKM_DEL_F) " &
+                       "VALUES ('8888','B1','M1','S1','V1',20261201,'" & d & "','0',1,'4901234567894',10,1200,'2026/12/10 09:00:00',0);" & vbLf)
+        Next
+        Return sql.ToString
+    End Function
+
+    <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        Dim root As String = ITOPTestApp.MakeApp(ConfirmedBills("D0001"))
+        UseCsvRecords(root, "DH")
+        ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
+        Assert.Equal({"""DH"",""D0001"",""4901234567894"",10,1200", """DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
     ' 請求データ出力 (051) の固定長 (LP_WriteRecords): 混在可のレコードは、何も溜まっていなければ基本長ちょうどでも書き、
     ' 溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMixedRecords()
