@@ -548,6 +548,17 @@ Public Class ClsITOPJP051
                 rowOmit = objRow(intIdx)
             Next
 
+            '伝票データ(トレーラー出力)
+            If CType(aryCol.Item("DT"), ClsITOPJP051.structRec).strUsage = "YES" Then
+                Call objConfDT.ConvDataCSV(objRow(objRow.GetUpperBound(0)), strBufData)
+                objSwriter.WriteLine(strBufData)
+            End If
+            'ファイルトレーラー出力
+            If CType(aryCol.Item("FT"), ClsITOPJP051.structRec).strUsage = "YES" Then
+                Call objConfFT.ConvDataCSV(objRow(objRow.GetUpperBound(0)), strBufData)
+                objSwriter.WriteLine(strBufData)
+            End If
+
             objSwriter.Close()
             Return True
         Catch ex As Exception

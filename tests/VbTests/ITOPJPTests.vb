@@ -318,6 +318,17 @@ Public Class ITOPJPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWritesTheTrailersOfTheLastGroupToo()
+        Dim root As String = ITOPTestApp.MakeApp(ConfirmedBills("D0001", "D0002"))
+        UseCsvRecords(root, "DT", "FT")
+        ' 納品先ごとの 2 グループ: どちらのグループの後にも伝票トレーラ DT とファイルトレーラ FT
+        Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", """DT"",""D0001"",""4901234567894"",10,1200", """FT"",""D0001"",""4901234567894"",10,1200",
+                      """DM"",""D0002"",""4901234567894"",10,1200", """DT"",""D0002"",""4901234567894"",10,1200", """FT"",""D0002"",""4901234567894"",10,1200",
+                      "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
     ' 請求データ出力 (051) の固定長 (LP_WriteRecords): 混在可のレコードは、何も溜まっていなければ基本長ちょうどでも書き、
     ' 溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMixedRecords()
