@@ -1177,7 +1177,13 @@ RET:
             'レコード件数とレコード定義内容が整合するか確認
             If rdoCSV.Checked = True Then
 
+                objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CSKRLFH")    ' レコードレイアウトヘッダ設定クラス生成
+                objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CSKRLDH")    ' レコードレイアウトヘッダ設定クラス生成
+                objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CSKRLHO")    ' レコードレイアウトヘッダオプション設定クラス生成
                 objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CSKRLDM")    ' レコードレイアウト明細設定クラス生成
+                objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CSKRLMO")    ' レコードレイアウト明細オプション設定クラス生成
+                objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CSKRLDT")    ' レコードレイアウト明細設定クラス生成
+                objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CSKRLFT")    ' レコードレイアウトトレーラ設定クラス生成
 
             Else
 

@@ -422,4 +422,48 @@ Public Class ITOPFPTests
         Assert.Equal("D0001/31:仕入//00:通常請求/20:支払|", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobInquiry))
     End Sub
 
+    ' 請求データ出力 (051) の CSV: サンプルチェーン 6666 の CSKFMT で明細 DM のほかに ids のレコードも「使用」にする。伝票ヘッダ DH・
+    ' 伝票トレーラ DT の項目は DM と同じ (CSKRL<id>)、ファイルトレーラ FT は送信のトレーラ TSKRLFT と同じ (ITTSKT の期間・伝票数・請求額の合計)
+    Private Shared Function BillingCsvApp(ByVal sql As String, ByVal ParamArray ids As String()) As String
+        Dim root As String = ITOPTestApp.MakeApp(sql, "6666")
+        Dim conf As String = Path.Combine(root, "conf", "6666")
+        Dim x As XDocument = XDocument.Load(Path.Combine(conf, "CSKFMT.xml"))
+        For Each c As XElement In x.Root.Elements("Conf")
+            If ids.Contains(c.Element("KEY2").Value) AndAlso c.Element("KEY3").Value = "USAGE" Then c.Element("VALUE").Value = "YES"
+        Next
+        x.Save(Path.Combine(conf, "CSKFMT.xml"))
+        For Each id As String In ids
+            Dim src As String = If(id = "FT", "TSKRLFT", "CSKRLDM")
+            File.WriteAllText(Path.Combine(conf, "CSKRL" & id & ".xml"), File.ReadAllText(Path.Combine(conf, src & ".xml")).Replace(src, "CSKRL" & id).Replace(">DM<", ">" & id & "<"))
+        Next
+        Return root
+    End Function
+
+    ' 店 mses の請求を 1 件ずつ (伝票番号 D + 店)
+    Private Shared Function BillingRows(ByVal ParamArray mses As String()) As String
+        Return String.Concat(mses.Select(Function(m) "INSERT INTO ITTSKH (SKH_SYA_CD, SKH_TRI_CD, SKH_MSE_CD, SKH_MSE_NM, SKH_DEN_NO, SKH_SK_GAK, SKH_SIME_DT, SKH_KIKAN_ST, " &
+                                                  "SKH_KIKAN_ED, SKH_SEQ_NO, SKH_DEL_F) VALUES ('6666', 'V1', '" & m & "', '店', 'D" & m & "', 100, 20261231, 20261201, 20261231, 0, 0);" & vbLf))
+    End Function
+
+    Private Shared Sub JobBillingCsv()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
+                               Using f As New ITOPFP.ClsITOPF051(s, ito)
+                                   Return Export(f, Path.Combine(ITOPTestApp.Root(), "bill.csv"), New List(Of String))
+                               End Using
+                           End Function)
+    End Sub
+
+    Private Shared Function BillingLine(ByVal id As String, ByVal mse As String) As String
+        Return """" & id & """,""" & mse & """,""D" & mse & """,20261231,20261201,20261231,100,,""店"""
+    End Function
+
+    <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
+        Assert.Equal(BillingLine("DH", "M01") & vbLf & BillingLine("DM", "M01"),
+                     ITOPTestApp.RunInApp(BillingCsvApp(BillingRows("M01"), "DH"), AddressOf JobBillingCsv))
+    End Sub
+
 End Class
