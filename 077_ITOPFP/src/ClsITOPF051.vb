@@ -1437,6 +1437,16 @@ LP_END:
                 bosMSE = daTempRows(i)
             Next
 
+            'レコード出力'伝票トレーラ
+            If CType(aryCol("DT"), structRec).strUsage = "YES" Then
+                objConfDT.ConvDataCSV(daTempRows(daTempRows.GetUpperBound(0)), strRec)
+                objSwriter.WriteLine(strRec)
+            End If
+            If CType(aryCol("FT"), structRec).strUsage = "YES" Then
+                objConfFT.ConvDataCSV(MakeTLRec(daTempRows(0), daTempRows(daTempRows.GetUpperBound(0))), strRec)
+                objSwriter.WriteLine(strRec)
+            End If
+
             objSwriter.Close()
             Return True
 

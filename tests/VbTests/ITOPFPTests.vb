@@ -466,4 +466,13 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(BillingCsvApp(BillingRows("M01"), "DH"), AddressOf JobBillingCsv))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWritesTheTrailersOfTheLastGroupToo()
+        Dim sql As String = BillingRows("M01", "M02") & "INSERT INTO ITTSKT (SKT_SYA_CD, SKT_TRI_CD, SKT_KIKAN_ST, SKT_KIKAN_ED, SKT_DEN_SU, SKT_SK_KEI, SKT_DEL_F) " &
+                            "VALUES ('6666', 'V1', 20261201, 20261231, 2, 200, 0);" & vbLf
+        ' 店ごとの 2 グループ: どちらの後にも伝票トレーラ DT、最後に期間の合計のファイルトレーラ FT (固定長の出力と同じ)
+        Assert.Equal({BillingLine("DM", "M01"), BillingLine("DT", "M01"), BillingLine("DM", "M02"), BillingLine("DT", "M02"), """FT"",20261201,20261231,2,200"},
+                     ITOPTestApp.RunInApp(BillingCsvApp(sql, "DT", "FT"), AddressOf JobBillingCsv).Split(CChar(vbLf)))
+    End Sub
+
 End Class
