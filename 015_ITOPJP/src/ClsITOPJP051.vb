@@ -846,7 +846,7 @@ Public Class ClsITOPJP051
                 intLen = ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
                 If intLen > intBaseLen Then
                     If strOld = String.Empty Then
-                        '   再処理のため処理を行わない
+                        objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Else
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)

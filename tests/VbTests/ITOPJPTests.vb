@@ -346,6 +346,23 @@ Public Class ITOPJPTests
         Assert.Equal("ABCD/EF  /+GHI", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMixedRecords))
     End Sub
 
+    ' 同じく混在不可の複数レコード: 何も溜まっていなければ基本長ちょうどのものも越えるもの (基本長で切る) も 1 行に書き、
+    ' 溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobMultiRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITOPJP.ClsITOPJP051(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J", "KLMN"}, True)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MultiRecordsOfTheBaseLengthAndPastItAreAllWritten()
+        Assert.Equal("ABCD/EFGH/J   /+KLMN", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(""), AddressOf JobMultiRecords))
+    End Sub
+
     ' 請求データ出力 (051) の保存先の「参照」リンクを一度クリックする
     Private Shared Sub JobBrowseOnce()
         ITOPTestApp.Answer(Function()
