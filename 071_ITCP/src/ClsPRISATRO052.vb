@@ -193,8 +193,9 @@ Public Class ClsPRISATRO052
             Exit Sub
         End If
 
-        ' The path check runs first and opens the file for writing, which creates it or empties an
-        ' existing one. If the count check then finds nothing, that empty file remains.
+        ' The path check runs first and opens the file for writing, which creates it but leaves an
+        ' existing one untouched. If the count check then finds nothing, a new file stays empty and an
+        ' existing one as it was.
         If LP_PathCheckProc() = True Then    'パスチェック処理
             If LP_DataCheckProc() = True Then    '該当データのカウント処理
                 'カーソルの変更
@@ -768,8 +769,9 @@ Public Class ClsPRISATRO052
             Try
                 ' Opening and closing a Shift_JIS writer shows the folder exists and can be
                 ' written. Any exception, such as a missing folder or denied access, is reported
-                ' as a path error. Append False creates the file or truncates an existing one.
-                Call New System.IO.StreamWriter(strFilePath, False, System.Text.Encoding.GetEncoding("Shift_JIS")).Close()
+                ' as a path error. Append True creates the file or leaves an existing one as it
+                ' is; ClsPRISATRO024 overwrites it only when the export runs.
+                Call New System.IO.StreamWriter(strFilePath, True, System.Text.Encoding.GetEncoding("Shift_JIS")).Close()
 
             Catch ex As Exception
                 txtpath.Tag = "指定したパスは存在しまません。"

@@ -309,6 +309,23 @@ Public Class ITCPTests
         Assert.Equal("""0000601"",1500/""01"",""A001"",12/""02"",""A002"",3/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
     End Sub
 
+    ' 同じ出力で、メッセージには OK で答え、その文を後ろに足す
+    Private Shared Sub JobExportAnswered()
+        Dim seen As New List(Of String)
+        Dim tmr As Timer = ITOPTestApp.Replier(seen)
+        JobExport()
+        tmr.Stop()
+        AppDomain.CurrentDomain.SetData("result", CStr(AppDomain.CurrentDomain.GetData("result")) & "|" & String.Join(",", seen))
+    End Sub
+
+    ' 選んだ既存のファイルは、出す伝票が無ければ (該当データなしのメッセージで止まる) 元の中身のまま残る
+    <Fact>
+    Public Sub ExistingFileIsKeptWhenNoSlipIsExported()
+        Dim root As String = MakeApp("3")
+        File.WriteAllText(Path.Combine(root, "corrected.csv"), "前回の出力", SJIS)
+        Assert.Equal("前回の出力|該当するデータがありません。", ITBPTests.RunInApp(root, AddressOf JobExportAnswered, root))
+    End Sub
+
     ' 訂正数量 (ITTSSS) のある行の生協金額は 数量 × 生協原単価 を設定の丸め (ROUNDOPERATION 3: 切り上げ) で出し直す。
     ' 割り切れる 3 × 1 = 3 はそのまま 3、端数のある 3 × 10.1 = 30.3 は 31
     <Fact>
