@@ -862,12 +862,12 @@ Public Class ClsITOPIP022
                 End If
             End If
             '伝票明細情報出力
-            If CType(aryCol("DM"), structRec).strUsage = "YES" Then
+            If drMse(intCol).Item("NHM_KPN_FLG") = "0" And CType(aryCol("DM"), structRec).strUsage = "YES" Then '0:元
                 objConfDM.ConvDataCSV(drMse(intCol), strOutData)
                 objSwriter.WriteLine(strOutData)
             End If
             '伝票明細オプション情報出力
-            If CType(aryCol("MO"), structRec).strUsage = "YES" Then
+            If drMse(intCol).Item("NHM_KPN_FLG") = "1" And CType(aryCol("MO"), structRec).strUsage = "YES" Then '1:KPN
                 objConfMO.ConvDataCSV(drMse(intCol), strOutData)
                 objSwriter.WriteLine(strOutData)
             End If

@@ -66,6 +66,18 @@ Public Class ITOPIPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobExport))
     End Sub
 
+    ' 明細オプション MO も使う書式 (MO の桁は DM と同じで識別子 MO) でも、個口でない明細 (NHM_KPN_FLG 0) は DM だけで書く
+    <Fact>
+    Public Sub ExternalLinkWritesEachLineOnceWhenTheOptionRecordIsInUse()
+        Dim root As String = ITOPTestApp.MakeApp("", "6666")
+        Dim conf As String = Path.Combine(root, "conf", "6666")
+        File.WriteAllText(Path.Combine(conf, "CSYFMT.xml"), File.ReadAllText(Path.Combine(conf, "CSYFMT.xml")).Replace(
+            "<KEY2>MO</KEY2><KEY3>USAGE</KEY3><VALUE>NO</VALUE>", "<KEY2>MO</KEY2><KEY3>USAGE</KEY3><VALUE>YES</VALUE>"))
+        File.WriteAllText(Path.Combine(conf, "CSYRLMO.xml"), File.ReadAllText(Path.Combine(conf, "CSYRLDM.xml")).Replace("CSYRLDM", "CSYRLMO").Replace("<VALUE>DM</VALUE>", "<VALUE>MO</VALUE>"))
+        Assert.Equal("""DM"",""M01"",20261205,""D001"",""01"",""4901234567890"",12" & vbLf & """DM"",""M01"",20261205,""D001"",""02"",""4901234567891"",3",
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport))
+    End Sub
+
     ' 短い日付の書式が M/d/yyyy の機械 (en-US) で同じ外部データ連携
     Private Shared Sub JobExportUS()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
