@@ -39,12 +39,16 @@ Public Class ClsITZ09A
         Dim strWork As String
 
         If blnStr Then  '文字列の元に追加するか？
-            ' Every '' pair anywhere in the text becomes null, and the scan restarts from the
-            ' beginning after each replacement.
-            While (InStr(strSQL, "''") <> 0)
-                lngNo = InStr(strSQL, "''")
-                strWork = Left(strSQL, lngNo - 1) & "null" & Mid(strSQL, lngNo + 2)
-                strSQL = strWork
+            ' Only an empty literal '' becomes null: a pair with an even number of quotes before
+            ' it (so outside any literal) and no quote on either side. A doubled quote inside a
+            ' literal, as in 'O''Brien' or '''', stays as it is.
+            lngNo = InStr(strSQL, "''")
+            While (lngNo <> 0)
+                strWork = Left(strSQL, lngNo - 1)
+                If (Len(strWork) - Len(Replace(strWork, "'", ""))) Mod 2 = 0 And Right(strWork, 1) <> "'" And Mid(strSQL, lngNo + 2, 1) <> "'" Then
+                    strSQL = strWork & "null" & Mid(strSQL, lngNo + 2)
+                End If
+                lngNo = InStr(CInt(lngNo) + 1, strSQL, "''")
             End While
         End If
 

@@ -334,6 +334,13 @@ Public Class ITZPTests
         Assert.Equal("20200501", New ITZP.ClsITZ09B().GetSeireki("200501", EraTable()))
     End Sub
 
+    ' --- ClsITZ09A: SQL の空の文字列 '' を null に置き換えても、ReSNGL で二重にした文字列中の引用符はそのまま ---
+    <Fact>
+    Public Sub SqlNullKeepsADoubledQuoteInsideALiteral()
+        Dim a As New ITZP.ClsITZ09A()
+        Assert.Equal("INSERT INTO T VALUES ('O''Brien', null)", a.ChgSQLNull("INSERT INTO T VALUES ('" & a.ReSNGL("O'Brien") & "', '')", True))
+    End Sub
+
     ' --- ClsITZ014: 設定モードの見本行は整数の列にも入る(入らない値は型の最大値) ---
     Private Shared Sub JobConfigReportIntegerColumn()
         Answer(Function()
