@@ -101,7 +101,13 @@ Partial Public Class ClsITZ09H
                     Case "System.String" '文字列項目
 
                         'データ部編集
-                        wkIntStr = inRow.Item(strColSet.strBindCol)
+                        ' A null X column with a configured default takes the default here; any
+                        ' other null cannot go into the String and is filled by the Catch block.
+                        If IsDBNull(inRow.Item(strColSet.strBindCol)) And strColSet.strType = "X" And Not IsNothing(strColSet.strDefault) Then
+                            wkIntStr = strColSet.strDefault
+                        Else
+                            wkIntStr = inRow.Item(strColSet.strBindCol)
+                        End If
                         Select Case strColSet.strType
                             Case "X"
                                 If IsDBNull(wkIntStr) Then

@@ -279,6 +279,34 @@ Public Class ITZPTests
         Assert.Equal("[ABC D XY  ]", RunInApp(MakeApp(), AddressOf JobFixedRecordIdentAfterColumn))
     End Sub
 
+    ' --- ClsITZ09H: 出荷報告の固定長 (処理区分つき ConvData)。値の無い (Null の) 文字列 X の列は、設定の初期値 (DEFAULT) で書く ---
+    Private Shared Sub JobFixedRecordDefaultOfNullText()
+        Answer(Function()
+                   Dim root As String = CStr(AppDomain.CurrentDomain.GetData("root"))
+                   File.WriteAllText(Path.Combine(root, "conf", "C1", "F03.xml"),
+                       "<F03Configuration>" & Row("LAYOUT", "RECORD", "NAME", "", "F03") & Row("LAYOUT", "RECORD", "LENGTH", "", "10") &
+                       Row("LAYOUT", "RECORD", "IDENT", "", "D") & Row("LAYOUT", "RECORD", "IDTPOS", "", "1") & Row("LAYOUT", "RECORD", "IDTLEN", "", "1") &
+                       Row("LAYOUT", "COL", "C01", "START", "2") & Row("LAYOUT", "COL", "C01", "LENGTH", "3") &
+                       Row("LAYOUT", "COL", "C01", "DATATYPE", "X") & Row("LAYOUT", "COL", "C01", "BINDCOL", "CD") &
+                       Row("LAYOUT", "COL", "C02", "START", "5") & Row("LAYOUT", "COL", "C02", "LENGTH", "4") &
+                       Row("LAYOUT", "COL", "C02", "DATATYPE", "X") & Row("LAYOUT", "COL", "C02", "BINDCOL", "NM") &
+                       Row("LAYOUT", "COL", "C02", "DEFAULT", "ZZ") & "</F03Configuration>")
+                   Dim h As New ITZP.ClsITZ09H(Session(), "F03")
+                   If Not h.GetRecordInf() Then Return "no layout"
+                   Dim dt As New DataTable
+                   dt.Columns.Add("CD", GetType(String))
+                   dt.Columns.Add("NM", GetType(String))
+                   Dim rec As String = Nothing
+                   h.ConvData(dt.Rows.Add("ABC", DBNull.Value), "3", rec)
+                   Return "[" & rec & "]"
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub FixedRecordWritesTheDefaultOfANullTextColumn()
+        Assert.Equal("[DABCZZ    ]", RunInApp(MakeApp(), AddressOf JobFixedRecordDefaultOfNullText))
+    End Sub
+
     ' --- ClsITZ09H: CSV の読込み。長さは空でよく、9S は後ろの符号を読む(符号なしもそのまま) ---
     Private Shared Sub JobCsvRecordTrailingSign()
         Answer(Function()
