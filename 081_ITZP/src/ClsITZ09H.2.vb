@@ -77,13 +77,18 @@ Partial Public Class ClsITZ09H
                 ' CDbl.
                 Select Case objTable.Columns(objCol.strBindCol).DataType.ToString()
 
-                    ' CStr throws on a DBNull value, so a null in a String column never reaches
-                    ' the checks below. It jumps to the Catch block, where strStatic or the
-                    ' current date supplies the value.
+                    ' A null X column with a configured default takes the default. CStr throws on
+                    ' any other DBNull value, so such a null never reaches the checks below. It
+                    ' jumps to the Catch block, where strStatic or the current date supplies the
+                    ' value.
                     Case "System.String"
 
                         '文字列 設定
-                        temp8 = CStr(inRow(objCol.strBindCol))
+                        If IsDBNull(inRow(objCol.strBindCol)) And objCol.strType = "X" And Not IsNothing(objCol.strDefault) Then
+                            temp8 = objCol.strDefault
+                        Else
+                            temp8 = CStr(inRow(objCol.strBindCol))
+                        End If
 
                         '長さフォーマット設定
                         Select Case objCol.strType

@@ -72,10 +72,15 @@ Partial Public Class ClsITZ09H
                 '文字型
                 Select Case dtb1.Columns(colCur.strBindCol).DataType.ToString()
                     Case "System.String"
-                        ' Assigning a DBNull value to the String variable throws, so a null text
-                        ' column goes to the Catch block and is filled there from the fixed value
-                        ' or the current date and time.
-                        strData = inRow.Item(colCur.strBindCol)
+                        ' A null X column with a configured default takes the default. Assigning
+                        ' any other DBNull value to the String variable throws, so such a null
+                        ' goes to the Catch block and is filled there from the fixed value or the
+                        ' current date and time.
+                        If IsDBNull(inRow.Item(colCur.strBindCol)) And colCur.strType = "X" And Not IsNothing(colCur.strDefault) Then
+                            strData = colCur.strDefault
+                        Else
+                            strData = inRow.Item(colCur.strBindCol)
+                        End If
                         '定形フォーマットの内容をチェック
                         Select Case colCur.strType
                             '文字タイトルチェック

@@ -105,10 +105,15 @@ Partial Public Class ClsITZ09H
                 Select Case dtbl.Columns.Item(uCol.strBindCol).DataType.ToString
 
                     Case "System.String"        '   文字列型
-                        ' A DBNull cannot be converted to String, so a null text column raises
-                        ' here. The Catch block then writes it from strStatic or the current
-                        ' date or time, not from the defaults below.
-                        wkWriteValue = inRow.Item(uCol.strBindCol)
+                        ' A null X column with a configured default takes the default. Any other
+                        ' DBNull cannot be converted to String, so such a null raises here. The
+                        ' Catch block then writes it from strStatic or the current date or time,
+                        ' not from the defaults below.
+                        If IsDBNull(inRow.Item(uCol.strBindCol)) And uCol.strType = "X" And Not IsNothing(uCol.strDefault) Then
+                            wkWriteValue = uCol.strDefault
+                        Else
+                            wkWriteValue = inRow.Item(uCol.strBindCol)
+                        End If
 
                         Select Case uCol.strType
 

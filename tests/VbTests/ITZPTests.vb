@@ -296,15 +296,23 @@ Public Class ITZPTests
                    Dim dt As New DataTable
                    dt.Columns.Add("CD", GetType(String))
                    dt.Columns.Add("NM", GetType(String))
+                   Dim r As DataRow = dt.Rows.Add("ABC", DBNull.Value)
                    Dim rec As String = Nothing
-                   h.ConvData(dt.Rows.Add("ABC", DBNull.Value), "3", rec)
-                   Return "[" & rec & "]"
+                   h.ConvData(r, "3", rec)
+                   ' 同じ行を、ほかの ConvData (固定長、訂正ファイルの形) と ConvDataCSV でも
+                   Dim fixedRec As String = Nothing
+                   h.ConvData(r, fixedRec)
+                   Dim vdfRec As String = Nothing
+                   h.ConvData(r, vdfRec, False)
+                   Dim csvRec As String = Nothing
+                   h.ConvDataCSV(r, csvRec)
+                   Return "[" & rec & "][" & fixedRec & "][" & vdfRec & "]" & csvRec
                End Function)
     End Sub
 
     <Fact>
     Public Sub FixedRecordWritesTheDefaultOfANullTextColumn()
-        Assert.Equal("[DABCZZ    ]", RunInApp(MakeApp(), AddressOf JobFixedRecordDefaultOfNullText))
+        Assert.Equal("[DABCZZ    ][DABCZZ    ][ABCZZ     ]""ABC"",""ZZ""", RunInApp(MakeApp(), AddressOf JobFixedRecordDefaultOfNullText))
     End Sub
 
     ' --- ClsITZ09H: CSV の読込み。長さは空でよく、9S は後ろの符号を読む(符号なしもそのまま) ---
