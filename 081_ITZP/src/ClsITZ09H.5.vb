@@ -326,9 +326,14 @@ Partial Public Class ClsITZ09H
                 Else
                     Select Case wDt.Columns(p.strBindCol).DataType.ToString
                         Case Is = "System.String"
-                            ' CStr on a DBNull value throws here too, so a null string column is
-                            ' written by the Catch branch, not by the default handling below.
-                            strIntVal = CStr(inRow.Item(p.strBindCol))
+                            ' A null X column with a configured default takes the default. CStr on
+                            ' any other DBNull value throws here too, so such a null string column
+                            ' is written by the Catch branch, not by the default handling below.
+                            If IsDBNull(inRow.Item(p.strBindCol)) And p.strType = "X" And Not IsNothing(p.strDefault) Then
+                                strIntVal = p.strDefault
+                            Else
+                                strIntVal = CStr(inRow.Item(p.strBindCol))
+                            End If
                             Select Case p.strBindCol
                                 Case Is = "DNM_TANI"
                                     ' The unit is blanked only when HachuKbn is 1 and the

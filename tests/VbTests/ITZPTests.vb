@@ -296,23 +296,26 @@ Public Class ITZPTests
                    Dim dt As New DataTable
                    dt.Columns.Add("CD", GetType(String))
                    dt.Columns.Add("NM", GetType(String))
-                   Dim r As DataRow = dt.Rows.Add("ABC", DBNull.Value)
+                   dt.Columns.Add("DNH_ADD_KBN", GetType(String))
+                   Dim r As DataRow = dt.Rows.Add("ABC", DBNull.Value, DBNull.Value)
                    Dim rec As String = Nothing
                    h.ConvData(r, "3", rec)
-                   ' 同じ行を、ほかの ConvData (固定長、訂正ファイルの形) と ConvDataCSV でも
+                   ' 同じ行を、ほかの ConvData (固定長、訂正ファイルの形、発注の件数つき) と ConvDataCSV でも
                    Dim fixedRec As String = Nothing
                    h.ConvData(r, fixedRec)
                    Dim vdfRec As String = Nothing
                    h.ConvData(r, vdfRec, False)
+                   Dim orderRec As String = Nothing
+                   h.ConvData(r, orderRec, 1, 0, 0, 0, 0, 0, 0, 0, 0)
                    Dim csvRec As String = Nothing
                    h.ConvDataCSV(r, csvRec)
-                   Return "[" & rec & "][" & fixedRec & "][" & vdfRec & "]" & csvRec
+                   Return "[" & rec & "][" & fixedRec & "][" & vdfRec & "][" & orderRec & "]" & csvRec
                End Function)
     End Sub
 
     <Fact>
     Public Sub FixedRecordWritesTheDefaultOfANullTextColumn()
-        Assert.Equal("[DABCZZ    ][DABCZZ    ][ABCZZ     ]""ABC"",""ZZ""", RunInApp(MakeApp(), AddressOf JobFixedRecordDefaultOfNullText))
+        Assert.Equal("[DABCZZ    ][DABCZZ    ][ABCZZ     ][DABCZZ    ]""ABC"",""ZZ""", RunInApp(MakeApp(), AddressOf JobFixedRecordDefaultOfNullText))
     End Sub
 
     ' --- ClsITZ09H: CSV の読込み。長さは空でよく、9S は後ろの符号を読む(符号なしもそのまま) ---
