@@ -403,14 +403,16 @@ Public Class clsInputPriceTag
                     indxErr = False     'フラグを初期化
                     orderErr = False    '秩序エラーフラグ初期化
                     ' Loop rows are written before their basis row. If one fails, the basis row is
-                    ' skipped, but loop rows already written stay in the transaction.
+                    ' skipped, and the loop rows already written for this line are deleted below.
                     Dim drlp() As DataRow = tmpPubDsLoop.Tables(0).Select("PTL_INDEX = '" & dra(i)("PTB_INDEX") & "'")
+                    Dim lpCnt As Integer = 0    '格納した繰返しの件数
                     For j As Integer = 0 To (drlp.Length - 1) Step 1
                         Dim rtn As Integer = engine.executeDataRow(drlp(j))
                         ' executeDataRow returns 0 for stored, 1 for a duplicate, and any other
                         ' value for a failure.
                         If rtn = 0 Then
                             log.DEBUG(j.ToString & "行目：DB格納成功")
+                            lpCnt = j + 1
                             rtbFlg = True      'ロールバックする
                         ElseIf rtn = 1 Then
                             ' i+1 counts stored basis rows, not file lines, because lines skipped
@@ -443,6 +445,19 @@ Public Class clsInputPriceTag
                             Me.ErrAryLst.Add((i + 1).ToString & "行目のデータの格納に失敗しました")
                             Me.ErrAryLst.Add(engine.ERR_MSG)
                         End If
+                    End If
+
+                    '格納できなかった行の繰返しは、格納した分を削除する（基本のない繰返しを残さない）
+                    If indxErr Or orderErr Then
+                        Dim cmd As OleDbCommand = engine.getDBctl().p_oleCon.CreateCommand()
+                        cmd.Transaction = engine.getDBctl().p_oleTrn
+                        cmd.CommandText = "DELETE FROM PRICETAG_LOOP WHERE PTL_INDEX = ? AND PTL_LOOP_NO = ?"
+                        For j As Integer = 0 To lpCnt - 1
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("PTL_INDEX", drlp(j)("PTL_INDEX"))
+                            cmd.Parameters.AddWithValue("PTL_LOOP_NO", drlp(j)("PTL_LOOP_NO"))
+                            cmd.ExecuteNonQuery()
+                        Next
                     End If
 
                     '入力件数カウント

@@ -608,6 +608,28 @@ Public Class PrivoLiaTests
         Assert.Equal(New String() {"PTB_ITEM_CD", "PTB_ITEM_NAME", "PTB_PRICE", "BN01", "BI01", "PN01", "PI01"}, used.ToArray)
     End Sub
 
+    ' 値札の取込 (受信した PTB* ファイル): 繰返しが格納できなかった値札は、先に格納した繰返しも残さない (基本のない繰返しを作らない)
+    <Fact>
+    Public Sub PriceTagImportLeavesNoLoopRowsOfATagThatFailed()
+        Dim info As IT2ShareInfo.clsShareInfo = SampleChain.Start()
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("PRICETAG")
+        Assert.True(eng.engineStart(True))
+        ' 最初の値札 (バーコード 3 回) が受けるインデックスの 2 回目の繰返しが既にある
+        Assert.Equal(0, eng.executeSQL("INSERT INTO PRICETAG_LOOP (PTL_INDEX, PTL_LOOP_NO, PTL_CHAIN_CD, PTL_LOOP_TYPE) VALUES ('70000000000000000001', '0002', '9999', '0')"))
+        Dim recv As String = Path.Combine(info.DIR_WK, "PTB20261201.txt")
+        File.WriteAllText(recv,
+            """CSV2_Detail3"",""CSV2_Detail0"",""001"",""4901234567894"",""りんご"",198,""4901234567894"",""JAN"",""2001"",""ITF"",""2002"",""ITF""" & vbCrLf &
+            """CSV2_Detail1"",""CSV2_Detail0"",""001"",""4901234567917"",""みかん"",298,""4901234567917"",""JAN""" & vbCrLf, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.True(main.DataInputOnlinePriceTag(recv), main.ErrMsg)
+        Assert.Contains("重複", main.ErrMsg)
+        Assert.True(eng.engineStart(True))
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "PRICETAG_LOOP", "SELECT PTL_INDEX, PTL_LOOP_NO FROM PRICETAG_LOOP ORDER BY PTL_INDEX, PTL_LOOP_NO"))
+        Assert.Equal(New String() {"70000000000000000001:0002", "70000000000000000002:0001"},
+                     ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & ":" & r(1).ToString).ToArray)
+    End Sub
+
     ' ---- 038 から開くレイアウト設定画面 ----
 
     ' CSV 取込レイアウト画面: 外した項目を先頭の項目の上にドロップすると先頭に入る (末尾ではない)
