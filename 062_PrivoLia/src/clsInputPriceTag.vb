@@ -308,19 +308,21 @@ Public Class clsInputPriceTag
                         isDbErrLast = False
                         SearchResultLoop = tmpPubDsLoop.Tables(0).Select("PTL_INDEX = '" & SearchResultBasis(i1).Item("PTB_INDEX") & "'")
                         Dim intRet_L As Integer
+                        Dim intLoopStored As Integer = 0    '格納した繰返しの件数
                         For i2 = 0 To SearchResultLoop.Length - 1
                             ' A result of 0 means stored, 1 means duplicate, and any other value
                             ' is a storage error. Loop rows are written before their header row.
                             intRet_L = engine.executeDataRow(SearchResultLoop(i2))
                             If intRet_L = 0 Then
                                 log.DEBUG(i2.ToString & "行目：DB格納成功")
+                                intLoopStored = i2 + 1
                             ElseIf intRet_L = 1 Then
                                 'NG理由が重複の場合
                                 ErrAryLst.Add((i1 + 1).ToString & "行目データは重複しています。繰返し回数" & (i2 + 1).ToString & "個目が重複しています")
                                 isDupLast = True
                                 ' The first failing repeat stops this line's remaining repeats and
-                                ' its header row. Repeats already written for the line are not
-                                ' undone here and are committed at the end.
+                                ' its header row. Repeats already written for the line are deleted
+                                ' below.
                                 Exit For
                             Else
                                 'その他のエラーの場合
@@ -347,6 +349,18 @@ Public Class clsInputPriceTag
                                 ErrAryLst.Add((i1 + 1).ToString & "行目のデータの格納に失敗しました")
                                 ErrAryLst.Add(engine.ERR_MSG)
                             End If
+                        End If
+                        '格納できなかった行の繰返しは、格納した分を削除する（基本のない繰返しを残さない）
+                        If isDupLast Or isDbErrLast Then
+                            Dim cmd As OleDbCommand = engine.getDBctl().p_oleCon.CreateCommand()
+                            cmd.Transaction = engine.getDBctl().p_oleTrn
+                            cmd.CommandText = "DELETE FROM PRICETAG_LOOP WHERE PTL_INDEX = ? AND PTL_LOOP_NO = ?"
+                            For i2 = 0 To intLoopStored - 1
+                                cmd.Parameters.Clear()
+                                cmd.Parameters.AddWithValue("PTL_INDEX", SearchResultLoop(i2).Item("PTL_INDEX"))
+                                cmd.Parameters.AddWithValue("PTL_LOOP_NO", SearchResultLoop(i2).Item("PTL_LOOP_NO"))
+                                cmd.ExecuteNonQuery()
+                            Next i2
                         End If
                         ' This counts every header row that was attempted, whether or not it was
                         ' stored. It is the base for intStoreJudge.
