@@ -149,6 +149,15 @@ Partial Public Class frmMapSetInStruct
       AddHandler Button5.Click, AddressOf Button_Click
       AddHandler Button6.Click, AddressOf Button_Click
       AddHandler Button7.Click, AddressOf Button_Click
+      '画面で直接変えた値も編集中とする
+      For intKey As Integer = 1 To 7
+        AddHandler CType(cllCtl("txtIdent" & intKey.ToString), WeldeVio.IT2EXCtextBox).TextChanged, AddressOf Edit_Changed
+        AddHandler CType(cllCtl("CheckBox" & intKey.ToString), System.Windows.Forms.CheckBox).CheckedChanged, AddressOf Edit_Changed
+      Next
+      AddHandler txtBasicLength.TextChanged, AddressOf Edit_Changed
+      AddHandler txtIdentStart.TextChanged, AddressOf Edit_Changed
+      AddHandler txtIdentLength.TextChanged, AddressOf Edit_Changed
+      AddHandler cboCR.TextChanged, AddressOf Edit_Changed
     Catch ex As Exception
     End Try
   End Function
@@ -245,6 +254,8 @@ Partial Public Class frmMapSetInStruct
         CType(cllCtl("txtlength" & intKey.ToString), WeldeVio.IT2EXCtextBox).MaxValue = txtBasicLength.Text
       Next
 
+      '読み込んだ値のままなので編集中ではない
+      ChangeFlg = False
       setFixInputInfo = True
 
     Catch ex As Exception
@@ -681,12 +692,22 @@ Partial Public Class frmMapSetInStruct
         .ShowDialog()
         .Dispose()
       End With
-      ' This is the only place ChangeFlg is set. The discard prompt on close therefore appears
-      ' only after the layout editor has been opened since the last save.
+      ' ChangeFlg is set here and by Edit_Changed. The discard prompt on close therefore appears
+      ' after the layout editor has been opened or a value edited since the last save or load.
       ChangeFlg = True
     Catch ex As Exception
       MsgBox("画面表示に失敗しました" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Exclamation, Me.Text)
     End Try
+  End Sub
+
+  '***********************************************************************************************
+  '処理概要   ：識別子・使用有無・基本情報の変更イベント
+  '引数       ：
+  '戻り値     ：なし
+  '備考       ：
+  '***********************************************************************************************
+  Private Sub Edit_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ChangeFlg = True
   End Sub
 
 #End Region

@@ -632,6 +632,25 @@ Public Class PrivoLiaTests
 
     ' ---- 038 から開くレイアウト設定画面 ----
 
+    ' 旧レイアウト設定画面 (固定長の入力ファイル構造): 識別子を画面で直接変えて閉じると、破棄してよいかを聞く
+    <Fact>
+    Public Sub FixedInputStructureScreenAsksBeforeDiscardingAnEditedIdentifier()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_MapSetFix.xml"), "<DISP><TITLE><TITLE_NAME>レイアウト設定</TITLE_NAME></TITLE></DISP>")
+        Using frm As New frmMapSetInStruct(info, "ITM")
+            frm.Show()
+            Application.DoEvents()
+            Assert.Empty(answer.Titles)
+            CType(frm.Controls.Find("txtIdent2", True)(0), TextBox).Text = "X"
+            Dim bar As ToolBar = CType(frm.Controls.Find("ToolBar1", True)(0), ToolBar)
+            GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
+            Application.DoEvents()
+            Assert.Equal(1, answer.Titles.Count)
+            Assert.Contains("編集中です", answer.Titles(0))
+        End Using
+    End Sub
+
     ' CSV 取込レイアウト画面: 外した項目を先頭の項目の上にドロップすると先頭に入る (末尾ではない)
     <Fact>
     Public Sub CsvImportMappingScreenDropOnTheFirstItemPutsItFirst()
