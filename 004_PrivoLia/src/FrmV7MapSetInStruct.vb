@@ -170,10 +170,21 @@ Public Class FrmV7MapSetInStruct
             AddHandler Button6.Click, AddressOf Button_Click
             AddHandler Button7.Click, AddressOf Button_Click
 
+            '画面で直接変えた値も編集中とする
+            For i As Integer = 1 To 7
+                AddHandler DirectCast(cllCtl("txtIdent" & i.ToString), WeldeVio.IT2EXCtextBox).TextChanged, AddressOf Edit_Changed
+            Next
+            AddHandler txtBasicLength.TextChanged, AddressOf Edit_Changed
+            AddHandler cboCR.TextChanged, AddressOf Edit_Changed
+
         Catch ex As Exception
         End Try
 
     End Function
+
+    Private Sub Edit_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ChangeFlg = True
+    End Sub
 #End Region
 
 #Region "画面個別処理"
@@ -614,8 +625,8 @@ Public Class FrmV7MapSetInStruct
     Private Function SaveRecordInfo() As Boolean
         Try
             ixml.setSave()
-            ' ChangeFlg is set only after a layout editor closes and cleared here and by a cancel.
-            ' Edits typed on this screen alone do not raise the discard prompt.
+            ' ChangeFlg is set when a layout editor closes or a value is typed on this screen, and
+            ' cleared here and by a cancel.
             ChangeFlg = False
             Return True
         Catch ex As Exception

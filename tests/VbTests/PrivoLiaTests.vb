@@ -651,6 +651,25 @@ Public Class PrivoLiaTests
         End Using
     End Sub
 
+    ' 038 から開く V7 のレイアウト設定画面 (固定長の入力ファイル構造) も同じ: 基本レコード長を直接変えて閉じると聞く
+    <Fact>
+    Public Sub V7FixedInputStructureScreenAsksBeforeDiscardingAnEditedLength()
+        Dim dir As String = NewDir()
+        Dim info As IT2ShareInfo.clsShareInfo = ImportEnv(dir)
+        File.WriteAllText(Path.Combine(info.DIR_CHAIN_XML, "DISP_MapV7SetFix.xml"), "<DISP><TITLE><TITLE_NAME>レイアウト設定</TITLE_NAME></TITLE></DISP>")
+        Using frm As New FrmV7MapSetInStruct(info, "ITM")
+            frm.Show()
+            Application.DoEvents()
+            Assert.Empty(answer.Titles)
+            CType(frm.Controls.Find("txtBasicLength", True)(0), TextBox).Text = "30"
+            Dim bar As ToolBar = CType(frm.Controls.Find("ToolBar1", True)(0), ToolBar)
+            GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
+            Application.DoEvents()
+            Assert.Equal(1, answer.Titles.Count)
+            Assert.Contains("編集中です", answer.Titles(0))
+        End Using
+    End Sub
+
     ' CSV 取込レイアウト画面: 外した項目を先頭の項目の上にドロップすると先頭に入る (末尾ではない)
     <Fact>
     Public Sub CsvImportMappingScreenDropOnTheFirstItemPutsItFirst()
