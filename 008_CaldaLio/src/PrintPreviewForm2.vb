@@ -223,10 +223,10 @@ Public Class clsV7Print
 
                                 '前の余白を反映させるようにする、業務IF帳票で必要か
                                 Try
-                                    Const MILLIMETER As Double = 3.62 '?100分の1インチ
+                                    Const MILLIMETER As Double = 56.7 / 3.93 '100分の1インチ→twip
                                     Dim pm As New PageMargins
-                                    ' Dialog margins are multiplied by 3.62 to get report margins.
-                                    ' For example, a left margin of 100 becomes 362.
+                                    ' Dialog margins (hundredths of an inch) are turned into twips as
+                                    ' value / 3.93 * 56.7. For example, a left margin of 100 becomes 1443.
                                     pm.leftMargin = PrinterSelection.PrintDocument1.DefaultPageSettings.Margins.Left * MILLIMETER
                                     pm.topMargin = PrinterSelection.PrintDocument1.DefaultPageSettings.Margins.Top * MILLIMETER
                                     pm.rightMargin = PrinterSelection.PrintDocument1.DefaultPageSettings.Margins.Right * MILLIMETER

@@ -137,4 +137,75 @@ Public Class CaldaLioTests
         End Using
     End Sub
 
+    ' V7 のプレビューのプリンタ選択: 一時フォルダで動かす CUPS (cupsd) の既定のプリンタ raw を選ぶと、その余白 (1/100 インチ、
+    ' ここでは 1 インチ) を twip でレポートに入れ、mm で保存する
+    <Fact>
+    Public Sub V7PrinterSelectionKeepsThePrinterMarginsInTwips()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Dim cups As String = Path.Combine(dir, "cups")
+        Directory.CreateDirectory(cups)
+        File.WriteAllText(Path.Combine(dir, "R1.rpt"), "R1")
+        Dim gn As New WeldeVio.clsGeneralXml(Path.Combine(dir, "GN.xml"))
+        gn.initWriteXml()
+        gn.setNewData("PRINTSETTING", "R1", "PAPERSIZE", "A4")
+        gn.xmlFileMake()
+        File.WriteAllText(Path.Combine(cups, "cupsd.conf"), "Listen " & cups & "/sock" & vbLf)
+        File.WriteAllText(Path.Combine(cups, "cups-files.conf"), String.Concat({"ServerRoot", "RequestRoot", "TempDir", "CacheDir", "StateDir", "ErrorLog", "AccessLog", "PageLog"}.Select(Function(k) k & " " & cups & If(k.EndsWith("Log"), "/log", "") & vbLf)))
+        File.WriteAllText(Path.Combine(cups, "printers.conf"), "<DefaultPrinter raw>" & vbLf & "DeviceURI file:///dev/null" & vbLf & "State Idle" & vbLf & "Accepting Yes" & vbLf & "</DefaultPrinter>" & vbLf)
+        Dim cupsd As Process = Process.Start("/usr/sbin/cupsd", "-f -c " & cups & "/cupsd.conf -s " & cups & "/cups-files.conf")
+        Do Until File.Exists(Path.Combine(cups, "sock")) OrElse cupsd.WaitForExit(100) : Loop
+        Environment.SetEnvironmentVariable("CUPS_SERVER", Path.Combine(cups, "sock"))
+        ' 印刷の一覧 (Mono が覚えるプリンタ) を他のテストに残さないよう別の AppDomain で、CUPS の接続先はスレッドごとに覚えるので新しいスレッドで動かす
+        Dim dom As AppDomain = AppDomain.CreateDomain("caldalio", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Dim result As String
+        Try
+            dom.SetData("dir", dir)
+            Dim th As New Threading.Thread(Sub() dom.DoCallBack(AddressOf SelectPrinterInV7Preview)) With {.IsBackground = True}
+            th.Start()
+            Assert.True(th.Join(60000), "printer selection did not finish")
+            result = CStr(dom.GetData("result"))
+        Finally
+            Environment.SetEnvironmentVariable("CUPS_SERVER", Nothing)
+            cupsd.Kill() : cupsd.WaitForExit()
+            AppDomain.Unload(dom)
+        End Try
+        Assert.Equal("プリンタ選択:選択されたプリンタ情報で初期化を行います。" & vbCrLf & "設定内容を保存しますか？|1443", result)
+        Dim saved As New WeldeVio.clsGeneralXml(Path.Combine(dir, "GN.xml"))
+        Assert.True(saved.initReadXml())
+        Assert.Equal("25.44974", saved.getValue("PRINTSETTING", "R1", "MARGINL"))
+    End Sub
+
+    ' (別の AppDomain で) 帳票 R1 のプレビューでプリンタ選択を押し、選択画面は OK、確認には「はい」で答えて、出たメッセージと左余白を返す
+    Private Shared Sub SelectPrinterInV7Preview()
+        Dim dir As String = CStr(AppDomain.CurrentDomain.GetData("dir"))
+        Dim shown As New List(Of String)
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                     If TypeOf f Is CaldaLio.clsPrinterSelection AndAlso f.Visible AndAlso f.Tag Is Nothing Then
+                                         f.Tag = "OK"
+                                         Dim ok As Button = CType(f.Controls.Find("Button1", True)(0), Button)
+                                         f.BeginInvoke(New MethodInvoker(AddressOf ok.PerformClick))
+                                     ElseIf f.GetType.Name = "MessageBoxForm" AndAlso f.Tag Is Nothing Then
+                                         f.Tag = "OK"
+                                         Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                         shown.Add(f.Text & ":" & If(fi Is Nothing, "", CStr(fi.GetValue(f))))
+                                         For Each b As Button In f.Controls.OfType(Of Button)()
+                                             If b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK OrElse b.Text = "OK" OrElse b.Text = "Yes" OrElse b.Text.StartsWith("はい") Then b.PerformClick() : Exit For
+                                         Next
+                                     End If
+                                 Next
+                             End Sub
+        Dim ds As New DataSet
+        ds.Tables.Add("T").Columns.Add("A")
+        Using frm As New V7PreviewProbe(ds, Path.Combine(dir, "R1.rpt"), Path.Combine(dir, "GN.xml"), "R1")
+            frm.PrepareReport(True)
+            Dim bar As ToolBar = CType(frm.Controls.Find("ToolBar1", True)(0), ToolBar)
+            tmr.Start()
+            GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(2))})
+            tmr.Dispose()
+            AppDomain.CurrentDomain.SetData("result", String.Join("|", shown) & "|" & frm.Options.PageMargins.leftMargin)
+        End Using
+    End Sub
+
 End Class
