@@ -272,17 +272,17 @@ Public Class clsPrint
                                     Me.crvPrtOpt.PaperSource = objPrSelect.PrintDocument1.DefaultPageSettings.PaperSource.Kind
                                 End If
 
-                                '余白の確認　1/100ミリの為cmに変換するには2.54で割る　更にLrptの場合3.62掛ける
-                                '設定時もVbのMargin指定はシステムの1/100ミリcm単位の為3.62にしている
+                                '余白の確認　1/100インチの為ミリに変換するには3.93で割る　更にLrptの場合56.7掛ける(twip)
+                                '設定時もVbのMargin指定は1/100インチ単位の為 /3.93*56.7 にしている
 
                                 Try
                                     crvPgMargin = New PageMargins
-                                    ' Margins from the printer dialog are multiplied by 3.62, so a
-                                    ' margin of 100 becomes 362 in the report.
-                                    crvPgMargin.leftMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Left * 3.62
-                                    crvPgMargin.topMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Top * 3.62
-                                    crvPgMargin.rightMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Right * 3.62
-                                    crvPgMargin.bottomMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Bottom * 3.62
+                                    ' Margins from the printer dialog (hundredths of an inch) become
+                                    ' twips as value / 3.93 * 56.7, so a margin of 100 becomes 1443.
+                                    crvPgMargin.leftMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Left / 3.93 * 56.7
+                                    crvPgMargin.topMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Top / 3.93 * 56.7
+                                    crvPgMargin.rightMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Right / 3.93 * 56.7
+                                    crvPgMargin.bottomMargin = objPrSelect.PrintDocument1.DefaultPageSettings.Margins.Bottom / 3.93 * 56.7
 
                                     Me.crvPrtOpt.ApplyPageMargins(crvPgMargin)
 
