@@ -975,6 +975,7 @@ lmp_ConOnly02:
             If intLenB > intBaseLen Then
                 '超過した場合は、改行してからデータを設定する
                 If strOld = String.Empty Then
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Return strOld
                 End If
                 strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
