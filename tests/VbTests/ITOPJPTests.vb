@@ -426,4 +426,14 @@ Public Class ITOPJPTests
         Assert.Equal({"ClsITZ014:請求合計リスト", "ClsITZ014:請求明細リスト"}, ITOPTestApp.RunInApp(root, AddressOf JobLists).Split(CChar(vbLf)))
     End Sub
 
+    ' 切り上げ (ClsITOPJP098.RoundUp): 残す桁より下に端数があれば、0.1 に満たなくても一つ上げる
+    <Fact>
+    Public Sub RoundUpRaisesASmallRemainder()
+        Dim roundUp As Reflection.MethodInfo = GetType(ITOPJP.ClsITOPJP098).GetMethod("RoundUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim h As New ITOPJP.ClsITOPJP098()
+        Dim up As Func(Of Decimal, Integer, Decimal) = Function(x, n) CDec(roundUp.Invoke(h, New Object() {x, n}))
+        ' 1.2005 は小数 2 桁で 1.21、1201 は百の位で 1300。割り切れる 1.2 はそのまま
+        Assert.Equal({1.21D, 1300D, 1.2D}, {up(1.2005D, 2), up(1201D, -2), up(1.2D, 1)})
+    End Sub
+
 End Class
