@@ -421,6 +421,7 @@ Public Class ClsITH071
                 intLen = ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
                 If intLen > intBaseLen Then
                     If strOld = String.Empty Then
+                        objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                     Else
                         strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                         objSwriter.WriteLine(strOld)
@@ -443,8 +444,8 @@ Public Class ClsITH071
                     Return strOld
                 End If
             End If
-            ' This is reached only when a length test above found nothing pending; the
-            ' multi-record rules below then decide.
+            ' This is reached only when nothing was pending and the new record, written above,
+            ' passed intBaseLen; the multi-record rules below then leave nothing pending.
             If paraStruct.strMultiRec = "YES" Then
                 If strOldMixed = "NO" Then
                     If strOld <> String.Empty Then

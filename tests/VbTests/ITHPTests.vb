@@ -50,6 +50,20 @@ Public Class ITHPTests
         Assert.Contains("/DDEN00002000 ", IT1PartApp.Run(root, AddressOf JobExport))
     End Sub
 
+    ' 明細出力 (071) の固定長 (LP_WriteRecords): 混在可のレコードは、何も溜まっていなければ基本長ちょうどのものも基本長を越えるもの (基本長で切る) もそれぞれ 1 行に書く
+    Private Shared Sub JobMixedRecordsOfTheBaseLength()
+        IT1PartApp.Answer(Function()
+                              Using f As Form = New ITHP.ClsITH071(IT1PartApp.Session(), New ITHP.ClsITH099)
+                                  Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J"})
+                              End Using
+                          End Function)
+    End Sub
+
+    <Fact>
+    Public Sub MixedRecordsOfTheBaseLengthWithNothingPendingAreWritten()
+        Assert.Equal("ABCD/EFGH/+J", IT1PartApp.Run(IT1PartApp.Make(""), AddressOf JobMixedRecordsOfTheBaseLength))
+    End Sub
+
     ' 明細出力 (071) の固定長 (LP_WriteRecords): 混在不可の複数レコードは、何も溜まっていなければ基本長ちょうどのものも越えるもの (基本長で切る) も 1 行に書き、
     ' 溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMultiRecords()
