@@ -1041,8 +1041,8 @@ LP_END:
                 Select Case ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
                     Case Is > intBaseLen
                         If strOld = String.Empty Then
-                            '複合レコードの場合は、このレコードの長さ>レコード長となることは
-                            '無いため、何もしない。
+                            '何も溜まっていない場合は、このレコードを下の複数レコード判定の後で
+                            '基本長に切って出力する。
                         Else
                             ' 次の段落
                             strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
@@ -1052,8 +1052,8 @@ LP_END:
                         End If
                     Case Is = intBaseLen
                         If strOld = String.Empty Then
-                            '複合レコードの場合は、このレコードの長さ<レコード長となることは
-                            '無いため、何もしない。
+                            '何も溜まっていない場合は、このレコードを下の複数レコード判定の後で
+                            '出力する。
                         Else
                             '区切りの位置となるので出力
                             strOld = strOld + strNew
