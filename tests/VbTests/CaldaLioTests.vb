@@ -149,12 +149,7 @@ Public Class CaldaLioTests
         gn.initWriteXml()
         gn.setNewData("PRINTSETTING", "R1", "PAPERSIZE", "A4")
         gn.xmlFileMake()
-        File.WriteAllText(Path.Combine(cups, "cupsd.conf"), "Listen " & cups & "/sock" & vbLf)
-        File.WriteAllText(Path.Combine(cups, "cups-files.conf"), String.Concat({"ServerRoot", "RequestRoot", "TempDir", "CacheDir", "StateDir", "ErrorLog", "AccessLog", "PageLog"}.Select(Function(k) k & " " & cups & If(k.EndsWith("Log"), "/log", "") & vbLf)))
-        File.WriteAllText(Path.Combine(cups, "printers.conf"), "<DefaultPrinter raw>" & vbLf & "DeviceURI file:///dev/null" & vbLf & "State Idle" & vbLf & "Accepting Yes" & vbLf & "</DefaultPrinter>" & vbLf)
-        Dim cupsd As Process = Process.Start("/usr/sbin/cupsd", "-f -c " & cups & "/cupsd.conf -s " & cups & "/cups-files.conf")
-        Do Until File.Exists(Path.Combine(cups, "sock")) OrElse cupsd.WaitForExit(100) : Loop
-        Environment.SetEnvironmentVariable("CUPS_SERVER", Path.Combine(cups, "sock"))
+        Dim cupsd As Process = ITCPTests.StartPrinter(cups, "")
         ' 印刷の一覧 (Mono が覚えるプリンタ) を他のテストに残さないよう別の AppDomain で、CUPS の接続先はスレッドごとに覚えるので新しいスレッドで動かす
         Dim dom As AppDomain = AppDomain.CreateDomain("caldalio", Nothing, AppDomain.CurrentDomain.SetupInformation)
         Dim result As String

@@ -708,12 +708,7 @@ Public Class ITCPTests
         If printer Then
             Directory.CreateDirectory(cups)
             Directory.CreateDirectory(Path.Combine(root, "print"))
-            File.WriteAllText(Path.Combine(cups, "cupsd.conf"), "Listen " & cups & "/sock" & vbLf & "PreserveJobFiles Yes" & vbLf)
-            File.WriteAllText(Path.Combine(cups, "cups-files.conf"), String.Concat({"ServerRoot", "RequestRoot", "TempDir", "CacheDir", "StateDir", "ErrorLog", "AccessLog", "PageLog"}.Select(Function(k) k & " " & cups & If(k.EndsWith("Log"), "/log", "") & vbLf)))
-            File.WriteAllText(Path.Combine(cups, "printers.conf"), "<DefaultPrinter raw>" & vbLf & "DeviceURI file:///dev/null" & vbLf & "State Idle" & vbLf & "Accepting Yes" & vbLf & "</DefaultPrinter>" & vbLf)
-            cupsd = Process.Start("/usr/sbin/cupsd", "-f -c " & cups & "/cupsd.conf -s " & cups & "/cups-files.conf")
-            Do Until File.Exists(Path.Combine(cups, "sock")) OrElse cupsd.WaitForExit(100) : Loop
-            Environment.SetEnvironmentVariable("CUPS_SERVER", Path.Combine(cups, "sock"))
+            cupsd = StartPrinter(cups, "PreserveJobFiles Yes" & vbLf)
         End If
         Try
             ' 一覧は 1 頁 (1 部)
@@ -727,5 +722,16 @@ Public Class ITCPTests
             If cupsd IsNot Nothing Then cupsd.Kill() : cupsd.WaitForExit()
         End Try
     End Sub
+
+    ' フォルダ cups で cupsd を既定のプリンタ raw と共に起こし、CUPS_SERVER をそのソケットに向ける (cupsd.conf に conf を足す)
+    Friend Shared Function StartPrinter(ByVal cups As String, ByVal conf As String) As Process
+        File.WriteAllText(Path.Combine(cups, "cupsd.conf"), "Listen " & cups & "/sock" & vbLf & conf)
+        File.WriteAllText(Path.Combine(cups, "cups-files.conf"), String.Concat({"ServerRoot", "RequestRoot", "TempDir", "CacheDir", "StateDir", "ErrorLog", "AccessLog", "PageLog"}.Select(Function(k) k & " " & cups & If(k.EndsWith("Log"), "/log", "") & vbLf)))
+        File.WriteAllText(Path.Combine(cups, "printers.conf"), "<DefaultPrinter raw>" & vbLf & "DeviceURI file:///dev/null" & vbLf & "State Idle" & vbLf & "Accepting Yes" & vbLf & "</DefaultPrinter>" & vbLf)
+        Dim cupsd As Process = Process.Start("/usr/sbin/cupsd", "-f -c " & cups & "/cupsd.conf -s " & cups & "/cups-files.conf")
+        Do Until File.Exists(Path.Combine(cups, "sock")) OrElse cupsd.WaitForExit(100) : Loop
+        Environment.SetEnvironmentVariable("CUPS_SERVER", Path.Combine(cups, "sock"))
+        Return cupsd
+    End Function
 
 End Class
