@@ -60,7 +60,7 @@ namespace Privano.Neo.Afp {
           // The name carries the Global prefix, so copies in every session contend for the same
           // mutex. A construction failure is slept off and retried.
           mutex = new Mutex( false, string.Format( @"Global\{0}", gm ) );
-        } catch ( ApplicationException e ) {
+        } catch ( Exception e ) when ( e is ApplicationException || e is UnauthorizedAccessException ) {
           Logging.DebugException( e );
           Logging.Debug( "Fail to get mutex." );
           Thread.Sleep( PROCESS_WATCH_INTERVAL );
