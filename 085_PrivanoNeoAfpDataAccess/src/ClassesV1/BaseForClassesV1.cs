@@ -361,7 +361,7 @@ namespace Privano.Neo.Afp.DataAccess.ClassesV1
     /// 出力データファイルの引数の位置を取得・設定します。
     /// </summary>
     [XmlElement(Type = typeof(int))]
-    [Attributes.IsBinding(true), Attributes.BindingTarget("txtIndexOfInput", Attributes.BindingTypes.Text)]
+    [Attributes.IsBinding(true), Attributes.BindingTarget("txtIndexOfOutput", Attributes.BindingTypes.Text)]
     public int IndexOfOutput
     {
       get
