@@ -307,6 +307,23 @@ namespace CsTests
         }
 
         [Fact]
+        public void TheInformationLineOfAJapaneseNamedFileIsWrittenInShiftJis()
+        {
+            using (var server = new JxServer())
+            using (var box = new JxSandbox())
+            {
+                File.WriteAllText(box.PathOf("s.txt"), "A");
+                Assert.Equal(0, box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("s.txt"), "SJIS", "", false, null, false));
+                string target = Path.Combine(box.Root, "in", "受注.txt");
+                Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.Receive, false, false,
+                    box.PathOf("info.csv"), null, null, null, "R1", "SJIS", target));
+                // the file declared Shift_JIS for the receive information (Receive.receiveInformationFileEncoding)
+                string line = File.ReadAllLines(box.PathOf("info.csv"), Encoding.GetEncoding("Shift_JIS")).Single();
+                Assert.Equal("\"" + target + "\"", line.Split(',')[0]);
+            }
+        }
+
+        [Fact]
         public void TheEngineRunsTheSendOnItsThreadAndClearsTheExclusionFile()
         {
             using (var server = new JxServer())

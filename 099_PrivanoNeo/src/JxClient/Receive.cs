@@ -1560,7 +1560,7 @@ namespace Privano.Neo.JxClient {
 				try {
 					FileInfo file = new FileInfo(this.currentParameter.ReceiveInformationFileName);
 					if (!file.Directory.Exists) {file.Directory.Create();}
-					using (StreamWriter writer = new StreamWriter(this.currentParameter.ReceiveInformationFileName, true))
+					using (StreamWriter writer = new StreamWriter(this.currentParameter.ReceiveInformationFileName, true, this.receiveInformationFileEncoding))
 					{writer.WriteLine(output.ToString());}
 				} catch (Exception ex) {
 					this.putError("20101131", new string[]{ex.Message});
@@ -1575,7 +1575,7 @@ namespace Privano.Neo.JxClient {
 				try {
 					FileInfo file = new FileInfo(this.ReceiveInformationFileName);
 					if (!file.Directory.Exists) {file.Directory.Create();}
-					using (StreamWriter writer = new StreamWriter(this.ReceiveInformationFileName, true))
+					using (StreamWriter writer = new StreamWriter(this.ReceiveInformationFileName, true, this.receiveInformationFileEncoding))
 					{writer.WriteLine(output.ToString());}
 				} catch (Exception ex) {
 					this.putError("20101131", new string[]{ex.Message});
