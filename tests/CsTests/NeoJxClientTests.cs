@@ -112,8 +112,12 @@ namespace CsTests
                 });
             }
             receive.Execute();
+            lastReceive = receive;
             return (int)receive.ReturnCode;
         }
+
+        /// <summary>ReceiveFiles の最後の受信。</summary>
+        private Receive lastReceive;
 
         /// <summary>Program.SubMain が組むとおりに Engine で送ります（排他ファイル、通信スレッド、終了イベント）。</summary>
         public int SendThroughEngine(string url, string dataFile)
@@ -135,13 +139,13 @@ namespace CsTests
         }
 
         /// <summary>-Verbose（Program.SubMain が転送の後に VerboseControl.Print で出すもの）：標準出力に書かれた文。</summary>
-        public string PrintVerbose(Privano.Neo.JxClient.Components.CI.VerboseCandidates verbose)
+        public string PrintVerbose(Privano.Neo.JxClient.Components.CI.VerboseCandidates verbose, bool ofLastReceive = false)
         {
             Logging log = new Logging { ProtcolOrFunction = "JXC", User = "MAKER", RelationID = "2024/01/01 00:00:00.000-MAKER-JXC" };
             TextWriter console = Console.Out;
             StringWriter output = new StringWriter();
             Console.SetOut(output);
-            try { new Privano.Neo.JxClient.Components.CI.VerboseControl(verbose, log, null).Print(); }
+            try { new Privano.Neo.JxClient.Components.CI.VerboseControl(verbose, log, ofLastReceive ? lastReceive : null).Print(); }
             finally { Console.SetOut(console); }
             return output.ToString();
         }
@@ -320,6 +324,11 @@ namespace CsTests
                 // the file declared Shift_JIS for the receive information (Receive.receiveInformationFileEncoding)
                 string line = File.ReadAllLines(box.PathOf("info.csv"), Encoding.GetEncoding("Shift_JIS")).Single();
                 Assert.Equal("\"" + target + "\"", line.Split(',')[0]);
+                // a continuous receive's -Verbose Receive shows its information file as written
+                Assert.Equal(0, box.Jobs.SendFile(server.Url, "MAKER", "SHOP", box.PathOf("s.txt"), "SJIS", "", false, null, false));
+                Assert.Equal(0, box.Jobs.ReceiveFiles(server.Url, "SHOP", "MAKER", Common.SendOrReceive.NewContinuousReceive, false, false,
+                    null, box.PathOf("box.csv"), null, null, "R1", "SJIS", target));
+                Assert.Contains("\"" + target + "\"", box.Jobs.PrintVerbose(Privano.Neo.JxClient.Components.CI.VerboseCandidates.Receive, true));
             }
         }
 

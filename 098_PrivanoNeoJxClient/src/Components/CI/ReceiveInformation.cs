@@ -111,7 +111,7 @@ namespace Privano.Neo.JxClient.Components.CI
 
 			try
 			{
-				using (StreamReader reader = file.OpenText())
+				using (StreamReader reader = new StreamReader(file.FullName, System.Text.Encoding.GetEncoding("Shift_JIS")))
 				{
 					// Looks up the first section with this name. If one already exists from an
 					// earlier call, lines are appended to that one.
