@@ -686,10 +686,10 @@ Partial Public Class ClsITOPJP041
 
 
                    ' Fixed-length records have no separator, so the file is cut into
-                   ' intBaseLen-sized pieces. j starts at 0, so 250 characters with intBaseLen
-                   ' 100 give pieces starting at 1, 101 and 201, a count of 3 with the short tail
-                   ' included.
-                   While j * objITOPJP042.intBaseLen < Len(strData)
+                   ' intBaseLen-sized pieces of Shift_JIS bytes. j starts at 0, so 250 bytes with
+                   ' intBaseLen 100 give pieces starting at 1, 101 and 201, a count of 3 with the
+                   ' short tail included.
+                   While j * objITOPJP042.intBaseLen < ITZ99Z.p_ITZ09A.LenB(strData)
                        ReDim Preserve statusData(j)
                        statusData(j) = ITZ99Z.p_ITZ09A.MidB(strData, j * objITOPJP042.intBaseLen + 1, objITOPJP042.intBaseLen)
                        j += 1

@@ -436,4 +436,26 @@ Public Class ITOPJPTests
         Assert.Equal({1.21D, 1300D, 1.2D}, {up(1.2005D, 2), up(1201D, -2), up(1.2D, 1)})
     End Sub
 
+    ' 送信件数 (041 LPblnUpdCMH): 区切りの無い固定長 (基本長 40 バイト) の送信ファイルを基本長ずつ数え、通信履歴 (送信) の件数にする。
+    ' 全角の名前 (1 文字 2 バイト) を持つレコード 8 件
+    Private Shared Sub JobCountFixedRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim file As String = Path.Combine(ITOPTestApp.Root, "TSKSND.dt0")
+                               IO.File.WriteAllText(file, String.Concat(Enumerable.Repeat("DM請求データ".PadRight(35), 8)), Text.Encoding.GetEncoding("Shift_JIS"))
+                               Dim snd As New ITOPJP.ClsITOPJP042(s, ito) With {.strFileName = file, .intBaseLen = 40, .strIdtLine = String.Empty}
+                               Using frm As New ITOPJP.ClsITOPJP041(s, ito)
+                                   Return frm.LPblnUpdCMH(snd) & "/" & String.Join(",", ITOPTestApp.Rows(s.p_ITZ09D, "SELECT CMH_SR_CNT FROM ITCCMH"))
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub SendCountsFixedRecordsHoldingFullWidthText()
+        Dim sql As String = "INSERT INTO ITCCMH (CMH_ADD_DT,CMH_CMH_NO,CMH_SYA_CD,CMH_TRI_CD,CMH_SR_KBN,CMH_CMP_CD) VALUES ('2026/12/10 09:00:00',1,'8888','V1','2','0000');" & vbLf
+        ' 8 レコード (320 バイト、280 文字) で件数 8
+        Assert.Equal("True/8", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql), AddressOf JobCountFixedRecords))
+    End Sub
+
 End Class
