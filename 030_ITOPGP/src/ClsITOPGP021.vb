@@ -1003,10 +1003,11 @@ Partial Public Class ClsITOPGP021
 		For Each recData In dsTemp.Tables("ITTHPHM").Rows
 
 			' The joined rows come one per return line, ordered by return date, store and slip
-			' number, so the rows of one slip are adjacent. Only the first row of each slip number
-			' writes lines; the rest of that slip's rows are skipped.
-			If Den_no <> recData("HPH_DEN_NO") Then
-				Den_no = recData("HPH_DEN_NO")
+			' number, so the rows of one slip are adjacent. Only the first row of each slip (same
+			' return date, store and slip number) writes lines; the rest of that slip's rows are
+			' skipped.
+			If Den_no <> recData("HPH_HEN_DT") & "/" & recData("HPH_MSE_CD") & "/" & recData("HPH_DEN_NO") Then
+				Den_no = recData("HPH_HEN_DT") & "/" & recData("HPH_MSE_CD") & "/" & recData("HPH_DEN_NO")
 				'抽出条件
 				strWork = "      HPM_SYA_CD = '" & recData("HPH_SYA_CD") & "'"
 				strWork = strWork & "  AND HPM_MSE_CD = '" & recData("HPH_MSE_CD") & "'"

@@ -71,4 +71,24 @@ Public Class ITOPGPTests
         Assert.Equal("MSG データ出力しました" & vbLf, ITBPTests.RunInApp(root, AddressOf JobExportOrderWithoutLines, root))
     End Sub
 
+    ' 返品を選ぶと区分 M の行。同じ返品日に二つの店 (11 と 12) が同じ伝票番号 4567 の返品を出していても、どちらの明細も出る
+    Private Shared Sub JobExportReturnsOfTwoStores()
+        Dim hph As String = "INSERT INTO ITTHPH (HPH_DAT_KBN,HPH_SYA_CD,HPH_MSE_CD,HPH_TRI_CD,HPH_HEN_DT,HPH_DEN_NO,HPH_BUN_CD,HPH_DEN_KBN,HPH_DEN_SYU,HPH_RIYU_CD,HPH_DEL_F) VALUES "
+        Dim hpm As String = "INSERT INTO ITTHPM (HPM_SYA_CD,HPM_MSE_CD,HPM_TRI_CD,HPM_HEN_DT,HPM_DEN_NO,HPM_GYO_NO,HPM_JAN_CD,HPM_SHO_NM,HPM_SHO_KKK,HPM_RTN_SU,HPM_RTN_JURYO,HPM_GEN_TAN,HPM_GEN_GAK) VALUES "
+        ITOP8.Answer(Function(seen) Export(seen, "rbo_Henpin",
+                                           hph & "('1','8888','11','V1',20261203,'4567','7','1','A','01',0)",
+                                           hph & "('1','8888','12','V1',20261203,'4567','7','1','A','01',0)",
+                                           hpm & "('8888','11','V1',20261203,'4567',1,'4901234567894','GOODS','S',2,1,100,200)",
+                                           hpm & "('8888','12','V1',20261203,'4567',1,'4901234567887','GOODS','S',3,1,100,300)"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheReturnsOfTwoStoresWithTheSameSlipNumber()
+        Dim root As String = MakeApp("1")
+        Dim lines As String() = ITBPTests.RunInApp(root, AddressOf JobExportReturnsOfTwoStores, root).Split(CChar(vbLf))
+        ' 行ごとに社・店、伝票番号、商品コード: 店 11 の明細の次に店 12 の明細
+        Assert.Equal({"MSG データ出力しました", "888800011/000004567/4901234567894", "888800012/000004567/4901234567887"},
+                     lines.Select(Function(l) If(l.StartsWith("M "), l.Substring(9, 9) & "/" & l.Substring(54, 9) & "/" & l.Substring(66, 13), l)).ToArray())
+    End Sub
+
 End Class
