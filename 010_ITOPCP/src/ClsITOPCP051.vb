@@ -1112,9 +1112,13 @@ Multi_Shori2:
 
 		'クラス生成
 		If rdoCSV.Checked = True Then
-			' Under CSV only the detail layout is built here. The other layout fields keep
-			' whatever they held before.
+			objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLFH")
+			objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLDH")
+			objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLHO")
 			objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLDM")
+			objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLMO")
+			objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLDT")
+			objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLFT")
 		Else
 			objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FIYRLFH")
 			objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "FIYRLDH")

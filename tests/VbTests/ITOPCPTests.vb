@@ -145,17 +145,44 @@ Public Class ITOPCPTests
                            End Function)
     End Sub
 
-    <Fact>
-    Public Sub ExportWritesTheSlipsOfOneReceive()
+    ' 受信 2 回分 (12 月の D0001、11 月の D0002) の伝票 1 件・明細 1 行ずつ
+    Private Shared Function TwoReceives() As String
         Dim sql As New Text.StringBuilder
         For Each j As String() In {({"'2026/12/10 09:30:00'", "D0001"}), ({"'2026/11/10 08:00:00'", "D0002"})}
             sql.Append("INSERT INTO ITTSKH (SKH_TRI_CD, SKH_KEIJO, SKH_JYU_DT, SKH_DEL_F) VALUES ('V1', '202612', " & j(0) & ", 0);" & vbLf)
             sql.Append("INSERT INTO ITTSKG (SKG_TRI_CD, SKG_KEIJO, SKG_SEI_CD, SKG_MSE_CD, SKG_NOU_DT, SKG_DEN_NO, SKG_DAT_KBN2, SKG_JYU_DT, SKG_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', " & j(0) & ", 0);" & vbLf)
             sql.Append("INSERT INTO ITTSKM (SKM_TRI_CD, SKM_KEIJO, SKM_SEI_CD, SKM_MSE_CD, SKM_NOU_DT, SKM_DEN_NO, SKM_DAT_KBN2, SKM_DEN_GYO, SKM_JAN_CD, SKM_SU, SKM_GEN_TAN, SKM_GEN_KIN, SKM_JYU_DT, SKM_DEL_F) VALUES ('V1', '202612', 'S001', 'M1', 20261201, '" & j(1) & "', '01', '1', '4901', 10, 120, 1200, " & j(0) & ", 0);" & vbLf)
         Next
-        Dim root As String = ITOPTestApp.MakeApp(sql.ToString, "6666")
+        Return sql.ToString
+    End Function
+
+    <Fact>
+    Public Sub ExportWritesTheSlipsOfOneReceive()
+        Dim root As String = ITOPTestApp.MakeApp(TwoReceives(), "6666")
         ' 受信日時の一覧は空行と 2 回分 (新しい順)。古い方 (11 月) を選ぶと、その受信の D0002 だけを 6666 の CIYRLDM (伝票番号・店・納品日・行・JAN・数量・原単価・原価金額) で書く
         Assert.Equal({"3", """DM"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
+    ' CSV のファイル構成 fmt (チェーン chain) で伝票ヘッダ DH も「使用」(識別子 DH) にし、その項目を明細のレイアウト dm と同じにする (dm の DM を DH に)
+    Friend Shared Sub UseCsvSlipHeader(ByVal root As String, ByVal chain As String, ByVal fmt As String, ByVal dm As String)
+        Dim conf As String = Path.Combine(root, "conf", chain)
+        Dim x As XDocument = XDocument.Load(Path.Combine(conf, fmt & ".xml"))
+        For Each c As XElement In x.Root.Elements("Conf").Where(Function(e) e.Element("KEY2").Value = "DH")
+            If c.Element("KEY3").Value = "USAGE" Then c.Element("VALUE").Value = "YES"
+            If c.Element("KEY3").Value = "IDENT" Then c.Element("VALUE").Value = "DH"
+        Next
+        x.Save(Path.Combine(conf, fmt & ".xml"))
+        Dim dh As String = dm.Substring(0, dm.Length - 2) & "DH"
+        File.WriteAllText(Path.Combine(conf, dh & ".xml"), File.ReadAllText(Path.Combine(conf, dm & ".xml")).Replace(dm, dh).Replace(">DM<", ">DH<"))
+    End Sub
+
+    <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        Dim root As String = ITOPTestApp.MakeApp(TwoReceives(), "6666")
+        UseCsvSlipHeader(root, "6666", "CIYFMT", "CIYRLDM")
+        ' 伝票ヘッダ DH も使うレイアウトでの最初の出力: 明細の前に DH を書く
+        Assert.Equal({"3", """DH"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", """DM"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
     ' 固定長の仕入データ (051 の LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
