@@ -1247,10 +1247,16 @@ Public Class ClsITOPEP031
             ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_ファイル構成情報未登録", Me.Text)
             GoTo EXIT_PROC
         Else
-            ' CSV builds only the DM layout object, while FIXED builds all seven. The checks below
-            ' call GetRecordInf on the object of every record whose USAGE is YES.
+            ' CSV and FIXED each build all seven layout objects. The checks below call
+            ' GetRecordInf on the object of every record whose USAGE is YES.
             If rdoCSV.Checked Then
+                objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLFH")
+                objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLDH")
+                objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLHO")
                 objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLDM")
+                objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLMO")
+                objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLDT")
+                objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLFT")
             Else
                 objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FSJRLFH")
                 objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "FSJRLDH")

@@ -283,6 +283,16 @@ Public Class ITOPEPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        Dim root As String = ITOPTestApp.MakeApp("INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_DEL_F,SJH_ADD_DT) VALUES ('8888','M1','V1','D0001',20261205,0,'2026/12/20 09:00:00');" & vbLf &
+                                                 "INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_JAN_CD,SJM_SU,SJM_GEN_GAK,SJM_DEL_F) VALUES ('8888','M1','V1','D0001',1,'4901234567890',10,1200,0);" & vbLf)
+        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CSJFMT", "CSJRLDM")
+        ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
+        Assert.Equal({"""DH"",""D0001"",""4901234567890"",10,1200", """DM"",""D0001"",""4901234567890"",10,1200", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
     ' 固定長の受信データ (031 の LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMixedRecords()
         ITOPTestApp.Answer(Function()
