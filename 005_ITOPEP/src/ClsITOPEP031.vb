@@ -1293,9 +1293,13 @@ Public Class ClsITOPEP031
 
         'レコード定義クラスのインスタンス化
         If rdoCSV.Checked Then
-            ' Only the line layout is built for CSV, so the CSV configuration must leave FH, DH,
-            ' HO, MO, DT and FT unused. A YES there would use an object not built in this run.
+            objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLFH")
+            objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLDH")
+            objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLHO")
             objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLDM")
+            objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLMO")
+            objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLDT")
+            objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CSJRLFT")
         Else
             objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FSJRLFH")
             objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "FSJRLDH")
