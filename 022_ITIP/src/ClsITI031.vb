@@ -1585,7 +1585,13 @@ LP_EndProc:
 
         '設定ファイルヘッダーレコードアクセスクラス生成
         If rdoCSV.Checked Then
+            objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLFH")                    '設定ファイルヘッダーレコードアクセスクラス生成
+            objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLDH")                    '設定ファイル伝票ヘッダーレコードアクセスクラス生成
+            objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLHO")                    '設定ファイル伝票ヘッダーオプションレコードアクセスクラス生成
             objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLDM")                    '設定ファイル伝票明細レコードアクセスクラス生成
+            objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLMO")                    '設定ファイル伝票明細オプションレコードアクセスクラス生成
+            objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLDT")                    '設定ファイル伝票トレーラーレコードアクセスクラス生成
+            objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CIYRLFT")                    '設定ファイルヘッダートレーラーレコードアクセスクラス生成
         Else
             objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FIYRLFH")                    '設定ファイルヘッダーレコードアクセスクラス生成
             objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "FIYRLDH")                    '設定ファイル伝票ヘッダーレコードアクセスクラス生成

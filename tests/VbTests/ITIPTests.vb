@@ -253,6 +253,15 @@ Public Class ITIPTests
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        Dim root As String = MakeApp("3")
+        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CIYFMT", "CIYRLDM")
+        ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
+        Assert.Equal({"""DH"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
+                     ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
+    End Sub
+
     ' 連携データ作成 (ClsITI031) の固定長 (LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMixedRecords()
         ITOPTestApp.Answer(Function()
