@@ -469,7 +469,7 @@ Public Class clsSQLEdit
                 Else
 
                     If strSet = String.Empty Then
-                        strSet = c_SET
+                        strSet = c_SET & c_SPACE
                     Else
                         strSet = strSet & ","
                     End If

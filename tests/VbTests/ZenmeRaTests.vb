@@ -76,4 +76,27 @@ Public Class ZenmeRaTests
         engine.engineStop()
     End Sub
 
+    ' 読み込んだ行の項目を書き換えて DataSet から UPDATE 文を作ると、その値で更新される
+    <Fact>
+    Public Sub UpdateFromDataSetWritesTheEditedRow()
+        Dim ctl As New ZenmeRa.clsDBEngineCtl(Path.Combine(dir, "sysconf.xml"))
+        ctl.setMDBPath(dir)
+        ctl.setSQLPath(dir)
+        Assert.True(ctl.setEngine())
+        Dim engine As ZenmeRa.clsBaseEngine = ctl.getEngine("HISTORY")
+        Assert.True(engine.engineStart())
+        Assert.Equal(0, Insert(engine, "00000000000001", 0, #12/1/2026#))
+
+        Const sel As String = "SELECT PH_NO, PH_PROC_NAME, PH_LEVEL FROM PROC_HISTORY WHERE PH_NO = '00000000000001'"
+        Dim ds As DataSet = Nothing
+        Assert.True(engine.getDataDataSet(ds, "PROC_HISTORY", sel), engine.ERR_MSG)
+        ds.Tables(0).Rows(0)("PH_LEVEL") = 2
+        Assert.Equal(0, engine.executeSQL(New ZenmeRa.clsSQLEdit().makeSelectDs2UpdateSQL(ds, "WHERE PH_NO = '00000000000001'")))
+
+        Dim after As DataSet = Nothing
+        Assert.True(engine.getDataDataSet(after, "PROC_HISTORY", sel), engine.ERR_MSG)
+        Assert.Equal(2, CInt(after.Tables(0).Rows(0)("PH_LEVEL")))
+        engine.engineStop()
+    End Sub
+
 End Class
