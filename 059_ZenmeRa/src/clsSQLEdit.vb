@@ -464,6 +464,7 @@ Public Class clsSQLEdit
             For i = 0 To wTable.Columns.Count - 1
 
                 If IsDBNull(wDr.Item(i)) Then
+                    strSet = If(strSet = String.Empty, c_SET & c_SPACE, strSet & ",") & wTable.Columns.Item(i).ColumnName & "= NULL "
                     Continue For
 
                 Else

@@ -76,7 +76,7 @@ Public Class ZenmeRaTests
         engine.engineStop()
     End Sub
 
-    ' 読み込んだ行の項目を書き換えて DataSet から UPDATE 文を作ると、その値で更新される
+    ' 読み込んだ行の項目を書き換えて DataSet から UPDATE 文を作ると、その値で更新される (空 (NULL) にした項目は NULL で)
     <Fact>
     Public Sub UpdateFromDataSetWritesTheEditedRow()
         Dim ctl As New ZenmeRa.clsDBEngineCtl(Path.Combine(dir, "sysconf.xml"))
@@ -91,11 +91,13 @@ Public Class ZenmeRaTests
         Dim ds As DataSet = Nothing
         Assert.True(engine.getDataDataSet(ds, "PROC_HISTORY", sel), engine.ERR_MSG)
         ds.Tables(0).Rows(0)("PH_LEVEL") = 2
+        ds.Tables(0).Rows(0)("PH_PROC_NAME") = DBNull.Value
         Assert.Equal(0, engine.executeSQL(New ZenmeRa.clsSQLEdit().makeSelectDs2UpdateSQL(ds, "WHERE PH_NO = '00000000000001'")))
 
         Dim after As DataSet = Nothing
         Assert.True(engine.getDataDataSet(after, "PROC_HISTORY", sel), engine.ERR_MSG)
         Assert.Equal(2, CInt(after.Tables(0).Rows(0)("PH_LEVEL")))
+        Assert.Equal(DBNull.Value, after.Tables(0).Rows(0)("PH_PROC_NAME"))
         engine.engineStop()
     End Sub
 
