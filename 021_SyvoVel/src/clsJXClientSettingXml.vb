@@ -219,7 +219,7 @@ Public Class clsJXClientSettingXml
     End Function
     ''' <summary>
     ''' Returns InnerXml, so escaped characters come back escaped, for example "&amp;amp;". The
-    ''' other string getters behave the same way.
+    ''' other string getters behave the same way, except getBasicUser and getBasicPass, which return the text.
     ''' </summary>
     Public Function getProxySrever(ByVal strFilePath As String) As String
         Try
@@ -633,9 +633,9 @@ Public Class clsJXClientSettingXml
             xmlPath = c_BasicCertFlg
             nnBasicSetting.SelectSingleNode(xmlPath).InnerXml = blnBasicUsed.ToString.ToLower
             xmlPath = c_BasicCertUserId
-            nnBasicSetting.SelectSingleNode(xmlPath).InnerXml = strBasicUser
+            nnBasicSetting.SelectSingleNode(xmlPath).InnerText = strBasicUser
             xmlPath = c_BasicCertPassword
-            nnBasicSetting.SelectSingleNode(xmlPath).InnerXml = strBasicPass
+            nnBasicSetting.SelectSingleNode(xmlPath).InnerText = strBasicPass
 
             xmlPath = c_ClientCertFlg
             nnBasicSetting.SelectSingleNode(xmlPath).InnerXml = blnClientCertFlg.ToString.ToLower
@@ -832,7 +832,7 @@ Public Class clsJXClientSettingXml
             If IsNothing(nn) Then
                 Throw New Exception("ユーザ定義ファイルより情報が取得できませんでした。(BasicCertUserId)")
             End If
-            getBasicUser = nn.InnerXml
+            getBasicUser = nn.InnerText
 
         Catch ex As Exception
             Throw ex
@@ -848,7 +848,7 @@ Public Class clsJXClientSettingXml
                 Throw New Exception("ユーザ定義ファイルより情報が取得できませんでした。(BasicCertPassword)")
             End If
 
-            getBasicPass = nn.InnerXml
+            getBasicPass = nn.InnerText
 
         Catch ex As Exception
             Throw ex

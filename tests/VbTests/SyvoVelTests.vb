@@ -57,4 +57,30 @@ Public Class SyvoVelTests
         Assert.Equal("24000", ctl.runSend("401", "401", "01")(0).ResultCode)
     End Sub
 
+    ' 基本認証の ID・パスワードに & や < を含めても保存でき、ファイルには正しい XML として書かれ、そのまま読み戻せる
+    <Fact>
+    Public Sub BasicAuthCredentialsWithAmpersandAndLessThanAreSavedAndReadBack()
+        Dim xmlDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Directory.CreateDirectory(xmlDir)
+        Dim userFile As String = Path.Combine(xmlDir, "COMM_INFO_JXCLIENT.xml")
+        File.WriteAllText(userFile,
+            "<JXClient_Setting><JXClientInfo><UserCode>001</UserCode><JXClientInstallPath /><JXClientSerVerNo>401</JXClientSerVerNo><JXClientPartyNo>401</JXClientPartyNo>" &
+            "<ServerInfo><BasicSetting><ServerCertFlg /><EndPointUri /><ServerMessageUri /><MyMessageUri /><MyCompanyCode /><BasicCertFlg />" &
+            "<BasicCertUserId /><BasicCertPassword /><ClientCertFlg /><ClientCertNo /></BasicSetting></ServerInfo>" &
+            "<PartyInfo><BasicSetting><ServerNo /><PartyCompanyCode /></BasicSetting></PartyInfo></JXClientInfo></JXClient_Setting>")
+        Dim setXml As New SyvoVel.clsJXClientSettingXml(xmlDir, "001", xmlDir)
+        Assert.True(setXml.initXml())
+        Using ans As New DialogAnswerer
+            setXml.setInfo(xmlDir, "https://jx.local/ep", "urn:srv", "S01", "urn:me", "M01", True, "u&1", "p&w<d", False, 0)
+            Assert.Empty(ans.Texts)
+        End Using
+        setXml.settingSave()
+        Assert.Contains("<BasicCertPassword>p&amp;w&lt;d</BasicCertPassword>", File.ReadAllText(userFile))
+
+        Dim again As New SyvoVel.clsJXClientSettingXml(xmlDir, "001", xmlDir)
+        Assert.True(again.initXml())
+        Assert.Equal("u&1", again.getBasicUser())
+        Assert.Equal("p&w<d", again.getBasicPass())
+    End Sub
+
 End Class
