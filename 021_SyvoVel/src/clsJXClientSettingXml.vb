@@ -176,14 +176,14 @@ Public Class clsJXClientSettingXml
             If IsNothing(selectNode) Then
                 Throw New Exception("プロキシ設定情報取得に失敗しました。(ProxyServerUserId)")
             End If
-            selectNode.InnerXml = strProxyUser
+            selectNode.InnerText = strProxyUser
             xmlPath = "/EnvironmentInfo/CommunicationSetting/ProxyServerInfo/ProxyServerPassword"
 
             selectNode = Coparety_XmlDocument.SelectSingleNode(xmlPath)
             If IsNothing(selectNode) Then
                 Throw New Exception("プロキシ設定情報取得に失敗しました。(ProxyServerPassword)")
             End If
-            selectNode.InnerXml = strProxyPass
+            selectNode.InnerText = strProxyPass
             ' Save runs only after all six nodes are found, so a missing node leaves the file
             ' untouched.
             Coparety_XmlDocument.Save(strEnvFilePath)
@@ -219,7 +219,7 @@ Public Class clsJXClientSettingXml
     End Function
     ''' <summary>
     ''' Returns InnerXml, so escaped characters come back escaped, for example "&amp;amp;". The
-    ''' other string getters behave the same way, except getBasicUser and getBasicPass, which return the text.
+    ''' other string getters behave the same way, except getProxyUser, getProxyPass, getBasicUser and getBasicPass, which return the text.
     ''' </summary>
     Public Function getProxySrever(ByVal strFilePath As String) As String
         Try
@@ -295,7 +295,7 @@ Public Class clsJXClientSettingXml
             If IsNothing(selectNode) Then
                 Throw New Exception("プロキシ設定情報取得に失敗しました。(ProxyServerUserId)")
             End If
-            Dim XmlText As String = selectNode.InnerXml
+            Dim XmlText As String = selectNode.InnerText
 
             Return XmlText
 
@@ -315,7 +315,7 @@ Public Class clsJXClientSettingXml
             If IsNothing(selectNode) Then
                 Throw New Exception("プロキシ設定情報取得に失敗しました。(ProxyServerPassword)")
             End If
-            Dim XmlText As String = selectNode.InnerXml
+            Dim XmlText As String = selectNode.InnerText
 
             Return XmlText
 

@@ -57,9 +57,9 @@ Public Class SyvoVelTests
         Assert.Equal("24000", ctl.runSend("401", "401", "01")(0).ResultCode)
     End Sub
 
-    ' 基本認証の ID・パスワードに & や < を含めても保存でき、ファイルには正しい XML として書かれ、そのまま読み戻せる
+    ' 基本認証・プロキシ認証の ID・パスワードに & や < を含めても保存でき、ファイルには正しい XML として書かれ、そのまま読み戻せる
     <Fact>
-    Public Sub BasicAuthCredentialsWithAmpersandAndLessThanAreSavedAndReadBack()
+    Public Sub CredentialsWithAmpersandAndLessThanAreSavedAndReadBack()
         Dim xmlDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
         Directory.CreateDirectory(xmlDir)
         Dim userFile As String = Path.Combine(xmlDir, "COMM_INFO_JXCLIENT.xml")
@@ -81,6 +81,14 @@ Public Class SyvoVelTests
         Assert.True(again.initXml())
         Assert.Equal("u&1", again.getBasicUser())
         Assert.Equal("p&w<d", again.getBasicPass())
+
+        Dim envFile As String = Path.Combine(xmlDir, "Environment.xml")
+        File.WriteAllText(envFile, "<EnvironmentInfo><CommunicationSetting><ProxyServerInfo><ProxyServerFlg /><ProxyServerAddress /><ProxyServerPort />" &
+            "<ProxyServerCertFlg /><ProxyServerUserId /><ProxyServerPassword /></ProxyServerInfo></CommunicationSetting></EnvironmentInfo>")
+        Assert.True(again.setProxy(envFile, True, "proxy.local", "8080", True, "u&1", "p&w<d"))
+        Assert.Contains("<ProxyServerPassword>p&amp;w&lt;d</ProxyServerPassword>", File.ReadAllText(envFile))
+        Assert.Equal("u&1", again.getProxyUser(envFile))
+        Assert.Equal("p&w<d", again.getProxyPass(envFile))
     End Sub
 
 End Class
