@@ -1001,7 +1001,7 @@ Public Class ClsITOPD021
 
         For intRowID = 0 To drOldData.Length - 1
 
-            If drOldData(intRowID).Item("DNM_GEN_TAN") = 0 Then
+            If IsDBNull(drOldData(intRowID).Item("DNM_GEN_TAN")) = False AndAlso drOldData(intRowID).Item("DNM_GEN_TAN") = 0 Then
 
                 MsgBox("送信対象の入荷予定データの中に、原単価０円の明細が存在します。" & vbCrLf & _
                 "原単価０円の明細がある場合、入荷予定データ送信は行うことが出来ません。" & vbCrLf & vbCrLf & _

@@ -143,6 +143,21 @@ Public Class ITOPDPTests
                       "D0001/1/4901234567890/10/10/120/1200", "送信完了しました。"}, res.Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub SendTakesAShippedSlipWithoutLines()
+        Dim root As String = MakeApp("2")
+        ITOPTestApp.Jca(root, "TNYFMT", "TNYSND")
+        ITOPTestApp.OutDb(root)
+        ' 出荷確定済で未送信の伝票がもう 1 つ: 明細の無い D0003 (LEFT JOIN で明細の列は NULL)
+        File.AppendAllText(Path.Combine(root, "mdb", "quateRen.sql"),
+                           "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
+                           "VALUES ('8888','B1','G1','M1','V1',20261210,'D0003',0,20261210,'2026/12/09 10:00:00',0);" & vbLf)
+        Dim res As String() = ITOPTestApp.RunInApp(root, AddressOf JobSend).Split(CChar(vbLf))
+        ' 原単価 0 円の明細ではないので送信は止まらず、D0003 にも送信日時が付く (件数は LEFT JOIN の 2 行)
+        Assert.Equal({"2/2", "D0001/19", "D0002/", "D0003/19"}, res.Skip(1).Take(4))
+        Assert.Equal("送信完了しました。", res.Last())
+    End Sub
+
     ' 納品リスト (041): 選んだ納品日の出荷確定済の伝票をプレビューする。明細の無い伝票も LEFT JOIN で残る
     Private Shared Sub JobDeliveryList()
         ITOPTestApp.Answer(Function()
