@@ -1033,7 +1033,7 @@ Public Class ClsITOPD022
             Case "TAB"
                 Me.objSwriter.NewLine = vbTab
             Case Else
-                Me.strIdtLine = ""
+                Me.objSwriter.NewLine = ""
         End Select
 
         Dim strRec As String = String.Empty   'レコード文字列

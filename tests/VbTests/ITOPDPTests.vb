@@ -82,6 +82,26 @@ Public Class ITOPDPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    ' CNYFMT の行区切り (IDTLINE) が TAB なら各行の後に TAB、区切無 (空) なら何も付けない
+    <Fact>
+    Public Sub ExportEndsTheCsvLinesWithTheSetDelimiter()
+        Dim lines As New List(Of String)
+        For Each idt As String In {"<VALUE>TAB</VALUE>", "<VALUE />"}
+            Dim sql As String = "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
+                                "VALUES ('8888','B1','G1','M1','V1',20261210,'D0001',0,20261210,'2026/12/09 10:00:00',0);" & vbLf
+            For Each gyo As Integer In {1, 2}
+                sql &= "INSERT INTO ITTDNM (DNM_SYA_CD,DNM_BST_CD,DNM_GRP_CD,DNM_MSE_CD,DNM_TRI_CD,DNM_NOU_DT,DNM_DEN_NO,DNM_DEN_EDA,DNM_GYO_NO,DNM_JAN_CD,DNM_SU,DNM_GEN_GAK,DNM_DEL_F) " &
+                       "VALUES ('8888','B1','G1','M1','V1',20261210,'D0001',0," & gyo & ",'490123456789" & gyo & "',10,1200,0);" & vbLf
+            Next
+            Dim root As String = ITOPTestApp.MakeApp(sql)
+            Dim conf As String = Path.Combine(root, "conf", "8888", "CNYFMT.xml")
+            File.WriteAllText(conf, File.ReadAllText(conf).Replace("<KEY2>IDTLINE</KEY2><KEY3 /><VALUE>CRLF</VALUE>", "<KEY2>IDTLINE</KEY2><KEY3 />" & idt))
+            lines.Add(ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf))(1))
+        Next
+        Dim dm As Func(Of Integer, String) = Function(gyo) """DM"",""D0001"",""" & gyo & """,""490123456789" & gyo & """,10,1200"
+        Assert.Equal({dm(1) & vbTab & dm(2) & vbTab, dm(1) & dm(2)}, lines)
+    End Sub
+
     ' 出荷報告送信 (021 → 022 の TNYFMT、JCA 手順): 出荷確定済で未送信の伝票を送り、送信日時を付け、入荷予定 (ITTNYH/NYM) を出力用 DB に作る
     Private Shared Sub JobSend()
         ITOPTestApp.Answer(Function()
