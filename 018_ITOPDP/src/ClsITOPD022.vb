@@ -525,10 +525,10 @@ Public Class ClsITOPD022
                 objSwriter.NewLine = vbLf
             Case "TAB"
                 objSwriter.NewLine = vbTab
-            ' In CSV mode, unknown values only change strIdtLine. The writer keeps its
-            ' default NewLine, Environment.NewLine.
             Case Else
-                strIdtLine = ""
+                ' With no known IDTLINE the separator is empty, so the records follow one
+                ' another without a break.
+                objSwriter.NewLine = ""
         End Select
 
         strSendIf = String.Empty
