@@ -820,7 +820,7 @@ Public Class ClsITOPIP022
             Case "TAB"
                 objSwriter.NewLine = vbTab
             Case Else
-                strIdtLine = ""
+                objSwriter.NewLine = ""
         End Select
 
         Dim strOutData As String = String.Empty

@@ -66,6 +66,18 @@ Public Class ITOPIPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobExport))
     End Sub
 
+    <Fact>
+    Public Sub ExternalLinkWithNoLineDelimiterWritesTheLinesWithoutALineEnd()
+        Dim root As String = ITOPTestApp.MakeApp("", "6666")
+        Dim conf As String = Path.Combine(root, "conf", "6666", "CSYFMT.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
+        x.Save(conf)
+        ' 行区切り (IDTLINE) が区切無 (空): 2 行の明細をつなげて 1 行に書く
+        Assert.Equal("""DM"",""M01"",20261205,""D001"",""01"",""4901234567890"",12""DM"",""M01"",20261205,""D001"",""02"",""4901234567891"",3",
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport))
+    End Sub
+
     ' 明細オプション MO も使う書式 (MO の桁は DM と同じで識別子 MO) でも、個口でない明細 (NHM_KPN_FLG 0) は DM だけで書く
     <Fact>
     Public Sub ExternalLinkWritesEachLineOnceWhenTheOptionRecordIsInUse()
