@@ -736,9 +736,8 @@ EXIT_PROC:
 			Case "TAB"
 				objSwriter.NewLine = vbTab
 			Case Else
-				' For any other value only strIdtLine changes, and the writer keeps its
-				' default line ending.
-				strIdtLine = ""
+				' Any other value writes lines with no separator between them.
+				objSwriter.NewLine = ""
 		End Select
 		strLine = String.Empty
 		'ファイルヘッダー情報At、項目編集処理

@@ -179,6 +179,18 @@ Public Class ITOPBPTests
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
+        Dim root As String = MakeApp("1")
+        Dim conf As String = Path.Combine(root, "conf", "8888", "CJRFMT.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
+        x.Save(conf)
+        ' 行区切り (IDTLINE) が区切無 (空): 2 件の受領をつなげて 1 行に書く
+        Assert.Equal({"MSG データ出力完了しました。", """D0001"",""店1"",1200""D0002"",""店2"",300"},
+                     ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
+    End Sub
+
     ' 連携データ作成: 受領を固定長で (サンプルチェーンの FJRFMT / FJRRLDM: 60 桁の明細 DM に店、納品日、伝票番号、店名、原価合計)
     Private Shared Sub JobExportFixed()
         ITOP8.Answer(Function(seen)
