@@ -479,7 +479,7 @@ Public Class ClsITOPJP051
                 Case "TAB"
                     objSwriter.NewLine = vbTab
                 Case Else
-                    strIdtLine = ""
+                    objSwriter.NewLine = ""
             End Select
 
 

@@ -329,6 +329,16 @@ Public Class ITOPJPTests
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
+        Dim root As String = ITOPTestApp.MakeApp(ConfirmedBills("D0001", "D0002"))
+        Dim conf As String = Path.Combine(root, "conf", "8888", "CSKFMT.xml")
+        File.WriteAllText(conf, File.ReadAllText(conf).Replace("<KEY2>IDTLINE</KEY2><KEY3 /><VALUE>CRLF</VALUE>", "<KEY2>IDTLINE</KEY2><KEY3 /><VALUE />"))
+        ' 行区切り (IDTLINE) が区切無 (空): 2 伝票の明細をつなげて 1 行に書く
+        Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200""DM"",""D0002"",""4901234567894"",10,1200", "データ出力完了しました。"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
+    End Sub
+
     ' 請求データ出力 (051) の固定長 (LP_WriteRecords): 混在可のレコードは、何も溜まっていなければ基本長ちょうどでも書き、
     ' 溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMixedRecords()
