@@ -603,9 +603,15 @@ Partial Public Class ClsITOPF151
             Next
 
             MyRecord = aryCol.Item("DT")
+            If MyRecord.strUsage = "YES" Then
+                objConfDT.ConvData(OBJAPPREC, wData_ou2)
+                wData_ou1 = LP_WriteRecords(wData_ou1, wData_ou2, MyRecord, wPreOpt)
+                wPreOpt = MyRecord.strMixedRec
+            End If
             MyRecord = aryCol.Item("FT")
             If MyRecord.strUsage = "YES" Then
                 ' データ出力 
+                objConfFT.ConvData(OBJAPPREC, wData_ou2)
                 wData_ou1 = LP_WriteRecords(wData_ou1, wData_ou2, MyRecord, wPreOpt)
                 wPreOpt = MyRecord.strMixedRec
             End If

@@ -34,14 +34,14 @@ Public Class ITOPFPTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobLauncherAndMenu))
     End Sub
 
-    ' 出力画面 (051 / 151) で店舗は全店、対象期間は一覧の最後 (先頭は空白)、書式 CSV と保存先を指定して実行し、書いたファイルを返す
-    Friend Shared Function Export(ByVal frm As Form, ByVal file As String, ByVal seen As List(Of String)) As String
+    ' 出力画面 (051 / 151) で店舗は全店、対象期間は一覧の最後 (先頭は空白)、書式 (rdo、既定は CSV) と保存先を指定して実行し、書いたファイルを返す
+    Friend Shared Function Export(ByVal frm As Form, ByVal file As String, ByVal seen As List(Of String), Optional ByVal rdo As String = "rdoCSV") As String
         Dim tmr As Timer = ITOPTestApp.Closer(seen)
         AddHandler Application.ThreadException, Sub(o, e) seen.Add("TEX " & e.Exception.ToString)
         frm.Show()
         Application.DoEvents()
         With CType(frm.Controls.Find("CboKikan", True)(0), ComboBox) : .SelectedIndex = .Items.Count - 1 : End With
-        CType(frm.Controls.Find("rdoCSV", True)(0), RadioButton).Checked = True
+        CType(frm.Controls.Find(rdo, True)(0), RadioButton).Checked = True
         frm.Controls.Find("txtpath", True)(0).Text = file
         CType(frm.Controls.Find("btnSubmit", True)(0), Button).PerformClick()
         tmr.Stop()
@@ -50,21 +50,27 @@ Public Class ITOPFPTests
         Return String.Join(vbLf, IO.File.ReadAllLines(file, Text.Encoding.GetEncoding("Shift_JIS")))
     End Function
 
-    ' 支払データ出力 (151): 受信済みの支払データ (ITTSHH) を CSHFMT の CSV で書く
+    ' 支払データ出力 (151): 受信済みの支払データ (ITTSHH、店 M01 と M02 の 1 件ずつ) を rdo の書式 (CSHFMT の CSV か FSHFMT の固定長) で書く
+    Private Shared Function PaymentExport(ByVal rdo As String) As String
+        Dim ito As ITOP.ClsITO99Z = Nothing
+        Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+        For Each r As String() In {New String() {"M01", "店一", "D0001", "12000"}, New String() {"M02", "店二", "D0002", "3400"}}
+            ito.p_ITZ09D.Execute("INSERT INTO ITTSHH (SHH_SYA_CD, SHH_TRI_CD, SHH_MSE_CD, SHH_MSE_NM, SHH_DEN_NO, SHH_SHR_GAK, SHH_SIME_DT, " &
+                                 "SHH_KIKAN_ST, SHH_KIKAN_ED, SHH_DEL_F) VALUES ('8888', 'V1', '" & r(0) & "', '" & r(1) & "', '" & r(2) & "', " & r(3) &
+                                 ", 20261231, 20261201, 20261231, 0)")
+        Next
+        Dim seen As New List(Of String)
+        Using f As New ITOPFP.ClsITOPF151(s, ito)
+            Return Export(f, Path.Combine(ITOPTestApp.Root(), "pay.csv"), seen, rdo)
+        End Using
+    End Function
+
     Private Shared Sub JobPaymentExport()
-        ITOPTestApp.Answer(Function()
-                               Dim ito As ITOP.ClsITO99Z = Nothing
-                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
-                               For Each r As String() In {New String() {"M01", "店一", "D0001", "12000"}, New String() {"M02", "店二", "D0002", "3400"}}
-                                   ito.p_ITZ09D.Execute("INSERT INTO ITTSHH (SHH_SYA_CD, SHH_TRI_CD, SHH_MSE_CD, SHH_MSE_NM, SHH_DEN_NO, SHH_SHR_GAK, SHH_SIME_DT, " &
-                                                        "SHH_KIKAN_ST, SHH_KIKAN_ED, SHH_DEL_F) VALUES ('8888', 'V1', '" & r(0) & "', '" & r(1) & "', '" & r(2) & "', " & r(3) &
-                                                        ", 20261231, 20261201, 20261231, 0)")
-                               Next
-                               Dim seen As New List(Of String)
-                               Using f As New ITOPFP.ClsITOPF151(s, ito)
-                                   Return Export(f, Path.Combine(ITOPTestApp.Root(), "pay.csv"), seen)
-                               End Using
-                           End Function)
+        ITOPTestApp.Answer(Function() PaymentExport("rdoCSV"))
+    End Sub
+
+    Private Shared Sub JobPaymentExportFixed()
+        ITOPTestApp.Answer(Function() PaymentExport("rdoFixed"))
     End Sub
 
     <Fact>
@@ -72,6 +78,19 @@ Public Class ITOPFPTests
         Dim root As String = MakeScreenApp()
         Assert.Equal("""DM"",""M01"",""D0001"",12000" & vbLf & """DM"",""M02"",""D0002"",3400",
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentFixedExportWritesTheTrailersOfTheLastGroupFromItsRow()
+        ' 固定長 FSHFMT (基本長 14) の明細 DM・伝票トレーラ DT・ファイルトレーラ FT: 識別子、店 4 桁、支払額 8 桁
+        Dim root As String = MakeScreenApp()
+        ITOP8.Fmt(root, "FSHFMT", 14, {"DM", "DT", "FT"})
+        For Each id As String In {"DM", "DT", "FT"}
+            ITOP8.Layout(root, "FSHRL" & id, id, {New String() {"SHH_MSE_CD", "X", "4"}, New String() {"SHH_SHR_GAK", "9", "8"}})
+        Next
+        ' 最後の店 M02 の後にも DT、最後に FT (どちらも最後の行から)
+        Assert.Equal({"DMM01 00012000", "DTM01 00012000", "DMM02 00003400", "DTM02 00003400", "FTM02 00003400"},
+                     ITOPTestApp.RunInApp(root, AddressOf JobPaymentExportFixed).Split(CChar(vbLf)))
     End Sub
 
     ' 支払データ出力 (151) の固定長 (LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
