@@ -976,9 +976,14 @@ LABEL2:
             blnRet = False
             GoTo LABEL_END
         Else
-            ' For CSV only the detail layout object is built.
             If Me.rdoCSV.Checked = True Then
+                objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLFH")
+                objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLDH")
+                objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLHO")
                 objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLDM")
+                objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLMO")
+                objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLDT")
+                objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLFT")
             Else
                 objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FSHRLFH")
                 objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "FSHRLDH")

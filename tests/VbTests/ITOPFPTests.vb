@@ -73,11 +73,40 @@ Public Class ITOPFPTests
         ITOPTestApp.Answer(Function() PaymentExport("rdoFixed"))
     End Sub
 
+    ' 支払データ出力 (151) の CSV: サンプルチェーンの CSHFMT で明細 DM のほかに ids のレコードも「使用」にし (識別子はレコード名、項目は DM と同じ CSHRL<id>)、
+    ' 各レコードのレコード長を recLen にする
+    Private Shared Function PaymentCsvApp(ByVal recLen As String, ByVal ParamArray ids As String()) As String
+        Dim root As String = MakeScreenApp()
+        Dim conf As String = Path.Combine(root, "conf", "8888")
+        Dim x As XDocument = XDocument.Load(Path.Combine(conf, "CSHFMT.xml"))
+        For Each c As XElement In x.Root.Elements("Conf")
+            Dim k3 As String = c.Element("KEY3").Value
+            If k3 = "RECLEN" Then c.Element("VALUE").Value = recLen
+            If ids.Contains(c.Element("KEY2").Value) AndAlso k3 <> "RECLEN" Then c.Element("VALUE").Value = If(k3 = "USAGE", "YES", c.Element("KEY2").Value)
+        Next
+        x.Save(Path.Combine(conf, "CSHFMT.xml"))
+        For Each id As String In ids
+            File.WriteAllText(Path.Combine(conf, "CSHRL" & id & ".xml"), File.ReadAllText(Path.Combine(conf, "CSHRLDM.xml")).Replace("CSHRLDM", "CSHRL" & id).Replace(">DM<", ">" & id & "<"))
+        Next
+        Return root
+    End Function
+
+    Private Shared Function PaymentLine(ByVal id As String, ByVal mse As String) As String
+        Return """" & id & """,""" & mse & """," & If(mse = "M01", """D0001"",12000", """D0002"",3400")
+    End Function
+
     <Fact>
     Public Sub PaymentExportWritesThePaymentRows()
         Dim root As String = MakeScreenApp()
         Assert.Equal("""DM"",""M01"",""D0001"",12000" & vbLf & """DM"",""M02"",""D0002"",3400",
                      ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentCsvExportWritesTheSlipHeaderInUse()
+        ' 伝票ヘッダ DH も使うレイアウト: 店ごとに明細の前に DH を書く
+        Assert.Equal({PaymentLine("DH", "M01"), PaymentLine("DM", "M01"), PaymentLine("DH", "M02"), PaymentLine("DM", "M02")},
+                     ITOPTestApp.RunInApp(PaymentCsvApp("60", "DH"), AddressOf JobPaymentExport).Split(CChar(vbLf)))
     End Sub
 
     <Fact>
