@@ -1242,6 +1242,17 @@ LABEL_END:
                 OBJAPPREC = dr_temp(intRp)
             Next
 
+            MyRecord = aryCol.Item("DT")
+            If MyRecord.strUsage = "YES" Then
+                objConfDT.ConvDataCSV(OBJAPPREC, wData_ou1)
+                objSwriter.WriteLine(wData_ou1)
+            End If
+            MyRecord = aryCol.Item("FT")
+            If MyRecord.strUsage = "YES" Then
+                objConfFT.ConvDataCSV(OBJAPPREC, wData_ou1)
+                objSwriter.WriteLine(wData_ou1)
+            End If
+
             '----- 出力終了 ------------------------------------------------
 
             objSwriter.Close()

@@ -110,6 +110,13 @@ Public Class ITOPFPTests
     End Sub
 
     <Fact>
+    Public Sub PaymentCsvExportWritesTheTrailersOfTheLastGroupToo()
+        ' 店ごとの 2 グループ: どちらの後にも伝票トレーラ DT、最後にファイルトレーラ FT (最後の行から)
+        Assert.Equal({PaymentLine("DM", "M01"), PaymentLine("DT", "M01"), PaymentLine("DM", "M02"), PaymentLine("DT", "M02"), PaymentLine("FT", "M02")},
+                     ITOPTestApp.RunInApp(PaymentCsvApp("60", "DT", "FT"), AddressOf JobPaymentExport).Split(CChar(vbLf)))
+    End Sub
+
+    <Fact>
     Public Sub PaymentFixedExportWritesTheTrailersOfTheLastGroupFromItsRow()
         ' 固定長 FSHFMT (基本長 14) の明細 DM・伝票トレーラ DT・ファイルトレーラ FT: 識別子、店 4 桁、支払額 8 桁
         Dim root As String = MakeScreenApp()
