@@ -145,6 +145,22 @@ Public Class ITOPFPTests
         Assert.Equal("AB  /CDEF/+", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentMixedRecords))
     End Sub
 
+    ' 同じく混在可のレコード: 何も溜まっていなければ、基本長ちょうどのものも基本長を越えるもの (基本長で切る) もそれぞれ 1 行に書く
+    Private Shared Sub JobPaymentMixedRecordsOfTheBaseLength()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITOPFP.ClsITOPF151(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J"})
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentMixedRecordsOfTheBaseLengthWithNothingPendingAreWritten()
+        Assert.Equal("ABCD/EFGH/+J", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentMixedRecordsOfTheBaseLength))
+    End Sub
+
     ' 同じく混在不可の複数レコード: 基本長ちょうどなら 1 行に、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobPaymentMultiRecords()
         ITOPTestApp.Answer(Function()
