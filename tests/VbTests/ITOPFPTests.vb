@@ -209,6 +209,23 @@ Public Class ITOPFPTests
                            End Function)
     End Sub
 
+    ' 請求データ出力 (051) の固定長 (LP_WriteRecords): 混在不可の複数レコードは、何も溜まっていなければ基本長ちょうどのものも越えるもの (基本長で切る) も
+    ' 1 行に書き、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
+    Private Shared Sub JobBillingMultiRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito, "6666")
+                               Using f As Form = New ITOPFP.ClsITOPF051(s, ito)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J", "KLMN"}, True)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub BillingMultiRecordsOfTheBaseLengthAndPastItAreAllWritten()
+        Assert.Equal("ABCD/EFGH/J   /+KLMN", ITOPTestApp.RunInApp(ITOPTestApp.MakeApp("", "6666"), AddressOf JobBillingMultiRecords))
+    End Sub
+
     <Fact>
     Public Sub BillingExportWritesTheBillingRows()
         ' 店・伝票番号・締日・期間・請求額・消費税額 (無い値は空)・店名
