@@ -103,6 +103,12 @@ Public Class ITOPFPTests
     End Sub
 
     <Fact>
+    Public Sub PaymentCsvExportTakesALayoutWithNoRecordLength()
+        ' CSV ではレコード長を使わないので、空のレコード長も通る
+        Assert.Equal(PaymentLine("DM", "M01") & vbLf & PaymentLine("DM", "M02"), ITOPTestApp.RunInApp(PaymentCsvApp(""), AddressOf JobPaymentExport))
+    End Sub
+
+    <Fact>
     Public Sub PaymentCsvExportWritesTheSlipHeaderInUse()
         ' 伝票ヘッダ DH も使うレイアウト: 店ごとに明細の前に DH を書く
         Assert.Equal({PaymentLine("DH", "M01"), PaymentLine("DM", "M01"), PaymentLine("DH", "M02"), PaymentLine("DM", "M02")},
