@@ -835,6 +835,7 @@ Public Class ClsITH072
                     End If
                 End If
             End If
+            If strOld = String.Empty Then objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
         Else
             ' A record that is not mixed but allows several per line uses the same length test,
             ' without looking at what the previous record was.

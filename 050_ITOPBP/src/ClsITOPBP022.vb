@@ -899,6 +899,7 @@ EXIT_PROC:
 							'多数レコード許容するため、さらにもう一度判定
 							GoTo CHECK_MULTI
 						End If
+						objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 					Else
 						'基本レコード長を超える場合は新しいレコードを作る
 						strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)

@@ -167,6 +167,42 @@ Public Class ITOPFPTests
         Assert.Equal("ABCD/EFGH/+J", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentMixedRecordsOfTheBaseLength))
     End Sub
 
+    ' フォームでない同じ書き方の出力クラス o (050 ClsITOPBP022 など) の LP_WriteRecords に、WriteMixedRecords と同じく
+    ' 基本長 4 で records を順に渡し (multi なら混在不可の複数レコードとして)、書いた行を "/" でつなぎ "+" と残りを足して返す
+    Private Shared Function WriteRecordsOf(ByVal o As Object, ByVal records As String(), ByVal multi As Boolean) As String
+        Dim t As Type = o.GetType()
+        Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+        Dim outFile As String = Path.Combine(ITOPTestApp.Root(), t.Name & "mixed.dat")
+        Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", Reflection.BindingFlags.NonPublic)), ValueType)
+        rec.GetType.GetField("strMultiRec").SetValue(rec, If(multi, "YES", "NO"))
+        rec.GetType.GetField("strMixedRec").SetValue(rec, If(multi, "NO", "YES"))
+        t.GetField("intBaseLen", bf).SetValue(o, 4)
+        Dim w As New StreamWriter(outFile, False, Text.Encoding.GetEncoding("Shift_JIS"))
+        t.GetField("objSwriter", bf).SetValue(o, w)
+        Dim pending As String = ""
+        For Each r As String In records
+            pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(o, New Object() {pending, r, rec, If(multi, "NO", "YES")}))
+        Next
+        w.Close()
+        Return File.ReadAllText(outFile, Text.Encoding.GetEncoding("Shift_JIS")).Replace(w.NewLine, "/") & "+" & pending
+    End Function
+
+    ' 同じ書き方の他の部品 (047 ClsITH072 の納品データ、050 ClsITOPBP022 の連携データ) の混在可のレコード: 何も溜まっていなければ基本長を越えるものも 1 行に書く
+    Private Shared Sub JobNearCopyMixedRecordsOfTheBaseLength()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Using f As Form = New ITHP.ClsITH072(s, New ITHP.ClsITH099)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J"}) & "|" & WriteRecordsOf(New ITOPBP.ClsITOPBP022(s), {"ABCD", "EFGHI", "J"}, False)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NearCopyMixedRecordsPastTheBaseLengthWithNothingPendingAreWritten()
+        Assert.Equal("ABCD/EFGH/+J|ABCD/EFGH/+J", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobNearCopyMixedRecordsOfTheBaseLength))
+    End Sub
+
     ' 同じく混在不可の複数レコード: 基本長ちょうどなら 1 行に、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobPaymentMultiRecords()
         ITOPTestApp.Answer(Function()
