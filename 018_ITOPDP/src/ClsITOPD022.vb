@@ -1179,6 +1179,7 @@ Public Class ClsITOPD022
                         strOld = strNew
                         Return strOld
                     End If
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 ElseIf intTmp = intBaseLen Then
                     If strOld <> String.Empty Then
                         strOld = strOld & strNew

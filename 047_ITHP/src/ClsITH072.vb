@@ -849,6 +849,7 @@ Public Class ClsITH072
                         strOld = strNew
                         Return strOld
                     End If
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 ElseIf intCheckLen = intBaseLen Then
                     If strOld <> String.Empty Then
                         strOld = strOld & strNew

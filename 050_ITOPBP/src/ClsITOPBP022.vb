@@ -936,15 +936,14 @@ EXIT_PROC:
 			' The mixed branch also jumps here when the pending text is empty.
 			If paraStruct.strMultiRec = "YES" Then
 CHECK_MULTI:
-				' With empty pending text, a record over the base length is neither kept nor
-				' written here, and one of exactly the base length is written alone.
+				' With empty pending text, a record of the base length or over it is written alone.
 				lngLen = ITZ99Z.p_ITZ09A.LenB(strOld) + ITZ99Z.p_ITZ09A.LenB(strNew)
 				'今回のレコードは混合不許可であるため、
 				'現在のパターンでは多数である場合のみ処理
 				If lngLen > intBaseLen Then
 					'基本レコードの長さを超える
 					If strOld = String.Empty Then
-						'最初でのチェックであれば処理を行わない
+						objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
 						GoTo NOTHING2
 					End If
 					strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)

@@ -1271,6 +1271,8 @@ Public Class ClsITOPD022
                     strOld = ITZ99Z.p_ITZ09A.RPadB(strOld, intBaseLen)
                     objSwriter.WriteLine(strOld)
                     strOld = strNew
+                Else
+                    objSwriter.WriteLine(ITZ99Z.p_ITZ09A.RPadB(strNew, intBaseLen))
                 End If
                 Return strOld
 

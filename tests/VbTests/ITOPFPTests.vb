@@ -203,6 +203,24 @@ Public Class ITOPFPTests
         Assert.Equal("ABCD/EFGH/+J|ABCD/EFGH/+J", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobNearCopyMixedRecordsOfTheBaseLength))
     End Sub
 
+    ' 同じく混在不可の複数レコード (047 ClsITH072、050 ClsITOPBP022、076 ClsITOPD022): 何も溜まっていなければ基本長を越えるものも 1 行に書く
+    Private Shared Sub JobNearCopyMultiRecords()
+        ITOPTestApp.Answer(Function()
+                               Dim ito As ITOP.ClsITO99Z = Nothing
+                               Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
+                               Dim recs As String() = {"ABCD", "EFGHI", "J", "KLMN"}
+                               Using f As Form = New ITHP.ClsITH072(s, New ITHP.ClsITH099)
+                                   Return ITOPTestApp.WriteMixedRecords(f, recs, True) & "|" & WriteRecordsOf(New ITOPBP.ClsITOPBP022(s), recs, True) & "|" &
+                                          WriteRecordsOf(New ITOPDP.ClsITOPD022(s, New ITOPDP.ClsITOPD099), recs, True)
+                               End Using
+                           End Function)
+    End Sub
+
+    <Fact>
+    Public Sub NearCopyMultiRecordsPastTheBaseLengthWithNothingPendingAreWritten()
+        Assert.Equal("ABCD/EFGH/J   /+KLMN|ABCD/EFGH/J   /+KLMN|ABCD/EFGH/J   /+KLMN", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobNearCopyMultiRecords))
+    End Sub
+
     ' 同じく混在不可の複数レコード: 基本長ちょうどなら 1 行に、溜まった分と合わせて越えるなら溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobPaymentMultiRecords()
         ITOPTestApp.Answer(Function()
