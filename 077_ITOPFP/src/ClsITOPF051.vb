@@ -1364,7 +1364,7 @@ LP_END:
                     objSwriter.NewLine = vbTab
 
                 Case Else
-                    strIdtLine = ""
+                    objSwriter.NewLine = ""
 
             End Select
 

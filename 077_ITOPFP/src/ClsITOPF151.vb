@@ -1174,11 +1174,9 @@ LABEL_END:
                     objSwriter.NewLine = vbLf
                 Case "TAB"
                     objSwriter.NewLine = vbTab
-                ' Here any other value changes strIdtLine instead of the writer. The writer
-                ' keeps its default NewLine, so each CSV line still ends with the platform line
-                ' end.
+                ' Any other value (区切無) leaves the lines with no end, as in the fixed-length export.
                 Case Else
-                    strIdtLine = ""
+                    objSwriter.NewLine = ""
             End Select
 
             'ファイルヘッダーの生成

@@ -123,6 +123,15 @@ Public Class ITOPFPTests
     End Sub
 
     <Fact>
+    Public Sub PaymentCsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
+        Dim root As String = MakeScreenApp()
+        Dim conf As String = Path.Combine(root, "conf", "8888", "CSHFMT.xml")
+        File.WriteAllText(conf, File.ReadAllText(conf).Replace("<KEY2>IDTLINE</KEY2><KEY3 /><VALUE>CRLF</VALUE>", "<KEY2>IDTLINE</KEY2><KEY3 /><VALUE />"))
+        ' 行区切り (IDTLINE) が区切無 (空): 2 店の明細をつなげて 1 行に書く
+        Assert.Equal(PaymentLine("DM", "M01") & PaymentLine("DM", "M02"), ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
+    End Sub
+
+    <Fact>
     Public Sub PaymentFixedExportWritesTheTrailersOfTheLastGroupFromItsRow()
         ' 固定長 FSHFMT (基本長 14) の明細 DM・伝票トレーラ DT・ファイルトレーラ FT: 識別子、店 4 桁、支払額 8 桁
         Dim root As String = MakeScreenApp()
@@ -612,6 +621,17 @@ Public Class ITOPFPTests
         ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
         Assert.Equal(BillingLine("DH", "M01") & vbLf & BillingLine("DM", "M01"),
                      ITOPTestApp.RunInApp(BillingCsvApp(BillingRows("M01"), "DH"), AddressOf JobBillingCsv))
+    End Sub
+
+    <Fact>
+    Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
+        Dim root As String = BillingCsvApp(BillingRows("M01", "M02"))
+        Dim conf As String = Path.Combine(root, "conf", "6666", "CSKFMT.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
+        x.Save(conf)
+        ' 行区切り (IDTLINE) が区切無 (空): 2 店の明細をつなげて 1 行に書く
+        Assert.Equal(BillingLine("DM", "M01") & BillingLine("DM", "M02"), ITOPTestApp.RunInApp(root, AddressOf JobBillingCsv))
     End Sub
 
     <Fact>
