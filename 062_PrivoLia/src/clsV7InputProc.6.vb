@@ -680,6 +680,18 @@ LabelEndError2:
                             ClsAutoNum.CutDownAutoNumber(ParentROW) '採番を戻す
                         End If
                     End If
+                    '格納できなかった新しい親の子は、先に格納した分を削除する（親のない子を残さない。更新の失敗はロールバックされる）
+                    If returnProcInt <> 0 AndAlso RelationUsedFlg AndAlso Not normalInputFlg Then
+                        Dim cmd As OleDbCommand = ChildDBE.getDBctl().p_oleCon.CreateCommand()
+                        cmd.Transaction = ChildDBE.getDBctl().p_oleTrn
+                        cmd.CommandText = "DELETE FROM " & ixml.getChildTable() & " WHERE " & ixml.getChildSEQcol() & " = ?"
+                        cmd.Parameters.AddWithValue(ixml.getChildSEQcol(), ParentROW.Item(ixml.getParentSEQCol()))
+                        Dim delCount As Integer = cmd.ExecuteNonQuery()
+                        If InsertChildCount > 0 Then
+                            InsertChildCount -= delCount
+                        End If
+                        ErrChildCount += delCount
+                    End If
                 Else
                     If RelationUsedFlg Then
                         searchChildStr = ixml.getChildSEQcol() & " = '" & ParentROW(ixml.getParentSEQCol()) & "'"
