@@ -999,6 +999,17 @@ Partial Public Class clsV7InputProc
                             Me.ClsAutoNum.CutDownAutoNumber(pRow)
                         End If
                     End If
+
+                    '格納できなかった新しい親の子は、先に格納した分を削除する（親のない子を残さない。更新の失敗はロールバックされる）
+                    If ReValue <> 0 AndAlso Me.RelationUsedFlg = True AndAlso blnUpdateFlg2 = False Then
+                        Dim cmd As OleDbCommand = Me.ChildDBE.getDBctl().p_oleCon.CreateCommand()
+                        cmd.Transaction = Me.ChildDBE.getDBctl().p_oleTrn
+                        cmd.CommandText = "DELETE FROM " & Me.ixml.getChildTable & " WHERE " & Me.ixml.getChildSEQcol & " = ?"
+                        cmd.Parameters.AddWithValue(Me.ixml.getChildSEQcol, pRow.Item(Me.ixml.getParentSEQCol))
+                        Dim delCount As Integer = cmd.ExecuteNonQuery()
+                        If Me.InsertChildCount > 0 Then Me.InsertChildCount -= delCount
+                        Me.ErrChildCount += delCount
+                    End If
                 Else
                     ' A parent that is not stored takes all of its input details with it into
                     ' the error count.

@@ -630,6 +630,33 @@ Public Class PrivoLiaTests
                      ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & ":" & r(1).ToString).ToArray)
     End Sub
 
+    ' 受領の取込 (受信した REC ファイル、コミット種別 1 で一部のエラーはコミット): 伝票が格納できなかったとき、先に格納した明細も残さない (伝票のない明細を作らない)
+    <Fact>
+    Public Sub AcceptImportLeavesNoDetailsOfASlipThatFailed()
+        Dim info As IT2ShareInfo.clsShareInfo = SampleChain.Start()
+        Dim def As String = Path.Combine(info.DIR_CHAIN_XML, "IN_REC_DEF.xml")
+        File.WriteAllText(def, File.ReadAllText(def).Replace("<COMMIT_TYPE>0</COMMIT_TYPE>", "<COMMIT_TYPE>1</COMMIT_TYPE>"))
+        Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("ACCEPTRETURN")
+        Assert.True(eng.engineStart(True))
+        ' 取引番号はチェーンで一つ: 請求取引先 002 の T002 が既にある
+        Assert.Equal(0, eng.executeSQL("CREATE UNIQUE INDEX AL_CHAIN_TRADE ON ACCEPT_LIST (AL_CHAIN_CD, AL_TRADE_NUMBER)"))
+        Assert.Equal(0, eng.executeSQL("INSERT INTO ACCEPT_LIST (AL_INDEX, AL_CHAIN_CD, AL_CLAIM_CD, AL_TRADE_NUMBER) VALUES ('1', '9999', '002', 'T002')"))
+        Dim recv As String = Path.Combine(info.DIR_WK, "REC20261205.csv")
+        File.WriteAllLines(recv, {
+            """001"",""T001"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205,20261205,""1"",""りんご"",10,8,100,800",
+            """001"",""T002"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205,20261205,""1"",""みかん"",5,5,50,250",
+            """001"",""T002"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205,20261205,""2"",""ぶどう"",2,2,300,600"}, SJIS)
+        Dim main As New clsV7InputProcMain(info)
+        Assert.True(main.DataInputOnline(recv), main.ErrMsg)
+        Assert.Contains("2行目のデータは重複しています", main.ErrMsg)
+        Assert.True(eng.engineStart(True))
+        Dim ds As New DataSet
+        Assert.True(eng.getDataDataSet(ds, "ACCEPT_DETAILS", "SELECT AD_TRADE_NUMBER, AD_ITEM_NAME FROM ACCEPT_DETAILS ORDER BY AD_TRADE_NUMBER, AD_LINE_NO"))
+        Assert.Equal(New String() {"T001:りんご"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & ":" & r(1).ToString).ToArray)
+        ' 履歴に書く明細の件数 (格納:エラー): 削除した明細はエラーに数える
+        Assert.Equal("1:2", main.insertChildCount & ":" & main.errChildCount)
+    End Sub
+
     ' ---- 038 から開くレイアウト設定画面 ----
 
     ' 旧レイアウト設定画面 (固定長の入力ファイル構造): 識別子を画面で直接変えて閉じると、破棄してよいかを聞く
