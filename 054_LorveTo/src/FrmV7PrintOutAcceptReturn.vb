@@ -53,6 +53,7 @@ Public Class FrmV7PrintOutAcceptReturn
                 Me.lblMsg.Visible = True
 
         End Select
+        MyBase.OnLoad(e)
     End Sub
 
 #End Region

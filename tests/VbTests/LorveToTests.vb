@@ -428,6 +428,24 @@ Public Class LorveToTests
         End Using
     End Sub
 
+    ' 印刷の条件画面（V7 の受領・返品）は、開くと基底のフォームロードも走り Load を起こす
+    <Fact>
+    Public Sub PrintScreensRunTheBaseFormLoadWhenShown()
+        UsePrintFiles()
+        For Each frm As Form In New Form() {New LorveTo.FrmV7PrintOutAcceptReturn(info)}
+            Using guard As New MsgBoxGuard
+                Dim loaded As Boolean = False
+                AddHandler frm.Load, Sub() loaded = True
+                frm.Show()
+                Application.DoEvents()
+                Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+                Assert.True(loaded, frm.GetType.Name)
+                frm.Close()
+            End Using
+            frm.Dispose()
+        Next
+    End Sub
+
     ' 差異リストの作成（clsDiffPrintDataSet）：プラス/マイナス式の数量をプラスだけにして帳票の表へ写す。
     ' 注残一覧表（clsCYDEVIK_DiffListmakeXsd）は同じ取得をそのまま渡す。回収明細（clsTALNEZA_ReceiptList_makeXSD）
     ' は明細を xsd の表へ写し、xsd のヘッダーの表には最初の行を写す。
