@@ -32,6 +32,7 @@ Public Class FrmV7PrintOutPickAcceptList
     ''' <remarks></remarks>
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         Call InitDisplay()
+        MyBase.OnLoad(e)
     End Sub
 
 #End Region
