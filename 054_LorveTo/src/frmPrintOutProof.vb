@@ -21,6 +21,7 @@ Public Class frmPrintOutProof
 	'================================================================================
 	Protected Overrides Sub OnLoad(ByVal e As EventArgs)
 		InitDisplay()
+		MyBase.OnLoad(e)
 	End Sub
 #End Region
 

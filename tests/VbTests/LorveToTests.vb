@@ -428,11 +428,11 @@ Public Class LorveToTests
         End Using
     End Sub
 
-    ' 印刷の条件画面（V7 の受領・返品、V7 のピッキング検品）は、開くと基底のフォームロードも走り Load を起こす
+    ' 印刷の条件画面（V7 の受領・返品、V7 のピッキング検品、受領・返品のプルーフ）は、開くと基底のフォームロードも走り Load を起こす
     <Fact>
     Public Sub PrintScreensRunTheBaseFormLoadWhenShown()
         UsePrintFiles()
-        For Each frm As Form In New Form() {New LorveTo.FrmV7PrintOutAcceptReturn(info), New LorveTo.FrmV7PrintOutPickAcceptList(info)}
+        For Each frm As Form In New Form() {New LorveTo.FrmV7PrintOutAcceptReturn(info), New LorveTo.FrmV7PrintOutPickAcceptList(info), New LorveTo.frmPrintOutProof(info)}
             Using guard As New MsgBoxGuard
                 Dim loaded As Boolean = False
                 AddHandler frm.Load, Sub() loaded = True
