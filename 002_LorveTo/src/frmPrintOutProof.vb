@@ -41,6 +41,7 @@ Public Class frmPrintOutProof
 
         '初期表示に関する各機能を呼ぶ箇所
         InitDisplay()
+        MyBase.OnLoad(e)
 
     End Sub
 
