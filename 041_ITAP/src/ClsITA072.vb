@@ -1731,7 +1731,12 @@ LP_EXIT:
         '------------------------------------------------------------
         If rdoCSV.Checked = True Then
             objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLFH")
+            objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLDH")
+            objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLHO")
             objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLDM")
+            objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLMO")
+            objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLDT")
+            objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLFT")
         Else
 
             objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FJYRLFH")
@@ -1756,11 +1761,66 @@ LP_EXIT:
                 End If
             End If
 
+            objStruct = aryCol.Item("DH")
+            If objStruct.strUsage = "YES" Then
+                If objConfDH.GetRecordInf = False Then
+                    Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
+                                                  "伝票ヘッダ情報を構成できません", _
+                                                  Me.Text)
+                    blnRet = False
+                    GoTo LP_EXIT
+                End If
+            End If
+
+            objStruct = aryCol.Item("HO")
+            If objStruct.strUsage = "YES" Then
+                If objConfHO.GetRecordInf = False Then
+                    Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
+                                                  "伝票ヘッダオプション情報を構成できません", _
+                                                  Me.Text)
+                    blnRet = False
+                    GoTo LP_EXIT
+                End If
+            End If
+
             objStruct = aryCol.Item("DM")
             If objStruct.strUsage = "YES" Then
                 If objConfDM.GetRecordInf = False Then
                     Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
                                                   "伝票明細情報を構成できません", _
+                                                  Me.Text)
+                    blnRet = False
+                    GoTo LP_EXIT
+                End If
+            End If
+
+            objStruct = aryCol.Item("MO")
+            If objStruct.strUsage = "YES" Then
+                If objConfMO.GetRecordInf = False Then
+                    Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
+                                                  "伝票明細オプション情報を構成できません", _
+                                                  Me.Text)
+                    blnRet = False
+                    GoTo LP_EXIT
+                End If
+            End If
+
+            objStruct = aryCol.Item("DT")
+            If objStruct.strUsage = "YES" Then
+                If objConfDT.GetRecordInf = False Then
+                    Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
+                                                  "伝票トレーラ情報を構成できません", _
+                                                  Me.Text)
+                    blnRet = False
+                    GoTo LP_EXIT
+                End If
+            End If
+
+            objStruct = aryCol.Item("FT")
+            If objStruct.strUsage = "YES" Then
+                If objConfFT.GetRecordInf = False Then
+                    Me.ITZ99Z.p_ITZ09C.ShowMsgBox(91, _
+                                                  "ファイルトレーラ情報を構成できません", _
                                                   Me.Text)
                     blnRet = False
                     GoTo LP_EXIT

@@ -162,15 +162,27 @@ Public Class ITAPTests
                End Function)
     End Sub
 
-    <Fact>
-    Public Sub OrdersOfTheChosenDateAreExportedAsShiftJisCsv()
-        Dim sql As String = File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
+    ' 作成対象日 2024/01/05 の伝票 0000101 (明細 2 行) と 2024/01/04 の伝票 0000102
+    Private Shared Function Orders() As String
+        Return File.ReadAllText(Path.Combine(RepoApp(), "mdb", "quateRen.sql")) & vbLf &
             "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 20240105, 0);" & vbLf &
             "INSERT INTO ITTDNH (DNH_SYA_CD, DNH_TRI_CD, DNH_BST_CD, DNH_GRP_CD, DNH_MSE_CD, DNH_NOU_DT, DNH_DEN_NO, DNH_DEN_EDA, DNH_TNH_DT, DNH_DEL_F) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240107, '0000102', 0, 20240104, 0);" & vbLf &
             "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 2, '4900000000028', 'みかん', 3);" & vbLf &
             "INSERT INTO ITTDNM (DNM_SYA_CD, DNM_TRI_CD, DNM_BST_CD, DNM_GRP_CD, DNM_MSE_CD, DNM_NOU_DT, DNM_DEN_NO, DNM_DEN_EDA, DNM_GYO_NO, DNM_JAN_CD, DNM_SHO_NM, DNM_SU) VALUES ('8888', 'V1', 'B', 'G', 'M', 20240106, '0000101', 0, 1, '4900000000011', 'りんご', 12);"
+    End Function
+
+    <Fact>
+    Public Sub OrdersOfTheChosenDateAreExportedAsShiftJisCsv()
         ' 作成対象日の一覧 (先頭は空欄、新しい日から) と、その日の伝票だけを行番号順に、8888 の CJYRLDM (識別子・店・伝票番号・納品日・行・JAN・商品名・数量) で
-        Assert.Equal(",2024/01/05,2024/01/04|" & OrderCsv.Replace(vbCrLf, "/"), RunInApp(MakeApp(sql), AddressOf JobExport))
+        Assert.Equal(",2024/01/05,2024/01/04|" & OrderCsv.Replace(vbCrLf, "/"), RunInApp(MakeApp(Orders()), AddressOf JobExport))
+    End Sub
+
+    <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        Dim root As String = MakeApp(Orders())
+        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CJYFMT", "CJYRLDM")
+        ' 伝票ヘッダ DH (明細と同じ項目) も使うレイアウトでの最初の出力: 伝票の 1 行目から DH を書いてから明細
+        Assert.Equal(",2024/01/05,2024/01/04|""D"",""M"",""0000101"",20240106,""1"",""4900000000011"",""りんご"",12/" & OrderCsv.Replace(vbCrLf, "/"), RunInApp(root, AddressOf JobExport))
     End Sub
 
     ' 受注データ出力 (072) が書き、受注ファイル取込 (071) が読む CSV
