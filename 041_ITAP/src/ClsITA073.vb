@@ -1655,12 +1655,16 @@ DisplayErr:
                     ITZ99Z.p_ITZ09C.ShowMsgBox(91, "設定ファイル不備_ファイル構成情報未登録", Me.Text)
                     GoTo LP_Exit
                 Else
-                    ' For CSV, only FH and DM get layout objects. CJYFMT therefore has to leave
-                    ' USAGE of DH, HO, MO, DT and FT at something other than YES, because
+                    ' CSV and fixed length each build and load all seven layout objects, because
                     ' CreateSndFileCSV calls the layout object of every record marked YES.
                     If rdoCsv.Checked Then
                         objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLFH")
+                        objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLDH")
+                        objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLHO")
                         objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLDM")
+                        objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLMO")
+                        objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLDT")
+                        objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CJYRLFT")
 
                     Else
                         objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FJYRLFH")
@@ -1681,11 +1685,51 @@ DisplayErr:
                                 GoTo LP_Exit
                             End If
                         End If
+                        recrecord = CType(aryCol("DH"), structRec)
+                        If recrecord.strUsage = "YES" Then
+                            If objConfDH.GetRecordInf() = False Then
+                                '*   SpecificationMSG91
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(91, "伝票ヘッダ情報を構成できません", Me.Text)
+                                GoTo LP_Exit
+                            End If
+                        End If
+                        recrecord = CType(aryCol("HO"), structRec)
+                        If recrecord.strUsage = "YES" Then
+                            If objConfHO.GetRecordInf() = False Then
+                                '*   SpecificationMSG91
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(91, "伝票ヘッダオプション情報を構成できません", Me.Text)
+                                GoTo LP_Exit
+                            End If
+                        End If
                         recrecord = CType(aryCol("DM"), structRec)
                         If recrecord.strUsage = "YES" Then
                             If objConfDM.GetRecordInf() = False Then
                                 '*   SpecificationMSG91
                                 ITZ99Z.p_ITZ09C.ShowMsgBox(91, "伝票明細情報を構成できません", Me.Text)
+                                GoTo LP_Exit
+                            End If
+                        End If
+                        recrecord = CType(aryCol("MO"), structRec)
+                        If recrecord.strUsage = "YES" Then
+                            If objConfMO.GetRecordInf() = False Then
+                                '*   SpecificationMSG91
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(91, "伝票明細オプション情報を構成できません", Me.Text)
+                                GoTo LP_Exit
+                            End If
+                        End If
+                        recrecord = CType(aryCol("DT"), structRec)
+                        If recrecord.strUsage = "YES" Then
+                            If objConfDT.GetRecordInf() = False Then
+                                '*   SpecificationMSG91
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(91, "伝票トレーラ情報を構成できません", Me.Text)
+                                GoTo LP_Exit
+                            End If
+                        End If
+                        recrecord = CType(aryCol("FT"), structRec)
+                        If recrecord.strUsage = "YES" Then
+                            If objConfFT.GetRecordInf() = False Then
+                                '*   SpecificationMSG91
+                                ITZ99Z.p_ITZ09C.ShowMsgBox(91, "ファイルトレーラ情報を構成できません", Me.Text)
                                 GoTo LP_Exit
                             End If
                         End If

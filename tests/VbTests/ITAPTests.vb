@@ -1360,6 +1360,15 @@ Public Class ITAPNskExportTests
                      ITOPTestApp.RunInApp(ITOPTestApp.MakeApp(sql, "7777"), AddressOf JobExport))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        Dim root As String = ITOPTestApp.MakeApp("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);", "7777")
+        ITOPCPTests.UseCsvSlipHeader(root, "7777", "CJYFMT", "CJYRLDM")
+        ' 伝票ヘッダ DH (明細と同じ項目) も使うレイアウトでの最初の出力: 明細の前に DH を書く
+        Assert.Equal("""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""10""|""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""10""|データの取り込みが完了しました。 伝票件数 = 1|データ出力完了しました。",
+                     ITOPTestApp.RunInApp(root, AddressOf JobExport))
+    End Sub
+
     ' 訂正数量 (ITTDSS) のある行の請求金額は 数量 × 請求原単価 を設定の丸め (ROUNDOPERATION 3: 切り上げ) で出し直す。
     ' 割り切れる 3 × 1 = 3 はそのまま 3、端数のある 3 × 10.1 = 30.3 は 31
     <Fact>
