@@ -323,9 +323,8 @@ Public Class ClsITOPBP022
 			blnRet = False
 			GoTo EXIT_PROC
 		End If
-		' The CSV file IDs create only the file header and detail definitions here. Their layouts
-		' must mark DH, HO, MO, DT and FT as not used, because the writers call those objects
-		' whenever usage is YES.
+		' Each file ID, fixed or CSV, creates all seven definitions here, because the checks
+		' below and the writers call those objects whenever usage is YES.
 		Select Case strFileID
 			Case "FJRFMT"
 				objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "FJRRLFH")
@@ -353,13 +352,28 @@ Public Class ClsITOPBP022
 				objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "FSHRLFT")
 			Case "CJRFMT"
 				objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CJRRLFH")
+				objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CJRRLDH")
+				objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CJRRLHO")
 				objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CJRRLDM")
+				objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CJRRLMO")
+				objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CJRRLDT")
+				objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CJRRLFT")
 			Case "CHPFMT"
 				objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CHPRLFH")
+				objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CHPRLDH")
+				objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CHPRLHO")
 				objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CHPRLDM")
+				objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CHPRLMO")
+				objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CHPRLDT")
+				objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CHPRLFT")
 			Case "CSHFMT"
 				objConfFH = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLFH")
+				objConfDH = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLDH")
+				objConfHO = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLHO")
 				objConfDM = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLDM")
+				objConfMO = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLMO")
+				objConfDT = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLDT")
+				objConfFT = New ITZP.ClsITZ09H(ITZ99Z, "CSHRLFT")
 		End Select
 
 		'ファイルヘッダー情報のチェック

@@ -180,6 +180,15 @@ Public Class ITOPBPTests
     End Sub
 
     <Fact>
+    Public Sub CsvExportWritesTheSlipHeaderInUse()
+        Dim root As String = MakeApp("1")
+        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CJRFMT", "CJRRLDM")
+        ' 伝票ヘッダ DH (明細と同じ項目) も使うレイアウト: 伝票ごとに明細の前に DH を書く
+        Assert.Equal({"MSG データ出力完了しました。", """D0001"",""店1"",1200", """D0001"",""店1"",1200", """D0002"",""店2"",300", """D0002"",""店2"",300"},
+                     ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
+    End Sub
+
+    <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = MakeApp("1")
         Dim conf As String = Path.Combine(root, "conf", "8888", "CJRFMT.xml")
