@@ -1617,6 +1617,17 @@ Public Class clsInputProc
 
                         ErrAryLst.Add(ParentDBE.ERR_MSG)
                     End If
+
+                    '格納できなかった新しい親の子は、先に格納した分を削除する（親のない子を残さない。更新の失敗はロールバックされる）
+                    If ObjCount <> 0 AndAlso RelationUsedFlg = True AndAlso hasCommon = False Then
+                        Dim cmd As OleDbCommand = ChildDBE.getDBctl().p_oleCon.CreateCommand()
+                        cmd.Transaction = ChildDBE.getDBctl().p_oleTrn
+                        cmd.CommandText = "DELETE FROM " & ixml.getChildTable & " WHERE " & ixml.getChildSEQcol & " = ?"
+                        cmd.Parameters.AddWithValue(ixml.getChildSEQcol, ParentRows(Idx).Item(ixml.getParentSEQCol))
+                        Dim delCount As Integer = cmd.ExecuteNonQuery()
+                        InsertChildCount -= delCount
+                        ErrChildCount += delCount
+                    End If
                 Else
                     If RelationUsedFlg = True Then
                         ' Children of a parent that is not written are not stored. They are moved

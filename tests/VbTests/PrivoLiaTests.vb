@@ -631,9 +631,12 @@ Public Class PrivoLiaTests
     End Sub
 
     ' 受領の取込 (受信した REC ファイル、コミット種別 1 で一部のエラーはコミット): 伝票が格納できなかったとき、先に格納した明細も残さない (伝票のない明細を作らない)
-    <Fact>
-    Public Sub AcceptImportLeavesNoDetailsOfASlipThatFailed()
-        Dim info As IT2ShareInfo.clsShareInfo = SampleChain.Start()
+    ' V7 のチェーン (clsV7InputProcMain) と V7 でないチェーン (clsInputProcMain、062 の clsInputProc)
+    <Theory>
+    <InlineData(7)>
+    <InlineData(1)>
+    Public Sub AcceptImportLeavesNoDetailsOfASlipThatFailed(ByVal bms As Integer)
+        Dim info As IT2ShareInfo.clsShareInfo = SampleChain.Start(bms)
         Dim def As String = Path.Combine(info.DIR_CHAIN_XML, "IN_REC_DEF.xml")
         File.WriteAllText(def, File.ReadAllText(def).Replace("<COMMIT_TYPE>0</COMMIT_TYPE>", "<COMMIT_TYPE>1</COMMIT_TYPE>"))
         Dim eng As ZenmeRa.clsBaseEngine = info.DBECTL.getEngine("ACCEPTRETURN")
@@ -646,7 +649,8 @@ Public Class PrivoLiaTests
             """001"",""T001"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205,20261205,""1"",""りんご"",10,8,100,800",
             """001"",""T002"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205,20261205,""1"",""みかん"",5,5,50,250",
             """001"",""T002"",""P1"",""B1"",""S1"",""F1"",""本店"",20261205,20261205,""2"",""ぶどう"",2,2,300,600"}, SJIS)
-        Dim main As New clsV7InputProcMain(info)
+        Dim main As Object = If(bms = 7, CObj(New clsV7InputProcMain(info)),
+            New clsInputProcMain(info.DBECTL, info.CHAIN_CODE, info.USER_CODE, info.DIR_CHAIN_XML, CType(info.HISTORY_OBJECT, IT2History.clsRegistHistory)))
         Assert.True(main.DataInputOnline(recv), main.ErrMsg)
         Assert.Contains("2行目のデータは重複しています", main.ErrMsg)
         Assert.True(eng.engineStart(True))
