@@ -1479,6 +1479,16 @@ Public Class clsInputProc
                         ErrParentCount += 1
                         ErrAryLst.Add(ParentDBE.ERR_MSG)
                     End If
+                    '格納できなかった新しい親の子は、先に格納した分を削除する（親のない子を残さない。更新の失敗はロールバックされる）
+                    If reSult <> 0 AndAlso RelationUsedFlg AndAlso Not UpdateFlag Then
+                        Dim cmd As OleDbCommand = ChildDBE.getDBctl().p_oleCon.CreateCommand()
+                        cmd.Transaction = ChildDBE.getDBctl().p_oleTrn
+                        cmd.CommandText = "DELETE FROM " & ixml.getChildTable & " WHERE " & ixml.getChildSEQcol & " = ?"
+                        cmd.Parameters.AddWithValue(ixml.getChildSEQcol, ParentDr(ParentCount).Item(ixml.getParentSEQCol))
+                        Dim delCount As Integer = cmd.ExecuteNonQuery()
+                        InsertChildCount -= delCount
+                        ErrChildCount += delCount
+                    End If
                 Else
                     If RelationUsedFlg Then
                         '既存データがSuccess=Falseの場合データセットは作られないのでChildのチェックもなし
