@@ -16,6 +16,7 @@ Public Class FrmV7PrintOutWeekOrderPlanList
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
 
         InitDisplay()
+        MyBase.OnLoad(e)
 
     End Sub
 

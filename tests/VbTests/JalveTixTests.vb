@@ -32,9 +32,12 @@ Public Class JalveTixTests
                              Return True
                          End Function
             Dim screen As Object = frm
+            Dim loaded As Boolean = False
+            AddHandler frm.Load, Sub() loaded = True
             frm.Show()
             Application.DoEvents()
             Assert.Empty(ans.Texts)
+            Assert.True(loaded)
             ToolTest.Ctl(Of TextBox)(frm, "txtWhere1").Text = "20261202"
             ToolTest.Ctl(Of TextBox)(frm, "txtWhere2").Text = "20261202"
             screen.outPint(1)
