@@ -21,6 +21,7 @@ Partial Public Class FrmPrintOutDeliveryList
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         Call InitDisplay()
+        MyBase.OnLoad(e)
     End Sub
 
     Public Overrides Function makeXsdDs(ByRef printProc As SelsaRex.clsPrintOutProc) As Boolean

@@ -35,6 +35,7 @@ Public Class FrmPrintOutOrderList
     ''' </FUNCTION> ''' --------------
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         Call InitDisplay()
+        MyBase.OnLoad(e)
     End Sub
 #End Region
 

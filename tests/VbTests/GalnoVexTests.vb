@@ -617,9 +617,12 @@ Public Class GalnoVexTests
                              End Sub
         Using guard As New MsgBoxGuard, frm As Form = New IT2DLLctl.clsDLLcontrol(info).getMenuForm(menuNo)
             Dim screen As Object = frm
+            Dim loaded As Boolean = False
+            AddHandler frm.Load, Sub() loaded = True
             frm.Show()
             Application.DoEvents()
             Assert.True(guard.Shown.Count = 0, String.Join("|", guard.Shown))
+            Assert.True(loaded)
             Ctl(Of TextBox)(frm, "txtWhere1").Text = "20261201"
             Ctl(Of TextBox)(frm, "txtWhere2").Text = "20261231"
             Ctl(Of RadioButton)(frm, "rdoNew").Checked = onlyNew
