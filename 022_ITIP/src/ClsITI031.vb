@@ -1746,9 +1746,8 @@ LP_EndProc:
             '桁数設定    ( 行区切で設定する改行コードに応じて、性能設計書の記録様式を変更する )
             '------------------------------------------------------------------------------------------------
             Select Case strIdtLine                                              '行区切で条件分岐
-                ' For unlisted values only strIdtLine changes here. NewLine keeps the
-                ' StreamWriter default, Environment.NewLine, so CSV records then end in CRLF on
-                ' Windows.
+                ' Any other value (区切無) makes NewLine empty, so the CSV records follow each
+                ' other with no line end, as in the fixed-length writer.
                 Case "CRLF"
                     objSwriter.NewLine = ControlChars.CrLf
                 Case "CR"
@@ -1758,7 +1757,7 @@ LP_EndProc:
                 Case "TAB"
                     objSwriter.NewLine = ControlChars.Tab
                 Case Else
-                    strIdtLine = ""
+                    objSwriter.NewLine = ""
             End Select
 
             'レコードデータ初期化

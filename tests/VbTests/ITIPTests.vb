@@ -262,6 +262,18 @@ Public Class ITIPTests
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
+        Dim root As String = MakeApp("3")
+        Dim conf As String = Path.Combine(root, "conf", "8888", "CIYFMT.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
+        x.Save(conf)
+        ' 行区切り (IDTLINE) が区切無 (空): 2 行の明細をつなげて 1 行に書く
+        Assert.Equal({"""DM"",""DEN00001"",""01"",""4901234567890"",10,1200""DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
+                     ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
+    End Sub
+
     ' 連携データ作成 (ClsITI031) の固定長 (LP_WriteRecords): 混在可のレコードが溜まった分と合わせて基本長を越えるなら、溜まった分を書いて新しいレコードを残す
     Private Shared Sub JobMixedRecords()
         ITOPTestApp.Answer(Function()
