@@ -1101,8 +1101,8 @@ LP_EXIT:
         ' Set at the start of every output run.
         Me.datEnd = Now()
 
-        ' Here only CRLF, CR, LF and TAB change the writer. For any other value, the writer
-        ' keeps its default NewLine, which is CRLF on Windows.
+        ' The IDTLINE value picks the record separator. With any other value (区切無), NewLine is
+        ' empty and records follow each other with no separator.
         Select Case Me.strIdtLine
             Case "CRLF"
                 objSwriter.NewLine = vbCrLf
@@ -1113,7 +1113,7 @@ LP_EXIT:
             Case "TAB"
                 objSwriter.NewLine = vbTab
             Case Else
-                Me.strIdtLine = ""
+                objSwriter.NewLine = ""
         End Select
 
         strRecord = String.Empty

@@ -1288,7 +1288,7 @@ DisplayErr:
             Case "TAB"
                 objSwriter.NewLine = vbTab
             Case Else
-                strIdtLine = ""
+                objSwriter.NewLine = ""
         End Select
 
         strOutPut = String.Empty
