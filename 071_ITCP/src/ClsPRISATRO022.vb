@@ -897,7 +897,7 @@ LP_GetConfigInfo_Err:
             Case "TAB"
                 objSwriter.NewLine = vbTab
             Case Else
-                strIdtLine = ""
+                objSwriter.NewLine = ""
         End Select
 
         Dim strCsvBuf As String = String.Empty

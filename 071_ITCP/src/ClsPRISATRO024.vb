@@ -1141,7 +1141,7 @@ LP_End:
             Case "TAB"
                 objSwriter.NewLine = vbTab
             Case Else
-                strIdtLine = String.Empty
+                objSwriter.NewLine = String.Empty
         End Select
 
         strRecData = String.Empty

@@ -309,6 +309,21 @@ Public Class ITCPTests
         Assert.Equal("""0000601"",1500/""01"",""A001"",12/""02"",""A002"",3/", ITBPTests.RunInApp(root, AddressOf JobExport, root))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
+        Dim root As String = MakeApp("3")
+        Dim conf As String = Path.Combine(root, "conf/8888/CSYFMT.xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
+        x.Save(conf)
+        Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '0000601', '1'"
+        File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
+            "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES (" & key & ", '2024/01/07 10:00:00', 20240107, 1500, 0);" & vbLf &
+            "INSERT INTO ITTSSM (SSM_SYA_CD, SSM_TRI_CD, SSM_BST_CD, SSM_SEI_CD, SSM_MSE_CD, SSM_NOU_DT, SSM_DEN_NO, SSM_REN_NO, SSM_GYO_NO, SSM_SHO_CD, SSM_JAN_CD, SSM_SU) VALUES (" & key & ", '01', 'A001', 'J001', 12);")
+        ' 行区切り (IDTLINE) が区切無 (空): 見出しと明細をつなげて 1 行に書く
+        Assert.Equal("""0000601"",1500""01"",""A001"",12", ITBPTests.RunInApp(root, AddressOf JobExport, root))
+    End Sub
+
     ' 同じ出力で、メッセージには OK で答え、その文を後ろに足す
     Private Shared Sub JobExportAnswered()
         Dim seen As New List(Of String)
