@@ -877,7 +877,7 @@ LP_END:
             Case "TAB"
                 objSwriter.NewLine = vbTab
             Case Else
-                strIdtLine = ""
+                objSwriter.NewLine = ""
         End Select
 
         '発注データのヘッダーを書き込む
