@@ -790,10 +790,9 @@ lblExit:
                 Me.objSwriter.NewLine = vbLf
             Case "TAB"
                 Me.objSwriter.NewLine = vbTab
-            ' For unknown values only strIdtLine changes. NewLine keeps the StreamWriter
-            ' default, Environment.NewLine.
+            ' Any other value (区切無) leaves the lines with no end, as in the fixed-length writer.
             Case Else
-                Me.strIdtLine = ""
+                Me.objSwriter.NewLine = ""
         End Select
         strData = String.Empty
 
