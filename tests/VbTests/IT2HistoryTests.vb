@@ -42,14 +42,7 @@ Public Class IT2HistoryTests
     ' 履歴を開き直した書き手（同じプロセスの二つ目）が前の書き手と同じ秒に入出力履歴を書いても、番号は重ならず二行とも残る
     <Fact>
     Public Sub ReopenedWriterInTheSameSecondGivesTheInOutHistoryANewNumber()
-        Dim mdb As String = Path.Combine(Path.GetTempPath(), "history_" & Guid.NewGuid.ToString("N"), "mdb")
-        Directory.CreateDirectory(mdb)
-        Dim repo As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(repo, "app", "mdb", "IT2history.sql"))
-            repo = Path.GetDirectoryName(repo.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        File.Copy(Path.Combine(repo, "app", "mdb", "IT2history.sql"), Path.Combine(mdb, "IT2history.sql"))
-        Dim db As New TelteVik.clsdbctl(Path.Combine(mdb, "IT2history.mdb"))
+        Dim db As New TelteVik.clsdbctl(ToolTest.NewDb(ToolTest.NewTempDir("history"), "IT2history.mdb", "IT2history.sql"))
         Assert.True(db.DBOpen())
         Dim first, second As String
         Using ans As New DialogAnswerer()

@@ -180,7 +180,7 @@ Public Class ITAPTests
     <Fact>
     Public Sub CsvExportWritesTheSlipHeaderInUse()
         Dim root As String = MakeApp(Orders())
-        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CJYFMT", "CJYRLDM")
+        ITOPCPTests.UseCsvRecords(root, "8888", "CJYFMT", "CJYRLDM", "DH")
         ' 伝票ヘッダ DH (明細と同じ項目) も使うレイアウトでの最初の出力: 伝票の 1 行目から DH を書いてから明細
         Assert.Equal(",2024/01/05,2024/01/04|""D"",""M"",""0000101"",20240106,""1"",""4900000000011"",""りんご"",12/" & OrderCsv.Replace(vbCrLf, "/"), RunInApp(root, AddressOf JobExport))
     End Sub
@@ -188,10 +188,7 @@ Public Class ITAPTests
     <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = MakeApp(Orders())
-        Dim conf As String = Path.Combine(root, "conf", "8888", "CJYFMT.xml")
-        Dim x As XDocument = XDocument.Load(conf)
-        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
-        x.Save(conf)
+        ITOPTestApp.LineDelimiter(root, "8888", "CJYFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 2 行の明細をつなげて 1 行に書く
         Assert.Equal(",2024/01/05,2024/01/04|" & OrderCsv.Replace(vbCrLf, ""), RunInApp(root, AddressOf JobExport))
     End Sub
@@ -1374,7 +1371,7 @@ Public Class ITAPNskExportTests
     <Fact>
     Public Sub CsvExportWritesTheSlipHeaderInUse()
         Dim root As String = ITOPTestApp.MakeApp("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);", "7777")
-        ITOPCPTests.UseCsvSlipHeader(root, "7777", "CJYFMT", "CJYRLDM")
+        ITOPCPTests.UseCsvRecords(root, "7777", "CJYFMT", "CJYRLDM", "DH")
         ' 伝票ヘッダ DH (明細と同じ項目) も使うレイアウトでの最初の出力: 明細の前に DH を書く
         Assert.Equal("""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""10""|""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""10""|データの取り込みが完了しました。 伝票件数 = 1|データ出力完了しました。",
                      ITOPTestApp.RunInApp(root, AddressOf JobExport))
@@ -1383,11 +1380,8 @@ Public Class ITAPNskExportTests
     <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = ITOPTestApp.MakeApp("INSERT INTO ITMTRI (TRI_SYA_CD, TRI_TRI_CD, TRI_TRI_NM, TRI_DEL_F) VALUES ('7777', 'V1', '取引先', 0);", "7777")
-        ITOPCPTests.UseCsvSlipHeader(root, "7777", "CJYFMT", "CJYRLDM")
-        Dim conf As String = Path.Combine(root, "conf", "7777", "CJYFMT.xml")
-        Dim x As XDocument = XDocument.Load(conf)
-        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
-        x.Save(conf)
+        ITOPCPTests.UseCsvRecords(root, "7777", "CJYFMT", "CJYRLDM", "DH")
+        ITOPTestApp.LineDelimiter(root, "7777", "CJYFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 伝票ヘッダ DH と明細をつなげて 1 行に書く
         Assert.Equal("""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""10""""D"",""000000420"",""0000000001"",""M001"",20261201,1,""S1"",""10""|データの取り込みが完了しました。 伝票件数 = 1|データ出力完了しました。",
                      ITOPTestApp.RunInApp(root, AddressOf JobExport))

@@ -312,10 +312,7 @@ Public Class ITCPTests
     <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = MakeApp("3")
-        Dim conf As String = Path.Combine(root, "conf/8888/CSYFMT.xml")
-        Dim x As XDocument = XDocument.Load(conf)
-        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
-        x.Save(conf)
+        ITOPTestApp.LineDelimiter(root, "8888", "CSYFMT", "")
         Dim key As String = "'8888', 'V1', 'B', 'S', 'M', 20240106, '0000601', '1'"
         File.AppendAllText(Path.Combine(root, "mdb/quateRen.sql"), vbLf &
             "INSERT INTO ITTSSH (SSH_SYA_CD, SSH_TRI_CD, SSH_BST_CD, SSH_SEI_CD, SSH_MSE_CD, SSH_NOU_DT, SSH_DEN_NO, SSH_REN_NO, SSH_SHS_DT, SSH_SHU_DT, SSH_NGK_GOU, SSH_DEL_F) VALUES (" & key & ", '2024/01/07 10:00:00', 20240107, 1500, 0);" & vbLf &

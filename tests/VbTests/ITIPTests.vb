@@ -256,7 +256,7 @@ Public Class ITIPTests
     <Fact>
     Public Sub CsvExportWritesTheSlipHeaderInUse()
         Dim root As String = MakeApp("3")
-        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CIYFMT", "CIYRLDM")
+        ITOPCPTests.UseCsvRecords(root, "8888", "CIYFMT", "CIYRLDM", "DH")
         ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
         Assert.Equal({"""DH"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""01"",""4901234567890"",10,1200", """DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))
@@ -265,10 +265,7 @@ Public Class ITIPTests
     <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = MakeApp("3")
-        Dim conf As String = Path.Combine(root, "conf", "8888", "CIYFMT.xml")
-        Dim x As XDocument = XDocument.Load(conf)
-        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
-        x.Save(conf)
+        ITOPTestApp.LineDelimiter(root, "8888", "CIYFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 2 行の明細をつなげて 1 行に書く
         Assert.Equal({"""DM"",""DEN00001"",""01"",""4901234567890"",10,1200""DM"",""DEN00001"",""02"",""4901234567891"",3,360"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, Path.Combine(root, "wk/link.csv")).Split(CChar(vbLf)))

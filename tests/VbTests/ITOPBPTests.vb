@@ -182,7 +182,7 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub CsvExportWritesTheSlipHeaderInUse()
         Dim root As String = MakeApp("1")
-        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CJRFMT", "CJRRLDM")
+        ITOPCPTests.UseCsvRecords(root, "8888", "CJRFMT", "CJRRLDM", "DH")
         ' 伝票ヘッダ DH (明細と同じ項目) も使うレイアウト: 伝票ごとに明細の前に DH を書く
         Assert.Equal({"MSG データ出力完了しました。", """D0001"",""店1"",1200", """D0001"",""店1"",1200", """D0002"",""店2"",300", """D0002"",""店2"",300"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))
@@ -191,10 +191,7 @@ Public Class ITOPBPTests
     <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = MakeApp("1")
-        Dim conf As String = Path.Combine(root, "conf", "8888", "CJRFMT.xml")
-        Dim x As XDocument = XDocument.Load(conf)
-        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
-        x.Save(conf)
+        ITOPTestApp.LineDelimiter(root, "8888", "CJRFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 2 件の受領をつなげて 1 行に書く
         Assert.Equal({"MSG データ出力完了しました。", """D0001"",""店1"",1200""D0002"",""店2"",300"},
                      ITBPTests.RunInApp(root, AddressOf JobExport, root).Split(CChar(vbLf)))

@@ -163,23 +163,25 @@ Public Class ITOPCPTests
         Assert.Equal({"3", """DM"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
-    ' CSV のファイル構成 fmt (チェーン chain) で伝票ヘッダ DH も「使用」(識別子 DH) にし、その項目を明細のレイアウト dm と同じにする (dm の DM を DH に)
-    Friend Shared Sub UseCsvSlipHeader(ByVal root As String, ByVal chain As String, ByVal fmt As String, ByVal dm As String)
+    ' CSV のファイル構成 fmt (チェーン chain) で ids のレコード (伝票ヘッダ DH など) も「使用」(識別子はレコード名) にし、その項目を明細のレイアウト dm と同じにする (dm の DM を各 id に)
+    Friend Shared Sub UseCsvRecords(ByVal root As String, ByVal chain As String, ByVal fmt As String, ByVal dm As String, ByVal ParamArray ids As String())
         Dim conf As String = Path.Combine(root, "conf", chain)
         Dim x As XDocument = XDocument.Load(Path.Combine(conf, fmt & ".xml"))
-        For Each c As XElement In x.Root.Elements("Conf").Where(Function(e) e.Element("KEY2").Value = "DH")
+        For Each c As XElement In x.Root.Elements("Conf").Where(Function(e) ids.Contains(e.Element("KEY2").Value))
             If c.Element("KEY3").Value = "USAGE" Then c.Element("VALUE").Value = "YES"
-            If c.Element("KEY3").Value = "IDENT" Then c.Element("VALUE").Value = "DH"
+            If c.Element("KEY3").Value = "IDENT" Then c.Element("VALUE").Value = c.Element("KEY2").Value
         Next
         x.Save(Path.Combine(conf, fmt & ".xml"))
-        Dim dh As String = dm.Substring(0, dm.Length - 2) & "DH"
-        File.WriteAllText(Path.Combine(conf, dh & ".xml"), File.ReadAllText(Path.Combine(conf, dm & ".xml")).Replace(dm, dh).Replace(">DM<", ">DH<"))
+        For Each id As String In ids
+            Dim rl As String = dm.Substring(0, dm.Length - 2) & id
+            File.WriteAllText(Path.Combine(conf, rl & ".xml"), File.ReadAllText(Path.Combine(conf, dm & ".xml")).Replace(dm, rl).Replace(">DM<", ">" & id & "<"))
+        Next
     End Sub
 
     <Fact>
     Public Sub CsvExportWritesTheSlipHeaderInUse()
         Dim root As String = ITOPTestApp.MakeApp(TwoReceives(), "6666")
-        UseCsvSlipHeader(root, "6666", "CIYFMT", "CIYRLDM")
+        UseCsvRecords(root, "6666", "CIYFMT", "CIYRLDM", "DH")
         ' 伝票ヘッダ DH も使うレイアウトでの最初の出力: 明細の前に DH を書く
         Assert.Equal({"3", """DH"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", """DM"",""D0002"",""M1"",20261201,1,""4901"",10,120,1200", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))

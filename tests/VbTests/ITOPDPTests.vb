@@ -86,7 +86,7 @@ Public Class ITOPDPTests
     <Fact>
     Public Sub ExportEndsTheCsvLinesWithTheSetDelimiter()
         Dim lines As New List(Of String)
-        For Each idt As String In {"<VALUE>TAB</VALUE>", "<VALUE />"}
+        For Each idt As String In {"TAB", ""}
             Dim sql As String = "INSERT INTO ITTDNH (DNH_SYA_CD,DNH_BST_CD,DNH_GRP_CD,DNH_MSE_CD,DNH_TRI_CD,DNH_NOU_DT,DNH_DEN_NO,DNH_DEN_EDA,DNH_TNH_DT,DNH_SHK_DT,DNH_DEL_F) " &
                                 "VALUES ('8888','B1','G1','M1','V1',20261210,'D0001',0,20261210,'2026/12/09 10:00:00',0);" & vbLf
             For Each gyo As Integer In {1, 2}
@@ -94,8 +94,7 @@ Public Class ITOPDPTests
                        "VALUES ('8888','B1','G1','M1','V1',20261210,'D0001',0," & gyo & ",'490123456789" & gyo & "',10,1200,0);" & vbLf
             Next
             Dim root As String = ITOPTestApp.MakeApp(sql)
-            Dim conf As String = Path.Combine(root, "conf", "8888", "CNYFMT.xml")
-            File.WriteAllText(conf, File.ReadAllText(conf).Replace("<KEY2>IDTLINE</KEY2><KEY3 /><VALUE>CRLF</VALUE>", "<KEY2>IDTLINE</KEY2><KEY3 />" & idt))
+            ITOPTestApp.LineDelimiter(root, "8888", "CNYFMT", idt)
             lines.Add(ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf))(1))
         Next
         Dim dm As Func(Of Integer, String) = Function(gyo) """DM"",""D0001"",""" & gyo & """,""490123456789" & gyo & """,10,1200"

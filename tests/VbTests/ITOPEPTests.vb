@@ -176,11 +176,19 @@ Friend Class ITOPTestApp
         Return String.Join(",", seen)
     End Function
 
+    ' チェーン chain のファイル構成 fmt (conf\<chain>\<fmt>.xml) の行区切り (IDTLINE) を value にする ("" は区切無)
+    Friend Shared Sub LineDelimiter(ByVal root As String, ByVal chain As String, ByVal fmt As String, ByVal value As String)
+        Dim conf As String = Path.Combine(root, "conf", chain, fmt & ".xml")
+        Dim x As XDocument = XDocument.Load(conf)
+        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = value
+        x.Save(conf)
+    End Sub
+
     ' 固定長出力の LP_WriteRecords に、基本長 4 で混在可のレコード AB, CDE, F (または records) を順に渡す (multi なら混在不可の複数レコードとして)。
     ' 書いた行を "/" でつなぎ、"+" と残りを足して返す
-    Friend Shared Function WriteMixedRecords(ByVal f As Form, Optional ByVal records As String() = Nothing, Optional ByVal multi As Boolean = False) As String
+    Friend Shared Function WriteMixedRecords(ByVal f As Object, Optional ByVal records As String() = Nothing, Optional ByVal multi As Boolean = False) As String
         Dim t As Type = f.GetType()
-        Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
         Dim outFile As String = Path.Combine(Root(), t.Name & "mixed.dat")
         Dim sj As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
         Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", bf)), ValueType)
@@ -287,7 +295,7 @@ Public Class ITOPEPTests
     Public Sub CsvExportWritesTheSlipHeaderInUse()
         Dim root As String = ITOPTestApp.MakeApp("INSERT INTO ITTSJH (SJH_SYA_CD,SJH_MSE_CD,SJH_TRI_CD,SJH_DEN_NO,SJH_KEN_DT,SJH_DEL_F,SJH_ADD_DT) VALUES ('8888','M1','V1','D0001',20261205,0,'2026/12/20 09:00:00');" & vbLf &
                                                  "INSERT INTO ITTSJM (SJM_SYA_CD,SJM_MSE_CD,SJM_TRI_CD,SJM_DEN_NO,SJM_GYO_NO,SJM_JAN_CD,SJM_SU,SJM_GEN_GAK,SJM_DEL_F) VALUES ('8888','M1','V1','D0001',1,'4901234567890',10,1200,0);" & vbLf)
-        ITOPCPTests.UseCsvSlipHeader(root, "8888", "CSJFMT", "CSJRLDM")
+        ITOPCPTests.UseCsvRecords(root, "8888", "CSJFMT", "CSJRLDM", "DH")
         ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
         Assert.Equal({"""DH"",""D0001"",""4901234567890"",10,1200", """DM"",""D0001"",""4901234567890"",10,1200", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))

@@ -79,15 +79,11 @@ Public Class ITOPFPTests
         Dim root As String = MakeScreenApp()
         Dim conf As String = Path.Combine(root, "conf", "8888")
         Dim x As XDocument = XDocument.Load(Path.Combine(conf, "CSHFMT.xml"))
-        For Each c As XElement In x.Root.Elements("Conf")
-            Dim k3 As String = c.Element("KEY3").Value
-            If k3 = "RECLEN" Then c.Element("VALUE").Value = recLen
-            If ids.Contains(c.Element("KEY2").Value) AndAlso k3 <> "RECLEN" Then c.Element("VALUE").Value = If(k3 = "USAGE", "YES", c.Element("KEY2").Value)
+        For Each c As XElement In x.Root.Elements("Conf").Where(Function(e) e.Element("KEY3").Value = "RECLEN")
+            c.Element("VALUE").Value = recLen
         Next
         x.Save(Path.Combine(conf, "CSHFMT.xml"))
-        For Each id As String In ids
-            File.WriteAllText(Path.Combine(conf, "CSHRL" & id & ".xml"), File.ReadAllText(Path.Combine(conf, "CSHRLDM.xml")).Replace("CSHRLDM", "CSHRL" & id).Replace(">DM<", ">" & id & "<"))
-        Next
+        ITOPCPTests.UseCsvRecords(root, "8888", "CSHFMT", "CSHRLDM", ids)
         Return root
     End Function
 
@@ -125,8 +121,7 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub PaymentCsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = MakeScreenApp()
-        Dim conf As String = Path.Combine(root, "conf", "8888", "CSHFMT.xml")
-        File.WriteAllText(conf, File.ReadAllText(conf).Replace("<KEY2>IDTLINE</KEY2><KEY3 /><VALUE>CRLF</VALUE>", "<KEY2>IDTLINE</KEY2><KEY3 /><VALUE />"))
+        ITOPTestApp.LineDelimiter(root, "8888", "CSHFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 2 店の明細をつなげて 1 行に書く
         Assert.Equal(PaymentLine("DM", "M01") & PaymentLine("DM", "M02"), ITOPTestApp.RunInApp(root, AddressOf JobPaymentExport))
     End Sub
@@ -176,33 +171,13 @@ Public Class ITOPFPTests
         Assert.Equal("ABCD/EFGH/+J", ITOPTestApp.RunInApp(MakeScreenApp(), AddressOf JobPaymentMixedRecordsOfTheBaseLength))
     End Sub
 
-    ' フォームでない同じ書き方の出力クラス o (050 ClsITOPBP022 など) の LP_WriteRecords に、WriteMixedRecords と同じく
-    ' 基本長 4 で records を順に渡し (multi なら混在不可の複数レコードとして)、書いた行を "/" でつなぎ "+" と残りを足して返す
-    Private Shared Function WriteRecordsOf(ByVal o As Object, ByVal records As String(), ByVal multi As Boolean) As String
-        Dim t As Type = o.GetType()
-        Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
-        Dim outFile As String = Path.Combine(ITOPTestApp.Root(), t.Name & "mixed.dat")
-        Dim rec As ValueType = CType(Activator.CreateInstance(t.GetNestedType("structRec", Reflection.BindingFlags.NonPublic)), ValueType)
-        rec.GetType.GetField("strMultiRec").SetValue(rec, If(multi, "YES", "NO"))
-        rec.GetType.GetField("strMixedRec").SetValue(rec, If(multi, "NO", "YES"))
-        t.GetField("intBaseLen", bf).SetValue(o, 4)
-        Dim w As New StreamWriter(outFile, False, Text.Encoding.GetEncoding("Shift_JIS"))
-        t.GetField("objSwriter", bf).SetValue(o, w)
-        Dim pending As String = ""
-        For Each r As String In records
-            pending = CStr(t.GetMethod("LP_WriteRecords", bf).Invoke(o, New Object() {pending, r, rec, If(multi, "NO", "YES")}))
-        Next
-        w.Close()
-        Return File.ReadAllText(outFile, Text.Encoding.GetEncoding("Shift_JIS")).Replace(w.NewLine, "/") & "+" & pending
-    End Function
-
     ' 同じ書き方の他の部品 (047 ClsITH072 の納品データ、050 ClsITOPBP022 の連携データ) の混在可のレコード: 何も溜まっていなければ基本長を越えるものも 1 行に書く
     Private Shared Sub JobNearCopyMixedRecordsOfTheBaseLength()
         ITOPTestApp.Answer(Function()
                                Dim ito As ITOP.ClsITO99Z = Nothing
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Using f As Form = New ITHP.ClsITH072(s, New ITHP.ClsITH099)
-                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J"}) & "|" & WriteRecordsOf(New ITOPBP.ClsITOPBP022(s), {"ABCD", "EFGHI", "J"}, False)
+                                   Return ITOPTestApp.WriteMixedRecords(f, {"ABCD", "EFGHI", "J"}) & "|" & ITOPTestApp.WriteMixedRecords(New ITOPBP.ClsITOPBP022(s), {"ABCD", "EFGHI", "J"})
                                End Using
                            End Function)
     End Sub
@@ -219,8 +194,8 @@ Public Class ITOPFPTests
                                Dim s As ITZP.ClsITZ99Z = ITOPTestApp.Session(ito)
                                Dim recs As String() = {"ABCD", "EFGHI", "J", "KLMN"}
                                Using f As Form = New ITHP.ClsITH072(s, New ITHP.ClsITH099)
-                                   Return ITOPTestApp.WriteMixedRecords(f, recs, True) & "|" & WriteRecordsOf(New ITOPBP.ClsITOPBP022(s), recs, True) & "|" &
-                                          WriteRecordsOf(New ITOPDP.ClsITOPD022(s, New ITOPDP.ClsITOPD099), recs, True)
+                                   Return ITOPTestApp.WriteMixedRecords(f, recs, True) & "|" & ITOPTestApp.WriteMixedRecords(New ITOPBP.ClsITOPBP022(s), recs, True) & "|" &
+                                          ITOPTestApp.WriteMixedRecords(New ITOPDP.ClsITOPD022(s, New ITOPDP.ClsITOPD099), recs, True)
                                End Using
                            End Function)
     End Sub
@@ -626,10 +601,7 @@ Public Class ITOPFPTests
     <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = BillingCsvApp(BillingRows("M01", "M02"))
-        Dim conf As String = Path.Combine(root, "conf", "6666", "CSKFMT.xml")
-        Dim x As XDocument = XDocument.Load(conf)
-        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
-        x.Save(conf)
+        ITOPTestApp.LineDelimiter(root, "6666", "CSKFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 2 店の明細をつなげて 1 行に書く
         Assert.Equal(BillingLine("DM", "M01") & BillingLine("DM", "M02"), ITOPTestApp.RunInApp(root, AddressOf JobBillingCsv))
     End Sub

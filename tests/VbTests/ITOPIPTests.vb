@@ -69,10 +69,7 @@ Public Class ITOPIPTests
     <Fact>
     Public Sub ExternalLinkWithNoLineDelimiterWritesTheLinesWithoutALineEnd()
         Dim root As String = ITOPTestApp.MakeApp("", "6666")
-        Dim conf As String = Path.Combine(root, "conf", "6666", "CSYFMT.xml")
-        Dim x As XDocument = XDocument.Load(conf)
-        x.Root.Elements("Conf").Single(Function(c) c.Element("KEY2").Value = "IDTLINE").Element("VALUE").Value = ""
-        x.Save(conf)
+        ITOPTestApp.LineDelimiter(root, "6666", "CSYFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 2 行の明細をつなげて 1 行に書く
         Assert.Equal("""DM"",""M01"",20261205,""D001"",""01"",""4901234567890"",12""DM"",""M01"",20261205,""D001"",""02"",""4901234567891"",3",
                      ITOPTestApp.RunInApp(root, AddressOf JobExport))

@@ -284,19 +284,6 @@ Public Class ITOPJPTests
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"}, ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
     End Sub
 
-    ' CSV のレイアウト (CSKFMT) で明細 DM のほかに使うレコード ids を「使用」にし、その項目を DM と同じにする (CSKRL<id>)
-    Private Shared Sub UseCsvRecords(ByVal root As String, ParamArray ids As String())
-        Dim conf As String = Path.Combine(root, "conf", "8888")
-        Dim x As XDocument = XDocument.Load(Path.Combine(conf, "CSKFMT.xml"))
-        For Each c As XElement In x.Root.Elements("Conf")
-            If ids.Contains(c.Element("KEY2").Value) AndAlso c.Element("KEY3").Value = "USAGE" Then c.Element("VALUE").Value = "YES"
-        Next
-        x.Save(Path.Combine(conf, "CSKFMT.xml"))
-        For Each id As String In ids
-            File.WriteAllText(Path.Combine(conf, "CSKRL" & id & ".xml"), File.ReadAllText(Path.Combine(conf, "CSKRLDM.xml")).Replace("CSKRLDM", "CSKRL" & id).Replace(">DM<", ">" & id & "<"))
-        Next
-    End Sub
-
     Private Shared Function ConfirmedBills(ByVal ParamArray dens As String()) As String
         Dim sql As New Text.StringBuilder
         For Each d As String In dens
@@ -312,7 +299,7 @@ Public Class ITOPJPTests
     <Fact>
     Public Sub CsvExportWritesTheSlipHeaderInUse()
         Dim root As String = ITOPTestApp.MakeApp(ConfirmedBills("D0001"))
-        UseCsvRecords(root, "DH")
+        ITOPCPTests.UseCsvRecords(root, "8888", "CSKFMT", "CSKRLDM", "DH")
         ' 伝票ヘッダ DH も使うレイアウト: 明細の前に DH を書く
         Assert.Equal({"""DH"",""D0001"",""4901234567894"",10,1200", """DM"",""D0001"",""4901234567894"",10,1200", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
@@ -321,7 +308,7 @@ Public Class ITOPJPTests
     <Fact>
     Public Sub CsvExportWritesTheTrailersOfTheLastGroupToo()
         Dim root As String = ITOPTestApp.MakeApp(ConfirmedBills("D0001", "D0002"))
-        UseCsvRecords(root, "DT", "FT")
+        ITOPCPTests.UseCsvRecords(root, "8888", "CSKFMT", "CSKRLDM", "DT", "FT")
         ' 納品先ごとの 2 グループ: どちらのグループの後にも伝票トレーラ DT とファイルトレーラ FT
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200", """DT"",""D0001"",""4901234567894"",10,1200", """FT"",""D0001"",""4901234567894"",10,1200",
                       """DM"",""D0002"",""4901234567894"",10,1200", """DT"",""D0002"",""4901234567894"",10,1200", """FT"",""D0002"",""4901234567894"",10,1200",
@@ -332,8 +319,7 @@ Public Class ITOPJPTests
     <Fact>
     Public Sub CsvExportWithNoLineDelimiterWritesTheRecordsWithoutALineEnd()
         Dim root As String = ITOPTestApp.MakeApp(ConfirmedBills("D0001", "D0002"))
-        Dim conf As String = Path.Combine(root, "conf", "8888", "CSKFMT.xml")
-        File.WriteAllText(conf, File.ReadAllText(conf).Replace("<KEY2>IDTLINE</KEY2><KEY3 /><VALUE>CRLF</VALUE>", "<KEY2>IDTLINE</KEY2><KEY3 /><VALUE />"))
+        ITOPTestApp.LineDelimiter(root, "8888", "CSKFMT", "")
         ' 行区切り (IDTLINE) が区切無 (空): 2 伝票の明細をつなげて 1 行に書く
         Assert.Equal({"""DM"",""D0001"",""4901234567894"",10,1200""DM"",""D0002"",""4901234567894"",10,1200", "データ出力完了しました。"},
                      ITOPTestApp.RunInApp(root, AddressOf JobExport).Split(CChar(vbLf)))
